@@ -1,0 +1,814 @@
+Imports System.Data.OleDb
+Imports Xceed.Wpf.Toolkit
+Imports MySql.Data.MySqlClient
+Imports System.Windows.Threading
+Imports System.Data.SqlClient
+Imports System.Threading
+Imports System.Globalization
+Imports System.Net.Sockets
+Imports System.Text
+Imports Ionic.Zip
+Imports System.Security.AccessControl
+Imports System.Security.Permissions
+
+Partial Module BatchProcessor
+    ''' <summary>
+    ''' Estimates a figure for the programme whose code is pl, using score set ike (1 = Kb scores, 2
+    ''' = AltKb scores) at position idx. yt chooses the category branch. fst chooses between two
+    ''' base amounts or two range tables, and fct is used only as an index into
+    ''' RecordStore.BaseCounts. The result is 0 when yt matches no category, or when the chosen
+    ''' branch finds no bracket, fst or ike value it handles.
+    ''' </summary>
+    Public Function CalculatePayout(ByVal fst As Integer, ByVal fct As Integer, ByVal pl As String, ByVal yt As String, ByVal ike As Integer, ByVal idx As Integer) As Long
+        ' The culture is set on the calling thread and is not restored on return, so later
+        ' formatting and parsing on that thread keep using it. The second argument True lets the
+        ' user's overrides for that culture apply. This runs before the Try, so an unknown culture
+        ' name throws before the Finally block is in place.
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+
+        '//  Variabel Utk Pengecekkan Kecakapan Hidup
+        Dim radar, stateastinct As Integer
+        Dim stateconfidence, statesituation As Double
+
+        ' This stays 0 and is returned as 0 when yt matches none of the categories.
+        Dim TotalOreng As Long = 0
+        Dim n As Long = 0
+
+        'Main
+        Dim Nine As Long = 1000000
+        ' Each pair of base amounts serves one category, with fst choosing between them:
+        ' Nine/JablayMain, Ghazal1jc/Ghazal1ma, and Sterling1/Phanthom1. Each amount is split into
+        ' four quarters before the weights are applied.
+        Dim JablayMain As Long = 1500000                    'Studi Sekarang    /Main
+        Dim Ghazal1jc As Long = 250000                      'Studi Terapan     /Mendatang 1yr    d  1
+        Dim Ghazal1ma As Long = 500000                      'Studi Spesialisasi    /Mendatang 1yr    d  1
+        Dim Sterling1 As Long = 500000                    'Studi DLl    /Mendatang 1yr    d  1
+        Dim Phanthom1 As Long = 750000                      'Studi S1      /Mendatang 1yr    d  1
+        ' Six slots are allocated, but the score logic fills only slots 0 to 3. In helicopter the
+        ' remaining two still take part in the sort.
+        Dim helicopter = New Integer(0 To 5) {}                 'array =>  []    data max+1
+        Dim helicopter2 = New String(0 To 5) {}                 'array =>  []    data max+1
+        Dim rambo = New Long(0 To 5) {}                         'array =>  []    data max+1
+        Dim rambo2 = New Integer(0 To 5) {}                     'array =>  []    data max+1
+        Dim revolution, Modgel As Integer
+        revolution = 0
+        Modgel = 0
+        stateastinct = 0
+        radar = 0
+        stateconfidence = 0.0#
+        statesituation = 0.0#
+
+        '//  Berkenalan dengan Peminat PTN  //
+        Try
+            ' The first record whose code equals pl wins. If none matches, Modgel keeps 0 and the
+            ' lookups below read record 0.
+            For revolution = 0 To RecordStore.MaxIndex
+                If AccountCodes(revolution) = pl Then
+                    Modgel = revolution
+                    Exit For
+                End If
+            Next
+            '//  Kembang Kempis  //
+            Dim antar As Integer = GetRecordValue(Modgel, StringDecoder.GetString(1203324663))
+            Dim jarak As Integer = GetRecordValue(Modgel, StringDecoder.GetString(1203356319))
+
+            '//  Counting
+            '=====================================                            Variabel Utk Pengecekkan KB dan Aspirasi   
+            If ike = 1 Then
+                stateastinct = ((RecordStore.Kb1Scores(idx) + RecordStore.Kb2Scores(idx) + RecordStore.Kb3Scores(idx) + RecordStore.Kb4Scores(idx)) / 4)
+
+                ' Bracket weights for each score are 0-20 → 5, 21-40 → 10, 41-60 → 25, 61-70 → 50,
+                ' 71-80 → 65, 81-90 → 85, and 91 and up → 100. A negative score matches no bracket
+                ' and leaves its weight at 0. These weights are read only by the branches that
+                ' split a base amount into quarters.
+                If RecordStore.Kb1Scores(idx) >= 0 And RecordStore.Kb1Scores(idx) <= 20 Then
+                    rambo2(0) = 5
+                ElseIf RecordStore.Kb1Scores(idx) >= 21 And RecordStore.Kb1Scores(idx) <= 40 Then
+                    rambo2(0) = 10
+                ElseIf RecordStore.Kb1Scores(idx) >= 41 And RecordStore.Kb1Scores(idx) <= 60 Then
+                    rambo2(0) = 25
+                ElseIf RecordStore.Kb1Scores(idx) >= 61 And RecordStore.Kb1Scores(idx) <= 70 Then
+                    rambo2(0) = 50
+                ElseIf RecordStore.Kb1Scores(idx) >= 71 And RecordStore.Kb1Scores(idx) <= 80 Then
+                    rambo2(0) = 65
+                ElseIf RecordStore.Kb1Scores(idx) >= 81 And RecordStore.Kb1Scores(idx) <= 90 Then
+                    rambo2(0) = 85
+                ElseIf RecordStore.Kb1Scores(idx) >= 91 Then
+                    rambo2(0) = 100
+                End If
+
+                If RecordStore.Kb2Scores(idx) >= 0 And RecordStore.Kb2Scores(idx) <= 20 Then
+                    rambo2(1) = 5
+                ElseIf RecordStore.Kb2Scores(idx) >= 21 And RecordStore.Kb2Scores(idx) <= 40 Then
+                    rambo2(1) = 10
+                ElseIf RecordStore.Kb2Scores(idx) >= 41 And RecordStore.Kb2Scores(idx) <= 60 Then
+                    rambo2(1) = 25
+                ElseIf RecordStore.Kb2Scores(idx) >= 61 And RecordStore.Kb2Scores(idx) <= 70 Then
+                    rambo2(1) = 50
+                ElseIf RecordStore.Kb2Scores(idx) >= 71 And RecordStore.Kb2Scores(idx) <= 80 Then
+                    rambo2(1) = 65
+                ElseIf RecordStore.Kb2Scores(idx) >= 81 And RecordStore.Kb2Scores(idx) <= 90 Then
+                    rambo2(1) = 85
+                ElseIf RecordStore.Kb2Scores(idx) >= 91 Then
+                    rambo2(1) = 100
+                End If
+
+                If RecordStore.Kb3Scores(idx) >= 0 And RecordStore.Kb3Scores(idx) <= 20 Then
+                    rambo2(2) = 5
+                ElseIf RecordStore.Kb3Scores(idx) >= 21 And RecordStore.Kb3Scores(idx) <= 40 Then
+                    rambo2(2) = 10
+                ElseIf RecordStore.Kb3Scores(idx) >= 41 And RecordStore.Kb3Scores(idx) <= 60 Then
+                    rambo2(2) = 25
+                ElseIf RecordStore.Kb3Scores(idx) >= 61 And RecordStore.Kb3Scores(idx) <= 70 Then
+                    rambo2(2) = 50
+                ElseIf RecordStore.Kb3Scores(idx) >= 71 And RecordStore.Kb3Scores(idx) <= 80 Then
+                    rambo2(2) = 65
+                ElseIf RecordStore.Kb3Scores(idx) >= 81 And RecordStore.Kb3Scores(idx) <= 90 Then
+                    rambo2(2) = 85
+                ElseIf RecordStore.Kb3Scores(idx) >= 91 Then
+                    rambo2(2) = 100
+                End If
+
+                If RecordStore.Kb4Scores(idx) >= 0 And RecordStore.Kb4Scores(idx) <= 20 Then
+                    rambo2(3) = 5
+                ElseIf RecordStore.Kb4Scores(idx) >= 21 And RecordStore.Kb4Scores(idx) <= 40 Then
+                    rambo2(3) = 10
+                ElseIf RecordStore.Kb4Scores(idx) >= 41 And RecordStore.Kb4Scores(idx) <= 60 Then
+                    rambo2(3) = 25
+                ElseIf RecordStore.Kb4Scores(idx) >= 61 And RecordStore.Kb4Scores(idx) <= 70 Then
+                    rambo2(3) = 50
+                ElseIf RecordStore.Kb4Scores(idx) >= 71 And RecordStore.Kb4Scores(idx) <= 80 Then
+                    rambo2(3) = 65
+                ElseIf RecordStore.Kb4Scores(idx) >= 81 And RecordStore.Kb4Scores(idx) <= 90 Then
+                    rambo2(3) = 85
+                ElseIf RecordStore.Kb4Scores(idx) >= 91 Then
+                    rambo2(3) = 100
+                End If
+
+            ElseIf ike = 2 Then
+                ' This applies the same brackets and weights to the Alt score set.
+                stateastinct = ((RecordStore.AltKb1Scores(idx) + RecordStore.AltKb2Scores(idx) + RecordStore.AltKb3Scores(idx) + RecordStore.AltKb4Scores(idx)) / 4)
+
+                If RecordStore.AltKb1Scores(idx) >= 0 And RecordStore.AltKb1Scores(idx) <= 20 Then
+                    rambo2(0) = 5
+                ElseIf RecordStore.AltKb1Scores(idx) >= 21 And RecordStore.AltKb1Scores(idx) <= 40 Then
+                    rambo2(0) = 10
+                ElseIf RecordStore.AltKb1Scores(idx) >= 41 And RecordStore.AltKb1Scores(idx) <= 60 Then
+                    rambo2(0) = 25
+                ElseIf RecordStore.AltKb1Scores(idx) >= 61 And RecordStore.AltKb1Scores(idx) <= 70 Then
+                    rambo2(0) = 50
+                ElseIf RecordStore.AltKb1Scores(idx) >= 71 And RecordStore.AltKb1Scores(idx) <= 80 Then
+                    rambo2(0) = 65
+                ElseIf RecordStore.AltKb1Scores(idx) >= 81 And RecordStore.AltKb1Scores(idx) <= 90 Then
+                    rambo2(0) = 85
+                ElseIf RecordStore.AltKb1Scores(idx) >= 91 Then
+                    rambo2(0) = 100
+                End If
+
+                If RecordStore.AltKb2Scores(idx) >= 0 And RecordStore.AltKb2Scores(idx) <= 20 Then
+                    rambo2(1) = 5
+                ElseIf RecordStore.AltKb2Scores(idx) >= 21 And RecordStore.AltKb2Scores(idx) <= 40 Then
+                    rambo2(1) = 10
+                ElseIf RecordStore.AltKb2Scores(idx) >= 41 And RecordStore.AltKb2Scores(idx) <= 60 Then
+                    rambo2(1) = 25
+                ElseIf RecordStore.AltKb2Scores(idx) >= 61 And RecordStore.AltKb2Scores(idx) <= 70 Then
+                    rambo2(1) = 50
+                ElseIf RecordStore.AltKb2Scores(idx) >= 71 And RecordStore.AltKb2Scores(idx) <= 80 Then
+                    rambo2(1) = 65
+                ElseIf RecordStore.AltKb2Scores(idx) >= 81 And RecordStore.AltKb2Scores(idx) <= 90 Then
+                    rambo2(1) = 85
+                ElseIf RecordStore.AltKb2Scores(idx) >= 91 Then
+                    rambo2(1) = 100
+                End If
+
+                If RecordStore.AltKb3Scores(idx) >= 0 And RecordStore.AltKb3Scores(idx) <= 20 Then
+                    rambo2(2) = 5
+                ElseIf RecordStore.AltKb3Scores(idx) >= 21 And RecordStore.AltKb3Scores(idx) <= 40 Then
+                    rambo2(2) = 10
+                ElseIf RecordStore.AltKb3Scores(idx) >= 41 And RecordStore.AltKb3Scores(idx) <= 60 Then
+                    rambo2(2) = 25
+                ElseIf RecordStore.AltKb3Scores(idx) >= 61 And RecordStore.AltKb3Scores(idx) <= 70 Then
+                    rambo2(2) = 50
+                ElseIf RecordStore.AltKb3Scores(idx) >= 71 And RecordStore.AltKb3Scores(idx) <= 80 Then
+                    rambo2(2) = 65
+                ElseIf RecordStore.AltKb3Scores(idx) >= 81 And RecordStore.AltKb3Scores(idx) <= 90 Then
+                    rambo2(2) = 85
+                ElseIf RecordStore.AltKb3Scores(idx) >= 91 Then
+                    rambo2(2) = 100
+                End If
+
+                If RecordStore.AltKb4Scores(idx) >= 0 And RecordStore.AltKb4Scores(idx) <= 20 Then
+                    rambo2(3) = 5
+                ElseIf RecordStore.AltKb4Scores(idx) >= 21 And RecordStore.AltKb4Scores(idx) <= 40 Then
+                    rambo2(3) = 10
+                ElseIf RecordStore.AltKb4Scores(idx) >= 41 And RecordStore.AltKb4Scores(idx) <= 60 Then
+                    rambo2(3) = 25
+                ElseIf RecordStore.AltKb4Scores(idx) >= 61 And RecordStore.AltKb4Scores(idx) <= 70 Then
+                    rambo2(3) = 50
+                ElseIf RecordStore.AltKb4Scores(idx) >= 71 And RecordStore.AltKb4Scores(idx) <= 80 Then
+                    rambo2(3) = 65
+                ElseIf RecordStore.AltKb4Scores(idx) >= 81 And RecordStore.AltKb4Scores(idx) <= 90 Then
+                    rambo2(3) = 85
+                ElseIf RecordStore.AltKb4Scores(idx) >= 91 Then
+                    rambo2(3) = 100
+                End If
+            End If
+
+            ''''''''''''''''''Analisa peluang PTN melalui SITUASIONAL khusus S1 dan DIII''''''''''''''
+            '//==================================================Main
+            If yt = StringDecoder.GetString(1203354769) Then
+                ' Each bracket draws the total from ScoreHelpers.RandomBetween over its bounds, so
+                ' the figure comes from the range rather than from the score itself. A negative
+                ' antar matches no bracket and the total stays 0.
+                If antar >= 0 And antar <= 20 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(50, 1000)
+
+                ElseIf antar >= 21 And antar <= 30 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1000, 2200)
+
+                ElseIf antar >= 31 And antar <= 40 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(2200, 3000)
+
+                ElseIf antar >= 41 And antar <= 50 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(3000, 4000)
+
+                ElseIf antar >= 51 And antar <= 60 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(4000, 5000)
+
+                ElseIf antar >= 61 And antar <= 70 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(5000, 6500)
+
+                ElseIf antar >= 71 And antar <= 80 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(6500, 8000)
+
+                ElseIf antar >= 81 And antar <= 90 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(9000, 9900)
+
+                ElseIf antar >= 90 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(9900, 10000)
+
+                End If
+
+            ElseIf yt = StringDecoder.GetString(1203354806) Then
+                ' This uses the same bracket layout as above with narrower ranges, topping out at
+                ' 1900-2000.
+                If antar >= 0 And antar <= 20 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(250, 650)
+
+                ElseIf antar >= 21 And antar <= 30 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(650, 850)
+
+                ElseIf antar >= 31 And antar <= 40 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(850, 1000)
+
+                ElseIf antar >= 41 And antar <= 50 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1000, 1100)
+
+                ElseIf antar >= 51 And antar <= 60 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1100, 1250)
+
+                ElseIf antar >= 61 And antar <= 70 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1250, 1500)
+
+                ElseIf antar >= 71 And antar <= 80 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1500, 1700)
+
+                ElseIf antar >= 81 And antar <= 90 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1700, 1900)
+
+                ElseIf antar >= 90 Then
+                    ' An antar of 90 is taken by the 1700-1900 bracket above, so this one starts
+                    ' at 91.
+                    TotalOreng = ScoreHelpers.RandomBetween(1900, 2000)
+
+                End If
+
+                '//==================================================MIPA
+            ElseIf yt = StringDecoder.GetString(1203354688) Then
+                If antar >= 0 And antar <= 20 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(500, 1000)
+
+                ElseIf antar >= 21 And antar <= 30 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1000, 1500)
+
+                ElseIf antar >= 31 And antar <= 40 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1500, 2200)
+
+                ElseIf antar >= 41 And antar <= 50 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(2200, 3000)
+
+                ElseIf antar >= 51 And antar <= 60 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(3000, 4000)
+
+                ElseIf antar >= 61 And antar <= 70 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(4000, 4500)
+
+                ElseIf antar >= 71 And antar <= 80 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(4500, 5200)
+
+                ElseIf antar >= 81 And antar <= 90 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(5200, 5900)
+
+                ElseIf antar >= 90 Then
+                    ' An antar of 90 is taken by the 5200-5900 bracket above, so this one starts
+                    ' at 91.
+                    TotalOreng = ScoreHelpers.RandomBetween(5900, 6000)
+
+                End If
+
+                '//==================================================ILMU_ALAM
+            ElseIf yt = StringDecoder.GetString(1203354718) Then
+                If antar >= 0 And antar <= 20 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(500, 1250)
+
+                ElseIf antar >= 21 And antar <= 30 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(1250, 2000)
+
+                ElseIf antar >= 31 And antar <= 40 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(2000, 2500)
+
+                ElseIf antar >= 41 And antar <= 50 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(2500, 3200)
+
+                ElseIf antar >= 51 And antar <= 60 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(3200, 3750)
+
+                ElseIf antar >= 61 And antar <= 70 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(3750, 4000)
+
+                ElseIf antar >= 71 And antar <= 80 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(4000, 4500)
+
+                ElseIf antar >= 81 And antar <= 90 Then
+                    TotalOreng = ScoreHelpers.RandomBetween(4500, 4900)
+
+                ElseIf antar >= 90 Then
+                    ' An antar of 90 is taken by the 4500-4900 bracket above, so this one starts
+                    ' at 91.
+                    TotalOreng = ScoreHelpers.RandomBetween(4900, 5000)
+
+                End If
+
+                '//==================================================DL
+            ElseIf yt = StringDecoder.GetString(1203354730) Then
+                ' This branch ignores antar and the bracket weights and works from the raw scores
+                ' of the chosen set.
+                If ike = 1 Then
+                    helicopter(0) = RecordStore.Kb1Scores(idx)
+                    helicopter(1) = RecordStore.Kb2Scores(idx)
+                    helicopter(2) = RecordStore.Kb3Scores(idx)
+                    helicopter(3) = RecordStore.Kb4Scores(idx)
+
+                    Dim myComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+                    ' The sort covers all six slots, not just the four scores. Slots 4 and 5 stay
+                    ' 0 and take part in it, and the empty entries of helicopter2 are reordered
+                    ' along with them. Only helicopter(0) is read afterwards, so the total depends
+                    ' on which of those six values the comparer puts first.
+                    Array.Sort(helicopter, helicopter2, myComparer)
+
+                    ' fst 1 and 2 share the brackets up to 70 and use different ranges above that,
+                    ' reaching 600000-750000 for fst = 2 at 96 and up. Any other fst value leaves
+                    ' the total at 0.
+                    If fst = 1 Then
+                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
+
+                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
+
+                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
+
+                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
+
+                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
+
+                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
+
+                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(60000, 150000)
+
+                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(150000, 250000)
+
+                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(250000, 400000)
+
+                        ElseIf helicopter(0) >= 96 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(400000, 500000)
+
+                        End If
+
+                    ElseIf fst = 2 Then
+                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
+
+                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
+
+                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
+
+                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
+
+                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
+
+                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
+
+                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(60000, 140000)
+
+                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(140000, 220000)
+
+                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(270000, 400000)
+
+                        ElseIf helicopter(0) >= 96 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(600000, 750000)
+
+                        End If
+                    End If
+
+                ElseIf ike = 2 Then
+                    helicopter(0) = RecordStore.AltKb1Scores(idx)                                             'array =>  [SORT]    ditampar sorting
+                    helicopter(1) = RecordStore.AltKb2Scores(idx)
+                    helicopter(2) = RecordStore.AltKb3Scores(idx)
+                    helicopter(3) = RecordStore.AltKb4Scores(idx)
+
+                    Dim myComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+                    ' This is the same six-slot sort as in the ike = 1 path, so the two zero slots
+                    ' are compared with the four AltKb scores here as well.
+                    Array.Sort(helicopter, helicopter2, myComparer)
+
+                    If fst = 1 Then
+                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
+
+                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
+
+                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
+
+                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
+
+                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
+
+                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
+
+                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(60000, 150000)
+
+                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(150000, 250000)
+
+                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(250000, 400000)
+
+                        ElseIf helicopter(0) >= 96 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(400000, 500000)
+
+                        End If
+
+                    ElseIf fst = 2 Then
+                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
+
+                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
+
+                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
+
+                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
+
+                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
+
+                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
+
+                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(60000, 140000)
+
+                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(140000, 220000)
+
+                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(270000, 400000)
+
+                        ElseIf helicopter(0) >= 96 Then
+                            TotalOreng = ScoreHelpers.RandomBetween(600000, 750000)
+
+                        End If
+                    End If
+                End If
+
+                '//==================================================Ekonomi
+            ElseIf yt = StringDecoder.GetString(1203354629) Then
+                ' At antar 91 and above the bracket weights are kept unchanged. Lower antar cuts
+                ' the first weight by the listed percent. For example, weight 85 at antar 75
+                ' becomes 85 - 21.25 = 63.75, which is stored as 64 because rambo2 holds integers.
+                If antar >= 0 And antar <= 10 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 95 / 100)                    ' Modif High Score
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 95 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 95 / 100)
+
+                ElseIf antar >= 21 And antar <= 30 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 90 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 90 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 90 / 100)
+
+                ElseIf antar >= 31 And antar <= 40 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 75 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 75 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 75 / 100)
+
+                ElseIf antar >= 41 And antar <= 50 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 65 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 65 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 65 / 100)
+
+                ElseIf antar >= 51 And antar <= 60 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 55 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 55 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 55 / 100)
+
+                ElseIf antar >= 61 And antar <= 70 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 40 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 40 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 40 / 100)
+
+                ElseIf antar >= 71 And antar <= 80 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 25 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 25 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 25 / 100)
+
+                ElseIf antar >= 81 And antar <= 90 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 10 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 10 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 10 / 100)
+
+                ElseIf antar >= 91 Then
+
+                End If
+
+                ' The base is split into four equal quarters, one per score. "/" is floating
+                ' division, so Nine / 4 gives exactly 250000 and JablayMain / 4 gives 375000. Any
+                ' fst other than 1 or 2 leaves the quarters at 0 and the total at 0.
+                If fst = 1 Then
+                    rambo(0) = Nine / 4
+                    rambo(1) = Nine / 4
+                    rambo(2) = Nine / 4
+                    rambo(3) = Nine / 4
+                ElseIf fst = 2 Then
+                    rambo(0) = JablayMain / 4
+                    rambo(1) = JablayMain / 4
+                    rambo(2) = JablayMain / 4
+                    rambo(3) = JablayMain / 4
+                End If
+
+                ' Each quarter loses its score's weight as a percent. For example, with fst = 1 a
+                ' weight of 25 leaves 250000 - 62500 = 187500, and four such quarters give 750000.
+                ' A weight of 100 reduces its quarter to 0, so four top-bracket scores at antar 91
+                ' or above return 0.
+                rambo(0) = rambo(0) - (rambo(0) * rambo2(0) / 100)
+                rambo(1) = rambo(1) - (rambo(1) * rambo2(1) / 100)
+                rambo(2) = rambo(2) - (rambo(2) * rambo2(2) / 100)
+                rambo(3) = rambo(3) - (rambo(3) * rambo2(3) / 100)
+
+                TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
+
+                '//==================================================Pendidkan 
+            ElseIf yt = StringDecoder.GetString(1203354645) Then
+                If antar >= 0 And antar <= 10 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 95 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 95 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 95 / 100)
+
+                ElseIf antar >= 21 And antar <= 30 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 90 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 90 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 90 / 100)
+
+                ElseIf antar >= 31 And antar <= 40 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 75 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 75 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 75 / 100)
+
+                ElseIf antar >= 41 And antar <= 50 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 65 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 65 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 65 / 100)
+
+                ElseIf antar >= 51 And antar <= 60 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 55 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 55 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 55 / 100)
+
+                ElseIf antar >= 61 And antar <= 70 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 40 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 40 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 40 / 100)
+
+                ElseIf antar >= 71 And antar <= 80 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 25 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 25 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 25 / 100)
+
+                ElseIf antar >= 81 And antar <= 90 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 10 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 10 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 10 / 100)
+
+                ElseIf antar >= 91 Then
+
+                End If
+
+                ' The quarters are 62500 for fst = 1 and 125000 for fst = 2, and they are cut by
+                ' the weights the same way as in the branch above.
+                If fst = 1 Then
+                    rambo(0) = Ghazal1jc / 4
+                    rambo(1) = Ghazal1jc / 4
+                    rambo(2) = Ghazal1jc / 4
+                    rambo(3) = Ghazal1jc / 4
+                ElseIf fst = 2 Then
+                    rambo(0) = Ghazal1ma / 4
+                    rambo(1) = Ghazal1ma / 4
+                    rambo(2) = Ghazal1ma / 4
+                    rambo(3) = Ghazal1ma / 4
+                End If
+
+                ' For example, weight 10 on a 62500 quarter leaves 62500 - 6250 = 56250.
+                rambo(0) = rambo(0) - (rambo(0) * rambo2(0) / 100)
+                rambo(1) = rambo(1) - (rambo(1) * rambo2(1) / 100)
+                rambo(2) = rambo(2) - (rambo(2) * rambo2(2) / 100)
+                rambo(3) = rambo(3) - (rambo(3) * rambo2(3) / 100)
+
+                TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
+
+
+                '//==================================================Teknik
+            ElseIf yt = StringDecoder.GetString(1203354668) Then
+                If antar >= 0 And antar <= 10 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 95 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 95 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 95 / 100)
+
+                ElseIf antar >= 21 And antar <= 30 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 90 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 90 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 90 / 100)
+
+                ElseIf antar >= 31 And antar <= 40 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 75 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 75 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 75 / 100)
+
+                ElseIf antar >= 41 And antar <= 50 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 65 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 65 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 65 / 100)
+
+                ElseIf antar >= 51 And antar <= 60 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 55 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 55 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 55 / 100)
+
+                ElseIf antar >= 61 And antar <= 70 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 40 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 40 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 40 / 100)
+
+                ElseIf antar >= 71 And antar <= 80 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 25 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 25 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 25 / 100)
+
+                ElseIf antar >= 81 And antar <= 90 Then
+                    rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(0) * 10 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(0) * 10 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(0) * 10 / 100)
+
+                ElseIf antar >= 91 Then
+
+                End If
+
+                ' The quarters are 125000 for fst = 1 and 187500 for fst = 2.
+                If fst = 1 Then
+                    rambo(0) = Sterling1 / 4
+                    rambo(1) = Sterling1 / 4
+                    rambo(2) = Sterling1 / 4
+                    rambo(3) = Sterling1 / 4
+                ElseIf fst = 2 Then
+                    rambo(0) = Phanthom1 / 4
+                    rambo(1) = Phanthom1 / 4
+                    rambo(2) = Phanthom1 / 4
+                    rambo(3) = Phanthom1 / 4
+                End If
+
+                ' For example, weight 50 on a 187500 quarter leaves 93750.
+                rambo(0) = rambo(0) - (rambo(0) * rambo2(0) / 100)
+                rambo(1) = rambo(1) - (rambo(1) * rambo2(1) / 100)
+                rambo(2) = rambo(2) - (rambo(2) * rambo2(2) / 100)
+                rambo(3) = rambo(3) - (rambo(3) * rambo2(3) / 100)
+
+                TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
+
+                '//==================================================Teknisi
+            ElseIf yt = StringDecoder.GetString(1203354685) Then
+                ' This branch ignores the four score weights. rambo2(0) is overwritten with a
+                ' percent taken from antar alone, and it is 0 for antar up to 30.
+                If antar >= 0 And antar <= 30 Then
+                    rambo2(0) = 0
+                ElseIf antar >= 31 And antar <= 40 Then
+                    rambo2(0) = 2
+                ElseIf antar >= 41 And antar <= 60 Then
+                    rambo2(0) = 4
+                ElseIf antar >= 61 And antar <= 70 Then
+                    rambo2(0) = 10
+                ElseIf antar >= 71 And antar <= 80 Then
+                    rambo2(0) = 17
+                ElseIf antar >= 81 And antar <= 90 Then
+                    rambo2(0) = 30
+                ElseIf antar >= 91 Then
+                    rambo2(0) = 40
+                End If
+
+                ' With no cut, the base count is returned as is even when it is below 10. The
+                ' floor of 10 applies only to a reduced count.
+                If rambo2(0) = 0 Then
+                    TotalOreng = RecordStore.BaseCounts(fct)
+
+                Else
+                    ' The Double result is rounded to Long on assignment. For example, base 12 at
+                    ' 40 percent gives 12 - 4.8 = 7.2, which is stored as 7 and then raised to 10.
+                    ' Base 200 at 17 percent gives 200 - 34 = 166.
+                    TotalOreng = RecordStore.BaseCounts(fct) - (RecordStore.BaseCounts(fct) * rambo2(0) / 100)
+                    TotalOreng = Math.Ceiling(TotalOreng)
+                    If TotalOreng < 10 Then
+                        TotalOreng = 10
+                    End If
+                End If
+            End If
+
+            ' The return value is fixed here before the Finally block runs, so none of the resets
+            ' below can change what the caller receives.
+            Dim hoser As Long = TotalOreng
+
+            Return hoser
+
+        Finally
+            TotalOreng = 0
+            n = 0
+            revolution = 0
+            helicopter = Nothing
+            helicopter2 = Nothing
+            rambo = Nothing
+            rambo2 = Nothing
+            Nine = 0
+            Ghazal1jc = 0
+            Sterling1 = 0
+            Modgel = 0
+            stateastinct = 0
+            radar = 0
+            stateconfidence = 0
+        End Try
+    End Function
+End Module

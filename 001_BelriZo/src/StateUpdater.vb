@@ -1,0 +1,37 @@
+Module StateUpdater
+
+    '============================================================================================================================
+    'This Subroutine saves an auto-booking either regarding the client, the therapist or the group class. Also "empties" it.
+    '============================================================================================================================
+    'This subroutine saves an auto booking
+    Public Sub ApplyRecordChange(ByVal ind As Integer, ByVal p As Integer, ByVal cen As Integer)
+        'alter the culture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        ' The UI culture is set to the same culture as CurrentCulture, so formatting and resource
+        ' lookups on this thread agree.
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        'Declare variables
+        Dim ins As Integer = 0
+        Dim l As Integer = 0
+        Dim k As Integer = 0
+        Dim obs As String() = Nothing
+        Dim parts As String()
+        ' Only ind = 1 (client) is handled here; any other value does nothing.
+        Try
+            'if SAVING CLIENT's Autobooking
+            If ind = 1 Then
+                'search the list of auto bookings for a free record
+                l = 0
+                ' The scan covers indices 0 to 1000 inclusive, so 1001 auto-booking records are
+                ' checked.
+                Do While l <= 1000
+                    If o_IsEmpty(RecordStore.ard(l)) Then 'in this case we have found a free record
+                    End If
+                    l += 1
+                Loop
+            End If
+        Finally
+        End Try
+    End Sub
+
+End Module

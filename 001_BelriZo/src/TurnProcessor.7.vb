@@ -1,0 +1,1891 @@
+Partial Module TurnProcessor
+    ''' <summary>
+    ''' Ranks eight per-record figures from RecordStore and writes each record's current, previous
+    ''' and best placing for every figure. It also grants milestone rewards when a turnover sum
+    ''' crosses a fixed step. afh, afi, afj and afk are keyed on adg &amp; adl; ajq, ajr, ajs and
+    ''' ajt are keyed on ahn &amp; aib. The afh and ajq rankings run when dayText equals the first
+    ''' tested string, and the other six when it equals the second; forceAll runs all eight in one
+    ''' call. All writes go straight into the shared RecordStore and BatchProcessor arrays.
+    ''' </summary>
+    Public Sub RunEvaluation(ByVal forceAll As Boolean)
+        ' The culture is set before dayText is formatted below, because the weekday text compared
+        ' against the two fixed strings depends on it. The culture also shapes number text in the
+        ' notices. The setting is not restored, so later code on this thread keeps it.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Dim ajtKeys() As String
+        Dim ajtValues() As Long
+        Dim afkKeys() As String
+        Dim afkValues() As Long
+        Dim ajsKeys() As String
+        Dim ajsValues() As Long
+        Dim afjKeys() As String
+        Dim afjValues() As Long
+        ' rankIndex, recordIndex, slotIndex and subIndex are shared by many sibling loops. A loop
+        ' nested inside another must not reuse the outer loop's variable, or the outer position is
+        ' overwritten.
+        Dim rankIndex As Integer = 0
+        Dim recordIndex As Integer = 0
+        Dim slotIndex As Integer = 0
+        ' One comparer per sort. The ranking loops treat index 0 as first place and read only the
+        ' first Count entries as the positive ones, so this comparer must put the largest values
+        ' first.
+        Dim afiComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim afhComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim afjComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim afkComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim ajrComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim ajqComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim ajsComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim ajtComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim ajrKeys() As String
+        Dim ajrValues() As Long
+        Dim afiKeys() As String
+        ' Every snapshot array has 2001 slots (0 To 2000) to match the 0 To 2000 loops over
+        ' RecordStore. The RecordStore arrays read below need at least 2001 entries; otherwise an
+        ' IndexOutOfRangeException ends the pass in the Catch block.
+        Dim afiValues(2000) As Long
+        afiKeys = New String(2000) {}
+        Dim position As Integer
+        Dim level As Integer
+        Dim dayText As String
+        Dim ajtCount As Integer
+        Dim afkCount As Integer
+        Dim ajsCount As Integer
+        Dim afjCount As Integer
+        Dim ajrCount As Integer
+        Dim afiCount As Integer = 0
+        ajrValues = New Long(2000) {}
+        ajrKeys = New String(2000) {}
+        ajrCount = 0
+        Dim ajqCount As Integer
+        Dim afhCount As Integer
+        Dim ajqKeys() As String
+        Dim ajqValues() As Long
+        Dim afhKeys() As String
+        Dim afhValues(2000) As Long
+        afhKeys = New String(2000) {}
+        afhCount = 0
+        ajqValues = New Long(2000) {}
+        ajqKeys = New String(2000) {}
+        ajqCount = 0
+        afjValues = New Long(2000) {}
+        afjKeys = New String(2000) {}
+        afjCount = 0
+        ajsValues = New Long(2000) {}
+        ajsKeys = New String(2000) {}
+        ajsCount = 0
+        afkValues = New Long(2000) {}
+        afkKeys = New String(2000) {}
+        afkCount = 0
+        ajtValues = New Long(2000) {}
+        ajtKeys = New String(2000) {}
+        ajtCount = 0
+        position = 1
+        ' dayText picks which rankings run; it is compared as text against two fixed strings, so
+        ' any change to this format string must match them.
+        dayText = RecordStore.Now2.ToString(StringDecoder.GetString(1203342498))
+        Dim subIndex As Integer = 0
+        level = 0
+        Try
+            ' Each snapshot pairs a value with its owner key built as adg & adl. Keys are copied
+            ' for every slot, but only values above zero are counted. After the descending sort,
+            ' the counted entries occupy indices 0 to afhCount - 1, which is the only range the
+            ' ranking loop reads, so zero and negative values are never ranked.
+            For rankIndex = 0 To 2000
+                afhKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afhValues(rankIndex) = RecordStore.afh(rankIndex)
+                If afhValues(rankIndex) > 0 Then
+                    afhCount += 1
+                End If
+            Next
+            ' Same snapshot for ajq, keyed on ahn & aib instead of adg & adl.
+            For rankIndex = 0 To 2000
+                ajqKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
+                ajqValues(rankIndex) = RecordStore.ajq(rankIndex)
+                If ajqValues(rankIndex) > 0 Then
+                    ajqCount += 1
+                End If
+            Next
+            For rankIndex = 0 To 2000
+                afiKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afiValues(rankIndex) = RecordStore.afi(rankIndex)
+                If afiValues(rankIndex) > 0 Then
+                    afiCount += 1
+                End If
+            Next
+            For rankIndex = 0 To 2000
+                afjKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afjValues(rankIndex) = RecordStore.afj(rankIndex)
+                If afjValues(rankIndex) > 0 Then
+                    afjCount += 1
+                End If
+            Next
+            For rankIndex = 0 To 2000
+                afkKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afkValues(rankIndex) = RecordStore.afk(rankIndex)
+                If afkValues(rankIndex) > 0 Then
+                    afkCount += 1
+                End If
+            Next
+            For rankIndex = 0 To 2000
+                ajrKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
+                ajrValues(rankIndex) = RecordStore.ajr(rankIndex)
+                If ajrValues(rankIndex) > 0 Then
+                    ajrCount += 1
+                End If
+            Next
+            For rankIndex = 0 To 2000
+                ajsKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
+                ajsValues(rankIndex) = RecordStore.ajs(rankIndex)
+                If ajsValues(rankIndex) > 0 Then
+                    ajsCount += 1
+                End If
+            Next
+            For rankIndex = 0 To 2000
+                ajtKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
+                ajtValues(rankIndex) = RecordStore.ajt(rankIndex)
+                If ajtValues(rankIndex) > 0 Then
+                    ajtCount += 1
+                End If
+            Next
+            ' The value array is the sort key and the key array is moved along with it, so
+            ' values(i) and keys(i) stay paired after sorting. Array.Sort is not stable: records
+            ' with equal values come out in no guaranteed order, and their placings can swap
+            ' between runs.
+            Array.Sort(afiValues, afiKeys, afiComparer)
+            Array.Sort(afhValues, afhKeys, afhComparer)
+            Array.Sort(afjValues, afjKeys, afjComparer)
+            Array.Sort(afkValues, afkKeys, afkComparer)
+            Array.Sort(ajrValues, ajrKeys, ajrComparer)
+            Array.Sort(ajqValues, ajqKeys, ajqComparer)
+            Array.Sort(ajsValues, ajsKeys, ajsComparer)
+            Array.Sort(ajtValues, ajtKeys, ajtComparer)
+            ' Records whose value is zero in this run are not ranked and keep the placings stored
+            ' by earlier runs; nothing here resets them.
+            If dayText = StringDecoder.GetString(1203354878) Or forceAll Then
+                ' position is 0-based, and the stored placing is position + 1, so the top entry is
+                ' placing 1. With afhCount 0 the loop body never runs.
+                For rankIndex = 0 To afhCount - 1
+                    position = rankIndex
+                    If afhValues(rankIndex) > 0 And afhKeys(rankIndex) IsNot Nothing Then
+                        ' A ranked entry holds only a value and a key, so the owning record is
+                        ' found again by scanning all 2001 records for the same value and the same
+                        ' joined key. That is up to 2001 × 2001 comparisons per figure. The key is
+                        ' a plain concatenation, so different adg/adl splits that join to the same
+                        ' text count as equal. Two records with equal value and equal key both
+                        ' resolve to the lower index, which is then applied once per entry while
+                        ' the other record is never reached.
+                        For recordIndex = 0 To 2000
+                            If RecordStore.afh(recordIndex) = afhValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afhKeys(rankIndex) Then
+                                ' First place. The fe, az and ShowItemNotice calls run only for a
+                                ' record owned by AccountCodes(0), and only when afz is not
+                                ' already 1, so holding first place again does not repeat them.
+                                ' The AddStat below runs on every first place, for any owner found
+                                ' in AccountCodes.
+                                If rankIndex = 0 Then
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.afz(recordIndex) <> 1 Then
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274645), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.afh(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203274788), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203274793) & RecordStore.adg(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203341001), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332133), RecordStore.adh(recordIndex))
+                                    End If
+                                    ' The owner is looked up in AccountCodes 0 To MaxIndex; an
+                                    ' owner not in the list gets no stat. CInt rounds half to even
+                                    ' if RandomBetween returns a fractional value.
+                                    For slotIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340676))
+                                            Exit For
+                                        End If
+                                    Next
+                                    ' afz holds the best placing ever reached; first place sets it
+                                    ' straight to 1.
+                                    RecordStore.afz(recordIndex) = 1
+                                ElseIf RecordStore.afz(recordIndex) = 0 Then
+                                    RecordStore.afz(recordIndex) = position + 1
+                                ElseIf RecordStore.aga(recordIndex) < RecordStore.afz(recordIndex) Then
+                                    RecordStore.afz(recordIndex) = RecordStore.aga(recordIndex)
+                                End If
+                                ' These two assignments must stay after the best-placing update
+                                ' and in this order. agb first takes the old aga as the placing
+                                ' before last, then aga takes this run's placing. Swapping them
+                                ' would copy the current placing into both.
+                                RecordStore.agb(recordIndex) = RecordStore.aga(recordIndex)
+                                RecordStore.aga(recordIndex) = position + 1
+                                ' Milestone step 600000 on afp + aft. The / is floating-point
+                                ' division, floored before conversion. Example: 1350000 gives
+                                ' 2.25, level 2. A sum under 600000 gives level 0, and neither
+                                ' branch below runs.
+                                level = CInt(Math.Floor((RecordStore.afp(recordIndex) + RecordStore.aft(recordIndex)) / 600000))
+                                ' The first crossing stores agu = 1 whatever the level is, and any
+                                ' higher level is picked up by the ElseIf on a later run. Example:
+                                ' a first crossing at 1900000 (level 3) stores 1 now, and the next
+                                ' run raises it to 3 and sends the level notice.
+                                If level > 0 And RecordStore.agu(recordIndex) = 0 Then
+                                    RecordStore.agu(recordIndex) = 1
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    End If
+                                    ' amo is scanned 0 To 500 for the record's adr. Only the first
+                                    ' match has its amx count raised, and no match changes
+                                    ' nothing.
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    ' ado holds up to six entries per record (0 To 5). Empty
+                                    ' entries are skipped, and each filled one raises ape at its
+                                    ' first match in aow 0 To 500.
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    ' A ta slot matches when ud, the separator string and ue
+                                    ' joined equal adl.
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275240))
+                                            ' The four figures are averaged with floating-point
+                                            ' division. Example: 96, 95, 95, 95 averages 95.25 and
+                                            ' passes, while four at 95 give exactly 95 and do not.
+                                            ' A record owned by AccountCodes(0) passes regardless.
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275165), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275192) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203275734), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            ' The slot owner up is looked up in AccountCodes. If
+                                            ' that account has a primary or current name, the
+                                            ' first GeneratedNames entry (0 To 250) equal to
+                                            ' either name gets the item score, so at most one
+                                            ' entry is scored per owner.
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    ' tb slots match on zf alone; the Exit For after scoring stops
+                                    ' at the first matching slot.
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275240))
+                                            ' Same average-above-95 rule as for ta slots, applied
+                                            ' to aag, aah, aaj and aai.
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275165), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275763) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    ' This stat is separate from the first-place stat, so a
+                                    ' first-placed record crossing its first step gets both in one
+                                    ' run.
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340676))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.agu(recordIndex) > 0 Then
+                                    If level > RecordStore.agu(recordIndex) Then
+                                        RecordStore.agu(recordIndex) = level
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agu(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agu(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Second step, 400000 on the same afp + aft sum. Unlike agu, agv
+                                ' stores the actual level on first crossing. Example: 1350000 /
+                                ' 400000 = 3.375, so agv becomes 3.
+                                level = CInt(Math.Floor((RecordStore.afp(recordIndex) + RecordStore.aft(recordIndex)) / 400000))
+                                If level > 0 And RecordStore.agv(recordIndex) = 0 Then
+                                    RecordStore.agv(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amy(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.apf(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276125))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203276038), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203276069) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276125))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203276038), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203276069) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' A fixed stat of 2 here, against the random amount
+                                            ' given at the 600000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203340676))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.agv(recordIndex) > 0 Then
+                                    RecordStore.agv(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agv(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agv(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    End If
+                                End If
+                                ' Ends the record scan at the first match, so one ranked entry is
+                                ' applied to one record.
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                ' ajq ranking, keyed on ahn & aib. aki, akj and akk hold the best, current and
+                ' previous placing by the same rules as afz, aga and agb.
+                For rankIndex = 0 To ajqCount - 1
+                    position = rankIndex
+                    If ajqValues(rankIndex) > 0 Then
+                        For recordIndex = 0 To 2000
+                            If RecordStore.ajq(recordIndex) = ajqValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajqKeys(rankIndex) Then
+                                If position = 0 Then
+                                    ' The board counters below (wr and wt on ta slots, aby and aca
+                                    ' on tb slots) are raised only when aki is not already 1, so
+                                    ' holding first place again is counted once.
+                                    If RecordStore.aki(recordIndex) = 0 Or RecordStore.aki(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.aki(recordIndex) <> 1 Then
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276400), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.ajq(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            EventLogger.az(StringDecoder.GetString(1203276315), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203276341) & RecordStore.ahn(recordIndex))
+                                            EventLogger.az(StringDecoder.GetString(1203340972), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
+                                            ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332374), RecordStore.aho(recordIndex))
+                                        End If
+                                        ' wt and aca record placing 1 for the matched slot; the
+                                        ' scan stops at the first match.
+                                        For slotIndex = 0 To RecordStore.ta
+                                            If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                                RecordStore.wr(slotIndex) += 1
+                                                RecordStore.wt(slotIndex) = 1
+                                                Exit For
+                                            End If
+                                        Next
+                                        For slotIndex = 0 To RecordStore.tb
+                                            If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                                RecordStore.aby(slotIndex) += 1
+                                                RecordStore.aca(slotIndex) = 1
+                                                Exit For
+                                            End If
+                                        Next
+                                    End If
+                                    ' aki is set to 1 only after the counters, so the check above
+                                    ' sees the value from before this run.
+                                    RecordStore.aki(recordIndex) = 1
+                                ElseIf RecordStore.aki(recordIndex) = 0 Then
+                                    ' Same first-placing rule as afz.
+                                    RecordStore.aki(recordIndex) = position + 1
+                                ElseIf RecordStore.akj(recordIndex) < RecordStore.aki(recordIndex) Then
+                                    RecordStore.aki(recordIndex) = RecordStore.akj(recordIndex)
+                                End If
+                                ' Same order rule as agb and aga: the old akj is saved before it
+                                ' is overwritten.
+                                RecordStore.akk(recordIndex) = RecordStore.akj(recordIndex)
+                                RecordStore.akj(recordIndex) = position + 1
+                                ' Step 300000 on ajy + akc, and ald starts at 1 on first crossing.
+                                ' Example: 700000 gives 2.33, level 2, stored as 1 this run and
+                                ' raised to 2 on a later run.
+                                level = CInt(Math.Floor((RecordStore.ajy(recordIndex) + RecordStore.akc(recordIndex)) / 300000))
+                                If level > 0 And RecordStore.ald(recordIndex) = 0 Then
+                                    RecordStore.ald(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    ' RecordSiteVisit runs once per first crossing, before the ta
+                                    ' and tb counters.
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324013), StringDecoder.GetString(1203340676))
+                                    ' On this side a ta match raises wp and scores the owner's
+                                    ' name with no fe call, and the scan stops at the first
+                                    ' matching slot.
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203276755), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276778))
+                                    ' Random stat between 1 and 3 for the 300000 step.
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 3)), StringDecoder.GetString(1203340676))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.ald(recordIndex) > 0 Then
+                                    ' ald only rises. The notice goes only to a record owned by
+                                    ' AccountCodes(0) and uses aid and aic.
+                                    If level > RecordStore.ald(recordIndex) Then
+                                        RecordStore.ald(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ald(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ald(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Step 100000 on the same ajy + akc sum, and ale also starts at 1.
+                                ' Example: 250000 gives level 2, stored as 1 now and raised to 2
+                                ' on a later run.
+                                level = CInt(Math.Floor((RecordStore.ajy(recordIndex) + RecordStore.akc(recordIndex)) / 100000))
+                                If level > 0 And RecordStore.ale(recordIndex) = 0 Then
+                                    RecordStore.ale(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
+                                    End If
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324028), StringDecoder.GetString(1203340676))
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203276716), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276735))
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' Random stat between 3 and 4 for the 100000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(3, 4)), StringDecoder.GetString(1203340676))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.ale(recordIndex) > 0 Then
+                                    If level > RecordStore.ale(recordIndex) Then
+                                        RecordStore.ale(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ale(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ale(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                Array.Clear(afhValues, afhValues.GetLowerBound(0), afhValues.Length)
+                Array.Clear(afhKeys, afhKeys.GetLowerBound(0), afhKeys.Length)
+                Array.Clear(ajqValues, ajqValues.GetLowerBound(0), ajqValues.Length)
+                Array.Clear(ajqKeys, ajqKeys.GetLowerBound(0), ajqKeys.Length)
+            End If
+            ' The other six rankings: afi, afj and afk on adg & adl, and ajr, ajs and ajt on ahn &
+            ' aib. Each reads only its own snapshot, so their order relative to the first block
+            ' does not matter; with forceAll both blocks run in one call.
+            If dayText = StringDecoder.GetString(1203354764) Or forceAll Then
+                ' afi ranking; agd, age and agf hold the best, current and previous placing.
+                For rankIndex = 0 To afiCount - 1
+                    position = rankIndex
+                    If afiValues(rankIndex) > 0 Then
+                        For recordIndex = 0 To 2000
+                            If RecordStore.afi(recordIndex) = afiValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afiKeys(rankIndex) Then
+                                ' First-place notices are guarded by agd <> 1 so they are not
+                                ' repeated.
+                                If rankIndex = 0 Then
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.agd(recordIndex) <> 1 Then
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276647), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.afi(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203276844), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203276849) & RecordStore.adg(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203340545), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332187), RecordStore.adh(recordIndex))
+                                    End If
+                                    ' Random stat between 1 and 2 for any owner found in
+                                    ' AccountCodes.
+                                    For slotIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203341748))
+                                            Exit For
+                                        End If
+                                    Next
+                                    RecordStore.agd(recordIndex) = 1
+                                ElseIf RecordStore.agd(recordIndex) = 0 Then
+                                    RecordStore.agd(recordIndex) = position + 1
+                                ElseIf RecordStore.age(recordIndex) < RecordStore.agd(recordIndex) Then
+                                    RecordStore.agd(recordIndex) = RecordStore.age(recordIndex)
+                                End If
+                                ' age must be copied into agf before it takes the current placing.
+                                RecordStore.agf(recordIndex) = RecordStore.age(recordIndex)
+                                RecordStore.age(recordIndex) = position + 1
+                                ' Step 1000000 on afq + afu, and ags starts at 1. Example: 2500000
+                                ' gives 2.5, level 2, stored as 1 now.
+                                level = CInt(Math.Floor((RecordStore.afq(recordIndex) + RecordStore.afu(recordIndex)) / 1000000))
+                                If level > 0 And RecordStore.ags(recordIndex) = 0 Then
+                                    RecordStore.ags(recordIndex) = 1
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277307))
+                                            ' Same average-above-95 rule on vi, vj, vl and vk, or
+                                            ' ownership by AccountCodes(0).
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277235), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277150) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277307))
+                                            ' Same rule for tb slots on aag, aah, aaj and aai.
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277235), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277150) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    ' A second stat for the first 1000000 crossing, separate from
+                                    ' any first-place stat.
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203341748))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.ags(recordIndex) > 0 Then
+                                    ' ags only rises; the notice goes only to a record owned by
+                                    ' AccountCodes(0).
+                                    If level > RecordStore.ags(recordIndex) Then
+                                        RecordStore.ags(recordIndex) = level
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ags(recordIndex) & StringDecoder.GetString(1203277452), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ags(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Step 500000 on the same afq + afu sum; agt stores the actual
+                                ' level. Example: 2500000 gives 5.
+                                level = CInt(Math.Floor((RecordStore.afq(recordIndex) + RecordStore.afu(recordIndex)) / 500000))
+                                If level > 0 And RecordStore.agt(recordIndex) = 0 Then
+                                    RecordStore.agt(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amy(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.apf(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277323))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277767), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277798) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277323))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277767), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277798) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' Fixed stat of 2 for the 500000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203341748))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.ags(recordIndex) > 0 Then
+                                    RecordStore.agt(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agt(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agt(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    End If
+                                End If
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                ' afj ranking; agh, agi and agj hold the best, current and previous placing. The
+                ' milestone steps are 500000 (agw) and 100000 (agx) on afr + afv.
+                For rankIndex = 0 To afjCount - 1
+                    position = rankIndex
+                    If afjValues(rankIndex) > 0 Then
+                        For recordIndex = 0 To 2000
+                            If RecordStore.afj(recordIndex) = afjValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afjKeys(rankIndex) Then
+                                If rankIndex = 0 Then
+                                    ' Guarded by agh <> 1 so a repeated first place is not
+                                    ' announced again.
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.agh(recordIndex) <> 1 Then
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203277624), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.afj(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203278330), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203278219) & RecordStore.adg(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203340575), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332572), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340685))
+                                            Exit For
+                                        End If
+                                    Next
+                                    RecordStore.agh(recordIndex) = 1
+                                ElseIf RecordStore.agh(recordIndex) = 0 Then
+                                    RecordStore.agh(recordIndex) = position + 1
+                                ElseIf RecordStore.agi(recordIndex) < RecordStore.agh(recordIndex) Then
+                                    RecordStore.agh(recordIndex) = RecordStore.agi(recordIndex)
+                                End If
+                                ' agi must be saved into agj before it takes the current placing.
+                                RecordStore.agj(recordIndex) = RecordStore.agi(recordIndex)
+                                RecordStore.agi(recordIndex) = position + 1
+                                ' Example: 1200000 gives 2.4, level 2, and agw is stored as 1 on
+                                ' first crossing.
+                                level = CInt(Math.Floor((RecordStore.afr(recordIndex) + RecordStore.afv(recordIndex)) / 500000))
+                                If level > 0 And RecordStore.agw(recordIndex) = 0 Then
+                                    RecordStore.agw(recordIndex) = 1
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278162))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278083), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278122) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278162))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278083), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278122) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340685))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.agw(recordIndex) > 0 Then
+                                    ' agw only rises; the notice goes only to a record owned by
+                                    ' AccountCodes(0).
+                                    If level > RecordStore.agw(recordIndex) Then
+                                        RecordStore.agw(recordIndex) = level
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agw(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agw(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Example: 1200000 / 100000 = 12, and agx stores 12 on first
+                                ' crossing.
+                                level = CInt(Math.Floor((RecordStore.afr(recordIndex) + RecordStore.afv(recordIndex)) / 100000))
+                                If level > 0 And RecordStore.agx(recordIndex) = 0 Then
+                                    RecordStore.agx(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amy(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.apf(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278805))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278842), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278757) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278805))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278842), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278757) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' Fixed stat of 2 for the 100000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203340685))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.agw(recordIndex) > 0 Then
+                                    RecordStore.agx(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agx(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agx(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    End If
+                                End If
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                ' afk ranking; agl, agm and agn hold the best, current and previous placing. The
+                ' steps are 250000 (agy) and 100000 (agz) on afs + afw.
+                For rankIndex = 0 To afkCount - 1
+                    position = rankIndex
+                    If afkValues(rankIndex) > 0 Then
+                        For recordIndex = 0 To 2000
+                            If RecordStore.afk(recordIndex) = afkValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afkKeys(rankIndex) Then
+                                If rankIndex = 0 Then
+                                    ' Guarded by agl <> 1 so a repeated first place is not
+                                    ' announced again.
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.agl(recordIndex) <> 1 Then
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279094), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.afk(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203279285), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203279172) & RecordStore.adg(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203340593), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332499), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340690))
+                                            Exit For
+                                        End If
+                                    Next
+                                    RecordStore.agl(recordIndex) = 1
+                                ElseIf RecordStore.agl(recordIndex) = 0 Then
+                                    RecordStore.agl(recordIndex) = position + 1
+                                ElseIf RecordStore.agm(recordIndex) < RecordStore.agl(recordIndex) Then
+                                    RecordStore.agl(recordIndex) = RecordStore.agm(recordIndex)
+                                End If
+                                ' agm must be saved into agn before it takes the current placing.
+                                RecordStore.agn(recordIndex) = RecordStore.agm(recordIndex)
+                                RecordStore.agm(recordIndex) = position + 1
+                                ' Example: 600000 gives 2.4, level 2, and agy is stored as 1 on
+                                ' first crossing.
+                                level = CInt(Math.Floor((RecordStore.afs(recordIndex) + RecordStore.afw(recordIndex)) / 250000))
+                                If level > 0 And RecordStore.agy(recordIndex) = 0 Then
+                                    RecordStore.agy(recordIndex) = 1
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279111))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279158), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279571) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279111))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279158), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279571) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332793))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340690))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.agy(recordIndex) > 0 Then
+                                    ' agy only rises; the notice goes only to a record owned by
+                                    ' AccountCodes(0).
+                                    If level > RecordStore.agy(recordIndex) Then
+                                        RecordStore.agy(recordIndex) = level
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agy(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agy(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Example: 600000 / 100000 = 6, and agz stores 6 on first
+                                ' crossing.
+                                level = CInt(Math.Floor((RecordStore.afs(recordIndex) + RecordStore.afw(recordIndex)) / 100000))
+                                If level > 0 And RecordStore.agz(recordIndex) = 0 Then
+                                    RecordStore.agz(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amy(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.apf(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279861))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279768), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279801) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                                Exit For
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279861))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                                SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279768), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279801) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
+                                            End If
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332655))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' Fixed stat of 2 for the 100000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203340690))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.agy(recordIndex) > 0 Then
+                                    RecordStore.agz(recordIndex) = level
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agz(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agz(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    End If
+                                End If
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                ' ajr ranking; akm, akn and ako hold the best, current and previous placing. The
+                ' steps are 1000000 (alb) and 500000 (alc) on ajz + akd, and both flags start at
+                ' 1.
+                For rankIndex = 0 To ajrCount - 1
+                    position = rankIndex
+                    If ajrValues(rankIndex) > 0 Then
+                        For recordIndex = 0 To 2000
+                            If RecordStore.ajr(recordIndex) = ajrValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajrKeys(rankIndex) Then
+                                If position = 0 Then
+                                    ' Board counters are raised only when akm is not already 1.
+                                    If RecordStore.akm(recordIndex) = 0 Or RecordStore.akm(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.akm(recordIndex) <> 1 Then
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280003), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.ajr(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            EventLogger.az(StringDecoder.GetString(1203280054), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203279936) & RecordStore.ahn(recordIndex))
+                                            EventLogger.az(StringDecoder.GetString(1203341031), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
+                                            ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332438), RecordStore.aho(recordIndex))
+                                        End If
+                                        For slotIndex = 0 To RecordStore.ta
+                                            If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                                RecordStore.wr(slotIndex) += 1
+                                                ' This branch runs only at position 0, so ws and abz
+                                                ' are always set to 1.
+                                                RecordStore.ws(slotIndex) = position + 1
+                                                Exit For
+                                            End If
+                                        Next
+                                        For slotIndex = 0 To RecordStore.tb
+                                            If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                                RecordStore.aby(slotIndex) += 1
+                                                RecordStore.abz(slotIndex) = position + 1
+                                                Exit For
+                                            End If
+                                        Next
+                                    End If
+                                    ' akm is set after the counters so the guard above sees the
+                                    ' value from before this run.
+                                    RecordStore.akm(recordIndex) = 1
+                                ElseIf RecordStore.akm(recordIndex) = 0 Then
+                                    RecordStore.akm(recordIndex) = position + 1
+                                ElseIf RecordStore.akn(recordIndex) < RecordStore.akm(recordIndex) Then
+                                    RecordStore.akm(recordIndex) = RecordStore.akn(recordIndex)
+                                End If
+                                ' akn must be saved into ako before it takes the current placing.
+                                RecordStore.ako(recordIndex) = RecordStore.akn(recordIndex)
+                                RecordStore.akn(recordIndex) = position + 1
+                                ' Example: 2300000 gives 2.3, level 2, stored as 1 on first
+                                ' crossing.
+                                level = CInt(Math.Floor((RecordStore.ajz(recordIndex) + RecordStore.akd(recordIndex)) / 1000000))
+                                If level > 0 And RecordStore.alb(recordIndex) = 0 Then
+                                    RecordStore.alb(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324013), StringDecoder.GetString(1203340776))
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203279985), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203279880))
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' Random stat between 1 and 3 for the 1000000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 3)), StringDecoder.GetString(1203341748))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.alb(recordIndex) > 0 Then
+                                    ' alb only rises; the notice uses aid and aic and goes only to
+                                    ' a record owned by AccountCodes(0).
+                                    If level > RecordStore.alb(recordIndex) Then
+                                        RecordStore.alb(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alb(recordIndex) & StringDecoder.GetString(1203280327), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alb(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Example: 1200000 / 500000 = 2.4, level 2, and alc is stored as 1
+                                ' on first crossing.
+                                level = CInt(Math.Floor((RecordStore.ajz(recordIndex) + RecordStore.akd(recordIndex)) / 500000))
+                                If level > 0 And RecordStore.alc(recordIndex) = 0 Then
+                                    RecordStore.alc(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
+                                    End If
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324028), StringDecoder.GetString(1203340776))
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203280350), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203280361))
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' Random stat between 3 and 4 for the 500000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(3, 4)), StringDecoder.GetString(1203341748))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.alc(recordIndex) > 0 Then
+                                    ' alc only rises; the notice goes only to a record owned by
+                                    ' AccountCodes(0).
+                                    If level > RecordStore.alc(recordIndex) Then
+                                        RecordStore.alc(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alc(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alc(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                Array.Clear(afiValues, afiValues.GetLowerBound(0), afiValues.Length)
+                Array.Clear(afiKeys, afiKeys.GetLowerBound(0), afiKeys.Length)
+                Array.Clear(ajrValues, ajrValues.GetLowerBound(0), ajrValues.Length)
+                Array.Clear(ajrKeys, ajrKeys.GetLowerBound(0), ajrKeys.Length)
+                ' ajs ranking; akq, akr and aks hold the best, current and previous placing. The
+                ' steps are 500000 (alf) and 100000 (alg) on aka + ake, and both flags start at 1.
+                For rankIndex = 0 To ajsCount - 1
+                    position = rankIndex
+                    If ajsValues(rankIndex) > 0 Then
+                        For recordIndex = 0 To 2000
+                            If RecordStore.ajs(recordIndex) = ajsValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajsKeys(rankIndex) Then
+                                If position = 0 Then
+                                    ' Board counters are raised only when akq is not already 1.
+                                    If RecordStore.akq(recordIndex) = 0 Or RecordStore.akq(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.akq(recordIndex) <> 1 Then
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280292), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.ajs(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            EventLogger.az(StringDecoder.GetString(1203280203), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203280225) & RecordStore.ahn(recordIndex))
+                                            EventLogger.az(StringDecoder.GetString(1203341052), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
+                                            ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332803), RecordStore.aho(recordIndex))
+                                        End If
+                                        For slotIndex = 0 To RecordStore.ta
+                                            If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                                RecordStore.wr(slotIndex) += 1
+                                                ' Only reached at position 0, so wu and acb are set
+                                                ' to 1.
+                                                RecordStore.wu(slotIndex) = position + 1
+                                                Exit For
+                                            End If
+                                        Next
+                                        For slotIndex = 0 To RecordStore.tb
+                                            If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                                RecordStore.aby(slotIndex) += 1
+                                                RecordStore.acb(slotIndex) = position + 1
+                                                Exit For
+                                            End If
+                                        Next
+                                    End If
+                                    RecordStore.akq(recordIndex) = 1
+                                ElseIf RecordStore.akq(recordIndex) = 0 Then
+                                    RecordStore.akq(recordIndex) = position + 1
+                                ElseIf RecordStore.akr(recordIndex) < RecordStore.akq(recordIndex) Then
+                                    RecordStore.akq(recordIndex) = RecordStore.akr(recordIndex)
+                                End If
+                                ' akr must be saved into aks before it takes the current placing.
+                                RecordStore.aks(recordIndex) = RecordStore.akr(recordIndex)
+                                RecordStore.akr(recordIndex) = position + 1
+                                ' Example: 1100000 gives 2.2, level 2, stored as 1 on first
+                                ' crossing.
+                                level = CInt(Math.Floor((RecordStore.aka(recordIndex) + RecordStore.ake(recordIndex)) / 500000))
+                                If level > 0 And RecordStore.alf(recordIndex) = 0 Then
+                                    RecordStore.alf(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324013), StringDecoder.GetString(1203340685))
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203280139), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203280174))
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 3)), StringDecoder.GetString(1203340685))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.alf(recordIndex) > 0 Then
+                                    If level > RecordStore.alf(recordIndex) Then
+                                        RecordStore.alf(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alf(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alf(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Example: 1100000 gives 11, stored as 1 on first crossing and
+                                ' raised to 11 on a later run.
+                                level = CInt(Math.Floor((RecordStore.aka(recordIndex) + RecordStore.ake(recordIndex)) / 100000))
+                                If level > 0 And RecordStore.alg(recordIndex) = 0 Then
+                                    RecordStore.alg(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
+                                    End If
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324028), StringDecoder.GetString(1203340685))
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203280606), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276735))
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            ' Random stat between 3 and 4 for the 100000 step.
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(3, 4)), StringDecoder.GetString(1203340685))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.alg(recordIndex) > 0 Then
+                                    If level > RecordStore.alg(recordIndex) Then
+                                        RecordStore.alg(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alg(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alg(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                Array.Clear(afjValues, afjValues.GetLowerBound(0), afjValues.Length)
+                Array.Clear(afjKeys, afjKeys.GetLowerBound(0), afjKeys.Length)
+                Array.Clear(ajsValues, ajsValues.GetLowerBound(0), ajsValues.Length)
+                Array.Clear(ajsKeys, ajsKeys.GetLowerBound(0), ajsKeys.Length)
+                ' ajt ranking; aku, akv and akw hold the best, current and previous placing. The
+                ' steps are 500000 (alh) and 100000 (ali) on akb + akf, and both flags start at 1.
+                For rankIndex = 0 To ajtCount - 1
+                    position = rankIndex
+                    If ajtValues(rankIndex) > 0 Then
+                        For recordIndex = 0 To 2000
+                            If RecordStore.ajt(recordIndex) = ajtValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajtKeys(rankIndex) Then
+                                If position = 0 Then
+                                    ' Board counters are raised only when aku is not already 1.
+                                    If RecordStore.aku(recordIndex) = 0 Or RecordStore.aku(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.aku(recordIndex) <> 1 Then
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280629), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.ajt(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            EventLogger.az(StringDecoder.GetString(1203280539), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203280567) & RecordStore.ahn(recordIndex))
+                                            EventLogger.az(StringDecoder.GetString(1203340949), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
+                                            ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332736), RecordStore.aho(recordIndex))
+                                        End If
+                                        For slotIndex = 0 To RecordStore.ta
+                                            If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                                RecordStore.wr(slotIndex) += 1
+                                                ' Only reached at position 0, so wv and acc are set
+                                                ' to 1.
+                                                RecordStore.wv(slotIndex) = position + 1
+                                                Exit For
+                                            End If
+                                        Next
+                                        For slotIndex = 0 To RecordStore.tb
+                                            If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                                RecordStore.aby(slotIndex) += 1
+                                                RecordStore.acc(slotIndex) = position + 1
+                                                Exit For
+                                            End If
+                                        Next
+                                    End If
+                                    RecordStore.aku(recordIndex) = 1
+                                ElseIf RecordStore.aku(recordIndex) = 0 Then
+                                    RecordStore.aku(recordIndex) = position + 1
+                                ElseIf RecordStore.akv(recordIndex) < RecordStore.aku(recordIndex) Then
+                                    RecordStore.aku(recordIndex) = RecordStore.akv(recordIndex)
+                                End If
+                                ' akv must be saved into akw before it takes the current placing.
+                                RecordStore.akw(recordIndex) = RecordStore.akv(recordIndex)
+                                RecordStore.akv(recordIndex) = position + 1
+                                ' Example: 750000 gives 1.5, level 1, stored as 1.
+                                level = CInt(Math.Floor((RecordStore.akb(recordIndex) + RecordStore.akf(recordIndex)) / 500000))
+                                If level > 0 And RecordStore.alh(recordIndex) = 0 Then
+                                    RecordStore.alh(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
+                                    End If
+                                    For slotIndex = 0 To 500
+                                        If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
+                                            RecordStore.amx(slotIndex) += 1
+                                            Exit For
+                                        End If
+                                    Next
+                                    For subIndex = 0 To 5
+                                        If RecordStore.ado(recordIndex, subIndex) <> String.Empty Then
+                                            For slotIndex = 0 To 500
+                                                If RecordStore.ado(recordIndex, subIndex) = RecordStore.aow(slotIndex) Then
+                                                    RecordStore.ape(slotIndex) += 1
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End If
+                                    Next
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324013), StringDecoder.GetString(1203340690))
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wp(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abw(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203332721))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203280479), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203280496))
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 3)), StringDecoder.GetString(1203340690))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.alh(recordIndex) > 0 Then
+                                    If level > RecordStore.alh(recordIndex) Then
+                                        RecordStore.alh(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alh(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alh(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                ' Example: 750000 gives 7, stored as 1 on first crossing and
+                                ' raised to 7 on a later run.
+                                level = CInt(Math.Floor((RecordStore.akb(recordIndex) + RecordStore.akf(recordIndex)) / 100000))
+                                If level > 0 And RecordStore.ali(recordIndex) = 0 Then
+                                    RecordStore.ali(recordIndex) = 1
+                                    If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
+                                    End If
+                                    ScoreHelpers.RecordSiteVisit(RecordStore.aho(recordIndex), StringDecoder.GetString(1203324028), StringDecoder.GetString(1203340690))
+                                    For slotIndex = 0 To RecordStore.ta
+                                        If RecordStore.aib(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                            RecordStore.wq(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.up(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    For slotIndex = 0 To RecordStore.tb
+                                        If RecordStore.aib(recordIndex) = RecordStore.zf(slotIndex) Then
+                                            RecordStore.abx(slotIndex) += 1
+                                            For subIndex = 0 To RecordStore.MaxIndex
+                                                If BatchProcessor.AccountCodes(subIndex) = RecordStore.zj(slotIndex) Then
+                                                    If BatchProcessor.PrimaryNames(subIndex) <> String.Empty Or BatchProcessor.CurrentNames(subIndex) <> String.Empty Then
+                                                        For nameIndex As Integer = 0 To 250
+                                                            If BatchProcessor.PrimaryNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Or BatchProcessor.CurrentNames(subIndex) = BatchProcessor.GeneratedNames(nameIndex) Then
+                                                                ItemCatalog2.AddItemScore(BatchProcessor.GeneratedNames(nameIndex), StringDecoder.GetString(1203333087))
+                                                                Exit For
+                                                            End If
+                                                        Next
+                                                    End If
+                                                    Exit For
+                                                End If
+                                            Next
+                                            Exit For
+                                        End If
+                                    Next
+                                    EventLogger.az(StringDecoder.GetString(1203280422), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203280435))
+                                    For subIndex = 0 To RecordStore.MaxIndex
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                            BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(3, 4)), StringDecoder.GetString(1203340690))
+                                            Exit For
+                                        End If
+                                    Next
+                                ElseIf level > 0 And RecordStore.ali(recordIndex) > 0 Then
+                                    ' ali only rises; the notice goes only to a record owned by
+                                    ' AccountCodes(0).
+                                    If level > RecordStore.ali(recordIndex) Then
+                                        RecordStore.ali(recordIndex) = level
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ali(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ali(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        End If
+                                    End If
+                                End If
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+                Array.Clear(afkValues, afkValues.GetLowerBound(0), afkValues.Length)
+                Array.Clear(afkKeys, afkKeys.GetLowerBound(0), afkKeys.Length)
+                Array.Clear(ajtValues, ajtValues.GetLowerBound(0), ajtValues.Length)
+                Array.Clear(ajtKeys, ajtKeys.GetLowerBound(0), ajtKeys.Length)
+            End If
+        Catch ex As Exception
+            ' Any exception ends the remaining rankings for this call and is only logged, with its
+            ' message and full stack text. Changes already made to RecordStore and BatchProcessor
+            ' are not undone. Running again therefore repeats the placing shifts for rankings that
+            ' had already finished.
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203280869) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString())
+        Finally
+            ' All of these are locals, so the resets do not carry into the next call, which
+            ' rebuilds every snapshot from RecordStore.
+            rankIndex = 0
+            recordIndex = 0
+            slotIndex = 0
+            afiComparer = Nothing
+            afhComparer = Nothing
+            afjComparer = Nothing
+            afkComparer = Nothing
+            ajrComparer = Nothing
+            ajqComparer = Nothing
+            ajsComparer = Nothing
+            ajtComparer = Nothing
+            afiValues = Nothing
+            afiKeys = Nothing
+            ajrValues = Nothing
+            ajrKeys = Nothing
+            afhValues = Nothing
+            afhKeys = Nothing
+            ajqValues = Nothing
+            ajqKeys = Nothing
+            afjValues = Nothing
+            afjKeys = Nothing
+            ajsValues = Nothing
+            ajsKeys = Nothing
+            afkValues = Nothing
+            afkKeys = Nothing
+            ajtValues = Nothing
+            ajtKeys = Nothing
+            position = 0
+            dayText = Nothing
+            level = 0
+            afiCount = 0
+            afhCount = 0
+            afjCount = 0
+            afkCount = 0
+            ajrCount = 0
+            ajqCount = 0
+            ajsCount = 0
+            ajtCount = 0
+        End Try
+    End Sub
+
+End Module

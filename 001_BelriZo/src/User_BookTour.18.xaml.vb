@@ -1,0 +1,7 @@
+Imports MySql.Data.MySqlClient
+
+
+Partial Public NotInheritable Class User_BookTour
+    Inherits System.Windows.Controls.UserControl
+
+End Class

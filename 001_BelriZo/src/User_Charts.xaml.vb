@@ -1,0 +1,348 @@
+Imports MySql
+Imports MySql.Data.MySqlClient
+Imports System.Threading
+Imports System.Globalization
+Imports System.Windows
+Imports System.Windows.Controls
+Imports System.Windows.Controls.Primitives
+
+
+Partial Public Class User_Charts
+    Inherits UserControl
+
+    Private _chartIndex As Integer = 0
+    ''' <summary>
+    ''' VB array bounds are inclusive: each of these holds 2001 elements, indexed 0 to 2000.
+    ''' </summary>
+    Private Rankings(2000) As Long
+    Private RankLabels(2000) As String
+    Private _secondValues(2000) As Long
+    Private _secondKeys(2000) As String
+    Private _sortKeys(2000) As Long
+    Private _sortLabels(2000) As String
+    Private _fourthValues(2000) As Long
+    Private _fourthKeys(2000) As String
+    Private _fifthValues(2000) As Long
+    Private _fifthKeys(2000) As String
+    Private _sixthValues(2000) As Long
+    Private _sixthKeys(2000) As String
+    Private _seventhValues(2000) As Long
+    Private _seventhKeys(2000) As String
+    Private _eighthValues(2000) As Long
+    Private _eighthKeys(2000) As String
+
+    Friend WithEvents _mainCanvas As Canvas
+    Friend WithEvents _scheduleCanvas As Canvas
+    Friend WithEvents _emailSubjectLabel As Label
+    Friend WithEvents _chartLabel1 As Label
+    Friend WithEvents _chartLabel2 As Label
+    Friend WithEvents _chartLabel3 As Label
+    Friend WithEvents _chartLabel4 As Label
+    Friend WithEvents _chartLabel5 As Label
+    Friend WithEvents _chartLabel6 As Label
+    Friend WithEvents _chartLabel7 As Label
+    Friend WithEvents _chartLabel8 As Label
+    Friend WithEvents _chartsScrollBar As ScrollBar
+    Friend WithEvents _naSinglesButton As Button
+    Friend WithEvents _ukSinglesButton As Button
+    Friend WithEvents _europeSinglesButton As Button
+    Friend WithEvents _asiaSinglesButton As Button
+    Friend WithEvents _naAlbumsButton As Button
+    Friend WithEvents _ukAlbumsButton As Button
+    Friend WithEvents _europeAlbumsButton As Button
+    Friend WithEvents _asiaAlbumsButton As Button
+    Friend WithEvents _topSinglesButton As Button
+    Friend WithEvents _topAlbumsButton As Button
+    Friend WithEvents _releaseCalendarButton As Button
+    Friend WithEvents _infoLabel14 As Label
+    Friend WithEvents _infoLabel15 As Label
+    Friend WithEvents _infoLabel16 As Label
+    Friend WithEvents _secondBorder As Border
+    Friend WithEvents _canvas3 As Canvas
+    Friend WithEvents _label89 As Label
+    Friend WithEvents _infoLabel9 As Label
+    Friend WithEvents _infoLabel10 As Label
+    Friend WithEvents _totalSinglesWeekLabel As Label
+    Friend WithEvents _topSingleWeekLabel As Label
+    Friend WithEvents _topAlbumsWeekLabel As Label
+    Friend WithEvents _totalAlbumsLabel As Label
+    Friend WithEvents _albumPriceLabel As Label
+    Friend WithEvents _singlePriceLabel As Label
+    Friend WithEvents _chartScrollCanvas As Canvas
+    Friend WithEvents _topWeekLabel1 As Label
+    Friend WithEvents _topWeekLabel2 As Label
+    Friend WithEvents _topWeekLabel3 As Label
+    Friend WithEvents _topWeekLabel4 As Label
+    Friend WithEvents _topWeekLabel5 As Label
+    Friend WithEvents _topWeekLabel6 As Label
+    Friend WithEvents _topWeekLabel7 As Label
+    Friend WithEvents _topWeekLabel8 As Label
+    Friend WithEvents _topWeekLabel9 As Label
+    Friend WithEvents _topWeekLabel10 As Label
+    Friend WithEvents _lastWeekLabel1 As Label
+    Friend WithEvents _lastWeekLabel2 As Label
+    Friend WithEvents _lastWeekLabel3 As Label
+    Friend WithEvents _lastWeekLabel4 As Label
+    Friend WithEvents _lastWeekLabel5 As Label
+    Friend WithEvents _lastWeekLabel6 As Label
+    Friend WithEvents _lastWeekLabel7 As Label
+    Friend WithEvents _lastWeekLabel8 As Label
+    Friend WithEvents _lastWeekLabel9 As Label
+    Friend WithEvents _lastWeekLabel10 As Label
+    Friend WithEvents _songNameLabel1 As Label
+    Friend WithEvents _songNameLabel2 As Label
+    Friend WithEvents _songNameLabel3 As Label
+    Friend WithEvents _songNameLabel4 As Label
+    Friend WithEvents _songNameLabel5 As Label
+    Friend WithEvents _songNameLabel6 As Label
+    Friend WithEvents _songNameLabel7 As Label
+    Friend WithEvents _songNameLabel8 As Label
+    Friend WithEvents _songNameLabel9 As Label
+    Friend WithEvents _songNameLabel10 As Label
+    Friend WithEvents _artistLabel1 As Label
+    Friend WithEvents _artistLabel2 As Label
+    Friend WithEvents _artistLabel3 As Label
+    Friend WithEvents _artistLabel4 As Label
+    Friend WithEvents _artistLabel5 As Label
+    Friend WithEvents _artistLabel6 As Label
+    Friend WithEvents _artistLabel7 As Label
+    Friend WithEvents _artistLabel8 As Label
+    Friend WithEvents _artist9Label As Label
+    Friend WithEvents _artist10Label As Label
+    Friend WithEvents _sales1Label As Label
+    Friend WithEvents _sales2Label As Label
+    Friend WithEvents _sales3Label As Label
+    Friend WithEvents _sales4Label As Label
+    Friend WithEvents _sales5Label As Label
+    Friend WithEvents _sales6Label As Label
+    Friend WithEvents _sales7Label As Label
+    Friend WithEvents _sales8Label As Label
+    Friend WithEvents _sales9Label As Label
+    Friend WithEvents _sales10Label As Label
+    Friend WithEvents _labels1Label As Label
+    Friend WithEvents _labels2Label As Label
+    Friend WithEvents _labels3Label As Label
+    Friend WithEvents _labels4Label As Label
+    Friend WithEvents _labels5Label As Label
+    Friend WithEvents _labels6Label As Label
+    Friend WithEvents _labels7Label As Label
+    Friend WithEvents _labels8Label As Label
+    Friend WithEvents _labels9Label As Label
+    Friend WithEvents _labels10Label As Label
+    Friend WithEvents _genre1Label As Label
+    Friend WithEvents _genre2Label As Label
+    Friend WithEvents _genre3Label As Label
+    Friend WithEvents _genre4Label As Label
+    Friend WithEvents _genre5Label As Label
+    Friend WithEvents _genre6Label As Label
+    Friend WithEvents _genre7Label As Label
+    Friend WithEvents _genre8Label As Label
+    Friend WithEvents _genre9Label As Label
+    Friend WithEvents _genre10Label As Label
+    Friend WithEvents _weeks1Label As Label
+    Friend WithEvents _weeks2Label As Label
+    Friend WithEvents _weeks3Label As Label
+    Friend WithEvents _weeks4Label As Label
+    Friend WithEvents _weeks5Label As Label
+    Friend WithEvents _weeks6Label As Label
+    Friend WithEvents _weeks7Label As Label
+    Friend WithEvents _weeks8Label As Label
+    Friend WithEvents _weeks9Label As Label
+    Friend WithEvents _weeks10Label As Label
+    Friend WithEvents _border1 As Border
+    Friend WithEvents _border3 As Border
+    Friend WithEvents _border4 As Border
+    Friend WithEvents _border5 As Border
+    Friend WithEvents _border6 As Border
+    Friend WithEvents _border7 As Border
+    Friend WithEvents _border8 As Border
+    Friend WithEvents _border9 As Border
+    Friend WithEvents _border10 As Border
+    Friend WithEvents _border2 As Border
+    Private _isInitialized As Boolean
+
+    Sub New()
+        InitializeComponent()
+    End Sub
+    ''' <summary>
+    ''' Fills the album and single summary labels from RecordStore: overall totals, best-seller
+    ''' totals and the sales figures. Any exception is logged and swallowed, so labels set before a
+    ''' failure keep their new values and the rest keep their old ones.
+    ''' </summary>
+    Private Sub LoadChartSummary()
+        ' This sets the culture on the calling thread and it stays set after the method returns,
+        ' so later formatting on the same thread uses en-GB as well.
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
+        Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", True)
+
+        Dim i As Integer = 0
+        ' OverallSales1(k) and storeSingles(k) form one entry: a name and its four-region total.
+        Dim OverallSales1(2000) As String
+        Dim storeSingles(2000) As Long
+        Dim OverallAlbumSales As Long = 0
+        Dim OverallSingleSales As Long = 0
+        Dim highestAlbumsales As Long = 0
+        Dim highestSinglesales As Long = 0
+        Dim lastgenreName(40) As String
+        Dim lastGenreNumber(40) As Long
+        Dim nextgenreName(40) As String
+        Dim nextGenreNumber(40) As Long
+        Dim compalbumSort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim compSingleSort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim compDateCRASort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim compDateCRASupersort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Try
+
+            OverallAlbumSales = 0
+
+            ' Indices 0 to 2000 are read. The RecordStore arrays must hold at least 2001 elements,
+            ' or the method ends in the Catch.
+            For i = 0 To 2000
+                ' VB compares Nothing equal to String.Empty, so both unset and blank ids are
+                ' skipped.
+                If RecordStore.AlbumIds(i) <> String.Empty Then
+
+                    ' The four regional figures are summed per album. For example, 100, 250, 0 and
+                    ' 50 add 400. VB checks integer overflow by default, so a total past
+                    ' Long.MaxValue throws and is logged below.
+                    OverallAlbumSales = OverallAlbumSales + RecordStore.AlbumSales1(i) + RecordStore.AlbumSales2(i) + RecordStore.AlbumSales3(i) + RecordStore.AlbumSales4(i)
+
+                End If
+            Next
+
+            Me._totalAlbumsLabel.Content = ScoreHelpers.FormatPlainNumber(OverallAlbumSales)
+
+
+            OverallSingleSales = 0
+
+            For i = 0 To 2000
+                If RecordStore.SingleIds(i) <> String.Empty Then
+
+                    OverallSingleSales = OverallSingleSales + RecordStore.SingleSales1(i) + RecordStore.SingleSales2(i) + RecordStore.SingleSales3(i) + RecordStore.SingleSales4(i)
+
+                End If
+            Next
+
+            Me._totalSinglesWeekLabel.Content = ScoreHelpers.FormatPlainNumber(OverallSingleSales)
+
+            For i = 0 To 2000
+                If RecordStore.AlbumIds(i) <> String.Empty Then
+                    Dim k As Integer = 0
+                    Do
+                        ' Entries are filled in order, so the first empty slot is the next free
+                        ' one. The search is bounded by the 2001 slots.
+                        If OverallSales1(k) = String.Empty Then
+                            OverallSales1(k) = RecordStore.AlbumNames(i)
+                            storeSingles(k) = RecordStore.AlbumSales1(i) + RecordStore.AlbumSales2(i) + RecordStore.AlbumSales3(i) + RecordStore.AlbumSales4(i)
+                            Exit Do
+                        End If
+                        k = k + 1
+                    Loop While k < 2001
+
+
+                End If
+            Next
+            ' This overload reorders the names together with their totals, so each name stays
+            ' paired with its own total.
+            Array.Sort(storeSingles, OverallSales1, compalbumSort)
+            ' Index 0 is read as the best seller, so this relies on the comparer putting the
+            ' largest total first. Unused slots hold 0.
+            highestAlbumsales = storeSingles(0)
+            Me._topAlbumsWeekLabel.Content = ScoreHelpers.FormatPlainNumber(highestAlbumsales) + " " + My.Resources.TextUK
+
+
+            ' Clearing is needed so the singles pass finds free slots from 0 again. Nothing counts
+            ' as empty in the test below.
+            For i = 0 To 2000
+                storeSingles(i) = 0
+                OverallSales1(i) = Nothing
+            Next
+
+            For i = 0 To 2000
+                If RecordStore.SingleIds(i) <> String.Empty Then
+                    Dim k As Integer = 0
+                    Do
+                        If OverallSales1(k) = String.Empty Then
+                            OverallSales1(k) = RecordStore.SingleNames(i)
+                            storeSingles(k) = RecordStore.SingleSales1(i) + RecordStore.SingleSales2(i) + RecordStore.SingleSales3(i) + RecordStore.SingleSales4(i)
+                            Exit Do
+                        End If
+                        k = k + 1
+                    Loop While k < 2001
+                End If
+
+            Next
+            Array.Sort(storeSingles, OverallSales1, compSingleSort)
+            highestSinglesales = storeSingles(0)
+            Me._topSingleWeekLabel.Content = ScoreHelpers.FormatPlainNumber(highestSinglesales) + " " + My.Resources.TextUK
+
+            ' The genre arrays have 41 slots (indices 0 to 40). If MaxIndex is above 40, this
+            ' throws and the method ends in the Catch. Slots above MaxIndex stay Nothing.
+            For i = 0 To RecordStore.MaxIndex
+                lastgenreName(i) = BatchProcessor.AccountCodes(i)
+                nextgenreName(i) = BatchProcessor.AccountCodes(i)
+                lastGenreNumber(i) = 0
+                nextGenreNumber(i) = 0
+            Next i
+            For i = 0 To 2000
+                If RecordStore.AlbumIds(i) <> String.Empty Then
+                    Dim k As Integer = 0
+                    Do
+                        ' VB string equality treats Nothing as "". An album whose genre is empty
+                        ' or Nothing therefore lands in the first slot above MaxIndex, if there is
+                        ' one. A genre found in no slot adds nothing to any total.
+                        If RecordStore.AlbumGenres(i) = lastgenreName(k) Then
+                            lastGenreNumber(k) = lastGenreNumber(k) + RecordStore.AlbumSales1(i) + RecordStore.AlbumSales2(i) + RecordStore.AlbumSales3(i) + RecordStore.AlbumSales4(i)
+                            Exit Do
+                        End If
+                        k = k + 1
+                    Loop While k < 41
+                End If
+            Next
+
+            For i = 0 To 2000
+                If RecordStore.SingleIds(i) <> String.Empty Then
+                    Dim k As Integer = 0
+                    Do
+                        If RecordStore.SingleGenres(i) = nextgenreName(k) Then
+                            nextGenreNumber(k) = nextGenreNumber(k) + RecordStore.SingleSales1(i) + RecordStore.SingleSales2(i) + RecordStore.SingleSales3(i) + RecordStore.SingleSales4(i)
+                            Exit Do
+                        End If
+                        k = k + 1
+                    Loop While k < 41
+                End If
+
+            Next
+            ' Both sorts keep each genre name paired with its own total.
+            Array.Sort(lastGenreNumber, lastgenreName, compDateCRASort)
+            Array.Sort(nextGenreNumber, nextgenreName, compDateCRASupersort)
+            _label89.Content = ScoreHelpers.FormatNumber(CLng(RecordStore.TotalSales))
+            _label89.ToolTip = My.Resources.mainsales
+            _infoLabel10.Content = ScoreHelpers.FormatNumber(CLng(RecordStore.TotalAlbumSales))
+            _infoLabel10.ToolTip = My.Resources.lblOverallAlbumSales
+
+        Catch ex As Exception
+            ' The full exception text, including the inner details from ToString, goes to the log
+            ' and is not rethrown.
+            ScoreHelpers.WriteErrorLog(My.Resources.ExceptionError + ex.Message + My.Resources.ExceptionInner + ex.ToString)
+        Finally
+            i = 0
+            OverallAlbumSales = 0
+            highestAlbumsales = 0
+            highestSinglesales = 0
+            OverallSingleSales = 0
+            OverallSales1 = Nothing
+            storeSingles = Nothing
+            lastgenreName = Nothing
+            nextgenreName = Nothing
+            lastGenreNumber = Nothing
+            nextGenreNumber = Nothing
+            compalbumSort = Nothing
+            compSingleSort = Nothing
+            compDateCRASort = Nothing
+            compDateCRASupersort = Nothing
+        End Try
+    End Sub
+
+
+End Class

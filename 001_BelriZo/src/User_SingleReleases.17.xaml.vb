@@ -1,0 +1,476 @@
+Imports System.Threading
+Imports System.Windows
+Imports System.Windows.Controls
+
+Partial Public NotInheritable Class User_SingleReleases
+    Inherits UserControl
+
+    ''' <summary>
+    ''' Asks for confirmation, then fills the four cost boxes. Each cost is a fixed amount picked by
+    ''' the band its stat falls in, then cut by a whole percentage that comes from the average track
+    ''' ratings.
+    ''' </summary>
+    Private Sub EstimateReleaseCosts(e As Object, ev As RoutedEventArgs)
+        ' Sets the thread culture before CStr formats the costs, so the shown numbers follow that
+        ' culture rather than the machine default. The True argument lets the user's own overrides
+        ' for that culture apply.
+        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+
+        Dim xout As Integer = 0
+        Dim yout As Integer = 0
+        Dim general As Long = 0
+        Dim restructured As Long = 0
+        Dim reconstructed As Long = 0
+        Dim agile As Long = 0
+
+        Dim fn As Integer = 0
+        Dim sc As Integer = 0
+        Dim bs As Integer = 0
+        Dim pi As Integer = 0
+        Dim it As Integer = 0
+        Dim sr As Integer = 0
+        Dim iv As Integer = 0
+        Dim distinct As Integer = 0
+
+        Dim fn1 As String = Nothing
+        Dim sc1 As String = Nothing
+        Dim icon As MsgBoxStyle = Nothing
+        Dim result As MsgBoxResult = Nothing
+        Dim t As Integer
+        Try
+            ' Button 2 is Cancel, so pressing Enter on the prompt does not start the estimate.
+            icon = vbOKCancel + vbQuestion + vbDefaultButton2
+            result = MsgBox(StringDecoder.GetString(1203241360), icon, StringDecoder.GetString(1203241326))
+            If result = MsgBoxResult.Ok Then
+                ' Scans all 16 track slots. A slot counts only if its entry at
+                ' DataFileImporter.IntValueSix is non-empty.
+                For xout = 0 To 15
+                    If RecordStore.amb(DataFileImporter.IntValueSix, xout) <> String.Empty Then
+                        it = it + RecordStore.amh(DataFileImporter.IntValueSix, xout)
+                        sr = sr + RecordStore.ami(DataFileImporter.IntValueSix, xout)
+                        iv = iv + RecordStore.amj(DataFileImporter.IntValueSix, xout)
+                        ' t ends as the index of the last filled slot plus one, not the number of
+                        ' filled slots. With slots 0 and 3 filled, t is 4, and the empty slots in
+                        ' between still count in the averages below.
+                        t = xout + 1
+                    End If
+                Next
+                ' Any IntValueThree other than 1 or 2 leaves all four stats at 0. That gives the
+                ' lowest bands: 50000, 40000, 45000 and 35000 before any cut.
+                If DataFileImporter.IntValueThree = 1 Then
+                    fn = RecordStore.vi(DataFileImporter.IntValueTwo)
+                    sc = RecordStore.vj(DataFileImporter.IntValueTwo)
+                    bs = RecordStore.vl(DataFileImporter.IntValueTwo)
+                    pi = RecordStore.vk(DataFileImporter.IntValueTwo)
+                ElseIf DataFileImporter.IntValueThree = 2 Then
+                    fn = RecordStore.aag(DataFileImporter.IntValueTwo)
+                    sc = RecordStore.aah(DataFileImporter.IntValueTwo)
+                    bs = RecordStore.aaj(DataFileImporter.IntValueTwo)
+                    pi = RecordStore.aai(DataFileImporter.IntValueTwo)
+                End If
+
+                ' Only a stat from 0 to 1000 matches a band. A negative stat or one above 1000
+                ' matches no Case and leaves that cost at 0.
+                Select Case fn
+                    Case 0 To 10
+                        general = general + 50000
+                    Case 11 To 20
+                        general = general + 80000
+                    Case 21 To 30
+                        general = general + 120000
+                    Case 31 To 40
+                        general = general + 170000
+                    Case 41 To 50
+                        general = general + 300000
+                    Case 51 To 60
+                        general = general + 380000
+                    Case 61 To 70
+                        general = general + 500000
+                    Case 71 To 80
+                        general = general + 700000
+                    Case 81 To 90
+                        general = general + 900000
+                    Case 91 To 1000
+                        general = general + 1700000
+                End Select
+
+                Select Case sc
+                    Case 0 To 10
+                        restructured = restructured + 40000
+                    Case 11 To 20
+                        restructured = restructured + 75000
+                    Case 21 To 30
+                        restructured = restructured + 120000
+                    Case 31 To 40
+                        restructured = restructured + 150000
+                    Case 41 To 50
+                        restructured = restructured + 200000
+                    Case 51 To 60
+                        restructured = restructured + 270000
+                    Case 61 To 70
+                        restructured = restructured + 320000
+                    Case 71 To 80
+                        restructured = restructured + 400000
+                    Case 81 To 90
+                        restructured = restructured + 600000
+                    Case 91 To 1000
+                        restructured = restructured + 800000
+                End Select
+
+                Select Case bs
+                    Case 0 To 10
+                        reconstructed = reconstructed + 45000
+                    Case 11 To 20
+                        reconstructed = reconstructed + 80000
+                    Case 21 To 30
+                        reconstructed = reconstructed + 120000
+                    Case 31 To 40
+                        reconstructed = reconstructed + 150000
+                    Case 41 To 50
+                        reconstructed = reconstructed + 210000
+                    Case 51 To 60
+                        reconstructed = reconstructed + 250000
+                    Case 61 To 70
+                        reconstructed = reconstructed + 300000
+                    Case 71 To 80
+                        reconstructed = reconstructed + 450000
+                    Case 81 To 90
+                        reconstructed = reconstructed + 600000
+                    Case 91 To 1000
+                        reconstructed = reconstructed + 800000
+                End Select
+
+                Select Case pi
+                    Case 0 To 10
+                        agile = agile + 35000
+                    Case 11 To 20
+                        agile = agile + 55000
+                    Case 21 To 30
+                        agile = agile + 80000
+                    Case 31 To 40
+                        agile = agile + 100000
+                    Case 41 To 50
+                        agile = agile + 150000
+                    Case 51 To 60
+                        agile = agile + 250000
+                    Case 61 To 70
+                        agile = agile + 300000
+                    Case 71 To 80
+                        agile = agile + 380000
+                    Case 81 To 90
+                        agile = agile + 600000
+                    Case 91 To 1000
+                        agile = agile + 700000
+                End Select
+
+                ' The / operator on two Integers gives a Double, so averages like 10.5 are
+                ' possible. A value strictly between two bands, such as 10.5, matches no Case and
+                ' adds nothing. If no slot was filled, t is 0 and 0 / 0 gives NaN instead of an
+                ' error. NaN matches no band here or in the two blocks below, so the cut stays 0.
+                Select Case (it / t)
+                    Case 0 To 10
+                        distinct = 22
+                    Case 11 To 20
+                        distinct = 19
+                    Case 21 To 30
+                        distinct = 16
+                    Case 31 To 40
+                        distinct = 12
+                    Case 41 To 50
+                        distinct = 8
+                    Case 51 To 60
+                        distinct = 5
+                    Case 61 To 70
+                        distinct = 4
+                    Case 71 To 80
+                        distinct = 2
+                    Case 81 To 90
+                        distinct = 0
+                    Case 91 To 1000
+                        distinct = 0
+                End Select
+
+                ' This adds to the percentage started above. The cut is largest when all three
+                ' averages are 10 or lower: 22 + 25 + 10 = 57 percent.
+                Select Case (sr / t)
+                    Case 0 To 10
+                        distinct = distinct + 25
+                    Case 11 To 20
+                        distinct = distinct + 22
+                    Case 21 To 30
+                        distinct = distinct + 20
+                    Case 31 To 40
+                        distinct = distinct + 16
+                    Case 41 To 50
+                        distinct = distinct + 12
+                    Case 51 To 60
+                        distinct = distinct + 9
+                    Case 61 To 70
+                        distinct = distinct + 5
+                    Case 71 To 80
+                        distinct = distinct + 2
+                    Case 81 To 90
+                        distinct = distinct + 0
+                    Case 91 To 1000
+                        distinct = distinct + 0
+                End Select
+
+                Select Case (iv / t)
+                    Case 0 To 10
+                        distinct = distinct + 10
+                    Case 11 To 20
+                        distinct = distinct + 8
+                    Case 21 To 30
+                        distinct = distinct + 7
+                    Case 31 To 40
+                        distinct = distinct + 5
+                    Case 41 To 50
+                        distinct = distinct + 3
+                    Case 51 To 60
+                        distinct = distinct + 2
+                    Case 61 To 70
+                        distinct = distinct + 1
+                    Case 71 To 80
+                        distinct = distinct + 0
+                    Case 81 To 90
+                        distinct = distinct + 0
+                    Case 91 To 1000
+                        distinct = distinct + 0
+                End Select
+
+                ' The same percentage cuts all four costs. For example, a stat of 45 gives 300000;
+                ' with distinct at 30 the cut is 90000, leaving 210000. CLng rounds halves to the
+                ' nearest even number, so odd half-amounts may round either way.
+                general = general - CLng(general * distinct / 100)
+                restructured = restructured - CLng(restructured * distinct / 100)
+                reconstructed = reconstructed - CLng(reconstructed * distinct / 100)
+                agile = agile - CLng(agile * distinct / 100)
+
+                ' Each box gets the same amount twice, as display text and as its numeric Value.
+                SlotCanvas26.Text = CStr(general)
+                SlotCanvas26.Value = general
+                confirmStudioLabel.Text = CStr(restructured)
+                confirmStudioLabel.Value = restructured
+                SlotCanvas32.Text = CStr(reconstructed)
+                SlotCanvas32.Value = reconstructed
+                SlotCanvas35.Text = CStr(agile)
+                SlotCanvas35.Value = agile
+            End If
+        Catch ex As Exception
+            ' The log line holds the short message first, then the full exception text with its
+            ' stack trace. A failure at any step leaves the boxes at their earlier values, because
+            ' they are written only at the end.
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+            xout = 0
+            yout = 0
+            general = 0
+            restructured = 0
+            reconstructed = 0
+            agile = 0
+
+            fn = 0
+            sc = 0
+            bs = 0
+            pi = 0
+            it = 0
+            sr = 0
+            iv = 0
+            distinct = 0
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' btn_generate3 to btn_generate7 differ only in the stored selection string, the text shown in
+    ''' CoverImage14 and the number passed to UpdateBudget (7 to 11). A change to one usually
+    ''' belongs in all five.
+    ''' </summary>
+    Private Sub btn_generate3(e As Object, ev As RoutedEventArgs)
+        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Try
+            ' Nothing changes unless ItemList1 is checked. Unchecked clicks are ignored without a
+            ' message.
+            If ItemList1.IsChecked = True Then
+                SelectedUniversity = StringDecoder.GetString(1203259543)
+                CoverImage14.Text = String.Empty
+                CoverImage14.Text = StringDecoder.GetString(1203258620)
+                UpdateBudget(7)
+            End If
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+        End Try
+    End Sub
+
+    Private Sub btn_generate4(e As Object, ev As RoutedEventArgs)
+        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Try
+            If ItemList1.IsChecked = True Then
+                SelectedUniversity = StringDecoder.GetString(1203259553)
+                CoverImage14.Text = String.Empty
+                CoverImage14.Text = StringDecoder.GetString(1203258436)
+                UpdateBudget(8)
+            End If
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+        End Try
+    End Sub
+
+    Private Sub btn_generate5(e As Object, ev As RoutedEventArgs)
+        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Try
+            If ItemList1.IsChecked = True Then
+                SelectedUniversity = StringDecoder.GetString(1203259577)
+                CoverImage14.Text = String.Empty
+                CoverImage14.Text = StringDecoder.GetString(1203258489)
+                UpdateBudget(9)
+            End If
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+        End Try
+    End Sub
+
+    Private Sub btn_generate6(e As Object, ev As RoutedEventArgs)
+        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Try
+            If ItemList1.IsChecked = True Then
+                SelectedUniversity = StringDecoder.GetString(1203259479)
+                CoverImage14.Text = String.Empty
+                CoverImage14.Text = StringDecoder.GetString(1203258427)
+                UpdateBudget(10)
+            End If
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+        End Try
+    End Sub
+
+    Private Sub btn_generate7(e As Object, ev As RoutedEventArgs)
+        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Try
+            If ItemList1.IsChecked = True Then
+                SelectedUniversity = StringDecoder.GetString(1203259489)
+                CoverImage14.Text = String.Empty
+                CoverImage14.Text = StringDecoder.GetString(1203258786)
+                UpdateBudget(11)
+            End If
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' All eight category handlers, key and mouse for categories 1 to 4, write the same three
+    ''' values, so the category pressed does not change the result. The key handlers do not test
+    ''' ev.Key, so any key sets them.
+    ''' </summary>
+    Private Sub cat1Key(e As Object, ev As Input.KeyEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub cat1mouse(e As Object, ev As Input.MouseButtonEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub cat2Key(e As Object, ev As Input.KeyEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub cat2mouse(e As Object, ev As Input.MouseButtonEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub cat3Key(e As Object, ev As Input.KeyEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub cat3mouse(e As Object, ev As Input.MouseButtonEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub cat4Key(e As Object, ev As Input.KeyEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub cat4mouse(e As Object, ev As Input.MouseButtonEventArgs)
+        RecordStore.rf = 15
+        RecordStore.rm = StringDecoder.GetString(1203310482)
+        RecordStore.rl = True
+    End Sub
+
+
+    ''' <summary>
+    ''' ShowDescription and ShowAnalysis always leave exactly one of ActionButton5 and ActionButton6
+    ''' visible. Collapsed frees the hidden one's layout space.
+    ''' </summary>
+    Private Sub ShowDescription(e As Object, ev As RoutedEventArgs)
+        ActionButton5.Visibility = Windows.Visibility.Visible
+        ActionButton6.Visibility = Windows.Visibility.Collapsed
+
+    End Sub
+
+    Private Sub ShowAnalysis(e As Object, ev As RoutedEventArgs)
+        ActionButton5.Visibility = Windows.Visibility.Collapsed
+        ActionButton6.Visibility = Windows.Visibility.Visible
+    End Sub
+
+    Private Sub showOnlyResults(e As Object, ev As RoutedEventArgs)
+        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        Try
+            ' Hidden, unlike Collapsed, keeps each element's layout space, so the shown ItemList2
+            ' does not move when the others disappear. Nothing here makes these elements visible
+            ' again.
+            ItemList1.Visibility = Windows.Visibility.Hidden
+            ItemList2.Visibility = Windows.Visibility.Visible
+            ActionButton4.Visibility = Windows.Visibility.Hidden
+            SlotCanvas16.Visibility = Windows.Visibility.Hidden
+            Border5.Visibility = Windows.Visibility.Hidden
+            ActionButton67.Visibility = Windows.Visibility.Hidden
+            ActionButton73.Visibility = Windows.Visibility.Hidden
+            CoverImage14.Visibility = Windows.Visibility.Hidden
+            ActionButton2.Visibility = Windows.Visibility.Hidden
+            ActionButton3.Visibility = Windows.Visibility.Hidden
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+        End Try
+    End Sub
+
+    Friend WithEvents finalCanvas As Canvas
+    Friend WithEvents confirmNameLabel As Label
+    Friend WithEvents confirmStudioLabel As Label
+    Friend WithEvents confirmNaReleaseLabel As Label
+    Friend WithEvents confirmUkReleaseLabel As Label
+    Friend WithEvents confirmArtworkLabel As Label
+    Friend WithEvents confirmNaManuLabel As Label
+    Friend WithEvents confirmUkManuLabel As Label
+    Friend WithEvents confirmEuropeManuLabel As Label
+    Friend WithEvents confirmAsiaManuLabel As Label
+    Friend WithEvents goBackButton7 As Button
+
+End Class

@@ -1,0 +1,6 @@
+Imports System.Net.Mail
+
+Partial Public Class frmNewgame_popup
+    Inherits System.Windows.Window
+
+End Class

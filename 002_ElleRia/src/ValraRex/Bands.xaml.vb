@@ -1,0 +1,17 @@
+Imports System.Windows.Controls
+
+Namespace ValraRex
+Partial Public NotInheritable Class UBands
+    Inherits UserControl
+
+    ''' <summary>
+    ''' WithEvents lets Handles clauses attach to these buttons' events.
+    ''' </summary>
+    Friend WithEvents bDelete2 As Button
+
+    Friend WithEvents bSave As Button
+
+    Private _contentLoaded As Boolean
+
+End Class
+End Namespace

@@ -1,0 +1,423 @@
+Imports System.Windows.Threading
+Imports System.IO.Compression
+Imports Xceed.Wpf.Toolkit
+Namespace ValraRex
+Partial Public NotInheritable Class UBands
+    Inherits System.Windows.Controls.UserControl
+
+    ''' <summary>
+    ''' e indexes the band rows written at the end. Member rows are found separately by their name
+    ''' key.
+    ''' </summary>
+    Private Sub adn(ByVal e As Integer) Handles Me.Loaded
+        ' Both culture properties are set from the same g.rp value before any CInt or CLng below,
+        ' so number parsing follows that culture rather than the machine's.
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(g.rp(956531681), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(g.rp(956531681), True)
+        Dim found As Boolean = False
+        Dim memberCount As Integer = 0
+        Dim pos As Integer
+        Dim index As Integer = 0
+        pos = 0
+        Try
+
+            ' cbBand3's index picks the band size: 0 gives four members, 1 gives three, and 2 and
+            ' 3 both give two. Each size checks its slots against its own role values in d.bu.
+            If cbBand3.SelectedIndex = 0 Then
+                memberCount = 4
+                If cbBand1.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        ' The key is d.bk and d.bl joined by the g.rp(956530918) separator, and it
+                        ' must equal the combo text exactly. The scan covers rows 0 through 3000,
+                        ' 3001 rows in all, and stops at the first row whose d.bu role also
+                        ' matches.
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
+                            If d.bu(index) = g.rp(956530835) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    ' An empty slot aborts the whole save before anything is written.
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                If cbBand2.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
+                            If d.bu(index) = g.rp(956530780) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                If cbBand3.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand3.Text Then
+                            If d.bu(index) = g.rp(956530786) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                If cbBand4.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand4.Text Then
+                            If d.bu(index) = g.rp(956530830) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                GoTo gp
+            End If
+            If cbBand3.SelectedIndex = 1 Then
+                memberCount = 3
+                If cbBand1.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
+                            If d.bu(index) = g.rp(956530835) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                If cbBand2.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
+                            If d.bu(index) = g.rp(956530780) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                If cbBand3.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand3.Text Then
+                            If d.bu(index) = g.rp(956530786) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                GoTo gp
+            End If
+            If cbBand3.SelectedIndex = 2 Then
+                memberCount = 2
+                If cbBand1.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
+                            If d.bu(index) = g.rp(956530808) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                If cbBand2.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
+                            If d.bu(index) = g.rp(956530808) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                GoTo gp
+            End If
+            If cbBand3.SelectedIndex = 3 Then
+                memberCount = 2
+                If cbBand1.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
+                            If d.bu(index) = g.rp(956530795) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                If cbBand2.Text <> String.Empty Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
+                            If d.bu(index) = g.rp(956530835) Then
+                                found = True
+                                Exit Do
+                            End If
+
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                Else
+                    MsgBox(g.rp(956532998))
+                    Exit Sub
+                End If
+                ' The two-member size at index 3 also needs a selected item in cbBand1. Otherwise
+                ' it shows a message and writes nothing.
+                If CStr(cbBand1.SelectedItem) <> String.Empty Then
+                    GoTo gp
+                End If
+                MsgBox(g.rp(956532941))
+                Exit Sub
+            End If
+gp:
+            ' found is one flag shared by every slot and is never reset, so a single slot matching
+            ' its role is enough to reach the write below. A size index other than 0 to 3 leaves
+            ' it False, and nothing is stored.
+            If found = True Then
+                d.fj(e) = txtName.Text
+                d.fo(e) = CStr(txtName.SelectedItem)
+                d.fp(e) = CStr(cbType.SelectedItem)
+                ' From here on, each CInt or CLng throws on non-numeric text. The Catch logs the
+                ' error, and every field already assigned to row e stays written.
+                d.gc(e) = CInt(txtName.Text)
+                d.gd(e) = CInt(cbType.Text)
+                d.fr(e) = CInt(cbBand1.Text)
+                d.fs(e) = CInt(cbBand2.Text)
+                d.ft(e) = CInt(cbBand3.Text)
+                d.fu(e) = CInt(cbBand4.Text)
+                d.fv(e) = CInt(udSetting1.Text)
+                d.fw(e) = CInt(udSetting2.Text)
+                d.fx(e) = CInt(udSetting3.Text)
+                d.fk(e) = CStr(cbBand1.SelectedItem)
+                d.ih(e) = True
+                d.gj(e) = CInt(udSetting4.Text)
+                d.gk(e) = CInt(udSetting5.Text)
+                d.gm(e) = CInt(udSetting6.Text)
+                d.gl(e) = CInt(udSetting7.Text)
+                d.gr(e) = CInt(udSetting8.Text)
+                d.gs(e) = CInt(udSetting9.Text)
+                d.gu(e) = CLng(txtName.Text)
+                d.gt(e) = CLng(udSetting10.Text)
+                d.gx(e) = CInt(udSetting11.Text)
+                d.gw(e) = CLng(cbType.Text)
+                ' A SelectedItem of Nothing throws here and lands in the Catch. An empty string
+                ' clears the optional value and its flag together.
+                If cbBand4.SelectedItem.ToString <> String.Empty Then
+                    d.fn(e) = cbBand4.SelectedItem.ToString
+                    d.fm(e) = True
+                Else
+                    d.fn(e) = String.Empty
+                    d.fm(e) = False
+                End If
+                d.fk(e) = cbBand1.SelectedItem.ToString
+                ' fl stores the size chosen above: 4, 3 or 2.
+                d.fl(e) = memberCount
+                index = 0
+                ' Each member row is tagged with txtName.Text as its band. Only the first row
+                ' whose key matches is updated, so rows with a duplicate key further on are left
+                ' untouched.
+                Do
+                    If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
+                        d.bs(index) = True
+                        d.bt(index) = txtName.Text
+                        d.df(index) = CInt(udSetting8.Text)
+                        d.dg(index) = CInt(udSetting9.Text)
+                        d.dj(index) = CLng(udSetting9.Text)
+                        d.dh(index) = CLng(udSetting10.Text)
+                        d.dl(index) = CLng(cbType.Text)
+                        ' dk and di are reset to zero on every member row written.
+                        d.dk(index) = 0
+                        d.di(index) = 0
+                        If cbBand4.SelectedItem.ToString <> String.Empty Then
+                            d.bw(index) = cbBand4.SelectedItem.ToString
+                            d.bv(index) = True
+                        Else
+                            d.bw(index) = String.Empty
+                            d.bv(index) = False
+                        End If
+
+                        Exit Do
+                    End If
+
+                    index += 1
+
+                Loop While index <= 3000
+                index = 0
+                Do
+                    If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
+                        d.bs(index) = True
+                        d.bt(index) = txtName.Text
+                        d.df(index) = CInt(udSetting8.Text)
+                        d.dg(index) = CInt(udSetting9.Text)
+                        d.dj(index) = CLng(udSetting9.Text)
+                        d.dh(index) = CLng(udSetting10.Text)
+                        d.dl(index) = CLng(cbType.Text)
+                        d.dk(index) = 0
+                        d.di(index) = 0
+                        If cbBand4.SelectedItem.ToString <> String.Empty Then
+                            d.bw(index) = cbBand4.SelectedItem.ToString
+                            d.bv(index) = True
+                        Else
+                            d.bw(index) = String.Empty
+                            d.bv(index) = False
+                        End If
+
+                        Exit Do
+                    End If
+
+                    index += 1
+
+                Loop While index <= 3000
+                ' The third slot's row is only updated for three- and four-member bands.
+                If memberCount >= 3 Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand3.Text Then
+                            d.bs(index) = True
+                            d.bt(index) = txtName.Text
+                            d.df(index) = CInt(udSetting8.Text)
+                            d.dg(index) = CInt(udSetting9.Text)
+                            d.dj(index) = CLng(udSetting9.Text)
+                            d.dh(index) = CLng(udSetting10.Text)
+                            d.dl(index) = CLng(cbType.Text)
+                            d.dk(index) = 0
+                            d.di(index) = 0
+                            If cbBand4.SelectedItem.ToString <> String.Empty Then
+                                d.bw(index) = cbBand4.SelectedItem.ToString
+                                d.bv(index) = True
+                            Else
+                                d.bw(index) = String.Empty
+                                d.bv(index) = False
+                            End If
+
+                            Exit Do
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                End If
+                ' This shares the memberCount >= 3 guard with the third member, so it also runs
+                ' for a three-member band, matching against cbBand4.Text.
+                If memberCount >= 3 Then
+                    index = 0
+                    Do
+                        If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand4.Text Then
+                            d.bs(index) = True
+                            d.bt(index) = txtName.Text
+                            d.df(index) = CInt(udSetting8.Text)
+                            d.dg(index) = CInt(udSetting9.Text)
+                            d.dj(index) = CLng(udSetting9.Text)
+                            d.dh(index) = CLng(udSetting10.Text)
+                            d.dl(index) = CLng(cbType.Text)
+                            d.dk(index) = 0
+                            d.di(index) = 0
+                            If cbBand4.SelectedItem.ToString <> String.Empty Then
+                                d.bw(index) = cbBand4.SelectedItem.ToString
+                                d.bv(index) = True
+                            Else
+                                d.bw(index) = String.Empty
+                                d.bv(index) = False
+                            End If
+
+                            Exit Do
+                        End If
+
+                        index += 1
+
+                    Loop While index <= 3000
+                End If
+            End If
+            ' This returns on the normal path, so only exceptions reach the logging below.
+            Exit Sub
+        Catch ex As Exception
+
+            ' The log entry joins the message and the full exception text with the same separator
+            ' used in member keys.
+            d.bqn(g.rp(956530941) & ex.Message & g.rp(956530918) & ex.ToString)
+        Finally
+
+        End Try
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,26 @@
+Imports System.Windows
+Imports System.Windows.Threading
+Imports System.Data.SQLite
+
+Partial Public NotInheritable Class User_artists
+    Inherits System.Windows.Controls.UserControl
+
+#Region "Events"
+    Private Sub CheckSettingsThenLoad()
+        ' An empty sv skips djk entirely.
+        If AppState.sv <> String.Empty Then
+            djk()
+        End If
+    End Sub
+
+    Private Shared Sub ReloadMainWindowForms()
+        Dim tmpYear = TryCast(Application.Current.MainWindow, MainWindow)
+        RecordBuffers.CurrentText = StringTable.cka(2107485280)
+        ' HasCurrent is True only while Load_Forms runs; an exception from Load_Forms leaves it
+        ' True.
+        RecordBuffers.HasCurrent = True
+        tmpYear.Load_Forms()
+        RecordBuffers.HasCurrent = False
+    End Sub
+#End Region
+End Class

@@ -1,0 +1,69 @@
+Imports System.Windows
+Imports System.Windows.Controls
+
+Partial Public Class User_artists
+    Inherits UserControl
+
+    ''' <summary>
+    ''' Handler that copies the record value for the selected group and number into every numeric
+    ''' field of the panel. Each assignment repeats the lookup with the same pair of keys.
+    ''' </summary>
+    Private Sub RefreshInputTexts(sender As Object, e As RoutedEventArgs)
+        ' Any exception ends the refresh silently. Fields set before the failing line keep their
+        ' new text and the rest keep their old text, so the order of the lines below decides which
+        ' fields get updated.
+        Try
+            ' Events raised before the control has loaded leave every field untouched.
+            If IsLoaded Then
+
+                ' CInt rounds halves to even, so 2.5 gives 2 and 3.5 gives 4. It throws on values
+                ' outside the Int32 range or that it cannot convert. Str puts a leading space
+                ' before non-negative numbers, so 7 becomes " 7" and -7 becomes "-7". Code that
+                ' compares this text must allow for that space.
+                GetCountInput22().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCountInput23().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCountInput24().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCountInput25().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCountInput26().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCountInput27().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCountInput28().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCountInput29().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                GetCaptionLabel1().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown01().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown02().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown03().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown28().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown04().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown05().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown06().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown07().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown08().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown09().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown10().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown11().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown12().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown13().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown14().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown15().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown29().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown16().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown17().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown18().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown19().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown20().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown21().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown22().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown23().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown24().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown25().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown26().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                CountUpDown27().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                ArtistLabel02().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+End Class
