@@ -1,0 +1,46 @@
+' Stand-in for the WPF charting toolkit (not served here): the Chart that the parts declare and
+' the DataPointSeries that a style targets, plain controls that hold the series and the paths of
+' their values.
+Imports System.Collections.ObjectModel
+Imports System.Windows.Controls
+
+Namespace System.Windows.Controls.DataVisualization.Charting
+
+    ''' <summary>A chart: the series it shows.</summary>
+    Public Class Chart
+        Inherits Control
+
+        Public ReadOnly Property Series As New Collection(Of DataPointSeries)
+
+    End Class
+
+    ''' <summary>A series: which property of each item is its value and which its key.</summary>
+    Public Class DataPointSeries
+        Inherits Control
+
+        Public Shared ReadOnly DependentValuePathProperty As DependencyProperty =
+            DependencyProperty.Register("DependentValuePath", GetType(String), GetType(DataPointSeries))
+        Public Shared ReadOnly IndependentValuePathProperty As DependencyProperty =
+            DependencyProperty.Register("IndependentValuePath", GetType(String), GetType(DataPointSeries))
+
+        Public Property DependentValuePath As String
+            Get
+                Return CStr(GetValue(DependentValuePathProperty))
+            End Get
+            Set(value As String)
+                SetValue(DependentValuePathProperty, value)
+            End Set
+        End Property
+
+        Public Property IndependentValuePath As String
+            Get
+                Return CStr(GetValue(IndependentValuePathProperty))
+            End Get
+            Set(value As String)
+                SetValue(IndependentValuePathProperty, value)
+            End Set
+        End Property
+
+    End Class
+
+End Namespace
