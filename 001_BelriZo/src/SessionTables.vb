@@ -1,0 +1,169 @@
+''' <summary>
+''' The in-game mailbox and news feed. The mailbox rows (SessionNotes ... SessionPaths) are what
+''' User_home lists as e-mails; the news rows (NewsTitle ... NewsImportant, also held under the
+''' names SessionTokens ... SessionLocked that ResetAllState clears) are what User_News lists.
+''' Rows 0 to 1000 are used; a new entry takes the first free row, and when all are taken the
+''' oldest row (0) drops out and the entry goes into row 1000. Every entry is dated with the game
+''' date RecordStore.Now2.
+''' </summary>
+Module SessionTables
+    ' Mailbox: subject, date, text, picture, account, flag, new, subject filter, keep/action,
+    ' action name, action value.
+    Public SessionNotes(1000) As String
+    Public SessionExpiries(1000) As Date
+    Public SessionRoles(1000) As String
+    Public SessionScopes(1000) As String
+    Public SessionOrigins(1000) As String
+    Public SessionFlagged(1000) As Boolean
+    Public SessionPinned(1000) As Boolean
+    Public SessionLabels(1000) As String
+    Public SessionMarked(1000) As Boolean
+    Public SessionTitles(1000) As String
+    Public SessionPaths(1000) As String
+
+    ' News feed: title, date, text, picture, type label, shown on home, important.
+    Public SessionTokens(1000) As String
+    Public SessionStarts(1000) As Date
+    Public SessionUsers(1000) As String
+    Public SessionHosts(1000) As String
+    Public SessionAgents(1000) As String
+    Public SessionActive(1000) As Boolean
+    Public SessionLocked(1000) As Boolean
+    Public NewsTitle() As String = SessionTokens
+    Public NewsDateTime() As Date = SessionStarts
+    Public NewsDescription() As String = SessionUsers
+    Public NewsImage() As String = SessionHosts
+    Public NewsLabel() As String = SessionAgents
+    Public NewsDisplayonhome() As Boolean = SessionActive
+    Public NewsImportant() As Boolean = SessionLocked
+
+    ''' <summary>
+    ''' Puts one e-mail into the mailbox. kind and index name the person (1) or group (2) the mail
+    ''' is about; the mailbox keeps the texts only. keep marks a mail that "delete all" keeps and
+    ''' whose action (action, actionValue) User_home offers.
+    ''' </summary>
+    Private Sub AddMail(ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        Dim row As Integer = 0
+        Do While row <= 1000 AndAlso SessionNotes(row) <> String.Empty
+            row = row + 1
+        Loop
+        If row > 1000 Then
+            For k As Integer = 0 To 999
+                SessionNotes(k) = SessionNotes(k + 1)
+                SessionExpiries(k) = SessionExpiries(k + 1)
+                SessionRoles(k) = SessionRoles(k + 1)
+                SessionScopes(k) = SessionScopes(k + 1)
+                SessionOrigins(k) = SessionOrigins(k + 1)
+                SessionFlagged(k) = SessionFlagged(k + 1)
+                SessionPinned(k) = SessionPinned(k + 1)
+                SessionLabels(k) = SessionLabels(k + 1)
+                SessionMarked(k) = SessionMarked(k + 1)
+                SessionTitles(k) = SessionTitles(k + 1)
+                SessionPaths(k) = SessionPaths(k + 1)
+            Next
+            row = 1000
+        End If
+        SessionNotes(row) = subject
+        SessionExpiries(row) = RecordStore.Now2
+        SessionRoles(row) = text
+        SessionScopes(row) = picture
+        SessionOrigins(row) = account
+        SessionFlagged(row) = False
+        SessionPinned(row) = True
+        SessionLabels(row) = label
+        SessionMarked(row) = keep
+        SessionTitles(row) = action
+        SessionPaths(row) = actionValue
+    End Sub
+
+    ''' <summary>
+    ''' Puts one article into the news feed. User_News counts a row as an article while its date
+    ''' is set.
+    ''' </summary>
+    Private Sub AddNews(ByVal title As String, ByVal text As String, ByVal picture As String, ByVal label As String, ByVal important As Boolean)
+        Dim row As Integer = 0
+        Do While row <= 1000 AndAlso NewsDateTime(row) <> Nothing
+            row = row + 1
+        Loop
+        If row > 1000 Then
+            For k As Integer = 0 To 999
+                NewsTitle(k) = NewsTitle(k + 1)
+                NewsDateTime(k) = NewsDateTime(k + 1)
+                NewsDescription(k) = NewsDescription(k + 1)
+                NewsImage(k) = NewsImage(k + 1)
+                NewsLabel(k) = NewsLabel(k + 1)
+                NewsDisplayonhome(k) = NewsDisplayonhome(k + 1)
+                NewsImportant(k) = NewsImportant(k + 1)
+            Next
+            row = 1000
+        End If
+        NewsTitle(row) = title
+        NewsDateTime(row) = RecordStore.Now2
+        NewsDescription(row) = text
+        NewsImage(row) = picture
+        NewsLabel(row) = label
+        NewsDisplayonhome(row) = False
+        NewsImportant(row) = important
+    End Sub
+
+    ' The news feed: reports of what happens in the world.
+    Public Sub fe(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal important As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddNews(subject, text, picture, label, important)
+    End Sub
+
+    Public Sub Sub_AddEventReport(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal important As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddNews(subject, text, picture, label, important)
+    End Sub
+
+    Public Sub AddForumPost(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal important As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddNews(subject, text, picture, label, important)
+    End Sub
+
+    ' The mailbox: mails to the player.
+    Public Sub Message_Send(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub AddNotification(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub AddEntry(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub SendMail(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    ''' <summary>
+    ''' The turn calls this once, on TurnProcessor.SyncDate. No file says what mail goes out then,
+    ''' so it puts nothing into the mailbox.
+    ''' </summary>
+    Public Sub SendMail()
+    End Sub
+
+    Public Sub AddMessage(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub PostMessage(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub AddNotice(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub AddTransactionRecord(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub CreateNewOutput(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+
+    Public Sub Select_Buy_sourse(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
+        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    End Sub
+End Module
