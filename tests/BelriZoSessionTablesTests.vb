@@ -1,0 +1,90 @@
+Imports BelriZo
+Imports Xunit
+
+' The in-game mailbox and news feed: what the game's callers put in is what User_home and
+' User_News list (their loops read the rows shown here).
+<Collection("BelriZo game state")>
+Public Class BelriZoSessionTablesTests
+
+    Private Shared Sub ClearMailbox()
+        Array.Clear(SessionTables.SessionNotes, 0, 1001)
+        Array.Clear(SessionTables.SessionExpiries, 0, 1001)
+        Array.Clear(SessionTables.SessionRoles, 0, 1001)
+        Array.Clear(SessionTables.SessionScopes, 0, 1001)
+        Array.Clear(SessionTables.SessionOrigins, 0, 1001)
+        Array.Clear(SessionTables.SessionFlagged, 0, 1001)
+        Array.Clear(SessionTables.SessionPinned, 0, 1001)
+        Array.Clear(SessionTables.SessionLabels, 0, 1001)
+        Array.Clear(SessionTables.SessionMarked, 0, 1001)
+        Array.Clear(SessionTables.SessionTitles, 0, 1001)
+        Array.Clear(SessionTables.SessionPaths, 0, 1001)
+    End Sub
+
+    ' User_home.LoadItems walks rows 1000 down to 0 and lists every row with a note.
+    Private Shared Function ListedMails() As List(Of Integer)
+        Dim rows As New List(Of Integer)
+        For row As Integer = 1000 To 0 Step -1
+            If Not SessionTables.SessionNotes(row) = String.Empty Then rows.Add(row)
+        Next
+        Return rows
+    End Function
+
+    <Fact>
+    Public Sub MailsAreListedNewestFirstWithTheirTextDateAndAction()
+        ClearMailbox()
+        RecordStore.Now2 = New Date(2021, 3, 4)
+        SessionTables.AddNotification(1, 1, "Shares sold", "You sold shares.", "bank.png", "P0", "Bank", False, String.Empty, String.Empty)
+        RecordStore.Now2 = New Date(2021, 3, 5)
+        SessionTables.PostMessage(1, 1, "Offer", "An offer.", "offer.png", "P0", "Shows", True, "Accept", "7")
+
+        Dim rows As List(Of Integer) = ListedMails()
+        Assert.Equal(2, rows.Count)
+        Assert.Equal("Offer", SessionTables.SessionNotes(rows(0)))
+        Assert.Equal("Shares sold", SessionTables.SessionNotes(rows(1)))
+        Dim r As Integer = rows(0)
+        Assert.Equal("An offer.", SessionTables.SessionRoles(r))
+        Assert.Equal(New Date(2021, 3, 5), SessionTables.SessionExpiries(r))
+        Assert.Equal("offer.png", SessionTables.SessionScopes(r))
+        Assert.Equal("Shows", SessionTables.SessionLabels(r))
+        ' A kept mail with an action: "delete all" keeps it and User_home offers the action.
+        Assert.True(SessionTables.SessionMarked(r))
+        Assert.Equal("Accept", SessionTables.SessionTitles(r))
+        Assert.Equal("7", SessionTables.SessionPaths(r))
+        Assert.False(SessionTables.SessionMarked(rows(1)))
+    End Sub
+
+    <Fact>
+    Public Sub AFullMailboxDropsTheOldestMail()
+        ClearMailbox()
+        RecordStore.Now2 = New Date(2021, 1, 1)
+        For k As Integer = 0 To 1000
+            SessionTables.SendMail(1, 1, "Mail " & CStr(k), String.Empty, String.Empty, String.Empty, String.Empty, False, String.Empty, String.Empty)
+        Next
+        SessionTables.Message_Send(1, 1, "Newest", String.Empty, String.Empty, String.Empty, String.Empty, False, String.Empty, String.Empty)
+
+        Dim rows As List(Of Integer) = ListedMails()
+        Assert.Equal(1001, rows.Count)
+        Assert.Equal("Newest", SessionTables.SessionNotes(rows(0)))
+        Assert.Equal("Mail 1", SessionTables.SessionNotes(rows(1000)))
+    End Sub
+
+    <Fact>
+    Public Sub NewsReportsAreArticlesOfUserNewsUntilTheResetClearsThem()
+        RecordStore.Now2 = New Date(2022, 6, 1)
+        SessionTables.fe(2, 3, "Band signs", "The band signed.", "sign.png", "P1", "Music", True, String.Empty, String.Empty)
+        ' User_News counts a row as an article while its date is set.
+        Dim row As Integer = Array.FindLastIndex(SessionTables.NewsTitle, Function(t) t = "Band signs")
+        Assert.True(row >= 0)
+        Assert.Equal(New Date(2022, 6, 1), SessionTables.NewsDateTime(row))
+        Assert.Equal("The band signed.", SessionTables.NewsDescription(row))
+        Assert.Equal("sign.png", SessionTables.NewsImage(row))
+        Assert.Equal("Music", SessionTables.NewsLabel(row))
+        Assert.True(SessionTables.NewsImportant(row))
+        ' ResetAllState clears the same rows under their Session names.
+        SessionTables.SessionStarts(row) = Nothing
+        SessionTables.SessionTokens(row) = Nothing
+        Assert.True(SessionTables.NewsDateTime(row) = Nothing)
+        Assert.Null(SessionTables.NewsTitle(row))
+    End Sub
+
+End Class
