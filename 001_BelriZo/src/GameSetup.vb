@@ -20,8 +20,12 @@ Module GameSetup
     ''' The key of the world data files; StringCipher takes its first 8 characters as the DES key.
     ''' </summary>
     Public Function Encoding_Key() As String
-        Return Setting("EncodingKey")
+        ' Read once: StringCipher asks for it on every line of a data file.
+        If DataKey Is Nothing Then DataKey = Setting("EncodingKey")
+        Return DataKey
     End Function
+
+    Private DataKey As String
 
     Friend Function Setting(ByVal name As String) As String
         Dim item As KeyValueConfigurationElement = SettingsFile().AppSettings.Settings(name)
