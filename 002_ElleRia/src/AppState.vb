@@ -1105,7 +1105,7 @@ Module AppState
     ''' it has 6 elements.
     ''' </summary>
     Public LongList204(5) As Long
-    Public TextList179(250) As String
+    Public CelebNames(250) As String
     Public TextList180(250) As String
     Public StampList39(250) As Date
     Public TextList181(250) As String

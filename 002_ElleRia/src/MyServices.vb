@@ -26,6 +26,30 @@ Friend Module MyServices
         <Global.System.ThreadStatic()> _
         Private Shared m_Hashtable As Global.System.Collections.Hashtable
 
+        ''' <summary>
+        ''' The My group's window properties call this: a window is made on first use and kept. A window
+        ''' whose own constructor asks for itself through My.Windows is refused, as it is not made yet.
+        ''' </summary>
+        <Global.System.Diagnostics.DebuggerHidden()> _
+        Private Shared Function Create__Instance__(Of T As {New, Global.System.Windows.Window})(ByVal Instance As T) As T
+            If Instance IsNot Nothing Then Return Instance
+            If m_Hashtable Is Nothing Then m_Hashtable = New Global.System.Collections.Hashtable()
+            If m_Hashtable.ContainsKey(GetType(T)) Then
+                Throw New Global.System.InvalidOperationException("The window cannot be accessed via My.Windows from the Window constructor.")
+            End If
+            m_Hashtable.Add(GetType(T), Nothing)
+            Try
+                Return New T()
+            Finally
+                m_Hashtable.Remove(GetType(T))
+            End Try
+        End Function
+
+        <Global.System.Diagnostics.DebuggerHidden()> _
+        Private Sub Dispose__Instance__(Of T As Global.System.Windows.Window)(ByRef instance As T)
+            instance = Nothing
+        End Sub
+
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
         <Global.System.Diagnostics.DebuggerHidden()> _
         Public Sub New()

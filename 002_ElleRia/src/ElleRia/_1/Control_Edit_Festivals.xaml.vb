@@ -18,8 +18,8 @@ Public NotInheritable Class Control_Edit_Festivals
     Private Sub Control_Edit_Festivals_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         ' Dates are kept as DatePicker text, so this culture sets the day/month order of what is
         ' stored and read back.
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Reload_traderarray(String.Empty)
         ' Must run after Reload_traderarray, which clears ImageBox and puts "none" at index 0; the
         ' picture files follow from index 1.
@@ -28,8 +28,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub LoadImage_festivals()
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Dim dirinfo As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\pictures\festivals\")
         Dim fales As FileInfo() = dirinfo.GetFiles
         Dim dirfi As FileInfo
@@ -49,8 +49,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub Count_Totalfestivals()
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Dim i As Integer
         Try
             mtotalFestivals = 0
@@ -65,8 +65,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub AddItemtoArray_Festivals(ByVal index As Integer)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Try
             AppState.TextList168(index) = FestivalNameBox.Text
             AppState.StampList38(index) = ArtistDatePicker.Text
@@ -107,8 +107,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub Reload_traderarray(ByVal s As String)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         ' Holds 21 entries, one per slot index 0 to 20.
         Dim names(20) As String
         Dim i As Integer = 0
@@ -189,8 +189,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub NewFestivalButton_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles NewFestivalButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Try
             ' Recounts first so rows added since the last count are included.
             Count_Totalfestivals()
@@ -224,8 +224,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub DeleteFestivalButton_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles DeleteFestivalButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Dim i As Integer = 0
         Try
             ' A "New Festival" row has no slot yet, so only the list row is removed.
@@ -268,8 +268,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub FestivalList_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles FestivalList.SelectionChanged
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Dim i As Integer = 0
         Dim ii As Integer = 0
         Try
@@ -328,8 +328,8 @@ Public NotInheritable Class Control_Edit_Festivals
     End Sub
 
     Private Sub SaveButton_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles SaveButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Dim i As Integer = 0
         Dim _addItemtoarray As Boolean = False
         Dim _update As Boolean = False
@@ -429,8 +429,8 @@ Public NotInheritable Class Control_Edit_Festivals
 
 #Region "Back and sort"
     Private Sub GoBackButton_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles GoBackButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         ' Leaving this screen is signalled by setting these two values.
         CryptoHelper.ConfigText = "ControlSelectNewOrEdit"
         CryptoHelper.IsConfigured = True
