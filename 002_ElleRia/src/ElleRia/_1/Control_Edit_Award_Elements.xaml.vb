@@ -12,7 +12,7 @@ Namespace ElleRia._1
 Public NotInheritable Class Control_Edit_Award_Elements
     Private totalElements As Int32
 
-    Private Sub awarddetails()
+    Private Sub awarddetails() Handles AwardDetailsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US")
         Dim j As Int32 = 0

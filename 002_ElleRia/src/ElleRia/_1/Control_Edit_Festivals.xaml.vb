@@ -48,7 +48,7 @@ Public NotInheritable Class Control_Edit_Festivals
         End Try
     End Sub
 
-    Private Sub Count_Totalfestivals()
+    Private Sub Count_Totalfestivals() Handles MerchandiserButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Dim i As Integer

@@ -9,7 +9,7 @@ Public NotInheritable Class Control_Edit_Producers
 
 
     ' Tag Routine
-    Private Sub ProducersStatistik()
+    Private Sub ProducersStatistik() Handles BProducerDetails.Click
 
         ' The German culture is set on every entry point because dates are written with CStr and
         ' read back with CDate, and numbers are read with CInt and CLng. A date formatted here in

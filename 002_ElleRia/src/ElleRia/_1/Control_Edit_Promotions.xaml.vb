@@ -41,7 +41,7 @@ Partial Public Class Control_Edit_Promotions
 
     End Sub
 
-    Private Sub count_total_promocodes()
+    Private Sub count_total_promocodes() Handles StudioDetailsButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)

@@ -25,7 +25,7 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
 
 #Region "Form Functions"
 
-   Private Sub CountWriters()
+   Private Sub CountWriters() Handles bWriterdetails.Click
       ' Every entry point sets the thread culture first. The implicit conversions below
       ' (IntegerUpDown text to numbers, dates to and from text) then parse and format the same way
       ' whichever handler runs.
