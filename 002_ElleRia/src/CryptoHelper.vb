@@ -38,35 +38,35 @@ Friend Module CryptoHelper
     ''' </summary>
     Private ReadOnly s_Tables As String(,) = {
         {"Artists", "-1", "TextList8",
-            "IntList9 TextList8 TextList9 StampList2 TextList10 TextList11 TextList12 TextList13 TextList14 FlagList3" & " " &
-            "TextList15 TextList16 FlagList4 TextList17 FlagList5 IntList10 IntList11 IntList12 IntList13 IntList14" & " " &
-            "IntList15 IntList16 FlagList6 IntList17 FlagList7 TextGrid1 IntList18 IntList19 IntList20 IntList21" & " " &
-            "IntList22 FlagList8 IntList23 IntList24 IntList25 IntList26 IntGrid1 IntGrid2 IntGrid3 IntGrid4" & " " &
-            "StampList3 FlagList9 StampList4 IntList27 IntList28 IntList29 IntList30 IntList31 IntList32 LongList5" & " " &
-            "LongList6 LongList7 LongList8 LongList9 IntList33 StampList5 FlagList10 TextList18 TextList19 LongList10" & " " &
-            "LongList11 FlagList11 IntList34 FlagList12 IntList35 IntList36 IntList37 IntList38 IntList39 IntList40" & " " &
-            "IntList41 IntList42 IntList43 IntList44 StampList6 StampList7 LongList12 LongList13 LongList14 LongList15" & " " &
-            "LongList16 LongList17 LongList18 LongList19 LongList20 LongList21 LongList22 LongList23 LongList24 LongList25" & " " &
-            "LongList26 LongList27 LongList28 LongList29 LongList30 LongList31 LongList32 IntList45 IntList46 IntList47" & " " &
-            "IntList48 IntList49 TextList20 TextGrid2 TextList21 IntList50 TextList22 FlagList13 FlagList14 TextList23" & " " &
-            "IntList51 IntList52 TextList24 IntList53 IntList54 FlagList15 FlagList16 LongList33 StampList8 StampList9" & " " &
-            "FlagList17 FlagList18 FlagList19 TextList25 IntList55 IntList56 LongList34 FlagList20 FlagList21 TextList26" & " " &
+            "IntList9 TextList8 TextList9 StampList2 TextList10 TextList11 TextList12 TextList13 TextList14 FlagList3 " &
+            "TextList15 TextList16 FlagList4 TextList17 FlagList5 IntList10 IntList11 IntList12 IntList13 IntList14 " &
+            "IntList15 IntList16 FlagList6 IntList17 FlagList7 TextGrid1 IntList18 IntList19 IntList20 IntList21 " &
+            "IntList22 FlagList8 IntList23 IntList24 IntList25 IntList26 IntGrid1 IntGrid2 IntGrid3 IntGrid4 " &
+            "StampList3 FlagList9 StampList4 IntList27 IntList28 IntList29 IntList30 IntList31 IntList32 LongList5 " &
+            "LongList6 LongList7 LongList8 LongList9 IntList33 StampList5 FlagList10 TextList18 TextList19 LongList10 " &
+            "LongList11 FlagList11 IntList34 FlagList12 IntList35 IntList36 IntList37 IntList38 IntList39 IntList40 " &
+            "IntList41 IntList42 IntList43 IntList44 StampList6 StampList7 LongList12 LongList13 LongList14 LongList15 " &
+            "LongList16 LongList17 LongList18 LongList19 LongList20 LongList21 LongList22 LongList23 LongList24 LongList25 " &
+            "LongList26 LongList27 LongList28 LongList29 LongList30 LongList31 LongList32 IntList45 IntList46 IntList47 " &
+            "IntList48 IntList49 TextList20 TextGrid2 TextList21 IntList50 TextList22 FlagList13 FlagList14 TextList23 " &
+            "IntList51 IntList52 TextList24 IntList53 IntList54 FlagList15 FlagList16 LongList33 StampList8 StampList9 " &
+            "FlagList17 FlagList18 FlagList19 TextList25 IntList55 IntList56 LongList34 FlagList20 FlagList21 TextList26 " &
             "TextList27"},
         {"Bands", "-1", "TextList28",
-            "IntList57 TextList28 TextList29 IntList58 FlagList22 TextList30 TextList31 TextList32 TextGrid3 TextList33" & " " &
-            "IntList59 IntList60 IntList61 IntList62 IntList63 IntList64 IntList65 FlagList23 TextGrid4 IntList66" & " " &
-            "IntList67 IntList68 IntList69 FlagList24 IntList70 IntList71 IntList72 IntList73 IntList74 IntList75" & " " &
-            "IntList76 IntList77 IntGrid5 IntGrid6 IntGrid7 IntGrid8 IntList78 IntList79 LongList35 LongList36" & " " &
-            "IntList80 LongList37 IntList81 LongList38 StampList10 FlagList25 TextList34 TextList35 LongList39 LongList40" & " " &
-            "FlagList26 IntList82 FlagList27 IntList83 LongList41 LongList42 LongList43 LongList44 LongList45 LongList46" & " " &
-            "LongList47 LongList48 LongList49 LongList50 LongList51 LongList52 LongList53 LongList54 LongList55 LongList56" & " " &
-            "IntList84 IntList85 IntList86 IntList87 IntList88 IntList89 IntList90 IntList91 IntList92 StampList11" & " " &
-            "StampList12 FlagList28 TextList36 IntList93 IntList94 IntList95 IntList96 TextList37 TextGrid5 TextList38" & " " &
-            "IntList97 TextList39 FlagList29 FlagList30 IntList98 TextList40 TextList41 IntList99 IntList100 FlagList31" & " " &
+            "IntList57 TextList28 TextList29 IntList58 FlagList22 TextList30 TextList31 TextList32 TextGrid3 TextList33 " &
+            "IntList59 IntList60 IntList61 IntList62 IntList63 IntList64 IntList65 FlagList23 TextGrid4 IntList66 " &
+            "IntList67 IntList68 IntList69 FlagList24 IntList70 IntList71 IntList72 IntList73 IntList74 IntList75 " &
+            "IntList76 IntList77 IntGrid5 IntGrid6 IntGrid7 IntGrid8 IntList78 IntList79 LongList35 LongList36 " &
+            "IntList80 LongList37 IntList81 LongList38 StampList10 FlagList25 TextList34 TextList35 LongList39 LongList40 " &
+            "FlagList26 IntList82 FlagList27 IntList83 LongList41 LongList42 LongList43 LongList44 LongList45 LongList46 " &
+            "LongList47 LongList48 LongList49 LongList50 LongList51 LongList52 LongList53 LongList54 LongList55 LongList56 " &
+            "IntList84 IntList85 IntList86 IntList87 IntList88 IntList89 IntList90 IntList91 IntList92 StampList11 " &
+            "StampList12 FlagList28 TextList36 IntList93 IntList94 IntList95 IntList96 TextList37 TextGrid5 TextList38 " &
+            "IntList97 TextList39 FlagList29 FlagList30 IntList98 TextList40 TextList41 IntList99 IntList100 FlagList31 " &
             "FlagList32"},
         {"Celebs", "-1", "CelebNames",
-            "CelebNames TextList180 StampList39 TextList181 TextList182 TextGrid35 TextList183 TextList184 StampList40 IntList341" & " " &
-            "TextList185 TextList186 LongList205 LongList206 FlagList58 IntList342 IntList343 IntList344 IntList345 IntList346" & " " &
+            "CelebNames TextList180 StampList39 TextList181 TextList182 TextGrid35 TextList183 TextList184 StampList40 IntList341 " &
+            "TextList185 TextList186 LongList205 LongList206 FlagList58 IntList342 IntList343 IntList344 IntList345 IntList346 " &
             "FlagList59"},
         {"Awards", "0", "TextList163",
             "TextList163 IntList333 TextList164 TextList165 IntList334 TextList166 TextList167"},
@@ -79,26 +79,26 @@ Friend Module CryptoHelper
         {"Genre", "4", "",
             ""},
         {"Label", "5", "TextList137",
-            "TextList137 TextList138 TextList139 TextList140 StampList35 TextList141 TextList142 IntList304 IntList305 IntList306" & " " &
-            "IntList307 IntGrid20 IntGrid21 IntGrid22 IntGrid23 TextList143 IntList308 LongList173 LongList174 LongList175" & " " &
-            "LongList176 LongList177 LongList178 LongList179 LongList180 LongList181 LongList182 LongList183 LongList184 LongList185" & " " &
-            "LongList186 LongList187 LongList188 LongList189 LongGrid1 LongGrid2 LongGrid3 LongGrid4 LongGrid5 LongGrid6" & " " &
-            "LongGrid7 LongGrid8 LongGrid9 LongGrid10 LongGrid11 LongGrid12 LongGrid13 LongGrid14 LongGrid15 LongGrid16" & " " &
-            "LongGrid17 LongGrid18 LongGrid19 LongGrid20 LongGrid21 LongGrid22 LongGrid23 LongGrid24 LongGrid25 LongGrid26" & " " &
-            "LongGrid27 LongGrid28 LongGrid29 LongGrid30 LongGrid31 LongGrid32 LongGrid33 LongGrid34 LongGrid35 LongGrid36" & " " &
-            "LongGrid37 TextList144 IntList309 IntList310 IntList311 IntList312 IntList313 IntList314 IntList315 LongList190" & " " &
-            "IntGrid24 IntGrid25 IntGrid26 IntGrid27 IntGrid28 TextList145 TextList146 TextList147 TextList148 TextList149" & " " &
-            "TextList150 LongList191 LongList192 LongList193 LongList194 LongList195 FlagList56 IntList316 IntList317 IntList318" & " " &
+            "TextList137 TextList138 TextList139 TextList140 StampList35 TextList141 TextList142 IntList304 IntList305 IntList306 " &
+            "IntList307 IntGrid20 IntGrid21 IntGrid22 IntGrid23 TextList143 IntList308 LongList173 LongList174 LongList175 " &
+            "LongList176 LongList177 LongList178 LongList179 LongList180 LongList181 LongList182 LongList183 LongList184 LongList185 " &
+            "LongList186 LongList187 LongList188 LongList189 LongGrid1 LongGrid2 LongGrid3 LongGrid4 LongGrid5 LongGrid6 " &
+            "LongGrid7 LongGrid8 LongGrid9 LongGrid10 LongGrid11 LongGrid12 LongGrid13 LongGrid14 LongGrid15 LongGrid16 " &
+            "LongGrid17 LongGrid18 LongGrid19 LongGrid20 LongGrid21 LongGrid22 LongGrid23 LongGrid24 LongGrid25 LongGrid26 " &
+            "LongGrid27 LongGrid28 LongGrid29 LongGrid30 LongGrid31 LongGrid32 LongGrid33 LongGrid34 LongGrid35 LongGrid36 " &
+            "LongGrid37 TextList144 IntList309 IntList310 IntList311 IntList312 IntList313 IntList314 IntList315 LongList190 " &
+            "IntGrid24 IntGrid25 IntGrid26 IntGrid27 IntGrid28 TextList145 TextList146 TextList147 TextList148 TextList149 " &
+            "TextList150 LongList191 LongList192 LongList193 LongList194 LongList195 FlagList56 IntList316 IntList317 IntList318 " &
             "IntList319 IntList320 TextGrid33 IntGrid29 TextGrid34"},
         {"Promotion", "6", "TextList81",
             "IntList198 TextList81 TextList82 TextList83 IntList199 FlagList51 TextList84 TextList85"},
         {"Venues", "7", "",
             ""},
         {"Producers", "8", "TextList70",
-            "TextList70 IntList181 IntList182 IntList183 IntList184 LongList122 IntList185 LongList123 TextList71 IntList186" & " " &
+            "TextList70 IntList181 IntList182 IntList183 IntList184 LongList122 IntList185 LongList123 TextList71 IntList186 " &
             "IntList187 IntList188 IntList189 IntList190 TextList72 StampList25 TextList73 TextList74"},
         {"Writers", "9", "TextList92",
-            "IntList205 TextList92 IntList206 IntList207 IntList208 TextList93 LongList130 IntList209 LongList131 IntList210" & " " &
+            "IntList205 TextList92 IntList206 IntList207 IntList208 TextList93 LongList130 IntList209 LongList131 IntList210 " &
             "IntList211 IntList212 IntList213 StampList27 TextList94 TextList95 TextList96"},
         {"Manufacturers", "10", "",
             ""},
