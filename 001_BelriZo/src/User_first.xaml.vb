@@ -174,11 +174,10 @@ Partial Public NotInheritable Class User_first
         End If
     End Sub
     Private Sub bRegisterAccount_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles RegisterButton.Click
-        ' Uses GameState.folder, not folder_, and joins the literal "Register" directly with no
-        ' separator between the parts.
-        Dim registerUrl As String = "Register" + GameState.folder + "register.xaml"
-        System.Diagnostics.Process.Start(registerUrl)
-        registerUrl = Nothing
+        ' The register page is the program's own register window, shown over the main window.
+        Dim registerWindow As New frmRegisterAccount
+        registerWindow.Owner = System.Windows.Window.GetWindow(Me)
+        registerWindow.Show()
     End Sub
 
 

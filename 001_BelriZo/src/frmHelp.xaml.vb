@@ -4,6 +4,11 @@ Imports System.Windows.Documents
 
 Public Class frmHelp
 
+    ''' <summary>
+    ''' The topic to show, set by the main window from RecordStore.CallHelpWindow.
+    ''' </summary>
+    Public TopicNum As Integer
+
 
     ''' <summary>
     ''' Fills lblTopic and RHelp for TopicNum 1 to 17. Any other value leaves both as they were. The
