@@ -209,8 +209,8 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' </summary>
     Private Sub OnLoadedShowEmptyState(e As Object, args As System.Windows.RoutedEventArgs)
 
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
         Try
             ' Only an empty track list switches to the empty state. If lb1 already has items, the
@@ -252,8 +252,8 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         ' Uses the same thread culture setup as the empty state, so both paths format values the
         ' same way.
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
         Try
 

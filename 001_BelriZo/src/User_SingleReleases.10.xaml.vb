@@ -15,8 +15,8 @@ Partial Public NotInheritable Class User_SingleReleases
         ' This sets the culture of the whole UI thread, not just this handler. It stays en-US
         ' after the method returns and affects every later number-to-text conversion on this
         ' thread.
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
         Dim m As Integer = 0
         Dim Credibility As Integer = 0
@@ -145,8 +145,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub RollSliderOne(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -211,8 +211,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub RollSliderTwo(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -268,8 +268,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub RollSliderThree(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -326,8 +326,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub RollSliderFour(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -383,8 +383,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub OnSliderOneChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -424,8 +424,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub OnSliderTwoChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -460,8 +460,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub OnSliderThreeChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -495,8 +495,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub OnSliderFourChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -531,8 +531,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub OnBonusSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try
             If Me.IsLoaded() Then
                 ' The bonus amount is added directly to the total without a category price, for
@@ -553,8 +553,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Hides the release panels and leaves only ActionButton67 visible.
     ''' </summary>
     Private Sub ResetPanelVisibility(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try
             ItemList1.Visibility = Visibility.Hidden
             ItemList2.Visibility = Visibility.Hidden
@@ -578,8 +578,8 @@ Partial Public NotInheritable Class User_SingleReleases
     '
     '##################################################################
     Private Sub CheckItemsAndReset(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try
             ' Both branches produce the same panel state. Only an empty release list shows the
             ' message first.

@@ -14,8 +14,8 @@ Partial Public NotInheritable Class User_SingleReleases
     Private Sub OnGroup3SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs)
         ' CLng on the text box and FormatNumber may depend on the thread culture, so each handler
         ' sets it before any parsing. Passing True lets user overrides of that culture apply.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
         Try
             ' ActionButton4 is visible only after one of the ShowModeTwo handlers. In any other
@@ -73,8 +73,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' and Cost4.
     ''' </summary>
     Private Sub OnGroup4SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
         Try
             If ActionButton4.Visibility = Visibility.Visible Then
@@ -113,8 +113,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' handlers do.
     ''' </summary>
     Private Sub OnGroup1SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
         Try
             ' ValueChanged can fire while the XAML is still being built, before the other controls
@@ -161,8 +161,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Same as the group 1 slider handler, but for group 2, updating CostB and Cost2.
     ''' </summary>
     Private Sub OnGroup2SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
         Try
             If ActionButton4.Visibility = Visibility.Visible And IsLoaded = True Then
@@ -203,8 +203,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Same as the group 1 slider handler, but for group 3, updating CostC and Cost3.
     ''' </summary>
     Private Sub OnGroup3SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
         Try
             If ActionButton4.Visibility = Visibility.Visible And IsLoaded = True Then
@@ -243,8 +243,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Same as the group 1 slider handler, but for group 4, updating CostD and Cost4.
     ''' </summary>
     Private Sub OnGroup4SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
         Try
             If ActionButton4.Visibility = Visibility.Visible And IsLoaded = True Then
@@ -286,8 +286,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' stored values are kept for later.
     ''' </summary>
     Private Sub ShowModeOne(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
 
 
@@ -318,8 +318,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Sets exactly the same visibility as ShowModeOne, so a change to one should be made to both.
     ''' </summary>
     Private Sub ShowModeOneAlt(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
 
             ItemList1.Visibility = Visibility.Hidden
@@ -346,8 +346,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Shows only ActionButton4. This turns on the slider and selection handlers.
     ''' </summary>
     Private Sub ShowModeTwo(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
 
             ItemList1.Visibility = Visibility.Hidden
@@ -373,8 +373,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Sets the same visibility as ShowModeTwo.
     ''' </summary>
     Private Sub ShowModeTwoAlt(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
 
             ItemList1.Visibility = Visibility.Hidden
@@ -401,8 +401,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Sets the same visibility as ShowModeTwo.
     ''' </summary>
     Private Sub ShowModeTwoAltB(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
 
 
@@ -429,8 +429,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Sets the same visibility as ShowModeTwo.
     ''' </summary>
     Private Sub ShowModeTwoAltC(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
 
 
@@ -458,8 +458,8 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' this mode.
     ''' </summary>
     Private Sub ShowModeThree(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
 
 

@@ -16,8 +16,8 @@ Partial Public NotInheritable Class User_Staff
         ' The culture is set first so that CDate and the number-to-text joins below follow it, not
         ' the machine's settings. It stays on the UI thread after the handler returns. Passing
         ' True lets the user's own overrides for that culture apply.
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim _i As Integer = 0
 
         Try
@@ -77,8 +77,8 @@ Partial Public NotInheritable Class User_Staff
     ''' leaves only RecordCanvas2 visible.
     ''' </summary>
     Private Sub ShowSlotTwoRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim _i As Integer = 0
 
         Try
@@ -131,8 +131,8 @@ Partial Public NotInheritable Class User_Staff
     ''' visible.
     ''' </summary>
     Private Sub ShowSlotThreeRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim _i As Integer = 0
 
         Try
@@ -184,8 +184,8 @@ Partial Public NotInheritable Class User_Staff
     ''' new help canvas must be added to all of them.
     ''' </summary>
     Private Sub ShowViewOne(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             SetGeneralHelpCanvas.Visibility = Visibility.Visible
             SetMarketingHelpCanvas.Visibility = Visibility.Hidden
@@ -202,8 +202,8 @@ Partial Public NotInheritable Class User_Staff
     End Sub
 
     Private Sub ShowViewTwo(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             SetGeneralHelpCanvas.Visibility = Visibility.Hidden
             SetMarketingHelpCanvas.Visibility = Visibility.Visible
@@ -221,8 +221,8 @@ Partial Public NotInheritable Class User_Staff
     End Sub
 
     Private Sub ShowViewThree(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             SetGeneralHelpCanvas.Visibility = Visibility.Hidden
             SetMarketingHelpCanvas.Visibility = Visibility.Hidden
@@ -239,8 +239,8 @@ Partial Public NotInheritable Class User_Staff
     End Sub
 
     Private Sub ShowViewFour(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             SetGeneralHelpCanvas.Visibility = Visibility.Hidden
             SetMarketingHelpCanvas.Visibility = Visibility.Hidden
@@ -257,8 +257,8 @@ Partial Public NotInheritable Class User_Staff
     End Sub
 
     Private Sub OnRecordSelected(ByVal e As Object, ByVal as_ As SelectionChangedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim _i As Integer = 0
         Try
             ' SelectionChanged can fire while the control is still being built, before it is
@@ -290,8 +290,8 @@ Partial Public NotInheritable Class User_Staff
     End Sub
 
     Private Sub ConfirmAndSaveFirstSet(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim password As String = String.Empty
         Dim song As MsgBoxResult
         Dim key As MsgBoxStyle
@@ -349,8 +349,8 @@ Partial Public NotInheritable Class User_Staff
     End Sub
 
     Private Sub ConfirmAndSaveSecondSet(ByVal e As Object, ByVal as_ As RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim password As String = String.Empty
         Dim song As MsgBoxResult
         Dim key As MsgBoxStyle

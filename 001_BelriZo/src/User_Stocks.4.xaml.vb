@@ -15,8 +15,8 @@ Partial Public NotInheritable Class User_Stocks
     Private Sub ShowStartView(sender As Object, e As RoutedEventArgs)
         ' Every handler sets pt-PT first, so number formatting and the CInt/CLng parsing of
         ' nn.Text use a comma as decimal separator and a period for grouping.
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
         RefreshSummary()
         ClearInputs()
         nusa.Visibility = Visibility.Visible
@@ -47,8 +47,8 @@ Partial Public NotInheritable Class User_Stocks
     ''' returned.
     ''' </summary>
     Private Function GetTierAmount(ByVal pp As Integer) As Long
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
         Try
             If (pp >= 0 And pp <= 25) Then
                 _accruedAmount = 500000
@@ -87,8 +87,8 @@ Partial Public NotInheritable Class User_Stocks
     End Function
     Private Sub OnInputChanged(sender As Object, e As RoutedPropertyChangedEventArgs(Of Object))
 
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
 
         ' The stake text is converted to a number implicitly here. A value that cannot be
         ' converted goes to the Catch, leaving both labels unchanged.
@@ -110,8 +110,8 @@ Partial Public NotInheritable Class User_Stocks
 
     Private Sub OnStockSelected(sender As Object, e As RoutedEventArgs)
 
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
 
         Dim i As Integer = Nothing
         Dim m As Integer = Nothing
@@ -230,8 +230,8 @@ Partial Public NotInheritable Class User_Stocks
     ''' value from RandomBetween skips the wait.
     ''' </summary>
     Private Sub CalculateResults()
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
         Dim n As Integer = Nothing, t As Integer = Nothing, TPA As Integer = Nothing, TPB As Integer = Nothing
         n = 0
         t = RandomBetween(1, 5)
@@ -245,15 +245,15 @@ Partial Public NotInheritable Class User_Stocks
             Next
             Select Case t
                 Case 1
-                    Threading.Thread.Sleep(3000)
+                    System.Threading.Thread.Sleep(3000)
                 Case 2
-                    Threading.Thread.Sleep(3500)
+                    System.Threading.Thread.Sleep(3500)
                 Case 3
-                    Threading.Thread.Sleep(4000)
+                    System.Threading.Thread.Sleep(4000)
                 Case 4
-                    Threading.Thread.Sleep(5000)
+                    System.Threading.Thread.Sleep(5000)
                 Case 5
-                    Threading.Thread.Sleep(6000)
+                    System.Threading.Thread.Sleep(6000)
             End Select
             ' Only named holdings are scored. The values of won holdings go to TPA and the values
             ' of lost ones go to TPB.
@@ -379,8 +379,8 @@ Partial Public NotInheritable Class User_Stocks
 
     Private Sub OnSubmitClick2(sender As Object, e As RoutedEventArgs)
 
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
 
         Try
             If nn.Text <> String.Empty Then

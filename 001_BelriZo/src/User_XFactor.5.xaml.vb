@@ -88,8 +88,8 @@ Partial Public NotInheritable Class User_XFactor
         ' The culture is set before any parsing, so the decimal and group separators CLng accepts
         ' in the amount text follow this culture. The second argument keeps the user's own
         ' overrides of that culture.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             ' An empty PendingKey means no starting qualification has been chosen yet. Once it is
             ' set, every later click only shows the message in the outer ElseIf branch, so the

@@ -14,8 +14,8 @@ Partial Public NotInheritable Class User_home
     Private Sub LoadItems(ByVal RefreshFilter As Boolean)
         ' This changes the culture of the whole calling thread, not just this method. Date and
         ' number formatting elsewhere on this thread follows en-GB afterwards.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-GB", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-GB", True)
         Dim m_intCurrentRowQuestionsBox As Integer = 0
         Dim m_intCurrentRowFilterQuestionsBox As Integer = 0
         Dim m_intCurrentRowAnswerBox As Integer = 0

@@ -10,10 +10,10 @@ Partial Public Class User_home
     'Show news
     Private Sub RefreshDetailFromFirstSelector()
         'Set culture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         ' Both cultures are set on every call, so the CType of the item label to Integer always
         ' parses under the same culture.
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Try
             ' An empty slot label leaves the detail pane exactly as it was.
             If CType(GetNewsLabel5().Content, String) <> String.Empty Then
@@ -74,8 +74,8 @@ Partial Public Class User_home
     ''' </summary>
     Private Sub RefreshDetailFromSecondSelector()
         'Set culture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Try
             If CType(GetNewsLabel6().Content, String) <> String.Empty Then
                 If CType(GetNewsLabel6().Content, String) = ItemNames(CType(GetNewsItemLabel6().Content, Integer)) Then
@@ -117,8 +117,8 @@ Partial Public Class User_home
     ''' </summary>
     Private Sub RefreshDetailFromThirdSelector()
         'Set culture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Try
             If CType(GetNewsLabel7().Content, String) <> String.Empty Then
                 If CType(GetNewsLabel7().Content, String) = ItemNames(CType(GetNewsItemLabel7().Content, Integer)) Then
@@ -160,8 +160,8 @@ Partial Public Class User_home
     ''' </summary>
     Private Sub RefreshDetailFromFourthSelector()
         'Set culture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Try
             If CType(GetNewsLabel8().Content, String) <> String.Empty Then
                 If CType(GetNewsLabel8().Content, String) = ItemNames(CType(GetNewsItemLabel8().Content, Integer)) Then
@@ -204,8 +204,8 @@ Partial Public Class User_home
     ''' </summary>
     Private Sub ResetAllOnConfirm(ByVal e As Object, ByVal s As RoutedEventArgs)
         'Set culture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Dim cnt As Integer = 0
         Dim str As String = String.Empty
         Dim response As Microsoft.VisualBasic.MsgBoxResult
