@@ -4,7 +4,6 @@ Imports System.Threading
 Partial Module BatchProcessor
 #Region "Declarations"
 
-    Public AccountTypes() As String
 #End Region
 
     ''' <summary>

@@ -7,10 +7,6 @@ Imports MySql.Data.MySqlClient
 
 Partial Module BatchProcessor
 
-    Public PrimaryNames() As String
-    Public IncomeRatings() As Integer
-    Public ExpenseRatings() As Integer
-    Public Agility() As Integer
 
     'FUNCTION THAT ROLLS THE DAILY LEDGERS OVER AND PAYS THE PROFIT SHARE OF EACH ACCOUNT.
     Public Sub ProcessDailyLedgers()

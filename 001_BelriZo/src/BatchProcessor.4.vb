@@ -2,7 +2,6 @@ Imports System.Threading
 Imports System.Globalization
 
 Partial Module BatchProcessor
-    Public CurrentNames() As String
 
     Public Sub ResetPlayer(ByVal player As Integer)
         Dim index, slot As Integer
