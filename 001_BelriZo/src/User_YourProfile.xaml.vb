@@ -107,13 +107,13 @@ Public NotInheritable Class User_YourProfile
             pCeoFinancial.Value = CInt(BaseScores(0))
             pCeoRashness.Value = CDbl(ItemFlags(0))
             pCeoTemprement.Value = CDbl(ItemStock(0))
-            pCeoCreativity.Value = CDbl(ItemLevels(0))
+            pCeoCreativity.Value = CDbl(BatchProcessor.ItemLevels(0))
             ' The label is the raw value followed by a space and the resource suffix, for example
             ' "7 " followed by OutOfTenText.
             lblCeoFinancial.Content = CStr(BaseScores(0)) & " " & My.Resources.ResourceStrings.OutOfTenText
             lblCeoRashness.Content = CStr(ItemFlags(0)) & " " & My.Resources.ResourceStrings.OutOfFiveText
             lblCeoTemprement.Content = CStr(ItemStock(0)) & " " & My.Resources.ResourceStrings.OutOfFiveText
-            lblCeoCreativity.Content = CStr(ItemLevels(0)) & " " & My.Resources.ResourceStrings.OutOfFiveText
+            lblCeoCreativity.Content = CStr(BatchProcessor.ItemLevels(0)) & " " & My.Resources.ResourceStrings.OutOfFiveText
             lblCeoPoints.Content = ItemCharges(0)
             ' Formatting follows the en-US culture set above, so 1234.5 is shown as "$1,234.50"
             ' and negative amounts appear in parentheses.
