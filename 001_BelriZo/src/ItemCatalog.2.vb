@@ -512,11 +512,11 @@ Partial Module ItemCatalog
                 PlayerInTeam(Index) = False
                 PlayerTeamNames(Index) = String.Empty
                 PlayerRoleDetails(Index) = StringDecoder.GetString(1203324287)
-                ' A non-empty tooltip on the drawn item slot fixes the role; only without one is a
+                ' A non-empty hint on the drawn item slot fixes the role; only without one is a
                 ' role rolled. Rolls 1 and 7 give the same role, so it is twice as likely as each
                 ' other role. Cases 5 and 6 also replace the default role detail set just above.
-                If Tooltips(SlotIndex) <> String.Empty Then
-                    PlayerRoles(Index) = Tooltips(SlotIndex)
+                If Hints(SlotIndex) <> String.Empty Then
+                    PlayerRoles(Index) = Hints(SlotIndex)
                 Else
                     Roll = CInt(ScoreHelpers.RandomBetween(1, 8))
                     Select Case Roll

@@ -5,37 +5,36 @@ Imports System.Globalization
 
 Partial Module ItemCatalog
     ''' <summary>
-    ''' These are module-level fields shared by the whole program. None of the arrays are sized
-    ''' here, so each one is Nothing until it is allocated. ItemNames through ItemLevels are indexed
-    ''' by item number 0 to 46, and SlotNames through Orders by slot 0 to 46.
+    ''' These are module-level fields shared by the whole program. ItemNames through ItemLevels are
+    ''' indexed by item number 0 to 46, and SlotNames through Orders by slot 0 to 46.
     ''' </summary>
     Public CurrentRow As Integer
     Public Position As Integer
-    Public ItemNames() As String
-    Public Captions() As String
-    Public Cells(,) As String
-    Public Hints() As String
-    Public ItemEnabled() As Boolean
-    Public ItemLevels() As Integer
-    Public SlotNames() As String
-    Public Descriptions() As String
-    Public Prefixes() As String
-    Public SlotTags() As String
-    Public Offsets() As Integer
-    Public Lengths() As Integer
-    Public Priorities() As Integer
-    Public SlotHeaders() As String
-    Public SlotFooters() As String
-    Public Notes() As String
-    Public SlotActive() As Boolean
-    Public Orders() As Integer
+    Public ItemNames(46) As String
+    Public Captions(46) As String
+    Public Cells(46, 4) As String
+    Public Hints(46) As String
+    Public ItemEnabled(46) As Boolean
+    Public ItemLevels(46) As Integer
+    Public SlotNames(46) As String
+    Public Descriptions(46) As String
+    Public Prefixes(46) As String
+    Public SlotTags(46) As String
+    Public Offsets(46) As Integer
+    Public Lengths(46) As Integer
+    Public Priorities(46) As Integer
+    Public SlotHeaders(46) As String
+    Public SlotFooters(46) As String
+    Public Notes(46) As String
+    Public SlotActive(46) As Boolean
+    Public Orders(46) As Integer
     Public LastMessage As String
     Public LastStatus As String
     Public ElapsedTicks As Long
     ''' <summary>
     ''' Filled by LoadPageLines as one entry per file line, using indices 0 to 84.
     ''' </summary>
-    Public PageLines() As String
+    Public PageLines(84) As String
 
 #Region "Set Compatibility"
     ''' <summary>
