@@ -34,4 +34,23 @@ Module StateUpdater
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs the auto-booking save for every client record (0 to 1000) that holds a name.
+    ''' </summary>
+    Public Sub ProcessAllRecords()
+        Dim i As Integer = 0
+        For i = 0 To 1000
+            If Not o_IsEmpty(RecordStore.ard(i)) Then
+                ApplyRecordChange(1, i, 0)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' True for a record field that holds nothing: Nothing or an empty text.
+    ''' </summary>
+    Private Function o_IsEmpty(ByVal value As String) As Boolean
+        Return String.IsNullOrEmpty(value)
+    End Function
+
 End Module
