@@ -1,6 +1,32 @@
 Imports System.Globalization
 Imports System.Threading
 Partial Module TurnProcessor
+#Region "RollSlotStats declarations"
+    ''' <summary>
+    ''' The card tables RollSlotStats reads and the slot stats it raises, one row per entry slot
+    ''' (0 to 200) and one column per pass (0 to 15). Nothing in this program fills them, so every
+    ''' slot reads as empty and is left as it is.
+    ''' </summary>
+    Public Const ITEMPOWER As String = "ITEMPOWER"
+    Public Const Accessory As String = "Accessory"
+    Public Const MonsterCard As String = "MonsterCard"
+    Public propertiesMain(200, 15), cardClassProperty(200, 15), playerCardClass(200, 15), playerAccClass(200, 15), playerMonsterClass(200, 15) As String
+    Public PlayerMainIsEmpty(200, 15) As Boolean
+    Public playerMainPropertyDetailsValue(200, 15), playerInteDetailsValue(200, 15), playerClassDetailsValue(200, 15) As Integer
+    Public playerClass(200), playerClassIndex(200) As Integer
+    Public playerVitality(200), playerTempCardClass(200) As String
+    Public bonusCount(15) As Integer
+    Public squareFormName(270) As String
+    Public squareFormVit(270), squareFormInt(270), squareFormClass(270) As Integer
+    Public cardName(500) As String
+    Public cardVitality(500), cardInte(500), cardClass(500) As Integer
+    Public itemMaxCount As Integer
+    Public allItemName(500), allItemDesc(500) As String
+    Public allItemVit(500), allItemMonsterVit(500) As Integer
+    Public cardMaxCount As Integer
+    Public phantomName(500) As String
+    Public phantomVitality(500) As Integer
+#End Region
 #Region "RollSlotStats"
     ''' <summary>
     ''' Raises three stats for every slot (pass 0 to 15) of one player row. Each slot's boost comes

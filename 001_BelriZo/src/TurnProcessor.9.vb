@@ -3,6 +3,40 @@ Imports System.Threading
 
 Partial Module TurnProcessor
 
+#Region "Budget declarations"
+    ''' <summary>
+    ''' The budget tables DistributeSettlement books into. Nothing in this program fills them, so
+    ''' they hold their empty values: employee and vendor rows by record index (0 to 2000), budget
+    ''' indexes (0 to 500), government income rows (0 to 1500), task and sector rows (0 to 1000,
+    ''' with tasks and sectors the last used index) and the fallback lists. The bid and vendor
+    ''' factors scale the booked amount, 1 leaves it as it is.
+    ''' </summary>
+    Public CurCult As String = StringDecoder.GetString(1203339487)
+    Public CSP As String = String.Empty
+    Public Allazyfr_bid As Double = 1
+    Public Allazyfr_vendor As Double = 1
+    Public tasks As Integer
+    Public sectors As Integer
+    Public Emp_jhe_kaa(2000), BUD_Emp_no(2000), ND_empid(2000) As String
+    Public Emp_vesyas(2000) As Integer
+    Public ND_bud_CRRINDEX(2000, 5) As String
+    Public Vend_jhe_kaa(2000), BUD_Vend_no(2000), Vend_id(2000) As String
+    Public Vend_vesyas(2000) As Integer
+    Public Vend_bud_CRRINDEX(2000, 5) As String
+    Public NV_aloc_ID(500), BUD_alochd_num(500) As String
+    Public NV_alocprop(500) As Double
+    Public NV_pays(500) As Long
+    Public LND_bud_TOT(5) As Long
+    Public GOV_INCM_ID(1500) As String
+    Public GOV_INCM_PER(1500) As Double
+    Public GOV_INCM_RT(1500) As Long
+    Public Emp_departments(1000), Emp_divisions(1000), emp_tasks2(1000), emp_divisions2(1000), tkn_centers(1000) As String
+    Public sector_name(1000), task_sector_name(1000), ST_GOV(1000), ST_GOV_cont(1000), SECT_GOV(1000), SECT_GOV_cont(1000), ND_org(1000), SECT_org(1000) As String
+    Public tasks_py(1000), tasks_py_cont(1000), sector_rev(1000), sector_rev_cont(1000) As Double
+    Public ND_bud_alocted_tot(1000), ND_bud_alocted_cont(1000), LSEC_bud_TOT(1000), LSEC_bud_TOT_cont(1000) As Long
+    Public ND_gov_bonus(1000), SECT_gov_bonus(1000), task_in_sector(1000) As Boolean
+#End Region
+
 #Region "Budget"
     ''' <summary>
     ''' Books one payment for an employee (payeeType 1) or a vendor (payeeType 2); any other
