@@ -1,9 +1,0 @@
-' Stand-in for the program's hidden text table (English texts by number), which is not part of
-' these files and is not decoded: every text the code asks for by number comes back empty.
-Friend Module Language
-
-    Public Function TextEnglish(ByVal id As Integer) As String
-        Return String.Empty
-    End Function
-
-End Module
