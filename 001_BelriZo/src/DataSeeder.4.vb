@@ -771,7 +771,7 @@ Partial Module DataSeeder
                         RecordStore.EntryPartnerNames(rowIndex, 1) = partnerNames(1)
                         RecordStore.EntryPartnerNames(rowIndex, 2) = partnerNames(2)
                         RecordStore.EntryPartnerNames(rowIndex, 3) = partnerNames(3)
-                        RecordStore.EntryCategories(rowIndex) = "DO/Focus Area"
+                        RecordStore.EntryCategories(rowIndex, 0) = "DO/Focus Area"
                         Exit Do
                     End If
                     rowIndex += 1

@@ -488,7 +488,7 @@ Module ItemCatalog2
             ' The user branch requires sender to equal FirstName, the separator string and
             ' LastName joined together. An empty sender enters neither branch, because both tests
             ' require it to be non-empty. And evaluates both sides.
-            If sender = RecordStore.FirstName & StringDecoder.GetString(1203339491) & RecordStore.LastName And sender <> String.Empty Then
+            If sender = RecordStore.FirstName(0) & StringDecoder.GetString(1203339491) & RecordStore.LastName(0) And sender <> String.Empty Then
                 ' Tallies are counted only in the user branch. This list and the points list below
                 ' carry the same codes, so a code added to one list needs a Case in the other as
                 ' well.

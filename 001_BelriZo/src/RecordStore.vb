@@ -493,7 +493,7 @@ Module RecordStore
     Public ant(6000) As Integer
     Public anu(6000) As String
     Public anv(6000) As Object
-    Public anw(6000) As Double
+    Public anw(6000) As Date
     Public anx(6000) As Integer
     Public any(500) As Integer
     Public anz(500) As String
@@ -1379,7 +1379,7 @@ Module RecordStore
     Public GroupRatingC(250) As Double
     Public GroupRatingD(250) As Double
     Public Groups(2000) As String
-    Public GroupServiceDates(1000) As Double
+    Public GroupServiceDates(1000) As Date
     Public GroupSlot(1000) As Integer
     Public GroupStatA(1000) As Integer
     Public GroupStatB(1000) As Integer
@@ -1452,7 +1452,8 @@ Module RecordStore
     Public ItemBoostB(500) As Integer
     Public ItemBoostC(500) As Integer
     Public ItemCheckDates(1000) As Date
-    Public ItemCodes(150, 3) As String
+    Public ItemCodes(1000) As String
+    Public ItemCatalogCodes(150, 3) As String
     Public ItemCosts(300) As Long
     Public ItemDescriptions(1000) As String
     Public ItemDetails(1000) As String
@@ -1466,7 +1467,7 @@ Module RecordStore
     Public ItemOwners(300) As String
     Public ItemPrices(500) As Long
     Public ItemRates(150) As Object
-    Public ItemServiceDates(1000) As Double
+    Public ItemServiceDates(1000) As Date
     Public ItemStartDates(1000) As Date
     Public ItemTypes(1000) As String
     Public ItemYears(250) As String

@@ -157,7 +157,7 @@ Partial Friend Module TurnProcessor
                 If kind = StringDecoder.GetString(1203340776) Then
                     ' A first-match lookup of the rate for the item in the column chosen by kind.
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 0) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 0) = RecordStore.CatalogCodes(catalogIndex) Then
                             ' CInt makes the rate a whole number. If no catalog code matches, rate
                             ' stays 0. The amount is still added to the totals, but the payout is
                             ' 0 and nothing is posted.
@@ -167,21 +167,21 @@ Partial Friend Module TurnProcessor
                     Next
                 ElseIf kind = StringDecoder.GetString(1203340676) Then
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 1) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 1) = RecordStore.CatalogCodes(catalogIndex) Then
                             rate = CInt(RecordStore.CatalogRates(catalogIndex))
                             Exit For
                         End If
                     Next
                 ElseIf kind = StringDecoder.GetString(1203340685) Then
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 2) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 2) = RecordStore.CatalogCodes(catalogIndex) Then
                             rate = CInt(RecordStore.CatalogRates(catalogIndex))
                             Exit For
                         End If
                     Next
                 ElseIf kind = StringDecoder.GetString(1203340690) Then
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 3) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 3) = RecordStore.CatalogCodes(catalogIndex) Then
                             rate = CInt(RecordStore.CatalogRates(catalogIndex))
                             Exit For
                         End If
@@ -264,7 +264,7 @@ Partial Friend Module TurnProcessor
                     ' This scan does not stop at the first match. Every catalog row with the
                     ' item's code is paid, so a duplicated code pays out more than once.
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 0) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 0) = RecordStore.CatalogCodes(catalogIndex) Then
                             ' A catalog owner equal to the decoded marker, or empty, is not looked
                             ' up among the accounts. One transaction is posted straight to that
                             ' owner code.
@@ -298,7 +298,7 @@ Partial Friend Module TurnProcessor
 
                 If payoutB > 0 Then
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 1) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 1) = RecordStore.CatalogCodes(catalogIndex) Then
                             ' Same owner handling as kind A, with kind B's transaction codes.
                             If RecordStore.CatalogOwners(catalogIndex) = StringDecoder.GetString(1203311305) Or RecordStore.CatalogOwners(catalogIndex) = String.Empty Then
                                 BatchProcessor.PostTransaction(RecordStore.CatalogOwners(catalogIndex), StringDecoder.GetString(1203347585), payoutB, RecordStore.CatalogOwners(catalogIndex), StringDecoder.GetString(1203281575))
@@ -320,7 +320,7 @@ Partial Friend Module TurnProcessor
 
                 If payoutC > 0 Then
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 2) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 2) = RecordStore.CatalogCodes(catalogIndex) Then
                             ' Same owner handling as kind A, with kind C's transaction codes.
                             If RecordStore.CatalogOwners(catalogIndex) = StringDecoder.GetString(1203311305) Or RecordStore.CatalogOwners(catalogIndex) = String.Empty Then
                                 BatchProcessor.PostTransaction(RecordStore.CatalogOwners(catalogIndex), StringDecoder.GetString(1203347585), payoutC, RecordStore.CatalogOwners(catalogIndex), StringDecoder.GetString(1203281431))
@@ -342,7 +342,7 @@ Partial Friend Module TurnProcessor
 
                 If payoutD > 0 Then
                     For catalogIndex = 0 To 150
-                        If RecordStore.ItemCodes(entityIndex, 3) = RecordStore.CatalogCodes(catalogIndex) Then
+                        If RecordStore.ItemCatalogCodes(entityIndex, 3) = RecordStore.CatalogCodes(catalogIndex) Then
                             ' Same owner handling as kind A, with kind D's transaction codes.
                             If RecordStore.CatalogOwners(catalogIndex) = StringDecoder.GetString(1203311305) Or RecordStore.CatalogOwners(catalogIndex) = String.Empty Then
                                 BatchProcessor.PostTransaction(RecordStore.CatalogOwners(catalogIndex), StringDecoder.GetString(1203347585), payoutD, RecordStore.CatalogOwners(catalogIndex), StringDecoder.GetString(1203281803))
