@@ -99,8 +99,8 @@ Public NotInheritable Class User_YourProfile
         Try
             lblCeoName.Content = GeneratedNames(0)
             lblCeoAge.Content = FormatDateTime(ItemDates(0), DateFormat.ShortDate) & " ("
-            lblCeoNationality.Content = ItemDescriptions(0)
-            lblCeoGender.Content = ItemCodes(0)
+            lblCeoNationality.Content = BatchProcessor.ItemDescriptions(0)
+            lblCeoGender.Content = BatchProcessor.ItemCodes(0)
             ' WPF coerces a ProgressBar Value into its Minimum to Maximum range, but the matching
             ' label below shows the raw number. A value outside the bar's range can therefore show
             ' a full or empty bar next to a different figure.
