@@ -18,12 +18,8 @@ Partial Public Class frmNewgame_popup
     Friend WithEvents dateOfBirthPicker As DatePicker
     Friend WithEvents label7 As Label
     Friend WithEvents userPictureTextBox As TextBox
-    Friend WithEvents locateUserPictureButton As Button
     Friend WithEvents userPictureImage As Image
     Friend WithEvents label8 As Label
-    Friend WithEvents personalCloseButton As Button
-    Friend WithEvents personalNextButton As Button
-    Friend WithEvents personalBackButton As Button
     Friend WithEvents nationalityComboBox As ComboBox
     Friend WithEvents surnameBorder As Border
     Friend WithEvents firstNameBorder As Border
@@ -35,14 +31,10 @@ Partial Public Class frmNewgame_popup
     Friend WithEvents databaseCanvas As Canvas
     Friend WithEvents label9 As Label
     Friend WithEvents textBlock3 As TextBlock
-    Friend WithEvents databaseCloseButton As Button
-    Friend WithEvents databaseNextButton As Button
-    Friend WithEvents databaseBackButton As Button
     Friend WithEvents label16 As Label
     Friend WithEvents label17 As Label
     Friend WithEvents dataDirectoryTextBox As TextBox
     Friend WithEvents databaseSizeComboBox As ComboBox
-    Friend WithEvents browseButton As Button
     Friend WithEvents label18 As Label
     Friend WithEvents defaultDataCheckBox As CheckBox
     Friend WithEvents textBlock4 As TextBlock
@@ -60,26 +52,18 @@ Partial Public Class frmNewgame_popup
     Friend WithEvents settingsCanvas As Canvas
     Friend WithEvents label12 As Label
     Friend WithEvents textBlock5 As TextBlock
-    Friend WithEvents settingsCloseButton As Button
     Friend WithEvents settingsFinishButton As Button
-    Friend WithEvents settingsBackButton As Button
     Friend WithEvents label20 As Label
     Friend WithEvents label21 As Label
     Friend WithEvents label22 As Label
     Friend WithEvents label23 As Label
-    Friend WithEvents autoSaveComboBox As ComboBox
     ''' <summary>
     ''' Each radio button is its own field, so nothing here limits a choice to one checked button.
     ''' In WPF that depends on the buttons' GroupName or shared parent.
     ''' </summary>
     Friend WithEvents easyRadioButton As RadioButton
     Friend WithEvents poundRadioButton As RadioButton
-    Friend WithEvents startDatePicker As DatePicker
     Friend WithEvents normalRadioButton As RadioButton
     Friend WithEvents hardRadioButton As RadioButton
     Friend WithEvents dollarRadioButton As RadioButton
-    ''' <summary>
-    ''' This one is named euroRadio, not euroRadioButton, so any reference must use that exact name.
-    ''' </summary>
-    Friend WithEvents euroRadio As RadioButton
 End Class

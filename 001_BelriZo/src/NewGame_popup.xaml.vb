@@ -281,10 +281,9 @@ Partial Public Class frmNewgame_popup
 
 
     ''' <summary>
-    ''' This handles Me.KeyDown, so any key pressed anywhere in the window re-checks
-    ''' FirstModeCheckBox and unchecks the other two, replacing a choice made earlier.
+    ''' Checks FirstModeCheckBox and unchecks the other two, replacing a choice made earlier.
     ''' </summary>
-    Private Sub SelectDefaultOption(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.KeyDown
+    Private Sub SelectDefaultOption(ByVal sender As Object, ByVal e As System.EventArgs) Handles FirstModeCheckBox.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         FirstModeCheckBox.IsChecked = True
@@ -296,14 +295,14 @@ Partial Public Class frmNewgame_popup
     ''' raises that box's Checked or Unchecked event, so handlers wired to those boxes run during
     ''' this method.
     ''' </summary>
-    Private Sub SelectSecondOption(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectSecondOption(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomCheckBox.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         FirstModeCheckBox.IsChecked = False
         CustomCheckBox.IsChecked = True
         AgreeCheck.IsChecked = False
     End Sub
-    Private Sub SelectThirdOption(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectThirdOption(ByVal sender As Object, ByVal e As System.EventArgs) Handles AgreeCheck.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         FirstModeCheckBox.IsChecked = False
@@ -319,7 +318,7 @@ Partial Public Class frmNewgame_popup
     ''' and cause no re-entry. Unchecking the active box leaves none checked and keeps the last
     ''' mode.
     ''' </summary>
-    Private Sub ExclusiveCheckA(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExclusiveCheckA(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoLoginCheckBox.Checked
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         ' IsChecked is Nullable(Of Boolean). An indeterminate Nothing compared with True gives
@@ -330,7 +329,7 @@ Partial Public Class frmNewgame_popup
             GameState.gamelanguagemode = StringDecoder.GetString(1203311471)
         End If
     End Sub
-    Private Sub ExclusiveCheckB(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExclusiveCheckB(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnableCheck.Checked
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         If Me.EnableCheck.IsChecked = True Then
@@ -341,7 +340,7 @@ Partial Public Class frmNewgame_popup
 
 
     End Sub
-    Private Sub ExclusiveCheckC(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExclusiveCheckC(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewsletterCheck.Checked
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         If Me.NewsletterCheck.IsChecked = True Then
@@ -350,7 +349,7 @@ Partial Public Class frmNewgame_popup
             GameState.gamelanguagemode = StringDecoder.GetString(1203311480)
         End If
     End Sub
-    Private Sub ClearTextWhenUnchecked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ClearTextWhenUnchecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles AgreeCheck.Unchecked
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Check events raised before the window has loaded, such as from IsChecked values set in
@@ -368,7 +367,7 @@ Partial Public Class frmNewgame_popup
     ''' example, the item 1203307354 (second in the list) sets toptime 800 and tmr_decrease 75. Text
     ''' that matches no branch leaves both GameState values as they were.
     ''' </summary>
-    Private Sub OnDifficultyChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDifficultyChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SpeedComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -413,7 +412,7 @@ Partial Public Class frmNewgame_popup
     ''' Keeps SpeedCheckBox the opposite of EnableCheck. When EnableCheck is indeterminate, neither
     ''' branch matches and both boxes keep their state.
     ''' </summary>
-    Private Sub ToggleExclusivePair(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToggleExclusivePair(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnableCheck.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         If Me.EnableCheck.IsChecked = True Then
@@ -430,7 +429,7 @@ Partial Public Class frmNewgame_popup
     ''' DestinationComboBox to its first entry. Items(0) needs PopulateAllLists to have filled
     ''' DestinationComboBox first; on an empty list it throws and the error is logged.
     ''' </summary>
-    Private Sub UpdateSelectionVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateSelectionVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles PathwayComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

@@ -356,7 +356,7 @@ Partial Public Class frmNewgame_popup
                         ' This call runs after every file field of this slot has been assigned, so
                         ' any of them it reads already hold the loaded values. Moving it higher
                         ' would feed it the slot's earlier contents.
-                        StockData.UnitSlot5(PlayerNumber) = Limits.ComputeValue(PlayerNumber)
+                        StockData.UnitSlot5(PlayerNumber) = EconomyUpdater.ComputeValue(PlayerNumber)
                         StockData.UnitTextGrid(PlayerNumber, 0) = String.Empty
                         StockData.UnitTextGrid(PlayerNumber, 1) = String.Empty
                         StockData.UnitTextGrid(PlayerNumber, 2) = String.Empty

@@ -18,63 +18,63 @@ Partial Public Class frmNewgame_popup
     Private Sub LoadSettings()
         ' Setting the culture before parsing fixes how CDate, CInt and CBool read the stored text,
         ' so a file written under another culture can fail to parse and fall into the Catch.
-        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(GetString(1203339487), True)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringResources.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringResources.GetString(1203339487), True)
 
         Dim myXmlDoc As New XmlDocument
         ' With no resolver, Load does not fetch external resources that the file refers to.
         myXmlDoc.XmlResolver = Nothing
         Dim myelement As XmlNode
         Try
-            If File.Exists(AppDomain.CurrentDomain.BaseDirectory & GetString(1203311324)) = True Then ' If file exists
-                myXmlDoc.Load(AppDomain.CurrentDomain.BaseDirectory & GetString(1203311324)) ' load settings file
+            If File.Exists(AppDomain.CurrentDomain.BaseDirectory & StringResources.GetString(1203311324)) = True Then ' If file exists
+                myXmlDoc.Load(AppDomain.CurrentDomain.BaseDirectory & StringResources.GetString(1203311324)) ' load settings file
 
                 ' Each setting takes the first element with this tag. If the tag is absent, the
                 ' indexer yields Nothing and reading InnerText throws, which sends control to the
                 ' Catch and skips every later setting.
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203307930))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203307930))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _draftFirstName = myelement.InnerText
                 Else ' if no value is returned
-                    _draftFirstName = GetString(1203311339)
+                    _draftFirstName = StringResources.GetString(1203311339)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203307963))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203307963))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _draftSurname = myelement.InnerText
                 Else ' if no value is returned
-                    _draftSurname = GetString(1203311358)
+                    _draftSurname = StringResources.GetString(1203311358)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203307876))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203307876))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     ' The stored date must parse under the culture set above. Otherwise CDate
                     ' throws and the remaining settings are not read.
                     _birthDate = CDate(myelement.InnerText)
                 Else ' if no value is returned
-                    _birthDate = CDate(GetString(1203311244))
+                    _birthDate = CDate(StringResources.GetString(1203311244))
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203307781))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203307781))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _draftNationality = myelement.InnerText
                 Else ' if no value is returned
-                    _draftNationality = GetString(1203348678)
+                    _draftNationality = StringResources.GetString(1203348678)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203307805))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203307805))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _mode = myelement.InnerText
                 Else ' if no value is returned
-                    _mode = GetString(1203307816)
+                    _mode = StringResources.GetString(1203307816)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203307827))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203307827))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _comment = myelement.InnerText
                 Else ' if no value is returned
@@ -82,39 +82,39 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308239))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308239))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _draftGender = myelement.InnerText
                 Else ' if no value is returned
-                    _draftGender = GetString(1203308255)
+                    _draftGender = StringResources.GetString(1203308255)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308277))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308277))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _draftCountry = myelement.InnerText
                 Else ' if no value is returned
-                    _draftCountry = GetString(1203340685)
+                    _draftCountry = StringResources.GetString(1203340685)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308162))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308162))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _draftContinent = myelement.InnerText
                 Else ' if no value is returned
-                    _draftContinent = GetString(1203348620)
+                    _draftContinent = StringResources.GetString(1203348620)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308189))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308189))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _draftGenre = myelement.InnerText
                 Else ' if no value is returned
-                    _draftGenre = GetString(1203344868)
+                    _draftGenre = StringResources.GetString(1203344868)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308206))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308206))(0) ' Getelement
                 If myelement.InnerText <> String.Empty Then
                     ' Non-numeric text makes CInt throw. The value is expected to be 0 to 3,
                     ' matching the radio mapping in ApplyToControls.
@@ -124,7 +124,7 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308099))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308099))(0) ' Getelement
                 If myelement.InnerText <> String.Empty Then
                     _maxHandles = CInt(myelement.InnerText)
                 Else ' if no value is returned
@@ -132,7 +132,7 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308125))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308125))(0) ' Getelement
                 If myelement.InnerText <> String.Empty Then
                     _hasArtists = CBool(myelement.InnerText)
                 Else ' if no value is returned
@@ -140,25 +140,25 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308150))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308150))(0) ' Getelement
                 If myelement.InnerText <> String.Empty Then
                     _databasePath = myelement.InnerText
                 Else ' if no value is returned
-                    _databasePath = GetString(1203307354)
+                    _databasePath = StringResources.GetString(1203307354)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308035))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308035))(0) ' Getelement
                 If myelement.InnerText <> String.Empty Then
                     _saveName = myelement.InnerText
                 Else ' if no value is returned
                     ' With no stored save name, the default sits under the application's base
                     ' folder.
-                    _saveName = AppDomain.CurrentDomain.BaseDirectory & GetString(1203311261)
+                    _saveName = AppDomain.CurrentDomain.BaseDirectory & StringResources.GetString(1203311261)
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308060))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308060))(0) ' Getelement
                 If myelement.InnerText IsNot String.Empty Then
                     _scoutingEnabled = CBool(myelement.InnerText)
                 Else ' if no value is returned
@@ -166,7 +166,7 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308083))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308083))(0) ' Getelement
                 If myelement.InnerText IsNot String.Empty Then
                     _personalPageShown = CBool(myelement.InnerText)
                 Else ' if no value is returned
@@ -175,7 +175,7 @@ Partial Public Class frmNewgame_popup
                 myelement = Nothing
 
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308482))(0) ' Getelement
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308482))(0) ' Getelement
                 If myelement.InnerText <> String.Empty Then
                     _databaseSizeIndex = CInt(myelement.InnerText)
                 Else ' if no value is returned
@@ -183,15 +183,15 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308497))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308497))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _startDate = CDate(myelement.InnerText)
                 Else ' if no value is returned
-                    _startDate = CDate(GetString(1203311173))
+                    _startDate = CDate(StringResources.GetString(1203311173))
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308513))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308513))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _balanceEnabled = CBool(myelement.InnerText)
                 Else ' if no value is returned
@@ -199,7 +199,7 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308541))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308541))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _hasSelectedAvatar = CBool(myelement.InnerText)
                 Else ' if no value is returned
@@ -207,16 +207,16 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308428))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308428))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _autoSaveChoice = myelement.InnerText
                 Else ' if no value is returned
-                    _autoSaveChoice = GetString(1203311190)
+                    _autoSaveChoice = StringResources.GetString(1203311190)
                 End If
                 myelement = Nothing
 
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308464))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308464))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _title = myelement.InnerText
                 Else ' if no value is returned
@@ -224,7 +224,7 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308373))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308373))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _nickname = myelement.InnerText
                 Else ' if no value is returned
@@ -232,7 +232,7 @@ Partial Public Class frmNewgame_popup
                 End If
                 myelement = Nothing
 
-                myelement = myXmlDoc.GetElementsByTagName(GetString(1203308399))(0) ' Get Value
+                myelement = myXmlDoc.GetElementsByTagName(StringResources.GetString(1203308399))(0) ' Get Value
                 If myelement.InnerText <> String.Empty Then
                     _characterNameText = myelement.InnerText
                 Else ' if no value is returned
@@ -253,10 +253,10 @@ Partial Public Class frmNewgame_popup
 
                 _balanceEnabled = True
                 _hasSelectedAvatar = True
-                _autoSaveChoice = GetString(1203308452)
+                _autoSaveChoice = StringResources.GetString(1203308452)
                 _comment = String.Empty
-                _title = GetString(1203308359)
-                _mode = GetString(1203307816)
+                _title = StringResources.GetString(1203308359)
+                _mode = StringResources.GetString(1203307816)
                 _isPathSet = True
                 _nickname = String.Empty
                 _characterNameText = String.Empty
@@ -271,10 +271,10 @@ Partial Public Class frmNewgame_popup
 
             _balanceEnabled = True
             _hasSelectedAvatar = True
-            _autoSaveChoice = GetString(1203308452)
+            _autoSaveChoice = StringResources.GetString(1203308452)
             _comment = String.Empty
-            _title = GetString(1203308359)
-            _mode = GetString(1203307816)
+            _title = StringResources.GetString(1203308359)
+            _mode = StringResources.GetString(1203307816)
             _isPathSet = True
             _nickname = String.Empty
             _characterNameText = String.Empty
@@ -294,8 +294,8 @@ Partial Public Class frmNewgame_popup
     ''' partway leaves the controls after that point as they were.
     ''' </summary>
     Private Sub ApplyToControls()
-        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(GetString(1203339487), True)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringResources.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringResources.GetString(1203339487), True)
 
         Dim i As Integer = 0
         Try
@@ -306,14 +306,14 @@ Partial Public Class frmNewgame_popup
                 ' A MinValue birth date means none was loaded. The default is built from a prefix
                 ' plus the current date moved back 18 years, so an unset birth date shows a date
                 ' 18 years before today.
-                BirthDatePicker.SelectedDate = CDate(GetString(1203311202) & Now.AddYears(-18).ToString(GetString(1203341465)))
+                BirthDatePicker.SelectedDate = CDate(StringResources.GetString(1203311202) & Now.AddYears(-18).ToString(StringResources.GetString(1203341465)))
             Else
                 BirthDatePicker.SelectedDate = _birthDate
 
             End If
             If _startDate = DateTime.MinValue Or _startDate = DateTime.MinValue Then
                 ' An unset start date shows today, built the same way as the birth date default.
-                EndDatePicker.SelectedDate = CDate(GetString(1203311202) & Now.ToString(GetString(1203341465)))
+                EndDatePicker.SelectedDate = CDate(StringResources.GetString(1203311202) & Now.ToString(StringResources.GetString(1203341465)))
             Else
                 EndDatePicker.SelectedDate = _startDate
 
@@ -434,12 +434,12 @@ Partial Public Class frmNewgame_popup
 
             ' The stored path has one substring replaced before it is shown or tested for
             ' emptiness.
-            _saveName = _saveName.Replace(GetString(1203311223), GetString(1203311224))
+            _saveName = _saveName.Replace(StringResources.GetString(1203311223), StringResources.GetString(1203311224))
             ' An empty save path shows a default path under the application folder and forces
             ' Newsletter on and Agree off, ignoring the saved flags.
             If _saveName = String.Empty Then
 
-                RegionBox.Text = AppDomain.CurrentDomain.BaseDirectory & GetString(1203311104)
+                RegionBox.Text = AppDomain.CurrentDomain.BaseDirectory & StringResources.GetString(1203311104)
                 NewsletterCheck.IsChecked = True
                 AgreeCheck.IsChecked = False
 
@@ -512,9 +512,9 @@ Partial Public Class frmNewgame_popup
             ' Any other stored text leaves its selection as it was.
             If _mode = String.Empty Then
                 GoalCombo.SelectedIndex = 0
-            ElseIf _mode = GetString(1203307816) Then
+            ElseIf _mode = StringResources.GetString(1203307816) Then
                 GoalCombo.SelectedIndex = 0
-            ElseIf _mode = GetString(1203311156) Then
+            ElseIf _mode = StringResources.GetString(1203311156) Then
                 GoalCombo.SelectedIndex = 1
             End If
         Catch ex As Exception
@@ -529,8 +529,8 @@ Partial Public Class frmNewgame_popup
     ''' returned.
     ''' </summary>
     Private Function ValidateInput() As Boolean
-        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(GetString(1203339487), True)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringResources.GetString(1203339487), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringResources.GetString(1203339487), True)
 
         Dim canicreateuser = True
         Dim asd As String = String.Empty
@@ -601,7 +601,7 @@ Partial Public Class frmNewgame_popup
             Return canicreateuser
 
         Catch D_Err As Exception
-            ErrorLogger.WriteErrorLog(GetString(1203341522) & D_Err.Message & GetString(1203339491) & D_Err.ToString)
+            ErrorLogger.WriteErrorLog(StringResources.GetString(1203341522) & D_Err.Message & StringResources.GetString(1203339491) & D_Err.ToString)
             Return canicreateuser
         Finally
             canicreateuser = False

@@ -10,7 +10,7 @@ Partial Public Class frmNewgame_popup
     Inherits Window
 
 #Region "textbox"
-    Private Sub OnFolderSelectionChanged(ByVal e As Object, ByVal [as] As SelectionChangedEventArgs)
+    Private Sub OnFolderSelectionChanged(ByVal e As Object, ByVal [as] As SelectionChangedEventArgs) Handles LanguageComboBox.SelectionChanged
 
         ' Each handler sets the thread culture from the resource key before any string or date
         ' work, so parsing and formatting here follow that culture rather than the machine's.
@@ -37,7 +37,7 @@ Partial Public Class frmNewgame_popup
 #End Region
 
 #Region "checkbox"
-    Private Sub ClearFirstCheck(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ClearFirstCheck(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles EnableCheck.Checked
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -46,7 +46,7 @@ Partial Public Class frmNewgame_popup
         Me.PatternCheck.IsChecked = False
     End Sub
 
-    Private Sub ClearSecondCheck(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ClearSecondCheck(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles PatternCheck.Checked
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -58,7 +58,7 @@ Partial Public Class frmNewgame_popup
 
 #Region "button"
 
-    Private Sub BrowseForImage(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub BrowseForImage(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles browseButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -106,7 +106,7 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub BrowseForPreviewImage(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub BrowseForPreviewImage(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles locateUserPictureButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -152,7 +152,7 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub UpdatePreviewForSelection(ByVal e As Object, ByVal [as] As SelectionChangedEventArgs)
+    Private Sub UpdatePreviewForSelection(ByVal e As Object, ByVal [as] As SelectionChangedEventArgs) Handles DifficultyComboBox.SelectionChanged
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -200,7 +200,7 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub ShowPanelIfReady(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ShowPanelIfReady(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles ConfirmButton2.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -224,7 +224,7 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub CancelDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub CancelDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles labelCloseButton.Click
         ' The flag is set before Close, so code that reads it after the dialog ends can tell this
         ' exit from a normal finish. Focus goes back to the owner first.
         GameState.onclick_cancel = True
@@ -232,13 +232,13 @@ Partial Public Class frmNewgame_popup
         Me.Close()
     End Sub
 
-    Private Sub ExitDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ExitDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles personalCloseButton.Click
         GameState.onclick_cancel = True
         Owner.Focus()
         Me.Close()
     End Sub
 
-    Private Sub ConfirmImageSelection(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ConfirmImageSelection(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles databaseNextButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -281,7 +281,7 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub ShowDefaultPanel(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ShowDefaultPanel(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles databaseBackButton.Click
 
         Me.OverlayCanvas.Visibility = Visibility.Hidden
         Me.PatternCanvas.Visibility = Visibility.Hidden
@@ -292,13 +292,13 @@ Partial Public Class frmNewgame_popup
         Me.PatternCheck.Focus()
     End Sub
 
-    Private Sub DismissDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub DismissDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles databaseCloseButton.Click
         GameState.onclick_cancel = True
         Owner.Focus()
         Me.Close()
     End Sub
 
-    Private Sub SaveNewGameEntry(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub SaveNewGameEntry(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles personalNextButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -372,13 +372,13 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub QuitDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub QuitDialog(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles settingsCloseButton.Click
         GameState.onclick_cancel = True
         Owner.Focus()
         Me.Close()
     End Sub
 
-    Private Sub ShowSecondaryPanel(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ShowSecondaryPanel(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles personalBackButton.Click
 
         Me.OverlayCanvas.Visibility = Visibility.Visible
         Me.PatternCanvas.Visibility = Visibility.Hidden
@@ -389,13 +389,13 @@ Partial Public Class frmNewgame_popup
 
     End Sub
 
-    Private Sub ReturnToOwner(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ReturnToOwner(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles LoginCloseButton.Click
         GameState.onclick_cancel = True
         Owner.Focus()
         Me.Close()
     End Sub
 
-    Private Sub ShowAlternatePanel(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ShowAlternatePanel(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles settingsBackButton.Click
 
         Me.OverlayCanvas.Visibility = Visibility.Hidden
         Me.PatternCanvas.Visibility = Visibility.Visible

@@ -3,7 +3,7 @@ Imports System.Threading
 Partial Public Class frmNewgame_popup
     Inherits System.Windows.Window
 
-    Private Sub SubmitNewGame(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SubmitNewGame(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles StartButton.Click
         'INPUT INTEGRITY CHECK
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -42,6 +42,12 @@ Partial Public Class frmNewgame_popup
                 ' class combo.
                 FilePathLabel.Visibility = Windows.Visibility.Visible
                 ClassComboBox.Focus()
+                ' The last step, the leaderboard, follows.
+                OverlayCanvas.Visibility = Windows.Visibility.Hidden
+                PatternCanvas.Visibility = Windows.Visibility.Hidden
+                ButtonCanvas.Visibility = Windows.Visibility.Hidden
+                FooterCanvas.Visibility = Windows.Visibility.Hidden
+                LeaderboardCanvas.Visibility = Windows.Visibility.Visible
             Else
                 MsgBox(StringDecoder.GetString(1203311913))
                 ' Exit Sub still runs the Finally block.
@@ -54,7 +60,7 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub ToggleFirstHint(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs)
+    Private Sub ToggleFirstHint(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs) Handles EmailBox.TextChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -67,7 +73,7 @@ Partial Public Class frmNewgame_popup
 
     End Sub
 
-    Private Sub ToggleSecondHint(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs)
+    Private Sub ToggleSecondHint(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs) Handles PathTextBox.TextChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -79,7 +85,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub ToggleThirdHint(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs)
+    Private Sub ToggleThirdHint(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs) Handles PlayerNameBox.TextChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -91,7 +97,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub UpdateDatePanel(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub UpdateDatePanel(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles StartDatePicker.SelectedDateChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -104,7 +110,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub ToggleSubtypePanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ToggleSubtypePanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles SchoolCombo.SelectionChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -118,7 +124,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub UpdateCheckboxPanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs)
+    Private Sub UpdateCheckboxPanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs) Handles RegionBox.TextChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -136,7 +142,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub UpdateImageVisibility(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs)
+    Private Sub UpdateImageVisibility(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.TextChangedEventArgs) Handles UnitTextBox.TextChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -162,7 +168,7 @@ Partial Public Class frmNewgame_popup
 
     End Sub
 
-    Private Sub ToggleFirstChoicePanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ToggleFirstChoicePanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles UnitComboBox.SelectionChanged
         If CStr(UnitComboBox.SelectedItem) = String.Empty Then
             UsernameLabel.Visibility = Windows.Visibility.Visible
         Else
@@ -170,7 +176,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub UpdateSecondDatePanel(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub UpdateSecondDatePanel(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles EndDatePicker.SelectedDateChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -182,7 +188,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub UpdateSecondChoicePanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub UpdateSecondChoicePanel(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles ClassComboBox.SelectionChanged, TeamComboBox.SelectionChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -207,7 +213,7 @@ Partial Public Class frmNewgame_popup
         Me.Owner.Focus()
     End Sub
 
-    Private Sub ShowVisibilityWarning(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ShowVisibilityWarning(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles BalanceOffCheck.Checked
         ' The IsLoaded check keeps the message from appearing while the window is still
         ' initialising.
         If Me.IsLoaded And ButtonCanvas.Visibility = Windows.Visibility.Visible Then
@@ -219,7 +225,7 @@ Partial Public Class frmNewgame_popup
     ''' A chosen profile (index other than -1 and 0) fills and locks language, difficulty and unit
     ''' from BatchProcessor. Otherwise the combos are unlocked and the draft values are restored.
     ''' </summary>
-    Private Sub LoadSelectedProfile(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub LoadSelectedProfile(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles AccountComboBox.SelectionChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -386,7 +392,7 @@ Partial Public Class frmNewgame_popup
         End Try
     End Sub
 
-    Private Sub ToggleEmptySelectionNotice(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ToggleEmptySelectionNotice(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles GoalCombo.SelectionChanged
         'Forcing a specific culture within a thread (prevent for having to use Control Panel\Regional & Language)
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -398,7 +404,7 @@ Partial Public Class frmNewgame_popup
         End If
     End Sub
 
-    Private Sub ResetDefaults(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ResetDefaults(ByVal e As System.Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles InfoButton.Click
         ' PopupPending is set last, after the mode and message are already in place.
         RecordStore.PopupMode = 10
         RecordStore.PopupMessage = StringDecoder.GetString(1203310482)

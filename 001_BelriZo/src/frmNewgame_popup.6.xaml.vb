@@ -4,21 +4,14 @@ Imports System.Windows.Controls
 Partial Public Class frmNewgame_popup
 	Inherits Window
 
-	Friend WithEvents EnableCheck As CheckBox
 	Friend WithEvents FrequencyCombo As ComboBox
 	Friend WithEvents DisableCheck As CheckBox
 	Friend WithEvents GameStartBorder As Border
 	Friend WithEvents AutosaveBorder As Border
 	Friend WithEvents FrequencyBorder As Border
-	Friend WithEvents LeaderboardCanvas As Canvas
-	Friend WithEvents LoginCloseButton As Button
-	Friend WithEvents CompleteLeaderboardButton As Button
-	Friend WithEvents BackLoginButton As Button
 	Friend WithEvents UsernameBox As TextBox
 	Friend WithEvents CreateAccountButton As Button
-	Friend WithEvents TosButton As Button
 	Friend WithEvents PasswordBox As PasswordBox
-	Friend WithEvents UseLeaderboardCheck As CheckBox
 	''' <summary>
 	''' Text starts as the hint "Character Name", so reading it before the player types returns that
 	''' hint, not an empty string.
@@ -29,10 +22,5 @@ Partial Public Class frmNewgame_popup
 	''' Sits at the same position and width as CharacterNameBox, so the two overlap.
 	''' </summary>
 	Friend WithEvents HandlesCombo As ComboBox
-	''' <summary>
-	''' Same position and text as Label35; only the red foreground tells them apart.
-	''' </summary>
-	Friend WithEvents HandleWarningLabel As Label
-	Friend WithEvents ClearButton As Button
 
 End Class

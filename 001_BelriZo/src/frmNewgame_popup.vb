@@ -7,40 +7,22 @@ Imports System.Text.RegularExpressions
 Partial Public Class frmNewgame_popup
     Inherits Window
 
-    Friend WithEvents labelCanvas As Canvas
     Friend WithEvents label11 As Label
     Friend WithEvents textBlock2 As TextBlock
-    Friend WithEvents labelCloseButton As Button
     Friend WithEvents RegisterButton As Button
-    Friend WithEvents ConfirmButton2 As Button
-    Friend WithEvents UsernameLabel As Label
-    Friend WithEvents PasswordLabel As Label
-    Friend WithEvents genreComboBox As ComboBox
     Friend WithEvents companyNameTextBox As TextBox
-    Friend WithEvents ServerSelectLabel As Label
-    Friend WithEvents FilePathLabel As Label
-    Friend WithEvents LanguageComboBox As ComboBox
-    Friend WithEvents DifficultyComboBox As ComboBox
     Friend WithEvents haveArtistsCheckBox As CheckBox
     Friend WithEvents countryBasedImage As Image
     Friend WithEvents companyNameBorder As Border
     Friend WithEvents PreviewBorder As Border
     Friend WithEvents ErrorBorder As Border
     Friend WithEvents AccountBorder As Border
-    Friend WithEvents ModeLabel As Label
-    Friend WithEvents AccountComboBox As ComboBox
     Friend WithEvents FileBorder As Border
-    Friend WithEvents AutoLoginCheckBox As CheckBox
     Friend WithEvents label38 As Label
-    Friend WithEvents startBalanceUpDown As Xceed.Wpf.Toolkit.LongUpDown
     Friend WithEvents HintText As TextBlock
-    Friend WithEvents CustomCheckBox As CheckBox
-    Friend WithEvents OverlayCanvas As Canvas
-    Friend WithEvents label1 As Label
     Friend WithEvents label3 As Label
-    Friend WithEvents PathTextBox As TextBox
 
-    Private Sub OnWindowLoaded(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnWindowLoaded(e As Object, as1 As RoutedEventArgs) Handles Me.Loaded, UseLeaderboardCheck.Checked
         txtUser.IsEnabled = True
         txtPass.IsEnabled = True
         txtNickname.IsEnabled = True
@@ -52,23 +34,23 @@ Partial Public Class frmNewgame_popup
             txtUser.Focus()
         End If
     End Sub
-    Private Sub OnCloseClicked(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnCloseClicked(e As Object, as1 As RoutedEventArgs) Handles bNewgameClose.Click
         RecordStore._StopWindowCalling = True
         Me.Owner.Focus()
         Me.Close()
     End Sub
-    Private Sub OnHelpClicked(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnHelpClicked(e As Object, as1 As RoutedEventArgs) Handles TosButton.Click
         Dim guideUrl As String = StringDecoder.GetString(1203313659)
         Process.Start(guideUrl)
         guideUrl = Nothing
     End Sub
-    Private Sub DisableInputFields(e As Object, as1 As RoutedEventArgs)
+    Private Sub DisableInputFields(e As Object, as1 As RoutedEventArgs) Handles UseLeaderboardCheck.Unchecked
         txtUser.IsEnabled = False
         txtPass.IsEnabled = False
         txtNickname.IsEnabled = False
         chk_nickname.IsEnabled = False
     End Sub
-    Private Sub ShowLoginPanel(e As Object, as1 As RoutedEventArgs)
+    Private Sub ShowLoginPanel(e As Object, as1 As RoutedEventArgs) Handles BackLoginButton.Click
         OverlayCanvas.Visibility = Visibility.Hidden
         labelCanvas.Visibility = Visibility.Hidden
         ButtonCanvas.Visibility = Visibility.Hidden
@@ -76,15 +58,15 @@ Partial Public Class frmNewgame_popup
         LeaderboardCanvas.Visibility = Visibility.Hidden
         txtPass.Focus()
     End Sub
-    Private Sub OnBrowseDefaultClicked(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnBrowseDefaultClicked(e As Object, as1 As RoutedEventArgs) Handles AgreeCheck.Checked
         RegionBox.Text = AppDomain.CurrentDomain.BaseDirectory & StringDecoder.GetString(1203311261)
         NewsletterCheck.IsChecked = False
     End Sub
-    Private Sub OnBrowseSecondaryClicked(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnBrowseSecondaryClicked(e As Object, as1 As RoutedEventArgs) Handles NewsletterCheck.Checked
         RegionBox.Text = AppDomain.CurrentDomain.BaseDirectory & StringDecoder.GetString(1203311104)
         AgreeCheck.IsChecked = False
     End Sub
-    Private Sub OnDifficultyChanged(e As Object, as1 As SelectionChangedEventArgs)
+    Private Sub OnDifficultyChanged(e As Object, as1 As SelectionChangedEventArgs) Handles cmbGameMode.SelectionChanged
         Try
             If Me.IsLoaded Then
                 Select Case cmbGameMode.SelectedIndex
@@ -108,7 +90,7 @@ Partial Public Class frmNewgame_popup
         Finally
         End Try
     End Sub
-    Private Sub OnLoginClicked(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnLoginClicked(e As Object, as1 As RoutedEventArgs) Handles LoginButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -189,7 +171,7 @@ Partial Public Class frmNewgame_popup
             readerI.Dispose()
         End Try
     End Sub
-    Private Sub OnAccountNameChanged(e As Object, as1 As TextChangedEventArgs)
+    Private Sub OnAccountNameChanged(e As Object, as1 As TextChangedEventArgs) Handles txtNickname.TextChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -281,10 +263,10 @@ Partial Public Class frmNewgame_popup
             readerI.Dispose()
         End Try
     End Sub
-    Private Sub OnClearListClicked(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnClearListClicked(e As Object, as1 As RoutedEventArgs) Handles ClearButton.Click
         cmbNickname.Items.Clear()
     End Sub
-    Private Sub OnInputKeyUp(e As Object, as1 As KeyEventArgs)
+    Private Sub OnInputKeyUp(e As Object, as1 As KeyEventArgs) Handles txtUser.KeyUp
         txtUser.Text = CleanInput(txtUser.Text)
     End Sub
     Public Function CleanInput(ByVal strIn As String) As String

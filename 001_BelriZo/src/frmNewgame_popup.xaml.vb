@@ -125,8 +125,6 @@ Partial Public Class frmNewgame_popup
     Friend WithEvents bFrequency As Border
     Friend WithEvents Label2 As Label
     Friend WithEvents CLeaderboard As Canvas
-    Friend WithEvents Label28 As Label
-    Friend WithEvents TextBlock6 As TextBlock
     Friend WithEvents bLoginClose As Button
     Friend WithEvents bCompleteLeaderboard As Button
     Friend WithEvents bBackLogin As Button
