@@ -109,6 +109,28 @@ Partial Public Class Login_page
                 RecordStore.PopupPending = False
                 MsgBox(RecordStore.PopupMessage)
             End If
+            If RecordStore.NoticePending = True Then
+                RecordStore.NoticePending = False
+                MsgBox(RecordStore.NoticeMessage)
+            End If
+            ' Screens that finish a job name the page to go on to with these flags.
+            If RecordStore.NavigationPending = True Then
+                RecordStore.NavigationPending = False
+                ShowPage(RecordStore.NavigationTarget)
+            End If
+            If RecordStore.StatusChanged = True Then
+                RecordStore.StatusChanged = False
+                ShowPage(RecordStore.StatusMessage)
+            End If
+            If RecordStore.DataChanged = True Then
+                RecordStore.DataChanged = False
+                ShowPage(RecordStore.StatusText)
+            End If
+            ' A screen that closes itself hands back to the home screen.
+            If RecordStore.CloseRequested = True Then
+                RecordStore.CloseRequested = False
+                ShowPage("User_home.xaml")
+            End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & " ** " & ex.ToString)
         End Try
