@@ -52,7 +52,7 @@ Partial Public Class Login_page
         popup.Show()
     End Sub
 
-    Private Sub ScreenEntry_Click(sender As Object, e As RoutedEventArgs) Handles bHome.Click, bNews.Click, bAlbumProduce.Click, bAlbumRelease.Click, bSingleStart.Click, bSingleReleases.Click, bAllReleases.Click, bCharts.Click, bTopLists.Click, bPeople.Click, bBookTour.Click, bShows.Click, bXFactor.Click, bEurovision.Click, bShowsEurovision.Click, bAwardsFestivals.Click, bDisplayAwards.Click, bStocks.Click, bFinancies.Click, bStaff.Click, bScouting.Click, bStudios.Click, bManufacturers.Click, bDistributors.Click, bAdminStats.Click, bYourProfile.Click, bPreference.Click, bCredits.Click
+    Private Sub ScreenEntry_Click(sender As Object, e As RoutedEventArgs) Handles bHome.Click, bNews.Click, bAlbumProduce.Click, bAlbumRelease.Click, bSingleStart.Click, bSingleReleases.Click, bAllReleases.Click, bCharts.Click, bTopLists.Click, bPeople.Click, bBookTour.Click, bShows.Click, bXFactor.Click, bEurovision.Click, bShowsEurovision.Click, bAwardsFestivals.Click, bDisplayAwards.Click, bStocks.Click, bFinancies.Click, bStaff.Click, bScouting.Click, bStudios.Click, bManufacturers.Click, bDistributors.Click, bAdminStats.Click, bYourProfile.Click, bPreference.Click, bCredits.Click, bEndGame.Click
         ShowPage(CStr(CType(sender, Button).Tag))
     End Sub
 
