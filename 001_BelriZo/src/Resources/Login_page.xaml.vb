@@ -27,7 +27,8 @@ Partial Public Class Login_page
     ''' </summary>
     Public Sub ShowPage(ByVal name As String)
         Try
-            If name = String.Empty Then Exit Sub
+            ' A name with no page in it (a hidden name, or folder_ with no page after it) shows nothing.
+            If name = String.Empty OrElse name.EndsWith("/") Then Exit Sub
             Dim uri As String = name
             If Not uri.EndsWith(".xaml", StringComparison.OrdinalIgnoreCase) Then uri = uri & ".xaml"
             If uri.IndexOf(";component/", StringComparison.OrdinalIgnoreCase) < 0 Then uri = "/BelriZo;component/" & uri.TrimStart("/"c)
