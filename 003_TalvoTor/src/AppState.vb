@@ -1041,4 +1041,144 @@ Module AppState
 
     Public EntryText61(500), EntryText62(500) As String
 
+    ''' <summary>
+    ''' Award tables (rows 0 to 20; ID_Reference and DB_Conditions hold codes 1 to 300), used by User_Awards.
+    ''' </summary>
+    Public Items_Active(20), slctn_is_awarded(20) As Boolean
+    Public slctn_date_award(20) As Date
+    Public ID_Reference_Type(300) As Integer
+    Public slctn_desc_award(20) As Integer
+    Public DB_Conditions(300), ID_Reference(300) As String
+    Public Items_Descriptions(20), Items_Group(20), Items_Name(20), Items_Priority(20), Items_ReqReborn(20), Items_ReqRebornName(20) As String
+    Public Items_Type(20), Items_Value(20), slctn_month_award(20), slctn_rank_award(20), slctn_reward_award(20), slctn_sec_award(20) As String
+    Public slctn_name_award(20), slctn_short_desc_award(20) As String
+    Public Items_ConditionChangeType(20, 19), slctn_global_award(20, 19) As Integer
+
+    ''' <summary>
+    ''' Band tables (bands 0 to 500; member records 0 to 8000), used by User_Bands.
+    ''' </summary>
+    Public BandAntennaFlags(500), BandEnabled(500), BandExtendedMode(500), BandExtraFlagA(500), BandExtraFlagB(500), BandFileChecked(500) As Boolean
+    Public BandFlagA(500), BandFlagB(500), BandFlagC(500), BandFlagD(500), BandFlagE(500), BandFlagF(500) As Boolean
+    Public BandFlagG(500), BandFlagH(500), BandFlagI(500), BandFlagJ(500), BandHasPlt(500), BandHasTarget(500) As Boolean
+    Public BandItemChecked(500), BandLinked(500), BandLocked(500), BandPltFlags(500), BandStatusFlag(500) As Boolean
+    Public RecordAssigned(8000), RecordHasPlt(8000) As Boolean
+    Public BandDateA(500), BandDateB(500), BandDateC(500) As Date
+    Public BandAntennaValue(500), BandBase01(500), BandBase02(500), BandBase03(500), BandBase04(500), BandBase05(500) As Integer
+    Public BandBase06(500), BandBase07(500), BandBase08(500), BandBase09(500), BandBase10(500), BandBase11(500) As Integer
+    Public BandBase12(500), BandBase13(500), BandBase14(500), BandBase15(500), BandBase16(500), BandBase17(500) As Integer
+    Public BandCounter1(500), BandCounter10(500), BandCounter11(500), BandCounter12(500), BandCounter13(500), BandCounter2(500) As Integer
+    Public BandCounter3(500), BandCounter4(500), BandCounter5(500), BandCounter6(500), BandCounter7(500), BandCounter8(500) As Integer
+    Public BandCounter9(500), BandCurrent01(500), BandCurrent02(500), BandCurrent03(500), BandCurrent04(500), BandCurrent05(500) As Integer
+    Public BandCurrent06(500), BandCurrent07(500), BandCurrent08(500), BandCurrent09(500), BandCurrent10(500), BandCurrent11(500) As Integer
+    Public BandCurrent12(500), BandCurrent13(500), BandCurrent14(500), BandCurrent15(500), BandCurrent16(500), BandCurrent17(500) As Integer
+    Public BandExtFieldA(500), BandExtFieldC(500), BandExtraValueA(500), BandExtraValueB(500), BandFieldA(500), BandFieldB(500) As Integer
+    Public BandFieldC(500), BandFieldF(500), BandGroup1Average(500), BandGroup2Average(500), BandGroup3Average(500), BandGroup4Average(500) As Integer
+    Public BandGroup5Average(500), BandGroup6Average(500), BandItemValue(500), BandLabelCounts(500), BandLimitB(500), BandLinkCount(500) As Integer
+    Public BandNumberA(500), BandNumberB(500), BandNumberC(500), BandPercentA(500), BandPercentB(500), BandPltValueA(500) As Integer
+    Public BandPltValueB(500), BandPrimaryValue(500), BandSecondaryValue(500), BandSeriesCount1(500), BandSeriesCount2(500), BandSeriesCount3(500) As Integer
+    Public BandSetting02(500), BandSetting03(500), BandSetting04(500), BandSetting05(500), BandSetting06(500), BandSetting07(500) As Integer
+    Public BandSetting08(500), BandSetting09(500), BandSetting10(500), BandSetting11(500), BandSetting12(500), BandSetting13(500) As Integer
+    Public BandSetting14(500), BandSetting15(500), BandSetting16(500), BandSetting17(500), BandStatusLongA(500), BandStatusLongB(500) As Integer
+    Public BandStdValueA(500), BandStdValueB(500), BandTotal01(500), BandTotal02(500), BandTotal03(500), BandTotal04(500) As Integer
+    Public BandTotal05(500), BandTotal06(500), BandTotal07(500), BandTotal08(500), BandTotal09(500), BandTotal10(500) As Integer
+    Public BandTotal11(500), BandTotal12(500), BandTotal13(500), BandTotal14(500), BandTotal15(500), BandTotal16(500) As Integer
+    Public BandTotal17(500), BandTotal18(500), BandTotal19(500), BandTotal20(500), BandTotal21(500), BandTotal22(500) As Integer
+    Public BandTotal23(500), BandTotal24(500), BandTotal25(500), BandTotal26(500), BandTotal27(500), BandTotal28(500) As Integer
+    Public BandTotal29(500), BandTotal30(500), BandTotal31(500), BandTotal32(500), BandTotal33(500), BandTotal34(500) As Integer
+    Public RecordAll(8000), RecordPltCounter(8000), RecordPltLongA(8000), RecordPltLongB(8000), RecordPltValue(8000), RecordVa(8000) As Integer
+    Public RecordValueA(8000), RecordValueB(8000), RecordValueC(8000) As Integer
+    Public BandExtFieldB(500), BandExtFieldD(500), BandExtFieldE(500), BandFieldD(500), BandFieldE(500), BandLimitA(500) As Long
+    Public BandPltLongA(500), BandPltLongB(500), BandPltLongC(500), BandRangeA(500), BandRangeAMax(500), BandRangeB(500) As Long
+    Public BandRangeBMax(500), BandRangeC(500), BandRangeCMax(500), BandSetting01(500), BandStdLongA(500), BandStdLongB(500) As Long
+    Public RecordDue(8000), RecordLongA(8000), RecordPltLong(8000) As Long
+    Public afn(500), afx(500), BandAntennas(500), BandCategories(500), BandCodes(500), BandItemNames(500) As String
+    Public BandItemTypes(500), BandNames(500), BandNoteA(500), BandNoteB(500), BandNoteC(500), BandNoteD(500) As String
+    Public BandNoteE(500), BandNoteF(500), BandNoteG(500), BandNoteH(500), BandNoteI(500), BandNoteJ(500) As String
+    Public BandOptionNames(500), BandOptions(500), BandPltNames(500), BandPowerTables(500), BandSequences(500), BandStatusTextA(500) As String
+    Public BandStatusTextB(500), BandSubTypes(500), BandTargets(500), TypeImagePaths(500), TypeNames(500) As String
+    Public RecordBandNames(8000), RecordPltNames(8000) As String
+    Public BandSlotFlags(500, 5) As Boolean
+    Public BandSlotDates(500, 5) As Date
+    Public BandGroup1History(500, 11), BandGroup2History(500, 11), BandGroup3History(500, 11), BandGroup4History(500, 11), BandGroup5History(500, 11), BandGroup6History(500, 11) As Integer
+    Public BandGroup1Values(500, 28), BandGroupA(500, 28) As Integer
+    Public BandGroup2Values(500, 34), BandGroupB(500, 34) As Integer
+    Public BandGroup3Values(500, 8), BandGroup6Values(500, 8), BandGroupC(500, 8), BandGroupF(500, 8), Val_pftx(500, 8) As Integer
+    Public BandGroup4Values(500, 38), BandGroupD(500, 38) As Integer
+    Public BandGroup5Values(500, 16), BandGroupE(500, 16) As Integer
+    Public BandSeries1(500, 5), BandSeries10(500, 5), BandSeries11(500, 5), BandSeries2(500, 5), BandSeries3(500, 5), BandSeries4(500, 5) As Integer
+    Public BandSeries5(500, 5), BandSeries6(500, 5), BandSeries7(500, 5), BandSeries8(500, 5), BandSeries9(500, 5), BandSlotValues(500, 5) As Integer
+    Public Val_pftl(500, 35) As Integer
+    Public afv(500, 9), BandLabelNames(500, 9), BandLabelTypes(500, 9), BandSequenceNames(500, 9), BandSequenceTypes(500, 9) As String
+    Public BandLinks(500, 5), BandSlotNames(500, 5) As String
+    Public BandSelections(500, 3) As String
+
+    ''' <summary>
+    ''' Artist tables (artists 0 to 8000; favourite lists 0 to 500 and 0 to 3000), used by User_artists.
+    ''' </summary>
+    Public abc(8000), abd(8000), abl(8000), abm(8000), abq(8000), abv(8000) As Boolean
+    Public abw(8000), abz(8000), ace(8000), acl(8000), acm(8000), acn(8000) As Boolean
+    Public aco(8000), acp(8000), acq(8000), adv(8000), aee(8000), ael(8000) As Boolean
+    Public ContractFlags(8000), DailyFlags(8000), FavoriteUpdated(8000), FixedRates(8000), HasAgency(8000), HasVehicle(8000) As Boolean
+    Public Linked(8000), Resident(8000), ShareFavoriteUpdated(8000), ShowOnline(8000), SwapFavoriteUpdated(8000), ut(8000) As Boolean
+    Public uw(8000), uy(8000), WantedFavoriteUpdated(8000), wv(8000), yb(8000), yn(8000) As Boolean
+    Public yp(8000), yr(8000) As Boolean
+    Public abo(8000), abp(8000), acg(8000), adu(8000), aem(8000), FavoriteDates(8000) As Date
+    Public ShareFavoriteDates(8000), StartDates(8000), SwapFavoriteDates(8000), ul(8000), WantedFavoriteDates(8000), zh(8000) As Date
+    Public zi(8000) As Date
+    Public aaz(8000), abe(8000), abf(8000), abj(8000), abk(8000), abs(8000) As Integer
+    Public abt(8000), aca(8000), adm(8000), adn(8000), adw(8000), aen(8000) As Integer
+    Public ContractValues1(8000), ContractValues2(8000), Detail01(8000), Detail05(8000), Detail06(8000), Detail07(8000) As Integer
+    Public Detail08(8000), Detail09(8000), Detail10(8000), Detail11(8000), Detail12(8000), Detail13(8000) As Integer
+    Public Detail14(8000), Detail15(8000), Detail16(8000), Detail17(8000), Detail18(8000), Extra1(8000) As Integer
+    Public Extra2(8000), Extra3(8000), FirstValues1(8000), FirstValues2(8000), FirstValues3(8000), FixedValues1(8000) As Integer
+    Public FixedValues3(8000), Hours(8000), PersonnelTypes(8000), RateValues1(8000), RateValues2(8000), RateValues4(8000) As Integer
+    Public SecondValues(8000), vb(8000), vc(8000), vd(8000), ve(8000), vf(8000) As Integer
+    Public vg(8000), vh(8000), vi(8000), vj(8000), vk(8000), vl(8000) As Integer
+    Public vm(8000), vn(8000), vo(8000), vp(8000), vq(8000), vr(8000) As Integer
+    Public vs(8000), vt(8000), vu(8000), vv(8000), vw(8000), vx(8000) As Integer
+    Public vy(8000), vz(8000), wa(8000), wb(8000), wc(8000), wd(8000) As Integer
+    Public we(8000), wf(8000), wg(8000), wh(8000), wi(8000), wj(8000) As Integer
+    Public wk(8000), wl(8000), wm(8000), wn(8000), wp(8000), wu(8000) As Integer
+    Public ww(8000), wx(8000), wy(8000), wz(8000), xa(8000), xb(8000) As Integer
+    Public xo(8000), xp(8000), xq(8000), xr(8000), xs(8000), xt(8000) As Integer
+    Public xu(8000), xv(8000), xz(8000), yo(8000), yq(8000), yt(8000) As Integer
+    Public yu(8000), yx(8000), yz(8000), zb(8000), zf(8000), zg(8000) As Integer
+    Public aaa(8000), aab(8000), aae(8000), aaf(8000), aag(8000), aah(8000) As Long
+    Public aai(8000), aaj(8000), aak(8000), aal(8000), aam(8000), aan(8000) As Long
+    Public aap(8000), aaq(8000), aar(8000), aas(8000), aat(8000), aau(8000) As Long
+    Public aav(8000), abn(8000), abu(8000), acb(8000), acc(8000), acd(8000) As Long
+    Public aef(8000), aeg(8000), aeh(8000), aei(8000), aej(8000), aek(8000) As Long
+    Public Detail02(8000), Detail03(8000), Detail04(8000), FixedValues2(8000), FixedValues4(8000), FixedValues5(8000) As Long
+    Public Limits(8000), RateValues3(8000), spec_shirt_r_min_max(8000), Totals1(8000), Totals2(8000), xw(8000) As Long
+    Public xx(8000), xy(8000), ye(8000), yf(8000), ys(8000), yv(8000) As Long
+    Public yw(8000), zr(8000), zs(8000), zt(8000), zu(8000), zw(8000) As Long
+    Public zx(8000), zy(8000), zz(8000) As Long
+    Public aaw(8000), aay(8000), aba(8000), abb(8000), abg(8000), abr(8000) As String
+    Public abx(8000), aby(8000), acf(8000), acr(8000), acs(8000), act(8000) As String
+    Public acu(8000), acv(8000), acy(8000), acz(8000), adt(8000), Agencies(8000) As String
+    Public alternate_color_zone_name(8000), alternate_zone(8000), ape(8000), BrandNames(8000), Categories(8000), Codes(8000) As String
+    Public ContractPeriods(8000), ContractSlots(8000), ContractTypes(8000), DailyRates(8000), Favorites(8000), Instruments(8000) As String
+    Public Levels(8000), LinkedNames(8000), LogoFiles(8000), LogoNames(8000), PayModes(8000), Periods(8000) As String
+    Public Roles(8000), ShareFavorites(8000), ShareNames(8000), spec_color_dist_min_max(8000), spec_color_dom_min_max(8000), spec_color_match(8000) As String
+    Public spec_eye_b_min_max(8000), spec_eye_g_min_max(8000), spec_eye_r_min_max(8000), spec_hair_b_min_max(8000), spec_hair_g_min_max(8000), spec_hair_r_min_max(8000) As String
+    Public spec_milk_white(8000), spec_second_signature(8000), spec_shirt_b_min_max(8000), spec_shirt_g_min_max(8000), spec_signature(8000), spec_skin_b_min_max(8000) As String
+    Public spec_skin_g_min_max(8000), spec_skin_r_min_max(8000), spec_small_top_left(8000), spec_small_top_right(8000), spec_species_name(8000), spec_zone_name(8000) As String
+    Public SwapFavorites(8000), SwapNames(8000), sz(8000), um(8000), un(8000), uo(8000) As String
+    Public up(8000), uq(8000), ur(8000), uu(8000), uv(8000), ux(8000) As String
+    Public uz(8000), VehicleTexts(8000), VehicleTypes(8000), WantedFavorites(8000), WantedNames(8000), ws(8000) As String
+    Public ya(8000), yc(8000), yd(8000), yg(8000), yh(8000), yi(8000) As String
+    Public yj(8000), yk(8000), yl(8000), ym(8000) As String
+    Public sv As String
+    Public ach(8000, 38) As Boolean
+    Public acj(8000, 38) As Date
+    Public acx(8000, 38), xi(8000, 38), xj(8000, 38), xk(8000, 38), xl(8000, 38), xm(8000, 38) As Integer
+    Public xn(8000, 38) As Integer
+    Public Counts(8000, 1) As Integer
+    Public ack(8000, 38), yy(8000, 38), za(8000, 38), zc(8000, 38), zd(8000, 38), ze(8000, 38) As Long
+    Public zj(8000, 38), zk(8000, 38), zl(8000, 38), zm(8000, 38), zn(8000, 38), zo(8000, 38) As Long
+    Public aci(8000, 38), acw(8000, 38), ada(8000, 38), adb(8000, 38), adc(8000, 38), ade(8000, 38) As String
+    Public adf(8000, 38), us(8000, 38), wt(8000, 38) As String
+    Public Genres(8000, 2) As String
+    Public Regions(8000, 1) As String
+
 End Module

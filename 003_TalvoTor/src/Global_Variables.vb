@@ -212,4 +212,115 @@ Module RecordBuffers
         End Function
     End Class
 
+    ''' <summary>
+    ''' The editor's SQLite database and its error log. Both paths are relative to the working
+    ''' folder unless set to a full path before the first read.
+    ''' </summary>
+    Public DatabaseFile As String = "TalvoTor.db"
+    Public ErrorLogFile As String = "Error_Log.txt"
+
+    ''' <summary>
+    ''' The one error report of the editor: appends the time and the message as one line to
+    ''' ErrorLogFile. rv, ShowError, LogEvent, k_messages and ReportError all end here.
+    ''' </summary>
+    Public Sub Error_Log(ByVal message As String)
+        Try
+            System.IO.File.AppendAllText(ErrorLogFile, Format(Now, "yyyy-MM-dd HH:mm:ss") & " " & message & vbNewLine)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Public Sub rv(ByVal message As String)
+        Error_Log(message)
+    End Sub
+
+    Public Sub ShowError(ByVal message As String)
+        Error_Log(message)
+    End Sub
+
+    Public Sub LogEvent(ByVal message As String)
+        Error_Log(message)
+    End Sub
+
+    Public Sub k_messages(ByVal message As String)
+        Error_Log(message)
+    End Sub
+
+    Public Sub ReportError(ByVal message As String)
+        Error_Log(message)
+    End Sub
+
+    ''' <summary>
+    ''' Reads one value of a stored record, as the given SQL column expression (for example
+    ''' "COALESCE(xall,0)") gives it for the row of table tbl, record id and keys key1 to key4 in the
+    ''' records table. A missing record, or a database that can't be read, is reported and reads as 0.
+    ''' </summary>
+    Public Function ReadValue(ByVal tbl As Integer, ByVal id As Integer, ByVal column As String, ByVal key1 As Integer, ByVal key2 As Integer, ByVal key3 As Integer, ByVal key4 As Integer) As Long
+        Dim value As Object = Nothing
+        Try
+            Using connection As New SqliteConnection("Data Source=" & DatabaseFile & ";Mode=ReadOnly")
+                connection.Open()
+                Using command As SqliteCommand = connection.CreateCommand()
+                    command.CommandText = "SELECT " & column & " FROM records WHERE tbl = @tbl AND id = @id AND key1 = @key1 AND key2 = @key2 AND key3 = @key3 AND key4 = @key4"
+                    command.Parameters.AddWithValue("@tbl", tbl)
+                    command.Parameters.AddWithValue("@id", id)
+                    command.Parameters.AddWithValue("@key1", key1)
+                    command.Parameters.AddWithValue("@key2", key2)
+                    command.Parameters.AddWithValue("@key3", key3)
+                    command.Parameters.AddWithValue("@key4", key4)
+                    value = command.ExecuteScalar()
+                End Using
+            End Using
+            If value Is Nothing Then
+                ReportError("Record not found: table " & tbl & ", record " & id & ", " & column)
+                Return 0
+            End If
+            Return CLng(value)
+        Catch ex As Exception
+            ReportError("Failed to read record " & id & " " & column & " " & ex.Message & vbNewLine & ex.ToString)
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' A random value from lower to upper, for the fields that the artist screen rolls between
+    ''' its two limits. It draws from VB's Rnd, so Randomize with a seed repeats the draws.
+    ''' </summary>
+    Public Function GetRecordValue(ByVal lower As Double, ByVal upper As Double) As Double
+        Return lower + Rnd() * (upper - lower)
+    End Function
+
+    ''' <summary>
+    ''' Add to a list or combo box the entries stored under one key (a band category, an award
+    ''' type, a period) in the item_lists table, in their stored order. clearFirst empties the list
+    ''' before; the screens clear it themselves and pass False. A failed read is reported.
+    ''' </summary>
+    Public Sub LoadItemList(ByVal list As Object, ByVal key As String, ByVal clearFirst As Boolean)
+        FillList(list, key, clearFirst)
+    End Sub
+
+    Public Sub k_convert_date_bd(ByVal list As Object, ByVal key As String, ByVal clearFirst As Boolean)
+        FillList(list, key, clearFirst)
+    End Sub
+
+    Public Sub FillList(ByVal list As Object, ByVal key As String, ByVal clearFirst As Boolean)
+        Try
+            If clearFirst = True Then list.Items.Clear()
+            Using connection As New SqliteConnection("Data Source=" & DatabaseFile & ";Mode=ReadOnly")
+                connection.Open()
+                Using command As SqliteCommand = connection.CreateCommand()
+                    command.CommandText = "SELECT item FROM item_lists WHERE list_key = @key ORDER BY rowid"
+                    command.Parameters.AddWithValue("@key", If(key, String.Empty))
+                    Using reader As SqliteDataReader = command.ExecuteReader()
+                        Do While reader.Read()
+                            list.Items.Add(reader.GetString(0))
+                        Loop
+                    End Using
+                End Using
+            End Using
+        Catch ex As Exception
+            ReportError("Failed to read the list " & key & " " & ex.Message & vbNewLine & ex.ToString)
+        End Try
+    End Sub
+
 End Module

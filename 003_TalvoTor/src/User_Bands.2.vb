@@ -10,92 +10,59 @@ Partial Public NotInheritable Class User_Bands
     ''' those handlers from the old control to the new one.
     ''' </summary>
     Friend WithEvents argentinaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label189 As Label
     Friend WithEvents peruUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label190 As Label
     Friend WithEvents venezuelaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label191 As Label
     Friend WithEvents chileUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label192 As Label
     Friend WithEvents ecuadorUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label193 As Label
     Friend WithEvents boliviaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label194 As Label
     Friend WithEvents paraguayUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     Friend WithEvents southAmericaSlider As Slider
-    Friend WithEvents label209 As Label
-    Friend WithEvents label243 As Label
     Friend WithEvents fromSouthAmericaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label244 As Label
     Friend WithEvents toSouthAmericaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     Friend WithEvents randomSouthAmericaButton As Button
 #End Region
 
 #Region " Contracts "
     Friend WithEvents contractsCanvas As Canvas
-    Friend WithEvents label61 As Label
     Friend WithEvents albumsUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label62 As Label
     Friend WithEvents albumsRemainingUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label63 As Label
     ''' <summary>
     ''' Money amounts use LongUpDown (Int64), while counts and rates use IntegerUpDown (Int32).
     ''' Switching this field to IntegerUpDown would cap values at 2,147,483,647.
     ''' </summary>
     Friend WithEvents advanceLongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents label64 As Label
     Friend WithEvents signonLongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents label65 As Label
     Friend WithEvents royaltyUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label66 As Label
     Friend WithEvents tourRateUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label67 As Label
     Friend WithEvents normalLabelsComboBox As ComboBox
-    Friend WithEvents separator7 As Separator
     Friend WithEvents clearLabels1Button As Button
-    Friend WithEvents label58 As Label
-    Friend WithEvents label59 As Label
     Friend WithEvents albums360UpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label60 As Label
     Friend WithEvents albumsRemaining360UpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label196 As Label
     ''' <summary>
     ''' The 360 lump sum is an Int64 for the same reason as the standard advance. Keep it a
     ''' LongUpDown so its range matches.
     ''' </summary>
     Friend WithEvents lumpsum360LongUpDown As Xceed.Wpf.Toolkit.LongUpDown
     Friend WithEvents royalty360UpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label197 As Label
     Friend WithEvents tourRate360UpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents label198 As Label
     ''' <summary>
     ''' Both 360 marketing amounts are also Int64. Changing their type changes the range the editor
     ''' can show and accept.
     ''' </summary>
     Friend WithEvents albumMarketing360LongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents label199 As Label
-    Friend WithEvents label200 As Label
     Friend WithEvents tourMarketing360LongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents label201 As Label
     Friend WithEvents labels360ComboBox As ComboBox
     Friend WithEvents clearLabels2Button As Button
     Friend WithEvents enable360CheckBox As CheckBox
-    Friend WithEvents label57 As Label
 #End Region
 
 #Region " Band Members "
     Friend WithEvents bandMembersCanvas As Canvas
-    Friend WithEvents label5 As Label
     Friend WithEvents bandTypeComboBox As ComboBox
     Friend WithEvents memberTypeListBox As ListBox
-    Friend WithEvents label2 As Label
-    Friend WithEvents label6 As Label
-    Friend WithEvents label19 As Label
     Friend WithEvents memberRoleLabel As Label
     Friend WithEvents availableMembersComboBox As ComboBox
-    Friend WithEvents label14 As Label
     Friend WithEvents randomArtistTextBox As TextBox
-    Friend WithEvents label21 As Label
     Friend WithEvents currentMemberLabel As Label
     Friend WithEvents bandHelpTextBlock As TextBlock
     Friend WithEvents randomBandButton As Button

@@ -12,74 +12,48 @@ Partial Public NotInheritable Class User_Bands
     ''' well as True and False.
     ''' </summary>
     Friend WithEvents _oneHitWonderCheckBox As System.Windows.Controls.CheckBox
-    Friend WithEvents _separator5 As System.Windows.Controls.Separator
-    Friend WithEvents _label9 As System.Windows.Controls.Label
     ''' <summary>
     ''' IntegerUpDown.Value is an Integer?, so a box the user empties yields Nothing rather than 0,
     ''' and every rating read from these controls must handle that.
     ''' </summary>
     Friend WithEvents _recordingUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label4 As System.Windows.Controls.Label
     Friend WithEvents _abilityUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label15 As System.Windows.Controls.Label
     Friend WithEvents _dancingUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label16 As System.Windows.Controls.Label
     Friend WithEvents _professionalismUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label17 As System.Windows.Controls.Label
     Friend WithEvents _patienceUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label10 As System.Windows.Controls.Label
     Friend WithEvents _creativityUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label12 As System.Windows.Controls.Label
     Friend WithEvents _fashionUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label37 As System.Windows.Controls.Label
     Friend WithEvents _charismaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label45 As System.Windows.Controls.Label
     Friend WithEvents _adaptabilityUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label46 As System.Windows.Controls.Label
     Friend WithEvents _visualUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label48 As System.Windows.Controls.Label
     Friend WithEvents _learningUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label49 As System.Windows.Controls.Label
     Friend WithEvents _responsibilityUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label50 As System.Windows.Controls.Label
     Friend WithEvents _confidenceUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label51 As System.Windows.Controls.Label
     Friend WithEvents _egotismUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label52 As System.Windows.Controls.Label
     Friend WithEvents _greedUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label53 As System.Windows.Controls.Label
     Friend WithEvents _rebelliousnessUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label13 As System.Windows.Controls.Label
     ''' <summary>
     ''' The three language boxes are separate fields with no shared list object here, so each one
     ''' has to be filled and read on its own.
     ''' </summary>
     Friend WithEvents _language1ComboBox As System.Windows.Controls.ComboBox
-    Friend WithEvents _label55 As System.Windows.Controls.Label
     Friend WithEvents _language2ComboBox As System.Windows.Controls.ComboBox
-    Friend WithEvents _label56 As System.Windows.Controls.Label
     Friend WithEvents _language3ComboBox As System.Windows.Controls.ComboBox
     Friend WithEvents _countryImage As System.Windows.Controls.Image
     Friend WithEvents _flag1Border As System.Windows.Controls.Border
     Friend WithEvents _separator6 As System.Windows.Controls.Separator
-    Friend WithEvents _label231 As System.Windows.Controls.Label
     ''' <summary>
     ''' Follower counts sit in an Integer, so the largest count these boxes can carry is
     ''' 2,147,483,647; anything larger has to be stored in a different type.
     ''' </summary>
     Friend WithEvents _facebookUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label232 As System.Windows.Controls.Label
     Friend WithEvents _twitterUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label47 As System.Windows.Controls.Label
     Friend WithEvents _legendCheckBox As System.Windows.Controls.CheckBox
-    Friend WithEvents _label54 As System.Windows.Controls.Label
     Friend WithEvents _instagramUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label246 As System.Windows.Controls.Label
     Friend WithEvents _townComboBox As System.Windows.Controls.ComboBox
     Friend WithEvents _missingCityButton As System.Windows.Controls.Button
     Friend WithEvents _reputationCanvas As System.Windows.Controls.Canvas
     Friend WithEvents _artAfricaButton As System.Windows.Controls.Button
-    Friend WithEvents _label1 As System.Windows.Controls.Label
     Friend WithEvents _artAsiaButton As System.Windows.Controls.Button
     Friend WithEvents _artAustralasiaButton As System.Windows.Controls.Button
     Friend WithEvents _artEuropeButton As System.Windows.Controls.Button
@@ -90,19 +64,12 @@ Partial Public NotInheritable Class User_Bands
     ''' by automatic layout, so adding a country box means giving it explicit coordinates.
     ''' </summary>
     Friend WithEvents _artAfricaCanvas As System.Windows.Controls.Canvas
-    Friend WithEvents _label22 As System.Windows.Controls.Label
     Friend WithEvents _nigeriaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label23 As System.Windows.Controls.Label
     Friend WithEvents _ethiopiaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label24 As System.Windows.Controls.Label
     Friend WithEvents _egyptUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label25 As System.Windows.Controls.Label
     Friend WithEvents _congoUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label26 As System.Windows.Controls.Label
     Friend WithEvents _southAfricaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label27 As System.Windows.Controls.Label
     Friend WithEvents _tanzaniaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
-    Friend WithEvents _label28 As System.Windows.Controls.Label
     Friend WithEvents _kenyaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
 
 End Class

@@ -13,7 +13,6 @@ Partial Public NotInheritable Class User_Bands
     ''' country boxes. The numbers in the label names skip (34 is followed by 38, and 44 by 77), so
     ''' they do not count or order the countries.
     ''' </summary>
-    Friend WithEvents _label29 As System.Windows.Controls.Label
     
     ''' <summary>
     ''' IntegerUpDown.Value is Nullable(Of Integer). A cleared box gives Nothing, so code that reads
@@ -21,87 +20,66 @@ Partial Public NotInheritable Class User_Bands
     ''' </summary>
     Friend WithEvents _algeriaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label30 As System.Windows.Controls.Label
     
     Friend WithEvents _ugandaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label31 As System.Windows.Controls.Label
     
     Friend WithEvents _sudanUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label32 As System.Windows.Controls.Label
     
     Friend WithEvents _moroccoUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label33 As System.Windows.Controls.Label
     
     Friend WithEvents _ghanaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label34 As System.Windows.Controls.Label
     
     Friend WithEvents _mozambiqueUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label38 As System.Windows.Controls.Label
     
     Friend WithEvents _ivoryCoastUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label39 As System.Windows.Controls.Label
     
     Friend WithEvents _madagascarUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label40 As System.Windows.Controls.Label
     
     Friend WithEvents _angolaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label41 As System.Windows.Controls.Label
     
     Friend WithEvents _cameroonUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label42 As System.Windows.Controls.Label
     
     Friend WithEvents _nigerUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label43 As System.Windows.Controls.Label
     
     Friend WithEvents _burkinaFasoUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label44 As System.Windows.Controls.Label
     
     Friend WithEvents _maliUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label77 As System.Windows.Controls.Label
     
     Friend WithEvents _malawiUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label78 As System.Windows.Controls.Label
     
     Friend WithEvents _zambiaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label79 As System.Windows.Controls.Label
     
     Friend WithEvents _senegalUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label80 As System.Windows.Controls.Label
     
     Friend WithEvents _zimbabweUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label81 As System.Windows.Controls.Label
     
     Friend WithEvents _chadUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label82 As System.Windows.Controls.Label
     
     Friend WithEvents _guineaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label83 As System.Windows.Controls.Label
     
     Friend WithEvents _tunisiaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label84 As System.Windows.Controls.Label
     
     Friend WithEvents _rwandaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label85 As System.Windows.Controls.Label
     
     Friend WithEvents _southSudanUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
@@ -112,13 +90,11 @@ Partial Public NotInheritable Class User_Bands
     ''' </summary>
     Friend WithEvents _africaSlider As System.Windows.Controls.Slider
     
-    Friend WithEvents _label204 As System.Windows.Controls.Label
     
     Friend WithEvents _africaMaxButton As System.Windows.Controls.Button
     
     Friend WithEvents _africaMinButton As System.Windows.Controls.Button
     
-    Friend WithEvents _label68 As System.Windows.Controls.Label
     
     ''' <summary>
     ''' This box and the one below set the bounds for Africa's random fill. Both are nullable, like
@@ -127,7 +103,6 @@ Partial Public NotInheritable Class User_Bands
     ''' </summary>
     Friend WithEvents _fromAfricaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label69 As System.Windows.Controls.Label
     
     Friend WithEvents _toAfricaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
@@ -139,44 +114,33 @@ Partial Public NotInheritable Class User_Bands
     
     Friend WithEvents _asiaMinButton As System.Windows.Controls.Button
     
-    Friend WithEvents _label86 As System.Windows.Controls.Label
     
     Friend WithEvents _chinaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label87 As System.Windows.Controls.Label
     
     Friend WithEvents _indiaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label88 As System.Windows.Controls.Label
     
     Friend WithEvents _indonesiaUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label89 As System.Windows.Controls.Label
     
     Friend WithEvents _pakistanUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label90 As System.Windows.Controls.Label
     
     Friend WithEvents _bangladeshUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label91 As System.Windows.Controls.Label
     
     Friend WithEvents _japanUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label92 As System.Windows.Controls.Label
     
     Friend WithEvents _philippinesUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label93 As System.Windows.Controls.Label
     
     Friend WithEvents _vietnamUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label94 As System.Windows.Controls.Label
     
     Friend WithEvents _iranUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
-    Friend WithEvents _label95 As System.Windows.Controls.Label
     
-    Friend WithEvents _thailandUpDown As Xceed.Wpf.Toolkit.IntegerUpDown
     
 End Class

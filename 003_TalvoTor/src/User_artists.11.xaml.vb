@@ -2,7 +2,6 @@ Imports System.Windows.Controls
 Imports System.Windows.Markup
 Partial Public NotInheritable Class User_artists
     Inherits UserControl
-    Implements IComponentConnector
     ''' <summary>
     ''' Each field is declared WithEvents, so any handler whose Handles clause names it is attached
     ''' when the field is assigned and detached when it is reassigned. Setting a field to Nothing

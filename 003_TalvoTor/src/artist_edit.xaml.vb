@@ -92,6 +92,5 @@ Partial Public NotInheritable Class User_artists
     Friend WithEvents _increase6UpDown As IntegerUpDown
     Friend WithEvents _contractsCanvas As Canvas
     Friend WithEvents _normalLabelsLabel As Label
-    Friend WithEvents _normalLabelsCombo As ComboBox
 
 End Class
