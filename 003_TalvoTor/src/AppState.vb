@@ -1149,20 +1149,17 @@ Module AppState
     Public aav(8000), abn(8000), abu(8000), acb(8000), acc(8000), acd(8000) As Long
     Public aef(8000), aeg(8000), aeh(8000), aei(8000), aej(8000), aek(8000) As Long
     Public Detail02(8000), Detail03(8000), Detail04(8000), FixedValues2(8000), FixedValues4(8000), FixedValues5(8000) As Long
-    Public Limits(8000), RateValues3(8000), spec_shirt_r_min_max(8000), Totals1(8000), Totals2(8000), xw(8000) As Long
+    Public Limits(8000), RateValues3(8000), Totals1(8000), Totals2(8000), xw(8000) As Long
     Public xx(8000), xy(8000), ye(8000), yf(8000), ys(8000), yv(8000) As Long
     Public yw(8000), zr(8000), zs(8000), zt(8000), zu(8000), zw(8000) As Long
     Public zx(8000), zy(8000), zz(8000) As Long
     Public aaw(8000), aay(8000), aba(8000), abb(8000), abg(8000), abr(8000) As String
     Public abx(8000), aby(8000), acf(8000), acr(8000), acs(8000), act(8000) As String
     Public acu(8000), acv(8000), acy(8000), acz(8000), adt(8000), Agencies(8000) As String
-    Public alternate_color_zone_name(8000), alternate_zone(8000), ape(8000), BrandNames(8000), Categories(8000), Codes(8000) As String
+    Public ape(8000), BrandNames(8000), Categories(8000), Codes(8000) As String
     Public ContractPeriods(8000), ContractSlots(8000), ContractTypes(8000), DailyRates(8000), Favorites(8000), Instruments(8000) As String
     Public Levels(8000), LinkedNames(8000), LogoFiles(8000), LogoNames(8000), PayModes(8000), Periods(8000) As String
-    Public Roles(8000), ShareFavorites(8000), ShareNames(8000), spec_color_dist_min_max(8000), spec_color_dom_min_max(8000), spec_color_match(8000) As String
-    Public spec_eye_b_min_max(8000), spec_eye_g_min_max(8000), spec_eye_r_min_max(8000), spec_hair_b_min_max(8000), spec_hair_g_min_max(8000), spec_hair_r_min_max(8000) As String
-    Public spec_milk_white(8000), spec_second_signature(8000), spec_shirt_b_min_max(8000), spec_shirt_g_min_max(8000), spec_signature(8000), spec_skin_b_min_max(8000) As String
-    Public spec_skin_g_min_max(8000), spec_skin_r_min_max(8000), spec_small_top_left(8000), spec_small_top_right(8000), spec_species_name(8000), spec_zone_name(8000) As String
+    Public Roles(8000), ShareFavorites(8000), ShareNames(8000) As String
     Public SwapFavorites(8000), SwapNames(8000), sz(8000), um(8000), un(8000), uo(8000) As String
     Public up(8000), uq(8000), ur(8000), uu(8000), uv(8000), ux(8000) As String
     Public uz(8000), VehicleTexts(8000), VehicleTypes(8000), WantedFavorites(8000), WantedNames(8000), ws(8000) As String

@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_Awards
     ''' value, then writes one row into the shared AppState award tables: rows 0 to 20, with slot
     ''' codes in columns 0 to 19. Failures are logged, not raised.
     ''' </summary>
-    Private Sub SaveAwards(e As Object, [as] As RoutedEventArgs)
+    Private Sub SaveAwards(e As Object, [as] As RoutedEventArgs) Handles bSaveAward.Click
         ' Both cultures are set before any CDate, CInt or ToUpper call below, so text is parsed
         ' and case-folded by en-US rules whatever the machine's regional settings. The settings
         ' stay in force on this thread after the method returns, because nothing restores the
@@ -1170,4 +1170,58 @@ Partial Public NotInheritable Class User_Awards
         End Try
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' The number of result slots (txt_awrdsvrl1 to 20) set to "New Entry", each a result that the
+    ''' save asks to be spawned anew. SaveAwards allows at most 5.
+    ''' </summary>
+    Private Function chkstorychoice() As Integer
+        Dim itemsChoice() As ComboBox = {txt_awrdsvrl1, txt_awrdsvrl2, txt_awrdsvrl3, txt_awrdsvrl4, txt_awrdsvrl5, txt_awrdsvrl6, txt_awrdsvrl7, txt_awrdsvrl8, txt_awrdsvrl9, txt_awrdsvrl10,
+            txt_awrdsvrl11, txt_awrdsvrl12, txt_awrdsvrl13, txt_awrdsvrl14, txt_awrdsvrl15, txt_awrdsvrl16, txt_awrdsvrl17, txt_awrdsvrl18, txt_awrdsvrl19, txt_awrdsvrl20}
+        Dim count As Integer = 0
+        For Each choice As ComboBox In itemsChoice
+            If CStr(choice.SelectedItem) = "New Entry" Then count += 1
+        Next
+        Return count
+    End Function
+
+    ''' <summary>
+    ''' Shows the stored award row in the form: the fields that SaveAwards writes, read back from
+    ''' the same tables. Slot codes follow SaveAwards: 1001 "New Entry", 1002 "Empty", 1003 "None",
+    ''' 999 no selection, any other code the ID_Reference entry of that index.
+    ''' </summary>
+    Private Sub UI_Populate_award(ByVal row As Integer)
+        Dim itemsChoice() As ComboBox = {txt_awrdsvrl1, txt_awrdsvrl2, txt_awrdsvrl3, txt_awrdsvrl4, txt_awrdsvrl5, txt_awrdsvrl6, txt_awrdsvrl7, txt_awrdsvrl8, txt_awrdsvrl9, txt_awrdsvrl10,
+            txt_awrdsvrl11, txt_awrdsvrl12, txt_awrdsvrl13, txt_awrdsvrl14, txt_awrdsvrl15, txt_awrdsvrl16, txt_awrdsvrl17, txt_awrdsvrl18, txt_awrdsvrl19, txt_awrdsvrl20}
+        Dim count As Integer = 0
+        Try
+            txt_awrdsvrlname1.Text = AppState.slctn_name_award(row)
+            txt_awrdsvrlrank1.SelectedItem = AppState.slctn_month_award(row)
+            txt_awrdsvrlrank2.SelectedItem = AppState.slctn_rank_award(row)
+            txt_awrdsvrlname2.SelectedItem = AppState.slctn_short_desc_award(row)
+            num_awrdsvrlvalue1.Text = CStr(AppState.slctn_desc_award(row))
+            chk_awrdsvrlawarded1.IsChecked = AppState.slctn_is_awarded(row)
+            If AppState.slctn_reward_award(row) = String.Empty Then
+                txt_awrdsvrlrequite.SelectedIndex = 0
+            Else
+                txt_awrdsvrlrequite.SelectedItem = AppState.slctn_reward_award(row)
+            End If
+            For count = 0 To 19
+                Select Case AppState.slctn_global_award(row, count)
+                    Case 999
+                        itemsChoice(count).SelectedIndex = -1
+                    Case 1001
+                        itemsChoice(count).SelectedItem = "New Entry"
+                    Case 1002
+                        itemsChoice(count).SelectedItem = "Empty"
+                    Case 1003
+                        itemsChoice(count).SelectedItem = "None"
+                    Case Else
+                        itemsChoice(count).SelectedItem = AppState.ID_Reference(AppState.slctn_global_award(row, count))
+                End Select
+            Next
+        Catch ex As Exception
+            RecordBuffers.Error_Log("Failed to show the User_Awards row " & ex.Message & vbNewLine & ex.ToString)
+        End Try
+    End Sub
 End Class

@@ -10,7 +10,7 @@ Partial Public Class User_Awards
     ''' exception inside the Try stops the fill at that point and is reported, so the form can
     ''' be left partly updated.
     ''' </summary>
-    Private Sub AwardSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub AwardSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles choose_equip.SelectionChanged
         ' Both culture lines run outside the Try. A culture name that CultureInfo cannot
         ' resolve throws here and goes to the caller, not to ReportError. The handler runs on
         ' the UI thread, so the culture stays set after it returns and governs later

@@ -9,7 +9,7 @@ Partial Public NotInheritable Class User_Bands
     ''' Shows BandCanvas and collapses the other five canvases, then loads the selected row's
     ''' Val_pftl values into the band inputs.
     ''' </summary>
-    Private Sub ShowBandOneInputs(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowBandOneInputs(sender As Object, e As RoutedEventArgs) Handles BandOneButton.Click
         ' The visibility switch runs even before loading or with no selection, so the panel
         ' changes while the inputs keep their old text.
         SetPanel65.Visibility = Windows.Visibility.Collapsed : BandCanvas.Visibility = Windows.Visibility.Visible
@@ -116,7 +116,7 @@ Partial Public NotInheritable Class User_Bands
     ''' Shows BandCanvas2 and collapses the other five canvases, then loads the selected row's
     ''' Val_pftx values.
     ''' </summary>
-    Private Sub ShowBandTwoInputs(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowBandTwoInputs(sender As Object, e As RoutedEventArgs) Handles BandTwoButton.Click
         SetPanel65.Visibility = Windows.Visibility.Collapsed : BandCanvas.Visibility = Windows.Visibility.Collapsed
         BandCanvas2.Visibility = Windows.Visibility.Visible : SetBandCanvas.Visibility = Windows.Visibility.Collapsed
         SetCanvas22.Visibility = Windows.Visibility.Collapsed : AxleCanvas.Visibility = Windows.Visibility.Collapsed

@@ -14,65 +14,32 @@ Partial Public NotInheritable Class User_artists
     ''' Assigning a new control to the field moves those handlers to it, and dropping WithEvents
     ''' breaks every such clause.
     ''' </summary>
-    Friend WithEvents CountUpDown01 As IntegerUpDown
-    Friend WithEvents ArtistLabel02 As Label
-    Friend WithEvents CountUpDown02 As IntegerUpDown
-    Friend WithEvents ArtistLabel03 As Label
-    Friend WithEvents CountUpDown03 As IntegerUpDown
-    Friend WithEvents ArtistLabel04 As Label
-    Friend WithEvents CountUpDown04 As IntegerUpDown
     Friend WithEvents ArtistLabel05 As Label
-    Friend WithEvents CountUpDown05 As IntegerUpDown
     Friend WithEvents ArtistLabel06 As Label
-    Friend WithEvents CountUpDown06 As IntegerUpDown
     Friend WithEvents ArtistLabel07 As Label
-    Friend WithEvents CountUpDown07 As IntegerUpDown
     Friend WithEvents ArtistLabel08 As Label
-    Friend WithEvents CountUpDown08 As IntegerUpDown
     Friend WithEvents ArtistLabel09 As Label
-    Friend WithEvents CountUpDown09 As IntegerUpDown
     Friend WithEvents ArtistLabel10 As Label
-    Friend WithEvents CountUpDown10 As IntegerUpDown
     Friend WithEvents ArtistLabel11 As Label
-    Friend WithEvents CountUpDown11 As IntegerUpDown
     Friend WithEvents ArtistLabel12 As Label
-    Friend WithEvents CountUpDown12 As IntegerUpDown
     Friend WithEvents ArtistLabel13 As Label
-    Friend WithEvents CountUpDown13 As IntegerUpDown
     Friend WithEvents ArtistLabel14 As Label
-    Friend WithEvents CountUpDown14 As IntegerUpDown
     Friend WithEvents ArtistLabel15 As Label
-    Friend WithEvents CountUpDown15 As IntegerUpDown
     Friend WithEvents ArtistLabel16 As Label
-    Friend WithEvents CountUpDown16 As IntegerUpDown
     Friend WithEvents ArtistLabel17 As Label
-    Friend WithEvents CountUpDown17 As IntegerUpDown
     Friend WithEvents ArtistLabel18 As Label
-    Friend WithEvents CountUpDown18 As IntegerUpDown
     Friend WithEvents ArtistLabel19 As Label
-    Friend WithEvents CountUpDown19 As IntegerUpDown
     Friend WithEvents ArtistLabel20 As Label
-    Friend WithEvents CountUpDown20 As IntegerUpDown
     Friend WithEvents ArtistLabel21 As Label
-    Friend WithEvents CountUpDown21 As IntegerUpDown
     Friend WithEvents ArtistLabel22 As Label
-    Friend WithEvents CountUpDown22 As IntegerUpDown
     Friend WithEvents ArtistLabel23 As Label
-    Friend WithEvents CountUpDown23 As IntegerUpDown
     Friend WithEvents ArtistLabel24 As Label
-    Friend WithEvents CountUpDown24 As IntegerUpDown
     Friend WithEvents ArtistLabel25 As Label
-    Friend WithEvents CountUpDown25 As IntegerUpDown
     Friend WithEvents ArtistLabel26 As Label
-    Friend WithEvents CountUpDown26 As IntegerUpDown
     Friend WithEvents ArtistLabel27 As Label
-    Friend WithEvents CountUpDown27 As IntegerUpDown
     Friend WithEvents ArtistLabel28 As Label
-    Friend WithEvents CountUpDown28 As IntegerUpDown
     Friend WithEvents ArtistLabel29 As Label
-    Friend WithEvents CountUpDown29 As IntegerUpDown
     Friend WithEvents ArtistLabel30 As Label
-    Friend WithEvents CountUpDown30 As IntegerUpDown
     ''' <summary>
     ''' From here the suffixes stop lining up. Labels 31 and 32 come before field 31, and labels run
     ''' to 35 while fields stop at 34, so the number alone no longer pairs a label with a field.
@@ -95,6 +62,5 @@ Partial Public NotInheritable Class User_artists
     Friend WithEvents ActionButton04 As Button
     Friend WithEvents ActionButton05 As Button
     Friend WithEvents ArtistLabel34 As Label
-    Friend WithEvents CountUpDown34 As IntegerUpDown
     Friend WithEvents ArtistLabel35 As Label
 End Class

@@ -8,6 +8,5 @@ Partial Public NotInheritable Class User_artists
     Friend WithEvents ResetFilterButton As System.Windows.Controls.Button
     Friend WithEvents AbcButton As System.Windows.Controls.Button
     Friend WithEvents ZyxButton As System.Windows.Controls.Button
-    Friend WithEvents TotalArtistsLabel As System.Windows.Controls.Label
 
 End Class

@@ -6,7 +6,7 @@ Partial Public NotInheritable Class User_artists
     Inherits System.Windows.Controls.UserControl
 
 #Region "Events"
-    Private Sub CheckSettingsThenLoad()
+    Private Sub CheckSettingsThenLoad() Handles Me.Loaded
         ' An empty sv skips djk entirely.
         If AppState.sv <> String.Empty Then
             djk()

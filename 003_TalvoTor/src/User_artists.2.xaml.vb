@@ -129,7 +129,7 @@ Partial Public NotInheritable Class User_artists
                             AppState.Favorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
                             ' This date is written before the flag is decided, so it is kept even
                             ' if the selection sets no flag.
-                            AppState.FavoriteDates(i) = CanvasField02().SelectedDate
+                            AppState.FavoriteDates(i) = StatusDatePicker.SelectedDate
                             ' Indices 0 and 1 both give False, and only 2 gives True. Any other
                             ' index, such as -1 with nothing selected, leaves the slot's previous
                             ' flag unchanged.
@@ -155,7 +155,7 @@ Partial Public NotInheritable Class User_artists
                             If AppState.SwapNames(i) = ArtistName Then
                                 found = True
                                 AppState.SwapFavorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
-                                AppState.SwapFavoriteDates(i) = CanvasField02().SelectedDate
+                                AppState.SwapFavoriteDates(i) = StatusDatePicker.SelectedDate
                                 Select Case ButtonField07().SelectedIndex
                                     Case 0
                                         AppState.SwapFavoriteUpdated(i) = False
@@ -177,7 +177,7 @@ Partial Public NotInheritable Class User_artists
                             If AppState.WantedNames(i) = ArtistName Then
                                 found = True
                                 AppState.WantedFavorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
-                                AppState.WantedFavoriteDates(i) = CanvasField02().SelectedDate
+                                AppState.WantedFavoriteDates(i) = StatusDatePicker.SelectedDate
                                 Select Case ButtonField07().SelectedIndex
                                     Case 0
                                         AppState.WantedFavoriteUpdated(i) = False
@@ -199,7 +199,7 @@ Partial Public NotInheritable Class User_artists
                             If AppState.ShareNames(i) = ArtistName Then
                                 found = True
                                 AppState.ShareFavorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
-                                AppState.ShareFavoriteDates(i) = CanvasField02().SelectedDate
+                                AppState.ShareFavoriteDates(i) = StatusDatePicker.SelectedDate
                                 Select Case ButtonField07().SelectedIndex
                                     Case 0
                                         AppState.ShareFavoriteUpdated(i) = False

@@ -13,7 +13,7 @@ Partial Public NotInheritable Class User_artists
     ''' selected artist by display text and fills the fields from the AppState arrays at that
     ''' artist's index. Nothing happens when no item is selected.
     ''' </summary>
-    Private Sub LoadArtistDetails(ByVal e As Object, ByVal as1 As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub LoadArtistDetails(ByVal e As Object, ByVal as1 As System.Windows.Controls.SelectionChangedEventArgs) Handles ArtistsListBox.SelectionChanged
 
         ' Both cultures stay fr-FR on the UI thread after this method returns. Stored values
         ' assigned to Text properties are converted to strings under this culture, so numeric

@@ -13,7 +13,7 @@ Partial Public NotInheritable Class User_artists
     ''' artist into the first free AppState index: settings, six stat grids with their rounded
     ''' averages, and reset derived values.
     ''' </summary>
-    Private Sub OnSaveArtist(sender As Object, e As RoutedEventArgs)
+    Private Sub OnSaveArtist(sender As Object, e As RoutedEventArgs) Handles bSave.Click
         ' CInt, CLng and CDate below parse control text with the thread culture, so pinning en-US
         ' keeps number and date parsing the same on every machine. The culture is not restored
         ' afterwards, so it stays in force on this thread after the handler returns.

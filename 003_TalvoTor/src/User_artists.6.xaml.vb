@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_artists
     ''' fixed order. A selection matching no branch leaves the list empty. The same is true when the
     ''' selection is cleared.
     ''' </summary>
-    Private Sub OnCategoryChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnCategoryChanged(sender As Object, e As SelectionChangedEventArgs) Handles Border01.SelectionChanged
         ' The culture is set on the current thread before the Try, so it stays in effect after
         ' this handler returns and applies to everything else that runs on that thread. If the
         ' culture name from the table is not a valid culture, the CultureInfo constructor throws

@@ -16,7 +16,7 @@ Partial Class User_artists
     ''' the user answers Yes. An entry equal to the table string checked below is dropped from the
     ''' list with no prompt and no stored slot touched.
     ''' </summary>
-    Private Sub DeleteSelectedArtist(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub DeleteSelectedArtist(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bDeleteArtist.Click
         ' Sets both the formatting culture and the UI culture on the calling thread. Both stay in
         ' effect after this handler returns. CStr on dates and numbers further down formats with
         ' this culture.

@@ -8,7 +8,7 @@ Partial Public Class User_artists
     ''' Handler that copies the record value for the selected group and number into every numeric
     ''' field of the panel. Each assignment repeats the lookup with the same pair of keys.
     ''' </summary>
-    Private Sub RefreshInputTexts(sender As Object, e As RoutedEventArgs)
+    Private Sub RefreshInputTexts(sender As Object, e As RoutedEventArgs) Handles ArtistLabel03.ValueChanged, ArtistLabel04.ValueChanged
         ' Any exception ends the refresh silently. Fields set before the failing line keep their
         ' new text and the rest keep their old text, so the order of the lines below decides which
         ' fields get updated.

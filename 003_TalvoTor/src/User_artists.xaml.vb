@@ -3,7 +3,6 @@ Imports System.Windows.Controls
 Imports System.Windows.Threading
 Imports Xceed.Wpf.Toolkit
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public NotInheritable Class User_artists
     Inherits UserControl
 
@@ -29,7 +28,6 @@ Partial Public NotInheritable Class User_artists
     ''' setting it to Nothing detaches them.
     ''' </summary>
     Friend WithEvents lArtists As ListBox
-    Friend WithEvents bDeleteArtist As Button
     Friend WithEvents bNewArtist As Button
     Friend WithEvents bPersonal As Button
     Friend WithEvents bReputation As Button
@@ -169,7 +167,6 @@ Partial Public NotInheritable Class User_artists
     Friend WithEvents iInstagram As IntegerUpDown
     Friend WithEvents Label248 As Label
     Friend WithEvents iAmbition As IntegerUpDown
-    Friend WithEvents bSave As Button
     Friend WithEvents cReputation As Canvas
     Friend WithEvents bArt_Africa As Button
     Friend WithEvents Label1 As Label
