@@ -1071,14 +1071,12 @@ Module AppState
     Public BandCounter9(500), BandCurrent01(500), BandCurrent02(500), BandCurrent03(500), BandCurrent04(500), BandCurrent05(500) As Integer
     Public BandCurrent06(500), BandCurrent07(500), BandCurrent08(500), BandCurrent09(500), BandCurrent10(500), BandCurrent11(500) As Integer
     Public BandCurrent12(500), BandCurrent13(500), BandCurrent14(500), BandCurrent15(500), BandCurrent16(500), BandCurrent17(500) As Integer
-    Public BandExtFieldA(500), BandExtFieldC(500), BandExtraValueA(500), BandExtraValueB(500), BandFieldA(500), BandFieldB(500) As Integer
-    Public BandFieldC(500), BandFieldF(500), BandGroup1Average(500), BandGroup2Average(500), BandGroup3Average(500), BandGroup4Average(500) As Integer
-    Public BandGroup5Average(500), BandGroup6Average(500), BandItemValue(500), BandLabelCounts(500), BandLimitB(500), BandLinkCount(500) As Integer
-    Public BandNumberA(500), BandNumberB(500), BandNumberC(500), BandPercentA(500), BandPercentB(500), BandPltValueA(500) As Integer
+    Public BandExtraValueA(500), BandExtraValueB(500) As Integer
+    Public BandGroup1Average(500), BandGroup2Average(500), BandGroup3Average(500), BandGroup4Average(500) As Integer
+    Public BandGroup5Average(500), BandGroup6Average(500), BandItemValue(500), BandLabelCounts(500), BandLinkCount(500) As Integer
+    Public BandNumberB(500), BandNumberC(500), BandPercentA(500), BandPercentB(500), BandPltValueA(500) As Integer
     Public BandPltValueB(500), BandPrimaryValue(500), BandSecondaryValue(500), BandSeriesCount1(500), BandSeriesCount2(500), BandSeriesCount3(500) As Integer
-    Public BandSetting02(500), BandSetting03(500), BandSetting04(500), BandSetting05(500), BandSetting06(500), BandSetting07(500) As Integer
-    Public BandSetting08(500), BandSetting09(500), BandSetting10(500), BandSetting11(500), BandSetting12(500), BandSetting13(500) As Integer
-    Public BandSetting14(500), BandSetting15(500), BandSetting16(500), BandSetting17(500), BandStatusLongA(500), BandStatusLongB(500) As Integer
+    Public BandStatusLongA(500), BandStatusLongB(500) As Integer
     Public BandStdValueA(500), BandStdValueB(500), BandTotal01(500), BandTotal02(500), BandTotal03(500), BandTotal04(500) As Integer
     Public BandTotal05(500), BandTotal06(500), BandTotal07(500), BandTotal08(500), BandTotal09(500), BandTotal10(500) As Integer
     Public BandTotal11(500), BandTotal12(500), BandTotal13(500), BandTotal14(500), BandTotal15(500), BandTotal16(500) As Integer
@@ -1087,24 +1085,23 @@ Module AppState
     Public BandTotal29(500), BandTotal30(500), BandTotal31(500), BandTotal32(500), BandTotal33(500), BandTotal34(500) As Integer
     Public RecordAll(8000), RecordPltCounter(8000), RecordPltLongA(8000), RecordPltLongB(8000), RecordPltValue(8000), RecordVa(8000) As Integer
     Public RecordValueA(8000), RecordValueB(8000), RecordValueC(8000) As Integer
-    Public BandExtFieldB(500), BandExtFieldD(500), BandExtFieldE(500), BandFieldD(500), BandFieldE(500), BandLimitA(500) As Long
     Public BandPltLongA(500), BandPltLongB(500), BandPltLongC(500), BandRangeA(500), BandRangeAMax(500), BandRangeB(500) As Long
-    Public BandRangeBMax(500), BandRangeC(500), BandRangeCMax(500), BandSetting01(500), BandStdLongA(500), BandStdLongB(500) As Long
+    Public BandRangeBMax(500), BandRangeC(500), BandRangeCMax(500), BandStdLongA(500), BandStdLongB(500) As Long
     Public RecordDue(8000), RecordLongA(8000), RecordPltLong(8000) As Long
     Public afn(500), afx(500), BandAntennas(500), BandCategories(500), BandCodes(500), BandItemNames(500) As String
-    Public BandItemTypes(500), BandNames(500), BandNoteA(500), BandNoteB(500), BandNoteC(500), BandNoteD(500) As String
+    Public BandNames(500), BandNoteA(500), BandNoteB(500), BandNoteC(500), BandNoteD(500) As String
     Public BandNoteE(500), BandNoteF(500), BandNoteG(500), BandNoteH(500), BandNoteI(500), BandNoteJ(500) As String
-    Public BandOptionNames(500), BandOptions(500), BandPltNames(500), BandPowerTables(500), BandSequences(500), BandStatusTextA(500) As String
-    Public BandStatusTextB(500), BandSubTypes(500), BandTargets(500), TypeImagePaths(500), TypeNames(500) As String
+    Public BandOptionNames(500), BandOptions(500), BandPltNames(500), BandPowerTables(500), BandStatusTextA(500) As String
+    Public BandStatusTextB(500), TypeImagePaths(500), TypeNames(500) As String
     Public RecordBandNames(8000), RecordPltNames(8000) As String
     Public BandSlotFlags(500, 5) As Boolean
     Public BandSlotDates(500, 5) As Date
     Public BandGroup1History(500, 11), BandGroup2History(500, 11), BandGroup3History(500, 11), BandGroup4History(500, 11), BandGroup5History(500, 11), BandGroup6History(500, 11) As Integer
-    Public BandGroup1Values(500, 28), BandGroupA(500, 28) As Integer
-    Public BandGroup2Values(500, 34), BandGroupB(500, 34) As Integer
-    Public BandGroup3Values(500, 8), BandGroup6Values(500, 8), BandGroupC(500, 8), BandGroupF(500, 8), Val_pftx(500, 8) As Integer
-    Public BandGroup4Values(500, 38), BandGroupD(500, 38) As Integer
-    Public BandGroup5Values(500, 16), BandGroupE(500, 16) As Integer
+    Public BandGroup1Values(500, 28) As Integer
+    Public BandGroup2Values(500, 34) As Integer
+    Public BandGroup3Values(500, 8), BandGroup6Values(500, 8), Val_pftx(500, 8) As Integer
+    Public BandGroup4Values(500, 38) As Integer
+    Public BandGroup5Values(500, 16) As Integer
     Public BandSeries1(500, 5), BandSeries10(500, 5), BandSeries11(500, 5), BandSeries2(500, 5), BandSeries3(500, 5), BandSeries4(500, 5) As Integer
     Public BandSeries5(500, 5), BandSeries6(500, 5), BandSeries7(500, 5), BandSeries8(500, 5), BandSeries9(500, 5), BandSlotValues(500, 5) As Integer
     Public Val_pftl(500, 35) As Integer
@@ -1119,7 +1116,7 @@ Module AppState
     Public abw(8000), abz(8000), ace(8000), acl(8000), acm(8000), acn(8000) As Boolean
     Public aco(8000), acp(8000), acq(8000), adv(8000), aee(8000), ael(8000) As Boolean
     Public ContractFlags(8000), DailyFlags(8000), FavoriteUpdated(8000), FixedRates(8000), HasAgency(8000), HasVehicle(8000) As Boolean
-    Public Linked(8000), Resident(8000), ShareFavoriteUpdated(8000), ShowOnline(8000), SwapFavoriteUpdated(8000), ut(8000) As Boolean
+    Public Resident(8000), ShareFavoriteUpdated(8000), ShowOnline(8000), SwapFavoriteUpdated(8000), ut(8000) As Boolean
     Public uw(8000), uy(8000), WantedFavoriteUpdated(8000), wv(8000), yb(8000), yn(8000) As Boolean
     Public yp(8000), yr(8000) As Boolean
     Public abo(8000), abp(8000), acg(8000), adu(8000), aem(8000), FavoriteDates(8000) As Date
@@ -1127,11 +1124,11 @@ Module AppState
     Public zi(8000) As Date
     Public aaz(8000), abe(8000), abf(8000), abj(8000), abk(8000), abs(8000) As Integer
     Public abt(8000), aca(8000), adm(8000), adn(8000), adw(8000), aen(8000) As Integer
-    Public ContractValues1(8000), ContractValues2(8000), Detail01(8000), Detail05(8000), Detail06(8000), Detail07(8000) As Integer
+    Public ContractValues2(8000), Detail01(8000), Detail05(8000), Detail06(8000), Detail07(8000) As Integer
     Public Detail08(8000), Detail09(8000), Detail10(8000), Detail11(8000), Detail12(8000), Detail13(8000) As Integer
     Public Detail14(8000), Detail15(8000), Detail16(8000), Detail17(8000), Detail18(8000), Extra1(8000) As Integer
-    Public Extra2(8000), Extra3(8000), FirstValues1(8000), FirstValues2(8000), FirstValues3(8000), FixedValues1(8000) As Integer
-    Public FixedValues3(8000), Hours(8000), PersonnelTypes(8000), RateValues1(8000), RateValues2(8000), RateValues4(8000) As Integer
+    Public Extra2(8000), Extra3(8000), FirstValues1(8000), FirstValues2(8000), FirstValues3(8000) As Integer
+    Public PersonnelTypes(8000) As Integer
     Public SecondValues(8000), vb(8000), vc(8000), vd(8000), ve(8000), vf(8000) As Integer
     Public vg(8000), vh(8000), vi(8000), vj(8000), vk(8000), vl(8000) As Integer
     Public vm(8000), vn(8000), vo(8000), vp(8000), vq(8000), vr(8000) As Integer
@@ -1148,18 +1145,17 @@ Module AppState
     Public aap(8000), aaq(8000), aar(8000), aas(8000), aat(8000), aau(8000) As Long
     Public aav(8000), abn(8000), abu(8000), acb(8000), acc(8000), acd(8000) As Long
     Public aef(8000), aeg(8000), aeh(8000), aei(8000), aej(8000), aek(8000) As Long
-    Public Detail02(8000), Detail03(8000), Detail04(8000), FixedValues2(8000), FixedValues4(8000), FixedValues5(8000) As Long
-    Public Limits(8000), RateValues3(8000), Totals1(8000), Totals2(8000), xw(8000) As Long
+    Public xw(8000) As Long
     Public xx(8000), xy(8000), ye(8000), yf(8000), ys(8000), yv(8000) As Long
     Public yw(8000), zr(8000), zs(8000), zt(8000), zu(8000), zw(8000) As Long
     Public zx(8000), zy(8000), zz(8000) As Long
     Public aaw(8000), aay(8000), aba(8000), abb(8000), abg(8000), abr(8000) As String
     Public abx(8000), aby(8000), acf(8000), acr(8000), acs(8000), act(8000) As String
-    Public acu(8000), acv(8000), acy(8000), acz(8000), adt(8000), Agencies(8000) As String
+    Public acu(8000), acv(8000), acy(8000), acz(8000), adt(8000) As String
     Public ape(8000), BrandNames(8000), Categories(8000), Codes(8000) As String
-    Public ContractPeriods(8000), ContractSlots(8000), ContractTypes(8000), DailyRates(8000), Favorites(8000), Instruments(8000) As String
-    Public Levels(8000), LinkedNames(8000), LogoFiles(8000), LogoNames(8000), PayModes(8000), Periods(8000) As String
-    Public Roles(8000), ShareFavorites(8000), ShareNames(8000) As String
+    Public ContractPeriods(8000), ContractTypes(8000), DailyRates(8000), Favorites(8000), Instruments(8000) As String
+    Public Levels(8000), LogoFiles(8000), LogoNames(8000), PayModes(8000), Periods(8000) As String
+    Public ShareFavorites(8000), ShareNames(8000) As String
     Public SwapFavorites(8000), SwapNames(8000), sz(8000), um(8000), un(8000), uo(8000) As String
     Public up(8000), uq(8000), ur(8000), uu(8000), uv(8000), ux(8000) As String
     Public uz(8000), VehicleTexts(8000), VehicleTypes(8000), WantedFavorites(8000), WantedNames(8000), ws(8000) As String
@@ -1177,5 +1173,74 @@ Module AppState
     Public adf(8000, 38), us(8000, 38), wt(8000, 38) As String
     Public Genres(8000, 2) As String
     Public Regions(8000, 1) As String
+
+    ''' <summary>
+    ''' The same tables under the names that the screens load them by: each name below is the table
+    ''' that the save writes under the name after the equals sign, so a saved band or artist loads
+    ''' back as it was saved.
+    ''' </summary>
+    Public Agencies As String() = ux
+    Public ContractSlots As String() = aby
+    Public ContractValues1 As Integer() = abs
+    Public Detail02 As Integer() = vc
+    Public FixedValues5 As Long() = yw
+    Public Detail03 As Integer() = vd
+    Public Limits As Long() = xw
+    Public Detail04 As Integer() = ve
+    Public RateValues3 As Long() = xy
+    Public FixedValues1 As Integer() = yu
+    Public FixedValues3 As Integer() = yt
+    Public FixedValues2 As Long() = ys
+    Public Totals1 As Integer() = abj
+    Public FixedValues4 As Long() = yv
+    Public Totals2 As Integer() = abk
+    Public Hours As Integer() = xu
+    Public LinkedNames As String() = uu
+    Public RateValues1 As Integer() = xs
+    Public RateValues2 As Integer() = xt
+    Public RateValues4 As Integer() = xz
+    Public Roles As String() = uo
+    Public Linked As Boolean() = ut
+    Public BandGroupA As Integer(,) = BandGroup1Values
+    Public BandGroupB As Integer(,) = BandGroup2Values
+    Public BandGroupC As Integer(,) = BandGroup3Values
+    Public BandGroupD As Integer(,) = BandGroup4Values
+    Public BandGroupE As Integer(,) = BandGroup5Values
+    Public BandGroupF As Integer(,) = BandGroup6Values
+    Public BandSetting01 As Integer() = BandBase01
+    Public BandSetting02 As Integer() = BandBase02
+    Public BandSetting03 As Integer() = BandBase03
+    Public BandSetting04 As Integer() = BandBase04
+    Public BandSetting05 As Integer() = BandBase05
+    Public BandSetting06 As Integer() = BandBase06
+    Public BandSetting07 As Integer() = BandBase07
+    Public BandSetting08 As Integer() = BandBase08
+    Public BandSetting09 As Integer() = BandBase09
+    Public BandSetting10 As Integer() = BandBase10
+    Public BandSetting11 As Integer() = BandBase11
+    Public BandSetting12 As Integer() = BandBase12
+    Public BandSetting13 As Integer() = BandBase13
+    Public BandSetting14 As Integer() = BandBase14
+    Public BandSetting15 As Integer() = BandBase15
+    Public BandSetting16 As Integer() = BandBase16
+    Public BandSetting17 As Integer() = BandBase17
+    Public BandItemTypes As String() = BandItemNames
+    Public BandSequences As String() = BandPowerTables
+    Public BandSubTypes As String() = BandOptionNames
+    Public BandLimitB As Integer() = BandAntennaValue
+    Public BandNumberA As Long() = BandRangeA
+    Public BandExtFieldA As Integer() = BandPltValueB
+    Public BandExtFieldB As Long() = BandPltLongA
+    Public BandExtFieldC As Integer() = BandPltValueA
+    Public BandExtFieldD As Long() = BandPltLongB
+    Public BandExtFieldE As Long() = BandPltLongC
+    Public BandFieldA As Integer() = BandPrimaryValue
+    Public BandFieldB As Integer() = BandSecondaryValue
+    Public BandFieldC As Integer() = BandStdValueA
+    Public BandFieldD As Long() = BandStdLongA
+    Public BandFieldE As Long() = BandStdLongB
+    Public BandLimitA As Integer() = BandItemValue
+    Public BandFieldF As Integer() = BandStdValueB
+    Public BandTargets As String() = BandPltNames
 
 End Module
