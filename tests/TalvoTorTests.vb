@@ -51,7 +51,7 @@ Public Class TalvoTorTests
 
     <Fact>
     Public Sub ScreensStartFromEmptyTablesOfTheirBounds()
-        ' Nothing names the editor's data yet, so the artist screen does not fill its lists.
+        ' Until the main window names the editor's database in sv, the artist screen skips djk.
         Assert.True(String.IsNullOrEmpty(TalvoTor.AppState.sv))
         Assert.Equal(500, UBound(TalvoTor.AppState.BandNames))
         Assert.Equal(8000, UBound(TalvoTor.AppState.Prefixes))
