@@ -16,6 +16,7 @@ Partial Public Class Login_page
         ' The title menu builds its page names from these.
         If GameState.folder_ = String.Empty Then GameState.folder_ = "/BelriZo;component/"
         If GameState.newgame_ = String.Empty Then GameState.newgame_ = "NewGamePopup.xaml"
+        If GameState.loadgame_ = String.Empty Then GameState.loadgame_ = "User_LoadGame.xaml"
         ScreenHost.Content = New User_first
         FlagTimer.Interval = TimeSpan.FromMilliseconds(100)
         FlagTimer.Start()
@@ -93,6 +94,12 @@ Partial Public Class Login_page
                 ElseIf ScreenHost.Content IsNot Nothing Then
                     CType(ScreenHost.Content, FrameworkElement).Visibility = Visibility.Visible
                 End If
+            End If
+            ' The load screen hands back to the title menu, or to the game once a save is loaded.
+            If LoadGameState.OnlyCopyfinishLoadGame = True Then
+                LoadGameState.OnlyCopyfinishLoadGame = False
+                If LoadGameState.LoadMainWindowAfterSyncFinishState = LoadGameState.PageGamePentagramm Then ScreenMenu.Visibility = Visibility.Visible
+                ShowPage(LoadGameState.LoadMainWindowAfterSyncFinishState)
             End If
             ' The new world is built: the game's home screen and the screen entries come up.
             If RecordStore.NewGameState = True Then
