@@ -1,5 +1,5 @@
-' The game's global records: every table and value the screens, turns and data files share.
-' Rows are kept in fixed arrays; a bound covers the highest index the code reaches.
+' The game's global records: every table and value that the screens, the turns and the data
+' files share, in fixed arrays whose bounds cover the highest index the code reaches.
 Module RecordStore
     Public [to] As Integer
     Public _FactorDay(150) As Double
@@ -7,130 +7,130 @@ Module RecordStore
     Public _MaterialType(150) As String
     Public _Password As Object
     Public _StopWindowCalling As Boolean
-    Public aaa(500) As Integer
+    Public aaa(2000) As Integer
     Public aaArrangement(200, 15) As String
     Public aaArtist(200, 15) As Boolean
-    Public aab(500) As Boolean
-    Public aac(500) As Integer
+    Public aab(2000) As Boolean
+    Public aac(2000) As Integer
     Public aaComposition(200, 15) As String
-    Public aad(500) As Integer
-    Public aae(500) As Integer
-    Public aaf(500) As Integer
-    Public aag(500) As Long
-    Public aah(500) As Long
-    Public aai(500) As Long
-    Public aaj(500) As Long
-    Public aak(500, 11) As Integer
-    Public aal(500, 11) As Integer
-    Public aam(500, 11) As Integer
-    Public aan(500, 11) As Integer
-    Public aao(500) As Integer
-    Public aap(500) As Integer
+    Public aad(2000) As Integer
+    Public aae(2000) As Integer
+    Public aaf(2000) As Integer
+    Public aag(2000) As Long
+    Public aah(2000) As Long
+    Public aai(2000) As Long
+    Public aaj(2000) As Long
+    Public aak(2000, 11) As Integer
+    Public aal(2000, 11) As Integer
+    Public aam(2000, 11) As Integer
+    Public aan(2000, 11) As Integer
+    Public aao(2000) As Integer
+    Public aap(2000) As Integer
     Public aaProduction(200, 15) As String
-    Public aaq(500) As Long
-    Public aar(500) As Long
+    Public aaq(2000) As Long
+    Public aar(2000) As Long
     Public aaRelease(200, 15) As String
-    Public aas(500) As Integer
+    Public aas(2000) As Integer
     Public aaSongTitle(200, 15) As String
-    Public aat(500) As Long
+    Public aat(2000) As Long
     Public aaTechnical(200, 15) As Integer
     Public aaTone(200, 15) As Integer
-    Public aau(500) As Long
-    Public aav(500) As Long
+    Public aau(2000) As Long
+    Public aav(2000) As Long
     Public aaVocalist(200, 15) As Integer
-    Public aaw(500) As Date
-    Public aax(500) As Boolean
-    Public aay(500) As String
-    Public aaz(500) As String
-    Public aba(500) As Long
-    Public abb(500) As Long
+    Public aaw(2000) As Date
+    Public aax(2000) As Boolean
+    Public aay(2000) As String
+    Public aaz(2000) As String
+    Public aba(2000) As Long
+    Public abb(2000) As Long
     Public abc(500) As Boolean
     Public abd(500) As Integer
     Public abe(500) As Boolean
     Public abf(500) As Integer
-    Public abg(500) As Long
-    Public abh(500) As Long
-    Public abi(500) As Long
-    Public abj(500) As Long
-    Public abk(500) As Long
-    Public abl(500) As Long
-    Public abm(500) As Long
-    Public abn(500) As Long
-    Public abo(500) As Long
-    Public abp(500) As Long
-    Public abq(500) As Long
-    Public abr(500) As Long
-    Public abs(500) As Long
-    Public abt(500) As Long
-    Public abu(500) As Long
-    Public abv(500) As Long
-    Public abw(500) As Integer
-    Public abx(500) As Integer
-    Public aby(500) As Integer
-    Public abz(500) As Integer
-    Public aca(500) As Integer
-    Public acb(500) As Integer
-    Public acc(500) As Integer
-    Public AccIbis(1000) As Integer
-    Public AccName(1000) As String
-    Public AccountCode(1000) As String
+    Public abg(2000) As Long
+    Public abh(3000) As Long
+    Public abi(2000) As Long
+    Public abj(3000) As Long
+    Public abk(2000) As Long
+    Public abl(3000) As Long
+    Public abm(2000) As Long
+    Public abn(3000) As Long
+    Public abo(2000) As Long
+    Public abp(3000) As Long
+    Public abq(2000) As Long
+    Public abr(3000) As Long
+    Public abs(2000) As Long
+    Public abt(3000) As Long
+    Public abu(2000) As Long
+    Public abv(3000) As Long
+    Public abw(2000) As Integer
+    Public abx(2000) As Integer
+    Public aby(2000) As Integer
+    Public abz(2000) As Integer
+    Public aca(2000) As Integer
+    Public acb(2000) As Integer
+    Public acc(2000) As Integer
+    Public AccIbis(2000) As Integer
+    Public AccName(2000) As String
+    Public AccountCode(2000) As String
     Public AccountPoints(300) As String
-    Public Accounts(1000) As Object
-    Public AccPG150(1000) As Integer
-    Public AccPrio(1000) As Integer
-    Public AccPrioN(1000) As Integer
-    Public AccPT10(1000) As Integer
-    Public AccPTransfert(1000) As Object
-    Public AccRank(1000) As Integer
-    Public AccRef(1000) As String
-    Public AccType(1000) As String
-    Public acd(500) As Integer
-    Public ace(500) As Integer
-    Public acf(500) As Date
-    Public acg(500) As Date
-    Public ach(500) As Boolean
-    Public aci(500) As String
-    Public acj(500) As Integer
-    Public ack(500) As Integer
-    Public acl(500) As Integer
-    Public acm(500) As Integer
-    Public acn(500) As String
-    Public aco(500, 500) As String
-    Public acp(500) As String
-    Public acq(500) As Integer
-    Public acr(500) As String
-    Public acs(500) As Boolean
-    Public act(500) As Boolean
-    Public ActionBy(1000) As String
-    Public ActionTo(1000) As String
-    Public Active(1000) As Boolean
+    Public Accounts(2000) As Object
+    Public AccPG150(2000) As Integer
+    Public AccPrio(2000) As Integer
+    Public AccPrioN(2000) As Integer
+    Public AccPT10(2000) As Integer
+    Public AccPTransfert(2000) As Object
+    Public AccRank(2000) As Integer
+    Public AccRef(2000) As String
+    Public AccType(2000) As String
+    Public acd(2000) As Integer
+    Public ace(2000) As Integer
+    Public acf(2000) As Date
+    Public acg(2000) As Date
+    Public ach(2000) As Boolean
+    Public aci(2000) As String
+    Public acj(2000) As Integer
+    Public ack(2000) As Integer
+    Public acl(2000) As Integer
+    Public acm(2000) As Integer
+    Public acn(2000) As String
+    Public aco(2000, 500) As String
+    Public acp(2000) As String
+    Public acq(2000) As Integer
+    Public acr(2000) As String
+    Public acs(2000) As Boolean
+    Public act(2000) As Boolean
+    Public ActionBy(2000) As String
+    Public ActionTo(2000) As String
+    Public Active(2000) As Boolean
     Public ActiveCounts(300) As String
-    Public ActiveKind(1000) As String
-    Public ActiveLevel(1000) As Integer
-    Public ActiveMaxLevel(1000) As Integer
+    Public ActiveKind(250) As String
+    Public ActiveLevel(250) As Integer
+    Public ActiveMaxLevel(250) As Integer
     Public ActiveName As String
     Public ActiveOnlyFilter As Boolean
-    Public ActiveSession As Object
-    Public ActiveUser As Object
-    Public ActiveValue(1000) As Long
+    Public ActiveSession As String
+    Public ActiveUser As String
+    Public ActiveValue(250) As Long
     Public ActivityClosed(170) As Boolean
     Public ActivityNames(170) As String
     Public ActivityOwners(170) As String
     Public ActivityTypes(170) As String
     Public ActivityUnits(170) As Object
-    Public acu(500) As Integer
-    Public acv(500) As String
+    Public acu(2000) As Integer
+    Public acv(2000) As String
     Public acw(500) As String
-    Public acx(1000, 1000) As String
+    Public acx(3000, 1000) As String
     Public acy(500) As Integer
     Public acz(500) As Integer
     Public ada(500) As Boolean
     Public adb(500) As Boolean
     Public adc(500) As Boolean
-    Public AdditionCount As Double
-    Public AdditionItems(1000, 100) As String
-    Public AdditionNames(1000) As String
-    Public AdditionOwners(1000) As String
+    Public AdditionCount As Integer = 2000
+    Public AdditionItems(2000, 1000) As String
+    Public AdditionNames(2000) As String
+    Public AdditionOwners(2000) As String
     Public ade(500) As Boolean
     Public adf(2000) As Integer
     Public adg(2000) As String
@@ -142,7 +142,7 @@ Module RecordStore
     Public adm(2000) As Integer
     Public AdminFirstName As String
     Public AdminLastName As String
-    Public adminpricetaked(1000) As Long
+    Public adminpricetaked(500) As Long
     Public adn(2000) As Integer
     Public ado(2000, 5) As String
     Public adp(2000, 5) As Boolean
@@ -185,18 +185,18 @@ Module RecordStore
     Public afa(2000) As Long
     Public afb(2000, 3) As Integer
     Public afc(2000, 3) As String
-    Public afd(2000) As Date
+    Public afd(30000) As Date
     Public afe(2000) As Date
     Public aff(2000) As Date
-    Public affAggressive(1000) As Long
-    Public affBorn(1000) As Date
-    Public affConformist(1000) As Long
-    Public affEdu(1000) As String
-    Public affHelpful(1000) As Long
-    Public affMaterialistic(1000) As Long
-    Public affName(1500) As String
-    Public affSex(1000) As String
-    Public affSpy(1000) As Integer
+    Public affAggressive(1500) As Long
+    Public affBorn(1500) As Date
+    Public affConformist(1500) As Long
+    Public affEdu(1500) As String
+    Public affHelpful(1500) As Long
+    Public affMaterialistic(1500) As Long
+    Public affName(2000) As String
+    Public affSex(1500) As String
+    Public affSpy(1500) As Integer
     Public afg(2000) As Date
     Public afh(2000) As Long
     Public afi(2000) As Long
@@ -222,20 +222,20 @@ Module RecordStore
     Public agc(2000) As Integer
     Public agd(2000) As Integer
     Public age(2000) As Integer
-    Public AgencyBudgetBase(1000) As Long
-    Public AgencyBudgetExtra(1000) As Long
-    Public AgencyInitial(1000) As String
-    Public AgencyKey(1000) As String
-    Public AgencyMaxIndex As Double
-    Public AgencyName(1000) As String
-    Public AgencyRatingBase(1000) As Long
-    Public AgencyRatingExtra(1000) As Long
-    Public AgencyServiceBase(1000) As Long
-    Public AgencyServiceExtra(1000) As Long
-    Public AgencyTimeBase(1000) As Long
-    Public AgencyTimeExtra(1000) As Long
-    Public AgentNames(1000) As String
-    Public AgentNotes(1000) As String
+    Public AgencyBudgetBase(2000) As Long
+    Public AgencyBudgetExtra(2000) As Long
+    Public AgencyInitial(2000) As String
+    Public AgencyKey(2000) As String
+    Public AgencyMaxIndex As Integer = 2000
+    Public AgencyName(2000) As String
+    Public AgencyRatingBase(2000) As Long
+    Public AgencyRatingExtra(2000) As Long
+    Public AgencyServiceBase(2000) As Long
+    Public AgencyServiceExtra(2000) As Long
+    Public AgencyTimeBase(2000) As Long
+    Public AgencyTimeExtra(2000) As Long
+    Public AgentNames(2000) As String
+    Public AgentNotes(2000) As String
     Public agf(2000) As Integer
     Public agg(2000) As Integer
     Public agh(2000) As Integer
@@ -362,14 +362,14 @@ Module RecordStore
     Public akz(2000) As Long
     Public ala(2000) As Long
     Public alb(2000) As Integer
-    Public AlbumCost(1000) As Double
+    Public AlbumCost(2000) As Double
     Public AlbumCrafter(200) As Integer
     Public AlbumCraftsman(200) As Integer
     Public AlbumExported(200) As Boolean
     Public AlbumGenre(200) As String
     Public AlbumGenres(2000) As String
     Public AlbumIds(2000) As String
-    Public AlbumIncharge(1000) As String
+    Public AlbumIncharge(2000) As String
     Public AlbumLabel(200) As String
     Public AlbumLabels(2000) As String
     Public AlbumManual(200) As Boolean
@@ -389,9 +389,9 @@ Module RecordStore
     Public alc(2000) As Integer
     Public ald(2000) As Integer
     Public ale(2000) As Integer
-    Public AlertIds(1000) As String
-    Public AlertMaxIndex As Double
-    Public AlertOwners(1000) As String
+    Public AlertIds(2000) As String
+    Public AlertMaxIndex As Integer = 2000
+    Public AlertOwners(2000) As String
     Public alf(2000) As Integer
     Public alg(2000) As Integer
     Public alh(2000) As Integer
@@ -400,32 +400,32 @@ Module RecordStore
     Public alk(2000) As Object
     Public all(2000) As String
     Public allKanjiList(1000) As Object
-    Public allKanjiList2(1000) As String
-    Public allKanjiList3(1000) As String
+    Public allKanjiList2(2000) As String
+    Public allKanjiList3(2000) As String
     Public allKanjiListBool(1000) As Boolean
     Public allKanjiListString(1000) As String
-    Public AllUsernames(1000) As String
-    Public AllUsernamesCount As Double
-    Public AllUsersurnames(1000) As String
-    Public AllUsersVotes(1000) As String
+    Public AllUsernames(2000) As String
+    Public AllUsernamesCount As Integer = 2000
+    Public AllUsersurnames(2000) As String
+    Public AllUsersVotes(2000) As String
     Public alm(2000, 3) As String
     Public aln(2000) As Long
     Public alo(2000) As Long
     Public alp(2000) As Integer
     Public alq(2000) As Boolean
     Public alr(200) As String
-    Public als(200) As Object
+    Public als(2000) As Object
     Public alt(200) As Object
-    Public AltKb1Scores(1000) As Integer
-    Public AltKb2Scores(1000) As Integer
-    Public AltKb3Scores(1000) As Integer
-    Public AltKb4Scores(1000) As Integer
-    Public AltPrimaryTotals(1000) As Double
-    Public AltRatings1(1000) As Double
-    Public AltRatings2(1000) As Double
-    Public AltRatings3(1000) As Double
-    Public AltRatings4(1000) As Double
-    Public AltSecondaryTotals(1000) As Double
+    Public AltKb1Scores(2000) As Integer
+    Public AltKb2Scores(2000) As Integer
+    Public AltKb3Scores(2000) As Integer
+    Public AltKb4Scores(2000) As Integer
+    Public AltPrimaryTotals(2000) As Double
+    Public AltRatings1(2000) As Double
+    Public AltRatings2(2000) As Double
+    Public AltRatings3(2000) As Double
+    Public AltRatings4(2000) As Double
+    Public AltSecondaryTotals(2000) As Double
     Public alu(200) As Object
     Public alv(200) As String
     Public alw(200) As Integer
@@ -433,21 +433,21 @@ Module RecordStore
     Public aly(200) As Integer
     Public alz(200) As Integer
     Public ama(200) As Boolean
-    Public aManagementActionCost(1000) As Long
-    Public aManagementActionsTaken(1000) As Long
-    Public aManagementExperience(1000) As Integer
-    Public aManagementExpLast(1000) As String
-    Public aManagementExpPos(1000) As Boolean
-    Public amb(200, 15) As String
-    Public Ambition(1000) As Integer
+    Public aManagementActionCost(2000) As Long
+    Public aManagementActionsTaken(2000) As Long
+    Public aManagementExperience(2000) As Integer
+    Public aManagementExpLast(2000) As String
+    Public aManagementExpPos(2000) As Boolean
+    Public amb(2000, 15) As String
+    Public Ambition(2000) As Integer
     Public amc(200, 15) As Boolean
-    Public amd(200, 15) As String
-    Public ame(200, 15) As Object
-    Public amf(200, 15) As Object
-    Public amg(200, 15) As Object
-    Public amh(200, 15) As Integer
-    Public ami(200, 15) As Integer
-    Public amj(200, 15) As Integer
+    Public amd(2000, 15) As String
+    Public ame(2000, 15) As Object
+    Public amf(2000, 15) As Object
+    Public amg(2000, 15) As Object
+    Public amh(2000, 15) As Integer
+    Public ami(2000, 15) As Integer
+    Public amj(2000, 15) As Integer
     Public amk(200) As Boolean
     Public aml(200) As Boolean
     Public amm(200) As Integer
@@ -471,7 +471,7 @@ Module RecordStore
     Public anf(500) As String
     Public ang(500) As String
     Public anh(270) As Integer
-    Public ani(270) As String
+    Public ani(2000) As String
     Public anj(270) As Integer
     Public ank(270) As Integer
     Public anl(270) As Integer
@@ -480,16 +480,16 @@ Module RecordStore
     Public ano(270) As String
     Public anp(270) As String
     Public anq(270) As Long
-    Public anr(270) As Long
-    Public ans(250) As Boolean
-    Public AnswerOneFirstWeights(1000) As Integer
-    Public AnswerOneKeys(1000) As String
-    Public AnswerOneSecondWeights(1000) As Integer
-    Public AnswerOneThirdWeights(1000) As Integer
-    Public AnswerTwoFirstWeights(1000) As Integer
-    Public AnswerTwoKeys(1000) As String
-    Public AnswerTwoSecondWeights(1000) As Integer
-    Public AnswerTwoThirdWeights(1000) As Integer
+    Public anr(2000) As Long
+    Public ans(270) As Boolean
+    Public AnswerOneFirstWeights(500) As Integer
+    Public AnswerOneKeys(500) As String
+    Public AnswerOneSecondWeights(500) As Integer
+    Public AnswerOneThirdWeights(500) As Integer
+    Public AnswerTwoFirstWeights(270) As Integer
+    Public AnswerTwoKeys(270) As String
+    Public AnswerTwoSecondWeights(270) As Integer
+    Public AnswerTwoThirdWeights(270) As Integer
     Public ant(6000) As Integer
     Public anu(6000) As String
     Public anv(6000) As Object
@@ -507,17 +507,17 @@ Module RecordStore
     Public aoh(2000) As String
     Public aoi(2000) As String
     Public aoj(2000) As String
-    Public aok(2000) As Long
+    Public aok(2000) As Double
     Public aol(2000) As Long
     Public aom(2000) As Integer
     Public aon(2000) As Integer
     Public aoo(25) As Integer
     Public aop(25) As String
-    Public aoq(25) As Long
-    Public aor(25) As Long
+    Public aoq(2000) As Long
+    Public aor(2000) As Long
     Public aos(25) As Long
-    Public aot(25) As String
-    Public aou(25) As String
+    Public aot(2000) As String
+    Public aou(2000) As String
     Public aov(500) As Integer
     Public aow(500) As String
     Public aox(500) As Integer
@@ -539,7 +539,7 @@ Module RecordStore
     Public apn(1500) As Object
     Public apo(1500) As Object
     Public app(1500) As Object
-    Public Appearances(1000) As Integer
+    Public Appearances(2000) As Integer
     Public appndmessage(35000) As String
     Public apq(1500) As Integer
     Public apr(1500) As Integer
@@ -581,7 +581,7 @@ Module RecordStore
     Public arb(6000) As Integer
     Public arc(1000) As Integer
     Public ArchivedUsers_UserNames(250) As String
-    Public ArchiveLines(1000) As String
+    Public ArchiveLines(60000) As String
     Public ard(1000) As String
     Public are(1000) As String
     Public arf(1000) As String
@@ -599,37 +599,37 @@ Module RecordStore
     Public arr(1000) As Integer
     Public ars(1000) As Integer
     Public art(1000) As Integer
-    Public ArtBudgetLevel(1000) As Integer
-    Public ArtBudgetLevel2(1000) As Integer
-    Public ArtistCode(1000) As String
-    Public ArtistContractLabels(1000) As String
-    Public ArtistContractReleasesLeft(1000) As Integer
-    Public ArtistContractTerms(1000) As Integer
-    Public ArtistCount As Double
-    Public ArtistExposure(1000) As Object
-    Public ArtistFameAsia(1000) As Integer
-    Public ArtistFameEurope(1000) As Integer
-    Public ArtistFameNA(1000) As Integer
-    Public ArtistFameUK(1000) As Integer
-    Public ArtistFirstNames(1000) As Object
-    Public ArtistGeneral(1000, 15) As Double
-    Public ArtistLabelNames(1000) As Object
-    Public ArtistLastNames(1000) As Object
-    Public ArtistLastReleaseDates(1000) As Date
-    Public ArtistMaxIndex As Double
-    Public ArtistMoney(1000) As Long
+    Public ArtBudgetLevel(2000) As Integer
+    Public ArtBudgetLevel2(2000) As Integer
+    Public ArtistCode(2000) As String
+    Public ArtistContractLabels(2000) As String
+    Public ArtistContractReleasesLeft(2000) As Integer
+    Public ArtistContractTerms(2000) As Integer
+    Public ArtistCount As Integer = 2000
+    Public ArtistExposure(2000) As Object
+    Public ArtistFameAsia(2000) As Integer
+    Public ArtistFameEurope(2000) As Integer
+    Public ArtistFameNA(2000) As Integer
+    Public ArtistFameUK(2000) As Integer
+    Public ArtistFirstNames(2000) As Object
+    Public ArtistGeneral(2000, 15) As Double
+    Public ArtistLabelNames(2000) As Object
+    Public ArtistLastNames(2000) As Object
+    Public ArtistLastReleaseDates(2000) As Date
+    Public ArtistMaxIndex As Integer = 2000
+    Public ArtistMoney(2000) As Long
     Public ArtistNames(2000, 15) As String
-    Public ArtistProfessionalism(1000, 15) As Double
-    Public ArtistRank(1000) As Integer
-    Public ArtistReleases(1000, 1000) As String
+    Public ArtistProfessionalism(2000, 15) As Double
+    Public ArtistRank(2000) As Integer
+    Public ArtistReleases(2000, 1000) As String
     Public Artists(2000) As String
-    Public ArtistSharePercent(1000) As Double
-    Public ArtistSignedToLabel(1000) As Boolean
-    Public ArtistSongRecords(1000, 1000) As String
-    Public ArtistStyle(1000, 15) As Double
-    Public ArtistTier(1000) As Integer
-    Public ArtistUnderContract(1000) As Boolean
-    Public ArtistUnlocked(1000) As Object
+    Public ArtistSharePercent(2000) As Double
+    Public ArtistSignedToLabel(2000) As Boolean
+    Public ArtistSongRecords(2000, 1000) As String
+    Public ArtistStyle(2000, 15) As Double
+    Public ArtistTier(2000) As Integer
+    Public ArtistUnderContract(2000) As Boolean
+    Public ArtistUnlocked(2000) As Object
     Public aru(1000) As Integer
     Public arv(1000) As Integer
     Public arw(1000) As Boolean
@@ -655,29 +655,29 @@ Module RecordStore
     Public asq(1000) As Integer
     Public asr(1000) As Integer
     Public ass(1000) As Integer
-    Public assetName(1000) As String
-    Public assetValue(1000) As String
-    Public AssignedCodes(1000) As String
-    Public AssistCount(1000) As Integer
-    Public Assists(1000) As Integer
+    Public assetName(2000) As String
+    Public assetValue(2000) As String
+    Public AssignedCodes(2000) As String
+    Public AssistCount(2000) As Integer
+    Public Assists(2000) As Integer
     Public ast(1000) As Integer
     Public asu(1000) As Integer
     Public asv(1000) As Long
-    Public asw(1000) As Long
+    Public asw(3000) As Long
     Public asx(1000) As Long
-    Public asy(1000) As Long
+    Public asy(3000) As Long
     Public asz(1000) As Long
-    Public ata(1000) As Long
+    Public ata(3000) As Long
     Public atb(1000) As Long
-    Public atc(1000) As Long
+    Public atc(3000) As Long
     Public atd(1000) As Long
-    Public ate(1000) As Long
+    Public ate(3000) As Long
     Public atf(1000) As Long
-    Public atg(1000) As Long
+    Public atg(3000) As Long
     Public ath(1000) As Long
-    Public ati(1000) As Long
+    Public ati(3000) As Long
     Public atj(1000) As Long
-    Public atk(1000) As Long
+    Public atk(3000) As Long
     Public atl(1000) As Long
     Public atm(1000) As Object
     Public atn(250) As Integer
@@ -687,8 +687,8 @@ Module RecordStore
     Public atr(250) As Object
     Public ats(250) As Object
     Public att(250, 3) As Object
-    Public AttackPending(1000) As Boolean
-    Public AttackReady(1000) As Boolean
+    Public AttackPending(200) As Boolean
+    Public AttackReady(200) As Boolean
     Public Attitude(500) As Long
     Public atu(250) As Integer
     Public atv(250) As Integer
@@ -700,15 +700,15 @@ Module RecordStore
     Public aub(250) As Integer
     Public auc(250) As Integer
     Public aud(250) As Integer
-    Public AudioRating1(1000) As Integer
-    Public AudioRating2(1000) As Integer
-    Public AudioRating3(1000) As Integer
-    Public AudioRating4(1000) As Integer
-    Public AudioSatisfaction(1000) As Integer
+    Public AudioRating1(2000) As Integer
+    Public AudioRating2(2000) As Integer
+    Public AudioRating3(2000) As Integer
+    Public AudioRating4(2000) As Integer
+    Public AudioSatisfaction(2000) As Integer
     Public aue(250) As Integer
     Public auf(250) As Integer
     Public aug(250) As Integer
-    Public AugustPrice(1000) As String
+    Public AugustPrice(500) As String
     Public auh(250) As Integer
     Public aui(250) As Integer
     Public auj(250) As Integer
@@ -720,22 +720,22 @@ Module RecordStore
     Public aup(250) As Integer
     Public auq(250) As Long
     Public aur(250) As Long
-    Public aus(250) As Long
+    Public aus(3000) As Long
     Public aut(250) As Long
     Public auu(250) As Long
     Public auv(250) As Long
-    Public auw(250) As Long
+    Public auw(3000) As Long
     Public aux(250) As Long
-    Public auy(250) As Long
+    Public auy(3000) As Long
     Public auz(250) As Long
-    Public ava(250) As Long
+    Public ava(3000) As Long
     Public availableplatform As String
     Public avb(250) As Long
     Public avc(250) As Long
     Public avd(250) As Long
-    Public ave(250) As Long
+    Public ave(3000) As Long
     Public avf(250) As Long
-    Public avg(250) As Long
+    Public avg(3000) As Long
     Public avh(250) As Integer
     Public avi(250) As Integer
     Public avj(250) As Integer
@@ -756,7 +756,7 @@ Module RecordStore
     Public avy(300) As Date
     Public avz(300) As String
     Public awa(300) As String
-    Public Awards(1000) As Integer
+    Public Awards(2000) As Integer
     Public awb(300) As Integer
     Public awc(300) As Integer
     Public awd(300) As Integer
@@ -771,8 +771,8 @@ Module RecordStore
     Public awm(300) As String
     Public awn(300) As Long
     Public awo(300) As Date
-    Public awp(1000) As String
-    Public awq(1000) As Double
+    Public awp(2000) As String
+    Public awq(2000) As Double
     Public awt(3000) As String
     Public awu(3000) As String
     Public awv(3000) As Date
@@ -794,144 +794,144 @@ Module RecordStore
     Public axl(3000) As Integer
     Public axm(3000) As Integer
     Public axn(3000) As Boolean
-    Public b_h_Array(1000) As Integer
-    Public b_p_Array(1000) As Integer
-    Public Balance(1000) As Double
-    Public Balances(1000) As Double
-    Public BandFameAsia(1000) As Integer
-    Public BandFameEurope(1000) As Integer
-    Public BandFameNA(1000) As Integer
-    Public BandFameUK(1000) As Integer
-    Public BandGenre(1000) As String
-    Public BandLabel(1000) As String
-    Public BandMax As Double
-    Public BandMoney(1000) As Long
-    Public BandName(1000) As String
-    Public BaseAmountA(1000) As Long
-    Public BaseAmountB(1000) As Long
-    Public BaseAmountC(1000) As Long
-    Public BaseAmountD(1000) As Long
-    Public BaseCounts(1000) As Long
-    Public BaseRating(1000) As Integer
-    Public BdgPG150(1000) As Integer
-    Public BdgPrio(1000) As Integer
-    Public BdgPrioN(1000) As Integer
-    Public BdgPT10(1000) As Integer
-    Public BdgRef(1000) As String
+    Public b_h_Array(2000) As Integer
+    Public b_p_Array(2000) As Integer
+    Public Balance(2000) As Double
+    Public Balances(2000) As Double
+    Public BandFameAsia(2000) As Integer
+    Public BandFameEurope(2000) As Integer
+    Public BandFameNA(2000) As Integer
+    Public BandFameUK(2000) As Integer
+    Public BandGenre(2000) As String
+    Public BandLabel(2000) As String
+    Public BandMax As Integer = 2000
+    Public BandMoney(2000) As Long
+    Public BandName(2000) As String
+    Public BaseAmountA(2000) As Long
+    Public BaseAmountB(2000) As Long
+    Public BaseAmountC(2000) As Long
+    Public BaseAmountD(2000) As Long
+    Public BaseCounts(2000) As Long
+    Public BaseRating(2000) As Integer
+    Public BdgPG150(2000) As Integer
+    Public BdgPrio(2000) As Integer
+    Public BdgPrioN(2000) As Integer
+    Public BdgPT10(2000) As Integer
+    Public BdgRef(2000) As String
     Public Behaviour(500) As Long
-    Public BirthDates(1000) As Date
+    Public BirthDates(2000) As Date
     Public bkSlide As Integer
-    Public BonusAllowed(200) As Boolean
-    Public BonusEligible(20) As Boolean
-    Public Bonuses(1000) As Integer
+    Public BonusAllowed(2000) As Boolean
+    Public BonusEligible(7255) As Boolean
+    Public Bonuses(2000) As Integer
     Public BookingDates(6000) As Date
     Public BookingNames(6000) As String
     Public bTriggerModal As Boolean
-    Public BudgetCurrent(1000) As Long
-    Public BudgetLast(1000) As Long
-    Public BudgetRating(1000) As Integer
-    Public BudgetTotal(1000) As Long
-    Public ByTotals(1000) As Long
-    Public c_h_Array(1000) As Integer
-    Public c_p_Array(1000) As Integer
+    Public BudgetCurrent(2000) As Long
+    Public BudgetLast(2000) As Long
+    Public BudgetRating(2000) As Integer
+    Public BudgetTotal(2000) As Long
+    Public ByTotals(2000) As Long
+    Public c_h_Array(2000) As Integer
+    Public c_p_Array(2000) As Integer
     Public CallHelpWindow As Integer
-    Public CaptainSeasons(1000) As Integer
+    Public CaptainSeasons(2000) As Integer
     Public CaptionText As String
-    Public Cards(1000) As Integer
-    Public CareerEarnings(1000) As Integer
-    Public CareerStartDates(1000) As Date
-    Public CatalogCodes(150) As String
+    Public Cards(2000) As Integer
+    Public CareerEarnings(2000) As Integer
+    Public CareerStartDates(2000) As Date
+    Public CatalogCodes(150) As Object
     Public CatalogOwners(150) As String
     Public CatalogRates(150) As Object
     Public CategoryNames(10) As String
-    Public CenterCountry(1000) As Object
-    Public CenterSides(1000) As Object
-    Public ChannelClosed(1000) As Boolean
-    Public ChannelNames(1000) As String
-    Public ChannelOwners(1000) As String
-    Public ChannelRates(1000) As Double
-    Public ChannelSlots(1000, 3) As Boolean
-    Public CharacterNames(1000) As String
-    Public CharacterStatus(1000) As String
+    Public CenterCountry(1500) As Object
+    Public CenterSides(1500) As Object
+    Public ChannelClosed(100) As Boolean
+    Public ChannelNames(100) As String
+    Public ChannelOwners(100) As String
+    Public ChannelRates(100) As Double
+    Public ChannelSlots(100, 3) As Boolean
+    Public CharacterNames(2000) As String
+    Public CharacterStatus(2000) As String
     Public ChargeAmounts(250) As Long
     Public ChargeOwners(250) As String
-    Public Charisma(1000) As Integer
+    Public Charisma(2000) As Integer
     Public ChartSales(2000) As Long
     Public ChartWeeks(2000) As Object
     Public CheckTab As Boolean
     Public ChildListingBYMO(1000) As String
-    Public ChildListingPP(1000) As String
-    Public ChildListingPPMO(1000) As String
-    Public ChildListingYR(1000) As String
-    Public ChordAuthor(1000) As Object
-    Public ChordFame(1000) As Double
-    Public ChordGenre(1000) As Object
-    Public ChordList(1000) As String
-    Public ChordPrice(1000) As Long
-    Public ChordRegion(1000) As String
-    Public ChordSkill(1000) As Double
-    Public ChordTaken(1000) As Boolean
-    Public ChordType(1000) As Object
-    Public Cities(1000) As String
+    Public ChildListingPP(2000) As String
+    Public ChildListingPPMO(250) As String
+    Public ChildListingYR(2000) As String
+    Public ChordAuthor(270) As Object
+    Public ChordFame(270) As Double
+    Public ChordGenre(270) As Object
+    Public ChordList(270) As String
+    Public ChordPrice(270) As Long
+    Public ChordRegion(270) As String
+    Public ChordSkill(270) As Double
+    Public ChordTaken(270) As Boolean
+    Public ChordType(270) As Object
+    Public Cities(2000) As String
     Public City_Array(2000) As String
     Public City_History_ID_Array(2000) As String
     Public cityName(25) As String
     Public CloseRequested As Boolean
     Public CNews_Array(60000) As String
-    Public CodeKeys(1000) As String
-    Public CodeNames(1000) As String
-    Public Codes(1000) As String
-    Public CodeUpperBound As Double
-    Public Commitment(1000) As Integer
-    Public CompanyAccountCodes(1000) As String
-    Public CompanyActive(1000) As Object
-    Public CompanyAsiaLevels(1000) As Integer
-    Public CompanyBaseBoosts(1000) As Integer
-    Public CompanyCodes(1000) As String
-    Public CompanyCount As Double
-    Public CompanyEuropeLevels(1000) As Integer
-    Public CompanyFunds(1000) As Long
-    Public CompanyGrowthRates(1000) As Integer
-    Public CompanyLastProjects(1000) As String
-    Public CompanyLinks(1000, 3) As String
-    Public CompanyMoney(1000) As Long
-    Public CompanyNaLevels(1000) As Integer
-    Public CompanyNames(1000) As String
-    Public CompanyNextReleases(1000) As Date
-    Public CompanyOwnerCodes(1000) As String
-    Public CompanyProjectCounts(1000) As Double
-    Public CompanyRanks(1000) As Integer
-    Public CompanyRegions(1000) As String
-    Public CompanyRevenues(1000) As Long
-    Public CompanySkillA(1000) As Integer
-    Public CompanySkillB(1000) As Integer
-    Public CompanySkillC(1000) As Integer
-    Public CompanySkillD(1000) As Integer
-    Public CompanySuffixes(1000) As String
-    Public CompanyUkLevels(1000) As Integer
+    Public CodeKeys(2000) As String
+    Public CodeNames(2000) As String
+    Public Codes(2000) As String
+    Public CodeUpperBound As Integer = 2000
+    Public Commitment(2000) As Integer
+    Public CompanyAccountCodes(2000) As String
+    Public CompanyActive(2000) As Object
+    Public CompanyAsiaLevels(2000) As Integer
+    Public CompanyBaseBoosts(2000) As Integer
+    Public CompanyCodes(2000) As String
+    Public CompanyCount As Integer = 2000
+    Public CompanyEuropeLevels(2000) As Integer
+    Public CompanyFunds(2000) As Long
+    Public CompanyGrowthRates(2000) As Integer
+    Public CompanyLastProjects(2000) As String
+    Public CompanyLinks(2000, 3) As String
+    Public CompanyMoney(2000) As Long
+    Public CompanyNaLevels(2000) As Integer
+    Public CompanyNames(2000) As String
+    Public CompanyNextReleases(2000) As Date
+    Public CompanyOwnerCodes(2000) As String
+    Public CompanyProjectCounts(2000) As Double
+    Public CompanyRanks(2000) As Integer
+    Public CompanyRegions(2000) As String
+    Public CompanyRevenues(2000) As Long
+    Public CompanySkillA(2000) As Integer
+    Public CompanySkillB(2000) As Integer
+    Public CompanySkillC(2000) As Integer
+    Public CompanySkillD(2000) As Integer
+    Public CompanySuffixes(2000) As String
+    Public CompanyUkLevels(2000) As Integer
     Public ComponentCategories(100, 3) As Boolean
     Public ComponentIsHidden(100) As Boolean
     Public ComponentNames(100) As String
     Public ComponentOwners(100) As String
     Public ComponentRates(100) As Double
-    Public Conditions(1000) As Integer
+    Public Conditions(2000) As Integer
     Public configNames(200) As String
     Public configValues(200) As String
     Public ContactClosed(100) As Boolean
     Public ContactFees(500) As Long
     Public ContactNames(500) As String
-    Public ContactOwners(1000) As String
-    Public ContactRates(1000) As Double
+    Public ContactOwners(100) As String
+    Public ContactRates(100) As Double
     Public ContactRegions(500) As String
     Public ContactSkills(500) As Integer
     Public ContactSlots(100, 3) As Boolean
-    Public Contract(1000) As Boolean
+    Public Contract(2000) As Boolean
     Public ContractFirstTier(150) As String
-    Public ContractLengths(1000) As Long
+    Public ContractLengths(2000) As Long
     Public ContractNames(2000) As String
     Public ContractOwners(2000) As String
     Public ContractPartners(2000, 1) As String
-    Public ContractRemaining(1000) As Long
+    Public ContractRemaining(2000) As Long
     Public ContractSecondTier(150) As String
     Public CoreFunds(1500) As Long
     Public CoreName(1500) As Object
@@ -943,62 +943,62 @@ Module RecordStore
     Public CountLeightLastNameFemale As Integer
     Public CountLeightLastNameMale As Integer
     Public CountLeightPatronymic As Integer
-    Public Countries(1000) As String
+    Public Countries(2000) As String
     Public Country_ID_Array(2000) As String
-    Public CountryFlagFiles(1000) As String
-    Public CountryFlags(1000) As String
-    Public CountryNames(200) As String
+    Public CountryFlagFiles(2000) As String
+    Public CountryFlags(200) As String
+    Public CountryNames(2000) As String
     Public CountSum1BYMO(1000) As Double
-    Public CountSum1PP(1000) As Double
-    Public CountSum1PPMO(1000) As Double
-    Public CountSum1YR(1000) As Double
+    Public CountSum1PP(2000) As Double
+    Public CountSum1PPMO(250) As Double
+    Public CountSum1YR(2000) As Double
     Public CountSum2BYMO(1000) As Double
-    Public CountSum2PP(1000) As Double
-    Public CountSum2PPMO(1000) As Double
-    Public CountSum2YR(1000) As Double
+    Public CountSum2PP(2000) As Double
+    Public CountSum2PPMO(250) As Double
+    Public CountSum2YR(2000) As Double
     Public CountSum3BYMO(1000) As Double
-    Public CountSum3PP(1000) As Double
-    Public CountSum3PPMO(1000) As Double
-    Public CountSum3YR(1000) As Double
+    Public CountSum3PP(2000) As Double
+    Public CountSum3PPMO(250) As Double
+    Public CountSum3YR(2000) As Double
     Public CountSum4BYMO(1000) As Double
-    Public CountSum4PP(1000) As Double
-    Public CountSum4PPMO(1000) As Double
-    Public CountSum4YR(1000) As Double
+    Public CountSum4PP(2000) As Double
+    Public CountSum4PPMO(250) As Double
+    Public CountSum4YR(2000) As Double
     Public CountSum5BYMO(1000) As Double
-    Public CountSum5PP(1000) As Double
-    Public CountSum5PPMO(1000) As Double
-    Public CountSum5YR(1000) As Double
+    Public CountSum5PP(2000) As Double
+    Public CountSum5PPMO(250) As Double
+    Public CountSum5YR(2000) As Double
     Public CountSum6BYMO(1000) As Double
-    Public CountSum6PP(1000) As Double
-    Public CountSum6PPMO(1000) As Double
-    Public CountSum6YR(1000) As Double
+    Public CountSum6PP(2000) As Double
+    Public CountSum6PPMO(250) As Double
+    Public CountSum6YR(2000) As Double
     Public CountSum7BYMO(1000) As Double
-    Public CountSum7PP(1000) As Double
-    Public CountSum7PPMO(1000) As Double
-    Public CountSum7YR(1000) As Double
+    Public CountSum7PP(2000) As Double
+    Public CountSum7PPMO(250) As Double
+    Public CountSum7YR(2000) As Double
     Public CountSum8BYMO(1000) As Double
-    Public CountSum8PP(1000) As Double
-    Public CountSum8PPMO(1000) As Double
-    Public CountSum8YR(1000) As Double
-    Public CourseCodes(1000, 100) As Object
-    Public CourseCompletionDates(1000) As Date
-    Public CourseExtras(1000, 5) As String
-    Public CourseLevels(1000, 100) As Object
-    Public CourseOwnerNames(1000) As String
-    Public CourseSubjects(1000, 100) As String
-    Public CourseWeights(1000, 100) As Object
-    Public cPlant(1000) As Integer
-    Public cPlantationCrop(1000, 10) As String
-    Public cPlantationOwner(1000) As String
-    Public cPlantationProvince(1000) As Integer
-    Public cPlantationResourceQuestProduct(1000, 5) As String
-    Public cPlantationTownCountry(1000) As Object
-    Public cPlantationTwo(1000, 10) As Double
-    Public cPlantationYield(1000) As Double
+    Public CountSum8PP(2000) As Double
+    Public CountSum8PPMO(250) As Double
+    Public CountSum8YR(2000) As Double
+    Public CourseCodes(2000, 15) As Object
+    Public CourseCompletionDates(2000) As Date
+    Public CourseExtras(2000, 5) As String
+    Public CourseLevels(2000, 15) As Object
+    Public CourseOwnerNames(2000) As String
+    Public CourseSubjects(2000, 15) As String
+    Public CourseWeights(2000, 15) As Object
+    Public cPlant(2000) As Integer
+    Public cPlantationCrop(2000, 10) As String
+    Public cPlantationOwner(2000) As String
+    Public cPlantationProvince(2000) As Integer
+    Public cPlantationResourceQuestProduct(2000, 5) As String
+    Public cPlantationTownCountry(2000) As Object
+    Public cPlantationTwo(2000, 10) As Double
+    Public cPlantationYield(2000) As Double
     Public CreditorPoints(300) As String
-    Public CriteriaIds(1000) As String
-    Public CriteriaMaxIndex As Double
-    Public CriteriaOwners(1000) As String
+    Public CriteriaIds(2000) As String
+    Public CriteriaMaxIndex As Integer = 2000
+    Public CriteriaOwners(2000) As String
     Public CSame_Day_News(2000) As String
     Public CSameDayN_DayTime(2000) As Long
     Public CSameDayN_Feed_ID(2000) As String
@@ -1011,28 +1011,28 @@ Module RecordStore
     Public CurrencySymbol As Object
     Public CurrentCategory As String
     Public CurrentDate As Date
-    Public CurrentLabel(1000) As String
+    Public CurrentLabel(2000) As String
     Public CurrentPeriod As String
     Public CurrentRegion As String
     Public CurrentRound As String
-    Public CurrentSalary(1000) As Long
+    Public CurrentSalary(2000) As Long
     Public CurrentSection As String
     Public CurrentSource As String
     Public CurrentTab As String
-    Public CurrentUsers_RealNames(1000) As String
-    Public CurrentUsers_UserIds(1000) As String
-    Public CurrentUsers_UserNames(1000) As String
-    Public CurrentValues(1000) As Integer
+    Public CurrentUsers_RealNames(2000) As String
+    Public CurrentUsers_UserIds(2000) As String
+    Public CurrentUsers_UserNames(2000) As String
+    Public CurrentValues(200) As Integer
     Public CurrentYear As String
-    Public CustomAsiaLevels(1000) As Integer
-    Public CustomCompanyMoney(1000) As Long
-    Public CustomCompanyNames(1000) As String
-    Public CustomEuropeLevels(1000) As Integer
-    Public CustomNaLevels(1000) As Integer
-    Public CustomUkLevels(1000) As Integer
-    Public CustomUserIds(1000) As String
-    Public CustomUserItems(1000, 100) As String
-    Public CustomUserOwners(1000) As String
+    Public CustomAsiaLevels(2000) As Integer
+    Public CustomCompanyMoney(2000) As Long
+    Public CustomCompanyNames(2000) As String
+    Public CustomEuropeLevels(2000) As Integer
+    Public CustomNaLevels(2000) As Integer
+    Public CustomUkLevels(2000) As Integer
+    Public CustomUserIds(200) As String
+    Public CustomUserItems(200, 15) As String
+    Public CustomUserOwners(200) As String
     Public DashboardSave As Boolean
     Public DashboardText As String
     Public DataChanged As Boolean
@@ -1045,7 +1045,7 @@ Module RecordStore
     Public DBloadedFullPath As Boolean
     Public DbName As String
     Public DbTableName As String
-    Public Debts(1000) As Integer
+    Public Debts(2000) As Integer
     Public Default_Criteria As String
     Public DeletedScore_AimGame(250) As Double
     Public DeletedScore_BetsGame(250) As Double
@@ -1056,153 +1056,153 @@ Module RecordStore
     Public DeletedScore_TestDriveGame(250) As Double
     Public DeletedScore_User(250) As Double
     Public DeletedUsernames(250) As String
-    Public DepartmentCode(1000) As String
-    Public DepartmentIndex(1000) As Integer
-    Public depositFO(1000) As String
-    Public depositTO(1000) As String
-    Public Descriptions(1000) As String
-    Public Discipline(1000) As Integer
+    Public DepartmentCode(2000) As String
+    Public DepartmentIndex(2000) As Integer
+    Public depositFO(2000) As String
+    Public depositTO(2000) As String
+    Public Descriptions(2000) As String
+    Public Discipline(2000) As Integer
     Public DistributorInactive(100) As Boolean
     Public DistributorNames(100) As String
     Public DistributorOwners(100) As String
     Public DistributorRates(100) As Double
     Public DistributorRegions(100, 3) As Boolean
-    Public DoubleCountA(1000) As Integer
-    Public DoubleCountB(1000) As Integer
-    Public DoubleCountC(1000) As Integer
-    Public DoubleCountD(1000) As Integer
-    Public Draws(1000) As Integer
-    Public Drivers(1000) As Integer
-    Public Earnings(1000) As Integer
+    Public DoubleCountA(2000) As Integer
+    Public DoubleCountB(2000) As Integer
+    Public DoubleCountC(2000) As Integer
+    Public DoubleCountD(2000) As Integer
+    Public Draws(2000) As Integer
+    Public Drivers(2000) As Integer
+    Public Earnings(2000) As Integer
     Public EconomyResourceIngredient(500) As String
-    Public email(1000) As String
-    Public EmployeeAssignedEmployee(300) As String
+    Public email(2000) As String
+    Public EmployeeAssignedEmployee(2000) As String
     Public EmployeeDateOfBorn(300) As Date
     Public EmployeeFinance(300) As Integer
     Public EmployeeLogistics(300) As Integer
     Public Employeemanufacture(300) As Integer
     Public Employeemarketing(300) As Integer
-    Public EmployeeName(300) As String
+    Public EmployeeName(2000) As String
     Public EmployeePayable(300) As Double
     Public EmployeeProfession(300) As String
-    Public EmployeeProgrammerBuhAccounting(300) As Integer
-    Public EmployeeProgrammerFinance(300) As Integer
-    Public EmployeeProgrammerLogistics(300) As Integer
-    Public EmployeeProgrammerManufacture(300) As Integer
-    Public EmployeeProgrammerRetail(300) As Integer
+    Public EmployeeProgrammerBuhAccounting(2000) As Integer
+    Public EmployeeProgrammerFinance(2000) As Integer
+    Public EmployeeProgrammerLogistics(2000) As Integer
+    Public EmployeeProgrammerManufacture(2000) As Integer
+    Public EmployeeProgrammerRetail(2000) As Integer
     Public EmployeeProgrammerSecurity(300) As Integer
     Public EmployeeRetail(300) As Integer
     Public EmployeeSphere(300) As String
     Public EmployeeStartDate(300) As Date
     Public EndTimes(2000) As Long
-    Public Enjoyment(1000) As String
-    Public EntryAccounts(1000) As Object
-    Public EntryActive(1000) As Boolean
-    Public EntryAmounts(1000) As Long
-    Public EntryArchived(1000) As Boolean
-    Public EntryAwardAmounts(1000) As Long
-    Public EntryAwardFlags(1000) As Boolean
-    Public EntryAwardNames(1000) As String
-    Public EntryBonusAmounts(1000) As Long
-    Public EntryBonusFlags(1000) As Boolean
+    Public Enjoyment(2000) As String
+    Public EntryAccounts(2000) As Object
+    Public EntryActive(2000) As Boolean
+    Public EntryAmounts(6000) As Long
+    Public EntryArchived(2000) As Boolean
+    Public EntryAwardAmounts(2000) As Long
+    Public EntryAwardFlags(2000) As Boolean
+    Public EntryAwardNames(2000) As String
+    Public EntryBonusAmounts(2000) As Long
+    Public EntryBonusFlags(2000) As Boolean
     Public EntryCategories(3000, 4) As String
-    Public EntryClosed(1000) As Boolean
-    Public EntryCode(1000) As String
-    Public EntryCodes(1000) As String
-    Public EntryCount As Long
-    Public EntryCount1(1000) As Double
-    Public EntryCount2(1000) As Double
-    Public EntryCount3(1000) As Double
-    Public EntryCount4(1000) As Double
-    Public EntryCount5(1000) As Double
-    Public EntryCount6(1000) As Double
-    Public EntryCount7(1000) As Double
-    Public EntryCount8(1000) As Double
+    Public EntryClosed(2000) As Boolean
+    Public EntryCode(6000) As String
+    Public EntryCodes(2000) As String
+    Public EntryCount As Integer = 6000
+    Public EntryCount1(2000) As Double
+    Public EntryCount2(2000) As Double
+    Public EntryCount3(2000) As Double
+    Public EntryCount4(2000) As Double
+    Public EntryCount5(2000) As Double
+    Public EntryCount6(2000) As Double
+    Public EntryCount7(2000) As Double
+    Public EntryCount8(2000) As Double
     Public EntryCountsA(2000) As Integer
     Public EntryCountsB(2000) As Integer
     Public EntryCountsC(2000) As Integer
-    Public EntryCourseCodes(1000) As Object
-    Public EntryCourseLevels(1000) As Object
-    Public EntryCourseWeights(1000) As Object
-    Public EntryCreatedDates(1000) As Date
+    Public EntryCourseCodes(2000) As Object
+    Public EntryCourseLevels(2000) As Object
+    Public EntryCourseWeights(2000) As Object
+    Public EntryCreatedDates(2000) As Date
     Public EntryDates(6000) As Date
-    Public EntryDatesA(1000) As Date
-    Public EntryDatesB(1000) As Date
+    Public EntryDatesA(2000) As Date
+    Public EntryDatesB(2000) As Date
     Public EntryDescriptions(3000) As String
-    Public EntryDetails(1000) As String
-    Public EntryDueDates(1000) As Date
-    Public EntryEndDates(1000) As Date
-    Public EntryExcluded(1000) As Boolean
-    Public EntryExtraAwardFlags(1000) As Boolean
-    Public EntryExtras(1000, 5) As String
-    Public EntryExtraTotals(1000) As Long
-    Public EntryField(1000) As String
-    Public EntryFlagsA(1000) As String
-    Public EntryFlagsB(1000) As String
+    Public EntryDetails(6000) As String
+    Public EntryDueDates(2000) As Date
+    Public EntryEndDates(2000) As Date
+    Public EntryExcluded(6000) As Boolean
+    Public EntryExtraAwardFlags(2000) As Boolean
+    Public EntryExtras(2000, 5) As String
+    Public EntryExtraTotals(2000) As Long
+    Public EntryField(6000) As String
+    Public EntryFlagsA(2000) As String
+    Public EntryFlagsB(2000) As String
     Public EntryIds(3000) As String
-    Public EntryKeys(1000) As String
-    Public EntryKinds(1000) As String
-    Public EntryLevels(1000) As Integer
-    Public EntryMemberIndexes(1000) As Integer
-    Public EntryMemberNames(1000, 0) As String
-    Public EntryMemberValues(1000, 0) As Integer
-    Public EntryMonths(1000) As String
-    Public EntryName(1000) As String
+    Public EntryKeys(2000) As String
+    Public EntryKinds(6000) As String
+    Public EntryLevels(6000) As Integer
+    Public EntryMemberIndexes(2000) As Integer
+    Public EntryMemberNames(2000, 0) As String
+    Public EntryMemberValues(2000, 0) As Integer
+    Public EntryMonths(6000) As String
+    Public EntryName(2000) As String
     Public EntryNames(6000) As String
-    Public EntryNotes(1000) As String
-    Public EntryOfferNames(1000) As String
-    Public EntryOptionNames(1000) As String
-    Public EntryOwnerNames(1000) As String
-    Public EntryPartnerNames(1000, 3) As String
-    Public EntryPeriodStarts(1000) As Date
-    Public EntryProcessed(1000) As Boolean
-    Public EntryQuantities(1000) As Integer
-    Public EntryRange1(1000) As Long
-    Public EntryRange2(1000) As Long
-    Public EntryRange3(1000) As Long
-    Public EntryRange4(1000) As Long
-    Public EntryRates(1000) As Double
-    Public EntryRating1(1000) As Integer
-    Public EntryRating2(1000) As Integer
-    Public EntryRating3(1000) As Integer
-    Public EntryRating4(1000) As Integer
-    Public EntryRating5(1000) As Long
-    Public EntryRating6(1000) As Long
-    Public EntryRating7(1000) As Long
-    Public EntryRating8(1000) As Long
-    Public EntryRatings(1000) As Integer
-    Public EntryReferenceDates(1000) As Date
+    Public EntryNotes(2000) As String
+    Public EntryOfferNames(2000) As String
+    Public EntryOptionNames(2000) As String
+    Public EntryOwnerNames(2000) As String
+    Public EntryPartnerNames(2000, 3) As String
+    Public EntryPeriodStarts(2000) As Date
+    Public EntryProcessed(2000) As Boolean
+    Public EntryQuantities(2000) As Integer
+    Public EntryRange1(2000) As Long
+    Public EntryRange2(2000) As Long
+    Public EntryRange3(2000) As Long
+    Public EntryRange4(2000) As Long
+    Public EntryRates(2000) As Double
+    Public EntryRating1(2000) As Integer
+    Public EntryRating2(2000) As Integer
+    Public EntryRating3(2000) As Integer
+    Public EntryRating4(2000) As Integer
+    Public EntryRating5(2000) As Long
+    Public EntryRating6(2000) As Long
+    Public EntryRating7(2000) As Long
+    Public EntryRating8(2000) As Long
+    Public EntryRatings(500) As Integer
+    Public EntryReferenceDates(2000) As Date
     Public EntryRefs(2000) As Integer
     Public EntryRemovals(3000) As String
-    Public EntryRestricted(1000) As Boolean
-    Public EntryReviewDates(1000) As Date
-    Public EntryShareTotals(1000) As Long
+    Public EntryRestricted(6000) As Boolean
+    Public EntryReviewDates(2000) As Date
+    Public EntryShareTotals(2000) As Long
     Public EntrySides(2000) As Integer
-    Public EntrySlotNames(1000, 3) As String
+    Public EntrySlotNames(2000, 3) As String
     Public EntrySources(3000) As String
     Public EntryStatA(250) As Object
     Public EntryStatB(250) As Object
-    Public EntryStatus(1000) As String
-    Public EntryStatuses(1000) As String
-    Public EntrySubField(1000) As String
-    Public EntrySubjects(1000) As String
+    Public EntryStatus(6000) As String
+    Public EntryStatuses(2000) As String
+    Public EntrySubField(6000) As String
+    Public EntrySubjects(2000) As String
     Public EntryTags(2000) As String
-    Public EntryTopicNames(1000, 10) As String
-    Public EntryTopicScores(1000, 10) As String
-    Public EntryTotalScores(1000) As Long
-    Public EntryUserIds(1000) As String
-    Public EntryValues(250) As Long
-    Public EntryYears(1000) As String
-    Public EuropeanLevelA(1000) As Object
-    Public EuropeanLevelB(1000) As Object
-    Public EuropeanLevelC(1000) As Object
-    Public EuropeanLevelD(1000) As Object
-    Public EuropeanNames(1000) As String
-    Public EuropeanPlacementBonus(1000) As Double
-    Public EuropeanPlacementLimits(1000) As Long
-    Public EuropeanRecords(1000, 100) As String
-    Public EurovisionScores(1000) As Integer
-    Public EurovisionVotes(1000) As Integer
+    Public EntryTopicNames(2000, 10) As String
+    Public EntryTopicScores(2000, 10) As String
+    Public EntryTotalScores(2000) As Long
+    Public EntryUserIds(2000) As String
+    Public EntryValues(2000) As Long
+    Public EntryYears(6000) As String
+    Public EuropeanLevelA(2000) As Object
+    Public EuropeanLevelB(2000) As Object
+    Public EuropeanLevelC(2000) As Object
+    Public EuropeanLevelD(2000) As Object
+    Public EuropeanNames(2000) As String
+    Public EuropeanPlacementBonus(2000) As Double
+    Public EuropeanPlacementLimits(2000) As Long
+    Public EuropeanRecords(2000, 1000) As String
+    Public EurovisionScores(2000) As Integer
+    Public EurovisionVotes(2000) As Integer
     Public Exam_Attitude(500) As Long
     Public Exam_Behaviour(500) As Long
     Public Exam_Date_add(500) As Date
@@ -1217,32 +1217,32 @@ Module RecordStore
     Public Exam_Tipe(500) As String
     Public Exam_Tugas(500) As String
     Public ExpenseNames(10) As String
-    Public ExternalIds(1000) As String
+    Public ExternalIds(2000) As String
     Public ExtraFirstNames(1000) As String
     Public ExtraLastNames(1000) As String
     Public ExtraLevels(1000) As String
     Public ExtraTimes(1000) As Long
     Public ExtraTypes(1000) As Integer
     Public fa As Double
-    Public FanCounts(1000) As Object
-    Public FeatureCount(1000) As Integer
-    Public Fee(1000) As Object
+    Public FanCounts(2000) As Object
+    Public FeatureCount(2000) As Integer
+    Public Fee(2000) As Object
     Public FeeAmounts(100) As Long
     Public FeeOwners(100) As String
     Public FileDirectoryName_Text As Object
     Public FileFullDirectoryName_Text As Object
     Public FilterEnabled As Boolean
-    Public final_book_price(1000) As Double
-    Public final_discount_variable(1000) As Double
-    Public Fines(1000) As Integer
-    Public FinishedCategoryIds(1000) As Object
-    Public FinishedRatingA(1000) As Double
-    Public FinishedRatingB(1000) As Double
-    Public FinishedRatingC(1000) As Double
-    Public FinishedRatingD(1000) As Double
-    Public FinishedTourCount As Double
-    Public FinishedTourNames(1000) As Object
-    Public FinishedTourSites(1000) As Object
+    Public final_book_price(10) As Double
+    Public final_discount_variable(10) As Double
+    Public Fines(2000) As Integer
+    Public FinishedCategoryIds(2000) As Object
+    Public FinishedRatingA(2000) As Double
+    Public FinishedRatingB(2000) As Double
+    Public FinishedRatingC(2000) As Double
+    Public FinishedRatingD(2000) As Double
+    Public FinishedTourCount As Integer = 2000
+    Public FinishedTourNames(2000) As Object
+    Public FinishedTourSites(2000) As Object
     Public FirstGroupCategories(3000) As String
     Public FirstGroupLocations(3000) As String
     Public FirstGroupMembers(3000, 5) As String
@@ -1255,51 +1255,51 @@ Module RecordStore
     Public FirstGroupStartDates(3000) As Date
     Public FirstGroupStatuses(3000) As String
     Public FirstGroupUnits(3000) As String
-    Public FirstName(1000) As String
+    Public FirstName(2000) As String
     Public FirstNameCount As Double
     Public FirstNameCountA As Double
     Public FirstNameCountB As Double
-    Public FirstNames(1000) As String
-    Public FirstNamesA(1000) As String
-    Public FirstNamesB(1000) As String
-    Public FirstPartnerCodes(1000) As String
-    Public FirstPartnerRevenues(1000) As Long
+    Public FirstNames(2000) As String
+    Public FirstNamesA(2000) As String
+    Public FirstNamesB(2000) As String
+    Public FirstPartnerCodes(2000) As String
+    Public FirstPartnerRevenues(2000) As Long
     Public FirstRangeMax(9) As Long
     Public FirstRangeMin(9) As Long
-    Public Fitness(1000) As Integer
+    Public Fitness(2000) As Integer
     Public FlagFiles(200) As String
-    Public flavour(1000) As String
-    Public fManagementExp(1000) As Long
+    Public flavour(100) As String
+    Public fManagementExp(2000) As Long
     Public Fname_s As Double
-    Public Fname_s_b(1000) As String
+    Public Fname_s_b(2000) As String
     Public FooterLevels(500) As Integer
     Public FooterTexts(500) As String
-    Public Fouls(1000) As Integer
-    Public FreelancerBudgetRating(1000) As Integer
-    Public FreelancerRating(1000) As Integer
-    Public FreelancerServiceRating(1000) As Integer
-    Public FreelancerTimeRating(1000) As Integer
-    Public Fuel(1000) As Integer
-    Public Funding(1000) As Integer
-    Public G_Dic_Info(1000, 1000) As String
-    Public G_Dict_Size(1000) As Integer
-    Public G_Edu_Info(1000, 1000) As String
-    Public G_Edu_Size(1000) As Integer
+    Public Fouls(2000) As Integer
+    Public FreelancerBudgetRating(2000) As Integer
+    Public FreelancerRating(2000) As Integer
+    Public FreelancerServiceRating(2000) As Integer
+    Public FreelancerTimeRating(2000) As Integer
+    Public Fuel(2000) As Integer
+    Public Funding(2000) As Integer
+    Public G_Dic_Info(2000, 1000) As String
+    Public G_Dict_Size(2000) As Integer
+    Public G_Edu_Info(2000, 1000) As String
+    Public G_Edu_Size(2000) As Integer
     Public Gaji(500) As Long
     Public gaji_tambahan(500) As Integer
-    Public gb_Antagonist_AdultYear(1000) As Integer
-    Public gb_Antagonist_Birthdate(1000) As Date
-    Public gb_Antagonist_ContempYear(1000) As Integer
-    Public gb_Antagonist_EmployedYear(1000) As Integer
-    Public gb_Antagonist_Experience(1000) As Integer
-    Public gb_Antagonist_PeoplesName(1000) As String
-    Public gb_Antagonist_Retired(1000) As Integer
-    Public gb_Contacts_AdultYear(1000) As Integer
-    Public gb_Contacts_EmployedYear(1000) As Integer
-    Public gb_Contacts_Name(1000) As String
+    Public gb_Antagonist_AdultYear(2000) As Integer
+    Public gb_Antagonist_Birthdate(2000) As Date
+    Public gb_Antagonist_ContempYear(2000) As Integer
+    Public gb_Antagonist_EmployedYear(2000) As Integer
+    Public gb_Antagonist_Experience(2000) As Integer
+    Public gb_Antagonist_PeoplesName(2000) As String
+    Public gb_Antagonist_Retired(2000) As Integer
+    Public gb_Contacts_AdultYear(2000) As Integer
+    Public gb_Contacts_EmployedYear(2000) As Integer
+    Public gb_Contacts_Name(2000) As String
     Public GcurrencyGl As String
-    Public General_CountAntagonist As Double
-    Public General_CountContact As Double
+    Public General_CountAntagonist As Integer = 2000
+    Public General_CountContact As Integer = 2000
     Public GeneralRateA As Double
     Public GeneralRateB As Double
     Public GeneralRateC As Double
@@ -1313,243 +1313,243 @@ Module RecordStore
     Public GL_Bonus_G(150) As String
     Public GL_Com_G(150) As Double
     Public GL_gtype_G(150) As String
-    Public GL_Pos_Name(1000) As String
-    Public GL_Pos_Name2(1000) As String
+    Public GL_Pos_Name(2000) As String
+    Public GL_Pos_Name2(2000) As String
     Public GL_SbE_G(150) As String
     Public GL_SbP_G(150) As String
     Public GM_ED_S_G(150) As String
-    Public Goals(1000) As Integer
-    Public GoalsChampions(1000) As Integer
-    Public GoalsClubWorldCup(1000) As Integer
-    Public GoalsDivisionCup(1000) As Integer
-    Public GoalsEuropaLeague(1000) As Integer
-    Public GoalsFriendly(1000) As Integer
-    Public GoalsLeagueCup(1000) As Integer
-    Public GoalsNational(1000) As Integer
-    Public GoalsNationalCup(1000) As Integer
-    Public GoalsNationalU21(1000) As Integer
-    Public GoalsPlayoff(1000) As Integer
-    Public GoalsPromotion(1000) As Integer
-    Public GoalsRelegation(1000) As Integer
-    Public GoalsSuperCup(1000) As Integer
-    Public GoalsTotal(1000) As Integer
-    Public GoalsU18(1000) As Integer
-    Public GoalsYouth(1000) As Integer
+    Public Goals(2000) As Integer
+    Public GoalsChampions(2000) As Integer
+    Public GoalsClubWorldCup(2000) As Integer
+    Public GoalsDivisionCup(2000) As Integer
+    Public GoalsEuropaLeague(2000) As Integer
+    Public GoalsFriendly(2000) As Integer
+    Public GoalsLeagueCup(2000) As Integer
+    Public GoalsNational(2000) As Integer
+    Public GoalsNationalCup(2000) As Integer
+    Public GoalsNationalU21(2000) As Integer
+    Public GoalsPlayoff(2000) As Integer
+    Public GoalsPromotion(2000) As Integer
+    Public GoalsRelegation(2000) As Integer
+    Public GoalsSuperCup(2000) As Integer
+    Public GoalsTotal(2000) As Integer
+    Public GoalsU18(2000) As Integer
+    Public GoalsYouth(2000) As Integer
     Public GoBack As Boolean
-    Public GradeArea(1000) As Double
-    Public GradeLayanan(1000) As Double
-    Public GradeLayout(1000) As Double
-    Public GradeMain(1000) As Double
-    Public GradeMedium(1000) As Double
-    Public Grades(1000) As Integer
-    Public GradeSize(1000) As Double
-    Public GradeStandard(1000) As Double
-    Public GradeSuper(1000) As Double
-    Public GroupAccount(1000) As String
-    Public GroupActive(1000) As Boolean
-    Public GroupAssigned(1000) As Boolean
-    Public GroupBalances(1000) As Double
-    Public GroupCheckDates(1000) As Date
-    Public GroupCodes(1000) As String
-    Public GroupContacts(1000, 1000) As String
-    Public GroupContract(1000) As Integer
-    Public GroupCount As Double
-    Public GroupCounter(1000) As Integer
-    Public GroupFourScores(1000) As Integer
+    Public GradeArea(2) As Double
+    Public GradeLayanan(2) As Double
+    Public GradeLayout(2) As Double
+    Public GradeMain(2) As Double
+    Public GradeMedium(2) As Double
+    Public Grades(2000) As Integer
+    Public GradeSize(2) As Double
+    Public GradeStandard(2) As Double
+    Public GradeSuper(2) As Double
+    Public GroupAccount(2000) As String
+    Public GroupActive(250) As Boolean
+    Public GroupAssigned(2000) As Boolean
+    Public GroupBalances(2000) As Double
+    Public GroupCheckDates(2000) As Date
+    Public GroupCodes(2000) As String
+    Public GroupContacts(2000, 1000) As String
+    Public GroupContract(2000) As Integer
+    Public GroupCount As Integer = 250
+    Public GroupCounter(2000) As Integer
+    Public GroupFourScores(2000) As Integer
     Public GroupIsTracked(250) As Boolean
-    Public GroupItems(1000, 100) As String
-    Public GroupKeys(250) As String
-    Public GroupLastPayments(1000) As Double
-    Public GroupLevels(1000) As Integer
-    Public GroupMaxIndex As Double
-    Public GroupName(1000) As String
-    Public GroupNames(1000) As String
-    Public GroupOneScores(1000) As Integer
+    Public GroupItems(250, 1000) As String
+    Public GroupKeys(2000) As String
+    Public GroupLastPayments(2000) As Double
+    Public GroupLevels(250) As Integer
+    Public GroupMaxIndex As Integer = 250
+    Public GroupName(2000) As String
+    Public GroupNames(2000) As String
+    Public GroupOneScores(2000) As Integer
     Public GroupOwners(250) As String
-    Public GroupParam1(1000) As Integer
-    Public GroupParam2(1000) As Integer
-    Public GroupParam3(1000) As Integer
-    Public GroupParam4(1000) As Integer
-    Public GroupRating1(1000) As Integer
-    Public GroupRating2(1000) As Integer
-    Public GroupRating3(1000) As Integer
-    Public GroupRating4(1000) As Integer
+    Public GroupParam1(2000) As Integer
+    Public GroupParam2(2000) As Integer
+    Public GroupParam3(2000) As Integer
+    Public GroupParam4(2000) As Integer
+    Public GroupRating1(2000) As Integer
+    Public GroupRating2(2000) As Integer
+    Public GroupRating3(2000) As Integer
+    Public GroupRating4(2000) As Integer
     Public GroupRatingA(250) As Double
     Public GroupRatingB(250) As Double
     Public GroupRatingC(250) As Double
     Public GroupRatingD(250) As Double
     Public Groups(2000) As String
-    Public GroupServiceDates(1000) As Date
-    Public GroupSlot(1000) As Integer
-    Public GroupStatA(1000) As Integer
-    Public GroupStatB(1000) As Integer
-    Public GroupStatC(1000) As Integer
-    Public GroupStatD(1000) As Integer
+    Public GroupServiceDates(250) As Date
+    Public GroupSlot(2000) As Integer
+    Public GroupStatA(250) As Integer
+    Public GroupStatB(250) As Integer
+    Public GroupStatC(250) As Integer
+    Public GroupStatD(250) As Integer
     Public GroupTags(250, 5) As String
-    Public GroupThreeScores(1000) As Integer
-    Public GroupTwoScores(1000) As Integer
-    Public GroupValue1(1000) As Long
-    Public GroupValue2(1000) As Long
-    Public GroupValue3(1000) As Long
-    Public Guaranteed(1000) As Boolean
+    Public GroupThreeScores(2000) As Integer
+    Public GroupTwoScores(2000) As Integer
+    Public GroupValue1(2000) As Long
+    Public GroupValue2(2000) As Long
+    Public GroupValue3(2000) As Long
+    Public Guaranteed(2000) As Boolean
     Public GuestFirstNames(1000) As String
     Public GuestLastNames(1000) As String
-    Public HasBonusRoll(1000) As Boolean
-    Public HasContract(1000) As Boolean
-    Public HasPartnerHistory(1000) As Boolean
+    Public HasBonusRoll(2000) As Boolean
+    Public HasContract(2000) As Boolean
+    Public HasPartnerHistory(2000) As Boolean
     Public HasSufficientFunds As Boolean
     Public HeaderLevels(500) As Integer
     Public HeaderTexts(500) As String
-    Public Health(1000) As Integer
+    Public Health(2000) As Integer
     Public HelpWindowContents As String
     Public HelpWindowToggle As Boolean
-    Public HistoryEntries(1000, 100) As String
-    Public HistoryYears(1000) As String
+    Public HistoryEntries(2000, 1000) As String
+    Public HistoryYears(2000) As String
     Public HomeworkPoints(300) As String
     Public HotelDetails(2000) As Object
     Public HotelGroups(2000) As String
     Public HotelNames(2000) As String
-    Public HotelPrices(2000) As Long
-    Public Hour(1000, 100) As Integer
-    Public i_h_Array(1000) As Integer
-    Public i_p_Array(1000) As Integer
-    Public iAmount As Double
+    Public HotelPrices(2000) As Double
+    Public Hour(200, 15) As Integer
+    Public i_h_Array(2000) As Integer
+    Public i_p_Array(2000) As Integer
+    Public iAmount As Integer = 2000
     Public IncomeTaxAsia As String
     Public IncomeTaxEurope As String
     Public IncomeTaxNA As String
     Public IncomeTaxUK As String
-    Public IndieInvestment(1000) As Integer
-    Public IndieMinimumShare(1000) As Integer
-    Public IndieProduction(1000) As Integer
-    Public IndiePromotion(1000) As Integer
-    Public IndieTaxes(1000) As Integer
+    Public IndieInvestment(2000) As Integer
+    Public IndieMinimumShare(2000) As Integer
+    Public IndieProduction(2000) As Integer
+    Public IndiePromotion(2000) As Integer
+    Public IndieTaxes(2000) As Integer
     Public Ingredient_Local(10) As Double
     Public IngredientName(10) As String
     Public Initialization As Boolean
-    Public IsActive(1000) As Boolean
-    Public IsAvailable(1000) As Object
-    Public IsCandidate(1000) As Boolean
-    Public IsFeatured(1000) As Boolean
-    Public IsImportant(1000) As Boolean
-    Public IsInactive(1000) As Boolean
-    Public IsInjured(1000) As Boolean
-    Public IsListed(1000) As Boolean
-    Public IsLocked(1000) As Boolean
-    Public IsNationalPlayer(1000) As Boolean
-    Public IsPending(1000) As Boolean
+    Public IsActive(2000) As Boolean
+    Public IsAvailable(2000) As Object
+    Public IsCandidate(2000) As Boolean
+    Public IsFeatured(2000) As Boolean
+    Public IsImportant(2000) As Boolean
+    Public IsInactive(2000) As Boolean
+    Public IsInjured(2000) As Boolean
+    Public IsListed(2000) As Boolean
+    Public IsLocked(2000) As Boolean
+    Public IsNationalPlayer(2000) As Boolean
+    Public IsPending(2000) As Boolean
     Public IsSyncing As Boolean
-    Public IsTracked(1000) As Boolean
-    Public ItalianLevelA(1000) As Object
-    Public ItalianLevelB(1000) As Object
-    Public ItalianLevelC(1000) As Object
-    Public ItalianLevelD(1000) As Object
-    Public ItalianPlacementBonus(1000) As Double
-    Public ItalianPlacementLimits(1000) As Long
-    Public ItalianRecords(1000, 100) As String
-    Public ItemActive(1000) As Boolean
+    Public IsTracked(250) As Boolean
+    Public ItalianLevelA(2000) As Object
+    Public ItalianLevelB(2000) As Object
+    Public ItalianLevelC(2000) As Object
+    Public ItalianLevelD(2000) As Object
+    Public ItalianPlacementBonus(2000) As Double
+    Public ItalianPlacementLimits(2000) As Long
+    Public ItalianRecords(2000, 1000) As String
+    Public ItemActive(500) As Boolean
     Public ItemAmounts(250) As Long
     Public ItemBoostA(500) As Integer
     Public ItemBoostB(500) As Integer
     Public ItemBoostC(500) As Integer
-    Public ItemCheckDates(1000) As Date
-    Public ItemCodes(1000) As String
     Public ItemCatalogCodes(150, 3) As String
+    Public ItemCheckDates(2000) As Date
+    Public ItemCodes(1000) As String
     Public ItemCosts(300) As Long
-    Public ItemDescriptions(1000) As String
-    Public ItemDetails(1000) As String
+    Public ItemDescriptions(150) As String
+    Public ItemDetails(150) As String
     Public ItemKinds(250) As String
-    Public ItemLevels(250) As Integer
-    Public ItemLocked(1000) As Boolean
-    Public ItemMaxIndex As Double
+    Public ItemLevels(500) As Integer
+    Public ItemLocked(500) As Boolean
+    Public ItemMaxIndex As Integer = 500
     Public ItemMonths(250) As String
     Public ItemNames(500) As String
-    Public ItemOrigins(1000) As String
-    Public ItemOwners(300) As String
+    Public ItemOrigins(150) As String
+    Public ItemOwners(500) As String
     Public ItemPrices(500) As Long
     Public ItemRates(150) As Object
-    Public ItemServiceDates(1000) As Date
-    Public ItemStartDates(1000) As Date
-    Public ItemTypes(1000) As String
+    Public ItemServiceDates(500) As Date
+    Public ItemStartDates(500) As Date
+    Public ItemTypes(150) As String
     Public ItemYears(250) As String
-    Public Join_Option(1000) As Integer
-    Public Join_Option_add_on(1000) As Integer
-    Public Join_Option_entry(1000) As Integer
-    Public Join_Option_knockout(1000) As Integer
-    Public Join_Option_team(1000) As Integer
-    Public JulyPrice(1000) As String
-    Public JunePrice(1000) As String
-    Public kanjiCount As Double
-    Public kanjiGrowthA(1000) As Integer
-    Public kanjiGrowthC(1000) As Integer
-    Public kanjiKanaTotal(1000) As Double
-    Public kanjiKanji(1000) As String
-    Public kanjiKanjiTotal(1000) As Double
-    Public kanjiMeaning(1000) As String
-    Public kanjiMeaningTotal(1000) As Double
-    Public kanjiPicture(1000) As String
-    Public kanjiPosedA(1000) As Integer
-    Public kanjiPosedC(1000) As Integer
-    Public kanjiRate(1000) As Integer
-    Public kanjiStrokeTotal(1000) As Double
+    Public Join_Option(2000) As Integer
+    Public Join_Option_add_on(2000) As Integer
+    Public Join_Option_entry(2000) As Integer
+    Public Join_Option_knockout(2000) As Integer
+    Public Join_Option_team(2000) As Integer
+    Public JulyPrice(500) As String
+    Public JunePrice(500) As String
+    Public kanjiCount As Integer = 2000
+    Public kanjiGrowthA(2000) As Integer
+    Public kanjiGrowthC(2000) As Integer
+    Public kanjiKanaTotal(2000) As Double
+    Public kanjiKanji(2000) As String
+    Public kanjiKanjiTotal(2000) As Double
+    Public kanjiMeaning(2000) As String
+    Public kanjiMeaningTotal(2000) As Double
+    Public kanjiPicture(2000) As String
+    Public kanjiPosedA(2000) As Integer
+    Public kanjiPosedC(2000) As Integer
+    Public kanjiRate(2000) As Integer
+    Public kanjiStrokeTotal(2000) As Double
     Public Kategori(500) As String
-    Public Kb1Scores(1000) As Integer
-    Public Kb2Scores(1000) As Integer
-    Public Kb3Scores(1000) As Integer
-    Public Kb4Scores(1000) As Integer
-    Public Kinds(1000) As String
-    Public LabelContractPartners(1000) As String
-    Public LabelContractReleasesLeft(1000) As Integer
-    Public LabelContractTerms(1000) As Integer
-    Public LabelExposure(1000) As Object
-    Public LabelFunds(1000) As Double
-    Public LabelInvestment(1000) As Integer
-    Public LabelLastReleaseDates(1000) As Date
-    Public LabelMinimumShare(1000) As Integer
+    Public Kb1Scores(2000) As Integer
+    Public Kb2Scores(2000) As Integer
+    Public Kb3Scores(2000) As Integer
+    Public Kb4Scores(2000) As Integer
+    Public Kinds(2000) As String
+    Public LabelContractPartners(2000) As String
+    Public LabelContractReleasesLeft(2000) As Integer
+    Public LabelContractTerms(2000) As Integer
+    Public LabelExposure(2000) As Object
+    Public LabelFunds(2000) As Double
+    Public LabelInvestment(2000) As Integer
+    Public LabelLastReleaseDates(2000) As Date
+    Public LabelMinimumShare(2000) As Integer
     Public LabelNames(2000) As String
-    Public LabelProduction(1000) As Integer
-    Public LabelPromotion(1000) As Integer
-    Public LabelReleases(1000, 1000) As String
-    Public Labels(1000) As String
-    Public LabelSongRecords(1000, 1000) As String
-    Public LabelTaxes(1000) As Integer
-    Public LabelUnderContract(1000) As Boolean
-    Public laHotel(1000) As String
-    Public Languages(1000) As String
-    Public laR11(1000) As Long
-    Public laR11SL(1000) As String
-    Public laR21(1000) As Long
-    Public laR31(1000) As String
-    Public laR41(1000) As String
-    Public LastChampionshipWin(1000) As Integer
-    Public LastChampionsWin(1000) As Integer
-    Public LastCharacterIndex As Double
-    Public LastContractDates(1000) As Date
-    Public LastEuropaCupWin(1000) As Integer
-    Public LastIndex As Double
-    Public LastInjuryDates(1000) As Date
-    Public LastMatchDates(1000) As Date
+    Public LabelProduction(2000) As Integer
+    Public LabelPromotion(2000) As Integer
+    Public LabelReleases(2000, 1000) As String
+    Public Labels(2000) As String
+    Public LabelSongRecords(2000, 1000) As String
+    Public LabelTaxes(2000) As Integer
+    Public LabelUnderContract(2000) As Boolean
+    Public laHotel(25) As String
+    Public Languages(2000) As String
+    Public laR11(25) As Long
+    Public laR11SL(25) As String
+    Public laR21(25) As Long
+    Public laR31(25) As String
+    Public laR41(25) As String
+    Public LastChampionshipWin(2000) As Integer
+    Public LastChampionsWin(2000) As Integer
+    Public LastCharacterIndex As Integer = 2000
+    Public LastContractDates(2000) As Date
+    Public LastEuropaCupWin(2000) As Integer
+    Public LastIndex As Integer = 2000
+    Public LastInjuryDates(2000) As Date
+    Public LastMatchDates(2000) As Date
     Public LastMessageBody As String
     Public LastMessageTitle As String
-    Public LastName(1000) As String
+    Public LastName(2000) As String
     Public LastNameFemale(3905) As String
     Public LastNameMale(3361) As String
-    Public LastNames(1000) As String
-    Public LastPartnerCodes(1000) As String
-    Public LastPartnerRevenues(1000) As Integer
-    Public LastPaymentDates(1000) As Date
-    Public LastPayments(1000) As Double
-    Public LastPeriodTotal(1000) As Long
-    Public LastPlayed(1000) As Boolean
+    Public LastNames(2000) As String
+    Public LastPartnerCodes(2000) As String
+    Public LastPartnerRevenues(2000) As Integer
+    Public LastPaymentDates(2000) As Date
+    Public LastPayments(2000) As Double
+    Public LastPeriodTotal(2000) As Long
+    Public LastPlayed(200) As Boolean
     Public LastPositions(2000) As Integer
-    Public LastPrerequisite(1000) As Boolean
-    Public LastRecordIndex As Double
-    Public LastReleaseDates(1000) As Date
-    Public LastRunDates(1000) As Date
-    Public LastSecondDivisionWin(1000) As Integer
-    Public LastSuperCupWin(1000) As Integer
-    Public LastTitle(1000) As String
-    Public LastTransferDates(1000) As Date
-    Public LastUnitIndex As Double
+    Public LastPrerequisite(200) As Boolean
+    Public LastRecordIndex As Integer = 2000
+    Public LastReleaseDates(2000) As Date
+    Public LastRunDates(2000) As Date
+    Public LastSecondDivisionWin(2000) As Integer
+    Public LastSuperCupWin(2000) As Integer
+    Public LastTitle(2000) As String
+    Public LastTransferDates(2000) As Date
+    Public LastUnitIndex As Integer = 100
     Public LastUsersScore_AimGame(1000) As Double
     Public LastUsersScore_BetsGame(1000) As Double
     Public LastUsersScore_CodebreakerGame(1000) As Double
@@ -1562,445 +1562,445 @@ Module RecordStore
     Public LastUsersUsersurnames(1000) As String
     Public LastWeekPositions(2000) As Integer
     Public LeagueYear As Integer
-    Public Level(500) As Long
-    Public Levels(1000) As Integer
-    Public LinkCodes(1000) As String
-    Public LinkDatesA(1000) As Date
-    Public LinkDatesB(1000) As Date
-    Public LinkKeys(1000) As String
+    Public Level(2000) As Long
+    Public Levels(2000) As Integer
+    Public LinkCodes(2000) As String
+    Public LinkDatesA(2000) As Date
+    Public LinkDatesB(2000) As Date
+    Public LinkKeys(2000) As String
     Public ListEntries(100) As String
     Public ListEntryFlags(100, 3) As Boolean
     Public LiteMode As Boolean
-    Public Locked(200) As Boolean
+    Public Locked(2000) As Boolean
     Public LoginLog As String
     Public LoginOut As String
-    Public Losses(1000) As Integer
-    Public LossWork(1000) As Boolean
-    Public LuxuryGroupFourScores(1000) As Integer
-    Public LuxuryGroupOneScores(1000) As Integer
-    Public LuxuryGroupThreeScores(1000) As Integer
-    Public LuxuryGroupTwoScores(1000) As Integer
-    Public m_h_Array(1000) As Integer
-    Public m_h_pm_Array(1000) As Integer
-    Public m_p_Array(1000) As Integer
-    Public m_p_pm_Array(1000) As Integer
+    Public Losses(2000) As Integer
+    Public LossWork(2000) As Boolean
+    Public LuxuryGroupFourScores(2000) As Integer
+    Public LuxuryGroupOneScores(2000) As Integer
+    Public LuxuryGroupThreeScores(2000) As Integer
+    Public LuxuryGroupTwoScores(2000) As Integer
+    Public m_h_Array(2000) As Integer
+    Public m_h_pm_Array(2000) As Integer
+    Public m_p_Array(2000) As Integer
+    Public m_p_pm_Array(2000) As Integer
     Public ma As Double
-    Public MagazineBudgetBase(1000) As Long
-    Public MagazineBudgetExtra(1000) As Long
+    Public MagazineBudgetBase(2000) As Long
+    Public MagazineBudgetExtra(2000) As Long
     Public MagazineName(250) As String
-    Public MagazineRatingBase(1000) As Long
-    Public MagazineRatingExtra(1000) As Long
-    Public MagazineServiceBase(1000) As Long
-    Public MagazineServiceExtra(1000) As Long
-    Public MagazineTimeBase(1000) As Long
-    Public MagazineTimeExtra(1000) As Long
-    Public MainLoadUsers_Count As Double
-    Public Maintenance(1000) As Integer
-    Public ManagementID(1000) As Object
-    Public MarketCategories(1000) As String
-    Public MarketCodes(1000) As String
-    Public MarketCount As Double
-    Public MarketExcluded(1000) As Boolean
+    Public MagazineRatingBase(2000) As Long
+    Public MagazineRatingExtra(2000) As Long
+    Public MagazineServiceBase(2000) As Long
+    Public MagazineServiceExtra(2000) As Long
+    Public MagazineTimeBase(2000) As Long
+    Public MagazineTimeExtra(2000) As Long
+    Public MainLoadUsers_Count As Integer = 2000
+    Public Maintenance(2000) As Integer
+    Public ManagementID(2000) As Object
+    Public MarketCategories(3000) As String
+    Public MarketCodes(3000) As String
+    Public MarketCount As Integer = 3000
+    Public MarketExcluded(3000) As Boolean
     Public MarketingMinUsability(10) As Integer
     Public MarketingStrategiesName(10) As String
-    Public MarketLevelA(1000) As Integer
-    Public MarketLevelB(1000) As Integer
-    Public MarketLevelC(1000) As Integer
-    Public MarketLevelD(1000) As Integer
-    Public MarketMinorLevels(1000) As Integer
+    Public MarketLevelA(3000) As Integer
+    Public MarketLevelB(3000) As Integer
+    Public MarketLevelC(3000) As Integer
+    Public MarketLevelD(3000) As Integer
+    Public MarketMinorLevels(3000) As Integer
     Public MarketNames(3000) As String
-    Public MarketOwners(1000) As String
-    Public MarketPrices(1000) As Long
-    Public MarketRounds(1000) As Integer
-    Public MarketRoundsLeft(1000) As Integer
-    Public MarketSelected(1000) As Boolean
-    Public MarketStatus(1000) As String
-    Public MarketSubLevels(1000) As Integer
+    Public MarketOwners(3000) As String
+    Public MarketPrices(3000) As Long
+    Public MarketRounds(3000) As Integer
+    Public MarketRoundsLeft(3000) As Integer
+    Public MarketSelected(3000) As Boolean
+    Public MarketStatus(3000) As String
+    Public MarketSubLevels(3000) As Integer
     Public MarketSuffixes(3000) As String
-    Public MarketTypes(1000) As String
-    Public MaxData As Integer
-    Public MaxGroupIndex As Double
-    Public MaxIndex As Long = 40
-    Public MaxMemberIndex As Double
-    Public MC_ARR_ARABIC_NAMES_PROJ(1000) As String
-    Public MC_ARR_NUM_PROJ(1000) As String
-    Public MC_ARR_NUM_PROJ_SIZE As Double
-    Public MC_ARR_NUM_TYPE(1000) As String
-    Public MC_ARR_NUM_TYPE_SIZE As Double
+    Public MarketTypes(3000) As String
+    Public MaxData As Integer = 2000
+    Public MaxGroupIndex As Integer = 2000
+    Public MaxIndex As Integer = 40
+    Public MaxMemberIndex As Integer = 2000
+    Public MC_ARR_ARABIC_NAMES_PROJ(2000) As String
+    Public MC_ARR_NUM_PROJ(2000) As String
+    Public MC_ARR_NUM_PROJ_SIZE As Integer = 2000
+    Public MC_ARR_NUM_TYPE(2000) As String
+    Public MC_ARR_NUM_TYPE_SIZE As Integer = 2000
     Public MC_SKIP_EVENTS As Boolean
     Public MC_SKIP_TEXT_MDLNAME As String
     Public mcID(2000) As Long
     Public mcID2(2000) As Long
     Public mClaimID(2000) As Long
     Public mClaimID2(2000) As Long
-    Public meaningQ(1000) As Integer
-    Public meaningR(1000) As Integer
+    Public meaningQ(2000) As Integer
+    Public meaningR(2000) As Integer
     Public MediaCategories(170) As String
     Public MediaIsClosed(170) As Boolean
     Public MediaNames(170) As String
     Public MediaOwners(170) As String
     Public MediaRates(170) As Object
-    Public MemberAccount(1000) As String
-    Public MemberAssigned(1000) As Boolean
-    Public MemberCode(1000) As String
-    Public MemberCodes(1000) As String
-    Public MemberContract(1000) As Integer
-    Public MemberCount As Double
-    Public MemberCounter1(1000) As Integer
-    Public MemberCounter2(1000) As Integer
-    Public MemberEntryCounts(1000) As Integer
-    Public MemberFirstNames(1000) As String
+    Public MemberAccount(2000) As String
+    Public MemberAssigned(2000) As Boolean
+    Public MemberCode(2000) As String
+    Public MemberCodes(2000) As String
+    Public MemberContract(2000) As Integer
+    Public MemberCount As Integer = 2000
+    Public MemberCounter1(2000) As Integer
+    Public MemberCounter2(2000) As Integer
+    Public MemberEntryCounts(2000) As Integer
+    Public MemberFirstNames(2000) As String
     Public MemberFlags(20) As Boolean
-    Public MemberGroupName(1000) As String
-    Public MemberIds(1000) As Integer
-    Public MemberInGroup(1000) As Boolean
-    Public MemberLastNames(1000) As String
-    Public MemberName(1000) As String
-    Public MemberParam1(1000) As Integer
-    Public MemberParam2(1000) As Integer
-    Public MemberParam3(1000) As Integer
-    Public MemberParam4(1000) As Integer
-    Public MemberProfileIds(1000) As Object
-    Public MemberSlot(1000) As Integer
-    Public MemberSurname(1000) As String
-    Public MemberValue1(1000) As Long
-    Public MemberValue2(1000) As Long
-    Public MemberValue3(1000) As Long
-    Public MemberValues(1000) As Object
-    Public Mileage(1000) As Integer
-    Public MinimumShareA(1000) As Integer
-    Public MinimumShareB(1000) As Integer
-    Public MinShareModeOne(1000) As Integer
-    Public MinShareModeTwo(1000) As Integer
-    Public MinSharePercentA(1000) As Integer
-    Public MinSharePercentB(1000) As Integer
-    Public Minute(1000, 100) As Integer
-    Public Mode1Bonus(1000) As Integer
-    Public Mode1StatA(1000) As Integer
-    Public Mode1StatB(1000) As Integer
-    Public Mode1StatC(1000) As Integer
-    Public Mode1StatD(1000) As Integer
-    Public Mode2Bonus(1000) As Integer
-    Public Mode2StatA(1000) As Integer
-    Public Mode2StatB(1000) As Integer
-    Public Mode2StatC(1000) As Integer
-    Public Mode2StatD(1000) As Integer
-    Public ModTradeCenter As Double
+    Public MemberGroupName(2000) As String
+    Public MemberIds(2000) As Integer
+    Public MemberInGroup(2000) As Boolean
+    Public MemberLastNames(2000) As String
+    Public MemberName(2000) As String
+    Public MemberParam1(2000) As Integer
+    Public MemberParam2(2000) As Integer
+    Public MemberParam3(2000) As Integer
+    Public MemberParam4(2000) As Integer
+    Public MemberProfileIds(2000) As Object
+    Public MemberSlot(2000) As Integer
+    Public MemberSurname(2000) As String
+    Public MemberValue1(2000) As Long
+    Public MemberValue2(2000) As Long
+    Public MemberValue3(2000) As Long
+    Public MemberValues(2000) As Object
+    Public Mileage(2000) As Integer
+    Public MinimumShareA(2000) As Integer
+    Public MinimumShareB(2000) As Integer
+    Public MinShareModeOne(2000) As Integer
+    Public MinShareModeTwo(2000) As Integer
+    Public MinSharePercentA(2000) As Integer
+    Public MinSharePercentB(2000) As Integer
+    Public Minute(200, 15) As Integer
+    Public Mode1Bonus(2000) As Integer
+    Public Mode1StatA(2000) As Integer
+    Public Mode1StatB(2000) As Integer
+    Public Mode1StatC(2000) As Integer
+    Public Mode1StatD(2000) As Integer
+    Public Mode2Bonus(2000) As Integer
+    Public Mode2StatA(2000) As Integer
+    Public Mode2StatB(2000) As Integer
+    Public Mode2StatC(2000) As Integer
+    Public Mode2StatD(2000) As Integer
+    Public ModTradeCenter As Integer = 1500
     Public ModuleChoosen As String
-    Public Money_Active(1000) As Long
-    Public Money_Active_Admin(1000) As Long
-    Public MonthlyAppearances(1000, 11) As Integer
-    Public MonthlyLosses(1000, 11) As Integer
-    Public MonthlyPoints(1000, 11) As Integer
-    Public MonthlyWins(1000, 11) As Integer
-    Public Mood(1000) As Integer
-    Public Mottos(1000) As String
-    Public Name_Pos_App(1000) As String
+    Public Money_Active(2000) As Long
+    Public Money_Active_Admin(2000) As Long
+    Public MonthlyAppearances(2000, 11) As Integer
+    Public MonthlyLosses(2000, 11) As Integer
+    Public MonthlyPoints(2000, 11) As Integer
+    Public MonthlyWins(2000, 11) As Integer
+    Public Mood(2000) As Integer
+    Public Mottos(2000) As String
+    Public Name_Pos_App(2000) As String
     Public Names(2000) As String
     Public NavigationPending As Boolean
     Public NavigationTarget As String
-    Public nDeep As Double
+    Public nDeep As Integer = 2000
     Public NewGameState As Boolean
-    Public NextReleaseDate(1000) As Date
-    Public Nicknames(1000) As String
-    Public Nominations(1000) As Integer
+    Public NextReleaseDate(2000) As Date
+    Public Nicknames(2000) As String
+    Public Nominations(2000) As Integer
     Public NoteLevels(270) As Integer
     Public NoteTexts(270) As String
     Public NoticeMessage As String
     Public NoticePending As Boolean
     Public Now2 As Date
     Public NowPage As String
-    Public nROK As Double
-    Public num_toks As Double
-    Public numberofUnits(1000) As String
+    Public nROK As Integer = 2000
+    Public num_toks As Integer = 2000
+    Public numberofUnits(100) As String
     Public NumTeams As Integer
     Public NumTeamsStaff As Integer
-    Public OfferCosts(1000) As Long
-    Public OfferNames(150) As String
+    Public OfferCosts(500) As Long
+    Public OfferNames(500) As String
     Public OfferOwners(150) As String
     Public OfferPrices(150) As Integer
-    Public OpenMindness(1000) As Boolean
-    Public OptionNames(1000) As String
-    Public OptionUsed(1000) As Boolean
-    Public OptionValues(1000) As Long
+    Public OpenMindness(200) As Boolean
+    Public OptionNames(2000) As String
+    Public OptionUsed(270) As Boolean
+    Public OptionValues(270) As Long
     Public OtherAlbums(60000) As String
     Public OtherFirstNameCount As Double
-    Public OtherFirstNames(1000) As String
-    Public OwnComposingLevel(1000) As Integer
-    Public OwnerCode(1000) As String
-    Public OwnerCodes(1000) As String
-    Public OwnInstrumentsLevel(1000) As Integer
-    Public OwnLabelArtist(1000) As String
-    Public OwnLabelName(1000) As String
-    Public OwnSongwriterLevel(1000) As Integer
-    Public OwnVocalsLevel(1000) As Integer
-    Public PaperBudgetBase(1000) As Long
-    Public PaperBudgetExtra(1000) As Long
-    Public PaperKey(1000) As String
-    Public PaperMaxIndex As Double
-    Public PaperName(1000) As String
-    Public PaperRatingBase(1000) As Long
-    Public PaperRatingExtra(1000) As Long
-    Public PaperServiceBase(1000) As Long
-    Public PaperServiceExtra(1000) As Long
-    Public PaperTimeBase(1000) As Long
-    Public PaperTimeExtra(1000) As Long
-    Public ParentFlagPP(1000) As String
-    Public ParentFlagYR(1000) As String
+    Public OtherFirstNames(2000) As String
+    Public OwnComposingLevel(2000) As Integer
+    Public OwnerCode(2000) As String
+    Public OwnerCodes(2000) As String
+    Public OwnInstrumentsLevel(2000) As Integer
+    Public OwnLabelArtist(2000) As String
+    Public OwnLabelName(2000) As String
+    Public OwnSongwriterLevel(2000) As Integer
+    Public OwnVocalsLevel(2000) As Integer
+    Public PaperBudgetBase(2000) As Long
+    Public PaperBudgetExtra(2000) As Long
+    Public PaperKey(2000) As String
+    Public PaperMaxIndex As Integer = 2000
+    Public PaperName(2000) As String
+    Public PaperRatingBase(2000) As Long
+    Public PaperRatingExtra(2000) As Long
+    Public PaperServiceBase(2000) As Long
+    Public PaperServiceExtra(2000) As Long
+    Public PaperTimeBase(2000) As Long
+    Public PaperTimeExtra(2000) As Long
+    Public ParentFlagPP(2000) As String
+    Public ParentFlagYR(2000) As String
     Public ParentListingBYMO(1000) As String
-    Public ParentListingYR(1000) As String
+    Public ParentListingYR(2000) As String
     Public Participation(500) As Long
-    Public PartnerBudgetBase(1000) As Long
-    Public PartnerBudgetExtra(1000) As Long
+    Public PartnerBudgetBase(2000) As Long
+    Public PartnerBudgetExtra(2000) As Long
     Public PartnerCategories(170) As String
-    Public PartnerCodes(1000) As String
-    Public PartnerCount As Double
+    Public PartnerCodes(270) As String
+    Public PartnerCount As Integer = 500
     Public PartnerFactors(170) As Object
-    Public PartnerFees(1000) As Long
+    Public PartnerFees(500) As Long
     Public PartnerInactive(170) As Boolean
     Public PartnerInitial(1000) As String
     Public PartnerKey(1000) As String
-    Public PartnerLevels(1000) As Integer
+    Public PartnerLevels(500) As Integer
     Public PartnerName(1000) As String
-    Public PartnerNames(170) As String
+    Public PartnerNames(500) As String
     Public PartnerOwners(170) As String
-    Public PartnerProfileIds(1000) As Object
-    Public PartnerRatingBase(1000) As Long
-    Public PartnerRatingExtra(1000) As Long
-    Public PartnerRoles(1000) As String
-    Public PartnerServiceBase(1000) As Long
-    Public PartnerServiceExtra(1000) As Long
-    Public PartnerTimeBase(1000) As Long
-    Public PartnerTimeExtra(1000) As Long
-    Public Passes(1000) As Integer
+    Public PartnerProfileIds(500) As Object
+    Public PartnerRatingBase(2000) As Long
+    Public PartnerRatingExtra(2000) As Long
+    Public PartnerRoles(500) As String
+    Public PartnerServiceBase(2000) As Long
+    Public PartnerServiceExtra(2000) As Long
+    Public PartnerTimeBase(2000) As Long
+    Public PartnerTimeExtra(2000) As Long
+    Public Passes(2000) As Integer
     Public Patronymic(7255) As String
-    Public PBusinessOwner(1000) As String
-    Public PBusinessTakeMats(1000) As Object
+    Public PBusinessOwner(1500) As String
+    Public PBusinessTakeMats(1500) As Object
     Public PeakPositions(2000) As Integer
     Public Peaks(2000) As String
     Public PendingAction As String
     Public PendingActionDone As Boolean
     Public PendingFlag As Boolean
-    Public PendingFlags(1000) As Boolean
+    Public PendingFlags(7255) As Boolean
     Public PendingTitles(30000) As String
     Public PendingValue As String
     Public Pengajar(500) As String
-    Public PeriodTotal(1000) As Long
-    Public persentage(1000) As String
-    Public PersonAccounts(1000) As String
-    Public PersonBirthDate(1000) As Date
-    Public PersonContacts(1000, 1000) As String
-    Public PersonCount As Double
-    Public PersonFirstNames(1000) As String
-    Public PersonFlags(1000) As Object
-    Public PersonGender(1000) As String
-    Public PersonGenre(1000) As String
-    Public PersonLabel(1000) As String
-    Public PersonLastNames(1000) As String
-    Public PersonMax As Double
-    Public PersonMaxIndex As Double
-    Public PersonName(1000) As String
-    Public PersonRecords(1000, 500) As String
-    Public PersonRole(1000) As String
-    Public PersonStatA(1000) As Integer
-    Public PersonStatB(1000) As Integer
-    Public PersonStatC(1000) As Integer
-    Public PersonStatD(1000) As Integer
-    Public PersonValues(1000) As Long
-    Public PictureFiles(1000) As String
-    Public PictureNames(1000) As Object
+    Public PeriodTotal(2000) As Long
+    Public persentage(500) As String
+    Public PersonAccounts(2000) As String
+    Public PersonBirthDate(2000) As Date
+    Public PersonContacts(2000, 1000) As String
+    Public PersonCount As Integer = 2000
+    Public PersonFirstNames(2000) As String
+    Public PersonFlags(2000) As Object
+    Public PersonGender(2000) As String
+    Public PersonGenre(2000) As String
+    Public PersonLabel(2000) As String
+    Public PersonLastNames(2000) As String
+    Public PersonMax As Integer = 2000
+    Public PersonMaxIndex As Integer = 2000
+    Public PersonName(2000) As String
+    Public PersonRecords(2000, 500) As String
+    Public PersonRole(2000) As String
+    Public PersonStatA(2000) As Integer
+    Public PersonStatB(2000) As Integer
+    Public PersonStatC(2000) As Integer
+    Public PersonStatD(2000) As Integer
+    Public PersonValues(2000) As Long
+    Public PictureFiles(200) As String
+    Public PictureNames(200) As Object
     Public PlaceIsTaken(270) As Boolean
     Public PlaceNames(270) As String
     Public PlaceOwners(270) As String
     Public PlacePrices(270) As Long
-    Public PlanetCodes(1000) As String
-    Public PlanetCoords(1000) As String
-    Public PlanetGroupNames(1000) As String
-    Public PlanetHidden(1000) As Boolean
-    Public PlanetMax As Double
-    Public PlanetNames(1000) As String
-    Public PlanetSelected(1000) As Boolean
-    Public PlanetTargetKeys(1000) As String
-    Public PlanetUserNames(1000) As String
-    Public PlantationCoreTotal(1000) As Long
-    Public PlayerAssigned(0) As Boolean
-    Public PlayerBalances(1000) As Double
+    Public PlanetCodes(2000) As String
+    Public PlanetCoords(2000) As String
+    Public PlanetGroupNames(2000) As String
+    Public PlanetHidden(2000) As Boolean
+    Public PlanetMax As Integer = 2000
+    Public PlanetNames(2000) As String
+    Public PlanetSelected(2000) As Boolean
+    Public PlanetTargetKeys(2000) As String
+    Public PlanetUserNames(2000) As String
+    Public PlantationCoreTotal(1500) As Long
+    Public PlayerAssigned(2000) As Boolean
+    Public PlayerBalances(2000) As Double
     Public PlayerBirthDate(3000) As Date
-    Public PlayerCodes(1000) As String
+    Public PlayerCodes(2000) As String
     Public PlayerContractEnd(3000) As Date
     Public PlayerContractYears(3000) As Integer
-    Public PlayerFees(1000) As Double
+    Public PlayerFees(2000) As Double
     Public PlayerFirstName As String
-    Public PlayerFirstNames(1000) As String
+    Public PlayerFirstNames(2000) As String
     Public PlayerFoot(3000, 0) As String
     Public PlayerFormerTeam(3000) As String
-    Public PlayerInactive(1000) As Boolean
-    Public PlayerLastIndex As Double
+    Public PlayerInactive(2000) As Boolean
+    Public PlayerLastIndex As Integer = 2000
     Public PlayerLastName As String
     Public PlayerListed(3000) As Boolean
     Public PlayerLoaned(3000) As Boolean
     Public PlayerMatches(3000) As Integer
     Public PlayerName(3000) As String
     Public PlayerNationality(3000) As String
-    Public PlayerOwners(1000) As String
+    Public PlayerOwners(2000) As String
     Public PlayerPosition(3000) As String
     Public PlayerRemark(3000) As String
     Public PlayerRole(3000) As String
-    Public PlayerRoles(1000) As Object
+    Public PlayerRoles(2000) As String
     Public PlayerSalary(3000) As Integer
     Public PlayerSkill1(3000) As Long
     Public PlayerSkill2(3000) As Long
     Public PlayerSkill3(3000) As Long
     Public PlayerSkill4(3000) As Long
-    Public PlayerSurnames(1000) As String
+    Public PlayerSurnames(2000) As String
     Public PlayerTag(3000) As String
     Public PlayerTeam(3000) As String
     Public PlayerValue(3000) As Integer
-    Public pManagementExp(1000) As String
-    Public Points(1000) As Integer
+    Public pManagementExp(2000) As String
+    Public Points(2000) As Integer
     Public Popularity(2000) As Long
     Public PopupMessage As String
     Public PopupMode As Integer
     Public PopupPending As Boolean
-    Public PositionX(1000) As Object
-    Public PositionY(1000) As Object
-    Public Potential(1000) As Integer
-    Public pPlant(1000) As Integer
-    Public pPlantationCrop(1000, 10) As String
-    Public pPlantationOwner(1000) As String
-    Public pPlantationProvince(1000) As Integer
-    Public pPlantationResourceQuestProduct(1000, 5) As String
-    Public pPlantationTownCountry(1000) As Object
-    Public pPlantationYield(1000) As Double
-    Public PreferredCodes(1000) As String
-    Public PrepConfirmed(1000) As Boolean
-    Public PrepFlag(1000) As Boolean
-    Public PrepFormats(1000) As String
-    Public PrepLabelNames(1000) As String
-    Public PrepLocked(1000) As Boolean
-    Public PrepNotes(1000) As Object
-    Public PrepReleaseNames(1000) As String
-    Public PrepSongBonuses(1000, 15) As Integer
-    Public PrepSongCredits(1000, 15) As String
-    Public PrepSongNames(1000, 15) As String
-    Public PrepSongPriorities(1000, 15) As Integer
-    Public PrepSongQualities(1000, 15) As Integer
-    Public PrepSongSelected(1000, 15) As Boolean
-    Public PrepSongSources(1000, 15) As String
-    Public PrepSongStudios(1000, 15) As String
-    Public PrepSongStyles(1000, 15) As String
-    Public PrepStage(1000) As Integer
-    Public PrepTitles(1000) As String
-    Public PrepValue1(1000) As Integer
-    Public PrepValue2(1000) As Integer
-    Public PrepValue3(1000) As Integer
-    Public PrepValue4(1000) As Integer
+    Public PositionX(200) As Integer
+    Public PositionY(200) As Integer
+    Public Potential(2000) As Integer
+    Public pPlant(2000) As Integer
+    Public pPlantationCrop(2000, 10) As String
+    Public pPlantationOwner(2000) As String
+    Public pPlantationProvince(2000) As Integer
+    Public pPlantationResourceQuestProduct(2000, 5) As String
+    Public pPlantationTownCountry(2000) As Object
+    Public pPlantationYield(2000) As Double
+    Public PreferredCodes(170) As String
+    Public PrepConfirmed(2000) As Boolean
+    Public PrepFlag(2000) As Boolean
+    Public PrepFormats(2000) As String
+    Public PrepLabelNames(2000) As String
+    Public PrepLocked(2000) As Boolean
+    Public PrepNotes(2000) As Object
+    Public PrepReleaseNames(2000) As String
+    Public PrepSongBonuses(2000, 15) As Integer
+    Public PrepSongCredits(2000, 15) As String
+    Public PrepSongNames(2000, 15) As String
+    Public PrepSongPriorities(2000, 15) As Integer
+    Public PrepSongQualities(2000, 15) As Integer
+    Public PrepSongSelected(2000, 15) As Boolean
+    Public PrepSongSources(2000, 15) As String
+    Public PrepSongStudios(2000, 15) As String
+    Public PrepSongStyles(2000, 15) As String
+    Public PrepStage(2000) As Integer
+    Public PrepTitles(2000) As String
+    Public PrepValue1(2000) As Integer
+    Public PrepValue2(2000) As Integer
+    Public PrepValue3(2000) As Integer
+    Public PrepValue4(2000) As Integer
     Public PresidentIncome(5) As Double
     Public PresidentName(500) As Object
     Public PresidentReceives(500) As Long
     Public PresidentTax(500) As Double
-    Public PreviousLabel(1000) As String
+    Public PreviousLabel(2000) As String
     Public PreviousPositions(2000) As Integer
-    Public PreviousSalary(1000) As Integer
-    Public PreviousSales(1000) As Long
-    Public Price(1000) As Integer
+    Public PreviousSalary(2000) As Integer
+    Public PreviousSales(2000) As Long
+    Public Price(2000) As Integer
     Public PricePrefix As String
-    Public PrimaryActive(1000) As Object
-    Public PrimaryCodes(1000) As String
-    Public PrimaryNames(1000) As String
-    Public PrimaryRatings(1000) As Integer
-    Public PrimaryScoreA(1000) As Integer
-    Public PrimaryScoreB(1000) As Integer
-    Public PrimaryScoreC(1000) As Integer
-    Public PrimaryScoreD(1000) As Integer
-    Public PrimarySlotMax As Double
-    Public PrimarySurnames(1000) As String
-    Public PrimaryTotals(1000) As Double
-    Public PrimaryUpper As Double
-    Public PrizeMoney(1000) As Integer
-    Public ProChord(1000) As Integer
+    Public PrimaryActive(2000) As Object
+    Public PrimaryCodes(2000) As String
+    Public PrimaryNames(2000) As String
+    Public PrimaryRatings(250) As Integer
+    Public PrimaryScoreA(2000) As Integer
+    Public PrimaryScoreB(2000) As Integer
+    Public PrimaryScoreC(2000) As Integer
+    Public PrimaryScoreD(2000) As Integer
+    Public PrimarySlotMax As Integer = 2000
+    Public PrimarySurnames(2000) As String
+    Public PrimaryTotals(2000) As Double
+    Public PrimaryUpper As Integer = 2000
+    Public PrizeMoney(2000) As Integer
+    Public ProChord(270) As Integer
     Public ProducerCommercial(500) As Object
-    Public ProducerCommercialValues(1000) As Object
+    Public ProducerCommercialValues(500) As Object
     Public ProducerFee(500) As Long
     Public ProducerFees(500) As Long
     Public ProducerFirstCounts(500) As Long
     Public ProducerFirstRatings(500) As Integer
     Public ProducerGold(500) As Object
     Public ProducerMarketing(500) As Object
-    Public ProducerMarketingValues(1000) As Object
+    Public ProducerMarketingValues(500) As Object
     Public ProducerName(500) As String
     Public ProducerNames(500) As String
-    Public ProducerNotes(1000) As String
+    Public ProducerNotes(500) As String
     Public ProducerPlatinum(500) As Object
-    Public ProducerPlats(1000) As Object
-    Public ProducerQualities(1000) As Object
+    Public ProducerPlats(500) As Object
+    Public ProducerQualities(500) As Object
     Public ProducerQuality(500) As Object
     Public ProducerRatingA(500) As Integer
     Public ProducerRatingB(500) As Integer
     Public ProducerRatingC(500) As Integer
     Public ProducerRegions(500) As String
-    Public ProducerRoyalties(1000) As Object
+    Public ProducerRoyalties(500) As Object
     Public ProducerRoyalty(500) As String
     Public ProducerSecondCounts(500) As Long
     Public ProducerSecondRatings(500) As Double
     Public ProducerShares(500) As String
     Public ProducerThirdRatings(500) As Double
     Public ProducerTypes(500) As String
-    Public ProfileLines(1000) As String
-    Public ProfitOwnerDetails(1000) As String
-    Public ProfitOwnerNames(1000) As String
-    Public ProfitPart1(1000) As Double
-    Public ProfitPart2(1000) As Double
-    Public ProfitPart3(1000) As Double
-    Public ProfitPart4(1000) As Double
-    Public ProfitPart5(1000) As Double
-    Public ProfitPart6(1000) As Double
-    Public ProfitPart7(1000) As Double
-    Public ProfitPart8(1000) As Double
-    Public ProjectActive(1000) As Boolean
-    Public ProjectAltScore(1000) As Integer
+    Public ProfileLines(15) As String
+    Public ProfitOwnerDetails(2000) As String
+    Public ProfitOwnerNames(2000) As String
+    Public ProfitPart1(2000) As Double
+    Public ProfitPart2(2000) As Double
+    Public ProfitPart3(2000) As Double
+    Public ProfitPart4(2000) As Double
+    Public ProfitPart5(2000) As Double
+    Public ProfitPart6(2000) As Double
+    Public ProfitPart7(2000) As Double
+    Public ProfitPart8(2000) As Double
+    Public ProjectActive(2000) As Boolean
+    Public ProjectAltScore(2000) As Integer
     Public ProjectAltScores(2000, 15) As Integer
-    Public ProjectArtist(1000) As String
-    Public ProjectAssistantCost(1000) As Long
-    Public ProjectBonus(1000) As Long
+    Public ProjectArtist(2000) As String
+    Public ProjectAssistantCost(2000) As Long
+    Public ProjectBonus(2000) As Long
     Public ProjectBonuses(2000) As Long
     Public ProjectBudget0(2000) As Long
     Public ProjectBudget1(2000) As Long
     Public ProjectBudget2(2000) As Long
     Public ProjectBudget3(2000) As Long
-    Public ProjectBudgetA(1000) As Long
-    Public ProjectBudgetB(1000) As Long
-    Public ProjectBudgetC(1000) As Long
-    Public ProjectBudgetD(1000) As Long
-    Public ProjectCategories(1000, 100) As String
-    Public ProjectCategoryPayouts(1000, 100) As String
-    Public ProjectChannelCost(1000) As Long
-    Public ProjectChannels(1000, 3) As String
-    Public ProjectChartDate(1000) As Date
+    Public ProjectBudgetA(2000) As Long
+    Public ProjectBudgetB(2000) As Long
+    Public ProjectBudgetC(2000) As Long
+    Public ProjectBudgetD(2000) As Long
+    Public ProjectCategories(2000, 10) As String
+    Public ProjectCategoryPayouts(2000, 10) As String
+    Public ProjectChannelCost(2000) As Long
+    Public ProjectChannels(2000, 3) As String
+    Public ProjectChartDate(2000) As Date
     Public ProjectCheckDate1(2000) As Date
     Public ProjectCheckDate2(2000) As Date
     Public ProjectCheckDate3(2000) As Date
     Public ProjectCompanies(2000) As String
     Public ProjectCompanyIndexes(2000) As Integer
-    Public ProjectCost(1000) As Long
-    Public ProjectCreated(1000) As Date
-    Public ProjectCredits(1000, 0) As String
-    Public ProjectEndDate(1000) As Date
+    Public ProjectCost(2000) As Long
+    Public ProjectCreated(2000) As Date
+    Public ProjectCredits(2000, 0) As String
+    Public ProjectEndDate(2000) As Date
     Public ProjectEndDates(2000) As Date
-    Public ProjectExtraA(1000) As Double
-    Public ProjectExtraB(1000) As Double
-    Public ProjectExtraC(1000) As Double
+    Public ProjectExtraA(2000) As Double
+    Public ProjectExtraB(2000) As Double
+    Public ProjectExtraC(2000) As Double
     Public ProjectExtraCost0(2000) As Double
     Public ProjectExtraCost1(2000) As Double
     Public ProjectExtraCost2(2000) As Double
     Public ProjectExtraCost3(2000) As Double
-    Public ProjectExtraD(1000) As Double
+    Public ProjectExtraD(2000) As Double
     Public ProjectExtraTotals(2000) As Long
-    Public ProjectExtScore(1000) As Integer
+    Public ProjectExtScore(2000) As Integer
     Public ProjectExtScores(2000, 15) As Integer
-    Public ProjectFees(1000, 0) As Integer
-    Public ProjectFinished(1000) As Boolean
-    Public ProjectGuestCost(1000) As Long
+    Public ProjectFees(2000, 0) As Integer
+    Public ProjectFinished(2000) As Boolean
+    Public ProjectGuestCost(2000) As Long
     Public ProjectIsActive(2000) As Boolean
     Public ProjectIsFinished(2000) As Boolean
     Public ProjectIsPublished(2000) As Boolean
@@ -2009,48 +2009,48 @@ Module RecordStore
     Public ProjectLaunchDates(2000) As Date
     Public ProjectLocations(2000) As String
     Public ProjectLog(30000) As String
-    Public ProjectMarketing(1000) As Long
+    Public ProjectMarketing(2000) As Long
     Public ProjectMedia(2000, 3) As String
-    Public ProjectNote(1000) As String
+    Public ProjectNote(2000) As String
     Public ProjectNotes(2000) As String
-    Public ProjectOwner(1000) As String
+    Public ProjectOwner(2000) As String
     Public ProjectOwnerCodes(2000) As String
     Public ProjectPartners(2000, 5) As String
     Public ProjectParts(2000, 3) As String
     Public ProjectPartsTotals(2000) As Long
-    Public ProjectPayoutA(1000) As Integer
-    Public ProjectPayoutB(1000) As Integer
-    Public ProjectPayoutC(1000) As Integer
-    Public ProjectPayoutD(1000) As Integer
-    Public ProjectPayoutE(1000) As Long
-    Public ProjectPayoutF(1000) As Long
-    Public ProjectPayoutG(1000) As Long
-    Public ProjectPayoutH(1000) As Long
-    Public ProjectPerson(1000) As Integer
-    Public ProjectPhase(1000) As String
+    Public ProjectPayoutA(2000) As Integer
+    Public ProjectPayoutB(2000) As Integer
+    Public ProjectPayoutC(2000) As Integer
+    Public ProjectPayoutD(2000) As Integer
+    Public ProjectPayoutE(2000) As Long
+    Public ProjectPayoutF(2000) As Long
+    Public ProjectPayoutG(2000) As Long
+    Public ProjectPayoutH(2000) As Long
+    Public ProjectPerson(2000) As Integer
+    Public ProjectPhase(2000) As String
     Public ProjectPhases(2000) As String
     Public ProjectPrimaryScores(2000, 15) As Integer
     Public ProjectProgress(2000) As Integer
-    Public ProjectQuota(1000) As Integer
-    Public ProjectRate(1000) As Double
+    Public ProjectQuota(2000) As Integer
+    Public ProjectRate(2000) As Double
     Public ProjectRates(2000) As Double
     Public ProjectRegions(2000) As String
-    Public ProjectReleased(1000) As Boolean
-    Public ProjectReleaseDate(1000) As Date
-    Public ProjectReviewDate(1000) As Date
-    Public ProjectRole(1000) As String
+    Public ProjectReleased(2000) As Boolean
+    Public ProjectReleaseDate(30000) As Date
+    Public ProjectReviewDate(2000) As Date
+    Public ProjectRole(2000) As String
     Public ProjectRoles(2000, 10) As String
     Public ProjectRoleValues(2000, 10) As String
-    Public ProjectSales(1000) As Integer
-    Public ProjectScore(1000) As Integer
+    Public ProjectSales(2000) As Integer
+    Public ProjectScore(2000) As Integer
     Public ProjectScoreAlt(2000) As Integer
     Public ProjectScoreExt(2000) As Integer
     Public ProjectScorePrimary(2000) As Integer
     Public ProjectStaffNames(2000, 3) As String
     Public ProjectStaffValues(2000, 3) As Integer
-    Public ProjectStage(1000) As Integer
+    Public ProjectStage(2000) As Integer
     Public ProjectStages(2000) As Integer
-    Public ProjectStartDate(1000) As Date
+    Public ProjectStartDate(2000) As Date
     Public ProjectStartDates(2000) As Date
     Public ProjectStat0(2000) As Integer
     Public ProjectStat1(2000) As Integer
@@ -2060,87 +2060,87 @@ Module RecordStore
     Public ProjectStat5(2000) As Long
     Public ProjectStat6(2000) As Long
     Public ProjectStat7(2000) As Long
-    Public ProjectStatus(1000) As String
-    Public ProjectSuppliers(1000, 3) As String
-    Public ProjectTitle(1000) As String
+    Public ProjectStatus(2000) As String
+    Public ProjectSuppliers(2000, 3) As String
+    Public ProjectTitle(2000) As String
     Public ProjectTitles(2000) As String
     Public ProjectTotalCosts(2000) As Long
-    Public ProjectVenue(1000) As String
-    Public Property_Country(1000) As Object
-    Public Property_Tax_Income(1000) As Double
-    Public Province_Country(1000) As Object
-    Public Province_Funds(1000) As Long
-    Public Province_Sale_AnyTax(1000) As Object
-    Public Province_Sale_AnyType(1000) As String
-    Public Province_Tax_Income(1000) As Double
-    Public qDate(1000) As Date
-    Public qInt(1000) As Integer
-    Public qManagementExp(1000) As Double
-    Public qMeaning(1000) As String
+    Public ProjectVenue(2000) As String
+    Public Property_Country(1500) As Object
+    Public Property_Tax_Income(1500) As Double
+    Public Province_Country(2000) As Object
+    Public Province_Funds(2000) As Long
+    Public Province_Sale_AnyTax(1500) As Object
+    Public Province_Sale_AnyType(1500) As String
+    Public Province_Tax_Income(2000) As Double
+    Public qDate(6000) As Date
+    Public qInt(6000) As Integer
+    Public qManagementExp(2000) As Double
+    Public qMeaning(6000) As String
     Public qr(3361) As String
     Public qs(7255) As String
-    Public qStateList(1000) As String
+    Public qStateList(6000) As String
     Public qt(3905) As String
     Public qu As Integer
-    Public Quality(1000) As Integer
-    Public QuaternaryRatings(1000) As Integer
+    Public Quality(2000) As Integer
+    Public QuaternaryRatings(250) As Integer
     Public qv As Integer
     Public qw As Integer
-    Public RaisePercent(1000) As Integer
-    Public Ranks(300) As Integer
+    Public RaisePercent(2000) As Integer
+    Public Ranks(2000) As Integer
     Public RateGroups(9) As String
     Public RatePercents(9) As Integer
     Public RateStyles(9) As String
     Public RateThresholds(9) As Integer
-    Public Rating(1000) As Integer
-    Public Rating1(1000) As Integer
-    Public Rating2(1000) As Integer
-    Public Rating3(1000) As Integer
-    Public Rating4(1000) As Integer
-    Public RatingCurrent(1000) As Long
-    Public RatingLast(1000) As Long
+    Public Rating(2000) As Integer
+    Public Rating1(2000) As Integer
+    Public Rating2(2000) As Integer
+    Public Rating3(2000) As Integer
+    Public Rating4(2000) As Integer
+    Public RatingCurrent(2000) As Long
+    Public RatingLast(2000) As Long
     Public Ratings(2000) As Long
-    Public RatingsA(1000) As Integer
-    Public RatingsB(1000) As Integer
-    Public RatingsC(1000) As Integer
-    Public RatingsD(1000) As Integer
-    Public RatingsE(1000) As Integer
-    Public RatingsF(1000) As Integer
-    Public RatingsG(1000) As Integer
-    Public RatingsH(1000) As Integer
-    Public RatingTotal(1000) As Long
+    Public RatingsA(2000) As Integer
+    Public RatingsB(2000) As Integer
+    Public RatingsC(2000) As Integer
+    Public RatingsD(2000) As Integer
+    Public RatingsE(2000) As Integer
+    Public RatingsF(2000) As Integer
+    Public RatingsG(2000) As Integer
+    Public RatingsH(2000) As Integer
+    Public RatingTotal(2000) As Long
     Public rb As String
     Public rc As String
-    Public readingCount As Double
-    Public readingGrowthA(1000) As Integer
-    Public readingGrowthC(1000) As Integer
-    Public readingKanaTotal(1000) As Double
-    Public readingKanji(1000) As String
-    Public readingKanjiTotal(1000) As Double
-    Public readingMeaningTotal(1000) As Double
-    Public readingPicture(1000) As String
-    Public readingPosedA(1000) As Integer
-    Public readingPosedC(1000) As Integer
-    Public readingStrokeTotal(1000) As Double
-    Public Recent_Events(1000, 1000) As String
-    Public Recent_Events_Admin(1000, 1000) As String
+    Public readingCount As Integer = 2000
+    Public readingGrowthA(2000) As Integer
+    Public readingGrowthC(2000) As Integer
+    Public readingKanaTotal(2000) As Double
+    Public readingKanji(2000) As String
+    Public readingKanjiTotal(2000) As Double
+    Public readingMeaningTotal(2000) As Double
+    Public readingPicture(2000) As String
+    Public readingPosedA(2000) As Integer
+    Public readingPosedC(2000) As Integer
+    Public readingStrokeTotal(2000) As Double
+    Public Recent_Events(2000, 1000) As String
+    Public Recent_Events_Admin(2000, 1000) As String
     Public RecordActive(2000) As Boolean
     Public RecordAdvanceBonus(2000) As Boolean
     Public RecordAdvances(2000) As Long
     Public RecordArtists(2000) As String
     Public RecordBudgets(2000) As Long
-    Public RecordCategories(1000) As String
+    Public RecordCategories(250) As String
     Public RecordChartDates(2000) As Date
-    Public RecordCodes(1000) As String
+    Public RecordCodes(2000) As String
     Public RecordCostA(2000) As Integer
     Public RecordCostB(2000) As Integer
     Public RecordCostC(2000) As Integer
     Public RecordCostD(2000) As Integer
-    Public RecordCount As Double
-    Public RecordCounts(1000) As Double
+    Public RecordCount As Integer = 250
+    Public RecordCounts(2000) As Double
     Public RecordCoverNames(2000) As String
     Public RecordCovers(2000, 0) As String
-    Public RecordCustomNames(1000) As String
+    Public RecordCustomNames(2000) As String
     Public RecordDistributionTotals(2000) As Long
     Public RecordDistributors(2000, 3) As String
     Public RecordDueDates(2000) As Date
@@ -2153,16 +2153,16 @@ Module RecordStore
     Public RecordFeeC(2000) As Long
     Public RecordFeeD(2000) As Long
     Public RecordFinished(2000) As Boolean
-    Public RecordFirstNames(1000) As String
+    Public RecordFirstNames(2000) As String
     Public RecordFlagCounts(2000) As Integer
     Public RecordFlagged(2000) As Boolean
     Public RecordFlagNotes(2000) As String
     Public RecordGenres(2000) As Object
-    Public RecordHasCode(1000) As Boolean
+    Public RecordHasCode(2000) As Boolean
     Public RecordHasTour(2000) As Boolean
     Public RecordLabels(2000) As String
-    Public RecordLastNames(1000) As String
-    Public RecordLevels(1000) As String
+    Public RecordLastNames(2000) As String
+    Public RecordLevels(2000) As String
     Public RecordMemberNames(2000, 0) As String
     Public RecordMemberScores(2000, 0) As Integer
     Public RecordNames(250) As String
@@ -2178,7 +2178,7 @@ Module RecordStore
     Public RecordQualityB(2000) As Integer
     Public RecordQualityC(2000) As Integer
     Public RecordRates(2000) As Double
-    Public RecordRegions(1000) As String
+    Public RecordRegions(250) As String
     Public RecordReleaseDates(2000) As Date
     Public RecordReviewDates(2000) As Date
     Public RecordSettled(2000) As Boolean
@@ -2186,27 +2186,27 @@ Module RecordStore
     Public RecordStartDates(2000) As Date
     Public RecordStudios(2000) As String
     Public RecordSuffixes(250) As String
-    Public RecordSurnames(1000) As String
+    Public RecordSurnames(2000) As String
     Public RecordTargetA(2000) As Long
     Public RecordTargetB(2000) As Long
     Public RecordTargetC(2000) As Long
     Public RecordTargetD(2000) As Long
-    Public RecordTimes(1000) As Long
+    Public RecordTimes(2000) As Long
     Public RecordTitles(2000) As String
     Public RecordTourBonus(2000) As Boolean
     Public RecordTourTypes(2000) As String
     Public RecordTourValues(2000) As Long
     Public RecordTracks(2000, 5) As String
-    Public RecordUpperBound As Double
+    Public RecordUpperBound As Integer = 2000
     Public refresh As String
     Public RefreshYN As Boolean
     Public Reg_awal As Double
     Public Reg_faktor As Double
-    Public Reg_nama_awal(1000) As String
-    Public Reg_nama_faktor(1000) As String
-    Public Reg_nama_tutor(1000) As String
+    Public Reg_nama_awal(2000) As String
+    Public Reg_nama_faktor(2000) As String
+    Public Reg_nama_tutor(2000) As String
     Public Reg_Tutor As Double
-    Public regdate(1000) As Date
+    Public regdate(500) As Date
     Public ReleaseAccounts(2000) As String
     Public ReleaseActive(2000) As Boolean
     Public ReleaseArtistNames(2000, 0) As String
@@ -2215,17 +2215,17 @@ Module RecordStore
     Public ReleaseBaseRewards(2000) As Long
     Public ReleaseBonuses(2000) As Integer
     Public ReleaseBonusRewards(2000) As Long
-    Public ReleaseCatalogs(1000, 15) As String
+    Public ReleaseCatalogs(2000, 15) As String
     Public ReleaseCompleted(2000) As Boolean
     Public ReleaseContractEndDates(2000) As Date
-    Public ReleaseCount(1000) As Double
+    Public ReleaseCount(2000) As Double
     Public ReleaseCreatedDates(2000) As Date
     Public ReleaseDates(2000) As String
     Public ReleaseDeadlineDates(2000) As Date
     Public ReleaseDigitalDates(2000) As Date
     Public ReleaseDisciplineCosts(2000) As Long
     Public ReleaseDisciplines(2000, 3) As String
-    Public ReleaseDiscNumbers(1000, 15) As Integer
+    Public ReleaseDiscNumbers(2000, 15) As Integer
     Public ReleaseDownloadTotals(2000) As Integer
     Public ReleaseEndDates(2000) As Date
     Public ReleaseExposure(2000, 0) As Integer
@@ -2240,7 +2240,7 @@ Module RecordStore
     Public ReleaseNames(2000) As String
     Public ReleaseOwnerIndexes(2000) As Integer
     Public ReleaseOwnerNames(2000) As String
-    Public ReleaseOwners(1000) As String
+    Public ReleaseOwners(2000) As String
     Public ReleaseOwnerTypes(2000) As Integer
     Public ReleasePriorities(2000) As Integer
     Public ReleasePrizeTotals(2000) As Long
@@ -2259,7 +2259,7 @@ Module RecordStore
     Public ReleaseSales(2000) As Long
     Public ReleaseSecondAmounts(2000) As Integer
     Public ReleaseSecondQuantities(2000) As Long
-    Public ReleaseSelected(1000, 15) As Boolean
+    Public ReleaseSelected(2000, 15) As Boolean
     Public ReleaseSlotCosts(2000) As Long
     Public ReleaseSlotNames(2000, 3) As String
     Public ReleaseSongBonuses(2000, 15) As Integer
@@ -2279,53 +2279,53 @@ Module RecordStore
     Public ReleaseThirdQuantities(2000) As Long
     Public ReleaseTitles(2000) As String
     Public ReleaseTotalCosts(2000) As Long
-    Public ReleaseTrackDiscNumbers(1000, 15) As Integer
-    Public ReleaseTrackNumbers(1000, 15) As Integer
+    Public ReleaseTrackDiscNumbers(2000, 15) As Integer
+    Public ReleaseTrackNumbers(2000, 15) As Integer
     Public ReleaseValue1(2000) As Integer
     Public ReleaseValue2(2000) As Integer
     Public ReleaseValue3(2000) As Integer
     Public ReleaseValue4(2000) As Integer
-    Public RemainingTerms(1000) As Integer
-    Public Remarks(1000, 5) As String
-    Public ReplyArtist(1000) As String
-    Public ReplyAuthor(1000) As Object
-    Public ReplyGroup(1000) As Object
-    Public ReplyList(1000) As String
-    Public ReplyOrigin(1000) As Object
-    Public ReplySavoir(1000) As Integer
-    Public ReplyVar1(1000, 100) As Object
-    Public ReplyVar2(1000, 100) As Boolean
-    Public ReplyVar3(1000, 100) As Object
-    Public ReplyVar4(1000, 100) As Object
-    Public ReplyVar5(1000, 100) As Object
-    Public ReplyVar6(1000, 100) As Object
-    Public ReportLines(1000) As String
+    Public RemainingTerms(2000) As Integer
+    Public Remarks(2000, 5) As String
+    Public ReplyArtist(200) As String
+    Public ReplyAuthor(200) As Object
+    Public ReplyGroup(200) As Object
+    Public ReplyList(200) As String
+    Public ReplyOrigin(200) As Object
+    Public ReplySavoir(200) As Integer
+    Public ReplyVar1(200, 15) As Object
+    Public ReplyVar2(200, 15) As Boolean
+    Public ReplyVar3(200, 15) As Object
+    Public ReplyVar4(200, 15) As Object
+    Public ReplyVar5(200, 15) As Object
+    Public ReplyVar6(200, 15) As Object
+    Public ReportLines(35000) As String
     Public ReportPoints(300) As String
-    Public Reputation(1000) As Integer
-    Public Resource_Location_Name(1000) As Object
+    Public Reputation(2000) As Integer
+    Public Resource_Location_Name(1500) As Object
     Public resourceAlloc(1500, 4) As String
-    Public resourceNum(1000) As String
-    Public Response(1000) As Integer
+    Public resourceNum(2000) As String
+    Public Response(2000) As Integer
     Public ResultsViewed As Boolean
     Public Revenue(2000) As Long
     Public rf As Integer
     Public rl As Boolean
     Public rm As String
-    Public Role(1000) As String
+    Public Role(2000) As String
     Public RoleNames(10) As String
-    Public RoleTexts(1000) As String
-    Public RoleTypes(1000) As String
+    Public RoleTexts(2000) As String
+    Public RoleTypes(2000) As String
     Public RosterCountdowns(250) As Integer
     Public RosterNames(250) As String
-    Public RowCount As Double
-    Public Royalties(1000) As Integer
+    Public RowCount As Integer = 2000
+    Public Royalties(2000) As Integer
     Public rp As String
     Public rq As Object
     Public rr As Object
     Public rs As Integer
     Public rt As Object
     Public ru As Object
-    Public RunningTotal(1000) As Long
+    Public RunningTotal(2000) As Long
     Public rv As Object
     Public rw As String
     Public rx As String
@@ -2334,60 +2334,60 @@ Module RecordStore
     Public sa As String
     Public saelStrategiesCategoryName(150) As String
     Public saelStrategiesCategorySavingsValues(150) As Double
-    Public Safety(1000) As Integer
-    Public Salaries(1000) As Long
-    Public Salary(1000) As Long
+    Public Safety(2000) As Integer
+    Public Salaries(2000) As Long
+    Public Salary(2000) As Long
     Public Sales(2000) As Long
     Public SalesCounts(2000) As Long
-    Public SalesReleaseLevel(1000) As Integer
-    Public SalesReleaseLevel2(1000) As Integer
+    Public SalesReleaseLevel(2000) As Integer
+    Public SalesReleaseLevel2(2000) As Integer
     Public saveNotifySwitch As Boolean
-    Public Saves(1000) As Integer
-    Public Savings(1000) As Integer
+    Public Saves(2000) As Integer
+    Public Savings(2000) As Integer
     Public sb As Integer
     Public sc As Boolean
-    Public Score1(1000) As Integer
-    Public Score2(1000) As Integer
-    Public Score3(1000) As Integer
-    Public Score4(1000) As Integer
-    Public ScoreA(1000) As Integer
-    Public ScoreA1(1000) As Integer
-    Public ScoreA2(1000) As Integer
-    Public ScoreA3(1000) As Integer
-    Public ScoreA4(1000) As Integer
-    Public ScoreB(1000) As Integer
-    Public ScoreB1(1000) As Integer
-    Public ScoreB2(1000) As Integer
-    Public ScoreB3(1000) As Integer
-    Public ScoreB4(1000) As Integer
-    Public ScoreC(1000) As Integer
-    Public ScoreD(1000) As Integer
-    Public Scores(1000) As Integer
+    Public Score1(2000) As Integer
+    Public Score2(2000) As Integer
+    Public Score3(2000) As Integer
+    Public Score4(2000) As Integer
+    Public ScoreA(2000) As Integer
+    Public ScoreA1(2000) As Integer
+    Public ScoreA2(2000) As Integer
+    Public ScoreA3(2000) As Integer
+    Public ScoreA4(2000) As Integer
+    Public ScoreB(2000) As Integer
+    Public ScoreB1(2000) As Integer
+    Public ScoreB2(2000) As Integer
+    Public ScoreB3(2000) As Integer
+    Public ScoreB4(2000) As Integer
+    Public ScoreC(2000) As Integer
+    Public ScoreD(2000) As Integer
+    Public Scores(2000) As Integer
     Public sd As Boolean
     Public se As Boolean
-    Public Seasons(1000) As Integer
-    Public Second(1000, 100) As Integer
-    Public SecondaryActive(1000) As Object
-    Public SecondaryBaseAmountA(1000) As Long
-    Public SecondaryBaseAmountB(1000) As Long
-    Public SecondaryBaseAmountC(1000) As Long
-    Public SecondaryBaseAmountD(1000) As Long
-    Public SecondaryItemCodes(1000, 3) As String
-    Public SecondaryNames(1000) As String
-    Public SecondaryOwnerCodes(1000) As String
-    Public SecondaryOwners(1000) As String
-    Public SecondaryRatings(1000) As Integer
-    Public SecondaryScoreA(1000) As Integer
-    Public SecondaryScoreB(1000) As Integer
-    Public SecondaryScoreC(1000) As Integer
-    Public SecondaryScoreD(1000) As Integer
-    Public SecondarySlotMax As Double
-    Public SecondaryTotalAmountA(1000) As Long
-    Public SecondaryTotalAmountB(1000) As Long
-    Public SecondaryTotalAmountC(1000) As Long
-    Public SecondaryTotalAmountD(1000) As Long
-    Public SecondaryTotals(1000) As Double
-    Public SecondaryUpper As Double
+    Public Seasons(2000) As Integer
+    Public Second(200, 15) As Integer
+    Public SecondaryActive(2000) As Object
+    Public SecondaryBaseAmountA(2000) As Long
+    Public SecondaryBaseAmountB(2000) As Long
+    Public SecondaryBaseAmountC(2000) As Long
+    Public SecondaryBaseAmountD(2000) As Long
+    Public SecondaryItemCodes(2000, 3) As Object
+    Public SecondaryNames(2000) As String
+    Public SecondaryOwnerCodes(2000) As String
+    Public SecondaryOwners(2000) As String
+    Public SecondaryRatings(250) As Integer
+    Public SecondaryScoreA(2000) As Integer
+    Public SecondaryScoreB(2000) As Integer
+    Public SecondaryScoreC(2000) As Integer
+    Public SecondaryScoreD(2000) As Integer
+    Public SecondarySlotMax As Integer = 2000
+    Public SecondaryTotalAmountA(2000) As Long
+    Public SecondaryTotalAmountB(2000) As Long
+    Public SecondaryTotalAmountC(2000) As Long
+    Public SecondaryTotalAmountD(2000) As Long
+    Public SecondaryTotals(2000) As Double
+    Public SecondaryUpper As Integer = 2000
     Public SecondGroupAges(500) As Object
     Public SecondGroupCategories(500) As String
     Public SecondGroupNames(500) As String
@@ -2406,44 +2406,44 @@ Module RecordStore
     Public SecondRangeMin(9) As Long
     Public SelectedDBSizeNumeric As Integer
     Public SelectedMode As String
-    Public sellercompidasli(1000) As String
-    Public sellerendday(1000) As String
-    Public sellername(1000) As String
-    Public sellertype(1000) As String
-    Public sellerusernum(1000) As Double
-    Public sellibycreated(1000) As Double
-    Public sellileftdayes(1000) As Double
+    Public sellercompidasli(500) As String
+    Public sellerendday(500) As String
+    Public sellername(500) As String
+    Public sellertype(500) As String
+    Public sellerusernum(500) As Double
+    Public sellibycreated(500) As Double
+    Public sellileftdayes(500) As Double
     Public ServePoints(300) As String
-    Public ServiceCurrent(1000) As Long
-    Public ServiceLast(1000) As Long
+    Public ServiceCurrent(2000) As Long
+    Public ServiceLast(2000) As Long
     Public ServiceNames(170) As Object
     Public ServiceOwners(170) As String
-    Public ServiceRating(1000) As Integer
-    Public ServiceRating1(1000) As Integer
-    Public ServiceRating2(1000) As Integer
-    Public ServiceRating3(1000) As Integer
-    Public ServiceRating4(1000) As Integer
-    Public ServiceSatisfaction(1000) As Integer
+    Public ServiceRating(2000) As Integer
+    Public ServiceRating1(2000) As Integer
+    Public ServiceRating2(2000) As Integer
+    Public ServiceRating3(2000) As Integer
+    Public ServiceRating4(2000) As Integer
+    Public ServiceSatisfaction(2000) As Integer
     Public ServicesID_TableData(100) As String
     Public ServicesPrice_TableData(100) As String
     Public ServicesType_TableData(100) As String
     Public ServicesUnit_TableData(100) As Double
-    Public ServiceTotal(1000) As Long
+    Public ServiceTotal(2000) As Long
     Public sf As String
     Public sg As String
     Public sh As Object
-    Public SharePercents(1000) As Double
+    Public SharePercents(2000) As Double
     Public ShareRateA As Double
     Public ShareRateB As Double
     Public ShareRateC As Double
     Public ShareRateD As Double
-    Public Shots(1000) As Integer
+    Public Shots(2000) As Integer
     Public ShowCounts(2000) As Long
     Public ShutdownReason As String
     Public si As String
-    Public Signatures(1000) As Boolean
+    Public Signatures(2000) As Boolean
     Public SignedArtists(2000) As String
-    Public SigningFees(1000) As Long
+    Public SigningFees(2000) As Long
     Public SingleGenres(2000) As String
     Public SingleIds(2000) As String
     Public SingleNames(2000) As String
@@ -2458,90 +2458,90 @@ Module RecordStore
     Public SitePhones(2000) As Long
     Public sj As Boolean
     Public sk As String
-    Public Skill1(1000) As Integer
-    Public Skill2(1000) As Integer
-    Public Skill3(1000) As Integer
-    Public Skill4(1000) As Integer
-    Public SkillLevelsA(1000) As Integer
-    Public SkillLevelsB(1000) As Integer
-    Public SkillLevelsC(1000) As Integer
-    Public SkillLevelsD(1000) As Integer
+    Public Skill1(2000) As Integer
+    Public Skill2(2000) As Integer
+    Public Skill3(2000) As Integer
+    Public Skill4(2000) As Integer
+    Public SkillLevelsA(2000) As Integer
+    Public SkillLevelsB(2000) As Integer
+    Public SkillLevelsC(2000) As Integer
+    Public SkillLevelsD(2000) As Integer
     Public SkillPoints(300) As String
-    Public SkillRatingA(1000) As Integer
-    Public SkillRatingB(1000) As Integer
-    Public SkillRatingC(1000) As Integer
-    Public SkillRatingD(1000) As Integer
-    Public SkillRatings1(1000) As Double
-    Public SkillRatings2(1000) As Double
-    Public SkillRatings3(1000) As Double
-    Public SkillRatings4(1000) As Double
+    Public SkillRatingA(2000) As Integer
+    Public SkillRatingB(2000) As Integer
+    Public SkillRatingC(2000) As Integer
+    Public SkillRatingD(2000) As Integer
+    Public SkillRatings1(2000) As Double
+    Public SkillRatings2(2000) As Double
+    Public SkillRatings3(2000) As Double
+    Public SkillRatings4(2000) As Double
     Public sl As Boolean
-    Public SlotAssignments(1000) As String
-    Public SlotCodes(1000) As String
-    Public SlotNames(1000) As String
-    Public SlotOwners(1000) As String
+    Public SlotAssignments(2000) As String
+    Public SlotCodes(2000) As String
+    Public SlotNames(2000) As String
+    Public SlotOwners(2000) As String
     Public sMode As String
     Public sn(2000) As String
     Public SongArtists(2000) As String
-    Public SongAuthorLevels(1000) As Double
+    Public SongAuthorLevels(2000) As Double
     Public SongCounts(2000) As Long
-    Public SongFirstStats(1000) As Long
+    Public SongFirstStats(500) As Long
     Public SongGenres(2000) As String
     Public SongLabels(2000) As String
-    Public SongPerformerLevels(1000) As Double
-    Public SongPlacements(1000) As Long
-    Public SongProductionLevels(1000) As Double
+    Public SongPerformerLevels(2000) As Double
+    Public SongPlacements(2000) As Long
+    Public SongProductionLevels(2000) As Double
     Public SongRangeEnd(2000) As Long
     Public SongRangeStart(2000) As Long
     Public SongRatings(2000) As String
     Public SongSales(2000) As Long
-    Public SongSecondStats(1000) As Long
-    Public SongSpeeds(1000) As Object
+    Public SongSecondStats(500) As Long
+    Public SongSpeeds(500) As Object
     Public SongTitles(2000) As String
     Public SongWeeks(2000) As Object
-    Public Source(1000) As String
+    Public Source(2000) As String
     Public SpecialRateA As Double
     Public SpecialRateB As Double
     Public SpecialRateC As Double
     Public SpecialRateD As Double
-    Public SponsorCosts(1000) As Long
-    Public SponsorNames(1000) As String
-    Public SponsorOwners(1000) As String
-    Public Sponsorships(1000) As Integer
-    Public SponsorTaken(1000) As Boolean
-    Public SpyCoords(1000) As String
-    Public SpyGroupNames(1000) As String
-    Public SpyMax As Double
-    Public SpySelected(1000) As Boolean
-    Public SpyTargetKeys(1000) As String
-    Public SpyUserNames(1000) As String
-    Public StaffBalances(1000) As Long
+    Public SponsorCosts(270) As Long
+    Public SponsorNames(270) As String
+    Public SponsorOwners(270) As String
+    Public Sponsorships(2000) As Integer
+    Public SponsorTaken(270) As Boolean
+    Public SpyCoords(2000) As String
+    Public SpyGroupNames(2000) As String
+    Public SpyMax As Integer = 2000
+    Public SpySelected(2000) As Boolean
+    Public SpyTargetKeys(2000) As String
+    Public SpyUserNames(2000) As String
+    Public StaffBalances(2000) As Long
     Public StaffBranches(300) As Object
     Public StaffDates(300) As String
-    Public StaffEmployers(1000) As String
-    Public StaffExperience(1000) As Integer
-    Public StaffFirstNames(1000) As String
-    Public StaffIds(1000) As String
-    Public StaffIsManager(1000) As Boolean
-    Public StaffLastNames(1000) As String
-    Public StaffMaxIndex As Double
+    Public StaffEmployers(300) As String
+    Public StaffExperience(300) As Integer
+    Public StaffFirstNames(300) As String
+    Public StaffIds(300) As String
+    Public StaffIsManager(300) As Boolean
+    Public StaffLastNames(300) As String
+    Public StaffMaxIndex As Integer = 300
     Public StaffNames(300) As String
-    Public StaffSalaries(1000) As Long
+    Public StaffSalaries(300) As Long
     Public StaffScores(300) As Object
-    Public StaffShares(1000) As Double
-    Public StaffValues(1000) As Object
-    Public Stages(1000) As Integer
-    Public StageStarted(1000) As Boolean
+    Public StaffShares(300) As Double
+    Public StaffValues(300) As Object
+    Public Stages(2000) As Integer
+    Public StageStarted(200) As Boolean
     Public StartTimes(2000) As Long
-    Public Stat1(1000) As Integer
-    Public Stat2(1000) As Integer
-    Public Stat3(1000) As Integer
-    Public Stat4(1000) As Integer
-    Public Stat5(1000) As Integer
-    Public Stat6(1000) As Double
+    Public Stat1(2000) As Integer
+    Public Stat2(2000) As Integer
+    Public Stat3(2000) As Integer
+    Public Stat4(2000) As Integer
+    Public Stat5(2000) As Integer
+    Public Stat6(2000) As Double
     Public StatusChanged As Boolean
-    Public StatusCode(1000) As String
-    Public StatusCodes(1000) As String
+    Public StatusCode(2000) As String
+    Public StatusCodes(2000) As String
     Public Statuses(2000) As String
     Public statusflag As Boolean
     Public StatusMessage As String
@@ -2552,7 +2552,7 @@ Module RecordStore
     Public StoredUsers_UserNames(1000) As String
     Public storeKeyPrefix As String
     Public storeKeySuffix As String
-    Public strArray_books(1000) As String
+    Public strArray_books(10) As String
     Public StudioClosed(270) As Boolean
     Public StudioDescriptions(270) As String
     Public StudioFirstLevels(270) As Integer
@@ -2578,82 +2578,82 @@ Module RecordStore
     Public studios_t(2000) As String
     Public StudioSecondLevels(270) As Double
     Public StudioThirdLevels(270) As Double
-    Public StyleReleaseLevel(1000) As Integer
-    Public StyleReleaseLevel2(1000) As Integer
+    Public StyleReleaseLevel(2000) As Integer
+    Public StyleReleaseLevel2(2000) As Integer
     Public sub_I0(2000) As Integer
     Public sub_V(2000) As String
     Public sub_V0(2000) As String
     Public sub_VS(2000) As Integer
-    Public SubNames(1000) As String
-    Public SupplierClosed(1000) As Boolean
-    Public SupplierNames(1000) As String
-    Public SupplierOwners(1000) As String
-    Public SupplierTypes(1000) As String
-    Public SupplierUnits(1000) As Object
-    Public Support(1000) As Boolean
+    Public SubNames(2000) As String
+    Public SupplierClosed(170) As Boolean
+    Public SupplierNames(170) As String
+    Public SupplierOwners(170) As String
+    Public SupplierTypes(170) As String
+    Public SupplierUnits(170) As Object
+    Public Support(2000) As Boolean
     Public SurnameCount As Double
-    Public Surnames(1000) As String
-    Public Survey(1000) As Integer
-    Public svB(1000) As Double
-    Public svC(1000) As Double
-    Public svD(1000) As Double
-    Public svE(1000) As Double
-    Public T_UserAimgameScore(1000) As Double
-    Public T_UserBetsScore(1000) As Double
-    Public T_UserCodebreakerScore(1000) As Double
-    Public T_UserGiveandTakeScore(1000) As Double
-    Public T_UserMathScore(1000) As Double
-    Public T_Usernames(1000) As String
-    Public T_UsernamesCount As Double
-    Public T_UserSchnitzeljagdScore(1000) As Double
-    Public T_UserScore(1000) As Double
-    Public T_UserTestDriveScore(1000) As Double
-    Public T_UserVotes(1000) As String
+    Public Surnames(2000) As String
+    Public Survey(2000) As Integer
+    Public svB(2000) As Double
+    Public svC(2000) As Double
+    Public svD(2000) As Double
+    Public svE(2000) As Double
+    Public T_UserAimgameScore(2000) As Double
+    Public T_UserBetsScore(2000) As Double
+    Public T_UserCodebreakerScore(2000) As Double
+    Public T_UserGiveandTakeScore(2000) As Double
+    Public T_UserMathScore(2000) As Double
+    Public T_Usernames(2000) As String
+    Public T_UsernamesCount As Integer = 2000
+    Public T_UserSchnitzeljagdScore(2000) As Double
+    Public T_UserScore(2000) As Double
+    Public T_UserTestDriveScore(2000) As Double
+    Public T_UserVotes(2000) As String
     Public ta As Integer = 3000
     Public Tabel(500) As String
     Public tabselectedstr As String
-    Public Tackles(1000) As Integer
+    Public Tackles(2000) As Integer
     Public tActivityDetail As String
     Public tActivityTitle As String
-    Public Talent(1000) As Integer
-    Public TargetValues(1000) As Double
+    Public Talent(2000) As Integer
+    Public TargetValues(200) As Double
     Public tb As Integer = 500
-    Public tc As Double
+    Public tc As Integer
     Public td As Date
     Public te As Date
-    Public TeamCount As Double
-    Public TeamCounters(1000) As Integer
-    Public TeamCraftsman(1000) As String
-    Public TeamGroupCodes(1000) As String
-    Public TeamID(1000) As String
-    Public TeamIndex As Double
-    Public TeamManager(1000) As Object
-    Public TeamNames(1000) As String
-    Public TeamScore1(1000) As Integer
-    Public TeamScore2(1000) As Integer
-    Public TeamScore3(1000) As Integer
-    Public TeamScore4(1000) As Integer
-    Public TeamSharePercent(1000) As Double
-    Public Telo(1000) As String
-    Public Telu(1000) As String
-    Public TertiaryRatings(1000) As Integer
-    Public TextAuCategory(1000) As String
-    Public TextList(1000) As String
-    Public TextMusiquality(1000) As Integer
-    Public TextVoice(1000) As String
+    Public TeamCount As Integer = 2000
+    Public TeamCounters(200) As Integer
+    Public TeamCraftsman(2000) As String
+    Public TeamGroupCodes(2000) As String
+    Public TeamID(2000) As String
+    Public TeamIndex As Integer = 2000
+    Public TeamManager(2000) As Object
+    Public TeamNames(2000) As String
+    Public TeamScore1(2000) As Integer
+    Public TeamScore2(2000) As Integer
+    Public TeamScore3(2000) As Integer
+    Public TeamScore4(2000) As Integer
+    Public TeamSharePercent(2000) As Double
+    Public Telo(2000) As String
+    Public Telu(2000) As String
+    Public TertiaryRatings(250) As Integer
+    Public TextAuCategory(500) As String
+    Public TextList(500) As String
+    Public TextMusiquality(500) As Integer
+    Public TextVoice(2000) As String
     Public tf As String
     Public tg As Integer
     Public th As Integer
-    Public TheAlbumCost(1000) As Double
-    Public TheArtistLabel(1000) As String
-    Public TheArtistName(1000) As String
-    Public TheComposingLevel(1000) As Integer
-    Public TheFunds(1000) As Double
-    Public TheInstrumentsLevel(1000) As Integer
-    Public TheLabelGenre(1000) As String
-    Public TheLabelName(1000) As String
-    Public TheSongwriterLevel(1000) As Integer
-    Public TheVocalsLevel(1000) As Integer
+    Public TheAlbumCost(2000) As Double
+    Public TheArtistLabel(2000) As String
+    Public TheArtistName(2000) As String
+    Public TheComposingLevel(2000) As Integer
+    Public TheFunds(2000) As Double
+    Public TheInstrumentsLevel(2000) As Integer
+    Public TheLabelGenre(2000) As String
+    Public TheLabelName(2000) As String
+    Public TheSongwriterLevel(2000) As Integer
+    Public TheVocalsLevel(2000) As Integer
     Public ThirdGroupCategories(500) As String
     Public ThirdGroupNames(500) As String
     Public ThirdGroupUnits(500) As String
@@ -2662,11 +2662,11 @@ Module RecordStore
     Public ti As String
     Public TierMaxRatings(9) As Integer
     Public TierMinRatings(9) As Integer
-    Public Tiers(1000) As Integer
-    Public TimeCurrent(1000) As Long
-    Public TimeLast(1000) As Long
-    Public TimeRating(1000) As Integer
-    Public TimeTotal(1000) As Long
+    Public Tiers(2000) As Integer
+    Public TimeCurrent(2000) As Long
+    Public TimeLast(2000) As Long
+    Public TimeRating(2000) As Integer
+    Public TimeTotal(2000) As Long
     Public Tipe(500) As String
     Public Titles(2000) As String
     Public tj(200) As Object
@@ -2682,56 +2682,56 @@ Module RecordStore
     Public tManuType(150) As String
     Public tmPendingBuild(150) As String
     Public tn As Integer
-    Public TokensCodeArray(1000) As String
-    Public TokensNameArray(1000) As String
+    Public TokensCodeArray(2000) As String
+    Public TokensNameArray(2000) As String
     Public TopicNames(10) As String
-    Public TotalAlbums As Double
+    Public TotalAlbums As Integer = 2000
     Public TotalAlbumSales As Object
-    Public TotalAmountA(1000) As Long
-    Public TotalAmountB(1000) As Long
-    Public TotalAmountC(1000) As Long
-    Public TotalAmountD(1000) As Long
-    Public TotalCountPP As Double
-    Public TotalCountYR As Double
-    Public Totals(1000) As Object
-    Public TotalSales(1000) As Long
-    Public ToTotals(1000) As Long
-    Public TourCategoryIds(1000) As Object
-    Public TourCount As Double
-    Public TourDates(1000) As Object
+    Public TotalAmountA(2000) As Long
+    Public TotalAmountB(2000) As Long
+    Public TotalAmountC(2000) As Long
+    Public TotalAmountD(2000) As Long
+    Public TotalCountPP As Integer = 2000
+    Public TotalCountYR As Integer = 2000
+    Public Totals(2000) As Object
+    Public TotalSales(2000) As Long
+    Public ToTotals(2000) As Long
+    Public TourCategoryIds(2000) As Object
+    Public TourCount As Integer = 2000
+    Public TourDates(2000) As Object
     Public TourIsSelect As String
-    Public TourNames(1000) As String
-    Public TourRatingA(1000) As Double
-    Public TourRatingB(1000) As Double
-    Public TourRatingC(1000) As Double
-    Public TourRatingD(1000) As Double
-    Public TourSites(1000) As Object
-    Public TourYears(1000) As String
-    Public tp(16) As String
+    Public TourNames(2000) As String
+    Public TourRatingA(2000) As Double
+    Public TourRatingB(2000) As Double
+    Public TourRatingC(2000) As Double
+    Public TourRatingD(2000) As Double
+    Public TourSites(2000) As Object
+    Public TourYears(2000) As String
+    Public tp(2000) As String
     Public tq(16) As Long
     Public tr(16) As Long
-    Public TrackAltScores(1000, 100) As Integer
-    Public TrackAssistants(1000, 100) As String
-    Public TrackExtScores(1000, 100) As Integer
-    Public TrackGuests(1000, 100) As String
-    Public TrackLog(1000) As String
-    Public TrackScores(1000, 100) As Integer
-    Public TrackTitles(1000, 100) As String
-    Public TradeCount1(1000) As Double
-    Public TradeCount2(1000) As Double
-    Public TradeCount3(1000) As Double
-    Public TradeCount4(1000) As Double
-    Public TradeCount5(1000) As Double
-    Public TradeCount6(1000) As Double
-    Public TradeCount7(1000) As Double
-    Public TradeCount8(1000) As Double
+    Public TrackAltScores(2000, 15) As Integer
+    Public TrackAssistants(2000, 15) As String
+    Public TrackExtScores(2000, 15) As Integer
+    Public TrackGuests(2000, 15) As String
+    Public TrackLog(30000) As String
+    Public TrackScores(2000, 15) As Integer
+    Public TrackTitles(2000, 15) As String
+    Public TradeCount1(2000) As Double
+    Public TradeCount2(2000) As Double
+    Public TradeCount3(2000) As Double
+    Public TradeCount4(2000) As Double
+    Public TradeCount5(2000) As Double
+    Public TradeCount6(2000) As Double
+    Public TradeCount7(2000) As Double
+    Public TradeCount8(2000) As Double
     Public TradeMode As String
-    Public TradeOwnerDetails(1000) As String
-    Public TradeOwnerNames(1000) As String
-    Public TripleCountA(1000) As Integer
-    Public TripleCountB(1000) As Integer
-    Public TripleCountC(1000) As Integer
-    Public TripleCountD(1000) As Integer
+    Public TradeOwnerDetails(2000) As String
+    Public TradeOwnerNames(2000) As String
+    Public TripleCountA(2000) As Integer
+    Public TripleCountB(2000) As Integer
+    Public TripleCountC(2000) As Integer
+    Public TripleCountD(2000) As Integer
     Public ts(16) As Long
     Public tt(16) As Long
     Public tu(9) As Integer
@@ -2739,11 +2739,11 @@ Module RecordStore
     Public tUnitFactoryName(2000) As String
     Public tUnitManufacturer(2000) As String
     Public tUnitManufacturerName(2000, 3) As String
-    Public TurnsLeft(1000) As Integer
+    Public TurnsLeft(2000) As Integer
     Public tv(9) As Integer
     Public tw(9) As Long
     Public tx(9) As Long
-    Public txtPodText(1000) As String
+    Public txtPodText(2000) As String
     Public ty(9) As Long
     Public tz(9) As Long
     Public ua(9) As Integer
@@ -2760,39 +2760,39 @@ Module RecordStore
     Public ul(3000) As Boolean
     Public um(3000) As String
     Public un(3000) As String
-    Public UnactivatedUsers_Count As Double
-    Public UnactivatedUsers_RealNames(1000) As String
-    Public UnactivatedUsers_UserNames(1000) As String
-    Public uniqueproducts(1000, 1000) As String
-    Public uniqueproductsAdmin(1000, 1000) As String
-    Public UnitActive(1000) As Object
-    Public UnitCountdowns(1000) As Integer
-    Public unitmultiplier(1000) As Double
-    Public UnitNames(1000) As String
-    Public UnitOwners(1000) As String
+    Public UnactivatedUsers_Count As Integer = 2000
+    Public UnactivatedUsers_RealNames(2000) As String
+    Public UnactivatedUsers_UserNames(2000) As String
+    Public uniqueproducts(2000, 1000) As String
+    Public uniqueproductsAdmin(2000, 1000) As String
+    Public UnitActive(100) As Object
+    Public UnitCountdowns(100) As Integer
+    Public unitmultiplier(100) As Double
+    Public UnitNames(100) As String
+    Public UnitOwners(100) As String
     Public UnitsSold(2000) As Long
-    Public UnitTitles(1000) As String
+    Public UnitTitles(100) As String
     Public uo(3000) As Boolean
     Public up(3000) As String
-    Public Update_Userlastname(1000) As String
-    Public Update_Username(1000) As String
+    Public Update_Userlastname(2000) As String
+    Public Update_Username(2000) As String
     Public uq(3000) As Boolean
     Public ur(3000) As Integer
     Public us(3000) As Integer
-    Public Usage(1000) As Integer
-    Public UsedNameLast As Double
-    Public UsedNames(1000) As String
-    Public user(1000) As String
-    Public User_AimgameScore(1000) As Double
-    Public User_BetsScore(1000) As Double
-    Public User_CodebreakerScore(1000) As Double
-    Public User_GiveandTakeScore(1000) As Double
-    Public User_MathScore(1000) As Double
-    Public User_SchnitzeljagdScore(1000) As Double
-    Public User_Score(1000) As Double
-    Public User_TestDriveScore(1000) As Double
-    Public UserIds(1000) As String
-    Public usertoken(1000) As String
+    Public Usage(2000) As Integer
+    Public UsedNameLast As Integer = 2000
+    Public UsedNames(2000) As String
+    Public user(2000) As String
+    Public User_AimgameScore(2000) As Double
+    Public User_BetsScore(2000) As Double
+    Public User_CodebreakerScore(2000) As Double
+    Public User_GiveandTakeScore(2000) As Double
+    Public User_MathScore(2000) As Double
+    Public User_SchnitzeljagdScore(2000) As Double
+    Public User_Score(2000) As Double
+    Public User_TestDriveScore(2000) As Double
+    Public UserIds(2000) As String
+    Public usertoken(2000) As String
     Public UseUnlocks As Boolean
     Public ut(3000) As Integer
     Public uu(3000) As Integer
@@ -2811,29 +2811,29 @@ Module RecordStore
     Public VatRateUK As String
     Public vb(3000, 5) As String
     Public vc(3000) As Integer
-    Public VCClassName(1000) As String
-    Public VCDARegister(1000) As Integer
-    Public VCLength As Double
-    Public VCMinute(1000) As Integer
-    Public VCServeOS(1000) As Integer
-    Public VCStatus(1000) As String
-    Public VCSubClassName(1000) As String
-    Public VCTopicColocation(1000) As Integer
+    Public VCClassName(2000) As String
+    Public VCDARegister(2000) As Integer
+    Public VCLength As Integer = 2000
+    Public VCMinute(2000) As Integer
+    Public VCServeOS(2000) As Integer
+    Public VCStatus(2000) As String
+    Public VCSubClassName(2000) As String
+    Public VCTopicColocation(2000) As Integer
     Public vd(3000) As Integer
     Public ve(3000) As Integer
-    Public VehHours(1000) As Integer
-    Public VenueCosts(1000) As Long
-    Public VenueNames(1000) As String
-    Public VenueRatingA(1000) As Integer
-    Public VenueRatingB(1000) As Integer
-    Public VenueRatingC(1000) As Integer
+    Public VehHours(2000) As Integer
+    Public VenueCosts(500) As Long
+    Public VenueNames(500) As String
+    Public VenueRatingA(500) As Integer
+    Public VenueRatingB(500) As Integer
+    Public VenueRatingC(500) As Integer
     Public vf(3000) As Integer
     Public vFlagCloseHandler As Integer
     Public vg(3000) As Integer
     Public vh(3000) As Boolean
     Public vi(3000) As Long
-    Public VideoBudgetLevel(1000) As Integer
-    Public VideoBudgetLevel2(1000) As Integer
+    Public VideoBudgetLevel(2000) As Integer
+    Public VideoBudgetLevel2(2000) As Integer
     Public ViewRequestCategory As String
     Public ViewRequestPending As Boolean
     Public VisitorNames(250) As String
@@ -2842,17 +2842,17 @@ Module RecordStore
     Public vl(3000) As Long
     Public vm(3000, 11) As Integer
     Public vn(3000, 11) As Integer
-    Public VNLevel(1000) As Double
-    Public VNOrderSubject(1000) As Integer
+    Public VNLevel(2000) As Double
+    Public VNOrderSubject(2000) As Integer
     Public vo(3000, 11) As Integer
     Public VocabularyPoints(300) As String
-    Public VoiceArrogant(1000) As Integer
-    Public VoiceBold(1000) As Integer
-    Public VoiceNormal(1000) As Integer
-    Public VoiceShy(1000) As Integer
+    Public VoiceArrogant(200) As Integer
+    Public VoiceBold(200) As Integer
+    Public VoiceNormal(200) As Integer
+    Public VoiceShy(200) As Integer
     Public vopenZoom As String
     Public vopenZoomFlag As Boolean
-    Public Votes(1000) As Integer
+    Public Votes(2000) As Integer
     Public vp(3000, 11) As Integer
     Public vq(3000) As Date
     Public vr(3000) As Boolean
@@ -2862,34 +2862,34 @@ Module RecordStore
     Public vv(3000) As Integer
     Public vw(3000) As Integer
     Public vx(3000) As Integer
-    Public VXv(1000) As Double
-    Public VXw(1000) As Double
-    Public VXx(1000) As Double
-    Public VXy(1000) As Double
+    Public VXv(2000) As Double
+    Public VXw(2000) As Double
+    Public VXx(2000) As Double
+    Public VXy(2000) As Double
     Public vy(3000) As Integer
     Public vz(3000) As Long
     Public wa(3000) As Double
-    Public Warnings(1000) As Integer
+    Public Warnings(2000) As Integer
     Public wb(3000) As Long
     Public wc(3000) As Long
     Public wd(3000) As Long
     Public we(3000) As Long
-    Public Wear(1000) As Integer
-    Public Weekly_ActionsTaken(1000) As Long
-    Public Weekly_aProduceAlbum(1000) As Double
-    Public Weekly_cProduceAlbum(1000) As Long
-    Public Weekly_Experience(1000) As Integer
-    Public Weekly_fProduceAlbum(1000) As Long
-    Public Weekly_oProduceAlbum(1000) As String
-    Public Weekly_pProduceAlbum(1000) As Boolean
-    Public Weekly_sProduceAlbum(1000) As String
+    Public Wear(2000) As Integer
+    Public Weekly_ActionsTaken(2000) As Long
+    Public Weekly_aProduceAlbum(2000) As Double
+    Public Weekly_cProduceAlbum(2000) As Long
+    Public Weekly_Experience(2000) As Integer
+    Public Weekly_fProduceAlbum(2000) As Long
+    Public Weekly_oProduceAlbum(2000) As String
+    Public Weekly_pProduceAlbum(2000) As Boolean
+    Public Weekly_sProduceAlbum(2000) As String
     Public Weeks(2000) As Object
     Public WeeksOnChart(2000) As Object
     Public wf(3000) As Date
     Public wg(3000) As Boolean
     Public wh(3000) As String
     Public wi(3000) As String
-    Public Wins(1000) As Integer
+    Public Wins(2000) As Integer
     Public WishActive(3000) As Boolean
     Public WishDates(3000) As Date
     Public WishDescriptions(3000) As String
@@ -2908,10 +2908,10 @@ Module RecordStore
     Public WishTags(3000, 5) As String
     Public wj(3000) As Long
     Public wk(3000) As Long
-    Public wl(1000) As Boolean
-    Public wm(1000) As Integer
-    Public wn(1000) As Boolean
-    Public wo(1000) As Integer
+    Public wl(1999) As Boolean
+    Public wm(1999) As Integer
+    Public wn(1999) As Boolean
+    Public wo(1999) As Integer
     Public wp(3000) As Integer
     Public wq(3000) As Integer
     Public wr(3000) As Integer
@@ -2950,7 +2950,7 @@ Module RecordStore
     Public xy(3000) As Integer
     Public xz(3000) As Integer
     Public ya(3000) As String
-    Public yb(1000, 500) As String
+    Public yb(2000, 500) As String
     Public yc(3000) As String
     Public yd(3000) As Integer
     Public ye(3000) As String
@@ -2979,26 +2979,26 @@ Module RecordStore
     Public zb(3000) As Boolean
     Public zc(3000) As String
     Public zd(3000) As String
-    Public ze(500) As Integer
-    Public zf(500) As String
-    Public zg(500) As String
-    Public zh(500) As Integer
-    Public zi(500) As Boolean
-    Public zj(500) As String
-    Public zk(500) As String
-    Public zl(500) As String
-    Public zm(500, 6) As String
-    Public zn(1000) As String
-    Public zo(500) As Double
-    Public zp(500) As Double
-    Public zq(500) As Double
-    Public zr(500) As Double
-    Public zs(500) As Double
-    Public zt(500) As Double
-    Public zu(500) As Double
-    Public zv(500) As Boolean
-    Public zw(500, 5) As String
-    Public zx(500) As Integer
-    Public zy(500) As Integer
-    Public zz(500) As Integer
+    Public ze(2000) As Integer
+    Public zf(2000) As String
+    Public zg(2000) As String
+    Public zh(2000) As Integer
+    Public zi(2000) As Boolean
+    Public zj(2000) As String
+    Public zk(2000) As String
+    Public zl(2000) As String
+    Public zm(2000, 6) As String
+    Public zn(99) As String
+    Public zo(2000) As Double
+    Public zp(2000) As Double
+    Public zq(2000) As Double
+    Public zr(2000) As Double
+    Public zs(2000) As Double
+    Public zt(2000) As Double
+    Public zu(2000) As Double
+    Public zv(2000) As Boolean
+    Public zw(2000, 5) As String
+    Public zx(2000) As Integer
+    Public zy(2000) As Integer
+    Public zz(2000) As Integer
 End Module
