@@ -618,7 +618,7 @@ Module RecordStore
     Public ArtistLastReleaseDates(2000) As Date
     Public ArtistMaxIndex As Integer = 2000
     Public ArtistMoney(2000) As Long
-    Public ArtistNames(2000, 15) As String
+    Public ArtistNames(2000) As String
     Public ArtistProfessionalism(2000, 15) As Double
     Public ArtistRank(2000) As Integer
     Public ArtistReleases(2000, 1000) As String
