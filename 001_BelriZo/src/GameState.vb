@@ -39,8 +39,12 @@ Module GameState
     Public tmr_decrease As Integer
     Public Currency As String
 
-    ' Game values.
-    Public CurrentDate As Date
+    ' Game values. The current date is the game's own, kept in RecordStore.
+    Public ReadOnly Property CurrentDate As Date
+        Get
+            Return RecordStore.CurrentDate
+        End Get
+    End Property
     Public MaxIndex As Integer = 40
     Public UnitUpperBound As Integer = 3000
 
@@ -68,11 +72,11 @@ Module GameState
     Public DefinedStartDates(270) As String
     Public DefinedEndDates(270) As String
     Public DefinedRewardPoints(270) As Long
-    Public ArtistFirstNames(3000) As String
-    Public ArtistLastNames(3000) As String
-    Public BandNames(3000) As String
-    Public ArtistSongs(1000, 1000) As String
-    Public BandSongs(1000, 1000) As String
+    Public ArtistFirstNames(2000) As String
+    Public ArtistLastNames(2000) As String
+    Public BandNames(2000) As String
+    Public ArtistSongs(2000, 1000) As String
+    Public BandSongs(2000, 1000) As String
     Public temp_ArtistName(10) As String
     Public temp_NoofSongs(10) As Integer
     Public temp_NoofFeatSongs(10) As Integer

@@ -611,10 +611,10 @@ Module RecordStore
     Public ArtistFameEurope(2000) As Integer
     Public ArtistFameNA(2000) As Integer
     Public ArtistFameUK(2000) As Integer
-    Public ArtistFirstNames(2000) As Object
+    Public ArtistFirstNames(2000) As String
     Public ArtistGeneral(2000, 15) As Double
     Public ArtistLabelNames(2000) As Object
-    Public ArtistLastNames(2000) As Object
+    Public ArtistLastNames(2000) As String
     Public ArtistLastReleaseDates(2000) As Date
     Public ArtistMaxIndex As Integer = 2000
     Public ArtistMoney(2000) As Long
@@ -1008,7 +1008,7 @@ Module RecordStore
     Public CSameDayN_TL_AID(2000) As Integer
     Public CSameDayN_TL_TID(2000) As Integer
     Public CSameDayN_TT_Feed_ID(2000) As Integer
-    Public CurrencySymbol As Object
+    Public CurrencySymbol As String
     Public CurrentCategory As String
     Public CurrentDate As Date
     Public CurrentLabel(2000) As String
