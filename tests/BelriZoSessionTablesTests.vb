@@ -32,6 +32,7 @@ Public Class BelriZoSessionTablesTests
     <Fact>
     Public Sub MailsAreListedNewestFirstWithTheirTextDateAndAction()
         ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
         RecordStore.Now2 = New Date(2021, 3, 4)
         SessionTables.AddNotification(1, 1, "Shares sold", "You sold shares.", "bank.png", "P0", "Bank", False, String.Empty, String.Empty)
         RecordStore.Now2 = New Date(2021, 3, 5)
@@ -56,11 +57,12 @@ Public Class BelriZoSessionTablesTests
     <Fact>
     Public Sub AFullMailboxDropsTheOldestMail()
         ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
         RecordStore.Now2 = New Date(2021, 1, 1)
         For k As Integer = 0 To 1000
-            SessionTables.SendMail(1, 1, "Mail " & CStr(k), String.Empty, String.Empty, String.Empty, String.Empty, False, String.Empty, String.Empty)
+            SessionTables.SendMail(1, 1, "Mail " & CStr(k), String.Empty, String.Empty, "P0", String.Empty, False, String.Empty, String.Empty)
         Next
-        SessionTables.Message_Send(1, 1, "Newest", String.Empty, String.Empty, String.Empty, String.Empty, False, String.Empty, String.Empty)
+        SessionTables.Message_Send(1, 1, "Newest", String.Empty, String.Empty, "P0", String.Empty, False, String.Empty, String.Empty)
 
         Dim rows As List(Of Integer) = ListedMails()
         Assert.Equal(1001, rows.Count)
@@ -69,9 +71,12 @@ Public Class BelriZoSessionTablesTests
     End Sub
 
     <Fact>
-    Public Sub NewsReportsAreArticlesOfUserNewsUntilTheResetClearsThem()
+    Public Sub EntriesForOtherAccountsAreNewsArticlesNotMails()
+        ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
         RecordStore.Now2 = New Date(2022, 6, 1)
         SessionTables.fe(2, 3, "Band signs", "The band signed.", "sign.png", "P1", "Music", True, String.Empty, String.Empty)
+        Assert.Empty(ListedMails())
         ' User_News counts a row as an article while its date is set.
         Dim row As Integer = Array.FindLastIndex(SessionTables.NewsTitle, Function(t) t = "Band signs")
         Assert.True(row >= 0)

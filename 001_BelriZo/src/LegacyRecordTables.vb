@@ -23,7 +23,7 @@ Module LegacyRecordTables
     ''' </summary>
     Public Sub SendStampNotice(ByVal i As Integer)
         RecordCount = i
-        SessionTables.SendMail(1, 1, Titles(i), String.Empty, String.Empty, String.Empty, Labels(i), False, String.Empty, String.Empty)
+        SessionTables.SendMail(1, 1, Titles(i), String.Empty, String.Empty, BatchProcessor.AccountCodes(0), Labels(i), False, String.Empty, String.Empty)
     End Sub
 
     Public NotInheritable Class ReverseCaseInsensitiveComparer

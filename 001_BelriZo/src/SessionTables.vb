@@ -38,9 +38,8 @@ Module SessionTables
     Public NewsImportant() As Boolean = SessionLocked
 
     ''' <summary>
-    ''' Puts one e-mail into the mailbox. kind and index name the person (1) or group (2) the mail
-    ''' is about; the mailbox keeps the texts only. keep marks a mail that "delete all" keeps and
-    ''' whose action (action, actionValue) User_home offers.
+    ''' Puts one e-mail into the mailbox. keep marks a mail that "delete all" keeps and whose action
+    ''' (action, actionValue) User_home offers.
     ''' </summary>
     Private Sub AddMail(ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
         Dim row As Integer = 0
@@ -106,34 +105,39 @@ Module SessionTables
         NewsImportant(row) = important
     End Sub
 
-    ' The news feed: reports of what happens in the world.
-    Public Sub fe(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal important As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddNews(subject, text, picture, label, important)
+    ''' <summary>
+    ''' Every caller hands over the same ten values: the kind (1 person, 2 group) and index of whom
+    ''' the entry is about, subject, text, picture, the account it concerns, its label, a flag, and
+    ''' an action with its value. An entry for the player's account (BatchProcessor.AccountCodes(0))
+    ''' is a mail, with the flag marking a mail that offers its action; any other is news, with the
+    ''' flag marking it important.
+    ''' </summary>
+    Private Sub Post(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        If account = BatchProcessor.AccountCodes(0) Then
+            AddMail(subject, text, picture, account, label, flag, action, actionValue)
+        Else
+            AddNews(subject, text, picture, label, flag)
+        End If
     End Sub
 
-    Public Sub Sub_AddEventReport(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal important As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddNews(subject, text, picture, label, important)
+    Public Sub fe(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub AddForumPost(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal important As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddNews(subject, text, picture, label, important)
+    Public Sub Message_Send(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    ' The mailbox: mails to the player.
-    Public Sub Message_Send(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub AddNotification(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub AddNotification(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub AddEntry(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub AddEntry(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
-    End Sub
-
-    Public Sub SendMail(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub SendMail(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
     ''' <summary>
@@ -143,27 +147,35 @@ Module SessionTables
     Public Sub SendMail()
     End Sub
 
-    Public Sub AddMessage(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub AddMessage(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub PostMessage(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub PostMessage(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub AddNotice(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub AddNotice(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub AddTransactionRecord(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub Sub_AddEventReport(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub CreateNewOutput(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub AddTransactionRecord(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 
-    Public Sub Select_Buy_sourse(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal keep As Boolean, ByVal action As String, ByVal actionValue As String)
-        AddMail(subject, text, picture, account, label, keep, action, actionValue)
+    Public Sub CreateNewOutput(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
+    End Sub
+
+    Public Sub Select_Buy_sourse(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
+    End Sub
+
+    Public Sub AddForumPost(ByVal kind As Integer, ByVal index As Integer, ByVal subject As String, ByVal text As String, ByVal picture As String, ByVal account As String, ByVal label As String, ByVal flag As Boolean, ByVal action As String, ByVal actionValue As String)
+        Post(kind, index, subject, text, picture, account, label, flag, action, actionValue)
     End Sub
 End Module
