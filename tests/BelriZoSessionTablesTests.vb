@@ -71,7 +71,7 @@ Public Class BelriZoSessionTablesTests
     End Sub
 
     <Fact>
-    Public Sub EntriesForOtherAccountsAreNewsArticlesNotMails()
+    Public Sub EntriesForOtherAccountsAreNewsArticlesUntilTheNewGameResetClearsThem()
         ClearMailbox()
         BatchProcessor.AccountCodes(0) = "P0"
         RecordStore.Now2 = New Date(2022, 6, 1)
@@ -85,11 +85,29 @@ Public Class BelriZoSessionTablesTests
         Assert.Equal("sign.png", SessionTables.NewsImage(row))
         Assert.Equal("Music", SessionTables.NewsLabel(row))
         Assert.True(SessionTables.NewsImportant(row))
-        ' ResetAllState clears the same rows under their Session names.
-        SessionTables.SessionStarts(row) = Nothing
-        SessionTables.SessionTokens(row) = Nothing
+        ' The new game's reset clears these rows under their Session names.
+        ScoreHelpers.ResetAllState()
         Assert.True(SessionTables.NewsDateTime(row) = Nothing)
         Assert.Null(SessionTables.NewsTitle(row))
+    End Sub
+
+    <Fact>
+    Public Sub TheDefaultCategoryNoticeIsAMailToThePlayer()
+        ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
+        RecordStore.Now2 = New Date(2022, 7, 1)
+        For k As Integer = 0 To 3
+            BatchProcessor.CategoryScoresA(0, k) = 0
+            BatchProcessor.CategoryScoresB(0, k) = 0
+            BatchProcessor.CategoryScoresC(0, k) = 0
+            BatchProcessor.CategoryScoresD(0, k) = 0
+            BatchProcessor.CategoryScoresE(0, k) = 0
+        Next
+        BatchProcessor.EnsureDefaultCategory()
+        ' Its texts are hidden strings (empty here); the mail stands in the first row.
+        Assert.Equal("P0", SessionTables.SessionOrigins(0))
+        Assert.Equal(New Date(2022, 7, 1), SessionTables.SessionExpiries(0))
+        Assert.True(SessionTables.SessionPinned(0))
     End Sub
 
 End Class

@@ -1,9 +1,10 @@
 Imports BelriZo
 Imports Xunit
 
-' The schedule slots: AssignSlot books a date for a person as the project and release code calls
-' it; the turn's ProcessSlots and RenewExpiredSlots move a slot whose dates are past into the
-' History rows that the top lists and admin tools read.
+' The schedule slots: AssignSlot books a date for a person or group as the project and release
+' code calls it, and TurnProcessor.HasDatedEntry then finds the date taken; the turn's
+' ProcessSlots and RenewExpiredSlots move a slot whose dates are past into the History rows that
+' the top lists and admin tools read, which frees the person again.
 <Collection("BelriZo game state")>
 Public Class BelriZoSlotSchedulerTests
 
@@ -12,38 +13,37 @@ Public Class BelriZoSlotSchedulerTests
     End Function
 
     <Fact>
-    Public Sub AssignSlotBooksTheDateUnderThePersonsName()
+    Public Sub AnAssignedDateIsTakenForThatPerson()
         RecordStore.FirstNames(7) = "Ada"
         RecordStore.LastNames(7) = "Quill"
-        Dim name As String = "Ada" & StringDecoder.GetString(1203339491) & "Quill"
         SlotScheduler.AssignSlot(1, 7, New Date(2021, 5, 1), "First Light", "Ada Quill")
         SlotScheduler.AssignSlot(1, 7, New Date(2021, 5, 8), "First Light", "Ada Quill")
         SlotScheduler.AssignSlot(1, 7, New Date(2021, 5, 8), "First Light", "Ada Quill")
 
-        Dim slot As Integer = SlotOf(name)
-        Assert.True(slot >= 0)
+        Assert.True(TurnProcessor.HasDatedEntry(New Date(2021, 5, 1), 1, 7))
+        Assert.True(TurnProcessor.HasDatedEntry(New Date(2021, 5, 8), 1, 7))
+        Assert.False(TurnProcessor.HasDatedEntry(New Date(2021, 5, 2), 1, 7))
+        Dim slot As Integer = SlotOf("Ada" & StringDecoder.GetString(1203339491) & "Quill")
         Assert.Equal("First Light", SlotScheduler.SlotStatuses(slot))
-        Assert.Equal(New Date(2021, 5, 1), SlotScheduler.SlotSchedule(slot, 0))
-        Assert.Equal(New Date(2021, 5, 8), SlotScheduler.SlotSchedule(slot, 1))
         Assert.True(SlotScheduler.SlotSchedule(slot, 2) = Nothing)
         Assert.Equal(New Date(2021, 5, 8), SlotScheduler.SlotDueDates(slot))
     End Sub
 
     <Fact>
-    Public Sub APastSlotMovesToHistoryAndFreesItsPlace()
+    Public Sub APastSlotMovesToHistoryAndFreesTheGroup()
         RecordStore.GroupNames(4) = "The Lanterns"
         SlotScheduler.AssignSlot(2, 4, New Date(2021, 2, 1), "Winter Run", "Label A")
         SlotScheduler.AssignSlot(2, 4, New Date(2021, 2, 3), "Winter Run", "Label A")
-        Dim slot As Integer = SlotOf("The Lanterns")
 
         RecordStore.Now2 = New Date(2021, 2, 3)
         SlotScheduler.ProcessSlots()
         SlotScheduler.RenewExpiredSlots()
-        Assert.Equal(slot, SlotOf("The Lanterns"))
+        Assert.True(TurnProcessor.HasDatedEntry(New Date(2021, 2, 3), 2, 4))
 
         RecordStore.Now2 = New Date(2021, 2, 4)
         SlotScheduler.ProcessSlots()
         SlotScheduler.RenewExpiredSlots()
+        Assert.False(TurnProcessor.HasDatedEntry(New Date(2021, 2, 3), 2, 4))
         Assert.Equal(-1, SlotOf("The Lanterns"))
         Dim h As Integer = Array.IndexOf(SlotScheduler.HistoryKeys, "The Lanterns")
         Assert.True(h >= 0)
