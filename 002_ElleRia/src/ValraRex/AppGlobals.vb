@@ -1,0 +1,206 @@
+Imports System.Globalization
+Imports System.IO
+Imports Microsoft.Data.Sqlite
+
+Namespace ValraRex
+''' <summary>
+''' The database being made or opened (UNewDatabase): its folder, file name and full name, and the
+''' screen request (NextScreen names the screen, ScreenChanged asks the hosting window to show it).
+''' A database file is CryptoHelper's (the editor's AppState tables) with, beside them, the tables
+''' of what this program's screens keep: awards, award elements, CD prices and song genres.
+''' </summary>
+Friend Module AppGlobals
+
+    Public DatabasePath As String
+    Public DatabaseFileName As String
+    Public DatabaseFullName As String
+    Public NextScreen As String
+    Public ScreenChanged As Boolean
+
+    ''' <summary>
+    ''' Table name; place of the list's flag in BuildDatabase (its check box on UNewDatabase); the key
+    ''' array, whose empty slots are not written ("" for a table of single values, one row); the
+    ''' arrays or values, a column each (a two-dimensional array a column per second index, as in
+    ''' CryptoHelper's tables).
+    ''' </summary>
+    Private ReadOnly s_Tables As String(,) = {
+        {"AwardList", "0", "arrayAwardnames", "arrayAwardnames arrayAwardDate arrayAwardContinent arrayAwardOpponentID arrayAwardLive arrayAwardImage arrayAwardARGenres"},
+        {"AwardElements", "0", "vElementName", "vElementName vType vElement vGender vGenre vElementAorS"},
+        {"CDPrices", "2", "", "PriceCDSingle PriceCDAlbum PriceDigitalSingle PriceDigitalAlbum"},
+        {"SongGenres", "4", "arraySongGenres", "arraySongGenres arraySongGenresParentCategory"}}
+
+    ''' <summary>
+    ''' The resource texts follow the culture the resources name.
+    ''' </summary>
+    Public Sub SetResourceLanguage()
+        My.Resources.Culture = New CultureInfo(My.Resources.curculture)
+    End Sub
+
+    ''' <summary>
+    ''' Empties what a database holds, the editor's tables and this program's, before one is made.
+    ''' </summary>
+    Public Sub ResetDatabaseStructure()
+        CryptoHelper.ClearData()
+        For t As Integer = 0 To s_Tables.GetUpperBound(0)
+            For Each name As String In TableFields(t)
+                Dim f As Reflection.FieldInfo = Field(name)
+                If f.FieldType.IsArray Then
+                    Dim a As Array = CType(f.GetValue(Nothing), Array)
+                    Array.Clear(a, 0, a.Length)
+                Else
+                    f.SetValue(Nothing, Nothing)
+                End If
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Makes the new database DatabasePath\DatabaseFileName (which becomes DatabaseFullName): the
+    ''' tables every database has, and the ticked lists, copied from the official database.
+    ''' </summary>
+    Public Sub BuildDatabase(ByVal officialPath As String, ByVal bAwards As Boolean?, ByVal bFestivals As Boolean?, ByVal bCDPrice As Boolean?,
+                             ByVal bDistributor As Boolean?, ByVal bGenre As Boolean?, ByVal bLabel As Boolean?, ByVal bPromotion As Boolean?,
+                             ByVal bVenues As Boolean?)
+        Dim flags As Boolean?() = {bAwards, bFestivals, bCDPrice, bDistributor, bGenre, bLabel, bPromotion, bVenues}
+        Try
+            DatabaseFullName = Path.Combine(DatabasePath, DatabaseFileName)
+            AppState.TextValue1 = DatabaseFullName
+            CryptoHelper.SQLiteDB_New(True, officialPath, bAwards, bFestivals, bCDPrice, bDistributor, bGenre, bLabel, bPromotion, bVenues,
+                                      False, False, False, False, False, False)
+            ReadTables(officialPath, flags)
+            WriteTables(DatabaseFullName, flags)
+        Catch ex As Exception
+            CryptoHelper.ReportError("Error: " & ex.Message & vbCrLf & ex.ToString)
+        End Try
+    End Sub
+
+    Private Function TableFields(ByVal t As Integer) As String()
+        Return s_Tables(t, 3).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    Private Function Field(ByVal name As String) As Reflection.FieldInfo
+        Dim f As Reflection.FieldInfo = GetType(AwardsData).GetField(name)
+        If f Is Nothing Then f = GetType(Globals).GetField(name)
+        Return f
+    End Function
+
+    Private Function Ticked(ByVal t As Integer, ByVal flags As Boolean?()) As Boolean
+        Return flags Is Nothing OrElse flags(CInt(s_Tables(t, 1))).GetValueOrDefault
+    End Function
+
+    Private Function Connect(ByVal path As String, ByVal mode As SqliteOpenMode) As SqliteConnection
+        Return New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = path, .Mode = mode, .Pooling = False}.ToString)
+    End Function
+
+    ''' <summary>
+    ''' Writes this program's tables (all when flags is Nothing, else the ticked ones) into the file,
+    ''' each replacing a table of its name.
+    ''' </summary>
+    Friend Sub WriteTables(ByVal path As String, ByVal flags As Boolean?())
+        Using con As SqliteConnection = Connect(path, SqliteOpenMode.ReadWriteCreate)
+            con.Open()
+            Using tr As SqliteTransaction = con.BeginTransaction
+                For t As Integer = 0 To s_Tables.GetUpperBound(0)
+                    If Ticked(t, flags) Then WriteTable(con, t)
+                Next
+                tr.Commit()
+            End Using
+        End Using
+    End Sub
+
+    Private Sub WriteTable(ByVal con As SqliteConnection, ByVal t As Integer)
+        Dim cols As New List(Of String)
+        Dim cells As New List(Of Object())
+        For Each name As String In TableFields(t)
+            Dim f As Reflection.FieldInfo = Field(name)
+            Dim el As Type = If(f.FieldType.IsArray, f.FieldType.GetElementType, f.FieldType)
+            Dim sqlType As String = "TEXT"
+            If el Is GetType(Integer) OrElse el Is GetType(Boolean) Then sqlType = "INTEGER"
+            Dim a As Array = If(f.FieldType.IsArray, CType(f.GetValue(Nothing), Array), Nothing)
+            If a IsNot Nothing AndAlso a.Rank = 2 Then
+                For j As Integer = 0 To a.GetUpperBound(1)
+                    cols.Add(name & "_" & j & " " & sqlType)
+                    cells.Add(New Object() {f, j})
+                Next
+            Else
+                cols.Add(name & " " & sqlType)
+                cells.Add(New Object() {f, -1})
+            End If
+        Next
+        Using cmd As SqliteCommand = con.CreateCommand
+            cmd.CommandText = "DROP TABLE IF EXISTS [" & s_Tables(t, 0) & "]"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "CREATE TABLE [" & s_Tables(t, 0) & "] (Slot INTEGER PRIMARY KEY, " & String.Join(", ", cols) & ")"
+            cmd.ExecuteNonQuery()
+        End Using
+        Using cmd As SqliteCommand = con.CreateCommand
+            Dim names As New List(Of String)
+            For c As Integer = 0 To cells.Count
+                names.Add("$p" & c)
+                cmd.Parameters.Add(New SqliteParameter With {.ParameterName = "$p" & c})
+            Next
+            cmd.CommandText = "INSERT INTO [" & s_Tables(t, 0) & "] VALUES (" & String.Join(", ", names) & ")"
+            Dim last As Integer = 0
+            Dim key As Array = Nothing
+            If s_Tables(t, 2) <> String.Empty Then
+                key = CType(Field(s_Tables(t, 2)).GetValue(Nothing), Array)
+                last = key.GetUpperBound(0)
+            End If
+            For slot As Integer = 0 To last
+                If key IsNot Nothing AndAlso CStr(key.GetValue(slot)) = String.Empty Then Continue For
+                cmd.Parameters(0).Value = slot
+                For c As Integer = 0 To cells.Count - 1
+                    Dim f As Reflection.FieldInfo = CType(cells(c)(0), Reflection.FieldInfo)
+                    Dim j As Integer = CInt(cells(c)(1))
+                    Dim v As Object = f.GetValue(Nothing)
+                    If key IsNot Nothing Then v = If(j = -1, CType(v, Array).GetValue(slot), CType(v, Array).GetValue(slot, j))
+                    cmd.Parameters(c + 1).Value = If(v, DBNull.Value)
+                Next
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Fills this program's arrays and values from the tables the file holds (all when flags is
+    ''' Nothing, else the ticked ones); a table the file lacks leaves its arrays as they are.
+    ''' </summary>
+    Friend Sub ReadTables(ByVal path As String, ByVal flags As Boolean?())
+        Using con As SqliteConnection = Connect(path, SqliteOpenMode.ReadOnly)
+            con.Open()
+            For t As Integer = 0 To s_Tables.GetUpperBound(0)
+                If Not Ticked(t, flags) Then Continue For
+                Using cmd As SqliteCommand = con.CreateCommand
+                    cmd.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE type = 'table' AND name = $name"
+                    cmd.Parameters.AddWithValue("$name", s_Tables(t, 0))
+                    If CLng(cmd.ExecuteScalar) = 0 Then Continue For
+                    cmd.CommandText = "SELECT * FROM [" & s_Tables(t, 0) & "]"
+                    Using rd As SqliteDataReader = cmd.ExecuteReader
+                        Dim iSlot As Integer = rd.GetOrdinal("Slot")
+                        Do While rd.Read
+                            Dim slot As Integer = rd.GetInt32(iSlot)
+                            For c As Integer = 0 To rd.FieldCount - 1
+                                If c = iSlot OrElse rd.IsDBNull(c) Then Continue For
+                                Dim col As String() = rd.GetName(c).Split("_"c)
+                                Dim f As Reflection.FieldInfo = Field(col(0))
+                                If Not f.FieldType.IsArray Then
+                                    f.SetValue(Nothing, Convert.ChangeType(rd.GetValue(c), f.FieldType, CultureInfo.InvariantCulture))
+                                    Continue For
+                                End If
+                                Dim a As Array = CType(f.GetValue(Nothing), Array)
+                                Dim v As Object = Convert.ChangeType(rd.GetValue(c), a.GetType.GetElementType, CultureInfo.InvariantCulture)
+                                If col.Length = 1 Then
+                                    If slot <= a.GetUpperBound(0) Then a.SetValue(v, slot)
+                                ElseIf slot <= a.GetUpperBound(0) AndAlso CInt(col(1)) <= a.GetUpperBound(1) Then
+                                    a.SetValue(v, slot, CInt(col(1)))
+                                End If
+                            Next
+                        Loop
+                    End Using
+                End Using
+            Next
+        End Using
+    End Sub
+
+End Module
+End Namespace
