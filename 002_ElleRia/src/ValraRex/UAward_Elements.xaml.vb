@@ -118,7 +118,7 @@ Partial Public NotInheritable Class UAward_Elements
     End Sub
 
 
-    Private Sub bAddNew_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub bAddNew_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bAddNew.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en")
         Try

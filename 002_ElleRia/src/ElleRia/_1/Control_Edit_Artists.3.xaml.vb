@@ -10,8 +10,8 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
         ' Culture is set on the thread, not just for this call, so later parsing and sorting on
         ' the same thread follows it too.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
 
 
         SetComboBox04.Items.Clear()
@@ -39,8 +39,8 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
     Private Sub PopulateEntries(ByVal x2template As String)
 
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
 
 
         Dim w2 As Integer = 0
@@ -146,8 +146,8 @@ Partial Public NotInheritable Class Control_Edit_Artists
     Private Sub SaveEntry(ByVal x2project As Integer)
         ' Fixing the culture first makes CDate and CInt below parse text the same way on every
         ' machine.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
 
 
         Dim s2 As Integer = 0
@@ -397,13 +397,13 @@ Partial Public NotInheritable Class Control_Edit_Artists
     End Sub
 
 
-    Private Sub ShowPrimaryPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowPrimaryPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bPersonal.Click
         ' The two panels are switched together, so exactly one of them is visible.
         PreviewCanvas.Visibility = Windows.Visibility.Visible
         SetCanvas01.Visibility = Windows.Visibility.Collapsed
     End Sub
 
-    Private Sub ShowSecondaryPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowSecondaryPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bReputation.Click
         PreviewCanvas.Visibility = Windows.Visibility.Collapsed
         SetCanvas01.Visibility = Windows.Visibility.Visible
     End Sub

@@ -11,11 +11,11 @@ Partial Public NotInheritable Class Control_Edit_Artists
     ''' equal the selected list text. If no client matches, only SetComboBox03 is cleared and the
     ''' other fields keep their old values.
     ''' </summary>
-    Private Sub LoadArtistDetails(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub LoadArtistDetails(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles ArtistListBox.SelectionChanged
         ' The culture is fixed to en-US so that dates and numbers turned into control text are
         ' formatted the same on every machine.
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim z = 0
         Dim zz = 0
         Try
@@ -259,8 +259,8 @@ Partial Public NotInheritable Class Control_Edit_Artists
     ''' is shown and SetCanvas01 is collapsed, so it takes no layout space.
     ''' </summary>
     Private Sub ShowEntryPanel(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles Me.Loaded
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Try
             PopulateEntries(String.Empty)
             PreviewCanvas.Visibility = Visibility.Visible
@@ -277,9 +277,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
     ''' Adds a "New Client..." row and resets the form to defaults and placeholders. This happens
     ''' only while fewer than 3000 clients are counted.
     ''' </summary>
-    Private Sub AddNewArtist(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
+    Private Sub AddNewArtist(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles bNewArtist.Click
+        System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Try
             ' The count is refreshed first so that the limit check uses the current number of
             ' clients.

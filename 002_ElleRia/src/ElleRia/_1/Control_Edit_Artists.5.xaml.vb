@@ -5,7 +5,7 @@ Namespace ElleRia._1
 Partial Public NotInheritable Class Control_Edit_Artists
     Inherits UserControl
 
-    Private Sub DeleteSelectedArtist(e As Object, args As RoutedEventArgs)
+    Private Sub DeleteSelectedArtist(e As Object, args As RoutedEventArgs) Handles bDeleteArtist.Click
         ' Every handler sets German culture first, so CInt, CLng, CDate and the Date-to-text
         ' conversion below use German number and date formats.
         System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
@@ -102,7 +102,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
         End Try
     End Sub
 
-    Private Sub SaveArtist(e As Object, args As RoutedEventArgs)
+    Private Sub SaveArtist(e As Object, args As RoutedEventArgs) Handles bSave.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
         Dim i As Integer = 0
@@ -344,14 +344,14 @@ Partial Public NotInheritable Class Control_Edit_Artists
         Catch ex As Exception : CryptoHelper.MsgBox_Error("Fehler:" & ex.Message & "/" & ex.ToString) : Finally : i = 0 : LossPlayList = False : TimeinTime = False : End Try
     End Sub
 
-    Private Sub ClearStatusMessage(e As Object, args As RoutedEventArgs)
+    Private Sub ClearStatusMessage(e As Object, args As RoutedEventArgs) Handles bGoBack.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
         CryptoHelper.ConfigText = "HelpText"
         CryptoHelper.IsConfigured = True
     End Sub
 
-    Private Sub OnPageSelectionChanged(e As Object, args As SelectionChangedEventArgs)
+    Private Sub OnPageSelectionChanged(e As Object, args As SelectionChangedEventArgs) Handles FilterComboBox.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
         Try

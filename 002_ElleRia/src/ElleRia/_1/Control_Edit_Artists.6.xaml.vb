@@ -14,41 +14,28 @@ Partial Public NotInheritable Class Control_Edit_Artists
     ''' </summary>
     Friend WithEvents ArtistGrid As Grid
     Friend WithEvents TitleLabel As Label
-    Friend WithEvents ArtistListBox As ListBox
     Friend WithEvents ClearButton As Button
     Friend WithEvents ActionButton As Button
     Friend WithEvents ExtraButton As Button
-    Friend WithEvents PreviewCanvas As Canvas
     Friend WithEvents DetailLabel As Label
-    Friend WithEvents NameTextBox As TextBox
     Friend WithEvents StatusLabel As Label
-    Friend WithEvents DetailTextBox As TextBox
     Friend WithEvents RatingLabel As Label
-    Friend WithEvents BirthDatePicker As DatePicker
     Friend WithEvents GenreLabel As Label
-    Friend WithEvents GenreComboBox As ComboBox
     Friend WithEvents CategoryLabel As Label
-    Friend WithEvents FilterComboBox As ComboBox
     Friend WithEvents SubtitleLabel As Label
-    Friend WithEvents SortComboBox As ComboBox
     Friend WithEvents HeaderSeparator As Separator
     Friend WithEvents LocationLabel As Label
     Friend WithEvents ReleaseLabel As Label
-    Friend WithEvents YearUpDown As IntegerUpDown
-    Friend WithEvents DetailUpDown As IntegerUpDown
     Friend WithEvents DurationLabel As Label
-    Friend WithEvents CountUpDown As IntegerUpDown
     Friend WithEvents ScoreLabel As Label
-    Friend WithEvents RatingUpDown As IntegerUpDown
     Friend WithEvents TotalLabel As Label
-    Friend WithEvents WeightUpDown As IntegerUpDown
     Friend WithEvents SetLabel01 As Label
 
     ''' <summary>
     ''' Runs when the control loads. It pins the culture first so that dates and numbers shown while
     ''' populating use en-US formatting.
     ''' </summary>
-    Private Sub RefreshArtistView(sender As Object, e As SelectionChangedEventArgs) Handles Me.Loaded
+    Private Sub RefreshArtistView(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
         ' Set culture to en-US
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
@@ -68,7 +55,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
     ''' then resets all editor controls to their starting values. Data is cleared before the UI, so
     ''' a failure in the UI part leaves the arrays already empty.
     ''' </summary>
-    Private Sub ResetArtistData(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetArtistData(sender As Object, e As RoutedEventArgs) Handles bRemoveAll.Click
         ' Set culture to en-US
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
@@ -419,7 +406,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
     ''' Clears the assignment of the artist selected in the list, unless that artist's FlagList3 is
     ''' set. Only the first matching slot is changed, and the method exits right after.
     ''' </summary>
-    Private Sub ClearSelectedEntry(sender As Object, e As RoutedEventArgs)
+    Private Sub ClearSelectedEntry(sender As Object, e As RoutedEventArgs) Handles bClear.Click
         ' Set culture to en-US
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
@@ -471,7 +458,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
     ''' nothing. PopulateEntries runs before the label changes, so an exception there leaves the
     ''' label unchanged. This handler has no Try, so that exception reaches the caller.
     ''' </summary>
-    Private Sub ToggleEditMode(sender As Object, e As RoutedEventArgs)
+    Private Sub ToggleEditMode(sender As Object, e As RoutedEventArgs) Handles bAlphabetically.Click
         ' Toggle Textmode
         If (SetTextBlock01.Text = StringTable.GetString(1090249789)) Then
             ' A non-empty argument fills the list with the filtered view.

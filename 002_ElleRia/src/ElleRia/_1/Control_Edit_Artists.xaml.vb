@@ -2,10 +2,8 @@ Imports System.Windows.Controls
 Imports Xceed.Wpf.Toolkit
 
 Namespace ElleRia._1
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public NotInheritable Class Control_Edit_Artists
     Inherits UserControl
-    Implements System.Windows.Markup.IComponentConnector
 
     Private _currentKey As String
     Private _currentIndex As Integer
@@ -19,9 +17,6 @@ Partial Public NotInheritable Class Control_Edit_Artists
     Friend WithEvents GMain As Grid
     Friend WithEvents Label1 As Label
     Friend WithEvents lArtists As ListBox
-    Friend WithEvents bNewArtist As Button
-    Friend WithEvents bDeleteArtist As Button
-    Friend WithEvents bSave As Button
     Friend WithEvents CPersonal As Canvas
     Friend WithEvents Label3 As Label
     Friend WithEvents txtFirstname As TextBox
@@ -110,7 +105,6 @@ Partial Public NotInheritable Class Control_Edit_Artists
     Friend WithEvents Label33 As Label
     Friend WithEvents cboBand As ComboBox
     Friend WithEvents Label34 As Label
-    Friend WithEvents bClear As Button
     Friend WithEvents cboAIBandpick As ComboBox
     Friend WithEvents Separator2 As Separator
     Friend WithEvents Label38 As Label
@@ -126,20 +120,10 @@ Partial Public NotInheritable Class Control_Edit_Artists
     Friend WithEvents cboXfactorContinent As ComboBox
     Friend WithEvents Label44 As Label
     Friend WithEvents cboXfactorCountry As ComboBox
-    Friend WithEvents bPersonal As Button
-    Friend WithEvents bReputation As Button
     Friend WithEvents Label2 As Label
     Friend WithEvents lblTotalArtists As Label
-    Friend WithEvents bGoBack As Button
-    Friend WithEvents bRemoveAll As Button
-    Friend WithEvents bAlphabetically As Button
     Friend WithEvents txtAlpha As TextBlock
 
-    ''' <summary>
-    ''' The generated InitializeComponent checks and sets this flag so the XAML is loaded only once
-    ''' per instance.
-    ''' </summary>
-    Private _contentLoaded As Boolean
 
     ''' <summary>
     ''' InitializeComponent has to run first. Until it does, every named control field is Nothing,
