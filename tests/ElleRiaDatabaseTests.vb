@@ -6,6 +6,7 @@ Imports Xunit
 ''' The editor's database file, through CryptoHelper as Control_New (SQLiteDB_New) and Control_Main
 ''' (ClearData, LoadFile) call it, and bRandom as the bands editor calls it.
 ''' </summary>
+<Collection("ElleRia database")>
 Public Class ElleRiaDatabaseTests
 
     Private Shared Function NewPath() As String
