@@ -45,6 +45,11 @@ Public Class ElleRiaValraRexTests
         AwardsData.vGender(1) = AwardsData.String_Female
         Globals.PriceCDSingle = 3
         Globals.PriceDigitalAlbum = 9
+        d.bk(7) = "Ann"
+        d.bs(7) = True
+        d.dh(7) = 5000000000L
+        d.fj(2) = "Band A"
+        d.fl(2) = 3
     End Sub
 
     <Fact>
@@ -72,6 +77,11 @@ Public Class ElleRiaValraRexTests
             Assert.Equal("Female", AwardsData.vGender(1))
             Assert.Equal(3, Globals.PriceCDSingle)
             Assert.Equal(9, Globals.PriceDigitalAlbum)
+            Assert.Equal("Ann", frmValraRex.fn(7))
+            Assert.True(frmValraRex.bandAssigned(7))
+            Assert.Equal(5000000000L, d.dh(7))
+            Assert.Equal("Band A", frmValraRex.bn1(2))
+            Assert.Equal(3, d.fl(2))
         Finally
             Directory.Delete(folder, True)
         End Try
@@ -100,8 +110,9 @@ Public Class ElleRiaValraRexTests
             Assert.Equal("Award A", AwardsData.arrayAwardnames(3))
             Assert.Equal("Piano works", AwardsData.vElementName(1))
             Assert.Equal(3, Globals.PriceCDSingle)
-            ' Every database has the artists; festivals and genres were not ticked.
+            ' Every database has the artists and bands; festivals and genres were not ticked.
             Assert.Equal("Artist A", AppState.TextList8(4))
+            Assert.Equal("Band A", d.fj(2))
             Assert.Null(AppState.TextList168(0))
             Assert.Null(AwardsData.arraySongGenres(5))
         Finally

@@ -18,7 +18,8 @@ Friend Module AppGlobals
     Public ScreenChanged As Boolean
 
     ''' <summary>
-    ''' Table name; place of the list's flag in BuildDatabase (its check box on UNewDatabase); the key
+    ''' Table name; place of the list's flag in BuildDatabase (its check box on UNewDatabase; -1 for
+    ''' the band editor's tables, which every database has, like CryptoHelper's); the key
     ''' array, whose empty slots are not written ("" for a table of single values, one row); the
     ''' arrays or values, a column each (a two-dimensional array a column per second index, as in
     ''' CryptoHelper's tables).
@@ -27,7 +28,9 @@ Friend Module AppGlobals
         {"AwardList", "0", "arrayAwardnames", "arrayAwardnames arrayAwardDate arrayAwardContinent arrayAwardOpponentID arrayAwardLive arrayAwardImage arrayAwardARGenres"},
         {"AwardElements", "0", "vElementName", "vElementName vType vElement vGender vGenre vElementAorS"},
         {"CDPrices", "2", "", "PriceCDSingle PriceCDAlbum PriceDigitalSingle PriceDigitalAlbum"},
-        {"SongGenres", "4", "arraySongGenres", "arraySongGenres arraySongGenresParentCategory"}}
+        {"SongGenres", "4", "arraySongGenres", "arraySongGenres arraySongGenresParentCategory"},
+        {"BandMembers", "-1", "bk", "bk bl bu bs bt bv bw df dg dh di dj dk dl"},
+        {"BandList", "-1", "fj", "fj fk fl fm fn fo fp fr fs ft fu fv fw fx gc gd gj gk gl gm gr gs gt gu gw gx ih"}}
 
     ''' <summary>
     ''' The resource texts follow the culture the resources name.
@@ -81,11 +84,12 @@ Friend Module AppGlobals
     Private Function Field(ByVal name As String) As Reflection.FieldInfo
         Dim f As Reflection.FieldInfo = GetType(AwardsData).GetField(name)
         If f Is Nothing Then f = GetType(Globals).GetField(name)
+        If f Is Nothing Then f = GetType(d).GetField(name)
         Return f
     End Function
 
     Private Function Ticked(ByVal t As Integer, ByVal flags As Boolean?()) As Boolean
-        Return flags Is Nothing OrElse flags(CInt(s_Tables(t, 1))).GetValueOrDefault
+        Return flags Is Nothing OrElse s_Tables(t, 1) = "-1" OrElse flags(CInt(s_Tables(t, 1))).GetValueOrDefault
     End Function
 
     Private Function Connect(ByVal path As String, ByVal mode As SqliteOpenMode) As SqliteConnection
@@ -115,7 +119,7 @@ Friend Module AppGlobals
             Dim f As Reflection.FieldInfo = Field(name)
             Dim el As Type = If(f.FieldType.IsArray, f.FieldType.GetElementType, f.FieldType)
             Dim sqlType As String = "TEXT"
-            If el Is GetType(Integer) OrElse el Is GetType(Boolean) Then sqlType = "INTEGER"
+            If el Is GetType(Integer) OrElse el Is GetType(Long) OrElse el Is GetType(Boolean) Then sqlType = "INTEGER"
             Dim a As Array = If(f.FieldType.IsArray, CType(f.GetValue(Nothing), Array), Nothing)
             If a IsNot Nothing AndAlso a.Rank = 2 Then
                 For j As Integer = 0 To a.GetUpperBound(1)

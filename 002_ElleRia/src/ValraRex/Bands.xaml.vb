@@ -11,7 +11,6 @@ Partial Public NotInheritable Class UBands
 
     Friend WithEvents bSave As Button
 
-    Private _contentLoaded As Boolean
 
 End Class
 End Namespace

@@ -9,7 +9,7 @@ Partial Public NotInheritable Class UBands
     ''' e indexes the band rows written at the end. Member rows are found separately by their name
     ''' key.
     ''' </summary>
-    Private Sub adn(ByVal e As Integer) Handles Me.Loaded
+    Private Sub adn(ByVal e As Integer)
         ' Both culture properties are set from the same g.rp value before any CInt or CLng below,
         ' so number parsing follows that culture rather than the machine's.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(g.rp(956531681), True)

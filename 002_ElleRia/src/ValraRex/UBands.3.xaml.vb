@@ -171,7 +171,7 @@ Partial Public NotInheritable Class UBands
                     CboBands.Items.Add(frmValraRex.bn1(i))
                 End If
             Next
-            ShowBandCategory()
+            ShowBandCategory(CboBandCategory.Text)
         Catch exc As Exception
             frmValraRex.ShowError(StringTable.Lookup(956530941) & exc.Message & StringTable.Lookup(956530918) & exc.ToString)
         Finally
@@ -217,7 +217,7 @@ Partial Public NotInheritable Class UBands
     ''' Shows or hides the style, gender and country fields for the chosen category, blanks their
     ''' text, and reloads the style list.
     ''' </summary>
-    Private Sub Categoria_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub Categoria_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles CboBandCategory.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Try
@@ -347,7 +347,7 @@ Partial Public NotInheritable Class UBands
     ''' Maps the style index to a cta code and lists the unassigned musicians with that code as "fn
     ''' + separator + gn".
     ''' </summary>
-    Private Sub ShowStyleName_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ShowStyleName_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles CboStyle.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Dim i As Integer = 0
@@ -394,7 +394,7 @@ Partial Public NotInheritable Class UBands
     ''' equals the selected style. With no match the list ends empty, and duplicates appear once per
     ''' matching slot.
     ''' </summary>
-    Private Sub AddBandName(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub AddBandName(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles bSearch.Click
         ' The culture is set before any string work because UCase below follows the current
         ' culture.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.Lookup(956531681), True)
@@ -420,7 +420,7 @@ Partial Public NotInheritable Class UBands
     ''' Writes the selected musician into CboBandStyle once the cta check passes. If nothing is
     ''' selected, or no slot matches, nothing changes.
     ''' </summary>
-    Private Sub Button_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub Button_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles bSet1.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Dim i As Integer = 0

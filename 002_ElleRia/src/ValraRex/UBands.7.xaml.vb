@@ -15,7 +15,6 @@ Partial Public NotInheritable Class UBands
     Friend WithEvents tabBand As TabControl
     Friend WithEvents tabGeneral As TabItem
     Friend WithEvents lblName As Label
-    Friend WithEvents txtName As TextBox
     Friend WithEvents lblGenre As Label
     Friend WithEvents cmbGenre As ComboBox
     Friend WithEvents lblCountry As Label

@@ -29,7 +29,6 @@ Namespace ValraRex
         Friend WithEvents bDelete As Button
         Friend WithEvents bAddNew As Button
         Friend WithEvents bGoBack As Button
-        Friend WithEvents lBands As ListBox
         Friend WithEvents TabControl1 As TabControl
         Friend WithEvents TabItem1 As TabItem
         Friend WithEvents Label3 As Label
@@ -64,12 +63,10 @@ Namespace ValraRex
         Friend WithEvents Label5 As Label
         Friend WithEvents cboViews As ComboBox
         Friend WithEvents txtSearch As TextBox
-        Friend WithEvents bSearch As Button
         Friend WithEvents Label6 As Label
         Friend WithEvents cboBandType As ComboBox
         Friend WithEvents lblRole1 As Label
         Friend WithEvents txtSet1 As TextBox
-        Friend WithEvents bSet1 As Button
         Friend WithEvents lblRole2 As Label
         Friend WithEvents txtSet2 As TextBox
         Friend WithEvents bSet2 As Button
@@ -103,7 +100,6 @@ Namespace ValraRex
         Friend WithEvents Label33 As Label
         Friend WithEvents cboLabel As ComboBox
         Friend WithEvents bClear As Button
-        Friend WithEvents lblTotalArtists As Label
         Friend WithEvents bAddNew2 As Button
 
         Private changesmade As Boolean
