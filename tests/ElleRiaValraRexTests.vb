@@ -101,6 +101,9 @@ Public Class ElleRiaValraRexTests
             AppGlobals.DatabaseFileName = "Mine" & HiddenStrings.hmohi
             AppGlobals.BuildDatabase(Path.Combine(folder, "Official"), True, False, True, False, False, False, False, False)
             Assert.Equal(Path.Combine(folder, "Mine"), AppGlobals.DatabaseFullName)
+            ' The new database is the open one: the official lists not ticked are gone from memory.
+            Assert.Null(AppState.TextList168(0))
+            Assert.Equal(3, Globals.PriceCDSingle)
 
             AppGlobals.ResetDatabaseStructure()
             OpenAs_UExistingDB(AppGlobals.DatabaseFullName)

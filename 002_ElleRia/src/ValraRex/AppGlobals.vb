@@ -59,7 +59,8 @@ Friend Module AppGlobals
 
     ''' <summary>
     ''' Makes the new database DatabasePath\DatabaseFileName (which becomes DatabaseFullName): the
-    ''' tables every database has, and the ticked lists, copied from the official database.
+    ''' tables every database has, and the ticked lists, copied from the official database; then it
+    ''' is read in as the open database.
     ''' </summary>
     Public Sub BuildDatabase(ByVal officialPath As String, ByVal bAwards As Boolean?, ByVal bFestivals As Boolean?, ByVal bCDPrice As Boolean?,
                              ByVal bDistributor As Boolean?, ByVal bGenre As Boolean?, ByVal bLabel As Boolean?, ByVal bPromotion As Boolean?,
@@ -72,6 +73,11 @@ Friend Module AppGlobals
                                       False, False, False, False, False, False)
             ReadTables(officialPath, flags)
             WriteTables(DatabaseFullName, flags)
+            ' The new database is the one open now: what the official one held beyond the ticked
+            ' lists leaves memory.
+            ResetDatabaseStructure()
+            CryptoHelper.LoadFile(DatabaseFullName)
+            ReadTables(DatabaseFullName, Nothing)
         Catch ex As Exception
             CryptoHelper.ReportError("Error: " & ex.Message & vbCrLf & ex.ToString)
         End Try
