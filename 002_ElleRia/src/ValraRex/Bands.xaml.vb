@@ -9,8 +9,6 @@ Partial Public NotInheritable Class UBands
     ''' </summary>
     Friend WithEvents bDelete2 As Button
 
-    Friend WithEvents bSave As Button
-
 
 End Class
 End Namespace

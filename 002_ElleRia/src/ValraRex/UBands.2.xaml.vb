@@ -9,7 +9,7 @@ Partial Public NotInheritable Class UBands
     ''' e indexes the band rows written at the end. Member rows are found separately by their name
     ''' key.
     ''' </summary>
-    Private Sub adn(ByVal e As Integer)
+    Private Sub adn(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bSave.Click
         ' Both culture properties are set from the same g.rp value before any CInt or CLng below,
         ' so number parsing follows that culture rather than the machine's.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(g.rp(956531681), True)
@@ -18,6 +18,9 @@ Partial Public NotInheritable Class UBands
         Dim memberCount As Integer = 0
         Dim pos As Integer
         Dim index As Integer = 0
+        ' The band's own row when its name is listed, else the first free one.
+        Dim e As Integer = Array.IndexOf(d.fj, txtName.Text)
+        If e = -1 Then e = Array.FindIndex(d.fj, Function(n) n = String.Empty)
         pos = 0
         Try
 

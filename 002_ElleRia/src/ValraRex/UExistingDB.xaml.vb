@@ -66,6 +66,8 @@ Partial Public Class UExistingDB
         ' see 100 percent; Page_Loaded clears it again.
         If (CHECKDBINTEGRITY_PERCENTAGE = 100 And Not dotsAni_canceled) Then
             dotsAni_canceled = True
+            ' The timer stops here, or it would hand off again on the next visit to this screen.
+            mytimer.Stop()
             MsgBox(My.Resources.integrityok)
             Result = [NOTHING]
             LAUNCHEVENT = True

@@ -22,6 +22,46 @@ Partial Public Class MainWindow
             CryptoHelper.IsConfigured = False
             ShowTarget(CryptoHelper.ConfigText)
         End If
+        ' The ValraRex screens ask by flags of their own, each naming the screen to show.
+        If ValraRex.[Shared].ShowLoadMenu Then
+            ValraRex.[Shared].ShowLoadMenu = False
+            Select Case ValraRex.[Shared].PlayerName
+                Case "|lk#Pc|h(|spa"
+                    cScreen.Content = New ValraRex.UNewDatabase
+                Case "|lk#Pb|h(|spa"
+                    cScreen.Content = New ValraRex.UExistingDB
+            End Select
+        End If
+        ' dhqnh (the database made: on to the editor) and dhqnl (back to the start screen) are
+        ' hidden strings: while both stand in as empty text, the first case is taken for both.
+        If ValraRex.AppGlobals.ScreenChanged Then
+            ValraRex.AppGlobals.ScreenChanged = False
+            Select Case ValraRex.AppGlobals.NextScreen
+                Case ValraRex.HiddenStrings.dhqnh
+                    cScreen.Content = Nothing
+                Case ValraRex.HiddenStrings.dhqnl
+                    ShowScreen("ValraRex.UStart")
+            End Select
+        End If
+        If ValraRex.ExistingDB.LAUNCHEVENT Then
+            ValraRex.ExistingDB.LAUNCHEVENT = False
+            Select Case ValraRex.ExistingDB.Result
+                Case ValraRex.ExistingDB.GOBACK
+                    ShowScreen("ValraRex.UStart")
+                Case ValraRex.ExistingDB.[NOTHING]
+                    cScreen.Content = Nothing
+            End Select
+        End If
+        ' UCDPrices' page before ("") and uAwards' page "1" are the editor's first page, the menu.
+        If ValraRex.Globals.PageRequested OrElse ValraRex.AwardsData.MainNoRaise Then
+            ValraRex.Globals.PageRequested = False
+            ValraRex.AwardsData.MainNoRaise = False
+            cScreen.Content = Nothing
+        End If
+        If ValraRex.AwardsData.vOnlyOnce AndAlso ValraRex.AwardsData.vTabButtons_Entry = ValraRex.AwardsData.TotalAwards_Const_ButtonAwards Then
+            ValraRex.AwardsData.vOnlyOnce = False
+            cScreen.Content = New ValraRex.uAwards
+        End If
     End Sub
 
     ''' <summary>
@@ -101,6 +141,39 @@ Partial Public Class MainWindow
 
     Private Sub bAwardElements_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bAwardElements.Click
         cScreen.Content = New Control_Edit_Award_Elements
+    End Sub
+
+    Private Sub bCDPrices_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bCDPrices.Click
+        cScreen.Content = New ValraRex.UCDPrices
+    End Sub
+
+    Private Sub bAwards_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bAwards.Click
+        cScreen.Content = New ValraRex.uAwards
+    End Sub
+
+    Private Sub bAwardsElements_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bAwardsElements.Click
+        cScreen.Content = New ValraRex.UAward_Elements
+    End Sub
+
+    Private Sub bBandMembers_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bBandMembers.Click
+        cScreen.Content = New ValraRex.UBands
+    End Sub
+
+    Private Sub bHistoricalAlbums_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bHistoricalAlbums.Click
+        cScreen.Content = New ValraRex.uHistoricalAlbums
+    End Sub
+
+    Private Sub bHistoricalSingles_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bHistoricalSingles.Click
+        cScreen.Content = New ValraRex.uHistoricalSingles
+    End Sub
+
+    ''' <summary>
+    ''' The save-database dialog: when the save is done it closes and gives the focus back to its
+    ''' Owner.
+    ''' </summary>
+    Private Sub bSaveDatabase_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bSaveDatabase.Click
+        Dim w As New ValraRex.Window1 With {.Owner = Me}
+        w.ShowDialog()
     End Sub
 
 End Class
