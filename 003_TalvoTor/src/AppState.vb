@@ -1115,12 +1115,12 @@ Module AppState
     Public abc(8000), abd(8000), abl(8000), abm(8000), abq(8000), abv(8000) As Boolean
     Public abw(8000), abz(8000), ace(8000), acl(8000), acm(8000), acn(8000) As Boolean
     Public aco(8000), acp(8000), acq(8000), adv(8000), aee(8000), ael(8000) As Boolean
-    Public ContractFlags(8000), DailyFlags(8000), FavoriteUpdated(8000), FixedRates(8000), HasAgency(8000), HasVehicle(8000) As Boolean
+    Public ContractFlags(8000), DailyFlags(8000), FavoriteUpdated(8000), HasVehicle(8000) As Boolean
     Public Resident(8000), ShareFavoriteUpdated(8000), ShowOnline(8000), SwapFavoriteUpdated(8000), ut(8000) As Boolean
     Public uw(8000), uy(8000), WantedFavoriteUpdated(8000), wv(8000), yb(8000), yn(8000) As Boolean
     Public yp(8000), yr(8000) As Boolean
     Public abo(8000), abp(8000), acg(8000), adu(8000), aem(8000), FavoriteDates(8000) As Date
-    Public ShareFavoriteDates(8000), StartDates(8000), SwapFavoriteDates(8000), ul(8000), WantedFavoriteDates(8000), zh(8000) As Date
+    Public ShareFavoriteDates(8000), SwapFavoriteDates(8000), ul(8000), WantedFavoriteDates(8000), zh(8000) As Date
     Public zi(8000) As Date
     Public aaz(8000), abe(8000), abf(8000), abj(8000), abk(8000), abs(8000) As Integer
     Public abt(8000), aca(8000), adm(8000), adn(8000), adw(8000), aen(8000) As Integer
@@ -1153,7 +1153,7 @@ Module AppState
     Public abx(8000), aby(8000), acf(8000), acr(8000), acs(8000), act(8000) As String
     Public acu(8000), acv(8000), acy(8000), acz(8000), adt(8000) As String
     Public ape(8000), BrandNames(8000), Categories(8000), Codes(8000) As String
-    Public ContractPeriods(8000), ContractTypes(8000), DailyRates(8000), Favorites(8000), Instruments(8000) As String
+    Public DailyRates(8000), Favorites(8000), Instruments(8000) As String
     Public Levels(8000), LogoFiles(8000), LogoNames(8000), PayModes(8000), Periods(8000) As String
     Public ShareFavorites(8000), ShareNames(8000) As String
     Public SwapFavorites(8000), SwapNames(8000), sz(8000), um(8000), un(8000), uo(8000) As String
@@ -1201,6 +1201,11 @@ Module AppState
     Public RateValues4 As Integer() = xz
     Public Roles As String() = uo
     Public Linked As Boolean() = ut
+    Public FixedRates As Boolean() = yr
+    Public HasAgency As Boolean() = uw
+    Public ContractTypes As String() = abr
+    Public ContractPeriods As String() = abx
+    Public StartDates As Date() = ul
     Public BandGroupA As Integer(,) = BandGroup1Values
     Public BandGroupB As Integer(,) = BandGroup2Values
     Public BandGroupC As Integer(,) = BandGroup3Values

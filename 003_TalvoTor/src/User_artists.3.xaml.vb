@@ -395,8 +395,8 @@ Partial Public NotInheritable Class User_artists
                         ' False. If an exception is thrown in between, the flag is not cleared by
                         ' this method.
                         Me._isInitializing = True
-                        Me.FirstNameTextBox.Text = AppState.Prefixes(i)
-                        Me.LastNameTextBox.Text = AppState.Suffixes(i)
+                        Me.NameComboBox.Text = AppState.Prefixes(i)
+                        Me.KindComboBox.Text = AppState.Suffixes(i)
                         ' Text is assigned first from Codes. For "M" and "M2X" it is then replaced
                         ' by the matching SelectedIndex. Any other pay mode keeps the Codes text.
                         Me.PayModeComboBox.Text = AppState.Codes(i)
@@ -652,7 +652,7 @@ Partial Public NotInheritable Class User_artists
                             ' For a linked artist, a zero Hours is replaced by 8 and a zero Limits
                             ' by 100000. Both are written back into AppState, so loading changes
                             ' stored data. For example, a linked record with Hours 0 shows 8 and
-                            ' keeps 8 from then on. Unlinked records display zeros unchanged.
+                            ' keeps 8 from then on. Unlinked records show xv and xx, where the save keeps them.
                             If AppState.Linked(i) = True Then
                                 Me.RateUpDown.Value = AppState.RateValues1(i)
                                 Me.RateTextUpDown.Text = AppState.RateValues2(i)
@@ -669,10 +669,10 @@ Partial Public NotInheritable Class User_artists
                             ElseIf AppState.Linked(i) = False Then
                                 Me.RateUpDown.Value = AppState.RateValues1(i)
                                 Me.RateTextUpDown.Text = AppState.RateValues2(i)
-                                Me.IntegerUpDown08.Text = AppState.Hours(i)
+                                Me.IntegerUpDown08.Text = AppState.xv(i)
                                 Me.LongUpDown06.Text = AppState.RateValues3(i)
                                 Me.IntegerUpDown09.Text = AppState.RateValues4(i)
-                                Me.LongUpDown05.Text = AppState.Limits(i)
+                                Me.LongUpDown05.Text = AppState.xx(i)
                             End If
                         ElseIf AppState.FixedRates(i) = True Then
                             ' With fixed rates, the same RateValues1 and RateValues2 go into

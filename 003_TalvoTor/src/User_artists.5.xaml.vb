@@ -24,46 +24,45 @@ Partial Public NotInheritable Class User_artists
             AppState.ael(E) = False
             AppState.aem(E) = Nothing
             AppState.aen(E) = 0
-            AppState.aee(E) = ch_aceitaUserAGR.IsChecked
-            AppState.Prefixes(E) = tb_numSeg.Text
-            AppState.Suffixes(E) = cb_dataSeguro.Text
-            ' Parsed as a date under the pt-PT culture set above. Text that is not a date throws
-            ' InvalidCastException and stops the save here.
-            AppState.ul(E) = CDate(tb_numSeg.Text)
-            AppState.um(E) = cb_dataSeguro.SelectedItem
-            AppState.un(E) = cb_AgrDataIni.SelectedItem
+            AppState.aee(E) = TypeCheckBox.IsChecked
+            AppState.Prefixes(E) = NameComboBox.Text
+            AppState.Suffixes(E) = KindComboBox.Text
+            ' The start date the load shows in StartDatePicker; no date stores Nothing.
+            AppState.ul(E) = CDate(StartDatePicker.SelectedDate)
+            AppState.um(E) = KindComboBox.SelectedItem
+            AppState.un(E) = StatusComboBox.SelectedItem
             AppState.uo(E) = ComboField03.SelectedItem
             ' With nothing selected, ToString on Nothing throws and the save stops here. The slots
             ' above are already written.
-            AppState.up(E) = tb_numSeg.SelectedItem.ToString
-            AppState.uq(E) = tb_numSeg.SelectedItem
-            AppState.ur(E) = cb_AgrDataFim.SelectedItem
-            AppState.us(E, 0) = ch_agrParcAcao.SelectedItem
-            AppState.us(E, 1) = cb_tipodeAGR.SelectedItem
-            AppState.us(E, 2) = cb_mod1.SelectedItem
+            AppState.up(E) = NameComboBox.SelectedItem.ToString
+            AppState.uq(E) = NameComboBox.SelectedItem
+            AppState.ur(E) = ClassComboBox.SelectedItem
+            AppState.us(E, 0) = TypeComboBox.SelectedItem
+            AppState.us(E, 1) = OptionComboBox.SelectedItem
+            AppState.us(E, 2) = ModeComboBox.SelectedItem
             AppState.us(E, 3) = String.Empty
-            AppState.uv(E) = cb_cultura.SelectedItem
-            AppState.uz(E) = cb_programaAGR.SelectedItem
-            AppState.vb(E) = tb_areaAGR.Text
+            AppState.uv(E) = StateComboBox.SelectedItem
+            AppState.uz(E) = FileGroupComboBox.SelectedItem
+            AppState.vb(E) = NameUpDown.Text
             AppState.vc(E) = LongUpDown04.Text
             AppState.vd(E) = LongUpDown05.Text
             AppState.ve(E) = LongUpDown06.Text
-            AppState.vf(E) = cb_horasGastas.Text
-            AppState.vg(E) = cb_alt.Text
-            AppState.vh(E) = nup_programaAGR.Text
-            AppState.vi(E) = nup_tipodeAGR.Text
-            AppState.vj(E) = cb_mod2.Text
-            AppState.vk(E) = cb_mod3.Text
-            AppState.vl(E) = cb_DataImpeID.Text
-            AppState.vm(E) = cb_stringID.Text
-            AppState.vn(E) = cb_alertaTravado.Text
-            AppState.vo(E) = tb_timerAGR.Text
-            AppState.vp(E) = cb_dataCriacao.Text
-            AppState.vq(E) = cb_agrupamentoid.Text
-            AppState.vr(E) = cb_imageID.Text
-            AppState.vs(E) = cb_idEstado.Text
-            AppState.vt(E) = cb_agrPagamento.Text
-            AppState.vu(E) = nup_poupancaDinheiro.Text
+            AppState.vf(E) = LinkUpDown.Text
+            AppState.vg(E) = MonthUpDown.Text
+            AppState.vh(E) = FileGroupUpDown.Text
+            AppState.vi(E) = OptionUpDown.Text
+            AppState.vj(E) = ModeUpDown.Text
+            AppState.vk(E) = ArchiveUpDown.Text
+            AppState.vl(E) = ArchiveNameUpDown.Text
+            AppState.vm(E) = FieldUpDown03.Text
+            AppState.vn(E) = ArchiveSelectUpDown.Text
+            AppState.vo(E) = SelectUpDown.Text
+            AppState.vp(E) = DateSourceUpDown.Text
+            AppState.vq(E) = SourceUpDown.Text
+            AppState.vr(E) = FlagUpDown.Text
+            AppState.vs(E) = FilterUpDown.Text
+            AppState.vt(E) = SlotUpDown.Text
+            AppState.vu(E) = LimitUpDown.Text
             ' The w-series slots start each save as copies of the v-series values just read from
             ' the form.
             AppState.vv(E) = AppState.vb(E)
@@ -86,53 +85,53 @@ Partial Public NotInheritable Class User_artists
             AppState.wm(E) = AppState.vs(E)
             AppState.wn(E) = AppState.vt(E)
             AppState.wp(E) = AppState.vu(E)
-            AppState.HasFirstFlag(E) = ch_primeiraFlag.IsChecked
-            AppState.HasSecondFlag(E) = cb_tipo_Maquinas_alt.IsChecked
-            AppState.adm(E) = nup_kmGastos.Text
-            AppState.adn(E) = nup_LitrosGastos.Text
+            AppState.HasFirstFlag(E) = FirstFlagCheckBox.IsChecked
+            AppState.HasSecondFlag(E) = SecondFlagCheckBox.IsChecked
+            AppState.adm(E) = RangeUpDown.Text
+            AppState.adn(E) = ExtraUpDown.Text
             ' aef/aeg, aeh/aei and aej/aek are each filled from the same control, so every pair is
             ' equal after a save.
-            AppState.aef(E) = NUP_didaticoJanIni.Text
-            AppState.aeg(E) = NUP_didaticoJanIni.Text
-            AppState.aeh(E) = nup_didaticoJanFin.Text
-            AppState.aei(E) = nup_didaticoJanFin.Text
-            AppState.aej(E) = cb_assistAULA.Text
-            AppState.aek(E) = cb_assistAULA.Text
+            AppState.aef(E) = FirstRangeUpDown.Text
+            AppState.aeg(E) = FirstRangeUpDown.Text
+            AppState.aeh(E) = SecondRangeUpDown.Text
+            AppState.aei(E) = SecondRangeUpDown.Text
+            AppState.aej(E) = ThirdRangeUpDown.Text
+            AppState.aek(E) = ThirdRangeUpDown.Text
             For i = 0 To 5
                 AppState.wt(E, i) = Nothing
             Next
             AppState.abj(E) = LongUpDown02.Text
             AppState.abk(E) = LongUpDown03.Text
-            AppState.FirstActive(E) = cb_tipo_AGR_AULA.IsChecked
-            AppState.SecondActive(E) = cb_aceitaValidação.IsChecked
-            AppState.FirstGrid(E, 0) = NumericUpDown_Administração_form1_1_Copy.Text
-            AppState.FirstGrid(E, 1) = NumericUpDown_Administração_form1_1_Copy2.Text
-            AppState.FirstGrid(E, 2) = NumericUpDown_Administração_form2_1_Copy1.Text
-            AppState.FirstGrid(E, 3) = NumericUpDown_Administração_Form2_2_Copy.Text
-            AppState.FirstGrid(E, 4) = NumericUpDown_Administração_Form2_3_Copy1.Text
-            AppState.FirstGrid(E, 5) = NumericUpDown_Administração_Form2_4_Copy.Text
-            AppState.FirstGrid(E, 6) = NumericUpDown_Administração_Form2_5_Copy.Text
-            AppState.FirstGrid(E, 7) = NumericUpDown_Administração_Form2_6_Copy.Text
-            AppState.FirstGrid(E, 8) = NumericUpDown_Administração_Form2_7_Copy.Text
-            AppState.FirstGrid(E, 9) = NumericUpDown_Administração_form3_1_Copy.Text
-            AppState.FirstGrid(E, 10) = NumericUpDown_Administração_form3_2_Copy.Text
-            AppState.FirstGrid(E, 11) = NumericUpDown_Administração_form3_3_Copy1.Text
-            AppState.FirstGrid(E, 12) = NumericUpDown_administração_form4_1_Copy.Text
-            AppState.FirstGrid(E, 13) = NumericUpDown_Administração_form4_2_Copy.Text
-            AppState.FirstGrid(E, 14) = NumericUpDown_Administração_Form4_3_Copy.Text
-            AppState.FirstGrid(E, 15) = NumericUpDown_Administração_Form4_4_Copy.Text
-            AppState.FirstGrid(E, 16) = NumericUpDown_Administração_Form4_5_Copy.Text
-            AppState.FirstGrid(E, 17) = NumericUpDown_Administração_Form4_6_Copy.Text
-            AppState.FirstGrid(E, 18) = NumericUpDown_Administração_Form5_1_Copy.Text
-            AppState.FirstGrid(E, 19) = NumericUpDown_Administração_Form5_2_Copy.Text
+            AppState.FirstActive(E) = FirstActiveCheckBox.IsChecked
+            AppState.SecondActive(E) = SecondActiveCheckBox.IsChecked
+            AppState.FirstGrid(E, 0) = FirstGridUpDown00.Text
+            AppState.FirstGrid(E, 1) = FirstGridUpDown01.Text
+            AppState.FirstGrid(E, 2) = FirstGridUpDown02.Text
+            AppState.FirstGrid(E, 3) = FirstGridUpDown03.Text
+            AppState.FirstGrid(E, 4) = FirstGridUpDown04.Text
+            AppState.FirstGrid(E, 5) = FirstGridUpDown05.Text
+            AppState.FirstGrid(E, 6) = FirstGridUpDown06.Text
+            AppState.FirstGrid(E, 7) = FirstGridUpDown07.Text
+            AppState.FirstGrid(E, 8) = FirstGridUpDown08.Text
+            AppState.FirstGrid(E, 9) = FirstGridUpDown09.Text
+            AppState.FirstGrid(E, 10) = FirstGridUpDown10.Text
+            AppState.FirstGrid(E, 11) = FirstGridUpDown11.Text
+            AppState.FirstGrid(E, 12) = FirstGridUpDown12.Text
+            AppState.FirstGrid(E, 13) = FirstGridUpDown13.Text
+            AppState.FirstGrid(E, 14) = FirstGridUpDown14.Text
+            AppState.FirstGrid(E, 15) = FirstGridUpDown15.Text
+            AppState.FirstGrid(E, 16) = FirstGridUpDown16.Text
+            AppState.FirstGrid(E, 17) = FirstGridUpDown17.Text
+            AppState.FirstGrid(E, 18) = FirstGridUpDown18.Text
+            AppState.FirstGrid(E, 19) = FirstGridUpDown19.Text
             AppState.FirstGrid(E, 20) = UpDownField24.Text
             AppState.FirstGrid(E, 21) = UpDownField25.Text
-            AppState.FirstGrid(E, 22) = NumericUpDown_Administração_Form5_5_Copy.Text
-            AppState.FirstGrid(E, 23) = NumericUpDown_Administração_Form5_6_Copy.Text
-            AppState.FirstGrid(E, 24) = NumericUpDown_Administração_Form5_7_Copy.Text
-            AppState.FirstGrid(E, 25) = NumericUpDown_Administração_Form5_8_Copy.Text
-            AppState.FirstGrid(E, 26) = NumericUpDown_Administração_Form5_9_Copy.Text
-            AppState.FirstGrid(E, 27) = NumericUpDown_Administração_Form5_10_Copy.Text
+            AppState.FirstGrid(E, 22) = FirstGridUpDown22.Text
+            AppState.FirstGrid(E, 23) = LabelField01.Text
+            AppState.FirstGrid(E, 24) = FirstGridUpDown24.Text
+            AppState.FirstGrid(E, 25) = LabelField03.Text
+            AppState.FirstGrid(E, 26) = LabelField04.Text
+            AppState.FirstGrid(E, 27) = LabelField05.Text
             AppState.FirstGrid(E, 28) = IntegerUpDownPart01.Text
             ' total is an Integer. A sum beyond its range throws and is caught below, leaving the
             ' record partly written.
@@ -156,15 +155,15 @@ Partial Public NotInheritable Class User_artists
             AppState.SecondGrid(E, 9) = IntegerUpDownPart35.Text
             AppState.SecondGrid(E, 10) = IntegerUpDownPart37.Text
             AppState.SecondGrid(E, 11) = IntegerUpDownPart39.Text
-            AppState.SecondGrid(E, 12) = IntegerUpDownPart41.Text
+            AppState.SecondGrid(E, 12) = SecondGridUpDown12.Text
             AppState.SecondGrid(E, 13) = IntegerUpDownPart43.Text
             AppState.SecondGrid(E, 14) = IntegerUpDownPart45.Text
             AppState.SecondGrid(E, 15) = IntegerUpDownPart47.Text
             AppState.SecondGrid(E, 16) = IntegerUpDownPart49.Text
             AppState.SecondGrid(E, 17) = IntegerUpDownPart51.Text
             AppState.SecondGrid(E, 18) = IntegerUpDownPart53.Text
-            AppState.SecondGrid(E, 19) = IntegerUpDownPart55.Text
-            AppState.SecondGrid(E, 20) = IntegerUpDownPart57.Text
+            AppState.SecondGrid(E, 19) = SecondGridUpDown19.Text
+            AppState.SecondGrid(E, 20) = SecondGridUpDown20.Text
             AppState.SecondGrid(E, 21) = IntegerUpDownPart59.Text
             AppState.SecondGrid(E, 22) = IntegerUpDownPart61.Text
             AppState.SecondGrid(E, 23) = IntegerUpDownPart63.Text
@@ -191,7 +190,7 @@ Partial Public NotInheritable Class User_artists
             AppState.ThirdGrid(E, 4) = SetCountInput14.Text
             AppState.ThirdGrid(E, 5) = SetCountInput15.Text
             AppState.ThirdGrid(E, 6) = SetCountInput16.Text
-            AppState.ThirdGrid(E, 7) = nup_Ornitologia_form1_3.Text
+            AppState.ThirdGrid(E, 7) = ThirdGridUpDown07.Text
             AppState.ThirdGrid(E, 8) = SetCountInput18.Text
             total = 0
             For i = 0 To 8
@@ -205,13 +204,13 @@ Partial Public NotInheritable Class User_artists
             AppState.FourthGrid(E, 3) = SetCountInput25.Text
             AppState.FourthGrid(E, 4) = SetCountInput26.Text
             AppState.FourthGrid(E, 5) = SetCountInput27.Text
-            AppState.FourthGrid(E, 6) = nup_FlorestasValor_H.Text
+            AppState.FourthGrid(E, 6) = FourthGridUpDown06.Text
             AppState.FourthGrid(E, 7) = SetCountInput29.Text
             AppState.FourthGrid(E, 8) = SetCountInput30.Text
             AppState.FourthGrid(E, 9) = CountUpDown01.Text
-            AppState.FourthGrid(E, 10) = nup_FlorestasValor_L.Text
+            AppState.FourthGrid(E, 10) = FourthGridUpDown10.Text
             AppState.FourthGrid(E, 11) = CountUpDown03.Text
-            AppState.FourthGrid(E, 12) = nup_FlorestasValor_N.Text
+            AppState.FourthGrid(E, 12) = FourthGridUpDown12.Text
             AppState.FourthGrid(E, 13) = CountUpDown04.Text
             AppState.FourthGrid(E, 14) = CountUpDown05.Text
             AppState.FourthGrid(E, 15) = CountUpDown06.Text
@@ -231,7 +230,7 @@ Partial Public NotInheritable Class User_artists
             AppState.FourthGrid(E, 29) = CountUpDown19.Text
             AppState.FourthGrid(E, 30) = CountUpDown20.Text
             AppState.FourthGrid(E, 31) = CountUpDown21.Text
-            AppState.FourthGrid(E, 32) = nup_FlorestasValor_AH.Text
+            AppState.FourthGrid(E, 32) = FourthGridUpDown32.Text
             AppState.FourthGrid(E, 33) = CountUpDown23.Text
             AppState.FourthGrid(E, 34) = CountUpDown24.Text
             AppState.FourthGrid(E, 35) = CountUpDown25.Text
@@ -250,9 +249,9 @@ Partial Public NotInheritable Class User_artists
             AppState.FifthGrid(E, 3) = SetSpinner05.Text
             AppState.FifthGrid(E, 4) = SetSpinner07.Text
             AppState.FifthGrid(E, 5) = SetSpinner09.Text
-            AppState.FifthGrid(E, 6) = nup_florestas_07.Text
+            AppState.FifthGrid(E, 6) = FifthGridUpDown06.Text
             AppState.FifthGrid(E, 7) = SetSpinner13.Text
-            AppState.FifthGrid(E, 8) = nup_florestas_09.Text
+            AppState.FifthGrid(E, 8) = FifthGridUpDown08.Text
             AppState.FifthGrid(E, 9) = SetSpinner17.Text
             AppState.FifthGrid(E, 10) = SetSpinner19.Text
             AppState.FifthGrid(E, 11) = SetSpinner21.Text
@@ -271,7 +270,7 @@ Partial Public NotInheritable Class User_artists
             ' 0.
             AppState.xb(E) = 0
             AppState.SixthGrid(E, 0) = SetSpinner45.Text
-            AppState.SixthGrid(E, 1) = nup_didaticajan_C.Text
+            AppState.SixthGrid(E, 1) = SixthGridUpDown01.Text
             AppState.SixthGrid(E, 2) = SetSpinner49.Text
             AppState.SixthGrid(E, 3) = SetSpinner51.Text
             AppState.SixthGrid(E, 4) = SetSpinner53.Text
@@ -382,8 +381,8 @@ Partial Public NotInheritable Class User_artists
                 AppState.yp(E) = False
                 AppState.yq(E) = 0
             ElseIf CheckBox02.IsChecked = False Then
-                AppState.xs(E) = cb_mesDataFechada.Value
-                AppState.xt(E) = cb_AnoDataFechada.Text
+                AppState.xs(E) = RateUpDown.Value
+                AppState.xt(E) = RateTextUpDown.Text
                 ' CheckBox01 picks which pair receives IntegerUpDown08 and LongUpDown05: xu/xw
                 ' when checked, xv/xx when not. The other pair is zeroed. If the box is
                 ' indeterminate, all four keep their old values.
@@ -437,7 +436,7 @@ Partial Public NotInheritable Class User_artists
             End If
             ' Only the first item maps to True. Any index other than -1, 0 or 1 leaves uy(E)
             ' unchanged.
-            Select Case ch_intemperies.SelectedIndex
+            Select Case FlagComboBox.SelectedIndex
                 Case -1 'comboBox de 3 estados sem elemento selecionado
                     AppState.uy(E) = False 'falso(Não) ou verdadeiro(Sim)
                 Case 0 'estado 1
@@ -453,11 +452,11 @@ Partial Public NotInheritable Class User_artists
             AppState.abp(E) = Nothing
             AppState.abq(E) = False
             'subsidio
-            If CStr(cb_AgrDebitoID.SelectedItem) <> String.Empty And CStr(cb_AgrDebitoID.SelectedItem) <> "N/A" Then
+            If CStr(FilterComboBox.SelectedItem) <> String.Empty And CStr(FilterComboBox.SelectedItem) <> "N/A" Then
                 AppState.abr(E) = ComboBox04.SelectedItem
                 AppState.abs(E) = IntegerUpDown01.Text
                 AppState.abt(E) = IntegerUpDown01.Text
-                AppState.abu(E) = tb_areaAGR.Text
+                AppState.abu(E) = NameUpDown.Text
                 AppState.abx(E) = ComboBox05.SelectedItem
                 AppState.aby(E) = ComboBox06.SelectedItem
                 AppState.abq(E) = True
@@ -468,7 +467,7 @@ Partial Public NotInheritable Class User_artists
                 AppState.abr(E) = ComboBox04.SelectedItem
                 AppState.abs(E) = IntegerUpDown01.Text
                 AppState.abt(E) = IntegerUpDown01.Text
-                AppState.abu(E) = tb_areaAGR.Text
+                AppState.abu(E) = NameUpDown.Text
                 AppState.abx(E) = String.Empty
                 AppState.aby(E) = String.Empty
                 AppState.abq(E) = False
@@ -569,16 +568,16 @@ Partial Public NotInheritable Class User_artists
             AppState.acp(E) = False
             AppState.acq(E) = False
             AppState.acr(E) = String.Empty
-            AppState.acw(E, 0) = cb_cabritos.SelectedItem
-            AppState.acw(E, 1) = cb_cabritas.SelectedItem
-            AppState.acx(E, 0) = TextBox_AulasAssistidas.Text
-            AppState.acx(E, 1) = TextBox_AulasDadasMensal.Text
-            AppState.ace(E) = cb_Credito.IsChecked
+            AppState.acw(E, 0) = ArchiveComboBox.SelectedItem
+            AppState.acw(E, 1) = ArchiveNameComboBox.SelectedItem
+            AppState.acx(E, 0) = PairUpDown01.Text
+            AppState.acx(E, 1) = PairUpDown02.Text
+            AppState.ace(E) = StateCheckBox.IsChecked
             ' The credit reason and date are kept only while the credit box is checked. An
             ' unchecked or indeterminate box leaves them as reset above: empty and Nothing.
             If AppState.ace(E) = True Then
-                AppState.acf(E) = cb_MotivoTempoCredito.SelectedItem
-                AppState.acg(E) = cb_dataSeguro.Text
+                AppState.acf(E) = DateSourceComboBox.SelectedItem
+                AppState.acg(E) = KindComboBox.Text
             ElseIf AppState.ace(E) = False Then
                 AppState.acf(E) = String.Empty
                 AppState.acg(E) = Nothing
@@ -587,25 +586,25 @@ Partial Public NotInheritable Class User_artists
             ' This check must run before adt(E) is overwritten on the next line. It compares the
             ' previously stored value with the new selection and passes the old value to
             ' ClearMatchingSlot. Moving it after the assignment would lose the old value.
-            If AppState.adt(E) <> String.Empty And CStr(cb_numAGR.SelectedItem) = String.Empty Then
+            If AppState.adt(E) <> String.Empty And CStr(SlotComboBox.SelectedItem) = String.Empty Then
                 ClearMatchingSlot(E, AppState.adt(E))
             End If ' o usuario mudou para um estado inativo e foi limpo o ag.r (projetos abandonados/falecimento/...)
 
 
             ' Stores the new selection, which may be Nothing when the combo is cleared.
-            AppState.adt(E) = cb_numAGR.SelectedItem
+            AppState.adt(E) = SlotComboBox.SelectedItem
 
             ' SelectedDate is nullable. When no date is picked, the comparison is not True and
             ' HasValue is False, so adu(E) keeps its earlier value. Only Date.MinValue clears it.
-            If dp_AgrDataFim.SelectedDate = Date.MinValue Then
+            If StatusDatePicker.SelectedDate = Date.MinValue Then
                 AppState.adu(E) = Nothing
-            ElseIf dp_AgrDataFim.SelectedDate.HasValue Then
-                AppState.adu(E) = dp_AgrDataFim.SelectedDate
+            ElseIf StatusDatePicker.SelectedDate.HasValue Then
+                AppState.adu(E) = StatusDatePicker.SelectedDate
             End If
 
             ' Only the second item maps to True. Any other index outside -1 to 1 leaves adv(E)
             ' unchanged.
-            Select Case cb_Agr_T_reduzido.SelectedIndex
+            Select Case LinkComboBox.SelectedIndex
                 Case -1
                     AppState.adv(E) = False
                 Case 0
@@ -619,10 +618,10 @@ Partial Public NotInheritable Class User_artists
                 AssignSelectedDate(E, AppState.adt(E))
             End If
             ' The index is stored, not the item. It is -1 when nothing is chosen.
-            AppState.adw(E) = cb_AgrGestor.SelectedIndex
+            AppState.adw(E) = MonthComboBox.SelectedIndex
             ' The list entry's text is only refreshed after every field above has been stored.
             ' With nothing selected, SelectedIndex is -1 and this line throws into the Catch.
-            tb_numSeg.Items(tb_numSeg.SelectedIndex) = tb_numSeg.Text & " - " & cb_dataSeguro.Text
+            NameComboBox.Items(NameComboBox.SelectedIndex) = NameComboBox.Text & " - " & KindComboBox.Text
         Catch ex As Exception
             ' Any exception ends the save here. It is only logged and not rethrown, so the caller
             ' cannot tell that the record was left partly written.

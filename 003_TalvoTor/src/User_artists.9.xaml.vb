@@ -20,14 +20,14 @@ Partial Public Class User_artists
                 ' outside the Int32 range or that it cannot convert. Str puts a leading space
                 ' before non-negative numbers, so 7 becomes " 7" and -7 becomes "-7". Code that
                 ' compares this text must allow for that space.
-                GetCountInput22().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
-                GetCountInput23().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
-                GetCountInput24().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
-                GetCountInput25().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
-                GetCountInput26().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
-                GetCountInput27().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                SetCountInput22().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                SetCountInput23().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                SetCountInput24().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                SetCountInput25().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                SetCountInput26().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                SetCountInput27().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
                 GetCountInput28().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
-                GetCountInput29().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
+                SetCountInput29().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
                 GetCaptionLabel1().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
                 CountUpDown01().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
                 CountUpDown02().Text = Str(CInt(RecordBuffers.GetRecordValue(ArtistLabel03().Value, ArtistLabel04().Value)))
