@@ -1057,9 +1057,9 @@ Module AppState
     ''' <summary>
     ''' Band tables (bands 0 to 500; member records 0 to 8000), used by User_Bands.
     ''' </summary>
-    Public BandAntennaFlags(500), BandEnabled(500), BandExtendedMode(500), BandExtraFlagA(500), BandExtraFlagB(500), BandFileChecked(500) As Boolean
+    Public BandAntennaFlags(500), BandEnabled(500), BandExtraFlagA(500), BandExtraFlagB(500), BandFileChecked(500) As Boolean
     Public BandFlagA(500), BandFlagB(500), BandFlagC(500), BandFlagD(500), BandFlagE(500), BandFlagF(500) As Boolean
-    Public BandFlagG(500), BandFlagH(500), BandFlagI(500), BandFlagJ(500), BandHasPlt(500), BandHasTarget(500) As Boolean
+    Public BandFlagG(500), BandFlagH(500), BandFlagI(500), BandFlagJ(500), BandHasPlt(500) As Boolean
     Public BandItemChecked(500), BandLinked(500), BandLocked(500), BandPltFlags(500), BandStatusFlag(500) As Boolean
     Public RecordAssigned(8000), RecordHasPlt(8000) As Boolean
     Public BandDateA(500), BandDateB(500), BandDateC(500) As Date
@@ -1074,7 +1074,7 @@ Module AppState
     Public BandExtraValueA(500), BandExtraValueB(500) As Integer
     Public BandGroup1Average(500), BandGroup2Average(500), BandGroup3Average(500), BandGroup4Average(500) As Integer
     Public BandGroup5Average(500), BandGroup6Average(500), BandItemValue(500), BandLabelCounts(500), BandLinkCount(500) As Integer
-    Public BandNumberB(500), BandNumberC(500), BandPercentA(500), BandPercentB(500), BandPltValueA(500) As Integer
+    Public BandPercentA(500), BandPercentB(500), BandPltValueA(500) As Integer
     Public BandPltValueB(500), BandPrimaryValue(500), BandSecondaryValue(500), BandSeriesCount1(500), BandSeriesCount2(500), BandSeriesCount3(500) As Integer
     Public BandStatusLongA(500), BandStatusLongB(500) As Integer
     Public BandStdValueA(500), BandStdValueB(500), BandTotal01(500), BandTotal02(500), BandTotal03(500), BandTotal04(500) As Integer
@@ -1105,7 +1105,7 @@ Module AppState
     Public BandSeries1(500, 5), BandSeries10(500, 5), BandSeries11(500, 5), BandSeries2(500, 5), BandSeries3(500, 5), BandSeries4(500, 5) As Integer
     Public BandSeries5(500, 5), BandSeries6(500, 5), BandSeries7(500, 5), BandSeries8(500, 5), BandSeries9(500, 5), BandSlotValues(500, 5) As Integer
     Public Val_pftl(500, 35) As Integer
-    Public afv(500, 9), BandLabelNames(500, 9), BandLabelTypes(500, 9), BandSequenceNames(500, 9), BandSequenceTypes(500, 9) As String
+    Public afv(500, 9), BandLabelNames(500, 9), BandLabelTypes(500, 9) As String
     Public BandLinks(500, 5), BandSlotNames(500, 5) As String
     Public BandSelections(500, 3) As String
 
@@ -1247,5 +1247,11 @@ Module AppState
     Public BandLimitA As Integer() = BandItemValue
     Public BandFieldF As Integer() = BandStdValueB
     Public BandTargets As String() = BandPltNames
+    Public BandExtendedMode As Boolean() = BandPltFlags
+    Public BandHasTarget As Boolean() = BandHasPlt
+    Public BandNumberB As Long() = BandRangeB
+    Public BandNumberC As Long() = BandRangeC
+    Public BandSequenceNames As String(,) = BandLabelNames
+    Public BandSequenceTypes As String(,) = BandLabelTypes
 
 End Module

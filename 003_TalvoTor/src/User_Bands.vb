@@ -389,8 +389,8 @@ Partial Public NotInheritable Class User_Bands
                             Loop
 
                             SetNumericInput47.Text = CStr(AppState.BandNumberA(bandIndex))
-                            BandNumberInput2.Text = CStr(AppState.BandNumberB(bandIndex))
-                            BandNumberInput3.Text = CStr(AppState.BandNumberC(bandIndex))
+                            LimitInput1.Text = CStr(AppState.BandNumberB(bandIndex))
+                            LimitInput2.Text = CStr(AppState.BandNumberC(bandIndex))
                             ' UpdateBandDisplay runs after the main parameter fields are filled.
                             ' It runs before _isLoading is raised, so it sees the flag as it was
                             ' when the handler started.
@@ -424,9 +424,9 @@ Partial Public NotInheritable Class User_Bands
                             _labelNames(4) = String.Empty
                             _labelNames(5) = String.Empty
 
-                            SetCheckBox51.IsChecked = AppState.BandEnabled(bandIndex)
+                            SetCheckBox51.IsChecked = AppState.BandAntennaFlags(bandIndex)
                             _memberIndex = bandIndex
-                            StatusTextBlock.Text = AppState.BandNames(bandIndex)
+                            DataFileSelector.Text = AppState.BandNames(bandIndex)
                             FirstLongInput.Text = CStr(AppState.BandSetting01(bandIndex))
                             SetNumericInput06.Text = CStr(AppState.BandSetting02(bandIndex))
                             SetNumericInput08.Text = CStr(AppState.BandSetting03(bandIndex))
@@ -588,7 +588,7 @@ Partial Public NotInheritable Class User_Bands
                                 SecondLongInput.IsEnabled = False
                                 ThirteenthIntegerInput.IsEnabled = False
                                 FirstLongInput.IsEnabled = False
-                                AlternateSelector.IsEnabled = False
+                                FirstSelector.IsEnabled = False
                                 ResetButton.IsEnabled = False
                                 FourteenthIntegerInput.Text = CStr(AppState.BandFieldA(bandIndex))
                                 FifteenthIntegerInput.Text = CStr(AppState.BandFieldB(bandIndex))
@@ -599,7 +599,7 @@ Partial Public NotInheritable Class User_Bands
                                 FifthLongInput.Text = CStr(AppState.BandExtFieldE(bandIndex))
                             End If
                             ' With a target, the selector searched depends on the mode:
-                            ' SecondSelector in extended mode, AlternateSelector in standard mode.
+                            ' SecondSelector in extended mode, FirstSelector in standard mode.
                             ' Without a target, both selectors get -1, which clears their
                             ' selection. A target text found in neither list leaves the selection
                             ' unchanged.
@@ -613,9 +613,9 @@ Partial Public NotInheritable Class User_Bands
                                     Next
                                 Else
                                     If AppState.BandExtendedMode(bandIndex) = False Then
-                                        For itemIndex = 0 To AlternateSelector.Items.Count - 1
-                                            If CStr(AlternateSelector.Items(itemIndex)) = AppState.BandTargets(bandIndex) Then
-                                                AlternateSelector.SelectedIndex = itemIndex
+                                        For itemIndex = 0 To FirstSelector.Items.Count - 1
+                                            If CStr(FirstSelector.Items(itemIndex)) = AppState.BandTargets(bandIndex) Then
+                                                FirstSelector.SelectedIndex = itemIndex
                                                 Exit For
                                             End If
                                         Next
@@ -623,7 +623,7 @@ Partial Public NotInheritable Class User_Bands
                                 End If
                             ElseIf AppState.BandHasTarget(bandIndex) = False Then
                                 SecondSelector.SelectedIndex = -1
-                                AlternateSelector.SelectedIndex = -1
+                                FirstSelector.SelectedIndex = -1
                             End If
                             ' This writes back into AppState, so the band's stored sequence text
                             ' is changed just by selecting the band. The replaced form is what the
