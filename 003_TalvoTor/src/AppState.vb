@@ -1098,13 +1098,12 @@ Module AppState
     Public BandSlotDates(500, 5) As Date
     Public BandGroup1History(500, 11), BandGroup2History(500, 11), BandGroup3History(500, 11), BandGroup4History(500, 11), BandGroup5History(500, 11), BandGroup6History(500, 11) As Integer
     Public BandGroup1Values(500, 28) As Integer
-    Public BandGroup2Values(500, 34) As Integer
-    Public BandGroup3Values(500, 8), BandGroup6Values(500, 8), Val_pftx(500, 8) As Integer
+    Public BandGroup2Values(500, 35) As Integer
+    Public BandGroup3Values(500, 8), BandGroup6Values(500, 8) As Integer
     Public BandGroup4Values(500, 38) As Integer
     Public BandGroup5Values(500, 16) As Integer
     Public BandSeries1(500, 5), BandSeries10(500, 5), BandSeries11(500, 5), BandSeries2(500, 5), BandSeries3(500, 5), BandSeries4(500, 5) As Integer
     Public BandSeries5(500, 5), BandSeries6(500, 5), BandSeries7(500, 5), BandSeries8(500, 5), BandSeries9(500, 5), BandSlotValues(500, 5) As Integer
-    Public Val_pftl(500, 35) As Integer
     Public afv(500, 9), BandLabelNames(500, 9), BandLabelTypes(500, 9) As String
     Public BandLinks(500, 5), BandSlotNames(500, 5) As String
     Public BandSelections(500, 3) As String
@@ -1253,5 +1252,7 @@ Module AppState
     Public BandNumberC As Long() = BandRangeC
     Public BandSequenceNames As String(,) = BandLabelNames
     Public BandSequenceTypes As String(,) = BandLabelTypes
+    Public Val_pftl As Integer(,) = BandGroup2Values
+    Public Val_pftx As Integer(,) = BandGroup3Values
 
 End Module

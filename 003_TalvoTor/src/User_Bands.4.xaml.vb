@@ -21,7 +21,7 @@ Partial Public NotInheritable Class User_Bands
         ' Before the control is loaded, only the visibility switch takes effect and no row values
         ' are read.
         If IsLoaded = True Then
-            If BandGrid.SelectedIndex > -1 Then
+            If BandListBox.SelectedIndex > -1 Then
 
                 ' Each input first gets the same table string, so every box is reset before the
                 ' row's values are written.
@@ -124,7 +124,7 @@ Partial Public NotInheritable Class User_Bands
         Dim i As Integer = 0 ' Compteur
 
         If IsLoaded = True Then
-            If BandGrid.SelectedIndex > -1 Then
+            If BandListBox.SelectedIndex > -1 Then
 
                 BandValueBox29.Text = StringTable.GetString(2107480602)
                 BandValueBox30.Text = StringTable.GetString(2107480602)
