@@ -69,6 +69,9 @@ Public Class TalvoTorTests
         TalvoTor.AppState.BandBase01(3) = 12
         Assert.Equal(65, TalvoTor.AppState.BandGroupA(3, 28))
         Assert.Equal(12, TalvoTor.AppState.BandSetting01(3))
+        ' ShowBandOneInputs shows BandGroup2Values under Val_pftl, column 35 included.
+        TalvoTor.AppState.BandGroup2Values(3, 35) = 4
+        Assert.Equal(4, TalvoTor.AppState.Val_pftl(3, 35))
     End Sub
 
     <Fact>
@@ -78,6 +81,9 @@ Public Class TalvoTorTests
         TalvoTor.AppState.vc(4000) = 7
         Assert.Equal("agency", TalvoTor.AppState.Agencies(4000))
         Assert.Equal(7, TalvoTor.AppState.Detail02(4000))
+        ' SaveArtist writes the start date into ul; LoadArtistDetails shows StartDates.
+        TalvoTor.AppState.ul(4000) = #3/1/1990#
+        Assert.Equal(#3/1/1990#, TalvoTor.AppState.StartDates(4000))
     End Sub
 
 End Class
