@@ -1057,9 +1057,9 @@ Module AppState
     ''' <summary>
     ''' Band tables (bands 0 to 500; member records 0 to 8000), used by User_Bands.
     ''' </summary>
-    Public BandAntennaFlags(500), BandEnabled(500), BandExtendedMode(500), BandExtraFlagA(500), BandExtraFlagB(500), BandFileChecked(500) As Boolean
+    Public BandAntennaFlags(500), BandEnabled(500), BandExtraFlagA(500), BandExtraFlagB(500), BandFileChecked(500) As Boolean
     Public BandFlagA(500), BandFlagB(500), BandFlagC(500), BandFlagD(500), BandFlagE(500), BandFlagF(500) As Boolean
-    Public BandFlagG(500), BandFlagH(500), BandFlagI(500), BandFlagJ(500), BandHasPlt(500), BandHasTarget(500) As Boolean
+    Public BandFlagG(500), BandFlagH(500), BandFlagI(500), BandFlagJ(500), BandHasPlt(500) As Boolean
     Public BandItemChecked(500), BandLinked(500), BandLocked(500), BandPltFlags(500), BandStatusFlag(500) As Boolean
     Public RecordAssigned(8000), RecordHasPlt(8000) As Boolean
     Public BandDateA(500), BandDateB(500), BandDateC(500) As Date
@@ -1074,7 +1074,7 @@ Module AppState
     Public BandExtraValueA(500), BandExtraValueB(500) As Integer
     Public BandGroup1Average(500), BandGroup2Average(500), BandGroup3Average(500), BandGroup4Average(500) As Integer
     Public BandGroup5Average(500), BandGroup6Average(500), BandItemValue(500), BandLabelCounts(500), BandLinkCount(500) As Integer
-    Public BandNumberB(500), BandNumberC(500), BandPercentA(500), BandPercentB(500), BandPltValueA(500) As Integer
+    Public BandPercentA(500), BandPercentB(500), BandPltValueA(500) As Integer
     Public BandPltValueB(500), BandPrimaryValue(500), BandSecondaryValue(500), BandSeriesCount1(500), BandSeriesCount2(500), BandSeriesCount3(500) As Integer
     Public BandStatusLongA(500), BandStatusLongB(500) As Integer
     Public BandStdValueA(500), BandStdValueB(500), BandTotal01(500), BandTotal02(500), BandTotal03(500), BandTotal04(500) As Integer
@@ -1098,14 +1098,13 @@ Module AppState
     Public BandSlotDates(500, 5) As Date
     Public BandGroup1History(500, 11), BandGroup2History(500, 11), BandGroup3History(500, 11), BandGroup4History(500, 11), BandGroup5History(500, 11), BandGroup6History(500, 11) As Integer
     Public BandGroup1Values(500, 28) As Integer
-    Public BandGroup2Values(500, 34) As Integer
-    Public BandGroup3Values(500, 8), BandGroup6Values(500, 8), Val_pftx(500, 8) As Integer
+    Public BandGroup2Values(500, 35) As Integer
+    Public BandGroup3Values(500, 8), BandGroup6Values(500, 8) As Integer
     Public BandGroup4Values(500, 38) As Integer
     Public BandGroup5Values(500, 16) As Integer
     Public BandSeries1(500, 5), BandSeries10(500, 5), BandSeries11(500, 5), BandSeries2(500, 5), BandSeries3(500, 5), BandSeries4(500, 5) As Integer
     Public BandSeries5(500, 5), BandSeries6(500, 5), BandSeries7(500, 5), BandSeries8(500, 5), BandSeries9(500, 5), BandSlotValues(500, 5) As Integer
-    Public Val_pftl(500, 35) As Integer
-    Public afv(500, 9), BandLabelNames(500, 9), BandLabelTypes(500, 9), BandSequenceNames(500, 9), BandSequenceTypes(500, 9) As String
+    Public afv(500, 9), BandLabelNames(500, 9), BandLabelTypes(500, 9) As String
     Public BandLinks(500, 5), BandSlotNames(500, 5) As String
     Public BandSelections(500, 3) As String
 
@@ -1115,12 +1114,12 @@ Module AppState
     Public abc(8000), abd(8000), abl(8000), abm(8000), abq(8000), abv(8000) As Boolean
     Public abw(8000), abz(8000), ace(8000), acl(8000), acm(8000), acn(8000) As Boolean
     Public aco(8000), acp(8000), acq(8000), adv(8000), aee(8000), ael(8000) As Boolean
-    Public ContractFlags(8000), DailyFlags(8000), FavoriteUpdated(8000), FixedRates(8000), HasAgency(8000), HasVehicle(8000) As Boolean
+    Public ContractFlags(8000), DailyFlags(8000), FavoriteUpdated(8000), HasVehicle(8000) As Boolean
     Public Resident(8000), ShareFavoriteUpdated(8000), ShowOnline(8000), SwapFavoriteUpdated(8000), ut(8000) As Boolean
     Public uw(8000), uy(8000), WantedFavoriteUpdated(8000), wv(8000), yb(8000), yn(8000) As Boolean
     Public yp(8000), yr(8000) As Boolean
     Public abo(8000), abp(8000), acg(8000), adu(8000), aem(8000), FavoriteDates(8000) As Date
-    Public ShareFavoriteDates(8000), StartDates(8000), SwapFavoriteDates(8000), ul(8000), WantedFavoriteDates(8000), zh(8000) As Date
+    Public ShareFavoriteDates(8000), SwapFavoriteDates(8000), ul(8000), WantedFavoriteDates(8000), zh(8000) As Date
     Public zi(8000) As Date
     Public aaz(8000), abe(8000), abf(8000), abj(8000), abk(8000), abs(8000) As Integer
     Public abt(8000), aca(8000), adm(8000), adn(8000), adw(8000), aen(8000) As Integer
@@ -1153,7 +1152,7 @@ Module AppState
     Public abx(8000), aby(8000), acf(8000), acr(8000), acs(8000), act(8000) As String
     Public acu(8000), acv(8000), acy(8000), acz(8000), adt(8000) As String
     Public ape(8000), BrandNames(8000), Categories(8000), Codes(8000) As String
-    Public ContractPeriods(8000), ContractTypes(8000), DailyRates(8000), Favorites(8000), Instruments(8000) As String
+    Public DailyRates(8000), Favorites(8000), Instruments(8000) As String
     Public Levels(8000), LogoFiles(8000), LogoNames(8000), PayModes(8000), Periods(8000) As String
     Public ShareFavorites(8000), ShareNames(8000) As String
     Public SwapFavorites(8000), SwapNames(8000), sz(8000), um(8000), un(8000), uo(8000) As String
@@ -1201,6 +1200,11 @@ Module AppState
     Public RateValues4 As Integer() = xz
     Public Roles As String() = uo
     Public Linked As Boolean() = ut
+    Public FixedRates As Boolean() = yr
+    Public HasAgency As Boolean() = uw
+    Public ContractTypes As String() = abr
+    Public ContractPeriods As String() = abx
+    Public StartDates As Date() = ul
     Public BandGroupA As Integer(,) = BandGroup1Values
     Public BandGroupB As Integer(,) = BandGroup2Values
     Public BandGroupC As Integer(,) = BandGroup3Values
@@ -1242,5 +1246,13 @@ Module AppState
     Public BandLimitA As Integer() = BandItemValue
     Public BandFieldF As Integer() = BandStdValueB
     Public BandTargets As String() = BandPltNames
+    Public BandExtendedMode As Boolean() = BandPltFlags
+    Public BandHasTarget As Boolean() = BandHasPlt
+    Public BandNumberB As Long() = BandRangeB
+    Public BandNumberC As Long() = BandRangeC
+    Public BandSequenceNames As String(,) = BandLabelNames
+    Public BandSequenceTypes As String(,) = BandLabelTypes
+    Public Val_pftl As Integer(,) = BandGroup2Values
+    Public Val_pftx As Integer(,) = BandGroup3Values
 
 End Module
