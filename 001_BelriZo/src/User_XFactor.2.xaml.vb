@@ -12,7 +12,7 @@ Imports System.Windows.Interop
 Partial Public NotInheritable Class User_XFactor
     Inherits UserControl
 
-    Private Sub OnItemSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnItemSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles ListBox048.SelectionChanged
         ' Both cultures are set on every selection because the CDate and CInt parsing below uses
         ' the thread culture, so dates and numbers in the records must be in that culture's
         ' format.
@@ -302,7 +302,7 @@ Partial Public NotInheritable Class User_XFactor
 
     End Sub
 
-    Private Sub UpdateDateVisibility(sender As Object, e As RoutedEventArgs)
+    Private Sub UpdateDateVisibility(sender As Object, e As RoutedEventArgs) Handles firstButton.Click
         Canvas07.Visibility = Visibility.Collapsed
         Canvas044.Visibility = Visibility.Collapsed
         PanelCanvasA.Visibility = Visibility.Collapsed
@@ -328,7 +328,7 @@ Partial Public NotInheritable Class User_XFactor
     End Sub
 
 
-    Private Sub OnRefreshClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnRefreshClicked(sender As Object, e As RoutedEventArgs) Handles sixthButton.Click
         ' This runs before the canvases are collapsed, so anything it makes visible among them is
         ' hidden again.
         ShowUpcomingDate()
@@ -338,7 +338,7 @@ Partial Public NotInheritable Class User_XFactor
         PanelCanvasA.Visibility = Visibility.Collapsed
     End Sub
 
-    Private Sub OnResetClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnResetClicked(sender As Object, e As RoutedEventArgs) Handles secondButton.Click
         OpenPeriodCanvas.Visibility = Visibility.Collapsed
         Canvas07.Visibility = Visibility.Visible
         Canvas044.Visibility = Visibility.Collapsed
@@ -351,7 +351,7 @@ Partial Public NotInheritable Class User_XFactor
         ComboBox11.SelectedIndex = 0
     End Sub
 
-    Private Sub ShowDetailsPanel(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowDetailsPanel(sender As Object, e As RoutedEventArgs) Handles thirdButton.Click
         OpenPeriodCanvas.Visibility = Visibility.Collapsed
         Canvas07.Visibility = Visibility.Collapsed
         Canvas044.Visibility = Visibility.Visible
@@ -364,19 +364,19 @@ Partial Public NotInheritable Class User_XFactor
     ''' <summary>
     ''' The three panels are mutually exclusive, so each handler sets all three.
     ''' </summary>
-    Private Sub ShowPanelOne(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowPanelOne(sender As Object, e As RoutedEventArgs) Handles Button41.Click
         Canvas30.Visibility = Visibility.Visible
         Canvas44.Visibility = Visibility.Collapsed
         Canvas55.Visibility = Visibility.Collapsed
     End Sub
 
-    Private Sub ShowPanelTwo(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowPanelTwo(sender As Object, e As RoutedEventArgs) Handles Button42.Click
         Canvas30.Visibility = Visibility.Collapsed
         Canvas44.Visibility = Visibility.Visible
         Canvas55.Visibility = Visibility.Collapsed
     End Sub
 
-    Private Sub ShowPanelThree(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowPanelThree(sender As Object, e As RoutedEventArgs) Handles Button43.Click
         Canvas30.Visibility = Visibility.Collapsed
         Canvas44.Visibility = Visibility.Collapsed
         Canvas55.Visibility = Visibility.Visible

@@ -22,7 +22,7 @@ Partial Public NotInheritable Class User_XFactor
     ''' formatting below follows it; with useUserOverride True, the user's own settings for that
     ''' culture apply. The detail fields and panels are cleared before anything is filled.
     ''' </summary>
-    Private Sub RefreshSelection(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub RefreshSelection(sender As Object, e As SelectionChangedEventArgs) Handles ComboBox11.SelectionChanged
 
         'Set the System Output Language
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -371,17 +371,17 @@ Partial Public NotInheritable Class User_XFactor
     ''' The three handlers here switch between Canvas182 and Canvas37; HideDetailPanels hides
     ''' both.
     ''' </summary>
-    Private Sub ShowDetailPanel(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowDetailPanel(sender As Object, e As RoutedEventArgs) Handles Button56.Click
         Canvas182.Visibility = Visibility.Visible
         Canvas37.Visibility = Visibility.Collapsed
     End Sub
 
-    Private Sub ShowSummaryPanel(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowSummaryPanel(sender As Object, e As RoutedEventArgs) Handles Button57.Click
         Canvas182.Visibility = Visibility.Collapsed
         Canvas37.Visibility = Visibility.Visible
     End Sub
 
-    Private Sub HideDetailPanels(sender As Object, e As RoutedEventArgs)
+    Private Sub HideDetailPanels(sender As Object, e As RoutedEventArgs) Handles Button76.Click
         Canvas182.Visibility = Visibility.Collapsed
         Canvas37.Visibility = Visibility.Collapsed
     End Sub
@@ -390,7 +390,7 @@ Partial Public NotInheritable Class User_XFactor
     ''' The culture is set as in RefreshSelection. Details are looked up by the text of the
     ''' selected item, not by its index.
     ''' </summary>
-    Private Sub LoadItemDetails(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub LoadItemDetails(sender As Object, e As SelectionChangedEventArgs) Handles ComboBox11.SelectionChanged
 
         'Set the System Output Language
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -459,7 +459,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub ResetPanels(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetPanels(sender As Object, e As RoutedEventArgs) Handles fourthButton.Click
         Canvas91.Visibility = Visibility.Collapsed
         Canvas07.Visibility = Visibility.Collapsed
         Canvas044.Visibility = Visibility.Collapsed
@@ -472,7 +472,7 @@ Partial Public NotInheritable Class User_XFactor
         CPromoteArtist.Visibility = Visibility.Hidden
     End Sub
 
-    Private Sub ApplyFirstChoice(sender As Object, e As RoutedEventArgs)
+    Private Sub ApplyFirstChoice(sender As Object, e As RoutedEventArgs) Handles CheckBox67.Checked
         ' This shows the first option as stored by the last refresh and unchecks CheckBox91
         ' each time.
         Label51.Content = StringDecoder.GetString(1203266270)
@@ -482,7 +482,7 @@ Partial Public NotInheritable Class User_XFactor
         ProgressBar56.Value = _firstAmount
     End Sub
 
-    Private Sub ApplySecondChoice(sender As Object, e As RoutedEventArgs)
+    Private Sub ApplySecondChoice(sender As Object, e As RoutedEventArgs) Handles CheckBox91.Checked
         ' This works like ApplyFirstChoice for the second option and unchecks CheckBox67.
         Label51.Content = StringDecoder.GetString(1203266293)
         CheckBox67.IsChecked = False

@@ -9,7 +9,7 @@ Partial Public NotInheritable Class User_XFactor
     ''' Toggles between two views on each press. TextBlock77's text is the toggle state: one string
     ''' shows the comparison and the other hides it. If the text matches neither, nothing changes.
     ''' </summary>
-    Private Sub SubmitAnswer(sender As Object, e As RoutedEventArgs)
+    Private Sub SubmitAnswer(sender As Object, e As RoutedEventArgs) Handles SubmitAnswerButton.Click
 
         Dim activeCount As Integer
         Dim plan1Count As Integer
@@ -161,7 +161,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub InitializeSession(sender As Object, e As RoutedEventArgs)
+    Private Sub InitializeSession(sender As Object, e As RoutedEventArgs) Handles StartButton.Click
         ' Every handler resets the thread culture before formatting numbers. The True argument
         ' lets the user's system overrides for that culture apply.
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -275,7 +275,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub ShowSelectedDescription(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowSelectedDescription(sender As Object, e As SelectionChangedEventArgs) Handles ListBox80.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -298,7 +298,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub ShowSelectedItemDetails(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowSelectedItemDetails(sender As Object, e As SelectionChangedEventArgs) Handles ListBox73.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -358,7 +358,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub ShowMatchingDetails(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowMatchingDetails(sender As Object, e As SelectionChangedEventArgs) Handles ComboBox11.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -407,7 +407,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub ShowSelectedQuestion(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowSelectedQuestion(sender As Object, e As SelectionChangedEventArgs) Handles CurrentJudges.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -437,7 +437,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub RefreshNavigationState(sender As Object, e As RoutedEventArgs)
+    Private Sub RefreshNavigationState(sender As Object, e As RoutedEventArgs) Handles fifthButton.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -514,7 +514,7 @@ Partial Public NotInheritable Class User_XFactor
         End Try
     End Sub
 
-    Private Sub ResetShortcutState(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub ResetShortcutState(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles Me.KeyDown
         ' Any key event routed here overwrites the shared help fields: the id, the contents and
         ' the toggle.
         RecordStore.CallHelpWindow = 17

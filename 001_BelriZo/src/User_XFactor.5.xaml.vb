@@ -10,17 +10,10 @@ Partial Public NotInheritable Class User_XFactor
     ''' </summary>
     Friend WithEvents parentFactor As BelriZo.User_XFactor
     Friend WithEvents Func1 As System.Windows.Controls.Canvas
-    Friend WithEvents firstButton As System.Windows.Controls.Button
-    Friend WithEvents secondButton As System.Windows.Controls.Button
-    Friend WithEvents thirdButton As System.Windows.Controls.Button
-    Friend WithEvents fourthButton As System.Windows.Controls.Button
-    Friend WithEvents fifthButton As System.Windows.Controls.Button
-    Friend WithEvents sixthButton As System.Windows.Controls.Button
     Friend WithEvents Func11 As System.Windows.Controls.Canvas
     Friend WithEvents Func12 As System.Windows.Controls.Canvas
     Friend WithEvents label_IQ As System.Windows.Controls.Label
     Friend WithEvents label_x̅ As System.Windows.Controls.Label
-    Friend WithEvents xZoomUser As System.Windows.Controls.Image
     Friend WithEvents xZoom_x̅ As System.Windows.Controls.Image
     Friend WithEvents xBSLableStatic As System.Windows.Controls.Label
     Friend WithEvents Func3 As System.Windows.Controls.Canvas
@@ -84,7 +77,7 @@ Partial Public NotInheritable Class User_XFactor
     Friend WithEvents xingw_Approach As System.Windows.Controls.Label
     Friend WithEvents xingw_Performance As System.Windows.Controls.Label
 
-    Private Sub labelXFactor(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub labelXFactor(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles PromoteArtistButton.Click
         ' The culture is set before any parsing, so the decimal and group separators CLng accepts
         ' in the amount text follow this culture. The second argument keeps the user's own
         ' overrides of that culture.
@@ -128,7 +121,7 @@ Partial Public NotInheritable Class User_XFactor
     ''' Only shared fields in RecordStore are set here, and the zoomed view is not opened in this
     ''' handler. vopenZoomFlag is set last, after the other two values.
     ''' </summary>
-    Private Sub xZoomUser_IQ(ByVal e As Object, ByVal [as] As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub xZoomUser_IQ(ByVal e As Object, ByVal [as] As System.Windows.Input.MouseButtonEventArgs) Handles xZoomUser.MouseLeftButtonDown
         RecordStore.vFlagCloseHandler = 17
         RecordStore.vopenZoom = StringDecoder.GetString(1203310482)
         RecordStore.vopenZoomFlag = True

@@ -12,83 +12,40 @@ Partial Public NotInheritable Class User_XFactor
     ''' removing a field can therefore break Handles clauses and callers outside this file.
     ''' </summary>
     Friend WithEvents Label01 As Label
-    Friend WithEvents Label022 As Label
-    Friend WithEvents Canvas03 As Canvas
     Friend WithEvents Label043 As Label
     Friend WithEvents Image05 As Image
     Friend WithEvents ListBox06 As ListBox
-    Friend WithEvents Canvas07 As Canvas
     Friend WithEvents Canvas08 As Canvas
     Friend WithEvents Label09 As Label
     Friend WithEvents Image10 As Image
-    Friend WithEvents ComboBox11 As ComboBox
-    Friend WithEvents Label12 As Label
     Friend WithEvents Label132 As Label
-    Friend WithEvents Canvas14 As Canvas
     Friend WithEvents Label15 As Label
     Friend WithEvents Image16 As Image
     Friend WithEvents Label17 As Label
-    Friend WithEvents Canvas182 As Canvas
     Friend WithEvents Label192 As Label
-    Friend WithEvents Label202 As Label
     Friend WithEvents Label21 As Label
-    Friend WithEvents Label222 As Label
     Friend WithEvents Label23 As Label
     Friend WithEvents Label242 As Label
-    Friend WithEvents ProgressBar25 As ProgressBar
     Friend WithEvents ProgressBar026 As ProgressBar
     Friend WithEvents Label27 As Label
-    Friend WithEvents Label28 As Label
-    Friend WithEvents Label29 As Label
     Friend WithEvents TextBlock30 As TextBlock
-    Friend WithEvents Label31 As Label
-    Friend WithEvents TextBlock32 As TextBlock
     Friend WithEvents Label33 As Label
-    Friend WithEvents TextBlock34 As TextBlock
     Friend WithEvents Label35 As Label
-    Friend WithEvents TextBlock36 As TextBlock
-    Friend WithEvents Canvas37 As Canvas
     Friend WithEvents Label38 As Label
-    Friend WithEvents Label393 As Label
     Friend WithEvents Label403 As Label
-    Friend WithEvents Label412 As Label
     Friend WithEvents Label422 As Label
     Friend WithEvents Label43 As Label
-    Friend WithEvents ProgressBar44 As ProgressBar
-    Friend WithEvents ProgressBar45 As ProgressBar
     Friend WithEvents Label46 As Label
-    Friend WithEvents Label472 As Label
-    Friend WithEvents Label48 As Label
-    Friend WithEvents TextBlock49 As TextBlock
-    Friend WithEvents Label503 As Label
-    Friend WithEvents TextBlock51 As TextBlock
-    Friend WithEvents Label52 As Label
-    Friend WithEvents TextBlock53 As TextBlock
-    Friend WithEvents Label542 As Label
-    Friend WithEvents TextBlock55 As TextBlock
-    Friend WithEvents Button56 As Button
-    Friend WithEvents Button57 As Button
     Friend WithEvents ListBox58 As ListBox
     Friend WithEvents Border59 As Border
     Friend WithEvents Canvas60 As Canvas
     Friend WithEvents Label612 As Label
     Friend WithEvents Image62 As Image
-    Friend WithEvents Label63 As Label
-    Friend WithEvents Label64 As Label
     Friend WithEvents Label65 As Label
-    Friend WithEvents Label66 As Label
     Friend WithEvents Label67 As Label
-    Friend WithEvents Label68 As Label
     Friend WithEvents Label692 As Label
-    Friend WithEvents Label702 As Label
     Friend WithEvents Canvas71 As Canvas
-    Friend WithEvents Label72 As Label
     Friend WithEvents Image73 As Image
-    Friend WithEvents Label74 As Label
-    Friend WithEvents Label75 As Label
-    Friend WithEvents Button76 As Button
-    Friend WithEvents TextBlock77 As TextBlock
-    Friend WithEvents Canvas78 As Canvas
     Friend WithEvents Label79 As Label
     Friend WithEvents Image80 As Image
     Friend WithEvents Canvas81 As Canvas

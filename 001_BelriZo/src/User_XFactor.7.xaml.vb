@@ -12,7 +12,6 @@ Partial Public NotInheritable Class User_XFactor
     ''' any code in this assembly replace a control, which rewires its handlers.
     ''' </summary>
     Friend WithEvents Label014 As Label
-    Friend WithEvents Label02 As Label
     Friend WithEvents Label03 As Label
     Friend WithEvents Label042 As Label
     Friend WithEvents ProgressBar05 As ProgressBar
@@ -27,7 +26,6 @@ Partial Public NotInheritable Class User_XFactor
     Friend WithEvents TextBlock14 As TextBlock
     Friend WithEvents Label152 As Label
     Friend WithEvents TextBlock16 As TextBlock
-    Friend WithEvents Canvas17 As Canvas
     Friend WithEvents Label18 As Label
     Friend WithEvents Label19 As Label
     Friend WithEvents Label20 As Label
@@ -58,32 +56,16 @@ Partial Public NotInheritable Class User_XFactor
     Friend WithEvents ProgressBar48 As ProgressBar
     Friend WithEvents Label49 As Label
     Friend WithEvents Label502 As Label
-    Friend WithEvents Label51 As Label
     Friend WithEvents Label532 As Label
-    Friend WithEvents Label543 As Label
     Friend WithEvents Label55 As Label
-    Friend WithEvents ProgressBar56 As ProgressBar
-    Friend WithEvents Label572 As Label
     Friend WithEvents Label582 As Label
-    Friend WithEvents Label592 As Label
     Friend WithEvents Label60 As Label
     Friend WithEvents Label61 As Label
-    Friend WithEvents Label62 As Label
-    Friend WithEvents Label652 As Label
-    Friend WithEvents Label662 As Label
-    ''' <summary>
-    ''' The handlers for these two choice boxes attach only while the fields hold a control. While a
-    ''' field is Nothing, no Handles clause on it fires.
-    ''' </summary>
-    Friend WithEvents CheckBox67 As CheckBox
     Friend WithEvents CheckBox68 As CheckBox
     Friend WithEvents Label693 As Label
     Friend WithEvents Label70 As Label
-    Friend WithEvents Label712 As Label
     Friend WithEvents Image72 As Image
     Friend WithEvents TextBlock73 As TextBlock
-    Friend WithEvents Canvas74 As Canvas
-    Friend WithEvents Canvas75 As Canvas
     Friend WithEvents Label76 As Label
     Friend WithEvents Label77 As Label
     Friend WithEvents Label78 As Label

@@ -63,7 +63,6 @@ Partial Public NotInheritable Class User_XFactor
 
     Friend WithEvents TextBlock028 As System.Windows.Controls.TextBlock
 
-    Friend WithEvents Canvas029 As System.Windows.Controls.Canvas
 
     Friend WithEvents Label030 As System.Windows.Controls.Label
 
@@ -93,95 +92,58 @@ Partial Public NotInheritable Class User_XFactor
 
     Friend WithEvents TextBlock043 As System.Windows.Controls.TextBlock
 
-    Friend WithEvents Canvas044 As System.Windows.Controls.Canvas
-
-    Friend WithEvents Canvas045 As System.Windows.Controls.Canvas
 
     Friend WithEvents Label046 As System.Windows.Controls.Label
 
     Friend WithEvents Image047 As System.Windows.Controls.Image
 
-    ''' <summary>
-    ''' Because this list is declared WithEvents, a handler for its selection changes can be bound
-    ''' with a Handles clause instead of AddHandler. Setting this field to Nothing detaches every
-    ''' handler bound that way, so the old list's events stop reaching this class.
-    ''' </summary>
-    Friend WithEvents ListBox048 As System.Windows.Controls.ListBox
 
     Friend WithEvents Label049 As System.Windows.Controls.Label
 
     Friend WithEvents Label050 As System.Windows.Controls.Label
 
-    Friend WithEvents Label051 As System.Windows.Controls.Label
 
     Friend WithEvents Label052 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar053 As System.Windows.Controls.ProgressBar
-
-    Friend WithEvents Label054 As System.Windows.Controls.Label
 
     Friend WithEvents Label055 As System.Windows.Controls.Label
 
     Friend WithEvents ProgressBar056 As System.Windows.Controls.ProgressBar
 
-    Friend WithEvents Label057 As System.Windows.Controls.Label
 
     Friend WithEvents Label058 As System.Windows.Controls.Label
 
     Friend WithEvents Label059 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar060 As System.Windows.Controls.ProgressBar
-
-    Friend WithEvents Label061 As System.Windows.Controls.Label
 
     Friend WithEvents Label062 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar063 As System.Windows.Controls.ProgressBar
-
-    Friend WithEvents Label064 As System.Windows.Controls.Label
 
     Friend WithEvents Label065 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar066 As System.Windows.Controls.ProgressBar
-
-    Friend WithEvents Label067 As System.Windows.Controls.Label
 
     Friend WithEvents Label068 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar069 As System.Windows.Controls.ProgressBar
-
-    Friend WithEvents Label070 As System.Windows.Controls.Label
 
     Friend WithEvents Label071 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar072 As System.Windows.Controls.ProgressBar
-
-    Friend WithEvents Label073 As System.Windows.Controls.Label
 
     Friend WithEvents Label074 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar075 As System.Windows.Controls.ProgressBar
-
-    Friend WithEvents Label076 As System.Windows.Controls.Label
 
     Friend WithEvents Label077 As System.Windows.Controls.Label
 
-    Friend WithEvents ProgressBar078 As System.Windows.Controls.ProgressBar
 
     Friend WithEvents Label079 As System.Windows.Controls.Label
 
     Friend WithEvents Label080 As System.Windows.Controls.Label
 
-    Friend WithEvents Label081 As System.Windows.Controls.Label
 
     Friend WithEvents Label082 As System.Windows.Controls.Label
 
     Friend WithEvents ProgressBar083 As System.Windows.Controls.ProgressBar
 
-    Friend WithEvents Label084 As System.Windows.Controls.Label
 
     Friend WithEvents Label085 As System.Windows.Controls.Label
-
-    Friend WithEvents Label086 As System.Windows.Controls.Label
 
 End Class

@@ -399,7 +399,7 @@ Partial Public NotInheritable Class User_XFactor
         End If
     End Sub
 
-    Private Sub OnFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles CategoryComboBox.SelectionChanged
         ' CStr of a Nothing selection yields String.Empty, which PopulateFilteredList treats as
         ' the default category.
         PopulateFilteredList(CStr(CategoryComboBox.SelectedItem))
