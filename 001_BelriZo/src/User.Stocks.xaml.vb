@@ -9,7 +9,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' 8-11. Within a group the columns fill the stock, B1, B2 and S1 rows in that order, and
     ''' _enabledFlags uses the same column index.
     ''' </summary>
-    Private Sub OnInputChanged(ByVal e As Object, ByVal ae As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnInputChanged(ByVal e As Object, ByVal ae As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles User_Stocks_TimeFrame_Slider.ValueChanged
         ' Every handler sets both cultures before any parsing, comparing or formatting, so CInt,
         ' ToUpper and FormatNumber all work under the same culture. The True argument lets the
         ' user's own settings apply when that culture matches the system one.
@@ -217,7 +217,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' Returns to the account selector view and clears the selection state; with _hasSelection
     ''' False, OnInputChanged leaves every type label empty.
     ''' </summary>
-    Private Sub OnResetClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs)
+    Private Sub OnResetClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs) Handles ResetButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -244,7 +244,7 @@ Partial Public NotInheritable Class User_Stocks
             i = 0
         End Try
     End Sub
-    Private Sub OnAmountChanged(ByVal e As Object, ByVal ae As System.Windows.RoutedPropertyChangedEventArgs(Of Object))
+    Private Sub OnAmountChanged(ByVal e As Object, ByVal ae As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles User_Stocks_Txt_Qty.ValueChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -270,7 +270,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' Switches from the footer list to the order panel and prefills the price box with the code of
     ''' the paying account at index 0.
     ''' </summary>
-    Private Sub OnShowDetailsClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs)
+    Private Sub OnShowDetailsClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs) Handles ShowDetailsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -296,7 +296,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' Buys the selected company for the account at index 0 when the typed name is allowed and its
     ''' balance covers Price.
     ''' </summary>
-    Private Sub OnConfirmPurchaseClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs)
+    Private Sub OnConfirmPurchaseClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs) Handles ConfirmPurchaseButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -372,7 +372,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' Only the last assignment to a control counts: GetChartBorder ends Hidden and GetFooterBorder
     ''' and GetAccountSelector end Visible, while GetChartImage stays Visible.
     ''' </summary>
-    Private Sub ShowStockList(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs)
+    Private Sub ShowStockList(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs) Handles ShowStockListButton.Click
         GetAccountSelector.Visibility = Windows.Visibility.Visible
         GetSellButton.Visibility = Windows.Visibility.Hidden
         GetBuyButton.Visibility = Windows.Visibility.Hidden
@@ -400,7 +400,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' <summary>
     ''' Among the controls set here only the sell button ends Visible.
     ''' </summary>
-    Private Sub HideStockList(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs)
+    Private Sub HideStockList(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs) Handles HideStockListButton.Click
         GetAccountSelector.Visibility = Windows.Visibility.Hidden
         GetSellButton.Visibility = Windows.Visibility.Visible
         GetBuyButton.Visibility = Windows.Visibility.Hidden
@@ -425,7 +425,7 @@ Partial Public NotInheritable Class User_Stocks
         GetFooterBorder.Visibility = Windows.Visibility.Hidden
         GetAccountSelector.Visibility = Windows.Visibility.Hidden
     End Sub
-    Private Sub OnClearClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs)
+    Private Sub OnClearClick(ByVal e As Object, ByVal ae As System.Windows.RoutedEventArgs) Handles ClearButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 

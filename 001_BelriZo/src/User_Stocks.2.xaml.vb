@@ -10,7 +10,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' Wheel up (Delta &gt; 0) lowers the quantity and wheel down raises it, one unit per notch,
     ''' stopping at Minimum and Maximum.
     ''' </summary>
-    Private Sub HandleValueWheel(ByVal e As Object, ByVal [as] As MouseWheelEventArgs)
+    Private Sub HandleValueWheel(ByVal e As Object, ByVal [as] As MouseWheelEventArgs) Handles QuantityUpDown.MouseWheel
         Try
             If Me.IsLoaded = True Then
                 If [as].Delta > 0 Then
@@ -38,7 +38,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub OnSubmitClick(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub OnSubmitClick(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles SubmitButton.Click
         ' CLng and ToString below use the thread culture, so it is pinned to en-US for the parsing
         ' and formatting here. The setting stays on the UI thread after this handler.
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
@@ -82,7 +82,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' purchase, and writes all three back. With all three slots in use, nothing is charged or
     ''' saved and no message is shown.
     ''' </summary>
-    Private Sub OnRecordClick(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub OnRecordClick(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles RecordButton.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
 

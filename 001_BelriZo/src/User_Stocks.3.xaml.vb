@@ -345,7 +345,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Function
 
-    Private Sub OnItemSelectionChanged(ByVal sender As Object, ByVal e As Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnItemSelectionChanged(ByVal sender As Object, ByVal e As Windows.Controls.SelectionChangedEventArgs) Handles AccountSelector.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim loopIndex As Integer = 0
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub OnBuyClicked(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnBuyClicked(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles BuyButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim loopIndex As Integer = 0
@@ -453,7 +453,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub OnSellClicked(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnSellClicked(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SellButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim firstText As String = String.Empty
@@ -503,4 +503,67 @@ Partial Public NotInheritable Class User_Stocks
             answer = Nothing
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The controls of the order panel, reached by name.
+    ''' </summary>
+    Private Function GetChartImage() As LongUpDown
+        Return ChartImage
+    End Function
+
+    Private Function GetChartBorder() As System.Windows.Controls.TextBox
+        Return ChartBorder
+    End Function
+
+    Private Function GetAccountSelector() As System.Windows.Controls.ComboBox
+        Return AccountSelector
+    End Function
+
+    Private Function GetOrderCanvas() As System.Windows.Controls.Canvas
+        Return OrderCanvas
+    End Function
+
+    Private Function GetFooterCanvas() As System.Windows.Controls.Canvas
+        Return FooterCanvas
+    End Function
+
+    Private Function GetFooterBorder() As System.Windows.Controls.Border
+        Return FooterBorder
+    End Function
+
+    Private Function GetTotalValueLabel() As System.Windows.Controls.Label
+        Return TotalValueLabel
+    End Function
+
+    Private Function GetErrorLabel() As System.Windows.Controls.Label
+        Return ErrorLabel
+    End Function
+
+    Private Function GetApplyButton() As System.Windows.Controls.Button
+        Return ApplyButton
+    End Function
+
+    Private Function GetTotalLabel() As System.Windows.Controls.Label
+        Return TotalLabel
+    End Function
+
+    Private Function GetSellButton() As System.Windows.Controls.Button
+        Return SellButton
+    End Function
+
+    Private Function GetLowLabel() As System.Windows.Controls.Label
+        Return LowLabel
+    End Function
+
+    Private Function GetBuyButton() As System.Windows.Controls.Button
+        Return BuyButton
+    End Function
+
+    Private Function GetBalanceLabel() As System.Windows.Controls.Label
+        Return BalanceLabel
+    End Function
+
+    Private Function GetHintLabel() As System.Windows.Controls.Label
+        Return HintLabel
+    End Function
 End Class

@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_Stocks
     Inherits UserControl
 
 
-    Private Sub ShowStartView(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowStartView(sender As Object, e As RoutedEventArgs) Handles StartViewButton.Click
         ' Every handler sets pt-PT first, so number formatting and the CInt/CLng parsing of
         ' nn.Text use a comma as decimal separator and a period for grouping.
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
@@ -24,7 +24,7 @@ Partial Public NotInheritable Class User_Stocks
         nusa.Visibility = Visibility.Hidden
         txsn.Visibility = Visibility.Hidden
     End Sub
-    Private Sub ShowResultsView(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowResultsView(sender As Object, e As RoutedEventArgs) Handles ResultsViewButton.Click
         RefreshSummary()
         ClearInputs()
         sspe.Visibility = Visibility.Visible
@@ -32,7 +32,7 @@ Partial Public NotInheritable Class User_Stocks
         spsta.Visibility = Visibility.Hidden
         stpe.Visibility = Visibility.Hidden
     End Sub
-    Private Sub ShowThirdView(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowThirdView(sender As Object, e As RoutedEventArgs) Handles ThirdViewButton.Click
         RefreshSummary()
         ClearInputs()
         sspe.Visibility = Visibility.Visible
@@ -85,7 +85,7 @@ Partial Public NotInheritable Class User_Stocks
         Finally
         End Try
     End Function
-    Private Sub OnInputChanged(sender As Object, e As RoutedPropertyChangedEventArgs(Of Object))
+    Private Sub OnInputChanged(sender As Object, e As RoutedPropertyChangedEventArgs(Of Object)) Handles nn.ValueChanged
 
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
@@ -108,7 +108,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub OnStockSelected(sender As Object, e As RoutedEventArgs)
+    Private Sub OnStockSelected(sender As Object, e As RoutedEventArgs) Handles txsn.SelectionChanged
 
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
@@ -377,7 +377,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub OnSubmitClick2(sender As Object, e As RoutedEventArgs)
+    Private Sub OnSubmitClick2(sender As Object, e As RoutedEventArgs) Handles SubmitOfferButton.Click
 
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)

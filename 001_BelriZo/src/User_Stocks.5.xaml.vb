@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' nothing changes. The other seven handlers repeat these steps with their own row number and
     ''' company label.
     ''' </summary>
-    Private Sub SellFirstRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellFirstRow(sender As Object, e As RoutedEventArgs) Handles SellFirstRowButton.Click
         ' These two lines sit outside the Try, so an exception from building the culture is not
         ' logged by the Catch below. They set the culture on the calling thread, and it stays in
         ' effect after the handler returns.
@@ -101,7 +101,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' <summary>
     ''' Same steps as SellFirstRow for row 2, using TXT_Stock_Company_COMEnergie as the label.
     ''' </summary>
-    Private Sub SellSecondRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellSecondRow(sender As Object, e As RoutedEventArgs) Handles SellSecondRowButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim msg As String
@@ -160,7 +160,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' <summary>
     ''' Same steps as SellFirstRow for row 3, using TXT_Stock_Company_COMMunication as the label.
     ''' </summary>
-    Private Sub SellThirdRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellThirdRow(sender As Object, e As RoutedEventArgs) Handles SellThirdRowButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim msg As String
@@ -219,7 +219,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' <summary>
     ''' Same steps as SellFirstRow for row 4, using TXT_Stock_Company_COMPharm as the label.
     ''' </summary>
-    Private Sub SellFourthRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellFourthRow(sender As Object, e As RoutedEventArgs) Handles SellFourthRowButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim msg As String
@@ -278,7 +278,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' <summary>
     ''' Same steps as SellFirstRow for row 5, using TXT_Stock_Company_Inform_Online as the label.
     ''' </summary>
-    Private Sub SellFifthRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellFifthRow(sender As Object, e As RoutedEventArgs) Handles SellFifthRowButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim msg As String
@@ -337,7 +337,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' <summary>
     ''' Same steps as SellFirstRow for row 6, using TXT_Stock_Company_Servers_Online as the label.
     ''' </summary>
-    Private Sub SellSixthRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellSixthRow(sender As Object, e As RoutedEventArgs) Handles SellSixthRowButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim msg As String
@@ -396,7 +396,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' <summary>
     ''' Same steps as SellFirstRow for row 7, using TXT_Stock_Company_Tech_Builder as the label.
     ''' </summary>
-    Private Sub SellSeventhRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellSeventhRow(sender As Object, e As RoutedEventArgs) Handles SellSeventhRowButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim msg As String
@@ -456,7 +456,7 @@ Partial Public NotInheritable Class User_Stocks
     ''' Same steps as SellFirstRow for row 8, using TXT_Stock_Company_Global_Networks as the label.
     ''' Row 8 is the highest index read from the three arrays.
     ''' </summary>
-    Private Sub SellEighthRow(sender As Object, e As RoutedEventArgs)
+    Private Sub SellEighthRow(sender As Object, e As RoutedEventArgs) Handles SellEighthRowButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim msg As String

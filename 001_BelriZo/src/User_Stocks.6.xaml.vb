@@ -7,26 +7,7 @@ Imports System.Windows.Input
 Partial Public NotInheritable Class User_Stocks
     Inherits UserControl
 
-    Friend WithEvents stocksCanvas As Canvas
-    Friend WithEvents shareOfferButton As Button
-    Friend WithEvents seekInvestmentButton As Button
-    Friend WithEvents bankLoansButton As Button
-    Friend WithEvents stockMarketCanvas As Canvas
-    Friend WithEvents stockViewLabel As Label
-    Friend WithEvents labelOwnershipBorder As Border
-    Friend WithEvents labelOwnershipCanvas As Canvas
-    Friend WithEvents stockOwnershipOwnedLabel As Label
-    Friend WithEvents stockOwnershipPlcLabel As Label
-    Friend WithEvents goPublicButton As Button
-    Friend WithEvents releaseSharesButton As Button
-    Friend WithEvents stockOwnershipInvestorsLabel As Label
-    Friend WithEvents buyBackButton As Button
-    Friend WithEvents stockOwnershipValueLabel As Label
-    Friend WithEvents takePrivateButton As Button
-    Friend WithEvents otherLabelOwnershipBorder As Border
-    Friend WithEvents otherLabelOwnershipCanvas As Canvas
-
-    Private Sub ConfirmSale(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ConfirmSale(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles ConfirmSaleButton.Click
         ' This changes the culture of the whole UI thread, not just this handler, so later number
         ' formatting and parsing on the thread also follow en-US.
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
@@ -96,22 +77,26 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
+    Private stockprice3 As Integer
+    Private stockpricename3 As String
+    Private stockprice3canedit As Boolean
+
     ''' <summary>
     ''' ResetStockSelectionAlt writes the same three values as this handler. Change them together.
     ''' </summary>
-    Private Sub ResetStockSelection(ByVal e As Object, ByVal [as] As MouseButtonEventArgs)
+    Private Sub ResetStockSelection(ByVal e As Object, ByVal [as] As MouseButtonEventArgs) Handles i7.MouseLeftButtonDown
         stockprice3 = 14
         stockpricename3 = "Tradeline"
         stockprice3canedit = True
     End Sub
 
-    Private Sub ResetStockSelectionAlt(ByVal e As Object, ByVal [as] As MouseButtonEventArgs)
+    Private Sub ResetStockSelectionAlt(ByVal e As Object, ByVal [as] As MouseButtonEventArgs) Handles click17.MouseLeftButtonDown
         stockprice3 = 14
         stockpricename3 = "Tradeline"
         stockprice3canedit = True
     End Sub
 
-    Private Sub ProcessSaleOrders(ByVal e As Object, ByVal [as] As RoutedEventArgs)
+    Private Sub ProcessSaleOrders(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles SellOrdersButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim returned As Integer = 0

@@ -547,7 +547,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub OnLoaded(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnLoaded(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles Me.Loaded
         ConfigureMaximum()
         LoadRowDetails(1)
         ' In Visual Basic an empty string equals Nothing, so a row that showed nothing makes the
@@ -579,7 +579,7 @@ Partial Public NotInheritable Class User_Stocks
         AmountUpDown.Visibility = Visibility.Hidden
     End Sub
 
-    Private Sub OnValueChanged(ByVal sender As Object, ByVal e As RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnValueChanged(ByVal sender As Object, ByVal e As RoutedPropertyChangedEventArgs(Of Double)) Handles RowSlider.ValueChanged
 
         ' This guard keeps slider changes made before the control has loaded from reading row
         ' data.

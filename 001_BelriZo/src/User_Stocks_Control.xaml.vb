@@ -32,7 +32,7 @@ Imports System.Globalization
 Partial Public NotInheritable Class User_Stocks
     Inherits System.Windows.Controls.UserControl
 
-    Private Sub OnStockSelectionChanged(ByVal e As Object, ByVal as1 As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnStockSelectionChanged(ByVal e As Object, ByVal as1 As System.Windows.Controls.SelectionChangedEventArgs) Handles StockSelector.SelectionChanged
         ' Each handler forces en-US on the UI thread, so CInt, CDbl and number formatting read and
         ' write the same way on any system locale. The setting stays for later code on this
         ' thread.
@@ -135,7 +135,7 @@ Partial Public NotInheritable Class User_Stocks
     End Sub
 
     'Buy Stock button click
-    Private Sub BuyStake(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub BuyStake(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BuyStakeButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim st_new As Long = 0
@@ -181,7 +181,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub RefreshPanelVisibility(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub RefreshPanelVisibility(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles ResetStockButton.Click
         ' The panel comes back only in the inactive state with some UnitSlot3 remaining.
         If CType(RefreshButton.Content, String) = StringDecoder.GetString(1203302988) And BatchProcessor.UnitSlot3(0) > 0 Then
             ResetStockButton.Visibility = Visibility.Hidden
@@ -194,7 +194,7 @@ Partial Public NotInheritable Class User_Stocks
         End If
     End Sub
 
-    Private Sub OnValueChanged(ByVal e As Object, ByVal as1 As System.Windows.RoutedPropertyChangedEventArgs(Of Object))
+    Private Sub OnValueChanged(ByVal e As Object, ByVal as1 As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles QuantityUpDown.ValueChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim a As Integer = 0
@@ -212,7 +212,7 @@ Partial Public NotInheritable Class User_Stocks
     End Sub
 
     'Close selling and buying stocks
-    Private Sub SellStake(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub SellStake(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles RefreshButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim comp As String = String.Empty
@@ -249,7 +249,7 @@ Partial Public NotInheritable Class User_Stocks
         End Try
     End Sub
 
-    Private Sub EnterEditMode(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub EnterEditMode(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles SellAllButton.Click
         Dim k1 As Long = 0
         ' Editing needs the active-stake text and a remaining UnitSlot3 above 0.
         If CType(RefreshButton.Content, String) = StringDecoder.GetString(1203303098) And BatchProcessor.UnitSlot3(0) > 0 Then
@@ -278,7 +278,7 @@ Partial Public NotInheritable Class User_Stocks
         End If
     End Sub
 
-    Private Sub ShowPortfolio(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub ShowPortfolio(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles PortfolioButton.Click
         ' The portfolio opens only while some percentage is held in UnitSlot4.
         If BatchProcessor.UnitSlot4(0) > 0 Then
             ResetStockButton.Visibility = Visibility.Hidden
@@ -293,7 +293,7 @@ Partial Public NotInheritable Class User_Stocks
         End If
     End Sub
 
-    Private Sub SubmitOrder(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub SubmitOrder(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles ConfirmButton.Click
         Dim k4 As Long = 0
 
         Dim k5 As Long = 0
