@@ -10,7 +10,7 @@ Partial Public NotInheritable Class User_Staff
     ''' first slot whose name equals the selected item. Every RecordStore array read here must hold
     ''' at least 301 elements. An index past the end is caught and logged below.
     ''' </summary>
-    Private Sub ShowSelectedRecord(ByVal e As Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ShowSelectedRecord(ByVal e As Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles CourseComboBox.SelectionChanged
         ' The culture is set on the current thread at the start of each handler, so the CInt,
         ' CDate and ToString calls here behave the same whatever the machine's settings are. The
         ' setting stays on the thread after the handler returns.
@@ -23,7 +23,7 @@ Partial Public NotInheritable Class User_Staff
             For iI1 = 0 To 300
 
                 If CStr(CourseComboBox.SelectedItem) = RecordStore.avx(iI1) Then
-                    GetLabelSlot27.Content = RecordStore.avx(iI1)
+                    SetLabelSlot27.Content = RecordStore.avx(iI1)
 
                     GetLabelSlot29.Content = RecordStore.avy(iI1) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(RecordStore.avy(iI1), #1/1/1700#) & StringDecoder.GetString(1203249208)
 
@@ -66,7 +66,7 @@ Partial Public NotInheritable Class User_Staff
     ''' This looks up the slot whose name equals BatchProcessor.UnitNotes5(0), fills the
     ''' matched-record labels, and then shows SetCanvasSlot65 as the only visible panel.
     ''' </summary>
-    Private Sub LoadMatchedRecord(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub LoadMatchedRecord(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SetButton04.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -80,7 +80,7 @@ Partial Public NotInheritable Class User_Staff
                     MatchedRecordNameLabel.Content = RecordStore.avx(iI1)
                     ' The date is formatted and parsed back with CDate under the culture set at
                     ' the top, so the parse reads the same pattern the format wrote.
-                    GetLabelSlot79.Content = RecordStore.avy(iI1) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(CDate(RecordStore.avy(iI1).ToString(StringDecoder.GetString(1203324372))), #1/1/1700#) & StringDecoder.GetString(1203249208)
+                    SetLabelSlot79.Content = RecordStore.avy(iI1) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(CDate(RecordStore.avy(iI1).ToString(StringDecoder.GetString(1203324372))), #1/1/1700#) & StringDecoder.GetString(1203249208)
                     MatchedRecordLabel3.Content = RecordStore.avz(iI1)
                     StaffLabel03.Content = RecordStore.awa(iI1)
 
@@ -129,7 +129,7 @@ Partial Public NotInheritable Class User_Staff
     ''' This is the same lookup as LoadMatchedRecord, keyed on BatchProcessor.UnitNotes6(0). It
     ''' fills the StaffLabel set and leaves StaffCanvas01 as the only visible panel.
     ''' </summary>
-    Private Sub LoadFilteredRecord(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub LoadFilteredRecord(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SetButton05.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -186,7 +186,7 @@ Partial Public NotInheritable Class User_Staff
     ''' = 17. The total is shown for confirmation, and the dialog defaults to No, so pressing Enter
     ''' keeps the stored values.
     ''' </summary>
-    Private Sub SaveWeightedScores(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SaveWeightedScores(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ButtonSlot60.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -261,7 +261,7 @@ Partial Public NotInheritable Class User_Staff
     ''' into CategoryScoresE and writes the total to Expenses(0), following the same
     ''' confirm-or-restore rule.
     ''' </summary>
-    Private Sub SaveAlternateScores(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SaveAlternateScores(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ButtonSlot74.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -331,7 +331,7 @@ Partial Public NotInheritable Class User_Staff
     ''' Exactly one help section is left visible, here the scouting one. Any new help canvas must be
     ''' hidden in both handlers as well.
     ''' </summary>
-    Private Sub ShowPanelWithoutThirdInput(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelWithoutThirdInput(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles help5Button.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -355,7 +355,7 @@ Partial Public NotInheritable Class User_Staff
     ''' <summary>
     ''' Same rule as above, with the piracy section as the only one visible.
     ''' </summary>
-    Private Sub ShowPanelWithoutFourthInput(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelWithoutFourthInput(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles help6Button.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -379,12 +379,12 @@ Partial Public NotInheritable Class User_Staff
     ''' A new entry is only started while Label26 is empty. Otherwise a message is shown and nothing
     ''' changes.
     ''' </summary>
-    Private Sub BeginNewEntry(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub BeginNewEntry(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles StaffButton05.Click
         If CStr(Label26.Content) <> String.Empty Then
             MsgBox(StringDecoder.GetString(1203261138))
         Else
 
-            GetLabelSlot59.Content = StringDecoder.GetString(1203261100)
+            SetLabelSlot59.Content = StringDecoder.GetString(1203261100)
 
             ' The mode is set before the entry panel is made visible, so it is already in place
             ' when that panel appears.

@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_Staff
     ''' their old values but the canvas still switches. If an exception is thrown during the lookup,
     ''' the switch is skipped and only the log entry is written.
     ''' </summary>
-    Private Sub ShowSlotOneRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ShowSlotOneRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles SetButton01.Click
         ' The culture is set first so that CDate and the number-to-text joins below follow it, not
         ' the machine's settings. It stays on the UI thread after the handler returns. Passing
         ' True lets the user's own overrides for that culture apply.
@@ -76,7 +76,7 @@ Partial Public NotInheritable Class User_Staff
     ''' Works the same way as slot one, but matches UnitNotes3(0), fills the SetLabel set, and
     ''' leaves only RecordCanvas2 visible.
     ''' </summary>
-    Private Sub ShowSlotTwoRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ShowSlotTwoRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles SetButton02.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim _i As Integer = 0
@@ -130,7 +130,7 @@ Partial Public NotInheritable Class User_Staff
     ''' Works the same way as slot one, but matches UnitNotes4(0) and leaves only SetCanvas02
     ''' visible.
     ''' </summary>
-    Private Sub ShowSlotThreeRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ShowSlotThreeRecord(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles SetButton03.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim _i As Integer = 0
@@ -183,7 +183,7 @@ Partial Public NotInheritable Class User_Staff
     ''' The six help handlers each leave exactly one help canvas visible and hide the other five. A
     ''' new help canvas must be added to all of them.
     ''' </summary>
-    Private Sub ShowViewOne(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ShowViewOne(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles help1Button.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -201,7 +201,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub ShowViewTwo(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ShowViewTwo(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles help2Button.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -220,7 +220,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub ShowViewThree(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ShowViewThree(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles help3Button.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -238,7 +238,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub ShowViewFour(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ShowViewFour(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles help4Button.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -256,7 +256,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub OnRecordSelected(ByVal e As Object, ByVal as_ As SelectionChangedEventArgs)
+    Private Sub OnRecordSelected(ByVal e As Object, ByVal as_ As SelectionChangedEventArgs) Handles StaffComboBox.SelectionChanged
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim _i As Integer = 0
@@ -289,7 +289,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub ConfirmAndSaveFirstSet(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ConfirmAndSaveFirstSet(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles ButtonSlot09.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim password As String = String.Empty
@@ -348,7 +348,7 @@ Partial Public NotInheritable Class User_Staff
         End If
     End Sub
 
-    Private Sub ConfirmAndSaveSecondSet(ByVal e As Object, ByVal as_ As RoutedEventArgs)
+    Private Sub ConfirmAndSaveSecondSet(ByVal e As Object, ByVal as_ As RoutedEventArgs) Handles ButtonSlot10.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim password As String = String.Empty

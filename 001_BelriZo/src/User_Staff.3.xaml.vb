@@ -5,7 +5,7 @@ Imports System.Windows
 Partial Public NotInheritable Class User_Staff
     Inherits System.Windows.Controls.UserControl
 
-    Private Sub ReturnItemSlotOne(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub ReturnItemSlotOne(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles ButtonSlot17.Click
         ' CInt and FormatNumber follow the thread culture, so it is set before any amount is
         ' parsed or formatted. Passing True keeps the user's overrides for that culture.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -77,7 +77,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub ReturnItemSlotTwo(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub ReturnItemSlotTwo(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles ButtonSlot18.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ind As Int32 = 0
@@ -132,7 +132,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub SelectModeOne(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub SelectModeOne(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles StaffButton01.Click
         ' A role holds one staff member at a time, so the picker stays closed while SetLabel13
         ' shows a name. SetLabel13 is the label ReturnItemSlotTwo clears, and the key set below is
         ' the one AddSelectedItem routes to UnitNotes3 and Bonuses.
@@ -153,7 +153,7 @@ Partial Public NotInheritable Class User_Staff
         AccountListBox.Visibility = Visibility.Visible
     End Sub
 
-    Private Sub SelectModeTwo(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub SelectModeTwo(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles StaffButton02.Click
         ' SetLabel54 is the label ReturnItemSlotThree clears. The key set below is the one
         ' AddSelectedItem routes to UnitNotes4 and DemandTotals.
         If CStr(SetLabel54.Content) <> String.Empty Then
@@ -172,7 +172,7 @@ Partial Public NotInheritable Class User_Staff
         AccountListBox.Visibility = Visibility.Visible
     End Sub
 
-    Private Sub ReturnItemSlotThree(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub ReturnItemSlotThree(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles ButtonSlot19.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ind As Int32 = 0
@@ -227,7 +227,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub SelectModeThree(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub SelectModeThree(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles StaffButton03.Click
         ' StaffLabel01 is the label ReturnItemSlotFour clears. The key set below is the one
         ' AddSelectedItem routes to UnitNotes5 and Interests.
         If CStr(StaffLabel01.Content) <> String.Empty Then
@@ -246,7 +246,7 @@ Partial Public NotInheritable Class User_Staff
         AccountListBox.Visibility = Visibility.Visible
     End Sub
 
-    Private Sub ReturnItemSlotFour(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub ReturnItemSlotFour(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles ButtonSlot20.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ind As Int32 = 0
@@ -303,7 +303,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub SelectModeFour(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub SelectModeFour(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles StaffButton04.Click
         ' The key set below is the one AddSelectedItem routes to UnitNotes6 and Expenses.
         If CStr(StaffLabel38.Content) <> String.Empty Then
             MsgBox(StringDecoder.GetString(1203261138))
@@ -321,7 +321,7 @@ Partial Public NotInheritable Class User_Staff
         AccountListBox.Visibility = Visibility.Visible
     End Sub
 
-    Private Sub AddSelectedItem(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub AddSelectedItem(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles ButtonSlot22.Click
         Dim ind As Int32 = 0
         If CStr(SetLabelSlot27.Content) <> String.Empty Then
             ' Indexes 0 to 300 are searched, so ItemNames, ItemOwners and ItemCosts need at least
@@ -425,7 +425,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub ConfirmAndSaveTotal(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
+    Private Sub ConfirmAndSaveTotal(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles SubmitButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim st As String = String.Empty

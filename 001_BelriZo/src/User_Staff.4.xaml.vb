@@ -8,7 +8,7 @@ Partial Public NotInheritable Class User_Staff
     Inherits System.Windows.Controls.UserControl
 
     'BUTTON HAPUS SAAT INI
-    Private Sub ClearRecordOnDelete(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ClearRecordOnDelete(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles StaffButton06.Click
         ' Both cultures are set before the prompt, so the amount from ScoreHelpers.FormatNumber is
         ' formatted in that culture; True lets user overrides of that culture apply.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -86,7 +86,6 @@ Partial Public NotInheritable Class User_Staff
     Friend WithEvents RootCanvas As Canvas
     Friend WithEvents SecondaryCanvas As Canvas
     Friend WithEvents TitleLabel As Label
-    Friend WithEvents ThirdCanvas As Canvas
     Friend WithEvents Label02 As Label
     Friend WithEvents Label03 As Label
     Friend WithEvents Label04 As Label
@@ -94,20 +93,10 @@ Partial Public NotInheritable Class User_Staff
     Friend WithEvents Label06 As Label
     Friend WithEvents Label07 As Label
     Friend WithEvents Label08 As Label
-    Friend WithEvents CourseComboBox As ComboBox
-    Friend WithEvents SecondComboBox As ComboBox
-    Friend WithEvents ThirdComboBox As ComboBox
-    Friend WithEvents FourthComboBox As ComboBox
-    Friend WithEvents FifthComboBox As ComboBox
-    Friend WithEvents SixthComboBox As ComboBox
     Friend WithEvents Label09 As Label
     Friend WithEvents Label10 As Label
     Friend WithEvents Label11 As Label
     Friend WithEvents Label12 As Label
-    Friend WithEvents Label13 As Label
-    Friend WithEvents Label14 As Label
-    Friend WithEvents Label15 As Label
-    Friend WithEvents FifthCanvas As Canvas
     Friend WithEvents Label16 As Label
     Friend WithEvents Label17 As Label
     Friend WithEvents Label18 As Label
@@ -118,42 +107,22 @@ Partial Public NotInheritable Class User_Staff
     Friend WithEvents Label23 As Label
     Friend WithEvents Label24 As Label
     Friend WithEvents Label25 As Label
-    Friend WithEvents Label26 As Label
     Friend WithEvents Label27 As Label
-    Friend WithEvents Label28 As Label
     Friend WithEvents Label29 As Label
-    Friend WithEvents Label30 As Label
     Friend WithEvents Label31 As Label
-    Friend WithEvents Label32 As Label
     Friend WithEvents Label33 As Label
-    Friend WithEvents Label34 As Label
     Friend WithEvents Label35 As Label
     Friend WithEvents Label36 As Label
-    Friend WithEvents Label37 As Label
     Friend WithEvents Label38 As Label
-    Friend WithEvents Label39 As Label
     Friend WithEvents Label40 As Label
-    Friend WithEvents Label41 As Label
     Friend WithEvents Label42 As Label
-    Friend WithEvents Label43 As Label
     Friend WithEvents Label44 As Label
-    Friend WithEvents Label45 As Label
     Friend WithEvents Label46 As Label
     Friend WithEvents Label47 As Label
-    Friend WithEvents Label48 As Label
     Friend WithEvents Label49 As Label
-    Friend WithEvents Label50 As Label
     Friend WithEvents Label51 As Label
-    Friend WithEvents Label52 As Label
     Friend WithEvents Label53 As Label
-    Friend WithEvents Label54 As Label
-    Friend WithEvents SubmitButton As Button
     Friend WithEvents CancelButton As Button
-    Friend WithEvents StartLongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents EndLongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents StepLongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents LimitLongUpDown As Xceed.Wpf.Toolkit.LongUpDown
-    Friend WithEvents SetButton01 As Button
 #End Region
 
 End Class

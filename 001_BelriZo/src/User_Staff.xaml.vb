@@ -256,7 +256,7 @@ Partial Public NotInheritable Class User_Staff
     ''' Maps the chosen staff text to a level from 6 down to 1 for entry 0, then recomputes and
     ''' shows the totals.
     ''' </summary>
-    Private Sub OnTypeChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnTypeChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs) Handles CourseComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -295,7 +295,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub OnCodeChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnCodeChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs) Handles SecondComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -316,7 +316,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub OnLevelChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnLevelChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs) Handles ThirdComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -338,7 +338,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub OnGradeChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnGradeChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs) Handles FourthComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -360,7 +360,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub OnCategoryChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnCategoryChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs) Handles FifthComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -382,7 +382,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub OnRankChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnRankChanged(ByVal sender As System.Object, ByVal e As SelectionChangedEventArgs) Handles SixthComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -404,7 +404,7 @@ Partial Public NotInheritable Class User_Staff
         End Try
     End Sub
 
-    Private Sub ResetFieldVisibility(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ResetFieldVisibility(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
