@@ -20,8 +20,8 @@ Partial Public NotInheritable Class User_Eurovision
     Dim _entryScores(46) As Integer
     Dim _artistNames(9) As String
     Dim _scoreOrder(9) As Integer
-    Dim _countdownTimer As New DispatcherTimer
-    Dim _hintTimer As New DispatcherTimer
+    Private WithEvents _countdownTimer As New DispatcherTimer
+    Private WithEvents _hintTimer As New DispatcherTimer
     Dim _countdownTimer2 As New DispatcherTimer
 
     Dim _currentIndex As Integer = 0

@@ -38,24 +38,24 @@ Partial Public NotInheritable Class User_Eurovision
             LabelSlot07.Content = String.Empty
             LabelSlot09.Content = String.Empty
             LabelSlot11.Content = String.Empty
-            LabelSlot13.Content = String.Empty
-            LabelSlot15.Content = String.Empty
-            LabelSlot17.Content = String.Empty
-            LabelSlot19.Content = String.Empty
-            LabelSlot21.Content = String.Empty
-            LabelSlot23.Content = String.Empty
-            LabelSlot25.Content = String.Empty
-            LabelSlot27.Content = String.Empty
-            LabelSlot29.Content = String.Empty
-            LabelSlot31.Content = String.Empty
-            LabelSlot33.Content = String.Empty
-            LabelSlot35.Content = String.Empty
-            LabelSlot37.Content = String.Empty
-            LabelSlot39.Content = String.Empty
-            LabelSlot41.Content = String.Empty
-            LabelSlot43.Content = String.Empty
-            LabelSlot45.Content = String.Empty
-            LabelSlot47.Content = String.Empty
+            CountrySlotLabel13.Content = String.Empty
+            CountrySlotLabel15.Content = String.Empty
+            CountrySlotLabel17.Content = String.Empty
+            CountrySlotLabel19.Content = String.Empty
+            CountrySlotLabel21.Content = String.Empty
+            CountrySlotLabel23.Content = String.Empty
+            CountrySlotLabel25.Content = String.Empty
+            CountrySlotLabel27.Content = String.Empty
+            CountrySlotLabel29.Content = String.Empty
+            CountrySlotLabel31.Content = String.Empty
+            CountrySlotLabel33.Content = String.Empty
+            CountrySlotLabel35.Content = String.Empty
+            CountrySlotLabel37.Content = String.Empty
+            CountrySlotLabel39.Content = String.Empty
+            CountrySlotLabel41.Content = String.Empty
+            CountrySlotLabel43.Content = String.Empty
+            CountrySlotLabel45.Content = String.Empty
+            CountrySlotLabel47.Content = String.Empty
             LabelSlot49.Content = String.Empty
             LabelSlot51.Content = String.Empty
             LabelSlot53.Content = String.Empty
@@ -358,10 +358,10 @@ Partial Public NotInheritable Class User_Eurovision
 
 
 #Region "Change"
-    Private Sub StartHintTimer(sender As Object, e As RoutedEventArgs)
+    Private Sub StartHintTimer(sender As Object, e As RoutedEventArgs) Handles ButtonControl36.Click
         _hintTimer.Start()
     End Sub
-    Public Sub OnRefreshTick(sender As Object, e As EventArgs)
+    Public Sub OnRefreshTick(sender As Object, e As EventArgs) Handles _hintTimer.Tick
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -482,11 +482,50 @@ Partial Public NotInheritable Class User_Eurovision
         End If
 
     End Sub
-    Public Sub OnUpdateTick(sender As Object, e As EventArgs)
+    Public Sub OnUpdateTick(sender As Object, e As EventArgs) Handles _countdownTimer.Tick
 
 
         RefreshDisplay(False)
 
+    End Sub
+    ''' <summary>
+    ''' The votes of the country of this round (ItemCatalog.ItemNames(round)): the ten entries it
+    ''' ranks highest, best first, go into _artistNames for 12, 10, 8, 7 ... 1 points. An entry is
+    ''' ranked by its song quality and marketing plus a random share, and no country votes for
+    ''' itself. The first round also sets up the board: every country at 0 points.
+    ''' </summary>
+    Private Sub DisplayVotes(ByVal round As Integer)
+        Dim i As Integer
+        Dim ranks(46) As Long
+        Dim names(46) As String
+        Try
+            If _countryNames(0) = String.Empty Then
+                For i = 0 To 46
+                    _countryNames(i) = ItemCatalog.ItemNames(i)
+                    _entryScores(i) = 0
+                Next i
+            End If
+            For i = 0 To 46
+                names(i) = ItemCatalog.ItemNames(i)
+                If names(i) = String.Empty Or i = round Then
+                    ranks(i) = -1
+                Else
+                    ranks(i) = CLng(Val(ItemCatalog.Offsets(i))) + CLng(Val(ItemCatalog.Priorities(i))) + CLng(ScoreHelpers.RandomBetween(0, 100))
+                End If
+            Next i
+            Array.Sort(ranks, names)
+            Array.Reverse(ranks)
+            Array.Reverse(names)
+            For i = 0 To 9
+                If ranks(i) >= 0 Then
+                    _artistNames(i) = names(i)
+                Else
+                    _artistNames(i) = String.Empty
+                End If
+            Next i
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog("DisplayVotes -> " & ex.Message & " -> " & ex.ToString)
+        End Try
     End Sub
     Private Sub RefreshDisplay(backGround As Boolean)
 
@@ -503,21 +542,21 @@ Partial Public NotInheritable Class User_Eurovision
         Dispatcher.BeginInvoke(New Action(AddressOf loader.LoadImages))
 
     End Sub
-    Private Sub StopHintTimer(sender As Object, e As RoutedEventArgs)
+    Private Sub StopHintTimer(sender As Object, e As RoutedEventArgs) Handles ButtonControl37.Click
         _hintTimer.Stop()
     End Sub
-    Private Sub OnStopClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnStopClicked(sender As Object, e As RoutedEventArgs) Handles ButtonControl38.Click
         _hintTimer.Stop()
     End Sub
     ''' <summary>
     ''' Handles Me.Loaded makes this also run at load, so the interval matches the initial
     ''' selection.
     ''' </summary>
-    Private Sub OnSpeedChanged(sender As Object, e As SelectionChangedEventArgs) Handles Me.Loaded
+    Private Sub OnSpeedChanged(sender As Object, e As SelectionChangedEventArgs) Handles Me.Loaded, speedsComboBox.SelectionChanged
 
         ' Index 0 gives 2 s, 1 gives 1 s, 2 gives 500 ms and 3 gives 250 ms. Any other index keeps
         ' the previous _speedIndex and leaves the interval unchanged.
-        Select Case ComboBoxControl41.SelectedIndex
+        Select Case speedsComboBox.SelectedIndex
             Case 0
                 _speedIndex = 1
             Case 1
@@ -548,7 +587,7 @@ Partial Public NotInheritable Class User_Eurovision
         End If
 
     End Sub
-    Private Sub OnStartClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnStartClicked(sender As Object, e As RoutedEventArgs) Handles finishButton.Click
 
         Dim mainStart As Integer = 0
         Dim giveExtraPoint As Integer = 0
@@ -665,14 +704,14 @@ Partial Public NotInheritable Class User_Eurovision
         End If
 
     End Sub
-    Private Sub ShowFirstPanel(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowFirstPanel(sender As Object, e As RoutedEventArgs) Handles finalScoresButton.Click
 
         SlotCanvas65.Visibility = Visibility.Visible
         CanvasControl47.Visibility = Visibility.Hidden
         SlotCanvas70.Visibility = Visibility.Hidden
 
     End Sub
-    Private Sub ShowSecondPanel(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowSecondPanel(sender As Object, e As RoutedEventArgs) Handles winnerButton.Click
 
         SlotCanvas65.Visibility = Visibility.Hidden
         CanvasControl47.Visibility = Visibility.Visible

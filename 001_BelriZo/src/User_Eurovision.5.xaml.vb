@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_Eurovision
     ''' first and Descriptions only when that finds nothing. Any exception ends the handler and
     ''' leaves whatever was filled so far on screen.
     ''' </summary>
-    Private Sub OnCountrySelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnCountrySelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ComboBoxControl41.SelectionChanged
         Dim docount = 0
         Dim dormo = 0
         Dim maT As Boolean     '<-- If first match in primary EC results.
@@ -357,7 +357,7 @@ ooas:
     ''' <summary>
     ''' Shows the song details button and hides the details canvas.
     ''' </summary>
-    Private Sub ShowResultsPanel(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ShowResultsPanel(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles CloseSongDetailsButton.Click
         SongDetailsButton.Visibility = Windows.Visibility.Visible
         SongDetailsCanvas.Visibility = Windows.Visibility.Hidden
     End Sub
@@ -365,7 +365,7 @@ ooas:
     ''' <summary>
     ''' The reverse of ShowResultsPanel: hides the button and shows the details canvas.
     ''' </summary>
-    Private Sub ShowSummaryPanel(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ShowSummaryPanel(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles SongDetailsButton.Click
         SongDetailsButton.Visibility = Windows.Visibility.Hidden
         SongDetailsCanvas.Visibility = Windows.Visibility.Visible
     End Sub
@@ -376,7 +376,7 @@ ooas:
     ''' ("VectorDown") or SlotCanvas65 ("VectorUp") and returns the text to "Numerator". Any other
     ''' text makes the click do nothing.
     ''' </summary>
-    Private Sub OnViewToggleClicked(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnViewToggleClicked(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles viewArtistsButton.Click
         If TextBlockControl45.Text = "Numerator" Then
             ArtistDetailsButton.Visibility = Windows.Visibility.Visible
             SongDetailsButton.Visibility = Windows.Visibility.Visible
@@ -412,19 +412,9 @@ ooas:
     Friend WithEvents RankLabel As Label
     Friend WithEvents RankCanvas As Canvas
     Friend WithEvents ToggleLabel As Label
-    Friend WithEvents FlagImage As Image
-    Friend WithEvents NameLabel As Label
     Friend WithEvents DetailBorder As Border
     Friend WithEvents DetailCanvas As Canvas
-    Friend WithEvents PreviewImage As Image
-    Friend WithEvents PointsLabel As Label
     Friend WithEvents JuryLabel As Label
-    Friend WithEvents SecondaryImage As Image
-    Friend WithEvents TotalLabel As Label
     Friend WithEvents BonusLabel As Label
-    Friend WithEvents ThumbnailImage As Image
-    Friend WithEvents HeaderLabel As Label
     Friend WithEvents StatusLabel As Label
-    Friend WithEvents BannerImage As Image
-    Friend WithEvents NoteLabel As Label
 End Class

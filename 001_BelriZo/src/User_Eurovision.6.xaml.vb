@@ -34,18 +34,8 @@ Partial Public NotInheritable Class User_Eurovision
     Friend WithEvents votingCount10Label As Label
     Friend WithEvents commentaryCanvas As Canvas
     Friend WithEvents resultsTextBlock As TextBlock
-    Friend WithEvents finalScoresButton As Button
-    Friend WithEvents winnerButton As Button
     Friend WithEvents controlsCanvas As Canvas
-    Friend WithEvents playButton As Button
-    Friend WithEvents pauseButton As Button
-    Friend WithEvents stopButton As Button
-    Friend WithEvents finishButton As Button
-    Friend WithEvents finishExitTextBlock As TextBlock
-    Friend WithEvents speedsComboBox As ComboBox
     Friend WithEvents whichCountryImage As Image
-    Friend WithEvents viewArtistsButton As Button
-    Friend WithEvents topButtonTextBlock As TextBlock
     Friend WithEvents hostedLabel As Label
     Friend WithEvents countryListCanvas As Canvas
     ''' <summary>

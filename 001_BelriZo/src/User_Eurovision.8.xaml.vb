@@ -3,28 +3,16 @@ Imports System.Windows.Controls
 Partial Public NotInheritable Class User_Eurovision
     Inherits UserControl
 
-    ''' <summary>
-    ''' Each country N has a flag _countryNImage, a name _countryNLabel and a companion _labelM with
-    ''' M = 2 × N + 2. For example, country 43 pairs with _label88 and country 47 with _label96.
-    ''' Keep this numbering when adding or renaming countries.
-    ''' </summary>
-    Friend WithEvents _country42Label As Label
-    Friend WithEvents _label86 As Label
     Friend WithEvents _country43Image As Image
     Friend WithEvents _country43Label As Label
-    Friend WithEvents _label88 As Label
     Friend WithEvents _country44Image As Image
     Friend WithEvents _country44Label As Label
-    Friend WithEvents _label90 As Label
     Friend WithEvents _country45Image As Image
     Friend WithEvents _country45Label As Label
-    Friend WithEvents _label92 As Label
     Friend WithEvents _country46Image As Image
     Friend WithEvents _country46Label As Label
-    Friend WithEvents _label94 As Label
     Friend WithEvents _country47Image As Image
     Friend WithEvents _country47Label As Label
-    Friend WithEvents _label96 As Label
     ''' <summary>
     ''' The points labels run from 1 to 47, the same as the highest country index declared here.
     ''' </summary>
@@ -79,7 +67,6 @@ Partial Public NotInheritable Class User_Eurovision
     ''' The winner canvas is followed by its label, flag and where-next label.
     ''' </summary>
     Friend WithEvents _winnerCanvas As Canvas
-    Friend WithEvents _label2 As Label
     Friend WithEvents _winnerLabel As Label
     Friend WithEvents _winnerImage As Image
     Friend WithEvents _whereNextLabel As Label
@@ -90,25 +77,12 @@ Partial Public NotInheritable Class User_Eurovision
     ''' stops selection handling.
     ''' </summary>
     Friend WithEvents _awardsListBox As ListBox
-    ''' <summary>
-    ''' Each _listBoxItemN is declared right before its flag _listCountryNImage, with the same N.
-    ''' </summary>
-    Friend WithEvents _listBoxItem1 As ListBoxItem
     Friend WithEvents _listCountry1Image As Image
-    Friend WithEvents _listBoxItem2 As ListBoxItem
     Friend WithEvents _listCountry2Image As Image
-    Friend WithEvents _listBoxItem3 As ListBoxItem
     Friend WithEvents _listCountry3Image As Image
-    Friend WithEvents _listBoxItem4 As ListBoxItem
     Friend WithEvents _listCountry4Image As Image
-    Friend WithEvents _listBoxItem5 As ListBoxItem
     Friend WithEvents _listCountry5Image As Image
-    Friend WithEvents _listBoxItem6 As ListBoxItem
     Friend WithEvents _listCountry6Image As Image
-    Friend WithEvents _listBoxItem7 As ListBoxItem
     Friend WithEvents _listCountry7Image As Image
-    Friend WithEvents _listBoxItem8 As ListBoxItem
     Friend WithEvents _listCountry8Image As Image
-    Friend WithEvents _listBoxItem9 As ListBoxItem
-
 End Class

@@ -1,6 +1,5 @@
 Partial Public NotInheritable Class User_Eurovision
     Inherits System.Windows.Controls.UserControl
-    Implements System.Windows.Markup.IComponentConnector
 
     ''' <summary>
     ''' WithEvents lets Handles clauses bind to these controls. Assigning a new object to the field
@@ -53,5 +52,4 @@ Partial Public NotInheritable Class User_Eurovision
     Friend WithEvents artistNameLabel As System.Windows.Controls.Label
     Friend WithEvents artistDobLabel As System.Windows.Controls.Label
     Friend WithEvents artistGenderLabel As System.Windows.Controls.Label
-    Friend WithEvents ArtistHeaderLabel As System.Windows.Controls.Label
 End Class

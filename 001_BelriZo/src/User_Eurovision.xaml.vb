@@ -1,9 +1,7 @@
 Imports System.Windows.Threading
 Imports System.ComponentModel
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public NotInheritable Class User_Eurovision
     Inherits System.Windows.Controls.UserControl
-    Implements System.Windows.Markup.IComponentConnector
 
     ''' <summary>
     ''' Boolean fields start False, so the screen starts neither playing nor busy until code sets
