@@ -51,6 +51,7 @@ Partial Public Class User_BookTour
     Dim ProductCodes(2000) As String
     Dim ProductTypes(2000) As String
     Dim ProductPrices(2000) As Long
+    Dim ProductDetails(2000) As String
     Dim AvailableDates(50) As Date
 
     Public Sub New()

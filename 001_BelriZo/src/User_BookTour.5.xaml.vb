@@ -7,17 +7,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Private ProductCategories As String()
 
-    Friend WithEvents listBox05 As ListBox
-    Friend WithEvents listBox07 As ListBox
-    Friend WithEvents courseList As ListBox
-    Friend WithEvents label182 As Label
-    Friend WithEvents label192 As Label
-    Friend WithEvents label202 As Label
-    Friend WithEvents label212 As Label
-    Friend WithEvents label222 As Label
-    Friend WithEvents label232 As Label
-    Friend WithEvents label242 As Label
-    Friend WithEvents label262 As Label
 
     Private Sub RefreshBookLists()
         ' The culture set here stays on the calling thread after this method returns.

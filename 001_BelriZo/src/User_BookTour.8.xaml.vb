@@ -249,14 +249,14 @@ Partial Public Class User_BookTour
 
     ''' <summary>
     ''' Builds the schedule from the first JDate slots. This handler has no Try, so a non-numeric
-    ''' GetCardBorder1.Text, or a JDate above 20 that reaches index 20, raises out of the handler.
+    ''' GetCardBorder1.Content, or a JDate above 20 that reaches index 20, raises out of the handler.
     ''' </summary>
     Private Sub ShowBookingSummary(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs)
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer
-        Dim JDate As Integer = CType(GetCardBorder1.Text, Integer)
+        Dim JDate As Integer = CType(GetCardBorder1.Content, Integer)
         i = 0
         ' Shows one message for each free slot among the first JDate. The schedule is written only
         ' when slot JDate - 1 holds a date, even if earlier slots were free. For example, JDate 3
