@@ -324,4 +324,247 @@ Partial Public NotInheritable Class User_BookTour
         Finally
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The same controls under the Get/Set names some pieces reach them by.
+    ''' </summary>
+    Private Function GetButton02() As System.Windows.Controls.Button
+        Return Button02
+    End Function
+
+    Private Function GetButton03() As System.Windows.Controls.Button
+        Return Button03
+    End Function
+
+    Private Function GetButton28() As System.Windows.Controls.Button
+        Return Button28
+    End Function
+
+    Private Function GetButton68() As System.Windows.Controls.Button
+        Return Button68
+    End Function
+
+    Private Function GetButton69() As System.Windows.Controls.Button
+        Return Button69
+    End Function
+
+    Private Function GetCanvas04() As System.Windows.Controls.Label
+        Return Canvas04
+    End Function
+
+    Private Function SetCanvas04() As System.Windows.Controls.Label
+        Return Canvas04
+    End Function
+
+    Private Function GetCanvas33() As System.Windows.Controls.Canvas
+        Return Canvas33
+    End Function
+
+    Private Function SetCanvas33() As System.Windows.Controls.Canvas
+        Return Canvas33
+    End Function
+
+    Private Function GetCanvas53() As System.Windows.Controls.Canvas
+        Return Canvas53
+    End Function
+
+    Private Function SetCanvas53() As System.Windows.Controls.Canvas
+        Return Canvas53
+    End Function
+
+    Private Function GetCanvas67() As System.Windows.Controls.Canvas
+        Return Canvas67
+    End Function
+
+    Private Function SetCanvas67() As System.Windows.Controls.Canvas
+        Return Canvas67
+    End Function
+
+    Private Function GetCloseButton8() As System.Windows.Controls.Button
+        Return CloseButton8
+    End Function
+
+    Private Function SetComboBox74() As System.Windows.Controls.ComboBox
+        Return ComboBox74
+    End Function
+
+    Private Function SetLabel18() As System.Windows.Controls.Label
+        Return Label18
+    End Function
+
+    Private Function SetLabel19() As System.Windows.Controls.Label
+        Return Label19
+    End Function
+
+    Private Function SetLabel20() As System.Windows.Controls.Label
+        Return Label20
+    End Function
+
+    Private Function SetLabel22() As System.Windows.Controls.Label
+        Return Label22
+    End Function
+
+    Private Function SetLabel23() As System.Windows.Controls.Label
+        Return Label23
+    End Function
+
+    Private Function SetLabel24() As System.Windows.Controls.Label
+        Return Label24
+    End Function
+
+    Private Function SetLabel26() As System.Windows.Controls.Label
+        Return Label26
+    End Function
+
+    Private Function SetListBox07() As System.Windows.Controls.ListBox
+        Return listBox07
+    End Function
+
+    Private Function SetLongUpDown01() As Xceed.Wpf.Toolkit.LongUpDown
+        Return LongUpDown01
+    End Function
+
+    Private Function GetMoveToCompleteButton() As System.Windows.Controls.Button
+        Return MoveToCompleteButton
+    End Function
+
+    Private Function SetNewsBudgetTextBox() As System.Windows.Controls.TextBox
+        Return NewsBudgetTextBox
+    End Function
+
+    Private Function GetNewsBudgetUp() As System.Windows.Controls.Button
+        Return NewsBudgetUp
+    End Function
+
+    Private Function GetPanelCanvas13() As System.Windows.Controls.Label
+        Return PanelCanvas13
+    End Function
+
+    Private Function GetPanelCanvas14() As System.Windows.Controls.Canvas
+        Return PanelCanvas14
+    End Function
+
+    Private Function SetPanelCanvas14() As System.Windows.Controls.Canvas
+        Return PanelCanvas14
+    End Function
+
+    Private Function SetPanelCanvas3() As System.Windows.Controls.Canvas
+        Return PanelCanvas3
+    End Function
+
+    Private Function SetPriceLabel13() As System.Windows.Controls.Label
+        Return PriceLabel13
+    End Function
+
+    Private Function GetPriceLabel20() As System.Windows.Controls.Label
+        Return PriceLabel20
+    End Function
+
+    Private Function GetPriceLabel21() As System.Windows.Controls.Label
+        Return PriceLabel21
+    End Function
+
+    Private Function GetPriceLabel22() As System.Windows.Controls.Label
+        Return PriceLabel22
+    End Function
+
+    Private Function GetPriceLabel23() As System.Windows.Controls.Label
+        Return PriceLabel23
+    End Function
+
+    Private Function GetPriceLabel24() As System.Windows.Controls.Label
+        Return PriceLabel24
+    End Function
+
+    Private Function GetPriceLabel25() As System.Windows.Controls.Label
+        Return PriceLabel25
+    End Function
+
+    Private Function GetPriceLabel26() As System.Windows.Controls.Label
+        Return PriceLabel26
+    End Function
+
+    Private Function GetPriceLabel27() As System.Windows.Controls.Label
+        Return PriceLabel27
+    End Function
+
+    Private Function GetPriceLabel28() As System.Windows.Controls.Label
+        Return PriceLabel28
+    End Function
+
+    Private Function SetSelectButton1() As System.Windows.Controls.Button
+        Return SelectButton1
+    End Function
+
+    Private Function SetSelectButton2() As System.Windows.Controls.Button
+        Return SelectButton2
+    End Function
+
+    Private Function SetSelectButton3() As System.Windows.Controls.Button
+        Return SelectButton3
+    End Function
+
+    Private Function SetSelectButton7() As System.Windows.Controls.Button
+        Return SelectButton7
+    End Function
+
+    Private Function SetSelectButton8() As System.Windows.Controls.Button
+        Return SelectButton8
+    End Function
+
+    Private Function GetTourLabel02() As System.Windows.Controls.Label
+        Return TourLabel02
+    End Function
+
+    Private Function GetTourLabel03() As System.Windows.Controls.Label
+        Return TourLabel03
+    End Function
+
+    Private Function GetTourLabel04() As System.Windows.Controls.Label
+        Return TourLabel04
+    End Function
+
+    Private Function GetTourLabel05() As System.Windows.Controls.Label
+        Return TourLabel05
+    End Function
+
+    Private Function GetTourLabel06() As System.Windows.Controls.Label
+        Return TourLabel06
+    End Function
+
+    Private Function GetTourLabel07() As System.Windows.Controls.Label
+        Return TourLabel07
+    End Function
+
+    Private Function GetTourLabel08() As System.Windows.Controls.Label
+        Return TourLabel08
+    End Function
+
+    Private Function GetTourLabel09() As System.Windows.Controls.Label
+        Return TourLabel09
+    End Function
+
+    Private Function GetTourLabel10() As System.Windows.Controls.Label
+        Return TourLabel10
+    End Function
+
+    Private Function GetTourLabel11() As System.Windows.Controls.Label
+        Return TourLabel11
+    End Function
+
+    Private Function GetTourLabel12() As System.Windows.Controls.Label
+        Return TourLabel12
+    End Function
+
+    Private Function GetTourLabel13() As System.Windows.Controls.Label
+        Return TourLabel13
+    End Function
+
+    Private Function GetTourLabel17() As System.Windows.Controls.Label
+        Return TourLabel17
+    End Function
+
+    Private Function GetWebBudgetUp() As System.Windows.Controls.Button
+        Return WebBudgetUp
+    End Function
 End Class
