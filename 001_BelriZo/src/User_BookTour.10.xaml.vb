@@ -6,7 +6,7 @@ Imports System.Windows.Controls
 Partial Public NotInheritable Class User_BookTour
     Inherits UserControl
 
-    Private Sub ShowCoursePanel(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowCoursePanel(sender As Object, e As RoutedEventArgs) Handles ShowCoursePanelButton.Click
         ' Each handler sets both cultures on the current UI thread so culture-sensitive formatting
         ' and resource lookup follow vi-VN rules. The True argument lets the user's own overrides
         ' of that culture apply.
@@ -36,7 +36,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ResetSessionFirst(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetSessionFirst(sender As Object, e As RoutedEventArgs) Handles bClose5.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -52,7 +52,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ShowSelectedItemDetails(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowSelectedItemDetails(sender As Object, e As SelectionChangedEventArgs) Handles cbx_Hotel1.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -98,7 +98,7 @@ Partial Public NotInheritable Class User_BookTour
 
     End Sub
 
-    Private Sub ApplyFirstSelection(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ApplyFirstSelection(sender As Object, e As SelectionChangedEventArgs) Handles cbx_Hotel1.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
         Try
@@ -122,7 +122,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ApplySecondSelection(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ApplySecondSelection(sender As Object, e As SelectionChangedEventArgs) Handles cbx_RoomHotel1.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ApplyThirdSelection(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ApplyThirdSelection(sender As Object, e As SelectionChangedEventArgs) Handles cbx_MealHotel1.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -165,7 +165,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub EnableFirstOption(sender As Object, e As RoutedEventArgs)
+    Private Sub EnableFirstOption(sender As Object, e As RoutedEventArgs) Handles CheckBoxControl44.Checked
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -181,7 +181,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub DisableFirstOption(sender As Object, e As RoutedEventArgs)
+    Private Sub DisableFirstOption(sender As Object, e As RoutedEventArgs) Handles CheckBoxControl44.Unchecked
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -195,7 +195,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub EnableSecondOption(sender As Object, e As RoutedEventArgs)
+    Private Sub EnableSecondOption(sender As Object, e As RoutedEventArgs) Handles CheckBoxControl45.Checked
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -209,7 +209,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub DisableSecondOption(sender As Object, e As RoutedEventArgs)
+    Private Sub DisableSecondOption(sender As Object, e As RoutedEventArgs) Handles CheckBoxControl45.Unchecked
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -223,7 +223,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub EnableThirdOption(sender As Object, e As RoutedEventArgs)
+    Private Sub EnableThirdOption(sender As Object, e As RoutedEventArgs) Handles CheckBoxControl46.Checked
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -237,7 +237,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub DisableThirdOption(sender As Object, e As RoutedEventArgs)
+    Private Sub DisableThirdOption(sender As Object, e As RoutedEventArgs) Handles CheckBoxControl46.Unchecked
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -251,7 +251,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ShowDefaultPanels(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowDefaultPanels(sender As Object, e As RoutedEventArgs) Handles ShowDefaultPanelsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -273,7 +273,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ResetSessionSecond(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetSessionSecond(sender As Object, e As RoutedEventArgs) Handles bClose6.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -286,7 +286,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub LocateSelectedPlan(sender As Object, e As RoutedEventArgs)
+    Private Sub LocateSelectedPlan(sender As Object, e As RoutedEventArgs) Handles LocateSelectedPlanButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -333,7 +333,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ShowSecondaryPanels(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowSecondaryPanels(sender As Object, e As RoutedEventArgs) Handles ShowSecondaryPanelsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -356,7 +356,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ResetSessionThird(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetSessionThird(sender As Object, e As RoutedEventArgs) Handles bClose7.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
         Try
@@ -368,7 +368,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ResetSessionFourth(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetSessionFourth(sender As Object, e As RoutedEventArgs) Handles bClose8.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -381,7 +381,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ShowTertiaryPanels(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowTertiaryPanels(sender As Object, e As RoutedEventArgs) Handles ShowTertiaryPanelsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ResetAndShowPanels(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetAndShowPanels(sender As Object, e As RoutedEventArgs) Handles ResetAndShowPanelsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -428,7 +428,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub ValidateAndSubmitFilters(sender As Object, e As RoutedEventArgs)
+    Private Sub ValidateAndSubmitFilters(sender As Object, e As RoutedEventArgs) Handles bFilterCapacity.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
         ' There is no Try block here, unlike the other handlers, so an exception raised in this
@@ -506,7 +506,7 @@ Partial Public NotInheritable Class User_BookTour
 
     End Sub
 
-    Private Sub IncreaseAmount(sender As Object, e As RoutedEventArgs)
+    Private Sub IncreaseAmount(sender As Object, e As RoutedEventArgs) Handles IncreaseAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
@@ -523,7 +523,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub DecreaseAmount(sender As Object, e As RoutedEventArgs)
+    Private Sub DecreaseAmount(sender As Object, e As RoutedEventArgs) Handles DecreaseAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 

@@ -24,7 +24,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Derives the four amounts from the top group score and the points rating. It preselects the
     ''' same index in three lists and sets the three extras from the package level.
     ''' </summary>
-    Private Sub RecalculateAmounts(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub RecalculateAmounts(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bAskMarketing.Click
         ' Culture is set first because the Long-to-Text and Text-to-Long conversions in these
         ' handlers follow the thread culture. The setting stays on the UI thread after the handler
         ' returns.
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class User_BookTour
 #End Region 'Recalculating amounts
 
 #Region "keydown/keyup for Hotel/Travel Costs/Foods"
-    Private Sub ResetEmptyFirstAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs)
+    Private Sub ResetEmptyFirstAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl62.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps DiscountTotal in step with the typed text so the step buttons start from it. An
@@ -246,7 +246,7 @@ Partial Public NotInheritable Class User_BookTour
     End Sub
 
 
-    Private Sub FilterFirstAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterFirstAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl62.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If TextBoxControl62.Text = String.Empty Then
@@ -260,7 +260,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub ResetEmptySecondAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs)
+    Private Sub ResetEmptySecondAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl58.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps DiscountAmount in step with the typed text. An emptied box is refilled with the
@@ -273,7 +273,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub FilterSecondAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterSecondAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl58.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If TextBoxControl58.Text = String.Empty Then
@@ -285,7 +285,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub ResetEmptyFourthAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs)
+    Private Sub ResetEmptyFourthAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles NewsBudgetTextBox.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps PenaltyTotal in step with the typed text. An emptied box is refilled with the
@@ -298,7 +298,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub FilterFourthAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterFourthAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles NewsBudgetTextBox.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If SetNewsBudgetTextBox.Text = String.Empty Then
@@ -310,7 +310,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub ResetEmptyThirdAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs)
+    Private Sub ResetEmptyThirdAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl66.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps AdjustmentTotal in step with the typed text. An emptied box is refilled with the
@@ -323,7 +323,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub FilterThirdAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterThirdAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl66.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If TextBoxControl66.Text = String.Empty Then
@@ -341,7 +341,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Raises the first amount by one tiered step, capped at 1,000,000, then refreshes its box and
     ''' the total label.
     ''' </summary>
-    Private Sub IncreaseFirstAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseFirstAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bRadioBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -383,7 +383,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Lowers the first amount by the step of the tier it is currently in, then refreshes its box
     ''' and the total label.
     ''' </summary>
-    Private Sub DecreaseFirstAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseFirstAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bRadioBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -425,7 +425,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Raises the second amount by one tiered step, capped at 250,000. Above 200,000 the step is
     ''' 25,000.
     ''' </summary>
-    Private Sub IncreaseSecondAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseSecondAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bTVBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -457,7 +457,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Lowers the second amount by the step of its current tier. There is no separate tier above
     ''' 200,000, so every value up to 1,000,000 there drops by 25,000.
     ''' </summary>
-    Private Sub DecreaseSecondAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseSecondAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bTVBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -488,7 +488,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Raises the fourth amount with the same tiers and the same 1,000,000 cap as the first.
     ''' </summary>
-    Private Sub IncreaseFourthAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseFourthAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles NewsBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -524,7 +524,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Lowers the fourth amount with the same tiers as the first.
     ''' </summary>
-    Private Sub DecreaseFourthAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseFourthAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles NewsBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -563,7 +563,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Raises the third amount by one tiered step, capped at 500,000. Above 200,000 the step is
     ''' 25,000.
     ''' </summary>
-    Private Sub IncreaseThirdAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseThirdAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles WebBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -595,7 +595,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Lowers the third amount by the step of its current tier, with 25,000 for every value above
     ''' 200,000 up to 1,000,000.
     ''' </summary>
-    Private Sub DecreaseThirdAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseThirdAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles WebBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -624,7 +624,7 @@ Partial Public NotInheritable Class User_BookTour
 
     End Sub
 
-    Private Sub ApplySelectedOption(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs)
+    Private Sub ApplySelectedOption(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bFromMarketing.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

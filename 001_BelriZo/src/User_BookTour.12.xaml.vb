@@ -13,7 +13,7 @@ Partial Public NotInheritable Class User_BookTour
 
 #Region "Peruse Book Trips"
 
-    Private Sub CalculateTourDates(ByVal sender As System.Object, ByVal e As RoutedEventArgs)
+    Private Sub CalculateTourDates(ByVal sender As System.Object, ByVal e As RoutedEventArgs) Handles bAutomateDates.Click
         ' Forces en-US on the calling thread so the "/" in "MM/dd/yy" and the text-to-integer
         ' conversion below follow en-US rules; the setting stays in place after this handler
         ' returns.

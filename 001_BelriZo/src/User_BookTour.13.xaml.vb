@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' price and shows up to twenty names on the choice buttons. Any answer other than Yes leaves
     ''' every array and button as it was.
     ''' </summary>
-    Private Sub OnStartClick(sender As Object, e As RoutedEventArgs)
+    Private Sub OnStartClick(sender As Object, e As RoutedEventArgs) Handles bAutomateLocations.Click
         ' Both cultures are set before longUpDown01.Text is parsed, so CInt below reads the number
         ' under this culture. The setting stays on the UI thread after the handler returns,
         ' because nothing here restores the previous culture.

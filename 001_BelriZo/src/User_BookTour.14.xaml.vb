@@ -9,7 +9,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Sets the starting fee in IntegerUpDownControl09 the first time this handler runs, from
     ''' AverageRating and an age band, with a random raise or cut.
     ''' </summary>
-    Private Sub ApplyPriceAdjustment(sender As Object, e As RoutedEventArgs)
+    Private Sub ApplyPriceAdjustment(sender As Object, e As RoutedEventArgs) Handles bTicketAskmarketing.Click
         ' Changes the culture of the whole current thread, not just this method, and it stays in
         ' force after the method returns.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)

@@ -7,10 +7,6 @@ Partial Public NotInheritable Class User_BookTour
     Friend WithEvents LabelControl28 As System.Windows.Controls.Label
     Friend WithEvents lblMerchStaff As System.Windows.Controls.Label
     Friend WithEvents lblMerchRange As System.Windows.Controls.Label
-    Friend WithEvents bRadioBudgetDown As System.Windows.Controls.Button
-    Friend WithEvents bRadioBudgetUp As System.Windows.Controls.Button
-    Friend WithEvents bTVBudgetDown As System.Windows.Controls.Button
-    Friend WithEvents bTVBudgetUp As System.Windows.Controls.Button
     Friend WithEvents bWebBudgetDown As System.Windows.Controls.Button
 
 End Class

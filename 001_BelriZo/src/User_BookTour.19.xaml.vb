@@ -135,17 +135,7 @@ Partial Public NotInheritable Class User_BookTour
     Friend WithEvents ButtonControl63 As Button
     Friend WithEvents ButtonControl64 As Button
     Friend WithEvents LabelControl65 As Label
-    ''' <summary>
-    ''' Web budget step buttons. They have no text box declared beside them, unlike the news budget,
-    ''' which has NewsBudgetTextBox.
-    ''' </summary>
-    Friend WithEvents WebBudgetDown As Button
     Friend WithEvents Currency3Label As Label
-    ''' <summary>
-    ''' News budget step buttons. They sit beside NewsBudgetTextBox, so a change made with a button
-    ''' and a value typed by hand end up in the same Text.
-    ''' </summary>
-    Friend WithEvents NewsBudgetDown As Button
     Friend WithEvents Currency2Label As Label
     Friend WithEvents CanvasControl22 As Canvas
     Friend WithEvents GoBackButton8 As Button

@@ -187,7 +187,7 @@ Partial Public NotInheritable Class User_BookTour
 
 
     ' display the contact information of the chosen site
-    Private Sub OnTourSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnTourSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles PaymentMethodBox.SelectionChanged
 
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -238,7 +238,7 @@ Partial Public NotInheritable Class User_BookTour
     End Sub
 
     ' display the tour information after select the name/year of tour
-    Private Sub OnDestinationSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnDestinationSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles ComboBox74.SelectionChanged
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -311,7 +311,7 @@ Partial Public NotInheritable Class User_BookTour
     End Sub
 
     ' display the tour information after select the tour in the list
-    Private Sub OnListSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnListSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles listBox07.SelectionChanged
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -487,7 +487,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Book or clear the first day of the week
     ''' <remarks></remarks>
     ''' 
-    Private Sub ToggleBookingDay0(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ToggleBookingDay0(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook1.Click
 
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -578,7 +578,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Book or clear the second day of the week
     ''' <remarks></remarks>
     ''' 
-    Private Sub ToggleBookingDay1(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ToggleBookingDay1(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook2.Click
 
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -651,7 +651,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Book or clear the third day of the week
     ''' <remarks></remarks>
     ''' 
-    Private Sub ToggleBookingDay2(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ToggleBookingDay2(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook3.Click
 
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -723,7 +723,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Book or clear the fourth day of the week
     ''' <remarks></remarks>
     ''' 
-    Private Sub ToggleBookingDay3(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ToggleBookingDay3(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook4.Click
 
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -792,7 +792,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Book or clear the fifth day of the week
     ''' <remarks></remarks>
     ''' 
-    Private Sub ToggleBookingDay4(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ToggleBookingDay4(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook5.Click
 
         'essential the 2 following lines need to be in those of the page otherwise caculture of datagrid display rubbish
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)

@@ -59,17 +59,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblPDate3 As System.Windows.Controls.Label
 
-    Friend WithEvents bTourBook3 As System.Windows.Controls.Button
-
-    Friend WithEvents bTourBook1 As System.Windows.Controls.Button
-
-    Friend WithEvents bTourBook2 As System.Windows.Controls.Button
-
-    Friend WithEvents bTourBook6 As System.Windows.Controls.Button
-
-    Friend WithEvents bTourBook7 As System.Windows.Controls.Button
-
-    Friend WithEvents bTourBook8 As System.Windows.Controls.Button
 
     Friend WithEvents Border5 As System.Windows.Controls.Border
 
@@ -77,7 +66,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblPDate4 As System.Windows.Controls.Label
 
-    Friend WithEvents bTourBook4 As System.Windows.Controls.Button
 
     Friend WithEvents Border6 As System.Windows.Controls.Border
 
@@ -85,7 +73,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblPDate5 As System.Windows.Controls.Label
 
-    Friend WithEvents bTourBook5 As System.Windows.Controls.Button
 
     Friend WithEvents Border7 As System.Windows.Controls.Border
 
@@ -111,21 +98,16 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblPDate9 As System.Windows.Controls.Label
 
-    Friend WithEvents bTourBook9 As System.Windows.Controls.Button
 
     Friend WithEvents Label11 As System.Windows.Controls.Label
 
     Friend WithEvents lblNoofdays As System.Windows.Controls.Label
 
-    Friend WithEvents bClose2 As System.Windows.Controls.Button
 
     Friend WithEvents bNext2 As System.Windows.Controls.Button
 
     Friend WithEvents bGoBack2 As System.Windows.Controls.Button
 
-    Friend WithEvents bTourBack As System.Windows.Controls.Button
-
-    Friend WithEvents bTourForward As System.Windows.Controls.Button
 
     Friend WithEvents Border11 As System.Windows.Controls.Border
 
@@ -133,7 +115,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblPDate10 As System.Windows.Controls.Label
 
-    Friend WithEvents bTourBook10 As System.Windows.Controls.Button
 
     Friend WithEvents Label80 As System.Windows.Controls.Label
 
@@ -155,7 +136,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents Label89 As System.Windows.Controls.Label
 
-    Friend WithEvents bAutomateDates As System.Windows.Controls.Button
 
     Friend WithEvents cLocations As System.Windows.Controls.Canvas
 
@@ -278,49 +258,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents bNext3 As System.Windows.Controls.Button
 
-    Friend WithEvents bBack2 As System.Windows.Controls.Button
-
-    Friend WithEvents bClearall As System.Windows.Controls.Button
-
-    Friend WithEvents BSel1 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel2 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel3 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel4 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel5 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel6 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel7 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel8 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel9 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel10 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel11 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel12 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel13 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel14 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel15 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel16 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel17 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel18 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel19 As System.Windows.Controls.Button
-
-    Friend WithEvents BSel20 As System.Windows.Controls.Button
 
     Friend WithEvents Label93 As System.Windows.Controls.Label
 
@@ -330,9 +267,6 @@ Partial Public NotInheritable Class User_BookTour
     ''' </summary>
     Friend WithEvents LCapFilter As Xceed.Wpf.Toolkit.LongUpDown
 
-    Friend WithEvents bFilterCapacity As System.Windows.Controls.Button
-
-    Friend WithEvents bAutomateLocations As System.Windows.Controls.Button
 
     Friend WithEvents cSupport As System.Windows.Controls.Canvas
 
@@ -377,13 +311,9 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents bClose4 As System.Windows.Controls.Button
 
-    Friend WithEvents bNext4 As System.Windows.Controls.Button
 
     Friend WithEvents bGoBack4 As System.Windows.Controls.Button
 
-    Friend WithEvents bSupAdd As System.Windows.Controls.Button
-
-    Friend WithEvents bSupRemove As System.Windows.Controls.Button
 
     Friend WithEvents cFinish As System.Windows.Controls.Canvas
 
@@ -410,11 +340,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblFin_Ticketprice As System.Windows.Controls.Label
 
-    Friend WithEvents bClose5 As System.Windows.Controls.Button
-
-    Friend WithEvents bComplete As System.Windows.Controls.Button
-
-    Friend WithEvents bGoBack5 As System.Windows.Controls.Button
 
     Friend WithEvents Label90 As System.Windows.Controls.Label
 
@@ -426,9 +351,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents cFirst As System.Windows.Controls.Canvas
 
-    Friend WithEvents bClose1 As System.Windows.Controls.Button
-
-    Friend WithEvents bNext1 As System.Windows.Controls.Button
 
     Friend WithEvents TextBlock1 As System.Windows.Controls.TextBlock
 
@@ -456,7 +378,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents bClose10 As System.Windows.Controls.Button
 
-    Friend WithEvents bNextArrangedates As System.Windows.Controls.Button
 
     Friend WithEvents Label10 As System.Windows.Controls.Label
 
@@ -507,16 +428,10 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblTicketwarning As System.Windows.Controls.Label
 
-    Friend WithEvents bTicketAskmarketing As System.Windows.Controls.Button
 
     Friend WithEvents Cmerchandisers As System.Windows.Controls.Canvas
 
 
-    Friend WithEvents bClose6 As System.Windows.Controls.Button
-
-    Friend WithEvents bnext6 As System.Windows.Controls.Button
-
-    Friend WithEvents bGoback6 As System.Windows.Controls.Button
 
     Friend WithEvents Label28 As System.Windows.Controls.Label
 
@@ -547,9 +462,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents Label50 As System.Windows.Controls.Label
 
-    Friend WithEvents bClose7 As System.Windows.Controls.Button
-
-    Friend WithEvents bFromMarketing As System.Windows.Controls.Button
 
     Friend WithEvents bGoback7 As System.Windows.Controls.Button
 
@@ -600,7 +512,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents lblMarkTotalcost As System.Windows.Controls.Label
 
-    Friend WithEvents bAskMarketing As System.Windows.Controls.Button
 
     ''' <summary>
     ''' These amounts are plain TextBox text. CLng or CInt on empty or non-numeric text throws
@@ -644,9 +555,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents Label54 As System.Windows.Controls.Label
 
-    Friend WithEvents bClose8 As System.Windows.Controls.Button
-
-    Friend WithEvents bMovetoComplete As System.Windows.Controls.Button
 
     Friend WithEvents bGoback8 As System.Windows.Controls.Button
 
