@@ -39,7 +39,6 @@ Partial Public Class User_BookTour
     Dim TaxTotal As Long = 0
     Dim ExtrasTotal As Long = 0
     Dim OtherChargesTotal As Long = 0
-    Dim IsLoaded As Boolean = False
     Dim DiscountTotal As Long = 0
     Dim DiscountAmount As Long = 0
     Dim PenaltyTotal As Long = 0
