@@ -2517,7 +2517,7 @@ Module RecordStore
     Public SpyUserNames(1000) As String
     Public StaffBalances(1000) As Long
     Public StaffBranches(300) As Object
-    Public StaffDates(300) As String
+    Public StaffDates(300) As Date
     Public StaffEmployers(1000) As String
     Public StaffExperience(1000) As Integer
     Public StaffFirstNames(1000) As String
