@@ -552,7 +552,7 @@ Partial Public NotInheritable Class User_Eurovision
     ''' Handles Me.Loaded makes this also run at load, so the interval matches the initial
     ''' selection.
     ''' </summary>
-    Private Sub OnSpeedChanged(sender As Object, e As SelectionChangedEventArgs) Handles Me.Loaded, speedsComboBox.SelectionChanged
+    Private Sub OnSpeedChanged(sender As Object, e As RoutedEventArgs) Handles Me.Loaded, speedsComboBox.SelectionChanged
 
         ' Index 0 gives 2 s, 1 gives 1 s, 2 gives 500 ms and 3 gives 250 ms. Any other index keeps
         ' the previous _speedIndex and leaves the interval unchanged.
