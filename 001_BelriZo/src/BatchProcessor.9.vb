@@ -1,3 +1,7 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Threading
+
 Partial Module BatchProcessor
     ''' <summary>
     ''' The callers read one account's category score under these names, with the same account
@@ -52,10 +56,47 @@ Partial Module BatchProcessor
     End Function
 
     ''' <summary>
-    ''' New game: the name lists are read and the random profiles generated.
+    ''' New game: fills the three name pools the world is generated from, qr and qt (first names,
+    ''' counts qu and qv) and qs (surnames, count qw), from the name lists next to the program.
+    ''' Each line goes into the next slot; lines past a pool's size are dropped.
     ''' </summary>
     Public Sub HelperStoryTypes()
-        LoadNameTables()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        Dim line As String
+        Try
+            RecordStore.qu = 0
+            Using reader As New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "Firstnames.txt")
+                line = reader.ReadLine()
+                Do While line IsNot Nothing And RecordStore.qu <= 3361
+                    RecordStore.qr(RecordStore.qu) = line
+                    RecordStore.qu = RecordStore.qu + 1
+                    line = reader.ReadLine()
+                Loop
+            End Using
+            RecordStore.qv = 0
+            Using reader As New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "FirstnamesTa.txt")
+                line = reader.ReadLine()
+                Do While line IsNot Nothing And RecordStore.qv <= 3905
+                    RecordStore.qt(RecordStore.qv) = line
+                    RecordStore.qv = RecordStore.qv + 1
+                    line = reader.ReadLine()
+                Loop
+            End Using
+            RecordStore.qw = 0
+            Using reader As New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "Surnames.txt")
+                line = reader.ReadLine()
+                Do While line IsNot Nothing And RecordStore.qw <= 7255
+                    RecordStore.qs(RecordStore.qw) = line
+                    RecordStore.qw = RecordStore.qw + 1
+                    line = reader.ReadLine()
+                Loop
+            End Using
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+            line = Nothing
+        End Try
     End Sub
 
     ''' <summary>
