@@ -1,0 +1,120 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports BelriZo
+
+''' <summary>
+''' The game modules' jobs: the new world, a turn's ledgers, the account ledger and a market step.
+''' They share the modules' global state, so they run one after another.
+''' </summary>
+<Collection("BelriZo global state")>
+Public Class BelriZoModulesTests
+
+    Private Shared ReadOnly Base As String = AppDomain.CurrentDomain.BaseDirectory
+
+    ''' <summary>ScoreHelpers.RandomBetween draws from this private generator.</summary>
+    Private Shared Sub SeedRandom(ByVal seed As Integer)
+        GetType(ScoreHelpers).GetField("RandomGenerator", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, New Random(seed))
+    End Sub
+
+    <Fact>
+    Public Sub NewGameNamesItsPeopleFromTheShippedLists()
+        ' The state frmLoadNewgame.CreateDB sets for a Micro world dated 1 July 2011.
+        SeedRandom(6)
+        RecordStore.Now2 = #7/1/2011#
+        ScoreHelpers.LastResultCode = 20110701
+        RecordStore.NumTeams = 799 : RecordStore.NumTeamsStaff = 39 : RecordStore.MaxIndex = 40
+        ScoreHelpers.RecordCountC = 0 : ScoreHelpers.RecordCountD = 799
+        ScoreHelpers.CategoryCountsA(0) = CInt(799 * 69 / 100) + 1 : ScoreHelpers.CategoryCountsA(1) = 0
+        ScoreHelpers.CategoryCountsB(0) = CInt(799 * 16 / 100) : ScoreHelpers.CategoryCountsB(1) = 0
+        ScoreHelpers.CategoryCountsC(0) = CInt(799 * 11 / 100) : ScoreHelpers.CategoryCountsC(1) = 0
+        ScoreHelpers.CategoryCountsD(0) = CInt(799 * 3 / 100) : ScoreHelpers.CategoryCountsD(1) = 0
+        ScoreHelpers.CategoryCountsE(0) = CInt(799 * 1 / 100) : ScoreHelpers.CategoryCountsE(1) = 0
+        RecordStore.ud(0) = Nothing : RecordStore.ue(0) = Nothing
+        For i As Integer = 0 To 9988
+            HostNameTables.HostNames(i) = Nothing
+        Next
+        Dim firstNames As String() = File.ReadAllLines(Base & "Firstnames.txt")
+        Dim altFirstNames As String() = File.ReadAllLines(Base & "FirstnamesTa.txt")
+        Dim surnames As String() = File.ReadAllLines(Base & "Surnames.txt")
+        Dim titles As String() = File.ReadAllLines(Base & Path.Combine("IT", "IT_for_HS.dll"))
+        ' LoadLines names its file the Windows way; here that is one file name with a backslash.
+        If Path.DirectorySeparatorChar <> "\"c Then File.Copy(Base & Path.Combine("IT", "IT_for_HS.dll"), Base & "IT\IT_for_HS.dll", True)
+
+        BatchProcessor.HelperStoryTypes()
+        DataSeeder.LoadLines()
+        ' Populate names the first person, then stops at the birth date, whose separator is a
+        ' hidden string (empty here).
+        Record.Exception(Sub() DataSeeder.Populate())
+
+        Assert.Equal(firstNames.Length, RecordStore.qu)
+        Assert.Equal(altFirstNames.Length, RecordStore.qv)
+        Assert.Equal(surnames.Length, RecordStore.qw)
+        Assert.Equal(titles(0), HostNameTables.HostNames(0))
+        Assert.Equal(titles(9988), HostNameTables.HostNames(9988))
+        Assert.Contains(RecordStore.ud(0), firstNames.Concat(altFirstNames))
+        Assert.Contains(RecordStore.ue(0), surnames)
+    End Sub
+
+    <Fact>
+    Public Sub TurnRollsEachLedgerIntoThePreviousPeriod()
+        RecordStore.MaxIndex = 40
+        RecordStore.Now2 = #8/1/2011#
+        BatchProcessor.AccountCodes(2) = "T2"
+        BatchProcessor.History01(2, 0) = 700 : BatchProcessor.History01(2, 1) = 5 : BatchProcessor.History01(2, 2) = 900
+        BatchProcessor.CostLedger(2, 0) = 300 : BatchProcessor.CostLedger(2, 1) = 0
+        BatchProcessor.GrandTotals(2, 0) = 1000 : BatchProcessor.GrandTotals(2, 2) = 1000
+
+        BatchProcessor.ProcessDailyLedgers()
+
+        Assert.Equal(700L, BatchProcessor.History01(2, 1))
+        Assert.Equal(0L, BatchProcessor.History01(2, 0))
+        Assert.Equal(300L, BatchProcessor.CostLedger(2, 1))
+        Assert.Equal(1000L, BatchProcessor.GrandTotals(2, 1))
+        ' Column 2 is the running total and stays.
+        Assert.Equal(900L, BatchProcessor.History01(2, 2))
+    End Sub
+
+    <Fact>
+    Public Sub PostTransactionChangesTheNamedBalanceAndRefusesUnknownOnes()
+        RecordStore.MaxIndex = 40
+        RecordStore.Now2 = #7/1/2011#
+        RecordStore.GeneralRateA = 5
+        BatchProcessor.AccountCodes(3) = "P3" : BatchProcessor.AccountTypes(3) = "A"
+        BatchProcessor.BalanceTotals(3) = 0 : BatchProcessor.AdjustmentLedger(3, 0) = 0 : BatchProcessor.CostLedger(3, 0) = 0
+        BatchProcessor.AccountCodes(4) = "P4" : BatchProcessor.BalanceTotals(4) = 0
+
+        ' An income category: a 5 percent fee of 250 is 12.5, which rounds to 12.
+        BatchProcessor.PostTransaction("P3", "THEFT SIMPLE COMPOUNDING", 250, String.Empty, "sale")
+        Assert.Equal(238L, BatchProcessor.BalanceTotals(3))
+        Assert.Equal(12L, BatchProcessor.AdjustmentLedger(3, 0))
+        ' A cost category takes the amount off the balance.
+        BatchProcessor.PostTransaction("P3", "TRESPASS SIMPLE COMPOUNDING", 100, String.Empty, "rent")
+        Assert.Equal(138L, BatchProcessor.BalanceTotals(3))
+        Assert.Equal(100L, BatchProcessor.CostLedger(3, 0))
+        ' An unknown category or account posts nothing.
+        BatchProcessor.PostTransaction("P3", "GIFT", 999, String.Empty, "gift")
+        BatchProcessor.PostTransaction("NOBODY", "THEFT SIMPLE COMPOUNDING", 999, String.Empty, "sale")
+        Assert.Equal(138L, BatchProcessor.BalanceTotals(3))
+        Assert.Equal(0L, BatchProcessor.BalanceTotals(4))
+    End Sub
+
+    <Theory>
+    <InlineData(1500000L, 64)>
+    <InlineData(-1500000L, 45)>
+    Public Sub MarketStepPricesEachAccountFromRatingsAndBalance(ByVal balance As Long, ByVal expected As Integer)
+        RecordStore.MaxIndex = 40
+        BatchProcessor.AccountCodes(5) = "M5"
+        ' Ratings worth 18, 8, 25 and 5 points: 56 before the balance.
+        BatchProcessor.IncomeRatings(5) = 55 : BatchProcessor.CreditRatings(5) = 45
+        BatchProcessor.Agility(5) = 72 : BatchProcessor.ExpenseRatings(5) = 33
+        BatchProcessor.BalanceTotals(5) = balance
+        BatchProcessor.UnitSlot5(5) = 0
+
+        EconomyUpdater.RecalculateAllValues()
+
+        ' A balance of 1.5 million adds 8; a debt of 1.5 million takes 20 percent off (44.8 -> 45).
+        Assert.Equal(expected, BatchProcessor.UnitSlot5(5))
+    End Sub
+
+End Class
