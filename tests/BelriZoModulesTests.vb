@@ -7,7 +7,7 @@ Imports BelriZo
 ''' The game modules' jobs: the new world, a turn's ledgers, the account ledger and a market step.
 ''' They share the modules' global state, so they run one after another.
 ''' </summary>
-<Collection("BelriZo global state")>
+<Collection("BelriZo game state")>
 Public Class BelriZoModulesTests
 
     Private Shared ReadOnly Base As String = AppDomain.CurrentDomain.BaseDirectory
