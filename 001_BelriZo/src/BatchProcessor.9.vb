@@ -56,48 +56,48 @@ Partial Module BatchProcessor
     End Function
 
     ''' <summary>
-    ''' New game: fills the three name pools the world is generated from, qr and qt (first names,
-    ''' counts qu and qv) and qs (surnames, count qw), from the name lists next to the program.
-    ''' Each line goes into the next slot; lines past a pool's size are dropped.
+    ''' New game: fills the name pools the world is generated from, from the name lists next to
+    ''' the program: first names (Firstnames.txt and FirstnamesTa.txt) and surnames (Surnames.txt)
+    ''' for the people (qr, qt, qs with counts qu, qv, qw), the managers (Telo, Telu, Fname_s_b with
+    ''' fa, ma, Fname_s) and the profiles (FirstNamesA, FirstNamesB, Surnames with FirstNameCountA,
+    ''' FirstNameCountB, SurnameCount). Each pool takes the lines in order, as many as it holds.
     ''' </summary>
     Public Sub HelperStoryTypes()
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Dim line As String
+        Dim firstNames As String() = Nothing
+        Dim altFirstNames As String() = Nothing
+        Dim surnames As String() = Nothing
         Try
-            RecordStore.qu = 0
-            Using reader As New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "Firstnames.txt")
-                line = reader.ReadLine()
-                Do While line IsNot Nothing And RecordStore.qu <= 3361
-                    RecordStore.qr(RecordStore.qu) = line
-                    RecordStore.qu = RecordStore.qu + 1
-                    line = reader.ReadLine()
-                Loop
-            End Using
-            RecordStore.qv = 0
-            Using reader As New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "FirstnamesTa.txt")
-                line = reader.ReadLine()
-                Do While line IsNot Nothing And RecordStore.qv <= 3905
-                    RecordStore.qt(RecordStore.qv) = line
-                    RecordStore.qv = RecordStore.qv + 1
-                    line = reader.ReadLine()
-                Loop
-            End Using
-            RecordStore.qw = 0
-            Using reader As New StreamReader(AppDomain.CurrentDomain.BaseDirectory & "Surnames.txt")
-                line = reader.ReadLine()
-                Do While line IsNot Nothing And RecordStore.qw <= 7255
-                    RecordStore.qs(RecordStore.qw) = line
-                    RecordStore.qw = RecordStore.qw + 1
-                    line = reader.ReadLine()
-                Loop
-            End Using
+            firstNames = File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory & "Firstnames.txt")
+            altFirstNames = File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory & "FirstnamesTa.txt")
+            surnames = File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory & "Surnames.txt")
+            RecordStore.qu = FillPool(firstNames, RecordStore.qr)
+            RecordStore.qv = FillPool(altFirstNames, RecordStore.qt)
+            RecordStore.qw = FillPool(surnames, RecordStore.qs)
+            RecordStore.fa = FillPool(firstNames, RecordStore.Telo)
+            RecordStore.ma = FillPool(altFirstNames, RecordStore.Telu)
+            RecordStore.Fname_s = FillPool(surnames, RecordStore.Fname_s_b)
+            RecordStore.FirstNameCountA = FillPool(firstNames, RecordStore.FirstNamesA)
+            RecordStore.FirstNameCountB = FillPool(altFirstNames, RecordStore.FirstNamesB)
+            RecordStore.SurnameCount = FillPool(surnames, RecordStore.Surnames)
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            line = Nothing
+            firstNames = Nothing
+            altFirstNames = Nothing
+            surnames = Nothing
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Puts the lines into the pool from slot 0 on, as many as it holds, and returns how many.
+    ''' </summary>
+    Private Function FillPool(ByVal lines As String(), ByVal pool As String()) As Integer
+        Dim count As Integer = Math.Min(lines.Length, pool.Length)
+        Array.Copy(lines, pool, count)
+        Return count
+    End Function
 
     ''' <summary>
     ''' New game: players without a name take one of the generated profiles.
