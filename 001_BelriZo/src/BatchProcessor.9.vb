@@ -1,3 +1,7 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Threading
+
 Partial Module BatchProcessor
     ''' <summary>
     ''' The callers read one account's category score under these names, with the same account
@@ -52,11 +56,48 @@ Partial Module BatchProcessor
     End Function
 
     ''' <summary>
-    ''' New game: the name lists are read and the random profiles generated.
+    ''' New game: fills the name pools the world is generated from, from the name lists next to
+    ''' the program: first names (Firstnames.txt and FirstnamesTa.txt) and surnames (Surnames.txt)
+    ''' for the people (qr, qt, qs with counts qu, qv, qw), the managers (Telo, Telu, Fname_s_b with
+    ''' fa, ma, Fname_s) and the profiles (FirstNamesA, FirstNamesB, Surnames with FirstNameCountA,
+    ''' FirstNameCountB, SurnameCount). Each pool takes the lines in order, as many as it holds.
     ''' </summary>
     Public Sub HelperStoryTypes()
-        LoadNameTables()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
+        Dim firstNames As String() = Nothing
+        Dim altFirstNames As String() = Nothing
+        Dim surnames As String() = Nothing
+        Try
+            firstNames = File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory & "Firstnames.txt")
+            altFirstNames = File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory & "FirstnamesTa.txt")
+            surnames = File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory & "Surnames.txt")
+            RecordStore.qu = FillPool(firstNames, RecordStore.qr)
+            RecordStore.qv = FillPool(altFirstNames, RecordStore.qt)
+            RecordStore.qw = FillPool(surnames, RecordStore.qs)
+            RecordStore.fa = FillPool(firstNames, RecordStore.Telo)
+            RecordStore.ma = FillPool(altFirstNames, RecordStore.Telu)
+            RecordStore.Fname_s = FillPool(surnames, RecordStore.Fname_s_b)
+            RecordStore.FirstNameCountA = FillPool(firstNames, RecordStore.FirstNamesA)
+            RecordStore.FirstNameCountB = FillPool(altFirstNames, RecordStore.FirstNamesB)
+            RecordStore.SurnameCount = FillPool(surnames, RecordStore.Surnames)
+        Catch ex As Exception
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+        Finally
+            firstNames = Nothing
+            altFirstNames = Nothing
+            surnames = Nothing
+        End Try
     End Sub
+
+    ''' <summary>
+    ''' Puts the lines into the pool from slot 0 on, as many as it holds, and returns how many.
+    ''' </summary>
+    Private Function FillPool(ByVal lines As String(), ByVal pool As String()) As Integer
+        Dim count As Integer = Math.Min(lines.Length, pool.Length)
+        Array.Copy(lines, pool, count)
+        Return count
+    End Function
 
     ''' <summary>
     ''' New game: players without a name take one of the generated profiles.
