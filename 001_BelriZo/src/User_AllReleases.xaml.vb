@@ -350,7 +350,7 @@ Public NotInheritable Class User_AllReleases
     ''' weekcount-1 in slot 1 and weekcount-8 in slot 8. The page therefore runs from the latest day
     ''' down to the earliest.
     ''' </summary>
-    Private Sub E_Forward(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BackButton.Click
+    Private Sub E_backwards(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BackButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", True)
         ' Formatting to "dd/MM/yyyy" and converting back drops the time of day. Reading the text
@@ -410,7 +410,7 @@ Public NotInheritable Class User_AllReleases
     ''' upper limit. From 7 it shows days 8 to 15 and leaves weekcount at 15. A back click from
     ''' there shows days 14 down to 7.
     ''' </summary>
-    Private Sub E_backwards(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles ForwardButton.Click
+    Private Sub E_Forward(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles ForwardButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", True)
 
