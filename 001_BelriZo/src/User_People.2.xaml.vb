@@ -43,7 +43,7 @@ Partial Public NotInheritable Class User_People
             GetCanvasSlot35().Items.Clear()
             GetJobCombo().Items.Clear()
 
-            GetProgressBarSlot08().Items.Clear()
+            GetCanvas01().Items.Clear()
 
             ' The three short lists share one layout: a blank entry at index 0, then two decoded
             ' entries at indices 1 and 2. The blank gives the user a visible "nothing picked" row.
@@ -691,5 +691,28 @@ Partial Public NotInheritable Class User_People
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' The lists that PopulateComboBoxes fills: the gender and nationality filters of the celebrity,
+    ''' producer and writer pages.
+    ''' </summary>
+    Private Function GetListBoxSlot19() As ComboBox
+        Return cboCelebrityGender
+    End Function
+    Private Function GetProgressBarSlot08() As ComboBox
+        Return cboCelebrityNationality
+    End Function
+    Private Function GetCanvasSlot76() As ComboBox
+        Return cboProducerGender
+    End Function
+    Private Function GetCanvasSlot35() As ComboBox
+        Return cboProducerNationality
+    End Function
+    Private Function GetJobCombo() As ComboBox
+        Return cboWritersGender
+    End Function
+    Private Function GetCanvas01() As ComboBox
+        Return cboWriterNationality
+    End Function
 
 End Class

@@ -425,7 +425,7 @@ Partial Public NotInheritable Class User_People
     ''' With duplicate names, later records are never shown. A Nothing selection compares equal to
     ''' an empty name slot.
     ''' </summary>
-    Private Sub ShowFirstListDetails(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ShowFirstListDetails(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles FirstComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -542,7 +542,7 @@ Partial Public NotInheritable Class User_People
     ''' <summary>
     ''' The second group has no sub-list, so only labels and bars are reset here.
     ''' </summary>
-    Private Sub ShowSecondListDetails(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ShowSecondListDetails(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetComboBoxSlot38.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 

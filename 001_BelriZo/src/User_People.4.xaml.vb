@@ -9,7 +9,7 @@ Partial Public Class User_People
     ''' Fills the detail labels for the seller picked in lst_people, matching on the name alone.
     ''' </summary>
     Private Sub ShowSelectedPersonDetails(e As Object, _
-                                          [as] As SelectionChangedEventArgs)
+                                          [as] As SelectionChangedEventArgs) Handles lst_people.SelectionChanged
 
         ' Sets the thread culture before any text is built, so the date and number text below
         ' follows it.
@@ -84,7 +84,7 @@ Partial Public Class User_People
     ''' controls; Grid_change and Grid_extra are hidden in every view.
     ''' </summary>
     Private Sub ShowPeopleListView(e As Object, _
-                                   [as] As RoutedEventArgs)
+                                   [as] As RoutedEventArgs) Handles bCelebrities.Click
         FillFirstList(String.Empty, String.Empty)
         BTN_change_income_show.Visibility = Visibility.Hidden
         BTN_viewincomelist.Visibility = Visibility.Visible
@@ -96,7 +96,7 @@ Partial Public Class User_People
 
 
     Private Sub ShowPersonEditView(e As Object, _
-                                   [as] As RoutedEventArgs)
+                                   [as] As RoutedEventArgs) Handles bProducers.Click
         FillSecondList(String.Empty, String.Empty)
         BTN_change_income_show.Visibility = Visibility.Hidden
         BTN_viewincomelist.Visibility = Visibility.Hidden
@@ -107,7 +107,7 @@ Partial Public Class User_People
     End Sub
 
     Private Sub ShowNewPersonView(e As Object, _
-                                  [as] As RoutedEventArgs)
+                                  [as] As RoutedEventArgs) Handles bWriters.Click
         FillThirdList(String.Empty, String.Empty)
         BTN_change_income_show.Visibility = Visibility.Hidden
         BTN_viewincomelist.Visibility = Visibility.Hidden

@@ -15,7 +15,7 @@ Partial Public NotInheritable Class User_People
     ''' two formatted values and five scores from that same index. The five scores are shown both as
     ''' text and as gauge values.
     ''' </summary>
-    Private Sub ShowSelectedDetails(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ShowSelectedDetails(ByVal e As System.Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles cbb_User_P_Manage.SelectionChanged
         ' These settings stay on the UI thread after the handler returns, so all later formatting
         ' on that thread also uses en-GB. Every CStr and FormatNumber call in this handler depends
         ' on them. They run before the Try, so a failure here is not caught or logged by the

@@ -24,7 +24,7 @@ Partial Public NotInheritable Class User_People
     ''' <summary>
     ''' This and the next four methods all make cMain the visible canvas and hide the rest.
     ''' </summary>
-    Private Sub ShowFirstPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowFirstPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bGoBack1.Click
         Me.cMain.Visibility = Visibility.Visible
         Me.cCelebrities.Visibility = Visibility.Hidden
         Me.cProducers.Visibility = Visibility.Hidden
@@ -32,7 +32,7 @@ Partial Public NotInheritable Class User_People
         Me.cCeos.Visibility = Visibility.Hidden
         Me.cPeopleStats.Visibility = Visibility.Hidden
     End Sub
-    Private Sub ShowSecondPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowSecondPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bGoBack2.Click
         Me.cMain.Visibility = Visibility.Visible
         Me.cCelebrities.Visibility = Visibility.Hidden
         Me.cProducers.Visibility = Visibility.Hidden
@@ -40,7 +40,7 @@ Partial Public NotInheritable Class User_People
         Me.cCeos.Visibility = Visibility.Hidden
         Me.cPeopleStats.Visibility = Visibility.Hidden
     End Sub
-    Private Sub ShowThirdPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowThirdPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bGoBack3.Click
         Me.cMain.Visibility = Visibility.Visible
         Me.cCelebrities.Visibility = Visibility.Hidden
         Me.cProducers.Visibility = Visibility.Hidden
@@ -48,7 +48,7 @@ Partial Public NotInheritable Class User_People
         Me.cCeos.Visibility = Visibility.Hidden
         Me.cPeopleStats.Visibility = Visibility.Hidden
     End Sub
-    Private Sub ShowFourthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowFourthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bGoBack4.Click
         Me.cMain.Visibility = Visibility.Visible
         Me.cCelebrities.Visibility = Visibility.Hidden
         Me.cProducers.Visibility = Visibility.Hidden
@@ -56,7 +56,7 @@ Partial Public NotInheritable Class User_People
         Me.cCeos.Visibility = Visibility.Hidden
         Me.cPeopleStats.Visibility = Visibility.Hidden
     End Sub
-    Private Sub ShowFifthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowFifthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bGoBack5.Click
         Me.cMain.Visibility = Visibility.Visible
         Me.cCelebrities.Visibility = Visibility.Hidden
         Me.cProducers.Visibility = Visibility.Hidden
@@ -75,23 +75,23 @@ Partial Public NotInheritable Class User_People
     Private Sub OnSecondFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboCelebrityGender.SelectionChanged
         Call FillFirstList(StringDecoder.GetString(1203256387), CStr(Me.cboCelebrityGender.SelectedItem))
     End Sub
-    Private Sub OnThirdFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnThirdFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboProducerNationality.SelectionChanged
         Call FillSecondList(StringDecoder.GetString(1203256497), CStr(Me.cboProducerNationality.SelectedItem))
     End Sub
-    Private Sub OnFourthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
-        Call FillSecondList(StringDecoder.GetString(1203256387), CStr(Me.cboProducerNationality.SelectedItem))
+    Private Sub OnFourthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboProducerGender.SelectionChanged
+        Call FillSecondList(StringDecoder.GetString(1203256387), CStr(Me.cboProducerGender.SelectedItem))
     End Sub
-    Private Sub OnFifthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnFifthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboWriterNationality.SelectionChanged
         Call FillThirdList(StringDecoder.GetString(1203256497), CStr(Me.cboWriterNationality.SelectedItem))
     End Sub
-    Private Sub OnSixthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
-        Call FillThirdList(StringDecoder.GetString(1203256387), CStr(Me.cboWriterNationality.SelectedItem))
+    Private Sub OnSixthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboWritersGender.SelectionChanged
+        Call FillThirdList(StringDecoder.GetString(1203256387), CStr(Me.cboWritersGender.SelectedItem))
     End Sub
-    Private Sub OnSeventhFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnSeventhFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboCeoNationality.SelectionChanged
         Call FillFourthList(StringDecoder.GetString(1203256497), CStr(Me.cboCeoNationality.SelectedItem))
     End Sub
-    Private Sub OnEighthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
-        Call FillFourthList(StringDecoder.GetString(1203256387), CStr(Me.cboCeoNationality.SelectedItem))
+    Private Sub OnEighthFilterChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboCeoGender.SelectionChanged
+        Call FillFourthList(StringDecoder.GetString(1203256387), CStr(Me.cboCeoGender.SelectedItem))
     End Sub
 
 #Region "計算數量"
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class User_People
             femaleArtists = 0
         End Try
     End Sub
-    Private Sub CountMatchesInFirstList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub CountMatchesInFirstList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboArtistGenres.SelectionChanged
         ' The same culture setup as in LoadStatistics, repeated so the handler does not depend on
         ' LoadStatistics having run first.
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -301,7 +301,7 @@ Partial Public NotInheritable Class User_People
             total = 0
         End Try
     End Sub
-    Private Sub CountMatchesInSecondList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub CountMatchesInSecondList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboBandGenres.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -325,7 +325,7 @@ Partial Public NotInheritable Class User_People
             total = 0
         End Try
     End Sub
-    Private Sub CountMatchesInThirdList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub CountMatchesInThirdList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cboLabelsArtists.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -348,7 +348,7 @@ Partial Public NotInheritable Class User_People
             total = 0
         End Try
     End Sub
-    Private Sub CountMatchesInFourthList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub CountMatchesInFourthList(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles cbolabelsBands.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
