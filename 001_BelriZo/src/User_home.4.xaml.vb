@@ -8,7 +8,7 @@ Partial Public Class User_home
     Inherits System.Windows.Controls.UserControl
 
     'Show news
-    Private Sub RefreshDetailFromFirstSelector()
+    Private Sub RefreshDetailFromFirstSelector() Handles NewsLabel5.MouseLeftButtonDown
         'Set culture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         ' Both cultures are set on every call, so the CType of the item label to Integer always
@@ -72,7 +72,7 @@ Partial Public Class User_home
     ''' Same steps as the first selector, reading the sixth pair of labels; a change to one of the
     ''' four selectors has to be made in all of them.
     ''' </summary>
-    Private Sub RefreshDetailFromSecondSelector()
+    Private Sub RefreshDetailFromSecondSelector() Handles NewsLabel6.MouseLeftButtonDown
         'Set culture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
@@ -115,7 +115,7 @@ Partial Public Class User_home
     ''' <summary>
     ''' Same steps, reading the seventh pair of labels.
     ''' </summary>
-    Private Sub RefreshDetailFromThirdSelector()
+    Private Sub RefreshDetailFromThirdSelector() Handles NewsLabel7.MouseLeftButtonDown
         'Set culture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
@@ -158,7 +158,7 @@ Partial Public Class User_home
     ''' <summary>
     ''' Same steps, reading the eighth pair of labels.
     ''' </summary>
-    Private Sub RefreshDetailFromFourthSelector()
+    Private Sub RefreshDetailFromFourthSelector() Handles NewsLabel8.MouseLeftButtonDown
         'Set culture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
@@ -202,7 +202,7 @@ Partial Public Class User_home
     ''' <summary>
     ''' Wipes every stored entry that is not both noted and marked, then reloads the display.
     ''' </summary>
-    Private Sub ResetAllOnConfirm(ByVal e As Object, ByVal s As RoutedEventArgs)
+    Private Sub ResetAllOnConfirm(ByVal e As Object, ByVal s As RoutedEventArgs) Handles bDeleteAll.Click
         'Set culture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487))
@@ -265,5 +265,53 @@ Partial Public Class User_home
             mystyle = MsgBoxStyle.OkOnly
             response = CType(0, MsgBoxResult)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The controls that the e-mail pane reads through these getters: the four e-mail slots, the
+    ''' text box with its frame and subject line, and the X Factor offer panel.
+    ''' </summary>
+    Private Function GetNewsLabel5() As System.Windows.Controls.Label
+        Return NewsLabel5
+    End Function
+    Private Function GetNewsLabel6() As System.Windows.Controls.Label
+        Return NewsLabel6
+    End Function
+    Private Function GetNewsLabel7() As System.Windows.Controls.Label
+        Return NewsLabel7
+    End Function
+    Private Function GetNewsLabel8() As System.Windows.Controls.Label
+        Return NewsLabel8
+    End Function
+    Private Function GetNewsItemLabel5() As System.Windows.Controls.Label
+        Return NewsItemLabel5
+    End Function
+    Private Function GetNewsItemLabel6() As System.Windows.Controls.Label
+        Return NewsItemLabel6
+    End Function
+    Private Function GetNewsItemLabel7() As System.Windows.Controls.Label
+        Return NewsItemLabel7
+    End Function
+    Private Function GetNewsItemLabel8() As System.Windows.Controls.Label
+        Return NewsItemLabel8
+    End Function
+    Private Function GetDetailTextBox() As System.Windows.Controls.RichTextBox
+        Return txtDisplayEmail
+    End Function
+    Private Function GetNewsCheck1() As System.Windows.Controls.Canvas
+        Return cEmails
+    End Function
+    Private Function GetNewsCheck2() As System.Windows.Controls.Canvas
+        Return CEmails_XFactorOffer1
+    End Function
+    Private Function GetNewsCheck6() As System.Windows.Controls.Label
+        Return lblEmailSubject
+    End Function
+
+    ''' <summary>
+    ''' Rebuilds the eight slots after the entries have changed.
+    ''' </summary>
+    Private Sub RefreshNewsList(ByVal sender As Object, ByVal e As RoutedEventArgs)
+        RefreshItemSlots()
     End Sub
 End Class
