@@ -18,7 +18,7 @@ Partial Public NotInheritable Class User_TopLists
     End Sub
 
     ''' <summary>
-    ''' Fills the ten ranking rows for the page chosen in GetTopListButton01. It reads the arrays
+    ''' Fills the ten ranking rows for the page chosen in TopUsersScrollBar. It reads the arrays
     ''' that LoadEntries filled and sorted, so if that has not run, every slot is Nothing and all
     ''' rows stay blank.
     ''' </summary>
@@ -84,25 +84,25 @@ Partial Public NotInheritable Class User_TopLists
             ' The page number maps to a start index of (page - 1) * 10, so page 3 starts at index
             ' 20 and shows ranks 21 to 30. A value outside 1 to 10 keeps the start at 0, which is
             ' the first page.
-            If GetTopListButton01.Value = 1 Then
+            If TopUsersScrollBar.Value = 1 Then
                 intRecordIndex = 0
-            ElseIf GetTopListButton01.Value = 2 Then
+            ElseIf TopUsersScrollBar.Value = 2 Then
                 intRecordIndex = 10
-            ElseIf GetTopListButton01.Value = 3 Then
+            ElseIf TopUsersScrollBar.Value = 3 Then
                 intRecordIndex = 20
-            ElseIf GetTopListButton01.Value = 4 Then
+            ElseIf TopUsersScrollBar.Value = 4 Then
                 intRecordIndex = 30
-            ElseIf GetTopListButton01.Value = 5 Then
+            ElseIf TopUsersScrollBar.Value = 5 Then
                 intRecordIndex = 40
-            ElseIf GetTopListButton01.Value = 6 Then
+            ElseIf TopUsersScrollBar.Value = 6 Then
                 intRecordIndex = 50
-            ElseIf GetTopListButton01.Value = 7 Then
+            ElseIf TopUsersScrollBar.Value = 7 Then
                 intRecordIndex = 60
-            ElseIf GetTopListButton01.Value = 8 Then
+            ElseIf TopUsersScrollBar.Value = 8 Then
                 intRecordIndex = 70
-            ElseIf GetTopListButton01.Value = 9 Then
+            ElseIf TopUsersScrollBar.Value = 9 Then
                 intRecordIndex = 80
-            ElseIf GetTopListButton01.Value = 10 Then
+            ElseIf TopUsersScrollBar.Value = 10 Then
                 intRecordIndex = 90
             End If
 
@@ -247,11 +247,11 @@ Partial Public NotInheritable Class User_TopLists
                 End If
             Next
 
-            GetTopListButton01.Minimum = 1
+            TopUsersScrollBar.Minimum = 1
             ' In Visual Basic, "/" is floating-point division, so Ceiling rounds partial pages up:
             ' 23 entries give 23 / 10 = 2.3, which becomes 3 pages. Integer division would give 2
             ' and hide the last three entries.
-            GetTopListButton01.Maximum = Math.Ceiling(intRecorded / 10)
+            TopUsersScrollBar.Maximum = Math.Ceiling(intRecorded / 10)
 
             'sort lists
             Array.Sort(_entryScores, _entryLines, ot_TLP)

@@ -7,41 +7,6 @@ Imports System.Windows.Controls.Primitives
 Partial Public NotInheritable Class User_TopLists
     Inherits UserControl
 
-    ''' <summary>
-    ''' Each handler below shows one of ten canvases and hides the other nine. A new panel canvas
-    ''' must be hidden in every handler, or it stays on screen under the others.
-    ''' </summary>
-    Friend WithEvents MainCanvas As Canvas
-    Friend WithEvents PointsCanvas As Canvas
-    Friend WithEvents ListLabel01 As Label
-    ''' <summary>
-    ''' This label is also the marker that ShowFirstPanel checks. While its content is empty, the
-    ''' points list counts as not yet loaded.
-    ''' </summary>
-    Friend WithEvents topPoints_lbl As Label
-    Friend WithEvents ListLabel03 As Label
-    Friend WithEvents ListLabel04 As Label
-    Friend WithEvents ListLabel05 As Label
-    Friend WithEvents ListLabel06 As Label
-    Friend WithEvents ListLabel07 As Label
-    Friend WithEvents ListLabel08 As Label
-    Friend WithEvents ListLabel09 As Label
-    Friend WithEvents ListLabel10 As Label
-    Friend WithEvents ListLabel11 As Label
-    Friend WithEvents ListLabel12 As Label
-    Friend WithEvents ListLabel13 As Label
-    Friend WithEvents ListLabel14 As Label
-    Friend WithEvents ListLabel15 As Label
-    Friend WithEvents ListLabel16 As Label
-    Friend WithEvents ListLabel17 As Label
-    Friend WithEvents ListLabel18 As Label
-    Friend WithEvents ListLabel19 As Label
-    Friend WithEvents ListLabel20 As Label
-    Friend WithEvents ListLabel21 As Label
-    Friend WithEvents ListLabel22 As Label
-    Friend WithEvents ListLabel23 As Label
-    Friend WithEvents ListLabel24 As Label
-    Friend WithEvents ListLabel25 As Label
 
     ''' <summary>
     ''' This is the only handler tied to an event here (Loaded), so the points panel is what appears
@@ -83,7 +48,7 @@ Partial Public NotInheritable Class User_TopLists
     ''' This shows the same panel as ShowFirstPanel but has no empty-label guard, so each click
     ''' reloads the points list.
     ''' </summary>
-    Private Sub ShowSecondPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowSecondPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel2.Click
         ' The thread culture is set again on every click because each loader runs afterwards on
         ' this same thread and formats under it.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -105,7 +70,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowThirdPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowThirdPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel3.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -132,7 +97,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowFourthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowFourthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel4.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -143,7 +108,7 @@ Partial Public NotInheritable Class User_TopLists
             ' TopListLabel193 is the marker here. It must be a label that LoadSolvedTasksList sets
             ' to non-empty text, or the list reloads on every visit.
             If CStr(TopListLabel193.Content) = String.Empty Then
-                LoadSolvedTasksList()
+                FillTopLists()
             End If
             SetTopListCanvas.Visibility = Visibility.Hidden
             CanvasPanel.Visibility = Visibility.Hidden
@@ -156,7 +121,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowFifthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowFifthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel5.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -165,7 +130,7 @@ Partial Public NotInheritable Class User_TopLists
             TopListCanvas012.Visibility = Visibility.Hidden
             ExamTypeCanvas.Visibility = Visibility.Visible
             If CStr(TopListLabel842.Content) = String.Empty Then
-                LoadExamTypeList()
+                LoadTopScorerUsers()
             End If
             SetTopListCanvas.Visibility = Visibility.Hidden
             CanvasPanel.Visibility = Visibility.Hidden
@@ -178,7 +143,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowSixthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowSixthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel6.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -200,7 +165,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowSeventhPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowSeventhPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel7.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -223,7 +188,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowEighthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowEighthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel8.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -248,7 +213,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowNinthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowNinthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel9.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -270,7 +235,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowTenthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowTenthPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel10.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -293,7 +258,7 @@ Partial Public NotInheritable Class User_TopLists
         Finally
         End Try
     End Sub
-    Private Sub ShowEleventhPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowEleventhPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bShowPanel11.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -321,7 +286,7 @@ Partial Public NotInheritable Class User_TopLists
     ''' This handler does not set the culture. ShowPage runs under whatever culture the last panel
     ''' handler left on the UI thread, or under the thread default before any has run.
     ''' </summary>
-    Private Sub OnContentScrolled(ByVal sender As Object, ByVal e As ScrollEventArgs)
+    Private Sub OnContentScrolled(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles TopUsersScrollBar.Scroll
         Try
             ShowPage()
         Catch ex As Exception
