@@ -413,8 +413,8 @@ Partial Public NotInheritable Class User_Charts
 
             ' The scroll range runs from 1 to 10, one step per chart row, and matches the starting
             ' position of 1.
-            ChartsScrollBar.Minimum = 1
-            ChartsScrollBar.Maximum = 10
+            SetScrollBar.Minimum = 1
+            SetScrollBar.Maximum = 10
 
             Call LoadTopTen()
             LoadChartSummary()

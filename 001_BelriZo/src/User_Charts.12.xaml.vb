@@ -16,28 +16,16 @@ Imports System.Text
 Partial Public Class User_Charts
     Inherits System.Windows.Controls.UserControl
 
-    Friend WithEvents MainCanvas As System.Windows.Controls.Canvas
-    Friend WithEvents ScheduleCanvas As System.Windows.Controls.Canvas
-    Friend WithEvents EmailSubjectLabel As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel1 As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel2 As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel3 As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel4 As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel5 As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel6 As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel7 As System.Windows.Controls.Label
-    Friend WithEvents ChartLabel8 As System.Windows.Controls.Label
-    Friend WithEvents SetScrollBar As System.Windows.Controls.Primitives.ScrollBar
 
 
     ''' <summary>
     ''' Clicking or scrolling the bar reloads through LoadCharts3, the same loader the wheel
     ''' handlers use.
     ''' </summary>
-    Private Sub HandleChartsClick(sender As Object, e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub HandleChartsClick(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles SetScrollBar.PreviewMouseLeftButtonUp
         LoadCharts3()
     End Sub
-    Private Sub HandleChartsScroll(sender As Object, e As System.Windows.Controls.Primitives.ScrollEventArgs)
+    Private Sub HandleChartsScroll(sender As Object, e As System.Windows.Controls.Primitives.ScrollEventArgs) Handles SetScrollBar.Scroll
         LoadCharts3()
     End Sub
 
@@ -47,7 +35,7 @@ Partial Public Class User_Charts
     ''' that view's selector and enable all the others, reset the scroll bar to 1, then run that
     ''' view's loader. Adding a view means enabling its selector in every other handler too.
     ''' </summary>
-    Private Sub SelectView1(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView1(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles EmailSubjectLabel.MouseLeftButtonDown
         ' The culture is set before the Try, so a failure here escapes the handler instead of
         ' being logged. Passing True lets the user's regional overrides apply to the named
         ' culture. Both thread cultures stay set after the handler returns, so later code on this
@@ -87,7 +75,7 @@ Partial Public Class User_Charts
         End Try
     End Sub
 
-    Private Sub SelectView2(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView2(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel1.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -112,7 +100,7 @@ Partial Public Class User_Charts
             ' Keep it emty
         End Try
     End Sub
-    Private Sub SelectView3(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView3(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel2.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -137,7 +125,7 @@ Partial Public Class User_Charts
             ' Keep it emty
         End Try
     End Sub
-    Private Sub SelectView4(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView4(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel3.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -163,7 +151,7 @@ Partial Public Class User_Charts
         End Try
 
     End Sub
-    Private Sub SelectView5(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView5(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel4.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -188,7 +176,7 @@ Partial Public Class User_Charts
             ' Keep it emty
         End Try
     End Sub
-    Private Sub SelectView6(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView6(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel5.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -213,7 +201,7 @@ Partial Public Class User_Charts
             ' Keep it emty
         End Try
     End Sub
-    Private Sub SelectView7(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView7(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel6.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -238,7 +226,7 @@ Partial Public Class User_Charts
             ' Keep it emty
         End Try
     End Sub
-    Private Sub SelectView8(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView8(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel7.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -263,7 +251,7 @@ Partial Public Class User_Charts
             ' Keep it emty
         End Try
     End Sub
-    Private Sub SelectView9(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView9(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ChartLabel8.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -290,7 +278,7 @@ Partial Public Class User_Charts
             ' Keep it emty
         End Try
     End Sub
-    Private Sub SelectView10(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SelectView10(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetStatusLabel1.MouseLeftButtonDown
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -320,7 +308,7 @@ Partial Public Class User_Charts
     ''' Sets the same pair of RecordStore skip fields as a successful match in SelectMatchingEntry,
     ''' but with a different name string and without touching DataFileImporter.
     ''' </summary>
-    Private Sub MarkSelectionChanged(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub MarkSelectionChanged(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles releaseCalendarButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -336,7 +324,7 @@ Partial Public Class User_Charts
     ''' <summary>
     ''' Reloads through LoadTopTen, the view 1 loader, whatever view _chartIndex holds.
     ''' </summary>
-    Private Sub ReloadCurrentView(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ReloadCurrentView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ReloadButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -353,38 +341,38 @@ Partial Public Class User_Charts
 
 #Region "Mouse events"
 
-    Private Sub CopyLabel1ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel1ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel43.MouseRightButtonDown
         ' Passing True keeps the copied content on the clipboard after the application exits.
         ' Content that is Nothing makes SetDataObject throw, and none of the copy handlers catch
         ' it.
         Clipboard.SetDataObject(GetStatusLabel43.Content, True)
 
     End Sub
-    Private Sub CopyLabel2ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel2ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel44.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel44.Content, True)
     End Sub
-    Private Sub CopyLabel3ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel3ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel45.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel45.Content, True)
     End Sub
-    Private Sub CopyLabel4ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel4ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel46.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel46.Content, True)
     End Sub
-    Private Sub CopyLabel5ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel5ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel47.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel47.Content, True)
     End Sub
-    Private Sub CopyLabel6ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel6ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel48.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel48.Content, True)
     End Sub
-    Private Sub CopyLabel7ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel7ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel49.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel49.Content, True)
     End Sub
-    Private Sub CopyLabel8ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel8ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel50.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel50.Content, True)
     End Sub
-    Private Sub CopyLabel9ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel9ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel51.MouseRightButtonDown
         Clipboard.SetDataObject(GetStatusLabel51.Content, True)
     End Sub
-    Private Sub CopyLabel10ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub CopyLabel10ToClipboard(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles Artist10Label.MouseRightButtonDown
         ' The tenth entry is read from Artist10Label and not from a GetStatusLabel; SearchLabel10
         ' uses the same label.
         Clipboard.SetDataObject(Artist10Label.Content, True)
@@ -464,36 +452,36 @@ Partial Public Class User_Charts
 
     End Sub
 
-    Private Sub SearchLabel1(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel1(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel43.MouseLeftButtonDown
         ' CStr of label content that is Nothing gives "", which SelectMatchingEntry never matches,
         ' so clicking a blank entry clears BoolFlagTwo.
         SelectMatchingEntry(CStr(GetStatusLabel43.Content))
     End Sub
-    Private Sub SearchLabel2(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel2(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel44.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel44.Content))
     End Sub
-    Private Sub SearchLabel3(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel3(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel45.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel45.Content))
     End Sub
-    Private Sub SearchLabel4(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel4(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel46.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel46.Content))
     End Sub
-    Private Sub SearchLabel5(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel5(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel47.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel47.Content))
     End Sub
-    Private Sub SearchLabel6(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel6(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel48.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel48.Content))
     End Sub
-    Private Sub SearchLabel7(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel7(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel49.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel49.Content))
     End Sub
-    Private Sub SearchLabel8(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel8(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel50.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel50.Content))
     End Sub
-    Private Sub SearchLabel9(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel9(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles GetStatusLabel51.MouseLeftButtonDown
         SelectMatchingEntry(CStr(GetStatusLabel51.Content))
     End Sub
-    Private Sub SearchLabel10(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
+    Private Sub SearchLabel10(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles Artist10Label.MouseLeftButtonDown
         SelectMatchingEntry(CStr(Artist10Label.Content))
     End Sub
 
@@ -504,7 +492,7 @@ Partial Public Class User_Charts
     ''' <summary>
     ''' Wheel up (a positive Delta) jumps to Minimum; wheel down or a zero Delta jumps to Maximum.
     ''' </summary>
-    Private Sub HandleScrollWheelExtent(ByVal sender As Object, ByVal e As System.Windows.Input.MouseWheelEventArgs)
+    Private Sub HandleScrollWheelExtent(ByVal sender As Object, ByVal e As System.Windows.Input.MouseWheelEventArgs) Handles SetScrollBar.MouseWheel
         Try
             If e.Delta > 0 Then
                 SetScrollBar.Value = SetScrollBar.Minimum
@@ -523,7 +511,7 @@ Partial Public Class User_Charts
     ''' 1. WPF keeps Value within Minimum and Maximum, so stepping past an end leaves it at that
     ''' end, and LoadCharts3 still runs.
     ''' </summary>
-    Private Sub HandleScrollWheelStep(ByVal sender As Object, ByVal e As System.Windows.Input.MouseWheelEventArgs)
+    Private Sub HandleScrollWheelStep(ByVal sender As Object, ByVal e As System.Windows.Input.MouseWheelEventArgs) Handles ScheduleCanvas.MouseWheel
         Try
             If e.Delta > 0 Then
                 SetScrollBar.Value -= 1

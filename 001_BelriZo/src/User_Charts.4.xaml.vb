@@ -25,8 +25,8 @@ Partial Public NotInheritable Class User_Charts
 
         Try
             ' The pager range is reset to 1 to 4 on every load, before any chart data is read.
-            Pagination.Minimum = 1
-            Pagination.Maximum = 4
+            SetScrollBar.Minimum = 1
+            SetScrollBar.Maximum = 4
 
             ' Covers indexes 0 to 2000 inclusive, 2001 entries, so the RecordStore arrays read
             ' here must be at least that long. Empty slots are copied too and take part in the

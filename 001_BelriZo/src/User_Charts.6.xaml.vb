@@ -24,8 +24,8 @@ Partial Public NotInheritable Class User_Charts
         Dim i As Integer = 0
         Dim NumComp As New LegacyRecordTables.ReverseCaseInsensitiveComparer
         Try
-            Loading.Minimum = 1
-            Loading.Maximum = 4
+            SetScrollBar.Minimum = 1
+            SetScrollBar.Maximum = 4
             ' Indices 0 to 2000 must exist in every RecordStore array read here. A shorter array
             ' throws, which ends the whole method in the Catch. Rows not yet filled then keep
             ' their earlier content.

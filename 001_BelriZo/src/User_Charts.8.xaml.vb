@@ -29,8 +29,8 @@ Partial Public Class User_Charts
         ' first ten entries.
         Dim myComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
         Try
-            ProgressScrollBar.Minimum = 1
-            ProgressScrollBar.Maximum = 4
+            SetScrollBar.Minimum = 1
+            SetScrollBar.Maximum = 4
             ' The RecordStore arrays must hold at least 2001 entries. A shorter array throws
             ' IndexOutOfRangeException here, and the catch below leaves every chart row unchanged
             ' because no label has been touched yet.
