@@ -38,7 +38,7 @@ Partial Public NotInheritable Class User_SingleStart
     ''' from index 0 to UnitUpperBound, then sorts them. Entries matching no unit are dropped, and
     ''' repeated entries stay repeated.
     ''' </summary>
-    Private Sub RebuildSelectionList(sender As Object, e As RoutedEventArgs)
+    Private Sub RebuildSelectionList(sender As Object, e As RoutedEventArgs) Handles RebuildSelectionListButton.Click
         ' Both cultures are set on the current thread before any work, so the culture-sensitive
         ' sort and CStr number text follow the named culture, not the machine's setting. True lets
         ' user overrides apply when it matches the user's own culture.
@@ -92,7 +92,7 @@ Partial Public NotInheritable Class User_SingleStart
     ''' Keeps the same entries as RebuildSelectionList, but the list comes back in descending order
     ''' and shows at most 3001 entries.
     ''' </summary>
-    Private Sub RebuildSlottedList(sender As Object, e As RoutedEventArgs)
+    Private Sub RebuildSlottedList(sender As Object, e As RoutedEventArgs) Handles RebuildSlottedListButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -166,7 +166,7 @@ Partial Public NotInheritable Class User_SingleStart
         End Try
     End Sub
 
-    Private Sub SubmitScore(sender As Object, e As RoutedEventArgs)
+    Private Sub SubmitScore(sender As Object, e As RoutedEventArgs) Handles SubmitScoreButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -223,7 +223,7 @@ Partial Public NotInheritable Class User_SingleStart
         End Try
     End Sub
 
-    Private Sub ResetSession(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetSession(sender As Object, e As RoutedEventArgs) Handles ResetSessionButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -261,39 +261,39 @@ Partial Public NotInheritable Class User_SingleStart
     ''' <summary>
     ''' All eight choice handlers make the same call. Which choice was clicked is not passed on.
     ''' </summary>
-    Private Sub OnChoice1Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice1Click(sender As Object, e As RoutedEventArgs) Handles NaCheckBox.Checked
         FillFilteredList()
     End Sub
 
-    Private Sub OnChoice2Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice2Click(sender As Object, e As RoutedEventArgs) Handles NaCheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub OnChoice3Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice3Click(sender As Object, e As RoutedEventArgs) Handles UkCheckBox.Checked
         FillFilteredList()
     End Sub
 
-    Private Sub OnChoice4Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice4Click(sender As Object, e As RoutedEventArgs) Handles UkCheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub OnChoice5Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice5Click(sender As Object, e As RoutedEventArgs) Handles EuropeCheckBox.Checked
         FillFilteredList()
     End Sub
 
-    Private Sub OnChoice6Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice6Click(sender As Object, e As RoutedEventArgs) Handles EuropeCheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub OnChoice7Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice7Click(sender As Object, e As RoutedEventArgs) Handles AsiaCheckBox.Checked
         FillFilteredList()
     End Sub
 
-    Private Sub OnChoice8Click(sender As Object, e As RoutedEventArgs)
+    Private Sub OnChoice8Click(sender As Object, e As RoutedEventArgs) Handles AsiaCheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub PurchaseItem(sender As Object, e As RoutedEventArgs)
+    Private Sub PurchaseItem(sender As Object, e As RoutedEventArgs) Handles PurchaseItemButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -333,7 +333,7 @@ Partial Public NotInheritable Class User_SingleStart
         End Try
     End Sub
 
-    Private Sub CheckItemAvailability(sender As Object, e As RoutedEventArgs)
+    Private Sub CheckItemAvailability(sender As Object, e As RoutedEventArgs) Handles CheckItemAvailabilityButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -365,7 +365,7 @@ Partial Public NotInheritable Class User_SingleStart
         End Try
     End Sub
 
-    Private Sub ApplyLevelVisibility(sender As Object, e As RoutedEventArgs)
+    Private Sub ApplyLevelVisibility(sender As Object, e As RoutedEventArgs) Handles ApplyLevelVisibilityButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class User_SingleStart
     ''' <summary>
     ''' Same steps as ApplyLevelVisibility.
     ''' </summary>
-    Private Sub ApplyLevelVisibilityOnLoad(sender As Object, e As RoutedEventArgs)
+    Private Sub ApplyLevelVisibilityOnLoad(sender As Object, e As RoutedEventArgs) Handles ApplyLevelVisibilityOnLoadButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -433,7 +433,7 @@ Partial Public NotInheritable Class User_SingleStart
         End Try
     End Sub
 
-    Private Sub ShowSelectedDetails(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowSelectedDetails(sender As Object, e As SelectionChangedEventArgs) Handles StudioList.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -464,7 +464,7 @@ Partial Public NotInheritable Class User_SingleStart
         End Try
     End Sub
 
-    Private Sub ToggleDisplayMode(sender As Object, e As RoutedEventArgs)
+    Private Sub ToggleDisplayMode(sender As Object, e As RoutedEventArgs) Handles ToggleDisplayModeButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 

@@ -46,7 +46,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub ShowStartPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ShowStartPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShowStartPanelButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -85,7 +85,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub ShowDetailPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ShowDetailPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShowDetailPanelButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub ShowMainPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ShowMainPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShowMainPanelButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -185,7 +185,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub ShowListPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ShowListPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShowListPanelButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -226,7 +226,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub RefreshPanelState(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub RefreshPanelState(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles RefreshPanelStateButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -280,7 +280,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub AccumulateTotal(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub AccumulateTotal(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles AccumulateTotalButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -570,7 +570,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub ShowHomePanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ShowHomePanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShowHomePanelButton.Click
 
         Try
 
@@ -604,7 +604,7 @@ Partial Public NotInheritable Class User_SingleStart
 
     End Sub
 
-    Private Sub OnItemSelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnItemSelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ListBoxSlot12.SelectionChanged
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)

@@ -16,7 +16,7 @@ Partial Public Class User_SingleStart
 
 #Region "ORDINA SUBJECT || CLICK"
 
-    Private Sub SortFirstListAscending(sender As Object, e As RoutedEventArgs)
+    Private Sub SortFirstListAscending(sender As Object, e As RoutedEventArgs) Handles SortFirstListAscendingButton.Click
 
         ' The thread culture is set on entry to each handler because CStr conversions and
         ' culture-aware string sorting below depend on it.
@@ -201,7 +201,7 @@ Partial Public Class User_SingleStart
 
 #Region "ORDINA SUBJECT DECRESCENTE || CLICK"
 
-    Private Sub SortFirstListDescending(sender As Object, e As RoutedEventArgs)
+    Private Sub SortFirstListDescending(sender As Object, e As RoutedEventArgs) Handles SortFirstListDescendingButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -370,7 +370,7 @@ Partial Public Class User_SingleStart
 
 #Region "AZIONI CTRL crescente || CLICK"
 
-    Private Sub SortNamesAlphabetically(sender As Object, e As RoutedEventArgs)
+    Private Sub SortNamesAlphabetically(sender As Object, e As RoutedEventArgs) Handles SortNamesAlphabeticallyButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -444,7 +444,7 @@ Partial Public Class User_SingleStart
 
 #Region "AZIONI CTRL decrescente || CLICK"
 
-    Private Sub SortNamesIntoSlots(sender As Object, e As RoutedEventArgs)
+    Private Sub SortNamesIntoSlots(sender As Object, e As RoutedEventArgs) Handles SortNamesIntoSlotsButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -574,7 +574,7 @@ Partial Public Class User_SingleStart
 
 #Region "AVVIO || CLICK"
 
-    Private Sub ConfirmAmount(sender As Object, e As RoutedEventArgs)
+    Private Sub ConfirmAmount(sender As Object, e As RoutedEventArgs) Handles ConfirmAmountButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -670,7 +670,7 @@ Partial Public Class User_SingleStart
 
 #Region "SELEZIONE || SELECTIONCHANGED"
 
-    Private Sub OnItemSelectionChanged2(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnItemSelectionChanged2(sender As Object, e As SelectionChangedEventArgs) Handles ListBoxSlot60.SelectionChanged
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -729,7 +729,7 @@ Partial Public Class User_SingleStart
 
 #Region "ORDINA crescente || CLICK"
 
-    Private Sub SortSecondListAscending(sender As Object, e As RoutedEventArgs)
+    Private Sub SortSecondListAscending(sender As Object, e As RoutedEventArgs) Handles SortSecondListAscendingButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -838,7 +838,7 @@ Partial Public Class User_SingleStart
 
 #Region "ORDINA decrescente || CLICK"
 
-    Private Sub SortSecondListDescending(sender As Object, e As RoutedEventArgs)
+    Private Sub SortSecondListDescending(sender As Object, e As RoutedEventArgs) Handles SortSecondListDescendingButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)

@@ -32,7 +32,7 @@ Partial Public NotInheritable Class User_SingleStart
     ''' Validates the selections and the balance, then rewrites the first matching record, posts the
     ''' fee, applies Deduction and credits any award, in that order.
     ''' </summary>
-    Private Sub OnSubmitClick(sender As Object, e As RoutedEventArgs)
+    Private Sub OnSubmitClick(sender As Object, e As RoutedEventArgs) Handles SubmitButton.Click
 
         ' The culture set here stays on the UI thread after the handler returns. It governs the
         ' implicit number-to-text conversions in the concatenations below. Passing True honours
@@ -312,7 +312,7 @@ Partial Public NotInheritable Class User_SingleStart
     ''' <summary>
     ''' Raises the same refresh flags the submit paths set and changes no control on this screen.
     ''' </summary>
-    Private Sub OnResetClick(sender As Object, e As RoutedEventArgs)
+    Private Sub OnResetClick(sender As Object, e As RoutedEventArgs) Handles ResetButton.Click
         RecordStore.refresh = StringDecoder.GetString(1203310405)
         RecordStore.RefreshYN = True
     End Sub
@@ -321,7 +321,7 @@ Partial Public NotInheritable Class User_SingleStart
     ''' Rebuilds ListBoxSlot12 ordered by each token's ComputePremium value. Entries with a
     ''' non-positive premium, or whose text matches no token, are dropped.
     ''' </summary>
-    Private Sub OnRefreshClick(sender As Object, e As RoutedEventArgs)
+    Private Sub OnRefreshClick(sender As Object, e As RoutedEventArgs) Handles RefreshButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 

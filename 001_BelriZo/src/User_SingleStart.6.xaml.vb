@@ -6,7 +6,7 @@ Imports System.Windows.Controls
 Partial Public NotInheritable Class User_SingleStart
     Inherits UserControl
 
-    Private Sub RebuildSelectedList(e As Object, as1 As RoutedEventArgs)
+    Private Sub RebuildSelectedList(e As Object, as1 As RoutedEventArgs) Handles RebuildSelectedListButton.Click
         ' Every handler sets the thread culture and UI culture on entry, with user overrides
         ' allowed, so the ToUpper matching, CStr conversions, sorting and number formatting below
         ' follow that culture rather than whatever the thread had before.
@@ -58,7 +58,7 @@ Partial Public NotInheritable Class User_SingleStart
             List1 = Nothing                     '--> Liste 1
         End Try
     End Sub
-    Private Sub CompactSelectionSlots(e As Object, as1 As RoutedEventArgs)
+    Private Sub CompactSelectionSlots(e As Object, as1 As RoutedEventArgs) Handles CompactSelectionSlotsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim i As Integer = 0                    '--> Compteur
@@ -125,13 +125,13 @@ Suiv1:
             List2 = Nothing                     '--> Liste 2
         End Try
     End Sub
-    Private Sub SetPendingFlag(e As Object, as1 As RoutedEventArgs)
+    Private Sub SetPendingFlag(e As Object, as1 As RoutedEventArgs) Handles SetPendingFlagButton.Click
         ' Always stores the same decoded value and raises the flag; nothing in this screen lowers
         ' it.
         RecordStore.PendingValue = StringDecoder.GetString(1203310405)
         RecordStore.PendingFlag = True
     End Sub
-    Private Sub FillCandidateItems(e As Object, as1 As RoutedEventArgs)
+    Private Sub FillCandidateItems(e As Object, as1 As RoutedEventArgs) Handles FillCandidateItemsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim i As Integer = 0                    '--> Compteur
@@ -221,7 +221,7 @@ Suiv1:
             Cle2 = Nothing                      '--> Comparer
         End Try
     End Sub
-    Private Sub FilterItemsByCode(e As Object, as1 As RoutedEventArgs)
+    Private Sub FilterItemsByCode(e As Object, as1 As RoutedEventArgs) Handles FilterItemsByCodeButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim i As Integer = 0                    '--> Compteur
@@ -245,31 +245,31 @@ Suiv1:
     ''' <summary>
     ''' All eight action buttons do the same thing and run PopulateCheckedItems.
     ''' </summary>
-    Private Sub OnActionButton1Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton1Click(e As Object, as1 As RoutedEventArgs) Handles ProducerNaCheckBox.Checked
         PopulateCheckedItems()
     End Sub
-    Private Sub OnActionButton2Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton2Click(e As Object, as1 As RoutedEventArgs) Handles ProducerNaCheckBox.Unchecked
         PopulateCheckedItems()
     End Sub
-    Private Sub OnActionButton3Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton3Click(e As Object, as1 As RoutedEventArgs) Handles ProducerUkCheckBox.Checked
         PopulateCheckedItems()
     End Sub
-    Private Sub OnActionButton4Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton4Click(e As Object, as1 As RoutedEventArgs) Handles ProducerUkCheckBox.Unchecked
         PopulateCheckedItems()
     End Sub
-    Private Sub OnActionButton5Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton5Click(e As Object, as1 As RoutedEventArgs) Handles ProducerEuropeCheckBox.Checked
         PopulateCheckedItems()
     End Sub
-    Private Sub OnActionButton6Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton6Click(e As Object, as1 As RoutedEventArgs) Handles ProducerEuropeCheckBox.Unchecked
         PopulateCheckedItems()
     End Sub
-    Private Sub OnActionButton7Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton7Click(e As Object, as1 As RoutedEventArgs) Handles ProducerAsiaCheckBox.Checked
         PopulateCheckedItems()
     End Sub
-    Private Sub OnActionButton8Click(e As Object, as1 As RoutedEventArgs)
+    Private Sub OnActionButton8Click(e As Object, as1 As RoutedEventArgs) Handles ProducerAsiaCheckBox.Unchecked
         PopulateCheckedItems()
     End Sub
-    Private Sub ShowSelectedPageDetails(e As Object, as1 As SelectionChangedEventArgs)
+    Private Sub ShowSelectedPageDetails(e As Object, as1 As SelectionChangedEventArgs) Handles ProducerList.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim i As Integer = 0                    '--> Compteur
@@ -296,7 +296,7 @@ Suiv1:
             i = 0                               '--> Compteur
         End Try
     End Sub
-    Private Sub ConfirmAndApplySelection(e As Object, as1 As RoutedEventArgs)
+    Private Sub ConfirmAndApplySelection(e As Object, as1 As RoutedEventArgs) Handles ConfirmAndApplySelectionButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim Ctrl As String = String.Empty       '--> Stock
@@ -348,7 +348,7 @@ Suiv1:
             Reponse = Nothing                   '--> Réponse
         End Try
     End Sub
-    Private Sub ValidateAndApplyAmount(e As Object, as1 As RoutedEventArgs)
+    Private Sub ValidateAndApplyAmount(e As Object, as1 As RoutedEventArgs) Handles ValidateAndApplyAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim i As Integer = 0                    '--> Compteur
@@ -433,7 +433,7 @@ Suiv1:
             Ctrl2 = 0                           '--> Stock
         End Try
     End Sub
-    Private Sub ResetPanelVisibility(e As Object, as1 As RoutedEventArgs)
+    Private Sub ResetPanelVisibility(e As Object, as1 As RoutedEventArgs) Handles ResetPanelVisibilityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Try                                           '--> Essayer
@@ -465,16 +465,4 @@ Suiv1:
     End Sub
 
     Friend WithEvents ThisPage As User_SingleStart
-    Friend WithEvents MainCanvas As Canvas
-    Friend WithEvents ResultList As Label
-    Friend WithEvents CandidateList As Label
-    Friend WithEvents SecondaryPanel As Label
-    Friend WithEvents PrimaryProgress As Label
-    Friend WithEvents DetailPanelA As Label
-    Friend WithEvents DetailPanelB As Label
-    Friend WithEvents SelectSongCommercialLabel As Label
-    Friend WithEvents DetailPanelC As Label
-    Friend WithEvents DetailLabelD As Label
-    Friend WithEvents DetailLabelE As Label
-    Friend WithEvents SelectWritersLabel As Label
 End Class
