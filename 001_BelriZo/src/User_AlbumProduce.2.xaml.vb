@@ -702,7 +702,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
     '**************** inserimento commerciali in lista random **************************************
-    Private Sub OnSourceItemAdded(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnSourceItemAdded(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SourceItemAddedButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True) ' necessario perchè il thread viene eseguito sulla ui
         Dim counter As Integer = 0
@@ -729,7 +729,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
     ' stesso discorso per i jingle
-    Private Sub OnOtherItemAdded(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnOtherItemAdded(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles OtherItemAddedButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True) ' necessario perchè il thread viene eseguito sulla ui
         Dim counter As Integer = 0

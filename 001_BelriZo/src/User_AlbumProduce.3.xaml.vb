@@ -10,7 +10,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' Moves the selected AlbumTitleBox title into the single list when it matches a Queue entry,
     ''' and lowers the count shown on ActionButton4.
     ''' </summary>
-    Private Sub MoveSelectedItem(sender As Object, e As RoutedEventArgs)
+    Private Sub MoveSelectedItem(sender As Object, e As RoutedEventArgs) Handles MoveSelectedItemButton.Click
         ' This sets the culture of the UI thread itself, so it lasts into later handlers. True
         ' lets the user's regional overrides apply to that culture.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -57,7 +57,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' an album with that name exists for the label. e2 is set when the single already sits in one
     ''' of that label's albums. e1 records that either was found.
     ''' </summary>
-    Private Sub ShowSelectedDetails(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowSelectedDetails(sender As Object, e As SelectionChangedEventArgs) Handles cmbAlbumProFirstSingleName.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i, x, k, SplitCount As Integer
@@ -265,7 +265,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' Fills the short detail labels for the release picked in GenreComboBox, using fields 0, 20,
     ''' 22 and 24 of the first matching record.
     ''' </summary>
-    Private Sub ShowBriefDetails(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub ShowBriefDetails(sender As Object, e As SelectionChangedEventArgs) Handles GenreComboBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i, x As Integer
@@ -404,7 +404,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' <summary>
     ''' Switches to the list view after PopulateListBoxes refills the lists.
     ''' </summary>
-    Private Sub ShowListView(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowListView(sender As Object, e As RoutedEventArgs) Handles ShowListViewButton.Click
         PopulateListBoxes()
         GenreComboBox.Visibility = Visibility.Collapsed : cmbAlbumProFirstSingleName.Visibility = Visibility.Visible : ActionButton3.Visibility = Visibility.Collapsed : lblAlbProSing3Artist.Visibility = Visibility.Collapsed : ActionButton4.Visibility = Visibility.Collapsed : ActionButton5.Visibility = Visibility.Collapsed : ActionButton6.Visibility = Visibility.Collapsed : ActionButton7.Visibility = Visibility.Collapsed : lblAlbumProArtist.Visibility = Visibility.Collapsed : ActionButton9.Visibility = Visibility.Collapsed : ActionButton10.Visibility = Visibility.Collapsed : ActionButton12.Visibility = Visibility.Collapsed : ActionButton2.Visibility = Visibility.Visible : AlbumTitleBox.Visibility = Visibility.Collapsed
     End Sub
@@ -413,7 +413,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' Takes back the album spending. In mode 2 it also withdraws each label artist's share that
     ''' ShowResultsView paid out.
     ''' </summary>
-    Private Sub RevertAnswer(sender As Object, e As RoutedEventArgs)
+    Private Sub RevertAnswer(sender As Object, e As RoutedEventArgs) Handles RevertAnswerButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim x As Integer = 0

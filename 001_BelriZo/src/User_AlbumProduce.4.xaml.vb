@@ -5,7 +5,7 @@ Imports System.Windows.Controls
 Partial Public NotInheritable Class User_AlbumProduce
     Inherits UserControl
 
-    Private Sub OnConfirmClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnConfirmClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ConfirmButton.Click
 
         ' The thread culture is set from a resource string before any CInt or number formatting
         ' here, so parsing does not follow the user's system culture.
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles RefreshButton.Click
 
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
@@ -280,7 +280,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' <summary>
     ''' Shows only StepCanvas2 and hides every other step panel.
     ''' </summary>
-    Private Sub ShowSecondPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowSecondPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowSecondPanelButton.Click
 
 
         SetC1stCanvas.Visibility = Visibility.Collapsed
@@ -298,7 +298,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 
     End Sub
 
-    Private Sub OnCheckSelections(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnCheckSelections(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles CheckSelectionsButton.Click
 
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
@@ -384,7 +384,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' <summary>
     ''' Shows only PanelCanvas4, the same layout OnToggleDetails gives when _hasChanges is False.
     ''' </summary>
-    Private Sub ShowThirdPanel(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowThirdPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowThirdPanelButton.Click
 
         SetC1stCanvas.Visibility = Visibility.Collapsed
         StepCanvas2.Visibility = Visibility.Collapsed
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 
     End Sub
 
-    Private Sub OnVerifyPurchase(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnVerifyPurchase(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles VerifyPurchaseButton.Click
 
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
@@ -452,7 +452,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 
     End Sub
 
-    Private Sub OnListSelectionChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs)
+    Private Sub OnListSelectionChanged(ByVal sender As Object, ByVal e As SelectionChangedEventArgs) Handles SetListBox01.SelectionChanged
 
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
@@ -491,41 +491,41 @@ Partial Public NotInheritable Class User_AlbumProduce
 
     End Sub
 
-    Private Sub OnPreviousClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnPreviousClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox01.Checked
         ' All eight navigation handlers share this one body, so each button re-applies the filters
         ' the same way.
         ApplyFilters()
     End Sub
 
-    Private Sub OnNextClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnNextClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox01.Unchecked
         ApplyFilters()
     End Sub
 
-    Private Sub OnFirstClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnFirstClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox02.Checked
         ApplyFilters()
     End Sub
 
-    Private Sub OnLastClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnLastClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox02.Unchecked
         ApplyFilters()
     End Sub
 
-    Private Sub OnPlayClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnPlayClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox03.Checked
         ApplyFilters()
     End Sub
 
-    Private Sub OnPauseClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnPauseClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox03.Unchecked
         ApplyFilters()
     End Sub
 
-    Private Sub OnStopClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnStopClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox04.Checked
         ApplyFilters()
     End Sub
 
-    Private Sub OnReloadClick(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnReloadClick(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SetCheckBox04.Unchecked
         ApplyFilters()
     End Sub
 
-    Private Sub OnToggleDetails(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnToggleDetails(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ToggleDetailsButton.Click
 
         ' This reads _hasChanges, not the _isEditMode flag set by OnConfirmClick.
         If _hasChanges = False Then

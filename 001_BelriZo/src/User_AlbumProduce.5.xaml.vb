@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 
 #End Region
 
-    Private Sub OnConfirmClick2(sender As Object, e As RoutedEventArgs)
+    Private Sub OnConfirmClick2(sender As Object, e As RoutedEventArgs) Handles ConfirmClick2Button.Click
         ' Both cultures are set on the current thread with user overrides on. Every CStr and
         ' FormatNumber call after this point formats with that culture and the user's regional
         ' settings.
@@ -96,7 +96,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub OnItemSelected(sender As Object, e As SelectionChangedEventArgs) Handles Me.Loaded
+    Private Sub OnItemSelected(sender As Object, e As SelectionChangedEventArgs) Handles SetListBox02.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer
@@ -165,7 +165,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub SortItemsByValue(sender As Object, e As RoutedEventArgs)
+    Private Sub SortItemsByValue(sender As Object, e As RoutedEventArgs) Handles SortItemsByValueButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim stat4Values(), stat3Values() As Integer
@@ -266,7 +266,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub SortItemsDescending(sender As Object, e As RoutedEventArgs)
+    Private Sub SortItemsDescending(sender As Object, e As RoutedEventArgs) Handles SortItemsDescendingButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim stat4Values(), stat3Values() As Integer
@@ -359,7 +359,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub RebuildSortedList(sender As Object, e As RoutedEventArgs)
+    Private Sub RebuildSortedList(sender As Object, e As RoutedEventArgs) Handles RebuildSortedListButton.Click
         ' The culture set here also decides the order, because List.Sort on strings uses the
         ' current culture's comparison.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub RebuildAlphabeticalList(sender As Object, e As RoutedEventArgs)
+    Private Sub RebuildAlphabeticalList(sender As Object, e As RoutedEventArgs) Handles RebuildAlphabeticalListButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim slots() As String
@@ -467,7 +467,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub OnDetailSelected(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnDetailSelected(sender As Object, e As SelectionChangedEventArgs) Handles DetailListBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer

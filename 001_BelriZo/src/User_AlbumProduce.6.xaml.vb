@@ -6,7 +6,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 #Region "Global Variables"
 #End Region
 #Region "Sorting"
-    Private Sub SortItemsAscending(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SortItemsAscending(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SortItemsAscendingButton.Click
         ' The thread culture is set before any work so that string comparison and formatting below
         ' follow it. The True argument lets the user's regional overrides apply.
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -72,7 +72,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203353838) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub SortItemsDescending2(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SortItemsDescending2(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SortItemsDescending2Button.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -121,7 +121,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203353838) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub SortListAlphabetically(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SortListAlphabetically(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SortListAlphabeticallyButton.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -157,7 +157,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub ReorderItemsToSlots(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ReorderItemsToSlots(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ReorderItemsToSlotsButton.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -216,7 +216,7 @@ Partial Public NotInheritable Class User_AlbumProduce
     End Sub
 #End Region
 #Region "Item views"
-    Private Sub RefreshDisplay(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub RefreshDisplay(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles RefreshDisplayButton.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -266,7 +266,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub SaveCurrentItem(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub SaveCurrentItem(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles SaveCurrentItemButton.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -299,7 +299,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub ShowIdleView(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowIdleView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowIdleViewButton.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -321,7 +321,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub CancelPendingTime(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub CancelPendingTime(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles CancelPendingTimeButton.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -351,7 +351,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub AddCurrentItem(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub AddCurrentItem(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles AddCurrentItemButton.Click
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -427,7 +427,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         End Try
     End Sub
-    Private Sub ShowSummaryView(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowSummaryView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowSummaryViewButton.Click
         ' Unlike the other handlers, this one keeps whatever culture the thread already has.
         Try
             ScoreMode = StringDecoder.GetString(1203284585)

@@ -16,7 +16,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 
 #Region "Events"
 
-	Private Sub OnSaveClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+	Private Sub OnSaveClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles SaveButton.Click
 		' Every handler sets the same culture first, so number and text formatting does not depend
 		' on which handler ran before.
 		Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -231,7 +231,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 		End Try
 	End Sub
 
-	Private Sub ShowMainPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+	Private Sub ShowMainPanel(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShowMainPanelButton.Click
 		Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -255,7 +255,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 		End Try
 	End Sub
 
-	Private Sub UndoPendingChange(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+	Private Sub UndoPendingChange(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles UndoPendingChangeButton.Click
 		' Only the ActionsTaken additions made by the save are reversed here. The ProduceAlbum and
 		' ManagementExp bookkeeping fields and the posted transactions are left as they are.
 		If RecordStore.sMode = StringDecoder.GetString(1203309500) Then
@@ -279,7 +279,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 		End If
 	End Sub
 
-	Private Sub AddSelectedItem(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+	Private Sub AddSelectedItem(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles AddSelectedItemButton.Click
 		Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Dim nTemp As Integer = 0
@@ -353,7 +353,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 		End Try
 	End Sub
 
-	Private Sub AdvanceToNextItem(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+	Private Sub AdvanceToNextItem(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles AdvanceToNextItemButton.Click
 		Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Dim nTemp As Integer = 0
@@ -461,7 +461,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 		End Try
 	End Sub
 
-	Private Sub RefreshItemList(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+	Private Sub RefreshItemList(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles RefreshItemListButton.Click
 		Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Dim nj As Integer = 0

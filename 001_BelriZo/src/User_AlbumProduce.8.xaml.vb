@@ -11,16 +11,8 @@ Imports MySql.Data.MySqlClient
 Partial Public NotInheritable Class User_AlbumProduce
     Inherits UserControl
 
-    Friend WithEvents C1stCanvas As Canvas
-    Friend WithEvents EmailSubjectLabel As Label
-    Friend WithEvents FirstLabel As Label
-    Friend WithEvents MakeSongSelectionButton As Button
-    Friend WithEvents GoBackButton As Button
-    Friend WithEvents FirstTextBlock As TextBlock
-    Friend WithEvents SecondTextBlock As TextBlock
-    Friend WithEvents ExitButton As Button
 
-    Private Sub OnMakeSongSelectionClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMakeSongSelectionClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles MakeSongSelectionButton.Click
         ' Every handler sets the thread to German culture with user overrides. The setting stays
         ' on the UI thread after the handler returns, so later formatting there uses it too.
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
@@ -89,17 +81,17 @@ Partial Public NotInheritable Class User_AlbumProduce
     ''' ShowMainPanel2 and ShowDetailPanel mirror each other, so after either runs exactly one of
     ''' ActionButton2 and AlbumTitleBox is visible.
     ''' </summary>
-    Private Sub ShowMainPanel2(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub ShowMainPanel2(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ShowMainPanel2Button.Click
         ActionButton2.Visibility = Visibility.Visible
         AlbumTitleBox.Visibility = Visibility.Collapsed
     End Sub
 
-    Private Sub ShowDetailPanel(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub ShowDetailPanel(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ShowDetailPanelButton.Click
         ActionButton2.Visibility = Visibility.Collapsed
         AlbumTitleBox.Visibility = Visibility.Visible
     End Sub
 
-    Private Sub ClearSelection(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub ClearSelection(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ClearSelectionButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
         Dim Count_Playlist As Integer = 0
@@ -118,7 +110,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub FilterSongsByAlbum(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub FilterSongsByAlbum(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles FilterSongsByAlbumButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
 
@@ -215,7 +207,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub FilterItemsByText(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub FilterItemsByText(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles FilterItemsByTextButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
         Dim Wk2 As Integer = 0
@@ -242,7 +234,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub ResetAlbumView(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub ResetAlbumView(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ResetAlbumViewButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
 
@@ -274,41 +266,41 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub OnMenuItemOneClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemOneClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerNACheckBox.Checked
         ' All eight menu items refresh the same list, so which one was clicked does not change the
         ' result.
         FillFilteredList()
     End Sub
 
-    Private Sub OnMenuItemTwoClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemTwoClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerNACheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub OnMenuItemThreeClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemThreeClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerUKCheckBox.Checked
         FillFilteredList()
     End Sub
 
-    Private Sub OnMenuItemFourClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemFourClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerUKCheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub OnMenuItemFiveClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemFiveClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerEuropeCheckBox.Checked
         FillFilteredList()
     End Sub
 
-    Private Sub OnMenuItemSixClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemSixClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerEuropeCheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub OnMenuItemSevenClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemSevenClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerAsiaCheckBox.Checked
         FillFilteredList()
     End Sub
 
-    Private Sub OnMenuItemEightClick(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub OnMenuItemEightClick(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ProducerAsiaCheckBox.Unchecked
         FillFilteredList()
     End Sub
 
-    Private Sub ShowSelectedAlbumDetails(ByVal e As Object, ByVal ss As SelectionChangedEventArgs)
+    Private Sub ShowSelectedAlbumDetails(ByVal e As Object, ByVal ss As SelectionChangedEventArgs) Handles ProducersListBox.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
         Dim Count As Integer = 0
@@ -338,7 +330,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub ConfirmSaveSelection(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub ConfirmSaveSelection(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ConfirmSaveSelectionButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
         Dim Count As Integer = 0
@@ -430,7 +422,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub PromptSaveSongList(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub PromptSaveSongList(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles PromptSaveSongListButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
         Dim Msg As String = String.Empty
@@ -485,7 +477,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub ResetToAlbumList(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub ResetToAlbumList(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles ResetToAlbumListButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE", True)
 
@@ -520,7 +512,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         End Try
     End Sub
 
-    Private Sub RevertPendingChanges(ByVal e As Object, ByVal ss As RoutedEventArgs)
+    Private Sub RevertPendingChanges(ByVal e As Object, ByVal ss As RoutedEventArgs) Handles RevertPendingChangesButton.Click
         ' Only a pending "Prolong" is undone. Any other action leaves balances and the status
         ' untouched.
         If RecordStore.PendingAction = "Prolong" Then
