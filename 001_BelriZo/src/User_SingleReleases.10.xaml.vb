@@ -11,7 +11,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'list if the values are correct
     '
     '##################################################################
-    Private Sub AddSelectedItem(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub AddSelectedItem(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles AddSelectedItemButton.Click
         ' This sets the culture of the whole UI thread, not just this handler. It stays en-US
         ' after the method returns and affects every later number-to-text conversion on this
         ' thread.
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-    Private Sub RollSliderOne(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub RollSliderOne(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderOneButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
@@ -210,7 +210,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-    Private Sub RollSliderTwo(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub RollSliderTwo(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderTwoButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
@@ -267,7 +267,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-    Private Sub RollSliderThree(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub RollSliderThree(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderThreeButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
@@ -325,7 +325,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-    Private Sub RollSliderFour(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub RollSliderFour(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderFourButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
@@ -382,7 +382,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating Release Name value
     '
     '##################################################################
-    Private Sub OnSliderOneChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnSliderOneChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles ReleaseNameSlider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
@@ -423,7 +423,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating release list 
     '
     '##################################################################
-    Private Sub OnSliderTwoChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnSliderTwoChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles VolumeSlider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
@@ -459,7 +459,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating leads
     '
     '##################################################################
-    Private Sub OnSliderThreeChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnSliderThreeChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles BrightnessSlider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
@@ -494,7 +494,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating exports from leads
     '
     '##################################################################
-    Private Sub OnSliderFourChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnSliderFourChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles ContrastSlider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim i As Integer = 0
@@ -530,7 +530,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'General Investment Slider
     '
     '##################################################################
-    Private Sub OnBonusSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnBonusSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles ZoomSlider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try
@@ -552,7 +552,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Hides the release panels and leaves only ActionButton67 visible.
     ''' </summary>
-    Private Sub ResetPanelVisibility(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ResetPanelVisibility(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles ResetPanelVisibilityButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try
@@ -577,7 +577,7 @@ Partial Public NotInheritable Class User_SingleReleases
     'checking the release list and switching the panels
     '
     '##################################################################
-    Private Sub CheckItemsAndReset(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub CheckItemsAndReset(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles CheckItemsAndResetButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try

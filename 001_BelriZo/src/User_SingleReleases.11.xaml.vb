@@ -19,7 +19,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
 #End Region
 
-    Private Sub ResetPanelsVisibility(e As Object, qw As RoutedEventArgs)
+    Private Sub ResetPanelsVisibility(e As Object, qw As RoutedEventArgs) Handles ResetPanelsVisibilityButton.Click
         ' Fixing the culture to en-US makes number and date text identical on every machine. It
         ' applies to the whole UI thread, not just this control, and it stays in effect after the
         ' handler returns.
@@ -47,7 +47,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub ShowFirstGroup(e As Object, qw As RoutedEventArgs)
+    Private Sub ShowFirstGroup(e As Object, qw As RoutedEventArgs) Handles ShowFirstGroupButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Try
@@ -68,7 +68,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub HideFinalPanel(e As Object, qw As RoutedEventArgs)
+    Private Sub HideFinalPanel(e As Object, qw As RoutedEventArgs) Handles HideFinalPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Try
@@ -92,7 +92,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Fills the summary step from fields set on earlier steps, then leaves only CoverImage14
     ''' showing among the step elements.
     ''' </summary>
-    Private Sub RefreshSummary(e As Object, qw As RoutedEventArgs)
+    Private Sub RefreshSummary(e As Object, qw As RoutedEventArgs) Handles RefreshSummaryButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Try
@@ -102,7 +102,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ExtraK = FeeB
             ExtraL = Fee
 
-            SlotCanvas23.Content = DataFileImporter.TextValueFour
+            SlotCanvas23.Text = DataFileImporter.TextValueFour
             PlanLabel.Content = SelectedPlan
             ' If StartDate or EndDate was never set, it shows the default DateTime value.
             StartDateLabel.Content = StartDate.ToString(StringDecoder.GetString(1203324372))
@@ -139,7 +139,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub HideThirdPanel(e As Object, qw As RoutedEventArgs)
+    Private Sub HideThirdPanel(e As Object, qw As RoutedEventArgs) Handles HideThirdPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Try
@@ -164,7 +164,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' keeps a percent chosen from a rating band and then cut by player level. The four shares are
     ''' summed into BasePrice2, raised to a minimum floor, and shown with the fees as GrandTotal.
     ''' </summary>
-    Private Sub CalculateDiscount(e As Object, qw As RoutedEventArgs)
+    Private Sub CalculateDiscount(e As Object, qw As RoutedEventArgs) Handles CalculateDiscountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 

@@ -13,7 +13,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' the grand total. Only modes 1 and 2 of DataFileImporter.IntValueThree do anything; any other
     ''' value leaves both displays as they were.
     ''' </summary>
-    Private Sub OnCalculateClick(ByVal e As Object, ByVal as1 As RoutedEventArgs)
+    Private Sub OnCalculateClick(ByVal e As Object, ByVal as1 As RoutedEventArgs) Handles CalculateButton.Click
 
         ' Both cultures are set on the UI thread itself, so they stay in force for everything that
         ' runs on this thread afterwards, not just for this handler. The implicit number-to-text

@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' score set is used; any value other than 1 or 2 changes nothing. Results go to SetTextBox09
     ''' and SetLabel02.
     ''' </summary>
-    Private Sub CalculatePrice(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs)
+    Private Sub CalculatePrice(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs) Handles CalculatePriceButton.Click
         ' Every handler sets the thread culture first, so CStr, CLng and the implicit Long-to-text
         ' conversions below format and parse the same way whatever the machine's regional settings
         ' are.
@@ -329,7 +329,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Prices every title waiting in ItemList2, stores each title and price in the first free slot,
     ''' and then moves all the titles to ItemList1.
     ''' </summary>
-    Private Sub MoveItemsToList(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs)
+    Private Sub MoveItemsToList(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs) Handles MoveItemsToListButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim rowcount As Integer
@@ -424,7 +424,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Shows the stored price of the title selected in ItemList1. The label is cleared first, so a
     ''' title without a slot shows nothing.
     ''' </summary>
-    Private Sub ShowSelectedValue(ByVal e As System.Object, ByVal e1 As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ShowSelectedValue(ByVal e As System.Object, ByVal e1 As System.Windows.Controls.SelectionChangedEventArgs) Handles ItemList1.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim rowcount As Integer = 0
@@ -453,7 +453,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Adds or removes 1000000 from Budget, but only while BonusRadioButton is checked. Every call
     ''' applies the change again, and nothing bounds Budget in either direction.
     ''' </summary>
-    Private Sub UpdateBonus(ByVal e As System.Object, ByVal e1 As System.Windows.RoutedEventArgs)
+    Private Sub UpdateBonus(ByVal e As System.Object, ByVal e1 As System.Windows.RoutedEventArgs) Handles UpdateBonusButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -476,7 +476,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Raises Quantity by one, up to 40. A value outside 0-40 that came from typed text is left
     ''' unchanged, and the box is rewritten with it.
     ''' </summary>
-    Private Sub IncrementQuantity(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs)
+    Private Sub IncrementQuantity(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs) Handles IncrementQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -497,7 +497,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Lowers Quantity by one, down to 0. A negative value is left unchanged.
     ''' </summary>
-    Private Sub DecrementQuantity(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs)
+    Private Sub DecrementQuantity(ByVal e As Object, ByVal e1 As System.Windows.RoutedEventArgs) Handles DecrementQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -520,7 +520,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' KeyDown runs before the pressed key reaches the text. Quantity is therefore taken from the
     ''' text as it was before this key.
     ''' </summary>
-    Private Sub QuantityKeyDown(ByVal e As Object, ByVal e1 As System.Windows.Input.KeyEventArgs)
+    Private Sub QuantityKeyDown(ByVal e As Object, ByVal e1 As System.Windows.Input.KeyEventArgs) Handles InputTextBox.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' An emptied box is refilled and Quantity drops to 0, so the increment and decrement
@@ -539,7 +539,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Blocks non-digit characters by marking the input as handled. The check runs only while the
     ''' box already holds text.
     ''' </summary>
-    Private Sub QuantityTextInput(ByVal e As Object, ByVal e1 As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub QuantityTextInput(ByVal e As Object, ByVal e1 As System.Windows.Input.TextCompositionEventArgs) Handles InputTextBox.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If InputTextBox.Text <> String.Empty Then

@@ -7,7 +7,7 @@ Imports System.Windows.Input
 Partial Public NotInheritable Class User_SingleReleases
     Inherits UserControl
 
-    Private Sub TierOneKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TierOneKeyDown(sender As Object, e As KeyEventArgs) Handles SetTextBox13.KeyDown
         ' Setting the thread culture comes before any conversion, because CStr and CLng both
         ' format and parse numbers with the current culture.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -38,7 +38,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub IncreaseTierOne(sender As Object, e As RoutedEventArgs)
+    Private Sub IncreaseTierOne(sender As Object, e As RoutedEventArgs) Handles IncreaseTierOneButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -98,7 +98,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub DecreaseTierOne(sender As Object, e As RoutedEventArgs)
+    Private Sub DecreaseTierOne(sender As Object, e As RoutedEventArgs) Handles DecreaseTierOneButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub TierTwoKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TierTwoKeyDown(sender As Object, e As KeyEventArgs) Handles SetTextBox17.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If SetTextBox17.Text = String.Empty Then
@@ -166,7 +166,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub IncreaseTierTwo(sender As Object, e As RoutedEventArgs)
+    Private Sub IncreaseTierTwo(sender As Object, e As RoutedEventArgs) Handles IncreaseTierTwoButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -209,7 +209,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub DecreaseTierTwo(sender As Object, e As RoutedEventArgs)
+    Private Sub DecreaseTierTwo(sender As Object, e As RoutedEventArgs) Handles DecreaseTierTwoButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -252,7 +252,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub TierThreeKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TierThreeKeyDown(sender As Object, e As KeyEventArgs) Handles SetTextBox09.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If SetTextBox09.Text = String.Empty Then
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub IncreaseTierThree(sender As Object, e As RoutedEventArgs)
+    Private Sub IncreaseTierThree(sender As Object, e As RoutedEventArgs) Handles IncreaseTierThreeButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -315,7 +315,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub DecreaseTierThree(sender As Object, e As RoutedEventArgs)
+    Private Sub DecreaseTierThree(sender As Object, e As RoutedEventArgs) Handles DecreaseTierThreeButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -356,7 +356,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub RawStakeOneKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub RawStakeOneKeyDown(sender As Object, e As KeyEventArgs) Handles RawStakeOneUpDown.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' An empty box resets the amount to zero. Both Text and Value are set so the up-down
@@ -373,7 +373,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub FilterRawStakeOneInput(sender As Object, e As TextCompositionEventArgs)
+    Private Sub FilterRawStakeOneInput(sender As Object, e As TextCompositionEventArgs) Handles RawStakeOneUpDown.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Input is filtered only while the box already has text, so the first character typed into
@@ -390,7 +390,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub RawStakeTwoKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub RawStakeTwoKeyDown(sender As Object, e As KeyEventArgs) Handles RawStakeTwoUpDown.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If RawStakeTwoUpDown.Text = String.Empty Then
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub FilterRawStakeTwoInput(sender As Object, e As TextCompositionEventArgs)
+    Private Sub FilterRawStakeTwoInput(sender As Object, e As TextCompositionEventArgs) Handles RawStakeTwoUpDown.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If RawStakeTwoUpDown.Text <> String.Empty Then
@@ -414,7 +414,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub RawStakeThreeKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub RawStakeThreeKeyDown(sender As Object, e As KeyEventArgs) Handles RawStakeThreeUpDown.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If RawStakeThreeUpDown.Text = String.Empty Then
@@ -427,7 +427,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub FilterRawStakeThreeInput(sender As Object, e As TextCompositionEventArgs)
+    Private Sub FilterRawStakeThreeInput(sender As Object, e As TextCompositionEventArgs) Handles RawStakeThreeUpDown.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If RawStakeThreeUpDown.Text <> String.Empty Then
@@ -438,7 +438,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub RawStakeFourKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub RawStakeFourKeyDown(sender As Object, e As KeyEventArgs) Handles RawStakeFourUpDown.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If RawStakeFourUpDown.Text = String.Empty Then
@@ -451,7 +451,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub FilterRawStakeFourInput(sender As Object, e As TextCompositionEventArgs)
+    Private Sub FilterRawStakeFourInput(sender As Object, e As TextCompositionEventArgs) Handles RawStakeFourUpDown.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If RawStakeFourUpDown.Text <> String.Empty Then
@@ -462,7 +462,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
     End Sub
 
-    Private Sub IncreaseRawStakeOne(sender As Object, e As RoutedEventArgs)
+    Private Sub IncreaseRawStakeOne(sender As Object, e As RoutedEventArgs) Handles IncreaseRawStakeOneButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

@@ -7,7 +7,7 @@ Imports Microsoft.Win32
 Partial Public NotInheritable Class User_SingleReleases
     Inherits System.Windows.Controls.UserControl
 
-    Private Sub DecreasePrimaryAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub DecreasePrimaryAmount(miss As Object, relid As RoutedEventArgs) Handles DecreasePrimaryAmountButton.Click
         ' The culture is set on the current thread before any number is written, so formatting
         ' in this handler and later code on the same thread uses it; True lets the user's
         ' overrides in the system settings apply to that culture.
@@ -44,14 +44,14 @@ Partial Public NotInheritable Class User_SingleReleases
             End If
 
             ' Text and Value are both written so the up-down control shows the new amount.
-            SlotCanvas26.Text = CostA
-            SlotCanvas26.Value = CostA
+            RawStakeOneUpDown.Text = CostA
+            RawStakeOneUpDown.Value = CostA
 
         Catch ex As Exception
             ErrorLogger.WriteErrorLog("Fehler in bkh: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub IncreaseSecondaryAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub IncreaseSecondaryAmount(miss As Object, relid As RoutedEventArgs) Handles IncreaseSecondaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -82,14 +82,14 @@ Partial Public NotInheritable Class User_SingleReleases
                     CostB = CostB + 100000
                 End If
             End If
-            SecondaryAmountUpDown.Text = CostB
-            SecondaryAmountUpDown.Value = CostB
+            RawStakeTwoUpDown.Text = CostB
+            RawStakeTwoUpDown.Value = CostB
 
         Catch ex As Exception
             ErrorLogger.WriteErrorLog("Fehler in bki: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub DecreaseSecondaryAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub DecreaseSecondaryAmount(miss As Object, relid As RoutedEventArgs) Handles DecreaseSecondaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -118,14 +118,14 @@ Partial Public NotInheritable Class User_SingleReleases
                 CostB = CostB - 100000
             End If
 
-            SecondaryAmountUpDown.Text = CostB
-            SecondaryAmountUpDown.Value = CostB
+            RawStakeTwoUpDown.Text = CostB
+            RawStakeTwoUpDown.Value = CostB
 
         Catch ex As Exception
             ErrorLogger.WriteErrorLog("Fehler in bkj: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub IncreaseTertiaryAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub IncreaseTertiaryAmount(miss As Object, relid As RoutedEventArgs) Handles IncreaseTertiaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -153,14 +153,14 @@ Partial Public NotInheritable Class User_SingleReleases
                 End If
             End If
 
-            SlotCanvas32.Text = CostC
-            SlotCanvas32.Value = CostC
+            RawStakeThreeUpDown.Text = CostC
+            RawStakeThreeUpDown.Value = CostC
 
         Catch ex As Exception
             ErrorLogger.WriteErrorLog("Fehler in bkk: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub DecreaseTertiaryAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub DecreaseTertiaryAmount(miss As Object, relid As RoutedEventArgs) Handles DecreaseTertiaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -188,14 +188,14 @@ Partial Public NotInheritable Class User_SingleReleases
                 CostC = CostC - 100000
             End If
 
-            SlotCanvas32.Text = CostC
-            SlotCanvas32.Value = CostC
+            RawStakeThreeUpDown.Text = CostC
+            RawStakeThreeUpDown.Value = CostC
 
         Catch ex As Exception
             ErrorLogger.WriteErrorLog("Fehler in bkl: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub IncreaseQuaternaryAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub IncreaseQuaternaryAmount(miss As Object, relid As RoutedEventArgs) Handles IncreaseQuaternaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -223,14 +223,14 @@ Partial Public NotInheritable Class User_SingleReleases
                 End If
             End If
 
-            SlotCanvas35.Text = CostD
-            SlotCanvas35.Value = CostD
+            RawStakeFourUpDown.Text = CostD
+            RawStakeFourUpDown.Value = CostD
 
         Catch ex As Exception
             ErrorLogger.WriteErrorLog("Fehler in bkm: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub DecreaseQuaternaryAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub DecreaseQuaternaryAmount(miss As Object, relid As RoutedEventArgs) Handles DecreaseQuaternaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -258,14 +258,14 @@ Partial Public NotInheritable Class User_SingleReleases
                 CostD = CostD - 100000
             End If
 
-            SlotCanvas35.Text = CostD
-            SlotCanvas35.Value = CostD
+            RawStakeFourUpDown.Text = CostD
+            RawStakeFourUpDown.Value = CostD
 
         Catch ex As Exception
             ErrorLogger.WriteErrorLog("Fehler in bkn: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub MarkConfigurationSet(miss As Object, relid As RoutedEventArgs)
+    Private Sub MarkConfigurationSet(miss As Object, relid As RoutedEventArgs) Handles MarkConfigurationSetButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -280,14 +280,14 @@ Partial Public NotInheritable Class User_SingleReleases
             ErrorLogger.WriteErrorLog("Fehler in bu_compl_c_User: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub OnModeOneChecked(miss As Object, relid As RoutedEventArgs)
+    Private Sub OnModeOneChecked(miss As Object, relid As RoutedEventArgs) Handles ModeOneRadioButton.Checked
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
         Try
             ' Acts only while ItemList1 is checked. The two mode handlers differ only in the
             ' value passed to UpdateBudget.
-            If ItemList1.IsChecked = True Then
+            If DurationCheckBox.IsChecked = True Then
                 SelectedUniversity = "n"
 
                 CoverImage14.Text = String.Empty
@@ -299,12 +299,12 @@ Partial Public NotInheritable Class User_SingleReleases
             ErrorLogger.WriteErrorLog("Fehler in bkp: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub OnModeTwoChecked(miss As Object, relid As RoutedEventArgs)
+    Private Sub OnModeTwoChecked(miss As Object, relid As RoutedEventArgs) Handles ModeTwoRadioButton.Checked
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
         Try
-            If ItemList1.IsChecked = True Then
+            If DurationCheckBox.IsChecked = True Then
                 SelectedUniversity = "n"
 
                 CoverImage14.Text = String.Empty
@@ -316,7 +316,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ErrorLogger.WriteErrorLog("Fehler in bkp: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub ResetSelection(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetSelection(sender As Object, e As RoutedEventArgs) Handles ResetSelectionButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -328,7 +328,7 @@ Partial Public NotInheritable Class User_SingleReleases
         ActionButton21.Content = ErrorLogger.FormatNumber(Budget)
         CoverImage14.Text = Nothing
     End Sub
-    Private Sub DecreaseTargetAmount(miss As Object, relid As RoutedEventArgs)
+    Private Sub DecreaseTargetAmount(miss As Object, relid As RoutedEventArgs) Handles DecreaseTargetAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -344,7 +344,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ErrorLogger.WriteErrorLog("Fehler in bkp: " & ex.Message & vbNewLine & vbNewLine & ex.ToString)
         End Try
     End Sub
-    Private Sub BrowseForFile(miss As Object, relid As RoutedEventArgs)
+    Private Sub BrowseForFile(miss As Object, relid As RoutedEventArgs) Handles BrowseForFileButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -373,7 +373,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End If
 
     End Sub
-    Private Sub OnSlotOneSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnSlotOneSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles ItemList2.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -430,7 +430,7 @@ Partial Public NotInheritable Class User_SingleReleases
             counter = 0
         End Try
     End Sub
-    Private Sub OnSlotTwoSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnSlotTwoSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles SlotCanvas16.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
@@ -479,7 +479,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
 
     End Sub
-    Private Sub OnSlotThreeSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnSlotThreeSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles SlotCanvas23.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 

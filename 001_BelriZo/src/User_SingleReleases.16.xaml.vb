@@ -8,7 +8,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Fills units, price and the running total for the product chosen in SetComboBox56, and
     ''' records it in slot 3 of both arrays.
     ''' </summary>
-    Private Sub UpdateSummaryFromSelection(sender As Object, e As Controls.SelectionChangedEventArgs)
+    Private Sub UpdateSummaryFromSelection(sender As Object, e As Controls.SelectionChangedEventArgs) Handles SetComboBox56.SelectionChanged
         ' Every handler resets both cultures first, so the numbers it formats follow one fixed
         ' culture, whatever the thread had before.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -65,7 +65,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' All four combo boxes must have a selection. Any index of -1 shows a message and leaves the
     ''' layout unchanged.
     ''' </summary>
-    Private Sub OnValidateAndContinueClick(sender As Object, e As RoutedEventArgs)
+    Private Sub OnValidateAndContinueClick(sender As Object, e As RoutedEventArgs) Handles ValidateAndContinueButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim Check As Boolean = True
@@ -109,7 +109,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Each layout handler sets the visibility of all ten elements, so only the intended one stays
     ''' shown. A new element must be added to every handler or it stays in its last state.
     ''' </summary>
-    Private Sub ShowLayoutHidingFourthControl(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutHidingFourthControl(sender As Object, e As RoutedEventArgs) Handles ShowLayoutHidingFourthControlButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -130,7 +130,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub ShowLayoutHidingTenthControl(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutHidingTenthControl(sender As Object, e As RoutedEventArgs) Handles ShowLayoutHidingTenthControlButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -149,7 +149,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub ShowLayoutHidingThirdControl(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutHidingThirdControl(sender As Object, e As RoutedEventArgs) Handles ShowLayoutHidingThirdControlButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -168,7 +168,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub ShowLayoutHidingFifthControl(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutHidingFifthControl(sender As Object, e As RoutedEventArgs) Handles ShowLayoutHidingFifthControlButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -187,7 +187,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub ShowLayoutHidingEighthControl(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutHidingEighthControl(sender As Object, e As RoutedEventArgs) Handles ShowLayoutHidingEighthControlButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -210,7 +210,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' LoadMatchingItems runs before any visibility change. If it throws, the catch skips the rest
     ''' and the current layout stays.
     ''' </summary>
-    Private Sub ShowLayoutAfterResetAndHidingLast(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutAfterResetAndHidingLast(sender As Object, e As RoutedEventArgs) Handles ShowLayoutAfterResetAndHidingLastButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -234,7 +234,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Loads the saved release details of the product chosen in SetComboBox38 for the user at row
     ''' IntValueTwo.
     ''' </summary>
-    Private Sub LoadDetailsForSelection(sender As Object, e As Controls.SelectionChangedEventArgs)
+    Private Sub LoadDetailsForSelection(sender As Object, e As Controls.SelectionChangedEventArgs) Handles SetComboBox38.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ct As Integer = 0
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub ShowLayoutHidingSecondControl(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutHidingSecondControl(sender As Object, e As RoutedEventArgs) Handles ShowLayoutHidingSecondControlButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -337,7 +337,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub ShowLayoutHidingFirstControl(sender As Object, e As RoutedEventArgs)
+    Private Sub ShowLayoutHidingFirstControl(sender As Object, e As RoutedEventArgs) Handles ShowLayoutHidingFirstControlButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -360,7 +360,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Commits the pending text to SetListBox72. An empty label adds nothing. CStr turns Nothing
     ''' into an empty string, so a label never set counts as empty.
     ''' </summary>
-    Private Sub CommitPendingEntryA(sender As Object, e As RoutedEventArgs)
+    Private Sub CommitPendingEntryA(sender As Object, e As RoutedEventArgs) Handles CommitPendingEntryAButton.Click
         If CStr(PendingEntryLabelA.Content) <> String.Empty Then
             SetListBox72.Items.Add(PendingEntryLabelA.Content)
         End If
@@ -368,7 +368,7 @@ Partial Public NotInheritable Class User_SingleReleases
         PendingEntryLabelA.Content = String.Empty
     End Sub
 
-    Private Sub CommitPendingEntryB(sender As Object, e As RoutedEventArgs)
+    Private Sub CommitPendingEntryB(sender As Object, e As RoutedEventArgs) Handles CommitPendingEntryBButton.Click
         If CStr(PendingEntryLabelB.Content) <> String.Empty Then
             SetListBox72.Items.Add(PendingEntryLabelB.Content)
         End If
@@ -379,7 +379,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Moves the selected list entry into label A for editing. Does nothing when the list has no
     ''' selection.
     ''' </summary>
-    Private Sub EditSelectedEntryA(sender As Object, e As RoutedEventArgs)
+    Private Sub EditSelectedEntryA(sender As Object, e As RoutedEventArgs) Handles EditSelectedEntryAButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -405,7 +405,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Same as EditSelectedEntryA, but for label B. Both labels share SetListBox72, so an entry can
     ''' only be pending in one of them at a time.
     ''' </summary>
-    Private Sub EditSelectedEntryB(sender As Object, e As RoutedEventArgs)
+    Private Sub EditSelectedEntryB(sender As Object, e As RoutedEventArgs) Handles EditSelectedEntryBButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -425,52 +425,52 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' All ten status handlers set the same text and raise the same flag. A change to one should be
     ''' made to all of them.
     ''' </summary>
-    Private Sub ResetStatusFromButton1(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton1(sender As Object, e As RoutedEventArgs) Handles StatusButton1.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton2(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton2(sender As Object, e As RoutedEventArgs) Handles StatusButton2.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton3(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton3(sender As Object, e As RoutedEventArgs) Handles StatusButton3.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton4(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton4(sender As Object, e As RoutedEventArgs) Handles StatusButton4.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton5(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton5(sender As Object, e As RoutedEventArgs) Handles StatusButton5.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton6(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton6(sender As Object, e As RoutedEventArgs) Handles StatusButton6.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton7(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton7(sender As Object, e As RoutedEventArgs) Handles StatusButton7.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton8(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton8(sender As Object, e As RoutedEventArgs) Handles StatusButton8.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton9(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton9(sender As Object, e As RoutedEventArgs) Handles StatusButton9.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub
 
-    Private Sub ResetStatusFromButton10(sender As Object, e As RoutedEventArgs)
+    Private Sub ResetStatusFromButton10(sender As Object, e As RoutedEventArgs) Handles StatusButton10.Click
         RecordStore.statustext = StringDecoder.GetString(1203310405)
         RecordStore.statusflag = True
     End Sub

@@ -10,7 +10,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' the band its stat falls in, then cut by a whole percentage that comes from the average track
     ''' ratings.
     ''' </summary>
-    Private Sub EstimateReleaseCosts(e As Object, ev As RoutedEventArgs)
+    Private Sub EstimateReleaseCosts(e As Object, ev As RoutedEventArgs) Handles EstimateReleaseCostsButton.Click
         ' Sets the thread culture before CStr formats the costs, so the shown numbers follow that
         ' culture rather than the machine default. The True argument lets the user's own overrides
         ' for that culture apply.
@@ -248,14 +248,14 @@ Partial Public NotInheritable Class User_SingleReleases
                 agile = agile - CLng(agile * distinct / 100)
 
                 ' Each box gets the same amount twice, as display text and as its numeric Value.
-                SlotCanvas26.Text = CStr(general)
-                SlotCanvas26.Value = general
+                RawStakeOneUpDown.Text = CStr(general)
+                RawStakeOneUpDown.Value = general
                 confirmStudioLabel.Text = CStr(restructured)
                 confirmStudioLabel.Value = restructured
-                SlotCanvas32.Text = CStr(reconstructed)
-                SlotCanvas32.Value = reconstructed
-                SlotCanvas35.Text = CStr(agile)
-                SlotCanvas35.Value = agile
+                RawStakeThreeUpDown.Text = CStr(reconstructed)
+                RawStakeThreeUpDown.Value = reconstructed
+                RawStakeFourUpDown.Text = CStr(agile)
+                RawStakeFourUpDown.Value = agile
             End If
         Catch ex As Exception
             ' The log line holds the short message first, then the full exception text with its
@@ -287,13 +287,13 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' CoverImage14 and the number passed to UpdateBudget (7 to 11). A change to one usually
     ''' belongs in all five.
     ''' </summary>
-    Private Sub btn_generate3(e As Object, ev As RoutedEventArgs)
+    Private Sub btn_generate3(e As Object, ev As RoutedEventArgs) Handles GenerateButton3.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             ' Nothing changes unless ItemList1 is checked. Unchecked clicks are ignored without a
             ' message.
-            If ItemList1.IsChecked = True Then
+            If DurationCheckBox.IsChecked = True Then
                 SelectedUniversity = StringDecoder.GetString(1203259543)
                 CoverImage14.Text = String.Empty
                 CoverImage14.Text = StringDecoder.GetString(1203258620)
@@ -305,11 +305,11 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub btn_generate4(e As Object, ev As RoutedEventArgs)
+    Private Sub btn_generate4(e As Object, ev As RoutedEventArgs) Handles GenerateButton4.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            If ItemList1.IsChecked = True Then
+            If DurationCheckBox.IsChecked = True Then
                 SelectedUniversity = StringDecoder.GetString(1203259553)
                 CoverImage14.Text = String.Empty
                 CoverImage14.Text = StringDecoder.GetString(1203258436)
@@ -321,11 +321,11 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub btn_generate5(e As Object, ev As RoutedEventArgs)
+    Private Sub btn_generate5(e As Object, ev As RoutedEventArgs) Handles GenerateButton5.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            If ItemList1.IsChecked = True Then
+            If DurationCheckBox.IsChecked = True Then
                 SelectedUniversity = StringDecoder.GetString(1203259577)
                 CoverImage14.Text = String.Empty
                 CoverImage14.Text = StringDecoder.GetString(1203258489)
@@ -337,11 +337,11 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub btn_generate6(e As Object, ev As RoutedEventArgs)
+    Private Sub btn_generate6(e As Object, ev As RoutedEventArgs) Handles GenerateButton6.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            If ItemList1.IsChecked = True Then
+            If DurationCheckBox.IsChecked = True Then
                 SelectedUniversity = StringDecoder.GetString(1203259479)
                 CoverImage14.Text = String.Empty
                 CoverImage14.Text = StringDecoder.GetString(1203258427)
@@ -353,11 +353,11 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub btn_generate7(e As Object, ev As RoutedEventArgs)
+    Private Sub btn_generate7(e As Object, ev As RoutedEventArgs) Handles GenerateButton7.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            If ItemList1.IsChecked = True Then
+            If DurationCheckBox.IsChecked = True Then
                 SelectedUniversity = StringDecoder.GetString(1203259489)
                 CoverImage14.Text = String.Empty
                 CoverImage14.Text = StringDecoder.GetString(1203258786)
@@ -374,49 +374,49 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' values, so the category pressed does not change the result. The key handlers do not test
     ''' ev.Key, so any key sets them.
     ''' </summary>
-    Private Sub cat1Key(e As Object, ev As Input.KeyEventArgs)
+    Private Sub cat1Key(e As Object, ev As Input.KeyEventArgs) Handles cat1.KeyDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
     End Sub
 
-    Private Sub cat1mouse(e As Object, ev As Input.MouseButtonEventArgs)
+    Private Sub cat1mouse(e As Object, ev As Input.MouseButtonEventArgs) Handles cat1.MouseLeftButtonDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
     End Sub
 
-    Private Sub cat2Key(e As Object, ev As Input.KeyEventArgs)
+    Private Sub cat2Key(e As Object, ev As Input.KeyEventArgs) Handles cat2.KeyDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
     End Sub
 
-    Private Sub cat2mouse(e As Object, ev As Input.MouseButtonEventArgs)
+    Private Sub cat2mouse(e As Object, ev As Input.MouseButtonEventArgs) Handles cat2.MouseLeftButtonDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
     End Sub
 
-    Private Sub cat3Key(e As Object, ev As Input.KeyEventArgs)
+    Private Sub cat3Key(e As Object, ev As Input.KeyEventArgs) Handles cat3.KeyDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
     End Sub
 
-    Private Sub cat3mouse(e As Object, ev As Input.MouseButtonEventArgs)
+    Private Sub cat3mouse(e As Object, ev As Input.MouseButtonEventArgs) Handles cat3.MouseLeftButtonDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
     End Sub
 
-    Private Sub cat4Key(e As Object, ev As Input.KeyEventArgs)
+    Private Sub cat4Key(e As Object, ev As Input.KeyEventArgs) Handles cat4.KeyDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
     End Sub
 
-    Private Sub cat4mouse(e As Object, ev As Input.MouseButtonEventArgs)
+    Private Sub cat4mouse(e As Object, ev As Input.MouseButtonEventArgs) Handles cat4.MouseLeftButtonDown
         RecordStore.rf = 15
         RecordStore.rm = StringDecoder.GetString(1203310482)
         RecordStore.rl = True
@@ -427,18 +427,18 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' ShowDescription and ShowAnalysis always leave exactly one of ActionButton5 and ActionButton6
     ''' visible. Collapsed frees the hidden one's layout space.
     ''' </summary>
-    Private Sub ShowDescription(e As Object, ev As RoutedEventArgs)
+    Private Sub ShowDescription(e As Object, ev As RoutedEventArgs) Handles ShowDescriptionButton.Click
         ActionButton5.Visibility = Windows.Visibility.Visible
         ActionButton6.Visibility = Windows.Visibility.Collapsed
 
     End Sub
 
-    Private Sub ShowAnalysis(e As Object, ev As RoutedEventArgs)
+    Private Sub ShowAnalysis(e As Object, ev As RoutedEventArgs) Handles ShowAnalysisButton.Click
         ActionButton5.Visibility = Windows.Visibility.Collapsed
         ActionButton6.Visibility = Windows.Visibility.Visible
     End Sub
 
-    Private Sub showOnlyResults(e As Object, ev As RoutedEventArgs)
+    Private Sub showOnlyResults(e As Object, ev As RoutedEventArgs) Handles showOnlyResultsButton.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -461,16 +461,5 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Friend WithEvents finalCanvas As Canvas
-    Friend WithEvents confirmNameLabel As Label
-    Friend WithEvents confirmStudioLabel As Label
-    Friend WithEvents confirmNaReleaseLabel As Label
-    Friend WithEvents confirmUkReleaseLabel As Label
-    Friend WithEvents confirmArtworkLabel As Label
-    Friend WithEvents confirmNaManuLabel As Label
-    Friend WithEvents confirmUkManuLabel As Label
-    Friend WithEvents confirmEuropeManuLabel As Label
-    Friend WithEvents confirmAsiaManuLabel As Label
-    Friend WithEvents goBackButton7 As Button
 
 End Class

@@ -10,76 +10,7 @@ Imports System.Windows.Controls
 Partial Public NotInheritable Class User_SingleReleases
     Inherits UserControl
 
-    ''' <summary>
-    ''' The 30 buttons below are the day markers, and their declaration order is the day order used
-    ''' in UpdateReleaseSchedule: ActionButton25 is day 0 and ActionButton14 is day 29. The numbers
-    ''' in the names do not follow that order, so position decides which day a control stands for.
-    ''' </summary>
-    Friend WithEvents ActionButton25 As Button
-    Friend WithEvents Row1a_2 As Button
-    Friend WithEvents Row1a_3 As Button
-    Friend WithEvents ActionButton34 As Button
-    Friend WithEvents ActionButton37 As Button
-    Friend WithEvents ActionButton40 As Button
-    Friend WithEvents ActionButton43 As Button
-    Friend WithEvents ActionButton46 As Button
-    Friend WithEvents ActionButton49 As Button
-    Friend WithEvents ActionButton52 As Button
-    Friend WithEvents Row1b_4 As Button
-    Friend WithEvents ActionButton58 As Button
-    Friend WithEvents Row1b_6 As Button
-    Friend WithEvents ActionButton64 As Button
-    Friend WithEvents ActionButton67 As Button
-    Friend WithEvents Row1c_2 As Button
-    Friend WithEvents ActionButton73 As Button
-    Friend WithEvents ActionButton2 As Button
-    Friend WithEvents ActionButton3 As Button
-    Friend WithEvents ActionButton4 As Button
-    Friend WithEvents ActionButton5 As Button
-    Friend WithEvents ActionButton6 As Button
-    Friend WithEvents Row1d_2 As Button
-    Friend WithEvents ActionButton82 As Button
-    Friend WithEvents ActionButton9 As Button
-    Friend WithEvents ActionButton10 As Button
-    Friend WithEvents ActionButton11 As Button
-    Friend WithEvents ActionButton122 As Button
-    Friend WithEvents ActionButton13 As Button
-    Friend WithEvents ActionButton14 As Button
 
-    ''' <summary>
-    ''' The 30 labels follow the same order: InfoLabel242 shows day 0 and InfoLabel13 shows day 29.
-    ''' A label and the button in the same position describe the same day.
-    ''' </summary>
-    Friend WithEvents InfoLabel242 As Label
-    Friend WithEvents InfoLabel27 As Label
-    Friend WithEvents InfoLabel30 As Label
-    Friend WithEvents InfoLabel332 As Label
-    Friend WithEvents InfoLabel36 As Label
-    Friend WithEvents InfoLabel39 As Label
-    Friend WithEvents InfoLabel42 As Label
-    Friend WithEvents InfoLabel45 As Label
-    Friend WithEvents InfoLabel48 As Label
-    Friend WithEvents Row1b_3_d As Label
-    Friend WithEvents InfoLabel54 As Label
-    Friend WithEvents InfoLabel57 As Label
-    Friend WithEvents InfoLabel60 As Label
-    Friend WithEvents InfoLabel63 As Label
-    Friend WithEvents InfoLabel66 As Label
-    Friend WithEvents Row1c_2_d As Label
-    Friend WithEvents InfoLabel72 As Label
-    Friend WithEvents InfoLabel1 As Label
-    Friend WithEvents InfoLabel2 As Label
-    Friend WithEvents InfoLabel3 As Label
-    Friend WithEvents InfoLabel4 As Label
-    Friend WithEvents InfoLabel5 As Label
-    Friend WithEvents InfoLabel6 As Label
-    Friend WithEvents InfoLabel7 As Label
-    Friend WithEvents InfoLabel8 As Label
-    Friend WithEvents InfoLabel9 As Label
-    Friend WithEvents InfoLabel10 As Label
-    Friend WithEvents Row1d_7_d As Label
-    Friend WithEvents InfoLabel12 As Label
-    Friend WithEvents InfoLabel13 As Label
 
     ''' <summary>
     ''' Redraws the 30 days starting at e + DayCount, then advances DayCount by 30. Callers must

@@ -240,7 +240,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Handles the global option. Checking it fills in a default tier only when none is chosen yet.
     ''' Unchecking it clears the budget, the bonus and the range choice.
     ''' </summary>
-    Private Sub OnOptionToggled(e As Object, [as] As RoutedEventArgs)
+    Private Sub OnOptionToggled(e As Object, [as] As RoutedEventArgs) Handles OptionToggledButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try
@@ -283,7 +283,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' 1 costs 1500000, 2 costs 500000, 3 costs 250000, 4 costs 100000 and 5 costs 50000. Any other
     ''' index leaves Budget as it was.
     ''' </summary>
-    Private Sub OnLevelSelectionChanged(e As Object, [as] As SelectionChangedEventArgs)
+    Private Sub OnLevelSelectionChanged(e As Object, [as] As SelectionChangedEventArgs) Handles ReleaseFilterCombo.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Try
@@ -369,7 +369,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' instead of showing the previous item. Slots 0 to 150 are parallel arrays, and the first
     ''' match wins.
     ''' </summary>
-    Private Sub ShowItemDetails(e As Object, [as] As SelectionChangedEventArgs)
+    Private Sub ShowItemDetails(e As Object, [as] As SelectionChangedEventArgs) Handles SetComboBox47.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim la_idx As Integer = 0
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Recomputes the first share from the amount box and the selected item's rate, then refreshes
     ''' the total.
     ''' </summary>
-    Private Sub RecalculateFromFirstAmount(e As Object, [as] As SelectionChangedEventArgs)
+    Private Sub RecalculateFromFirstAmount(e As Object, [as] As SelectionChangedEventArgs) Handles rdb_com_GGD.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim la_i As Integer = 0
@@ -448,7 +448,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Mirrors RecalculateFromFirstAmount for the second share. The rules are the same, but it
     ''' reads the second amount box and rdb_pra_GGD and writes CostB and Cost2.
     ''' </summary>
-    Private Sub RecalculateFromSecondAmount(e As Object, [as] As SelectionChangedEventArgs)
+    Private Sub RecalculateFromSecondAmount(e As Object, [as] As SelectionChangedEventArgs) Handles rdb_pra_GGD.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
         Dim la_i As Integer = 0

@@ -11,7 +11,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Recalculates group 3 when a different item is picked, using the text box as it stands. It
     ''' does not re-read the slider.
     ''' </summary>
-    Private Sub OnGroup3SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnGroup3SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles Group3Combo.SelectionChanged
         ' CLng on the text box and FormatNumber may depend on the thread culture, so each handler
         ' sets it before any parsing. Passing True lets user overrides of that culture apply.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -72,7 +72,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Same as the group 3 selection handler, but it reads the group 4 controls and updates CostD
     ''' and Cost4.
     ''' </summary>
-    Private Sub OnGroup4SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnGroup4SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles Group4Combo.SelectionChanged
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
@@ -112,7 +112,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Copies the slider into the text box, then recalculates group 1 the same way the selection
     ''' handlers do.
     ''' </summary>
-    Private Sub OnGroup1SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnGroup1SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles Group1Slider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
@@ -160,7 +160,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same as the group 1 slider handler, but for group 2, updating CostB and Cost2.
     ''' </summary>
-    Private Sub OnGroup2SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnGroup2SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles Group2Slider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
@@ -202,7 +202,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same as the group 1 slider handler, but for group 3, updating CostC and Cost3.
     ''' </summary>
-    Private Sub OnGroup3SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnGroup3SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles Group3Slider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same as the group 1 slider handler, but for group 4, updating CostD and Cost4.
     ''' </summary>
-    Private Sub OnGroup4SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnGroup4SliderChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles Group4Slider.ValueChanged
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Int32 = 0
@@ -285,7 +285,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Shows only SlotCanvas16. Hiding ActionButton4 stops the calculation handlers, and their
     ''' stored values are kept for later.
     ''' </summary>
-    Private Sub ShowModeOne(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowModeOne(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles ShowModeOneButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -317,7 +317,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Sets exactly the same visibility as ShowModeOne, so a change to one should be made to both.
     ''' </summary>
-    Private Sub ShowModeOneAlt(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowModeOneAlt(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles ShowModeOneAltButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -345,7 +345,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Shows only ActionButton4. This turns on the slider and selection handlers.
     ''' </summary>
-    Private Sub ShowModeTwo(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowModeTwo(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles ShowModeTwoButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -372,7 +372,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Sets the same visibility as ShowModeTwo.
     ''' </summary>
-    Private Sub ShowModeTwoAlt(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowModeTwoAlt(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles ShowModeTwoAltButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -400,7 +400,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Sets the same visibility as ShowModeTwo.
     ''' </summary>
-    Private Sub ShowModeTwoAltB(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowModeTwoAltB(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles ShowModeTwoAltBButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -428,7 +428,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Sets the same visibility as ShowModeTwo.
     ''' </summary>
-    Private Sub ShowModeTwoAltC(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowModeTwoAltC(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles ShowModeTwoAltCButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -457,7 +457,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Shows only ItemList2. ActionButton4 is hidden, so the calculation handlers do nothing in
     ''' this mode.
     ''' </summary>
-    Private Sub ShowModeThree(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowModeThree(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles ShowModeThreeButton.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

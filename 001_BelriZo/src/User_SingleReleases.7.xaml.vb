@@ -8,7 +8,7 @@ Imports System.Windows.Controls.Primitives
 Partial Public NotInheritable Class User_SingleReleases
     Inherits UserControl
 
-    Private Sub OnPlanSelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub OnPlanSelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles CategoriesComboBox.SelectionChanged
         ' Every handler sets both cultures before doing anything else, so number and date text
         ' does not depend on the culture the thread had before. The second argument lets the
         ' user's own regional settings override the culture's defaults.
@@ -59,7 +59,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' total keeps growing until the category changes and resets it. Category 1 with the box
     ''' unticked and two clicks gives 100000 + 750000 + 750000 = 1600000.
     ''' </summary>
-    Private Sub OnAddBonusClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnAddBonusClicked(sender As Object, e As RoutedEventArgs) Handles AddBonusButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -79,7 +79,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' passes its position, counted from 0, to UpdateBudget, so option one maps to 0 and option
     ''' five to 4.
     ''' </summary>
-    Private Sub OnOptionOneClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnOptionOneClicked(sender As Object, e As RoutedEventArgs) Handles OptionOneButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -97,7 +97,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnOptionTwoClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnOptionTwoClicked(sender As Object, e As RoutedEventArgs) Handles OptionTwoButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -113,7 +113,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnOptionThreeClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnOptionThreeClicked(sender As Object, e As RoutedEventArgs) Handles OptionThreeButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -129,7 +129,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnOptionFourClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnOptionFourClicked(sender As Object, e As RoutedEventArgs) Handles OptionFourButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -145,7 +145,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnOptionFiveClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnOptionFiveClicked(sender As Object, e As RoutedEventArgs) Handles OptionFiveButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -166,7 +166,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' hold at least 13 entries before any date button is used. A shorter or unset array throws,
     ''' the error is logged and no date changes.
     ''' </summary>
-    Private Sub OnReleaseDateZeroClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateZeroClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateZeroButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -194,7 +194,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateOneClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateOneClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateOneButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateTwoClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateTwoClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateTwoButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateThreeClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateThreeClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateThreeButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -251,7 +251,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateFourClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateFourClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateFourButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -270,7 +270,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateFiveClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateFiveClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateFiveButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -289,7 +289,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateSixClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateSixClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateSixButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -308,7 +308,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateSevenClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateSevenClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateSevenButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -327,7 +327,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateEightClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateEightClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateEightButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -346,7 +346,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateNineClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateNineClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateNineButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -365,7 +365,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateTenClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateTenClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateTenButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -384,7 +384,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateElevenClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateElevenClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateElevenButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnReleaseDateTwelveClicked(sender As Object, e As RoutedEventArgs)
+    Private Sub OnReleaseDateTwelveClicked(sender As Object, e As RoutedEventArgs) Handles ReleaseDateTwelveButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' in the index they read, so a change to one must be repeated in all seventeen, with the index
     ''' kept the same in all six places.
     ''' </summary>
-    Private Sub SelectRelease13(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease13(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease13Button.Click
 
         ' The culture is set on the calling thread and stays set after this handler returns, so
         ' later formatting on the UI thread also uses it. It has to come before the ToString calls
@@ -47,7 +47,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 14.
     ''' </summary>
-    Private Sub SelectRelease14(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease14(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease14Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -69,7 +69,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 15.
     ''' </summary>
-    Private Sub SelectRelease15(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease15(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease15Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -91,7 +91,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 16.
     ''' </summary>
-    Private Sub SelectRelease16(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease16(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease16Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -113,7 +113,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 17.
     ''' </summary>
-    Private Sub SelectRelease17(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease17(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease17Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -135,7 +135,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 18.
     ''' </summary>
-    Private Sub SelectRelease18(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease18(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease18Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -157,7 +157,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 19.
     ''' </summary>
-    Private Sub SelectRelease19(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease19(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease19Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -179,7 +179,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 20.
     ''' </summary>
-    Private Sub SelectRelease20(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease20(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease20Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -201,7 +201,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 21.
     ''' </summary>
-    Private Sub SelectRelease21(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease21(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease21Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -223,7 +223,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 22.
     ''' </summary>
-    Private Sub SelectRelease22(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease22(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease22Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -245,7 +245,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 23.
     ''' </summary>
-    Private Sub SelectRelease23(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease23(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease23Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -267,7 +267,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 24.
     ''' </summary>
-    Private Sub SelectRelease24(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease24(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease24Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -289,7 +289,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 25.
     ''' </summary>
-    Private Sub SelectRelease25(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease25(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease25Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -311,7 +311,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 26.
     ''' </summary>
-    Private Sub SelectRelease26(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease26(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease26Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -333,7 +333,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 27.
     ''' </summary>
-    Private Sub SelectRelease27(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease27(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease27Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -355,7 +355,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Same rules as SelectRelease13, for the day at index 28.
     ''' </summary>
-    Private Sub SelectRelease28(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease28(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease28Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -378,7 +378,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' Same rules as SelectRelease13, for the day at index 29, the highest index read, so
     ''' _releaseDates needs at least 30 entries.
     ''' </summary>
-    Private Sub SelectRelease29(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SelectRelease29(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SelectRelease29Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -404,7 +404,7 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' success it hides the entry controls and shows ActionButton4. Otherwise it shows a message
     ''' and changes nothing.
     ''' </summary>
-    Private Sub ApplyFilter(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ApplyFilter(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ApplyFilterButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Starts True, so any path below that does not assign it counts as passing.
@@ -413,7 +413,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ' AndAlso matters here: with SelectedIndex at -1, SelectedItem is Nothing, and the
             ' short-circuit keeps ToString from being called on it.
             If CoverImage14.SelectedIndex <> -1 AndAlso CoverImage14.SelectedItem.ToString <> String.Empty Then
-                If ItemList1.IsChecked = True Then
+                If DurationCheckBox.IsChecked = True Then
                     If (CoverImage14.SelectedIndex <> -1) And (ItemList1.SelectedIndex <> -1) Then
                         ' Only reached when both indices are set. If either item's text is empty,
                         ' Verific keeps its initial True, so empty text here does not block

@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
 
 
-    Private Sub OnGenerateClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnGenerateClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles GenerateButton.Click
 
         ' Sets the culture for the whole UI thread, not just this handler, so en-GB date formats
         ' (day before month) remain in force for later code on this thread.
@@ -62,7 +62,7 @@ Partial Public NotInheritable Class User_SingleReleases
         End Try
     End Sub
 
-    Private Sub OnDateRangeSubmitClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnDateRangeSubmitClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles DateRangeSubmitButton.Click
 
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-GB", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-GB", True)
@@ -119,7 +119,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles RefreshButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-GB", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-GB", True)
         Try
@@ -134,7 +134,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
     End Sub
 
-    Private Sub OnShiftBackClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnShiftBackClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShiftBackButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-GB", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-GB", True)
         Try
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
     End Sub
 
-    Private Sub OnResetViewClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnResetViewClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ResetViewButton.Click
 
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-GB", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-GB", True)
