@@ -2,7 +2,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     Inherits System.Windows.Controls.UserControl
 
     'SUBROUTINE MULA-MULA
-    Private Sub ShowPanelA(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelA(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowPanelAButton.Click
         ' Every handler sets both thread cultures before any other work, so number text built in
         ' it and any text parsed in it follow one culture. The True argument lets user overrides
         ' from the Windows regional settings apply when that culture matches the current system
@@ -34,7 +34,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub ShowPanelB(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelB(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowPanelBButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -57,7 +57,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub ShowPanelC(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelC(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowPanelCButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -80,7 +80,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub ShowPanelD(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelD(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowPanelDButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub ShowPanelE(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelE(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowPanelEButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -126,7 +126,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub ShowPanelF(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelF(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowPanelFButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -149,7 +149,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub ShowPanelG(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub ShowPanelG(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowPanelGButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -233,7 +233,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub MoveDateBack(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub MoveDateBack(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles MoveDateBackButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -255,7 +255,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub MoveDateForward(sender As System.Object, e As System.Windows.RoutedEventArgs)
+    Private Sub MoveDateForward(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles MoveDateForwardButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub OnSelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnSelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumComboBox6.SelectionChanged
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -291,7 +291,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub RandomizeOption1(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub RandomizeOption1(sender As Object, e As System.Windows.RoutedEventArgs) Handles RandomizeOption1Button.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         ' GetWeight is called once per click, so the whole if chain below tests the same weight.
@@ -366,7 +366,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub RandomizeOption2(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub RandomizeOption2(sender As Object, e As System.Windows.RoutedEventArgs) Handles RandomizeOption2Button.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim weight_react As Integer = BatchProcessor.GetWeight(0, StringDecoder.GetString(1203324663))
@@ -424,7 +424,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub RandomizeOption3(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub RandomizeOption3(sender As Object, e As System.Windows.RoutedEventArgs) Handles RandomizeOption3Button.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim weight_react As Integer = BatchProcessor.GetWeight(0, StringDecoder.GetString(1203324663))
@@ -482,7 +482,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     'SUBROUTINE TAMAT
 
     'SUBROUTINE MULA-MULA
-    Private Sub RandomizeOption4(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub RandomizeOption4(sender As Object, e As System.Windows.RoutedEventArgs) Handles RandomizeOption4Button.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim weight_react As Integer = BatchProcessor.GetWeight(0, StringDecoder.GetString(1203324663))

@@ -5,7 +5,7 @@ Imports Xceed.Wpf.Toolkit
 Partial Public NotInheritable Class User_AlbumRelease
     Inherits System.Windows.Controls.UserControl
 
-    Private Sub OnFirstQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnFirstQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles SliderOfMNGF.ValueChanged
         ' Forcing en-US keeps the number formatting and string joining here independent of the
         ' machine's regional settings. The setting stays on the UI thread after the handler
         ' returns.
@@ -53,7 +53,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same steps as OnFirstQuantityChanged, for Slider2, SetAlbumComboBox3 and Subtotal6.
     ''' </summary>
-    Private Sub OnSecondQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnSecondQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles Slider2.ValueChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim fL As Integer = 0
@@ -89,7 +89,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same steps as OnFirstQuantityChanged, for Slider3, SetAlbumComboBox4 and Subtotal7.
     ''' </summary>
-    Private Sub OnThirdQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnThirdQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles Slider3.ValueChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim fL As Integer = 0
@@ -125,7 +125,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same steps as OnFirstQuantityChanged, for Slider4, NumericCDComboBox_JUMZ and Subtotal8.
     ''' </summary>
-    Private Sub OnFourthQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnFourthQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles Slider4.ValueChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim fL As Integer = 0
@@ -158,7 +158,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub OnFifthQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
+    Private Sub OnFifthQuantityChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles Slider5.ValueChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Try
@@ -178,7 +178,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Quotes a credit price for the selected item from the average of four grades. Only
     ''' IntValueThree = 1 produces a quote.
     ''' </summary>
-    Private Sub OnReleaseSelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnReleaseSelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetSelectionListBox02.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
@@ -248,7 +248,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' when the offered amount passes the range check, the minimum price and the grade-discounted
     ''' quote.
     ''' </summary>
-    Private Sub OnAssignClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnAssignClick(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles AssignButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 

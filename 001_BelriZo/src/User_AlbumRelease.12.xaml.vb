@@ -9,12 +9,10 @@ Partial Public NotInheritable Class User_AlbumRelease
 
 #Region "Variables"
 
-    Friend WithEvents InputTextBox02 As TextBox
-    Friend WithEvents CaptionLabel32 As Label
 
 #End Region
 
-    Private Sub CalculatePrize(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub CalculatePrize(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles CalculatePrizeButton.Click
 
         ' The culture is set on the current thread and stays in force after this handler returns,
         ' so later formatting on this thread follows it too. The True flag lets the user's own

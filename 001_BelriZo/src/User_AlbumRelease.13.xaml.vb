@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' grand total on screen. When IntValueThree is neither 1 nor 2, nothing is calculated or
     ''' shown.
     ''' </summary>
-    Private Sub OnCalculateClick(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnCalculateClick(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles CalculateButton.Click
 
         ' The thread culture is set before any number is converted or formatted, so the text
         ' put in ComboBox1 and the FormatNumber output both follow it.

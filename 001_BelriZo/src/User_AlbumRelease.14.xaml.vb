@@ -7,7 +7,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     Inherits UserControl
 
     ' Calculate Rewards
-    Private Sub CalculateRewards(ByVal e As Object, ByVal ek As RoutedEventArgs)
+    Private Sub CalculateRewards(ByVal e As Object, ByVal ek As RoutedEventArgs) Handles CalculateRewardsButton.Click
         ' Computes the prize total from four category ratings. DataFileImporter.IntValueThree 1
         ' reads the service ratings and 2 reads the audio ratings. Any other value changes
         ' nothing, so PrizeTotal, GrandTotal and both labels keep their previous contents. The
@@ -369,7 +369,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Shows the AlbumSelector4 step and hides the other step panels. This is the only handler here
     ''' that also collapses Canvas1 and Canvas22; the others leave those two as they are.
     ''' </summary>
-    Private Sub ShowPanelThree(ByVal e As Object, ByVal ek As RoutedEventArgs)
+    Private Sub ShowPanelThree(ByVal e As Object, ByVal ek As RoutedEventArgs) Handles ShowPanelThreeButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -395,7 +395,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Refills the selection list before showing Canvas2. If PopulateSelectionList throws, the
     ''' visibility changes below are skipped and the previous panel stays on screen.
     ''' </summary>
-    Private Sub ReloadAndShowPanelFive(ByVal e As Object, ByVal ek As RoutedEventArgs)
+    Private Sub ReloadAndShowPanelFive(ByVal e As Object, ByVal ek As RoutedEventArgs) Handles ReloadAndShowPanelFiveButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -420,7 +420,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Shows GetCanvasPanel01. When GetAlbumButton2 is empty, a modal message box appears first and
     ''' the panel switch waits until it closes. Both paths end with the same visibility.
     ''' </summary>
-    Private Sub ShowSelectionPanel(ByVal e As Object, ByVal ek As RoutedEventArgs)
+    Private Sub ShowSelectionPanel(ByVal e As Object, ByVal ek As RoutedEventArgs) Handles ShowSelectionPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -460,7 +460,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' BonusReward, PrizeTotal and the subtotal fields keep their values, so the next calculation
     ''' or summary shows them again.
     ''' </summary>
-    Private Sub ResetTotalsPanel(ByVal e As Object, ByVal ek As RoutedEventArgs)
+    Private Sub ResetTotalsPanel(ByVal e As Object, ByVal ek As RoutedEventArgs) Handles ResetTotalsPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -488,7 +488,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Makes the same panel switch as ReloadAndShowPanelFive, without refilling the selection list
     ''' first.
     ''' </summary>
-    Private Sub ShowPanelFour(ByVal e As Object, ByVal ek As RoutedEventArgs)
+    Private Sub ShowPanelFour(ByVal e As Object, ByVal ek As RoutedEventArgs) Handles ShowPanelFourButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -511,7 +511,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Fills the summary panel from the current fields and shows ReleaseLabel06.
     ''' </summary>
-    Private Sub ShowSummaryPanel(ByVal e As Object, ByVal ek As RoutedEventArgs)
+    Private Sub ShowSummaryPanel(ByVal e As Object, ByVal ek As RoutedEventArgs) Handles ShowSummaryPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

@@ -7,7 +7,7 @@ Imports System.Windows.Input
 Partial Public Class User_AlbumRelease
     Inherits System.Windows.Controls.UserControl
 
-    Private Sub ApplySelectedItems(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ApplySelectedItems(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ApplySelectedItemsButton.Click
         ' Every handler sets the thread culture first, so the CLng, CDbl and number-to-text
         ' conversions that follow use that culture.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
@@ -103,7 +103,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub ShowSelectedItemPrice(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ShowSelectedItemPrice(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles cbx_selfes.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
 
@@ -126,7 +126,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub IncreaseQuantity(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseQuantity(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreaseQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
 
@@ -147,7 +147,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub DecreaseQuantity(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseQuantity(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreaseQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
 
@@ -168,7 +168,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub ParseQuantityText(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub ParseQuantityText(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles txtbox_totaldays.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         ' Typed values are not clamped to 0 to 40. Empty text is replaced by a resource string and
@@ -181,7 +181,7 @@ Partial Public Class User_AlbumRelease
         End If
     End Sub
 
-    Private Sub FilterDigitsInput(ByVal sender As System.Object, ByVal e As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterDigitsInput(ByVal sender As System.Object, ByVal e As System.Windows.Input.TextCompositionEventArgs) Handles txtbox_totaldays.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         ' An empty box accepts any first character. Once it has text, only characters passing
@@ -194,7 +194,7 @@ Partial Public Class User_AlbumRelease
         End If
     End Sub
 
-    Private Sub OnPriceKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub OnPriceKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles txtbox_deadline.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         ' An empty box is filled with the floor for the current mode and percent. When there is no
@@ -221,7 +221,7 @@ Partial Public Class User_AlbumRelease
         End If
     End Sub
 
-    Private Sub IncreasePrimaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreasePrimaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreasePrimaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         Try
@@ -281,7 +281,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub DecreasePrimaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreasePrimaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreasePrimaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         Try
@@ -335,7 +335,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub OnSecondaryKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub OnSecondaryKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles txtbox_performer2RoyaltyPrice.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         If txtbox_performer2RoyaltyPrice.Text = String.Empty Then
@@ -359,7 +359,7 @@ Partial Public Class User_AlbumRelease
         End If
     End Sub
 
-    Private Sub IncreaseSecondaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseSecondaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreaseSecondaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         'Update Performer2 Royalty price +5000'
@@ -412,7 +412,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub DecreaseSecondaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseSecondaryAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreaseSecondaryAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         'Update Performer2 Royalty price -5000'
@@ -460,7 +460,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub OnBonusKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub OnBonusKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles txtbox_mixingMasteringPrice.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         If txtbox_mixingMasteringPrice.Text = String.Empty Then
@@ -480,7 +480,7 @@ Partial Public Class User_AlbumRelease
         End If
     End Sub
 
-    Private Sub IncreaseBonusAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseBonusAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreaseBonusAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         'Update Mixing And MAstering Royalty price +5000'
@@ -533,7 +533,7 @@ Partial Public Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub DecreaseBonusAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseBonusAmount(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreaseBonusAmountButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         'Update Mixing And Mastering Royalty price -5000'
@@ -585,7 +585,7 @@ Partial Public Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnSliderKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub OnSliderKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles cbx_selfes.KeyDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487))
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487))
         ' Empty text resets FirstQuantity and fes.Value to 0. Otherwise fes.Value follows the

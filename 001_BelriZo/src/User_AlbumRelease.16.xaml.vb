@@ -10,24 +10,13 @@ Imports System.Windows.Controls
 Partial Public NotInheritable Class User_AlbumRelease
     Inherits System.Windows.Controls.UserControl
 
-    Friend WithEvents AlbumTextBox1 As TextBox
-    Friend WithEvents AlbumTextBox2 As TextBox
-    Friend WithEvents AlbumTextBox3 As TextBox
-    Friend WithEvents AlbumTextBox4 As TextBox
-    Friend WithEvents AlbumTextBox5 As TextBox
-    Friend WithEvents AlbumSlider1 As Slider
-    Friend WithEvents AlbumSlider2 As Slider
-    Friend WithEvents AlbumSlider3 As Slider
-    Friend WithEvents AlbumSlider4 As Slider
-    Friend WithEvents ComboBox1 As ComboBox
-    Friend WithEvents ComboBox2 As ComboBox
 
 #Region "Events"
 
     '''<summary>
     ''' This event happens when the user is inserting digits to the first quantity.
     ''' </summary>
-    Private Sub FilterFirstQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterFirstQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs) Handles AlbumTextBox2.PreviewTextInput
         ' Every handler sets this thread's culture first, because the implicit String/Long
         ' conversions below parse and format numbers with the current culture. The True argument
         ' lets the user's own regional-settings overrides apply to that culture.
@@ -48,7 +37,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event happens when the user key released in the second quantity (Is not a NumberFormat event).
     ''' </summary>
-    Private Sub SyncSecondQuantityFromText(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub SyncSecondQuantityFromText(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles AlbumTextBox3.KeyDown
         ' This runs on key release, after the key has already changed the text, and copies the box
         ' into the field and the slider.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -71,7 +60,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event happens when the user is inserting digits to the second quantity.
     ''' </summary>
-    Private Sub FilterSecondQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterSecondQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs) Handles AlbumTextBox3.PreviewTextInput
         ' This applies the same filtering rule as the first quantity, checked against
         ' AlbumTextBox3.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -85,7 +74,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event happens when the user key released in the third quantity (Is not a NumberFormat event).
     ''' </summary>
-    Private Sub SyncThirdQuantityFromText(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub SyncThirdQuantityFromText(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles AlbumTextBox4.KeyDown
         ' This is the same sync as the second quantity, for AlbumTextBox4 and AlbumSlider3.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -102,7 +91,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event happens when the user is inserting digits to the third quantity.
     ''' </summary>
-    Private Sub FilterThirdQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterThirdQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs) Handles AlbumTextBox4.PreviewTextInput
         ' This applies the same filtering rule, checked against AlbumTextBox4.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -115,7 +104,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event happens when the user key released in the fourth quantity (Is not a NumberFormat event).
     ''' </summary>
-    Private Sub SyncFourthQuantityFromText(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs)
+    Private Sub SyncFourthQuantityFromText(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles AlbumTextBox5.KeyDown
         ' This is the same sync as the second quantity, for AlbumTextBox5 and AlbumSlider4.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -132,7 +121,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event happens when the user is inserting digits to the fourth quantity.
     ''' </summary>
-    Private Sub FilterFourthQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs)
+    Private Sub FilterFourthQuantityInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs) Handles AlbumTextBox5.PreviewTextInput
         ' This applies the same filtering rule, checked against AlbumTextBox5.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -145,7 +134,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event increases the first quantity by some number.
     ''' </summary>
-    Private Sub IncreaseFirstQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseFirstQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreaseFirstQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -193,7 +182,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event decreases the first quantity by some number.
     ''' </summary>
-    Private Sub DecreaseFirstQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseFirstQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreaseFirstQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -235,7 +224,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event increases the second quantity by some number.
     ''' </summary>
-    Private Sub IncreaseSecondQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseSecondQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreaseSecondQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -273,7 +262,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event decreases the second quantity by some number.
     ''' </summary>
-    Private Sub DecreaseSecondQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseSecondQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreaseSecondQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -312,7 +301,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event increases the third quantity by some number.
     ''' </summary>
-    Private Sub IncreaseThirdQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseThirdQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreaseThirdQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -350,7 +339,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event decreases the third quantity by some number.
     ''' </summary>
-    Private Sub DecreaseThirdQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseThirdQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreaseThirdQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -389,7 +378,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event increases the fourth quantity by some number.
     ''' </summary>
-    Private Sub IncreaseFourthQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub IncreaseFourthQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles IncreaseFourthQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -427,7 +416,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event decreases the fourth quantity by some number.
     ''' </summary>
-    Private Sub DecreaseFourthQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub DecreaseFourthQuantity(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles DecreaseFourthQuantityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -466,7 +455,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '''<summary>
     ''' This event lets the user choose a file.
     ''' </summary>
-    Private Sub BrowseForFile(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub BrowseForFile(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BrowseForFileButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim Open_FileDialog As OpenFileDialog = New OpenFileDialog
@@ -494,7 +483,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' This looks up the service chosen in ComboBox1 and fills its unit price, unit text, line cost
     ''' and the running total, using slot 0 and FirstQuantity.
     ''' </summary>
-    Private Sub RecalculateFirstItem(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub RecalculateFirstItem(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ComboBox1.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer = 0
@@ -549,7 +538,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' This performs the same lookup as the first item for ComboBox2, writing slot 1 and Label12,
     ''' Label14 and Label16, and using SecondQuantity.
     ''' </summary>
-    Private Sub RecalculateSecondItem(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub RecalculateSecondItem(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ComboBox2.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer = 0

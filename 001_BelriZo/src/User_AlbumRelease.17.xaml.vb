@@ -11,7 +11,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Recomputes slot 2 (ComboBox3) from the first RecordStore row whose name matches the
     ''' selection, then refreshes the grand total.
     ''' </summary>
-    Private Sub OnFirstSlotSelectionChanged(ByVal e As Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnFirstSlotSelectionChanged(ByVal e As Object, ByVal [as] As System.Windows.Controls.SelectionChangedEventArgs) Handles ComboBox3.SelectionChanged
         ' The culture is set on the thread before any number is formatted, so FormatNumber output
         ' follows it. The setting stays on the UI thread after the handler returns.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -65,7 +65,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same steps as the slot 2 handler, for slot 3, driven by ComboBox4 and FourthQuantity.
     ''' </summary>
-    Private Sub OnSecondSlotSelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnSecondSlotSelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles ComboBox4.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim nCount As Integer = 0
@@ -107,7 +107,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' All four combos must have a selection before the percentage view opens. Otherwise only a
     ''' message is shown and no panel changes.
     ''' </summary>
-    Private Sub OnConfirmSelectionClicked(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub OnConfirmSelectionClicked(sender As Object, e As System.Windows.RoutedEventArgs) Handles ConfirmSelectionButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim bCheck As Boolean = True
@@ -143,7 +143,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' added to one of these handlers has to be added to all of them, or it stays visible after a
     ''' switch.
     ''' </summary>
-    Private Sub OnShowThirdPanelClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs)
+    Private Sub OnShowThirdPanelClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles ShowThirdPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -162,7 +162,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub OnShowSixthPanelClicked(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub OnShowSixthPanelClicked(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowSixthPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -180,7 +180,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         End Try
     End Sub
-    Private Sub OnShowFifthPanelClicked(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub OnShowFifthPanelClicked(sender As Object, e As System.Windows.RoutedEventArgs) Handles ShowFifthPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -203,7 +203,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Unlike the other panel handlers, this also swaps Canvas1 for Canvas22 and leaves all eight
     ''' shared elements collapsed.
     ''' </summary>
-    Private Sub OnShowSecondPanelClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs)
+    Private Sub OnShowSecondPanelClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles ShowSecondPanelButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -227,7 +227,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Same two assignments as the OnSessionReset handlers below, here wrapped so a failure is
     ''' logged.
     ''' </summary>
-    Private Sub OnResetSessionFlagsClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs)
+    Private Sub OnResetSessionFlagsClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles ResetSessionFlagsButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -244,7 +244,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Fills the detail labels for the item picked in GetAlbumButton4, looking only in row
     ''' DataFileImporter.IntValueSix.
     ''' </summary>
-    Private Sub OnItemSelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub OnItemSelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles GetAlbumButton4.SelectionChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim nCount As Integer = 0
@@ -295,45 +295,45 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Has no Try, unlike OnResetSessionFlagsClicked, so an exception here propagates to the WPF
     ''' dispatcher instead of being logged.
     ''' </summary>
-    Private Sub OnSessionResetAClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetAClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetAButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
 
-    Private Sub OnSessionResetBClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetBClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetBButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
 
-    Private Sub OnSessionResetCClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetCClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetCButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
 
-    Private Sub OnSessionResetDClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetDClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetDButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
-    Private Sub OnSessionResetEClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetEClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetEButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
-    Private Sub OnSessionResetFClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
-        RecordStore.rm = StringDecoder.GetString(1203310405)
-        RecordStore.rl = True
-    End Sub
-
-    Private Sub OnSessionResetGClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetFClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetFButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
 
-    Private Sub OnSessionResetHClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetGClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetGButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
 
-    Private Sub OnSessionResetIClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnSessionResetHClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetHButton.Click
+        RecordStore.rm = StringDecoder.GetString(1203310405)
+        RecordStore.rl = True
+    End Sub
+
+    Private Sub OnSessionResetIClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SessionResetIButton.Click
         RecordStore.rm = StringDecoder.GetString(1203310405)
         RecordStore.rl = True
     End Sub
@@ -341,7 +341,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Moves the selected activity into GetInfoLabel3. An occupied slot swaps, sending its old
     ''' activity back to the list. With no selection nothing happens.
     ''' </summary>
-    Private Sub OnAssignToFirstSlotClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnAssignToFirstSlotClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles AssignToFirstSlotButton.Click
         Dim sAttivitaDaSpostare As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
@@ -373,7 +373,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Same logic as OnAssignToFirstSlotClicked, for GetInfoLabel5, including writing the label
     ''' before Remove.
     ''' </summary>
-    Private Sub OnAssignToSecondSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs)
+    Private Sub OnAssignToSecondSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToSecondSlotButton.Click
         Dim sAttivitaDaSpostare As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
@@ -397,7 +397,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same logic as OnAssignToFirstSlotClicked, for GetInfoLabel7.
     ''' </summary>
-    Private Sub OnAssignToThirdSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs)
+    Private Sub OnAssignToThirdSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToThirdSlotButton.Click
         Dim sAttivitaDaSpostare As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
@@ -421,7 +421,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same logic as OnAssignToFirstSlotClicked, for GetInfoLabel9.
     ''' </summary>
-    Private Sub OnAssignToFourthSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs)
+    Private Sub OnAssignToFourthSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToFourthSlotButton.Click
         Dim sAttivitaDaSpostare As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same logic as OnAssignToFirstSlotClicked, for GetInfoLabel11.
     ''' </summary>
-    Private Sub OnAssignToFifthSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs)
+    Private Sub OnAssignToFifthSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToFifthSlotButton.Click
         Dim sAttivitaDaSpostare As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then

@@ -6,7 +6,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' swap: the old one goes to the end of the list, so list order is not kept. The brackets
     ''' around [as] are needed because As is a keyword.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot1(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot1(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot1Button.Click
         Dim tempText As String = String.Empty
         Try
             ' SelectedIndex is -1 when nothing is selected, and the handler then leaves the slot
@@ -49,7 +49,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap as SwapSelectedIntoSlot1, for the infoLabel15 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot2(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot2(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot2Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -81,7 +81,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel17 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot3(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot3(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot3Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -107,7 +107,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel19 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot4(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot4(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot4Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -132,7 +132,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel21 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot5(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot5(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot5Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -158,7 +158,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel23 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot6(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot6(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot6Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -184,7 +184,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel25 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot7(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot7(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot7Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -210,7 +210,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel27 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot8(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot8(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot8Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -236,7 +236,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel29 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot9(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot9(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot9Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -263,7 +263,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Slot 10 uses infoLabel1 and slot 11 uses infoLabel31. Both are outside the odd-numbered run
     ''' 13 to 29 that slots 1 to 9 use.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot10(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot10(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot10Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -289,7 +289,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same swap for the infoLabel31 slot.
     ''' </summary>
-    Private Sub SwapSelectedIntoSlot11(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub SwapSelectedIntoSlot11(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles SwapSelectedIntoSlot11Button.Click
         Dim tempText As String = String.Empty
         Try
             If trackListBox.SelectedIndex() = -1 Then
@@ -316,7 +316,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Clears the infoLabel3 slot and puts its track back at the end of the list. An empty slot
     ''' returns early, so "No Selection" is never added as a track.
     ''' </summary>
-    Private Sub ReturnContentToList1(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ReturnContentToList1(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ReturnContentToList1Button.Click
 
         Try
 
@@ -341,7 +341,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same clear-and-return as ReturnContentToList1, for the infoLabel5 slot.
     ''' </summary>
-    Private Sub ReturnContentToList2(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ReturnContentToList2(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ReturnContentToList2Button.Click
 
         Try
 
@@ -362,7 +362,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same clear-and-return for the infoLabel7 slot.
     ''' </summary>
-    Private Sub ReturnContentToList3(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ReturnContentToList3(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ReturnContentToList3Button.Click
 
         Try
 
@@ -383,7 +383,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same clear-and-return for the infoLabel9 slot.
     ''' </summary>
-    Private Sub ReturnContentToList4(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ReturnContentToList4(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ReturnContentToList4Button.Click
 
         Try
 
@@ -404,7 +404,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same clear-and-return for the infoLabel11 slot.
     ''' </summary>
-    Private Sub ReturnContentToList5(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ReturnContentToList5(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ReturnContentToList5Button.Click
 
         Try
 
@@ -426,7 +426,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' infoLabel13 is also the slot filled by SwapSelectedIntoSlot1, so this handler empties that
     ''' slot.
     ''' </summary>
-    Private Sub ReturnContentToList6(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub ReturnContentToList6(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles ReturnContentToList6Button.Click
 
         Try
 

@@ -15,7 +15,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Handles the first release slot. Each MoveSlotNToList handler returns its slot's track to lb1
     ''' and puts the placeholder text back in the slot.
     ''' </summary>
-    Private Sub MoveSlot1ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot1ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot1ToListButton.Click
 
         Try
             ' A slot that shows the placeholder or nothing holds no track. Returning early keeps
@@ -40,7 +40,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub MoveSlot2ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot2ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot2ToListButton.Click
 
         Try
             If CStr(GetInfoLabel17.Content) = StringResources.GetString(1203329813) Or CStr(GetInfoLabel17.Content) = "" Then
@@ -58,7 +58,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub MoveSlot3ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot3ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot3ToListButton.Click
 
         Try
 
@@ -77,7 +77,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub MoveSlot4ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot4ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot4ToListButton.Click
 
         Try
             If CStr(GetInfoLabel21.Content) = StringResources.GetString(1203329813) Or CStr(GetInfoLabel21.Content) = "" Then
@@ -95,7 +95,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub MoveSlot5ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot5ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot5ToListButton.Click
 
         Try
 
@@ -113,7 +113,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub MoveSlot6ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot6ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot6ToListButton.Click
 
         Try
 
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub MoveSlot7ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot7ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot7ToListButton.Click
 
         Try
 
@@ -149,7 +149,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub MoveSlot8ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot8ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot8ToListButton.Click
 
         Try
             If CStr(GetInfoLabel29.Content) = StringResources.GetString(1203329813) Or CStr(GetInfoLabel29.Content) = "" Then
@@ -166,7 +166,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub MoveSlot9ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot9ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot9ToListButton.Click
 
         Try
             ' This slot reads and writes rz9 rather than a GetInfoLabel control. The rest of the
@@ -185,7 +185,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         End Try
     End Sub
 
-    Private Sub MoveSlot10ToList(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub MoveSlot10ToList(e As Object, args As System.Windows.RoutedEventArgs) Handles MoveSlot10ToListButton.Click
 
         Try
             If CStr(GetInfoLabel31.Content) = StringResources.GetString(1203329813) Or CStr(GetInfoLabel31.Content) = "" Then
@@ -207,7 +207,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' lookups on this thread use it. The True argument lets the user's own regional overrides
     ''' apply.
     ''' </summary>
-    Private Sub OnLoadedShowEmptyState(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub OnLoadedShowEmptyState(e As Object, args As System.Windows.RoutedEventArgs) Handles LoadedShowEmptyStateButton.Click
 
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -248,7 +248,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Shows Canvas1 and collapses every other panel, including both album buttons. It does this
     ''' whatever lb1 holds.
     ''' </summary>
-    Private Sub ShowContentState(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub ShowContentState(e As Object, args As System.Windows.RoutedEventArgs) Handles ShowContentStateButton.Click
 
         ' Uses the same thread culture setup as the empty state, so both paths format values the
         ' same way.
@@ -277,7 +277,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     End Sub
 
 
-    Private Sub ResetAppState(e As Object, args As System.Windows.RoutedEventArgs)
+    Private Sub ResetAppState(e As Object, args As System.Windows.RoutedEventArgs) Handles ResetAppStateButton.Click
 
         ' The target screen is stored before the change flag is raised, so the new screen is
         ' already in place when the flag is set.

@@ -7,18 +7,12 @@ Imports System.Windows.Input
 Partial Public NotInheritable Class User_AlbumRelease
     Inherits UserControl
 
-    Friend WithEvents ArtworkCanvas As Canvas
-
-    Friend WithEvents ArtBudgetLabel As Label
-
-    Friend WithEvents ArtBudgetCombo As ComboBox
-
     ''' <summary>
     ''' Ranks the artists in row IntValueSix by the average of style, professionalism and general
     ''' rating. It writes up to 16 names into the rank labels in order and removes each shown name
     ''' from cboArtbudget.
     ''' </summary>
-    Private Sub ArrangeArtworkSlots(e As Object, [as] As RoutedEventArgs)
+    Private Sub ArrangeArtworkSlots(e As Object, [as] As RoutedEventArgs) Handles ArrangeArtworkSlotsButton.Click
         'Set culture
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -272,7 +266,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' the level tables. It then cuts each amount by a percentage that grows as the average artist
     ''' ratings fall.
     ''' </summary>
-    Private Sub CalculateBudgetTotals(e As Object, [as] As RoutedEventArgs)
+    Private Sub CalculateBudgetTotals(e As Object, [as] As RoutedEventArgs) Handles CalculateBudgetTotalsButton.Click
         'Set culture
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -547,20 +541,20 @@ Partial Public NotInheritable Class User_AlbumRelease
     End Sub
 
     '-------------------------------------------------Numeric--------------------------------------------------------------
-    Private Sub ShowSummaryPanel2(e As Object, [as] As RoutedEventArgs)
+    Private Sub ShowSummaryPanel2(e As Object, [as] As RoutedEventArgs) Handles ShowSummaryPanel2Button.Click
         ' Shows the slider for the third amount and hides its text box. Collapsed frees the layout
         ' space.
         AlbumSlider3.Visibility = Windows.Visibility.Visible
         AlbumTextBox4.Visibility = Windows.Visibility.Collapsed
     End Sub
 
-    Private Sub ShowDetailPanel(e As Object, [as] As RoutedEventArgs)
+    Private Sub ShowDetailPanel(e As Object, [as] As RoutedEventArgs) Handles ShowDetailPanelButton.Click
         ' Reverse of the toggle above: the text box is shown and the slider hidden.
         AlbumSlider3.Visibility = Windows.Visibility.Collapsed
         AlbumTextBox4.Visibility = Windows.Visibility.Visible
     End Sub
 
-    Private Sub ResetSelectionOnKeyDown(e As Object, [as] As Input.KeyEventArgs)
+    Private Sub ResetSelectionOnKeyDown(e As Object, [as] As Input.KeyEventArgs) Handles cat1.KeyDown
         ' Every input handler below makes these same three assignments, so the screen counts as
         ' changed after any key or mouse action. The assignments are idempotent, so it does not
         ' matter how many handlers fire for one action. Keep all copies in step.
@@ -569,43 +563,43 @@ Partial Public NotInheritable Class User_AlbumRelease
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnMouseDown(e As Object, [as] As Input.MouseButtonEventArgs)
+    Private Sub ResetSelectionOnMouseDown(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat1.MouseLeftButtonDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnKeyUp(e As Object, [as] As Input.KeyEventArgs)
+    Private Sub ResetSelectionOnKeyUp(e As Object, [as] As Input.KeyEventArgs) Handles cat2.KeyDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnMouseUp(e As Object, [as] As Input.MouseButtonEventArgs)
+    Private Sub ResetSelectionOnMouseUp(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat2.MouseLeftButtonDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnPreviewKeyDown(e As Object, [as] As Input.KeyEventArgs)
+    Private Sub ResetSelectionOnPreviewKeyDown(e As Object, [as] As Input.KeyEventArgs) Handles cat3.KeyDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnMouseLeftDown(e As Object, [as] As Input.MouseButtonEventArgs)
+    Private Sub ResetSelectionOnMouseLeftDown(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat3.MouseLeftButtonDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnPreviewKeyUp(e As Object, [as] As Input.KeyEventArgs)
+    Private Sub ResetSelectionOnPreviewKeyUp(e As Object, [as] As Input.KeyEventArgs) Handles cat4.KeyDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnMouseRightDown(e As Object, [as] As Input.MouseButtonEventArgs)
+    Private Sub ResetSelectionOnMouseRightDown(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat4.MouseLeftButtonDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True

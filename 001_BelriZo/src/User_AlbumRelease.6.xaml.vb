@@ -21,7 +21,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Recomputes BaseAmount from the selected recording type and the optional extra. An index
     ''' outside 0 to 3 leaves BaseAmount unchanged and shows it again.
     ''' </summary>
-    Private Sub UpdateFormatPrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub UpdateFormatPrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumListBox1.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -111,7 +111,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnFormatCheckChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub OnFormatCheckChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles FormatCheckButton.Click
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -152,7 +152,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Shows the catalogue details of the item selected in SetAlbumComboBox1.
     ''' </summary>
-    Private Sub ClearProductDetails(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub ClearProductDetails(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumComboBox1.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -208,7 +208,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Refilters the item lists from the current text of the two filter boxes.
     ''' </summary>
-    Private Sub RefreshPriceOnSelection(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub RefreshPriceOnSelection(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumComboBox6.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -236,7 +236,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Recomputes the first line's subtotal and the running total when its selection changes.
     ''' </summary>
-    Private Sub UpdateFirstLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub UpdateFirstLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumComboBox2.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same steps as UpdateFirstLinePrice, applied to SetAlbumComboBox3 and _downloadCount.
     ''' </summary>
-    Private Sub UpdateSecondLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub UpdateSecondLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumComboBox3.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -380,7 +380,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same steps as UpdateFirstLinePrice, applied to SetAlbumComboBox4 and _radioCostEurope.
     ''' </summary>
-    Private Sub UpdateThirdLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub UpdateThirdLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumComboBox4.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same steps as UpdateFirstLinePrice, applied to FourthQuantityComboBox and _fourthSubtotal.
     ''' </summary>
-    Private Sub UpdateFourthLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub UpdateFourthLinePrice(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles FourthQuantityComboBox.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -511,7 +511,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Copies the first slider's rounded value into the first quantity box and prices that line
     ''' again.
     ''' </summary>
-    Private Sub OnFirstSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnFirstSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles SetAlbumSlider1.ValueChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -579,7 +579,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnSecondSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnSecondSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles SetAlbumSlider2.ValueChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -644,7 +644,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnThirdSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnThirdSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles SetAlbumSlider3.ValueChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -698,7 +698,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnFourthSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double))
+    Private Sub OnFourthSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of System.Double)) Handles SetAlbumSlider4.ValueChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -769,7 +769,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Applies the first preset date. What the date is used for depends on how it formats.
     ''' </summary>
-    Private Sub ApplyFirstReleaseDate(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ApplyFirstReleaseDate(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles ApplyFirstReleaseDateButton.Click
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -810,7 +810,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Same as ApplyFirstReleaseDate, for the second preset in _dateOptions.
     ''' </summary>
-    Private Sub ApplySecondReleaseDate(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+    Private Sub ApplySecondReleaseDate(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles ApplySecondReleaseDateButton.Click
 
         'Sets the culture of the current thread before performing the following tasks.
 

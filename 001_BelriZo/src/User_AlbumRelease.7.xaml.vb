@@ -9,7 +9,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' updates either the start, digital and deadline group or the end date. The handlers for slots
     ''' 3 to 22 run the same steps and differ only in the index they read.
     ''' </summary>
-    Private Sub OnDateSlot02Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot02Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot02Button.Click
         ' The culture must be set before the ToString calls below, because the formatted text
         ' depends on the thread's CurrentCulture, and so does the string comparison. The setting
         ' stays on this thread after the handler returns, so later formatting on the UI thread
@@ -55,7 +55,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 3: same steps as slot 2, reading _dateOptions(3).
     ''' </summary>
-    Private Sub OnDateSlot03Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot03Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot03Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -80,7 +80,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 4: same steps as slot 2, reading _dateOptions(4).
     ''' </summary>
-    Private Sub OnDateSlot04Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot04Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot04Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -105,7 +105,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 5: same steps as slot 2, reading _dateOptions(5).
     ''' </summary>
-    Private Sub OnDateSlot05Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot05Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot05Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -130,7 +130,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 6: same steps as slot 2, reading _dateOptions(6).
     ''' </summary>
-    Private Sub OnDateSlot06Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot06Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot06Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -155,7 +155,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 7: same steps as slot 2, reading _dateOptions(7).
     ''' </summary>
-    Private Sub OnDateSlot07Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot07Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot07Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -180,7 +180,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 8: same steps as slot 2, reading _dateOptions(8).
     ''' </summary>
-    Private Sub OnDateSlot08Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot08Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot08Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -205,7 +205,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 9: same steps as slot 2, reading _dateOptions(9).
     ''' </summary>
-    Private Sub OnDateSlot09Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot09Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot09Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -230,7 +230,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 10: same steps as slot 2, reading _dateOptions(10).
     ''' </summary>
-    Private Sub OnDateSlot10Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot10Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot10Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -255,7 +255,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 11: same steps as slot 2, reading _dateOptions(11).
     ''' </summary>
-    Private Sub OnDateSlot11Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot11Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot11Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -280,7 +280,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 12: same steps as slot 2, reading _dateOptions(12).
     ''' </summary>
-    Private Sub OnDateSlot12Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot12Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot12Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -305,7 +305,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 13: same steps as slot 2, reading _dateOptions(13).
     ''' </summary>
-    Private Sub OnDateSlot13Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot13Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot13Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -330,7 +330,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 14: same steps as slot 2, reading _dateOptions(14).
     ''' </summary>
-    Private Sub OnDateSlot14Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot14Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot14Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -355,7 +355,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 15: same steps as slot 2, reading _dateOptions(15).
     ''' </summary>
-    Private Sub OnDateSlot15Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot15Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot15Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -380,7 +380,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 16: same steps as slot 2, reading _dateOptions(16).
     ''' </summary>
-    Private Sub OnDateSlot16Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot16Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot16Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -405,7 +405,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 17: same steps as slot 2, reading _dateOptions(17).
     ''' </summary>
-    Private Sub OnDateSlot17Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot17Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot17Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -430,7 +430,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 18: same steps as slot 2, reading _dateOptions(18).
     ''' </summary>
-    Private Sub OnDateSlot18Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot18Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot18Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -455,7 +455,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 19: same steps as slot 2, reading _dateOptions(19).
     ''' </summary>
-    Private Sub OnDateSlot19Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot19Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot19Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -480,7 +480,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 20: same steps as slot 2, reading _dateOptions(20).
     ''' </summary>
-    Private Sub OnDateSlot20Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot20Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot20Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -505,7 +505,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Slot 21: same steps as slot 2, reading _dateOptions(21).
     ''' </summary>
-    Private Sub OnDateSlot21Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot21Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot21Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -532,7 +532,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' handler reads, which sets the 23-entry minimum for the array. With 22 entries, only this
     ''' handler fails, and it logs the error.
     ''' </summary>
-    Private Sub OnDateSlot22Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs)
+    Private Sub OnDateSlot22Clicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles DateSlot22Button.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

@@ -15,7 +15,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Handlers 23 to 29 differ only in the index they read. A change to one must be repeated in
     ''' all seven.
     ''' </summary>
-    Private Sub OnDateOption23Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnDateOption23Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles DateOption23Button.Click
 
         ' Culture is set on the current thread before any date is formatted, so the ToString
         ' comparisons below always use the same culture. The setting is not restored and stays on
@@ -55,7 +55,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnDateOption24Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnDateOption24Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles DateOption24Button.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -85,7 +85,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnDateOption25Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnDateOption25Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles DateOption25Button.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -115,7 +115,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnDateOption26Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnDateOption26Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles DateOption26Button.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnDateOption27Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnDateOption27Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles DateOption27Button.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -174,7 +174,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnDateOption28Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnDateOption28Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles DateOption28Button.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -204,7 +204,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnDateOption29Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnDateOption29Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles DateOption29Button.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -241,7 +241,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Advances only when a base amount is set and opens the same view as ShowStepThreeView.
     ''' </summary>
-    Private Sub OnConfirmClicked(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub OnConfirmClicked(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ConfirmButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -289,7 +289,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Shows only Canvas22 and has no precondition.
     ''' </summary>
-    Private Sub ShowStepOneView(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowStepOneView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowStepOneViewButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -325,7 +325,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' Shows only GetAlbumButton1 and checks nothing, so it can be reached without any earlier step
     ''' being complete.
     ''' </summary>
-    Private Sub ShowStepTwoView(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowStepTwoView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowStepTwoViewButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -361,7 +361,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Requires all four selections before showing SelectArtist.
     ''' </summary>
-    Private Sub ValidateSelectionsAndAdvance(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ValidateSelectionsAndAdvance(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ValidateSelectionsAndAdvanceButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -410,7 +410,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Requires all four dates before filling the lists and showing GetCanvasPanel02.
     ''' </summary>
-    Private Sub ValidateDatesAndFinish(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ValidateDatesAndFinish(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ValidateDatesAndFinishButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -471,7 +471,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Opens the same view as a successful OnConfirmClicked, without its BaseAmount check.
     ''' </summary>
-    Private Sub ShowStepThreeView(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowStepThreeView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowStepThreeViewButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
@@ -502,7 +502,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Shows only GetCanvasPanel01 and checks nothing.
     ''' </summary>
-    Private Sub ShowStepSevenView(ByVal sender As Object, ByVal e As RoutedEventArgs)
+    Private Sub ShowStepSevenView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ShowStepSevenViewButton.Click
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)

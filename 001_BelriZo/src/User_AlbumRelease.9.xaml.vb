@@ -11,7 +11,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     '********************************************************************************************************************************************************************
     '***********************************************************************Release Prep*********************************************************************************
     '********************************************************************************************************************************************************************
-    Private Sub SaveAlbumRelease(sender As Object, e As RoutedEventArgs)
+    Private Sub SaveAlbumRelease(sender As Object, e As RoutedEventArgs) Handles SaveAlbumReleaseButton.Click
         ' The CStr conversions below that write numbers into release and song records use this
         ' thread culture, so it is set before any of them.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
