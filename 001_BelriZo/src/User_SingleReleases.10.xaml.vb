@@ -144,15 +144,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub RollSliderOne(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderOneButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub RollSliderOne(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -216,15 +210,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub RollSliderTwo(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderTwoButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub RollSliderTwo(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -279,15 +267,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub RollSliderThree(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderThreeButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub RollSliderThree(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -343,15 +325,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'this sub who will calculate runnig releases invest budget
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub RollSliderFour(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderFourButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub RollSliderFour(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
@@ -406,15 +382,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating Release Name value
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub OnSliderOneChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles ReleaseNameSlider.ValueChanged
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub OnSliderOneChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -453,15 +423,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating release list 
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub OnSliderTwoChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles VolumeSlider.ValueChanged
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub OnSliderTwoChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -495,15 +459,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating leads
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub OnSliderThreeChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles BrightnessSlider.ValueChanged
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub OnSliderThreeChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -536,15 +494,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'calculating exports from leads
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub OnSliderFourChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles ContrastSlider.ValueChanged
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub OnSliderFourChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Dim i As Integer = 0
         Dim ResultOfTotal As Long = 0
         Try
@@ -578,15 +530,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'General Investment Slider
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub OnBonusSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles ZoomSlider.ValueChanged
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub OnBonusSliderChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Double))
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Try
             If Me.IsLoaded() Then
                 ' The bonus amount is added directly to the total without a category price, for
@@ -606,15 +552,9 @@ Partial Public NotInheritable Class User_SingleReleases
     ''' <summary>
     ''' Hides the release panels and leaves only ActionButton67 visible.
     ''' </summary>
-<<<<<<< HEAD
     Private Sub ResetPanelVisibility(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles ResetPanelVisibilityButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub ResetPanelVisibility(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Try
             ItemList1.Visibility = Visibility.Hidden
             ItemList2.Visibility = Visibility.Hidden
@@ -637,15 +577,9 @@ Partial Public NotInheritable Class User_SingleReleases
     'checking the release list and switching the panels
     '
     '##################################################################
-<<<<<<< HEAD
     Private Sub CheckItemsAndReset(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles CheckItemsAndResetButton.Click
-        Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
-        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-=======
-    Private Sub CheckItemsAndReset(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
->>>>>>> main
         Try
             ' Both branches produce the same panel state. Only an empty release list shows the
             ' message first.
