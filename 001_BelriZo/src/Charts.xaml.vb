@@ -4,6 +4,61 @@ Partial Public NotInheritable Class User_Charts
     Inherits System.Windows.Controls.UserControl
 
     ''' <summary>
+    ''' The release arrays this chart ranks, under the names PopulateCharts reads: title, artist,
+    ''' sales, the two times, peak, last position, label, genre and weeks on the chart.
+    ''' </summary>
+    Private ReadOnly Property course As String()
+        Get
+            Return RecordStore.Titles
+        End Get
+    End Property
+    Private ReadOnly Property auth As String()
+        Get
+            Return RecordStore.Artists
+        End Get
+    End Property
+    Private ReadOnly Property dvs As Long()
+        Get
+            Return RecordStore.Sales
+        End Get
+    End Property
+    Private ReadOnly Property det As Long()
+        Get
+            Return RecordStore.StartTimes
+        End Get
+    End Property
+    Private ReadOnly Property dct As Long()
+        Get
+            Return RecordStore.EndTimes
+        End Get
+    End Property
+    Private ReadOnly Property ttl As String()
+        Get
+            Return RecordStore.Peaks
+        End Get
+    End Property
+    Private ReadOnly Property drc As Integer()
+        Get
+            Return RecordStore.LastPositions
+        End Get
+    End Property
+    Private ReadOnly Property fse As String()
+        Get
+            Return RecordStore.RecordLabels
+        End Get
+    End Property
+    Private ReadOnly Property trms As String()
+        Get
+            Return RecordStore.Genres
+        End Get
+    End Property
+    Private ReadOnly Property pps As Object()
+        Get
+            Return RecordStore.ChartWeeks
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Ranks the release arrays by sales and fills the ten chart rows from the first ten ranked
     ''' slots. The field arrays must already hold at least 2001 slots before this runs. Any
     ''' exception is logged rather than passed to the caller.

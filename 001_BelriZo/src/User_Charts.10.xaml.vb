@@ -73,10 +73,10 @@ Partial Public NotInheritable Class User_Charts
                     For Index As Integer = 0 To 62000
                         If ChartTitles(Index) = Nothing Then
                             ChartTitles(Index) = RecordStore.ReleaseTitles(After_Counter)
-                            ChartArtists(Index) = RecordStore.ReleaseArtists(After_Counter)
+                            ChartArtists(Index) = RecordStore.ReleaseArtists(After_Counter, 0)
                             ChartSales(Index) = RecordStore.ReleaseSales(After_Counter)
-                            ChartLabels(Index) = RecordStore.ReleaseLabels(After_Counter)
-                            ChartGenres(Index) = RecordStore.ReleaseGenres(After_Counter)
+                            ChartLabels(Index) = RecordStore.ReleaseLabels(After_Counter, 0)
+                            ChartGenres(Index) = RecordStore.ReleaseGenres(After_Counter, 0)
                             ChartValueA(Index) = RecordStore.ReleaseValue1(After_Counter)
                             ChartValueB(Index) = RecordStore.ReleaseValue2(After_Counter)
                             ChartValueC(Index) = RecordStore.ReleaseValue3(After_Counter)

@@ -35,7 +35,7 @@ Partial Public NotInheritable Class User_Charts
                 ' The key is the title directly followed by the artist, with no separator. The
                 ' searches below rebuild this same concatenation to find the row again, so both
                 ' places must join the fields the same way.
-                RankLabels(counter) = RecordStore.SongTitles(counter) & RecordStore.ArtistNames(counter)
+                RankLabels(counter) = RecordStore.SongTitles(counter) & RecordStore.ArtistNames(counter, 0)
                 Rankings(counter) = RecordStore.SalesCounts(counter)
             Next
             ' Array.Sort reorders RankLabels in step with Rankings, so each label stays paired
@@ -62,7 +62,7 @@ Partial Public NotInheritable Class User_Charts
             ' with an empty title are skipped. If the entry for this place came from such a row,
             ' nothing matches, and the place keeps whatever it showed before.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(0) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(0)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(0) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(0)) Then
                     ' The tooltip shows the full joined text, because the content below may be
                     ' truncated.
                     GetStatusLabel33.ToolTip = RankLabels(0)
@@ -88,10 +88,10 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel33.Content = RecordStore.SongTitles(rowIndex)
                     End If
                     ' Artist names get the same 42-character cut as titles.
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel43.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel43.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel43.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel43.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels1Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre1Label.Content = RecordStore.Genres(rowIndex)
@@ -112,7 +112,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search as for place 1, using sorted index 1 for place 2.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(1) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(1)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(1) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(1)) Then
                     GetStatusLabel34.ToolTip = RankLabels(1)
                     GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -128,10 +128,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel34.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel44.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel44.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel44.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel44.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels2Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre2Label.Content = RecordStore.Genres(rowIndex)
@@ -147,7 +147,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search, sorted index 2 for place 3.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(2) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(2)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(2) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(2)) Then
                     GetStatusLabel35.ToolTip = RankLabels(2)
                     GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -163,10 +163,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel35.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel45.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel45.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel45.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel45.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels3Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre3Label.Content = RecordStore.Genres(rowIndex)
@@ -182,7 +182,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search, sorted index 3 for place 4.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(3) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(3)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(3) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(3)) Then
                     GetStatusLabel36.ToolTip = RankLabels(3)
                     GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -198,10 +198,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel36.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel46.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel46.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel46.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel46.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels4Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre4Label.Content = RecordStore.Genres(rowIndex)
@@ -217,7 +217,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search, sorted index 4 for place 5.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(4) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(4)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(4) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(4)) Then
                     GetStatusLabel37.ToolTip = RankLabels(4)
                     GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -233,10 +233,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel37.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel47.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel47.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel47.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel47.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels5Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre5Label.Content = RecordStore.Genres(rowIndex)
@@ -252,7 +252,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search, sorted index 5 for place 6.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(5) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(5)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(5) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(5)) Then
                     GetStatusLabel38.ToolTip = RankLabels(5)
                     GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -268,10 +268,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel38.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel48.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel48.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel48.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel48.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels6Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre6Label.Content = RecordStore.Genres(rowIndex)
@@ -287,7 +287,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search, sorted index 6 for place 7.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(6) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(6)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(6) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(6)) Then
                     GetStatusLabel39.ToolTip = RankLabels(6)
                     GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -303,10 +303,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel39.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel49.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel49.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel49.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel49.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels7Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre7Label.Content = RecordStore.Genres(rowIndex)
@@ -322,7 +322,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search, sorted index 7 for place 8.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(7) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(7)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(7) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(7)) Then
                     GetStatusLabel40.ToolTip = RankLabels(7)
                     GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -338,10 +338,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel40.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel50.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel50.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel50.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel50.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels8Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre8Label.Content = RecordStore.Genres(rowIndex)
@@ -357,7 +357,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Same search, sorted index 8 for place 9.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(8) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(8)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(8) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(8)) Then
                     GetStatusLabel41.ToolTip = RankLabels(8)
                     GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -373,10 +373,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel41.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        GetStatusLabel51.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        GetStatusLabel51.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        GetStatusLabel51.Content = RecordStore.ArtistNames(rowIndex)
+                        GetStatusLabel51.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels9Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre9Label.Content = RecordStore.Genres(rowIndex)
@@ -393,7 +393,7 @@ Partial Public NotInheritable Class User_Charts
             ' Same search, sorted index 9 for place 10. Here the artist text and count tooltip go
             ' to Artist10Label rather than a numbered status label.
             For rowIndex As Integer = 0 To 2000
-                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(9) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex) = RankLabels(9)) Then
+                If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(9) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(9)) Then
                     GetStatusLabel42.ToolTip = RankLabels(9)
                     Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
                     Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.SongCounts(rowIndex)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ShowCounts(rowIndex))
@@ -409,10 +409,10 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         GetStatusLabel42.Content = RecordStore.SongTitles(rowIndex)
                     End If
-                    If RecordStore.ArtistNames(rowIndex).Length > 42 Then
-                        Artist10Label.Content = RecordStore.ArtistNames(rowIndex).Substring(0, 42)
+                    If RecordStore.ArtistNames(rowIndex, 0).Length > 42 Then
+                        Artist10Label.Content = RecordStore.ArtistNames(rowIndex, 0).Substring(0, 42)
                     Else
-                        Artist10Label.Content = RecordStore.ArtistNames(rowIndex)
+                        Artist10Label.Content = RecordStore.ArtistNames(rowIndex, 0)
                     End If
                     Labels10Label.Content = RecordStore.RecordLabels(rowIndex)
                     Genre10Label.Content = RecordStore.Genres(rowIndex)

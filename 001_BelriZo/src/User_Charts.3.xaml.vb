@@ -28,6 +28,7 @@ Partial Public NotInheritable Class User_Charts
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Assigning Nothing to an Integer gives 0.
         Dim visa As Integer = Nothing
+        Dim si, ti, tu As Integer
         ' The order this comparer puts on the sales keys becomes the chart order, since rows one
         ' to ten read sorted indices 0 to 9.
         Dim visi As New LegacyRecordTables.ReverseCaseInsensitiveComparer

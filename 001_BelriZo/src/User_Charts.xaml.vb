@@ -188,7 +188,7 @@ Partial Public Class User_Charts
             ' Both sorts keep each genre name paired with its own total.
             Array.Sort(lastGenreNumber, lastgenreName, compDateCRASort)
             Array.Sort(nextGenreNumber, nextgenreName, compDateCRASupersort)
-            _label89.Content = ScoreHelpers.FormatNumber(CLng(RecordStore.TotalSales))
+            _label89.Content = ScoreHelpers.FormatNumber(RecordStore.TotalSales.Sum())
             _label89.ToolTip = My.Resources.mainsales
             _infoLabel10.Content = ScoreHelpers.FormatNumber(CLng(RecordStore.TotalAlbumSales))
             _infoLabel10.ToolTip = My.Resources.lblOverallAlbumSales
