@@ -12,6 +12,17 @@ Partial Public NotInheritable Class User_TopLists
 #Region " Top Listák "
 
     ''' <summary>
+    ''' The two player tables PopulateTopLists2 ranks: names, team names and points, 0 to 500 in
+    ''' the main table and 0 to 250 in the 64 table. Nothing in these files fills them, so the
+    ''' panel lists no one until they are.
+    ''' </summary>
+    Dim TOP20_jatekosok(500) As String
+    Dim TOP20_csapatnevek(500) As String
+    Dim TOP20_k1pont(500) As Long
+    Dim TOP20_jatekosok_64(250) As String
+    Dim TOP20_k1pont_64(250) As Long
+
+    ''' <summary>
     ''' Fills fifteen leaderboard rows of rank, name, team and points from
     ''' TOP20_jatekosok/TOP20_k1pont and their _64 counterparts. Names are first gathered and
     ''' ordered by points. Each of the first fifteen names is then looked up again in the tables to
