@@ -10,6 +10,60 @@ Partial Public NotInheritable Class User_AlbumRelease
     Inherits System.Windows.Controls.UserControl
 
 #Region "Private Declarations"
+    ''' <summary>
+    ''' The release's artist slots, the price list and its rates are the game's own tables.
+    ''' </summary>
+    Private ReadOnly Property DArtistList As String(,)
+        Get
+            Return RecordStore.ArtistNames
+        End Get
+    End Property
+    Private ReadOnly Property ListOfGradeText As String()
+        Get
+            Return RecordStore.ItemNames
+        End Get
+    End Property
+    Private ReadOnly Property ListOfGradePrice As Object()
+        Get
+            Return RecordStore.ItemRates
+        End Get
+    End Property
+    ''' <summary>
+    ''' The other tables these lists and rates read: contact details per artist, genres with their
+    ''' four flags, mixing packages, the two rate tables with their four limits, label names with
+    ''' country and pack price, the publisher grades and the player's grade. Nothing in these files
+    ''' fills them, so the lists they feed stay empty until something does.
+    ''' </summary>
+    Dim sDenomination(2000) As String
+    Dim sFirstName(2000) As String
+    Dim sMobile(2000) As String
+    Dim sEmailID(2000) As String
+    Dim GenresList(100) As String
+    Dim MusicGenres(100, 3) As Boolean
+    Dim MixingPackage(10) As String
+    Dim vMP2Price1Index As Integer
+    Dim sPrice1(150) As String
+    Dim sPrice2(150) As String
+    Dim vLim1(150) As Integer
+    Dim vLim2(150) As Integer
+    Dim vLim3(150) As Integer
+    Dim vLim4(150) As Integer
+    Dim vMusic As String = String.Empty
+    Dim vBPackageIndex As Integer
+    Dim sAPTitle(150) As String
+    Dim vC08P05Len1(150) As Integer
+    Dim vC08P05Len2(150) As Integer
+    Dim vC08P05Len3(150) As Integer
+    Dim vC08P05Len4(150) As Integer
+    Dim sLabels(170) As String
+    Dim sCountry(170) As String
+    Dim sLabelPackPrice(170) As Long
+    Dim ListOfGradeText_Penerbit(10) As String
+    Dim ListOfGradePrice_Penerbit(10) As Long
+    Dim ListOfGradeMinPrice_Penerbit(10) As Long
+    Dim ListOfGradeMaxPrice_Penerbit(10) As Long
+    Dim PercentageGrade(0, 0) As Integer
+    Dim SessionIdentity As Integer
 #End Region
 
 #Region "ArtistList"

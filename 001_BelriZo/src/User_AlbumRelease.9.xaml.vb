@@ -131,7 +131,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                             RecordStore.ReleaseTitles(i) = _albumName
                             RecordStore.ReleaseActive(i) = True
                             RecordStore.ReleaseCompleted(i) = False
-                            RecordStore.ReleaseLabels(i) = RecordStore.PrepLabelNames(DataFileImporter.IntValueSix)
+                            RecordStore.ReleaseLabels(i, 0) = RecordStore.PrepLabelNames(DataFileImporter.IntValueSix)
 
                             If DataFileImporter.IntValueThree = 1 Then
                                 ' A count of 1 means this release uses up the contract, so the
@@ -207,7 +207,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                                     End If
                                 End If
                             End If
-                            RecordStore.ReleaseFormats(i) = RecordStore.PrepFormats(DataFileImporter.IntValueSix)
+                            RecordStore.ReleaseFormats(i, 0) = RecordStore.PrepFormats(DataFileImporter.IntValueSix)
                             RecordStore.ReleaseDisciplines(i, 0) = AlbumComboBox2.Text
                             RecordStore.ReleaseDisciplines(i, 1) = AlbumComboBox3.Text
                             RecordStore.ReleaseDisciplines(i, 2) = AlbumComboBox4.Text
