@@ -39,7 +39,6 @@ Partial Public Class User_BookTour
     Dim TaxTotal As Long = 0
     Dim ExtrasTotal As Long = 0
     Dim OtherChargesTotal As Long = 0
-    Dim IsLoaded As Boolean = False
     Dim DiscountTotal As Long = 0
     Dim DiscountAmount As Long = 0
     Dim PenaltyTotal As Long = 0
@@ -51,6 +50,7 @@ Partial Public Class User_BookTour
     Dim ProductCodes(2000) As String
     Dim ProductTypes(2000) As String
     Dim ProductPrices(2000) As Long
+    Dim ProductDetails(2000) As String
     Dim AvailableDates(50) As Date
 
     Public Sub New()
