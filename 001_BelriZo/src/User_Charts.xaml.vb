@@ -31,134 +31,6 @@ Partial Public Class User_Charts
     Private _eighthValues(2000) As Long
     Private _eighthKeys(2000) As String
 
-    Friend WithEvents _mainCanvas As Canvas
-    Friend WithEvents _scheduleCanvas As Canvas
-    Friend WithEvents _emailSubjectLabel As Label
-    Friend WithEvents _chartLabel1 As Label
-    Friend WithEvents _chartLabel2 As Label
-    Friend WithEvents _chartLabel3 As Label
-    Friend WithEvents _chartLabel4 As Label
-    Friend WithEvents _chartLabel5 As Label
-    Friend WithEvents _chartLabel6 As Label
-    Friend WithEvents _chartLabel7 As Label
-    Friend WithEvents _chartLabel8 As Label
-    Friend WithEvents _chartsScrollBar As ScrollBar
-    Friend WithEvents _naSinglesButton As Button
-    Friend WithEvents _ukSinglesButton As Button
-    Friend WithEvents _europeSinglesButton As Button
-    Friend WithEvents _asiaSinglesButton As Button
-    Friend WithEvents _naAlbumsButton As Button
-    Friend WithEvents _ukAlbumsButton As Button
-    Friend WithEvents _europeAlbumsButton As Button
-    Friend WithEvents _asiaAlbumsButton As Button
-    Friend WithEvents _topSinglesButton As Button
-    Friend WithEvents _topAlbumsButton As Button
-    Friend WithEvents _releaseCalendarButton As Button
-    Friend WithEvents _infoLabel14 As Label
-    Friend WithEvents _infoLabel15 As Label
-    Friend WithEvents _infoLabel16 As Label
-    Friend WithEvents _secondBorder As Border
-    Friend WithEvents _canvas3 As Canvas
-    Friend WithEvents _label89 As Label
-    Friend WithEvents _infoLabel9 As Label
-    Friend WithEvents _infoLabel10 As Label
-    Friend WithEvents _totalSinglesWeekLabel As Label
-    Friend WithEvents _topSingleWeekLabel As Label
-    Friend WithEvents _topAlbumsWeekLabel As Label
-    Friend WithEvents _totalAlbumsLabel As Label
-    Friend WithEvents _albumPriceLabel As Label
-    Friend WithEvents _singlePriceLabel As Label
-    Friend WithEvents _chartScrollCanvas As Canvas
-    Friend WithEvents _topWeekLabel1 As Label
-    Friend WithEvents _topWeekLabel2 As Label
-    Friend WithEvents _topWeekLabel3 As Label
-    Friend WithEvents _topWeekLabel4 As Label
-    Friend WithEvents _topWeekLabel5 As Label
-    Friend WithEvents _topWeekLabel6 As Label
-    Friend WithEvents _topWeekLabel7 As Label
-    Friend WithEvents _topWeekLabel8 As Label
-    Friend WithEvents _topWeekLabel9 As Label
-    Friend WithEvents _topWeekLabel10 As Label
-    Friend WithEvents _lastWeekLabel1 As Label
-    Friend WithEvents _lastWeekLabel2 As Label
-    Friend WithEvents _lastWeekLabel3 As Label
-    Friend WithEvents _lastWeekLabel4 As Label
-    Friend WithEvents _lastWeekLabel5 As Label
-    Friend WithEvents _lastWeekLabel6 As Label
-    Friend WithEvents _lastWeekLabel7 As Label
-    Friend WithEvents _lastWeekLabel8 As Label
-    Friend WithEvents _lastWeekLabel9 As Label
-    Friend WithEvents _lastWeekLabel10 As Label
-    Friend WithEvents _songNameLabel1 As Label
-    Friend WithEvents _songNameLabel2 As Label
-    Friend WithEvents _songNameLabel3 As Label
-    Friend WithEvents _songNameLabel4 As Label
-    Friend WithEvents _songNameLabel5 As Label
-    Friend WithEvents _songNameLabel6 As Label
-    Friend WithEvents _songNameLabel7 As Label
-    Friend WithEvents _songNameLabel8 As Label
-    Friend WithEvents _songNameLabel9 As Label
-    Friend WithEvents _songNameLabel10 As Label
-    Friend WithEvents _artistLabel1 As Label
-    Friend WithEvents _artistLabel2 As Label
-    Friend WithEvents _artistLabel3 As Label
-    Friend WithEvents _artistLabel4 As Label
-    Friend WithEvents _artistLabel5 As Label
-    Friend WithEvents _artistLabel6 As Label
-    Friend WithEvents _artistLabel7 As Label
-    Friend WithEvents _artistLabel8 As Label
-    Friend WithEvents _artist9Label As Label
-    Friend WithEvents _artist10Label As Label
-    Friend WithEvents _sales1Label As Label
-    Friend WithEvents _sales2Label As Label
-    Friend WithEvents _sales3Label As Label
-    Friend WithEvents _sales4Label As Label
-    Friend WithEvents _sales5Label As Label
-    Friend WithEvents _sales6Label As Label
-    Friend WithEvents _sales7Label As Label
-    Friend WithEvents _sales8Label As Label
-    Friend WithEvents _sales9Label As Label
-    Friend WithEvents _sales10Label As Label
-    Friend WithEvents _labels1Label As Label
-    Friend WithEvents _labels2Label As Label
-    Friend WithEvents _labels3Label As Label
-    Friend WithEvents _labels4Label As Label
-    Friend WithEvents _labels5Label As Label
-    Friend WithEvents _labels6Label As Label
-    Friend WithEvents _labels7Label As Label
-    Friend WithEvents _labels8Label As Label
-    Friend WithEvents _labels9Label As Label
-    Friend WithEvents _labels10Label As Label
-    Friend WithEvents _genre1Label As Label
-    Friend WithEvents _genre2Label As Label
-    Friend WithEvents _genre3Label As Label
-    Friend WithEvents _genre4Label As Label
-    Friend WithEvents _genre5Label As Label
-    Friend WithEvents _genre6Label As Label
-    Friend WithEvents _genre7Label As Label
-    Friend WithEvents _genre8Label As Label
-    Friend WithEvents _genre9Label As Label
-    Friend WithEvents _genre10Label As Label
-    Friend WithEvents _weeks1Label As Label
-    Friend WithEvents _weeks2Label As Label
-    Friend WithEvents _weeks3Label As Label
-    Friend WithEvents _weeks4Label As Label
-    Friend WithEvents _weeks5Label As Label
-    Friend WithEvents _weeks6Label As Label
-    Friend WithEvents _weeks7Label As Label
-    Friend WithEvents _weeks8Label As Label
-    Friend WithEvents _weeks9Label As Label
-    Friend WithEvents _weeks10Label As Label
-    Friend WithEvents _border1 As Border
-    Friend WithEvents _border3 As Border
-    Friend WithEvents _border4 As Border
-    Friend WithEvents _border5 As Border
-    Friend WithEvents _border6 As Border
-    Friend WithEvents _border7 As Border
-    Friend WithEvents _border8 As Border
-    Friend WithEvents _border9 As Border
-    Friend WithEvents _border10 As Border
-    Friend WithEvents _border2 As Border
     Private _isInitialized As Boolean
 
     Sub New()
@@ -316,7 +188,7 @@ Partial Public Class User_Charts
             ' Both sorts keep each genre name paired with its own total.
             Array.Sort(lastGenreNumber, lastgenreName, compDateCRASort)
             Array.Sort(nextGenreNumber, nextgenreName, compDateCRASupersort)
-            _label89.Content = ScoreHelpers.FormatNumber(CLng(RecordStore.TotalSales))
+            _label89.Content = ScoreHelpers.FormatNumber(RecordStore.TotalSales.Sum())
             _label89.ToolTip = My.Resources.mainsales
             _infoLabel10.Content = ScoreHelpers.FormatNumber(CLng(RecordStore.TotalAlbumSales))
             _infoLabel10.ToolTip = My.Resources.lblOverallAlbumSales
