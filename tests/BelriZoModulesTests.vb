@@ -117,4 +117,11 @@ Public Class BelriZoModulesTests
         Assert.Equal(expected, BatchProcessor.UnitSlot5(5))
     End Sub
 
+    <Fact>
+    Public Sub ReleaseRateIsBandedOnTheHighestOfTheFourScores()
+        ' GetRate sorts the person's four scores with the reverse comparer and bands the first.
+        RecordStore.vi(5) = 30 : RecordStore.vj(5) = 85 : RecordStore.vl(5) = 50 : RecordStore.vk(5) = 10
+        Assert.Equal(1.29, BatchProcessor.GetRate(1, 5))
+    End Sub
+
 End Class
