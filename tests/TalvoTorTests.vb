@@ -30,12 +30,31 @@ Public Class TalvoTorTests
 
     <Fact>
     Public Sub ReadValueOfAMissingRecordReadsZeroAndIsLogged()
-        TalvoTor.RecordBuffers.DatabaseFile = NewDatabase()
+        ' The database that ships beside the program, as the band save reads it.
+        TalvoTor.RecordBuffers.DatabaseFile = Path.Combine(AppContext.BaseDirectory, "TalvoTor.db")
         TalvoTor.RecordBuffers.ErrorLogFile = Path.Combine(Path.GetTempPath(), "talvotor_" & Guid.NewGuid().ToString("N") & ".log")
         Assert.Equal(0L, TalvoTor.RecordBuffers.ReadValue(1, 8, "COALESCE(xall,0)", 0, 0, 0, 0))
         Dim log As String = File.ReadAllText(TalvoTor.RecordBuffers.ErrorLogFile)
         Assert.Contains("Record not found", log)
         Assert.Contains("COALESCE(xall,0)", log)
+    End Sub
+
+    <Fact>
+    Public Sub LoadItemListAddsTheEntriesStoredUnderTheKeyInOrder()
+        Dim file As String = NewDatabase()
+        Using connection As New SqliteConnection("Data Source=" & file)
+            connection.Open()
+            Using command As SqliteCommand = connection.CreateCommand()
+                command.CommandText = "INSERT INTO item_lists (list_key, item) VALUES ('Rock', 'Vocals'), ('Pop', 'Keys'), ('Rock', 'Drums');"
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+        SqliteConnection.ClearAllPools()
+        TalvoTor.RecordBuffers.DatabaseFile = file
+        ' As the band load fills ItemListBox from the band's category, adding to what it holds.
+        Dim list = New With {.Items = New ArrayList From {"kept"}}
+        TalvoTor.RecordBuffers.LoadItemList(list, "Rock", False)
+        Assert.Equal(New Object() {"kept", "Vocals", "Drums"}, list.Items.ToArray())
     End Sub
 
     <Fact>

@@ -213,10 +213,10 @@ Module RecordBuffers
     End Class
 
     ''' <summary>
-    ''' The editor's SQLite database and its error log. Both paths are relative to the working
-    ''' folder unless set to a full path before the first read.
+    ''' The editor's SQLite database, which ships beside the program (made from TalvoTor.sql), and
+    ''' its error log, relative to the working folder.
     ''' </summary>
-    Public DatabaseFile As String = "TalvoTor.db"
+    Public DatabaseFile As String = AppDomain.CurrentDomain.BaseDirectory & "TalvoTor.db"
     Public ErrorLogFile As String = "Error_Log.txt"
 
     ''' <summary>
