@@ -58,17 +58,6 @@ Public Class TalvoTorTests
     End Sub
 
     <Fact>
-    Public Sub GetRecordValueRollsWithinTheTwoLimitsAndRepeatsWithTheSeed()
-        Rnd(-1)
-        Randomize(17)
-        Dim first As Double = TalvoTor.RecordBuffers.GetRecordValue(20, 80)
-        Rnd(-1)
-        Randomize(17)
-        Assert.Equal(first, TalvoTor.RecordBuffers.GetRecordValue(20, 80))
-        Assert.InRange(first, 20.0, 80.0)
-    End Sub
-
-    <Fact>
     Public Sub ScreensStartFromEmptyTablesOfTheirBounds()
         ' Until the main window names the editor's database in sv, the artist screen skips djk.
         Assert.True(String.IsNullOrEmpty(TalvoTor.AppState.sv))

@@ -283,11 +283,11 @@ Module RecordBuffers
     End Function
 
     ''' <summary>
-    ''' A random value from lower to upper, for the fields that the artist screen rolls between
-    ''' its two limits. It draws from VB's Rnd, so Randomize with a seed repeats the draws.
+    ''' The stored value (xall) of the record for the selected group and number, so the same pair
+    ''' of keys reads the same value again; a missing record reads as 0 and is reported.
     ''' </summary>
-    Public Function GetRecordValue(ByVal lower As Double, ByVal upper As Double) As Double
-        Return lower + Rnd() * (upper - lower)
+    Public Function GetRecordValue(ByVal group As Double, ByVal number As Double) As Double
+        Return ReadValue(CInt(group), CInt(number), "COALESCE(xall,0)", 0, 0, 0, 0)
     End Function
 
     ''' <summary>
