@@ -65,7 +65,7 @@ Public Class ElleRiaDatabaseTests
     End Sub
 
     <Fact>
-    Public Sub EditSavedIntoTheDatabaseIsReadBack()
+    Public Sub EditSavedIntoTheOpenDatabaseIsReadBack()
         Dim db As String = NewPath()
         Try
             CryptoHelper.ClearData()
@@ -76,12 +76,14 @@ Public Class ElleRiaDatabaseTests
             CreateAs_Control_New(db, festivals:=False, producers:=False, writers:=True)
             OpenAs_Control_Main(db)
 
-            ' An editor's save writes the form into the slot; the database made again with the same
-            ' name takes the edit.
+            ' An editor's save writes the form into the slot; the menu's Save database (Window1)
+            ' writes the open database over its own file.
             AppState.TextList92(0) = "Writer renamed"
             AppState.IntList208(0) = 77
             AppState.TextGrid35(1, 0) = "U.S"
-            CreateAs_Control_New(db, festivals:=False, producers:=False, writers:=True)
+            ValraRex.DBSettings.DBLocation = Path.GetDirectoryName(db)
+            ValraRex.DBSettings.DBName = Path.GetFileName(db)
+            ValraRex.DBSettings.SaveDB()
             OpenAs_Control_Main(db)
 
             Assert.Equal("Writer renamed", AppState.TextList92(0))
