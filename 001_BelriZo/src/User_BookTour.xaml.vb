@@ -551,8 +551,6 @@ Partial Public NotInheritable Class User_BookTour
 
     Friend WithEvents cEstimates As System.Windows.Controls.Canvas
 
-    Friend WithEvents pieChart As System.Windows.Controls.DataVisualization.Charting.Chart
-
     Friend WithEvents Label54 As System.Windows.Controls.Label
 
 
@@ -607,8 +605,6 @@ Partial Public NotInheritable Class User_BookTour
     Friend WithEvents lblInc_merchandise As System.Windows.Controls.Label
 
     Friend WithEvents lblInc_Total As System.Windows.Controls.Label
-
-    Friend WithEvents pieChart2 As System.Windows.Controls.DataVisualization.Charting.Chart
 
     Friend WithEvents Label91 As System.Windows.Controls.Label
 

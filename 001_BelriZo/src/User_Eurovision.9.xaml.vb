@@ -49,7 +49,6 @@ Partial Public NotInheritable Class User_Eurovision
     ''' its labels directly, not only this control.
     ''' </summary>
     Friend WithEvents personalArtistsCanvas As System.Windows.Controls.Canvas
-    Friend WithEvents artistNameLabel As System.Windows.Controls.Label
     Friend WithEvents artistDobLabel As System.Windows.Controls.Label
     Friend WithEvents artistGenderLabel As System.Windows.Controls.Label
 End Class
