@@ -445,7 +445,7 @@ Partial Public Class frmNewgame_popup
 
             Me.CustomCheckBox.IsChecked = False
 
-            Me.StartDatePicker.IsEnabled = False
+            Me.StartDatePicker.IsEnabled = True
             Me.StartButton.IsEnabled = True
 
             'cac trang thai hien thi

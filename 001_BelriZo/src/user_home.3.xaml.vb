@@ -442,7 +442,7 @@ Partial Public NotInheritable Class User_home
     ''' application base directory when the path is empty, equals a reserved resource value, or
     ''' names no existing file.
     ''' </summary>
-    Private Sub LoadBackground()
+    Private Sub LoadBackground() Handles Me.Loaded
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
         ' Each branch uses its own BitmapImage, because a bitmap can be initialised only once.
