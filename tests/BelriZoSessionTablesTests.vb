@@ -32,6 +32,7 @@ Public Class BelriZoSessionTablesTests
     <Fact>
     Public Sub MailsAreListedNewestFirstWithTheirTextDateAndAction()
         ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
         RecordStore.Now2 = New Date(2021, 3, 4)
         SessionTables.AddNotification(1, 1, "Shares sold", "You sold shares.", "bank.png", "P0", "Bank", False, String.Empty, String.Empty)
         RecordStore.Now2 = New Date(2021, 3, 5)
@@ -56,11 +57,12 @@ Public Class BelriZoSessionTablesTests
     <Fact>
     Public Sub AFullMailboxDropsTheOldestMail()
         ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
         RecordStore.Now2 = New Date(2021, 1, 1)
         For k As Integer = 0 To 1000
-            SessionTables.SendMail(1, 1, "Mail " & CStr(k), String.Empty, String.Empty, String.Empty, String.Empty, False, String.Empty, String.Empty)
+            SessionTables.SendMail(1, 1, "Mail " & CStr(k), String.Empty, String.Empty, "P0", String.Empty, False, String.Empty, String.Empty)
         Next
-        SessionTables.Message_Send(1, 1, "Newest", String.Empty, String.Empty, String.Empty, String.Empty, False, String.Empty, String.Empty)
+        SessionTables.Message_Send(1, 1, "Newest", String.Empty, String.Empty, "P0", String.Empty, False, String.Empty, String.Empty)
 
         Dim rows As List(Of Integer) = ListedMails()
         Assert.Equal(1001, rows.Count)
@@ -69,9 +71,12 @@ Public Class BelriZoSessionTablesTests
     End Sub
 
     <Fact>
-    Public Sub NewsReportsAreArticlesOfUserNewsUntilTheResetClearsThem()
+    Public Sub EntriesForOtherAccountsAreNewsArticlesUntilTheNewGameResetClearsThem()
+        ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
         RecordStore.Now2 = New Date(2022, 6, 1)
         SessionTables.fe(2, 3, "Band signs", "The band signed.", "sign.png", "P1", "Music", True, String.Empty, String.Empty)
+        Assert.Empty(ListedMails())
         ' User_News counts a row as an article while its date is set.
         Dim row As Integer = Array.FindLastIndex(SessionTables.NewsTitle, Function(t) t = "Band signs")
         Assert.True(row >= 0)
@@ -80,11 +85,29 @@ Public Class BelriZoSessionTablesTests
         Assert.Equal("sign.png", SessionTables.NewsImage(row))
         Assert.Equal("Music", SessionTables.NewsLabel(row))
         Assert.True(SessionTables.NewsImportant(row))
-        ' ResetAllState clears the same rows under their Session names.
-        SessionTables.SessionStarts(row) = Nothing
-        SessionTables.SessionTokens(row) = Nothing
+        ' The new game's reset clears these rows under their Session names.
+        ScoreHelpers.ResetAllState()
         Assert.True(SessionTables.NewsDateTime(row) = Nothing)
         Assert.Null(SessionTables.NewsTitle(row))
+    End Sub
+
+    <Fact>
+    Public Sub TheDefaultCategoryNoticeIsAMailToThePlayer()
+        ClearMailbox()
+        BatchProcessor.AccountCodes(0) = "P0"
+        RecordStore.Now2 = New Date(2022, 7, 1)
+        For k As Integer = 0 To 3
+            BatchProcessor.CategoryScoresA(0, k) = 0
+            BatchProcessor.CategoryScoresB(0, k) = 0
+            BatchProcessor.CategoryScoresC(0, k) = 0
+            BatchProcessor.CategoryScoresD(0, k) = 0
+            BatchProcessor.CategoryScoresE(0, k) = 0
+        Next
+        BatchProcessor.EnsureDefaultCategory()
+        ' Its texts are hidden strings (empty here); the mail stands in the first row.
+        Assert.Equal("P0", SessionTables.SessionOrigins(0))
+        Assert.Equal(New Date(2022, 7, 1), SessionTables.SessionExpiries(0))
+        Assert.True(SessionTables.SessionPinned(0))
     End Sub
 
 End Class

@@ -30,7 +30,8 @@ Public Class TalvoTorTests
 
     <Fact>
     Public Sub ReadValueOfAMissingRecordReadsZeroAndIsLogged()
-        TalvoTor.RecordBuffers.DatabaseFile = NewDatabase()
+        ' The database that ships beside the program, as the band save reads it.
+        TalvoTor.RecordBuffers.DatabaseFile = Path.Combine(AppContext.BaseDirectory, "TalvoTor.db")
         TalvoTor.RecordBuffers.ErrorLogFile = Path.Combine(Path.GetTempPath(), "talvotor_" & Guid.NewGuid().ToString("N") & ".log")
         Assert.Equal(0L, TalvoTor.RecordBuffers.ReadValue(1, 8, "COALESCE(xall,0)", 0, 0, 0, 0))
         Dim log As String = File.ReadAllText(TalvoTor.RecordBuffers.ErrorLogFile)
@@ -39,14 +40,21 @@ Public Class TalvoTorTests
     End Sub
 
     <Fact>
-    Public Sub GetRecordValueRollsWithinTheTwoLimitsAndRepeatsWithTheSeed()
-        Rnd(-1)
-        Randomize(17)
-        Dim first As Double = TalvoTor.RecordBuffers.GetRecordValue(20, 80)
-        Rnd(-1)
-        Randomize(17)
-        Assert.Equal(first, TalvoTor.RecordBuffers.GetRecordValue(20, 80))
-        Assert.InRange(first, 20.0, 80.0)
+    Public Sub LoadItemListAddsTheEntriesStoredUnderTheKeyInOrder()
+        Dim file As String = NewDatabase()
+        Using connection As New SqliteConnection("Data Source=" & file)
+            connection.Open()
+            Using command As SqliteCommand = connection.CreateCommand()
+                command.CommandText = "INSERT INTO item_lists (list_key, item) VALUES ('Rock', 'Vocals'), ('Pop', 'Keys'), ('Rock', 'Drums');"
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+        SqliteConnection.ClearAllPools()
+        TalvoTor.RecordBuffers.DatabaseFile = file
+        ' As the band load fills ItemListBox from the band's category, adding to what it holds.
+        Dim list = New With {.Items = New ArrayList From {"kept"}}
+        TalvoTor.RecordBuffers.LoadItemList(list, "Rock", False)
+        Assert.Equal(New Object() {"kept", "Vocals", "Drums"}, list.Items.ToArray())
     End Sub
 
     <Fact>
@@ -69,6 +77,9 @@ Public Class TalvoTorTests
         TalvoTor.AppState.BandBase01(3) = 12
         Assert.Equal(65, TalvoTor.AppState.BandGroupA(3, 28))
         Assert.Equal(12, TalvoTor.AppState.BandSetting01(3))
+        ' ShowBandOneInputs shows BandGroup2Values under Val_pftl, column 35 included.
+        TalvoTor.AppState.BandGroup2Values(3, 35) = 4
+        Assert.Equal(4, TalvoTor.AppState.Val_pftl(3, 35))
     End Sub
 
     <Fact>
@@ -78,6 +89,9 @@ Public Class TalvoTorTests
         TalvoTor.AppState.vc(4000) = 7
         Assert.Equal("agency", TalvoTor.AppState.Agencies(4000))
         Assert.Equal(7, TalvoTor.AppState.Detail02(4000))
+        ' SaveArtist writes the start date into ul; LoadArtistDetails shows StartDates.
+        TalvoTor.AppState.ul(4000) = #3/1/1990#
+        Assert.Equal(#3/1/1990#, TalvoTor.AppState.StartDates(4000))
     End Sub
 
 End Class

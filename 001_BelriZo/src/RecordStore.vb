@@ -618,7 +618,7 @@ Module RecordStore
     Public ArtistLastReleaseDates(2000) As Date
     Public ArtistMaxIndex As Integer = 2000
     Public ArtistMoney(2000) As Long
-    Public ArtistNames(2000) As String
+    Public ArtistNames(2000, 15) As String
     Public ArtistProfessionalism(2000, 15) As Double
     Public ArtistRank(2000) As Integer
     Public ArtistReleases(2000, 1000) As String
@@ -857,7 +857,7 @@ Module RecordStore
     Public ChargeOwners(250) As String
     Public Charisma(2000) As Integer
     Public ChartSales(2000) As Long
-    Public ChartWeeks(2000) As Object
+    Public ChartWeeks(2000) As String
     Public CheckTab As Boolean
     Public ChildListingBYMO(1000) As String
     Public ChildListingPP(2000) As String
@@ -1223,7 +1223,7 @@ Module RecordStore
     Public ExtraLevels(1000) As String
     Public ExtraTimes(1000) As Long
     Public ExtraTypes(1000) As Integer
-    Public fa As Double
+    Public fa As Integer
     Public FanCounts(2000) As Object
     Public FeatureCount(2000) As Integer
     Public Fee(2000) As Object
@@ -1235,13 +1235,13 @@ Module RecordStore
     Public final_book_price(10) As Double
     Public final_discount_variable(10) As Double
     Public Fines(2000) As Integer
-    Public FinishedCategoryIds(2000) As Object
+    Public FinishedCategoryIds(2000) As Integer
     Public FinishedRatingA(2000) As Double
     Public FinishedRatingB(2000) As Double
     Public FinishedRatingC(2000) As Double
     Public FinishedRatingD(2000) As Double
     Public FinishedTourCount As Integer = 2000
-    Public FinishedTourNames(2000) As Object
+    Public FinishedTourNames(2000) As String
     Public FinishedTourSites(2000) As Object
     Public FirstGroupCategories(3000) As String
     Public FirstGroupLocations(3000) As String
@@ -1257,8 +1257,8 @@ Module RecordStore
     Public FirstGroupUnits(3000) As String
     Public FirstName(2000) As String
     Public FirstNameCount As Double
-    Public FirstNameCountA As Double
-    Public FirstNameCountB As Double
+    Public FirstNameCountA As Integer
+    Public FirstNameCountB As Integer
     Public FirstNames(2000) As String
     Public FirstNamesA(2000) As String
     Public FirstNamesB(2000) As String
@@ -1270,7 +1270,7 @@ Module RecordStore
     Public FlagFiles(200) As String
     Public flavour(100) As String
     Public fManagementExp(2000) As Long
-    Public Fname_s As Double
+    Public Fname_s As Integer
     Public Fname_s_b(2000) As String
     Public FooterLevels(500) As Integer
     Public FooterTexts(500) As String
@@ -1406,7 +1406,7 @@ Module RecordStore
     Public HistoryEntries(2000, 1000) As String
     Public HistoryYears(2000) As String
     Public HomeworkPoints(300) As String
-    Public HotelDetails(2000) As Object
+    Public HotelDetails(2000) As String
     Public HotelGroups(2000) As String
     Public HotelNames(2000) As String
     Public HotelPrices(2000) As Double
@@ -1584,7 +1584,7 @@ Module RecordStore
     Public m_h_pm_Array(2000) As Integer
     Public m_p_Array(2000) As Integer
     Public m_p_pm_Array(2000) As Integer
-    Public ma As Double
+    Public ma As Integer
     Public MagazineBudgetBase(2000) As Long
     Public MagazineBudgetExtra(2000) As Long
     Public MagazineName(250) As String
@@ -1919,22 +1919,22 @@ Module RecordStore
     Public PrimaryUpper As Integer = 2000
     Public PrizeMoney(2000) As Integer
     Public ProChord(270) As Integer
-    Public ProducerCommercial(500) As Object
-    Public ProducerCommercialValues(500) As Object
+    Public ProducerCommercial(500) As String
+    Public ProducerCommercialValues(500) As String
     Public ProducerFee(500) As Long
     Public ProducerFees(500) As Long
     Public ProducerFirstCounts(500) As Long
     Public ProducerFirstRatings(500) As Integer
-    Public ProducerGold(500) As Object
-    Public ProducerMarketing(500) As Object
-    Public ProducerMarketingValues(500) As Object
+    Public ProducerGold(500) As String
+    Public ProducerMarketing(500) As String
+    Public ProducerMarketingValues(500) As String
     Public ProducerName(500) As String
     Public ProducerNames(500) As String
     Public ProducerNotes(500) As String
-    Public ProducerPlatinum(500) As Object
-    Public ProducerPlats(500) As Object
-    Public ProducerQualities(500) As Object
-    Public ProducerQuality(500) As Object
+    Public ProducerPlatinum(500) As String
+    Public ProducerPlats(500) As String
+    Public ProducerQualities(500) As String
+    Public ProducerQuality(500) As String
     Public ProducerRatingA(500) As Integer
     Public ProducerRatingB(500) As Integer
     Public ProducerRatingC(500) As Integer
@@ -2498,7 +2498,7 @@ Module RecordStore
     Public SongSecondStats(500) As Long
     Public SongSpeeds(500) As Object
     Public SongTitles(2000) As String
-    Public SongWeeks(2000) As Object
+    Public SongWeeks(2000) As String
     Public Source(2000) As String
     Public SpecialRateA As Double
     Public SpecialRateB As Double
@@ -2516,8 +2516,8 @@ Module RecordStore
     Public SpyTargetKeys(2000) As String
     Public SpyUserNames(2000) As String
     Public StaffBalances(2000) As Long
-    Public StaffBranches(300) As Object
-    Public StaffDates(300) As String
+    Public StaffBranches(300) As String
+    Public StaffDates(300) As Date
     Public StaffEmployers(300) As String
     Public StaffExperience(300) As Integer
     Public StaffFirstNames(300) As String
@@ -2527,7 +2527,7 @@ Module RecordStore
     Public StaffMaxIndex As Integer = 300
     Public StaffNames(300) As String
     Public StaffSalaries(300) As Long
-    Public StaffScores(300) As Object
+    Public StaffScores(300) As String
     Public StaffShares(300) As Double
     Public StaffValues(300) As Object
     Public Stages(2000) As Integer
@@ -2591,7 +2591,7 @@ Module RecordStore
     Public SupplierTypes(170) As String
     Public SupplierUnits(170) As Object
     Public Support(2000) As Boolean
-    Public SurnameCount As Double
+    Public SurnameCount As Integer
     Public Surnames(2000) As String
     Public Survey(2000) As Integer
     Public svB(2000) As Double
@@ -2693,12 +2693,12 @@ Module RecordStore
     Public TotalAmountD(2000) As Long
     Public TotalCountPP As Integer = 2000
     Public TotalCountYR As Integer = 2000
-    Public Totals(2000) As Object
+    Public Totals(2000) As String
     Public TotalSales(2000) As Long
     Public ToTotals(2000) As Long
-    Public TourCategoryIds(2000) As Object
+    Public TourCategoryIds(2000) As Integer
     Public TourCount As Integer = 2000
-    Public TourDates(2000) As Object
+    Public TourDates(2000) As String
     Public TourIsSelect As String
     Public TourNames(2000) As String
     Public TourRatingA(2000) As Double
@@ -2883,8 +2883,8 @@ Module RecordStore
     Public Weekly_oProduceAlbum(2000) As String
     Public Weekly_pProduceAlbum(2000) As Boolean
     Public Weekly_sProduceAlbum(2000) As String
-    Public Weeks(2000) As Object
-    Public WeeksOnChart(2000) As Object
+    Public Weeks(2000) As String
+    Public WeeksOnChart(2000) As String
     Public wf(3000) As Date
     Public wg(3000) As Boolean
     Public wh(3000) As String

@@ -1,6 +1,5 @@
 Partial Public NotInheritable Class User_Eurovision
     Inherits System.Windows.Controls.UserControl
-    Implements System.Windows.Markup.IComponentConnector
 
     ''' <summary>
     ''' WithEvents lets Handles clauses bind to these controls. Assigning a new object to the field
@@ -50,8 +49,6 @@ Partial Public NotInheritable Class User_Eurovision
     ''' its labels directly, not only this control.
     ''' </summary>
     Friend WithEvents personalArtistsCanvas As System.Windows.Controls.Canvas
-    Friend WithEvents artistNameLabel As System.Windows.Controls.Label
     Friend WithEvents artistDobLabel As System.Windows.Controls.Label
     Friend WithEvents artistGenderLabel As System.Windows.Controls.Label
-    Friend WithEvents ArtistHeaderLabel As System.Windows.Controls.Label
 End Class

@@ -213,10 +213,10 @@ Module RecordBuffers
     End Class
 
     ''' <summary>
-    ''' The editor's SQLite database and its error log. Both paths are relative to the working
-    ''' folder unless set to a full path before the first read.
+    ''' The editor's SQLite database, which ships beside the program (made from TalvoTor.sql), and
+    ''' its error log, relative to the working folder.
     ''' </summary>
-    Public DatabaseFile As String = "TalvoTor.db"
+    Public DatabaseFile As String = AppDomain.CurrentDomain.BaseDirectory & "TalvoTor.db"
     Public ErrorLogFile As String = "Error_Log.txt"
 
     ''' <summary>
@@ -283,11 +283,11 @@ Module RecordBuffers
     End Function
 
     ''' <summary>
-    ''' A random value from lower to upper, for the fields that the artist screen rolls between
-    ''' its two limits. It draws from VB's Rnd, so Randomize with a seed repeats the draws.
+    ''' The stored value (xall) of the record for the selected group and number, so the same pair
+    ''' of keys reads the same value again; a missing record reads as 0 and is reported.
     ''' </summary>
-    Public Function GetRecordValue(ByVal lower As Double, ByVal upper As Double) As Double
-        Return lower + Rnd() * (upper - lower)
+    Public Function GetRecordValue(ByVal group As Double, ByVal number As Double) As Double
+        Return ReadValue(CInt(group), CInt(number), "COALESCE(xall,0)", 0, 0, 0, 0)
     End Function
 
     ''' <summary>

@@ -9,9 +9,6 @@ Partial Public NotInheritable Class UBands
     ''' </summary>
     Friend WithEvents bDelete2 As Button
 
-    Friend WithEvents bSave As Button
-
-    Private _contentLoaded As Boolean
 
 End Class
 End Namespace
