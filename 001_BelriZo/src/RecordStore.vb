@@ -1699,7 +1699,7 @@ Module RecordStore
     Public Names(2000) As String
     Public NavigationPending As Boolean
     Public NavigationTarget As String
-    Public nDeep As Integer = 2000
+    Public nDeep As Integer
     Public NewGameState As Boolean
     Public NextReleaseDate(2000) As Date
     Public Nicknames(2000) As String
@@ -1710,7 +1710,7 @@ Module RecordStore
     Public NoticePending As Boolean
     Public Now2 As Date
     Public NowPage As String
-    Public nROK As Integer = 2000
+    Public nROK As Integer
     Public num_toks As Integer = 2000
     Public numberofUnits(100) As String
     Public NumTeams As Integer
