@@ -39,7 +39,7 @@ Partial Module TurnProcessor
             For i = 0 To RecordStore.ItemMaxIndex
                 If RecordStore.ItemNames(i) <> String.Empty And RecordStore.ItemActive(i) = True And RecordStore.ItemOwners(i) = BatchProcessor.AccountCodes(0) Then
                     If RecordStore.ItemCheckDates(i) = Nothing Or RecordStore.ItemCheckDates(i) < RecordStore.Now2 Then
-                        SessionTables.AddNotice(1, 1, RecordStore.ItemNames(i), RecordStore.ItemNames(i) & ": review due", String.Empty, BatchProcessor.AccountCodes(0), String.Empty, False, String.Empty, String.Empty)
+                        SessionTables.AddNotice(1, 1, RecordStore.ItemNames(i), String.Empty, String.Empty, BatchProcessor.AccountCodes(0), String.Empty, False, String.Empty, String.Empty)
                     End If
                 End If
             Next
@@ -61,7 +61,7 @@ Partial Module TurnProcessor
             For i = 0 To RecordStore.GroupMaxIndex
                 If RecordStore.GroupNames(i) <> String.Empty And RecordStore.GroupActive(i) = True And RecordStore.GroupOwners(i) = BatchProcessor.AccountCodes(0) Then
                     If RecordStore.GroupCheckDates(i) = Nothing Or RecordStore.GroupCheckDates(i) < RecordStore.Now2 Then
-                        SessionTables.AddNotice(1, 1, RecordStore.GroupNames(i), RecordStore.GroupNames(i) & ": review due", String.Empty, BatchProcessor.AccountCodes(0), String.Empty, False, String.Empty, String.Empty)
+                        SessionTables.AddNotice(1, 1, RecordStore.GroupNames(i), String.Empty, String.Empty, BatchProcessor.AccountCodes(0), String.Empty, False, String.Empty, String.Empty)
                     End If
                 End If
             Next
