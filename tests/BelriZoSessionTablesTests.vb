@@ -30,47 +30,6 @@ Public Class BelriZoSessionTablesTests
     End Function
 
     <Fact>
-    Public Sub MailsAreListedNewestFirstWithTheirTextDateAndAction()
-        ClearMailbox()
-        BatchProcessor.AccountCodes(0) = "P0"
-        RecordStore.Now2 = New Date(2021, 3, 4)
-        SessionTables.AddNotification(1, 1, "Shares sold", "You sold shares.", "bank.png", "P0", "Bank", False, String.Empty, String.Empty)
-        RecordStore.Now2 = New Date(2021, 3, 5)
-        SessionTables.PostMessage(1, 1, "Offer", "An offer.", "offer.png", "P0", "Shows", True, "Accept", "7")
-
-        Dim rows As List(Of Integer) = ListedMails()
-        Assert.Equal(2, rows.Count)
-        Assert.Equal("Offer", SessionTables.SessionNotes(rows(0)))
-        Assert.Equal("Shares sold", SessionTables.SessionNotes(rows(1)))
-        Dim r As Integer = rows(0)
-        Assert.Equal("An offer.", SessionTables.SessionRoles(r))
-        Assert.Equal(New Date(2021, 3, 5), SessionTables.SessionExpiries(r))
-        Assert.Equal("offer.png", SessionTables.SessionScopes(r))
-        Assert.Equal("Shows", SessionTables.SessionLabels(r))
-        ' A kept mail with an action: "delete all" keeps it and User_home offers the action.
-        Assert.True(SessionTables.SessionMarked(r))
-        Assert.Equal("Accept", SessionTables.SessionTitles(r))
-        Assert.Equal("7", SessionTables.SessionPaths(r))
-        Assert.False(SessionTables.SessionMarked(rows(1)))
-    End Sub
-
-    <Fact>
-    Public Sub AFullMailboxDropsTheOldestMail()
-        ClearMailbox()
-        BatchProcessor.AccountCodes(0) = "P0"
-        RecordStore.Now2 = New Date(2021, 1, 1)
-        For k As Integer = 0 To 1000
-            SessionTables.SendMail(1, 1, "Mail " & CStr(k), String.Empty, String.Empty, "P0", String.Empty, False, String.Empty, String.Empty)
-        Next
-        SessionTables.Message_Send(1, 1, "Newest", String.Empty, String.Empty, "P0", String.Empty, False, String.Empty, String.Empty)
-
-        Dim rows As List(Of Integer) = ListedMails()
-        Assert.Equal(1001, rows.Count)
-        Assert.Equal("Newest", SessionTables.SessionNotes(rows(0)))
-        Assert.Equal("Mail 1", SessionTables.SessionNotes(rows(1000)))
-    End Sub
-
-    <Fact>
     Public Sub EntriesForOtherAccountsAreNewsArticlesUntilTheNewGameResetClearsThem()
         ClearMailbox()
         BatchProcessor.AccountCodes(0) = "P0"

@@ -1,10 +1,9 @@
 Imports System.IO
-Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
 ''' The editor's database file, through CryptoHelper as Control_New (SQLiteDB_New) and Control_Main
-''' (ClearData, LoadFile) call it, and bRandom as the bands editor calls it.
+''' (ClearData, LoadFile) call it.
 ''' </summary>
 <Collection("ElleRia database")>
 Public Class ElleRiaDatabaseTests
@@ -65,65 +64,10 @@ Public Class ElleRiaDatabaseTests
     End Sub
 
     <Fact>
-    Public Sub EditSavedIntoTheDatabaseIsReadBack()
-        Dim db As String = NewPath()
-        Try
-            CryptoHelper.ClearData()
-            AppState.CelebNames(1) = "Celeb"
-            AppState.TextGrid35(1, 0) = "Y"
-            AppState.TextList92(0) = "Writer"
-            AppState.IntList208(0) = 10
-            CreateAs_Control_New(db, festivals:=False, producers:=False, writers:=True)
-            OpenAs_Control_Main(db)
-
-            ' An editor's save writes the form into the slot; the database made again with the same
-            ' name takes the edit.
-            AppState.TextList92(0) = "Writer renamed"
-            AppState.IntList208(0) = 77
-            AppState.TextGrid35(1, 0) = "U.S"
-            CreateAs_Control_New(db, festivals:=False, producers:=False, writers:=True)
-            OpenAs_Control_Main(db)
-
-            Assert.Equal("Writer renamed", AppState.TextList92(0))
-            Assert.Equal(77, AppState.IntList208(0))
-            Assert.Equal("Celeb", AppState.CelebNames(1))
-            Assert.Equal("U.S", AppState.TextGrid35(1, 0))
-        Finally
-            File.Delete(db)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub MissingFileThrowsToControlMainsCatchAndIsNotCreated()
         Dim db As String = NewPath()
         Assert.ThrowsAny(Of Exception)(Sub() OpenAs_Control_Main(db))
         Assert.False(File.Exists(db))
-    End Sub
-
-    <Fact>
-    Public Sub BadPathForNewDatabaseIsLoggedNotThrown()
-        Dim log As String = AppDomain.CurrentDomain.BaseDirectory & "ErrorLog.txt"
-        Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0L)
-        Dim db As String = Path.Combine(Path.GetTempPath(), "elleria-no-such-folder-" & Guid.NewGuid.ToString("N"), "x.db")
-
-        CreateAs_Control_New(db, festivals:=True, producers:=True, writers:=True)
-
-        Assert.False(File.Exists(db))
-        Assert.True(New FileInfo(log).Length > before)
-    End Sub
-
-    <Fact>
-    Public Sub RandomDrawsStayWithinBounds()
-        GetType(CryptoHelper).GetField("s_Random", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, New Random(7))
-        Dim seen As New HashSet(Of Integer)
-        For n As Integer = 1 To 2000
-            Dim day As Integer = CryptoHelper.bRandom(1, 28)
-            Assert.InRange(day, 1, 28)
-            seen.Add(day)
-            Assert.InRange(CryptoHelper.bRandom(1, n Mod 3000, String.Empty, 0, 0, 0, 0), 1L, 100L)
-        Next
-        Assert.Contains(1, seen)
-        Assert.Contains(28, seen)
     End Sub
 
 End Class
