@@ -253,7 +253,7 @@ Module RecordBuffers
     ''' <summary>
     ''' Reads one value of a stored record, as the given SQL column expression (for example
     ''' "COALESCE(xall,0)") gives it for the row of table tbl, record id and keys key1 to key4 in the
-    ''' records table. A missing record, or a database that can't be read, is reported and reads as 0.
+    ''' records table. A missing record reads as 0; a database that can't be read is reported and reads as 0.
     ''' </summary>
     Public Function ReadValue(ByVal tbl As Integer, ByVal id As Integer, ByVal column As String, ByVal key1 As Integer, ByVal key2 As Integer, ByVal key3 As Integer, ByVal key4 As Integer) As Long
         Dim value As Object = Nothing
@@ -271,10 +271,6 @@ Module RecordBuffers
                     value = command.ExecuteScalar()
                 End Using
             End Using
-            If value Is Nothing Then
-                ReportError("Record not found: table " & tbl & ", record " & id & ", " & column)
-                Return 0
-            End If
             Return CLng(value)
         Catch ex As Exception
             ReportError("Failed to read record " & id & " " & column & " " & ex.Message & vbNewLine & ex.ToString)
