@@ -4,7 +4,6 @@ Module GameState
     Public Level As String
     Public loadLevel As Boolean
     Public folder_ As String
-    Public folder As String
     Public newgame_ As String
     Public loadgame_ As String
     Public CurrentScreen As String
