@@ -524,7 +524,7 @@ Partial Public NotInheritable Class User_Eurovision
                 End If
             Next i
         Catch ex As Exception
-            ScoreHelpers.WriteErrorLog("DisplayVotes -> " & ex.Message & " -> " & ex.ToString)
+            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         End Try
     End Sub
     Private Sub RefreshDisplay(backGround As Boolean)
