@@ -9,8 +9,7 @@ Partial Public NotInheritable Class User_TopLists
 
 
     ''' <summary>
-    ''' This is the only handler tied to an event here (Loaded), so the points panel is what appears
-    ''' first. The other handlers carry no Handles clause in this file.
+    ''' This handler runs on Loaded, so the points panel is what appears first.
     ''' </summary>
     Private Sub ShowFirstPanel(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles Me.Loaded
         ' Both culture lines sit outside the Try, so an exception thrown while building the
