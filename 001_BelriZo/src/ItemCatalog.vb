@@ -38,9 +38,7 @@ Partial Module ItemCatalog
 
 #Region "Set Compatibility"
     ''' <summary>
-    ''' Clears the per-slot progress arrays for slots 0 to 46 and the run status. The arrays must
-    ''' already be allocated with at least 47 elements. A Nothing or shorter array throws, and the
-    ''' exception is caught and logged, leaving the remaining slots uncleared.
+    ''' Clears the per-slot progress arrays for slots 0 to 46 and the run status.
     ''' </summary>
     Public Sub ResetState()
         ' Both cultures are set on the calling thread only, before any other work. Passing True as
@@ -87,8 +85,7 @@ Partial Module ItemCatalog
 #Region "Boot"
     ''' <summary>
     ''' Fills items 0 to 46, the same range that ResetState clears. Cells that no item sets here are
-    ''' never cleared and keep any earlier value. The arrays must already be allocated with at least
-    ''' 47 elements.
+    ''' never cleared and keep any earlier value.
     ''' </summary>
     Public Sub LoadItemTable()
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
