@@ -1,17 +1,13 @@
 ' Stand-in for the WPF charting toolkit (not served here): the Chart that the parts declare and
-' the DataPointSeries that a style targets, plain controls that hold the series and the paths of
-' their values.
-Imports System.Collections.ObjectModel
+' the DataPointSeries that a style targets, plain controls; a series holds the paths of its
+' values.
 Imports System.Windows.Controls
 
 Namespace System.Windows.Controls.DataVisualization.Charting
 
-    ''' <summary>A chart: the series it shows.</summary>
+    ''' <summary>A chart.</summary>
     Public Class Chart
         Inherits Control
-
-        Public ReadOnly Property Series As New Collection(Of DataPointSeries)
-
     End Class
 
     ''' <summary>A series: which property of each item is its value and which its key.</summary>
