@@ -1,5 +1,4 @@
 Imports System.Windows
-Imports System.Windows.Markup
 Imports System.Windows.Threading
 
 Namespace ElleRia._1
@@ -40,14 +39,14 @@ Partial Public Class MainWindow
                 Case ValraRex.HiddenStrings.dhqnh
                     cScreen.Content = Nothing
                 Case ValraRex.HiddenStrings.dhqnl
-                    ShowScreen("ValraRex.UStart")
+                    cScreen.Content = New ValraRex.UStart
             End Select
         End If
         If ValraRex.ExistingDB.LAUNCHEVENT Then
             ValraRex.ExistingDB.LAUNCHEVENT = False
             Select Case ValraRex.ExistingDB.Result
                 Case ValraRex.ExistingDB.GOBACK
-                    ShowScreen("ValraRex.UStart")
+                    cScreen.Content = New ValraRex.UStart
                 Case ValraRex.ExistingDB.[NOTHING]
                     cScreen.Content = Nothing
             End Select
@@ -74,9 +73,9 @@ Partial Public Class MainWindow
         Try
             Select Case target
                 Case "ControlSelectNewOrEdit"
-                    ShowScreen("ValraRex.UStart")
+                    cScreen.Content = New ValraRex.UStart
                 Case "Artists_Load"
-                    ShowScreen("ElleRia._1.Control_Edit_Artists")
+                    cScreen.Content = New Control_Edit_Artists
                 Case "Manage"
                     cScreen.Content = New Control_Main
                 Case "Editor/Main", "Main Menu", "HelpText", StringTable.GetString(1090250095)
@@ -85,22 +84,6 @@ Partial Public Class MainWindow
         Catch ex As Exception
             CryptoHelper.LogError("Error: " & ex.Message & vbCrLf & ex.ToString)
         End Try
-    End Sub
-
-    ''' <summary>
-    ''' Screens whose code another part of the work brings into the build are made by type name.
-    ''' InitializeComponent loads a screen's XAML once: it does nothing when the screen's own
-    ''' constructor already did, and loads it when that constructor is not yet in the build.
-    ''' </summary>
-    Private Sub ShowScreen(ByVal typeName As String)
-        Dim t As Type = GetType(MainWindow).Assembly.GetType(typeName)
-        If t Is Nothing Then
-            CryptoHelper.LogError("Screen not in the build: " & typeName)
-            Exit Sub
-        End If
-        Dim screen As Object = Activator.CreateInstance(t)
-        If TypeOf screen Is IComponentConnector Then CType(screen, IComponentConnector).InitializeComponent()
-        cScreen.Content = screen
     End Sub
 
     Private Sub bDatabases_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bDatabases.Click
@@ -116,7 +99,7 @@ Partial Public Class MainWindow
     End Sub
 
     Private Sub bArtists_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bArtists.Click
-        ShowScreen("ElleRia._1.Control_Edit_Artists")
+        cScreen.Content = New Control_Edit_Artists
     End Sub
 
     Private Sub bWriters_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bWriters.Click
