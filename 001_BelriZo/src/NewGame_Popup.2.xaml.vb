@@ -13,7 +13,6 @@ Partial Public Class frmNewgame_popup
     Friend WithEvents surnameTextBox As TextBox
     Friend WithEvents label4 As Label
     Friend WithEvents textBlock1 As TextBlock
-    Friend WithEvents label5 As Label
     Friend WithEvents label6 As Label
     Friend WithEvents dateOfBirthPicker As DatePicker
     Friend WithEvents label7 As Label

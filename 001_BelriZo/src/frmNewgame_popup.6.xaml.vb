@@ -9,7 +9,5 @@ Partial Public Class frmNewgame_popup
 	Friend WithEvents GameStartBorder As Border
 	Friend WithEvents AutosaveBorder As Border
 	Friend WithEvents FrequencyBorder As Border
-	Friend WithEvents CreateAccountButton As Button
-	Friend WithEvents AvailableHandlesButton As Button
 
 End Class

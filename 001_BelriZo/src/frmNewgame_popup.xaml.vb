@@ -128,22 +128,16 @@ Partial Public Class frmNewgame_popup
     Friend WithEvents bLoginClose As Button
     Friend WithEvents bCompleteLeaderboard As Button
     Friend WithEvents bBackLogin As Button
-    Friend WithEvents Label29 As Label
     Friend WithEvents txtUsername As TextBox
-    Friend WithEvents Label30 As Label
     Friend WithEvents bCreateAccount As Button
     Friend WithEvents bTOS As Button
     Friend WithEvents txtPassword As PasswordBox
-    Friend WithEvents Label31 As Label
     Friend WithEvents chkUseLeaderboard As CheckBox
-    Friend WithEvents Label32 As Label
     Friend WithEvents txtCharacterName As TextBox
     Friend WithEvents bAvailableHandles As Button
     Friend WithEvents cboHandles As ComboBox
-    Friend WithEvents Label35 As Label
     Friend WithEvents lblHandleWarning As Label
     Friend WithEvents bClear As Button
-    Friend WithEvents Label37 As Label
 
     Dim _connectionsLoaded As Boolean
 
