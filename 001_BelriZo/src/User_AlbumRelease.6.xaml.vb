@@ -111,7 +111,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
     End Sub
 
-    Private Sub OnFormatCheckChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles FormatCheckButton.Click
+    Private Sub OnFormatCheckChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles SetAlbumCheckBox1.Checked, SetAlbumCheckBox1.Unchecked
 
         'Sets the culture of the current thread before performing the following tasks.
 
@@ -208,7 +208,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' <summary>
     ''' Refilters the item lists from the current text of the two filter boxes.
     ''' </summary>
-    Private Sub RefreshPriceOnSelection(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles SetAlbumComboBox6.SelectionChanged
+    Private Sub RefreshPriceOnSelection(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ReleaseComboBox01.SelectionChanged
 
         'Sets the culture of the current thread before performing the following tasks.
 
