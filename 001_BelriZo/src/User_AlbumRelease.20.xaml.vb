@@ -569,19 +569,19 @@ Partial Public NotInheritable Class User_AlbumRelease
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnKeyUp(e As Object, [as] As Input.KeyEventArgs) Handles cat2.KeyDown
+    Private Sub ResetSelectionOnKeyUp(e As Object, [as] As Input.KeyEventArgs) Handles cat2.KeyUp
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnMouseUp(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat2.MouseLeftButtonDown
+    Private Sub ResetSelectionOnMouseUp(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat2.MouseLeftButtonUp
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnPreviewKeyDown(e As Object, [as] As Input.KeyEventArgs) Handles cat3.KeyDown
+    Private Sub ResetSelectionOnPreviewKeyDown(e As Object, [as] As Input.KeyEventArgs) Handles cat3.PreviewKeyDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
@@ -593,13 +593,13 @@ Partial Public NotInheritable Class User_AlbumRelease
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnPreviewKeyUp(e As Object, [as] As Input.KeyEventArgs) Handles cat4.KeyDown
+    Private Sub ResetSelectionOnPreviewKeyUp(e As Object, [as] As Input.KeyEventArgs) Handles cat4.PreviewKeyUp
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
     End Sub
 
-    Private Sub ResetSelectionOnMouseRightDown(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat4.MouseLeftButtonDown
+    Private Sub ResetSelectionOnMouseRightDown(e As Object, [as] As Input.MouseButtonEventArgs) Handles cat4.MouseRightButtonDown
         RecordStore.bkSlide = 15
         RecordStore.ModuleChoosen = StringDecoder.GetString(1203310482)
         RecordStore.saveNotifySwitch = True
