@@ -51,7 +51,7 @@ Partial Public NotInheritable Class User_SingleStart
         Try
             LabelSlot50.Content = String.Empty
             ProgressBarSlot53.Value = 0
-            ProgressCaption.Content = StringResources.GetString(1203303276)
+            SecondaryRateLabel.Content = StringResources.GetString(1203303276)
             ProgressBarSlot56.Value = 0
             LabelSlot57.Content = StringResources.GetString(1203303276)
             LabelSlot59.Content = String.Empty
@@ -106,7 +106,7 @@ Partial Public NotInheritable Class User_SingleStart
         Try
             LabelSlot50.Content = String.Empty
             ProgressBarSlot53.Value = 0
-            ProgressCaption.Content = StringResources.GetString(1203303276)
+            SecondaryRateLabel.Content = StringResources.GetString(1203303276)
             ProgressBarSlot56.Value = 0
             LabelSlot57.Content = StringResources.GetString(1203303276)
             LabelSlot59.Content = String.Empty
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class User_SingleStart
     ''' <summary>
     ''' Same steps as ApplyLevelVisibility.
     ''' </summary>
-    Private Sub ApplyLevelVisibilityOnLoad(sender As Object, e As RoutedEventArgs) Handles ApplyLevelVisibilityOnLoadButton.Click
+    Private Sub ApplyLevelVisibilityOnLoad(sender As Object, e As RoutedEventArgs)
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 

@@ -619,23 +619,23 @@ Partial Public NotInheritable Class User_SingleStart
 
         Try
 
-            SelectedNameLabel.Content = String.Empty
+            Lbl_SessioneLessonINCorso.Content = String.Empty
 
             LabelSlot39.Content = String.Empty
 
             ProgressBarSlot20.Value = 0
             ProgressBarSlot32.Value = 0
             ProgressBarSlot25.Value = 0
-            StatBarD.Value = 0
+            FourthProgressBar.Value = 0
 
             ' Placeholders are set before the search, so a selection with no match shows them
             ' instead of stale values.
             LabelSlot21.Content = StringDecoder.GetString(1203303276)
             LabelSlot33.Content = StringDecoder.GetString(1203303276)
             LabelSlot26.Content = StringDecoder.GetString(1203303276)
-            StatLabelD.Content = StringDecoder.GetString(1203303276)
+            FourthValueLabel.Content = StringDecoder.GetString(1203303276)
 
-            PremiumLabel.Content = String.Empty
+            PrimaryAmountLabel.Content = String.Empty
 
             For td = 0 To o.ta Step 1
 
@@ -645,7 +645,7 @@ Partial Public NotInheritable Class User_SingleStart
                 ' wins.
                 If Not o.ud(td) = String.Empty And CStr(ListBoxSlot12.SelectedItem) = o.ud(td) & StringDecoder.GetString(1203339491) & o.ue(td) Then
 
-                    SelectedNameLabel.Content = o.ud(td) & StringDecoder.GetString(1203339491) & o.ue(td)
+                    Lbl_SessioneLessonINCorso.Content = o.ud(td) & StringDecoder.GetString(1203339491) & o.ue(td)
 
                     ProgressBarSlot20.Value = o.vi(td)
 
@@ -653,7 +653,7 @@ Partial Public NotInheritable Class User_SingleStart
 
                     ProgressBarSlot25.Value = o.vl(td)
 
-                    StatBarD.Value = o.vk(td)
+                    FourthProgressBar.Value = o.vk(td)
 
                     ProgressBarSlot28.Value = o.uw(td)
 
@@ -663,7 +663,7 @@ Partial Public NotInheritable Class User_SingleStart
 
                     LabelSlot26.Content = o.vl(td) & StringDecoder.GetString(1203282612)
 
-                    StatLabelD.Content = o.vk(td) & StringDecoder.GetString(1203282612)
+                    FourthValueLabel.Content = o.vk(td) & StringDecoder.GetString(1203282612)
 
                     LabelSlot29.Content = o.uw(td) & StringDecoder.GetString(1203282612)
 
@@ -693,7 +693,7 @@ Partial Public NotInheritable Class User_SingleStart
 
                     ' Only the rating in slot 0 after the sort feeds the price, so changing the
                     ' comparer changes every price.
-                    PremiumLabel.Content = ScoreHelpers.FormatNumber(ScoreHelpers.ComputePremium(td, iti(0)))
+                    PrimaryAmountLabel.Content = ScoreHelpers.FormatNumber(ScoreHelpers.ComputePremium(td, iti(0)))
 
                     ' PrimaryAmount and PrimaryKey are written only on a match. If nothing
                     ' matches, they keep the previous selection's values while the labels above
