@@ -239,8 +239,8 @@ Partial Public NotInheritable Class User_AlbumProduce
 
         Try
 
-            ' PickCandidate runs only while GetLabel04 is empty.
-            If CStr(GetLabel04.Content) = String.Empty Then
+            ' PickCandidate runs only while SetLabel04 is empty.
+            If CStr(SetLabel04.Content) = String.Empty Then
                 PickCandidate()
             End If
 

@@ -359,11 +359,11 @@ Partial Public NotInheritable Class User_AlbumProduce
             ' balance must cover this Reserve plus everything already committed. With a balance of
             ' 1000, a committed total of 600 and a Reserve of 300, 900 passes and the total
             ' becomes 900. The next add of 300 would need 1200 and is refused.
-            If (CStr(ChoiceLabel.Content) <> String.Empty) And (BatchProcessor.BalanceTotals(0) >= Reserve + _totalAmount) Then
+            If (CStr(SelectedItemLabel.Content) <> String.Empty) And (BatchProcessor.BalanceTotals(0) >= Reserve + _totalAmount) Then
                 ' The separator and choice are appended, not replaced, so adding twice for the
                 ' same index extends the name again.
-                _itemNames(_currentIndex) = _itemNames(_currentIndex) + StringDecoder.GetString(1203303196) + CStr(ChoiceLabel.Content)
-                Notes(_currentIndex) = CStr(ChoiceLabel.Content)
+                _itemNames(_currentIndex) = _itemNames(_currentIndex) + StringDecoder.GetString(1203303196) + CStr(SelectedItemLabel.Content)
+                Notes(_currentIndex) = CStr(SelectedItemLabel.Content)
                 Counts(_currentIndex) = ComputeScore()
                 Tags(_currentIndex) = StringDecoder.GetString(1203284573)
                 ' Cursor takes the score computed before Sources is updated. The recomputation
@@ -417,7 +417,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             Else
                 ' Only one message is shown, and an empty choice takes priority over a short
                 ' balance.
-                If CStr(ChoiceLabel.Content) = String.Empty Then
+                If CStr(SelectedItemLabel.Content) = String.Empty Then
                     MsgBox(StringDecoder.GetString(1203303622), MsgBoxStyle.OkOnly)
                 ElseIf BatchProcessor.BalanceTotals(0) < Reserve + _totalAmount Then
                     MsgBox(StringDecoder.GetString(1203303666), MsgBoxStyle.OkOnly)

@@ -370,9 +370,9 @@ Partial Public NotInheritable Class User_AlbumProduce
                             ElapsedTicks = Find
                             _totalAmount += ElapsedTicks
                         End If
-                        ' PickCandidate runs only while GetLabel04 is empty, so a candidate picked
+                        ' PickCandidate runs only while SetLabel04 is empty, so a candidate picked
                         ' earlier is kept.
-                        If CStr(GetLabel04.Content) = String.Empty Then
+                        If CStr(SetLabel04.Content) = String.Empty Then
                             PickCandidate()
                         End If
 
@@ -438,7 +438,7 @@ Partial Public NotInheritable Class User_AlbumProduce
                 CurrentItem = _currentKey
                 ElapsedTicks = 0
 
-                If CStr(GetLabel04.Content) = String.Empty Then
+                If CStr(SetLabel04.Content) = String.Empty Then
                     PickCandidate()
                 End If
 

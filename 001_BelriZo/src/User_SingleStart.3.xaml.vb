@@ -235,7 +235,7 @@ Partial Public NotInheritable Class User_SingleStart
 
             ' CStr of unset content gives Nothing, which also compares equal to String.Empty here,
             ' so an unset label triggers a reload too.
-            If CStr(SetLabelSlot17.Content) = String.Empty Then
+            If CStr(GetLabelSlot17.Content) = String.Empty Then
 
                 LoadSelectedDetails()
 
