@@ -415,16 +415,16 @@ Partial Public NotInheritable Class User_AlbumProduce
             ' SelectedValue and HasMatch unchanged.
             Do
                 ' The empty check keeps an unselected producer label from matching an empty name
-                ' entry. Indices 0 to 270 are scanned, so ProducerNames and ProducerCosts need at
+                ' entry. Indices 0 to 270 are scanned, so ChordList and ChordPrice, which SetListBox01 is filled from, need at
                 ' least 271 entries.
-                If Not CStr(Me.GetLabel19.Content) = String.Empty And CStr(Me.GetLabel19.Content) = GameState.ProducerNames(int) Then
+                If Not CStr(Me.GetLabel19.Content) = String.Empty And CStr(Me.GetLabel19.Content) = RecordStore.ChordList(int) Then
 
 
                     ' A balance exactly equal to the cost is accepted. The cost is taken from
-                    ' GameState, not from the formatted text in GetLabel27.
-                    If StockData.BalanceTotals(0) >= GameState.ProducerCosts(int) Then
-                        SelectedCode = GameState.ProducerNames(int)
-                        SelectedValue = GameState.ProducerCosts(int)
+                    ' RecordStore, not from the formatted text in GetLabel27.
+                    If StockData.BalanceTotals(0) >= RecordStore.ChordPrice(int) Then
+                        SelectedCode = RecordStore.ChordList(int)
+                        SelectedValue = RecordStore.ChordPrice(int)
                         If CStr(Me.GetLabel29.Content) = StockData.AccountCodes(0) Then
                             ' HasMatch is only ever set to True here. A later producer from
                             ' another region leaves it True from an earlier match.
@@ -465,15 +465,15 @@ Partial Public NotInheritable Class User_AlbumProduce
             ' first entry's details are always shown.
             i = 0
             Do
-                If GameState.ProducerNames(i) = CStr(Me.SetListBox01.SelectedItem) Then
+                If RecordStore.ChordList(i) = CStr(Me.SetListBox01.SelectedItem) Then
                     ' GetLabel19 and GetLabel29 filled here are what OnVerifyPurchase reads, so a
                     ' producer must be chosen in the list before the purchase is verified.
-                    Me.GetLabel19.Content = GameState.ProducerNames(i)
-                    Me.GetLabel21.Content = GameState.ProducerGenres(i)
-                    Me.GetLabel23.Content = GameState.ProducerStyles(i)
-                    Me.GetLabel25.Content = GameState.ProducerLevels(i)
-                    Me.GetLabel27.Content = ErrorLogger.FormatNumber(GameState.ProducerCosts(i))
-                    Me.GetLabel29.Content = GameState.ProducerRegions(i)
+                    Me.GetLabel19.Content = RecordStore.ChordList(i)
+                    Me.GetLabel21.Content = RecordStore.ChordRegion(i)
+                    Me.GetLabel23.Content = RecordStore.ChordGenre(i)
+                    Me.GetLabel25.Content = RecordStore.ChordAuthor(i)
+                    Me.GetLabel27.Content = ErrorLogger.FormatNumber(RecordStore.ChordPrice(i))
+                    Me.GetLabel29.Content = RecordStore.ChordType(i)
                     Exit Do
                 End If
                 i = i + 1

@@ -250,8 +250,8 @@ Partial Public NotInheritable Class User_SingleReleases
                 ' Each box gets the same amount twice, as display text and as its numeric Value.
                 RawStakeOneUpDown.Text = CStr(general)
                 RawStakeOneUpDown.Value = general
-                confirmStudioLabel.Text = CStr(restructured)
-                confirmStudioLabel.Value = restructured
+                RawStakeTwoUpDown.Text = CStr(restructured)
+                RawStakeTwoUpDown.Value = restructured
                 RawStakeThreeUpDown.Text = CStr(reconstructed)
                 RawStakeThreeUpDown.Value = reconstructed
                 RawStakeFourUpDown.Text = CStr(agile)
