@@ -110,7 +110,7 @@ Partial Public NotInheritable Class User_SingleReleases
             PriceLabel.Content = ScoreHelpers.FormatNumber(BasePrice)
             ' A combo with no selection adds nothing to the text, since & treats Nothing as an
             ' empty string.
-            SlotCanvas53.Content = CStr(FirstSlotComboBox.SelectedItem) & StringDecoder.GetString(1203305911) & CStr(CostA) & StringDecoder.GetString(1203305912)
+            SlotCanvas53.Content = CStr(GroupMaterialBox.SelectedItem) & StringDecoder.GetString(1203305911) & CStr(CostA) & StringDecoder.GetString(1203305912)
             ActionButton8.Content = CStr(SlotCanvas32.SelectedItem) & StringDecoder.GetString(1203305911) & CStr(CostB) & StringDecoder.GetString(1203305912)
             ActionButton12.Content = CStr(SlotCanvas35.SelectedItem) & StringDecoder.GetString(1203305911) & CStr(CostC) & StringDecoder.GetString(1203305912)
             ActionButton25.Content = CStr(SlotCanvas38.SelectedItem) & StringDecoder.GetString(1203305911) & CStr(CostD) & StringDecoder.GetString(1203305912)

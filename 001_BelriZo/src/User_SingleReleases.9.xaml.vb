@@ -23,7 +23,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ' An unselected item is Nothing, and VB compares Nothing as equal to String.Empty, so
             ' an empty selector counts as not filled. A selected item that CStr cannot convert
             ' throws, and the Catch only logs it, with no message shown.
-            If CStr(FirstSlotSelector.SelectedItem) <> String.Empty And CStr(SlotCanvas32.SelectedItem) <> String.Empty Then
+            If CStr(GroupMaterialBox.SelectedItem) <> String.Empty And CStr(SlotCanvas32.SelectedItem) <> String.Empty Then
 
                 If CStr(SlotCanvas35.SelectedItem) <> String.Empty And CStr(SlotCanvas38.SelectedItem) <> String.Empty Then
 
