@@ -340,15 +340,15 @@ Partial Public NotInheritable Class User_SingleStart
         Dim a As Integer
 
         Try
-            ' Indices 0 to 270 are fixed, so the goal and reward arrays need at least 271 entries,
+            ' Indices 0 to 270 are fixed, so the studio name and price arrays need at least 271 entries,
             ' or the lookup ends in the logged exception. The first matching name wins.
             For a = 0 To 270
-                If CStr(GetLabelSlot44.Content) <> String.Empty And CStr(GetLabelSlot44.Content) = GameState.DefinedGoals(a) Then
+                If CStr(GetLabelSlot44.Content) <> String.Empty And CStr(GetLabelSlot44.Content) = RecordStore.StudioNames(a) Then
                     ' An unaffordable item leaves the previous CurrentDescription and Increment in
                     ' place.
-                    If StockData.BalanceTotals(0) >= GameState.DefinedRewardPoints(a) Then
-                        CurrentDescription = GameState.DefinedGoals(a)
-                        Increment = GameState.DefinedRewardPoints(a)
+                    If StockData.BalanceTotals(0) >= RecordStore.StudioPrices(a) Then
+                        CurrentDescription = RecordStore.StudioNames(a)
+                        Increment = RecordStore.StudioPrices(a)
                         MsgBox(StringResources.GetString(1203303375))
                     Else
                         MsgBox(StringResources.GetString(1203303322))
@@ -442,16 +442,16 @@ Partial Public NotInheritable Class User_SingleStart
         Try
             For a = 0 To 270
 
-                ' With no selection CStr gives Nothing, which = treats as equal to an empty goal
+                ' With no selection CStr gives Nothing, which = treats as equal to an empty studio
                 ' name, so an empty slot within 0 to 270 would fill the labels.
-                If GameState.DefinedGoals(a) = CStr(StudioList.SelectedItem) Then
+                If RecordStore.StudioNames(a) = CStr(StudioList.SelectedItem) Then
                     ' CheckItemAvailability matches on the text this label holds.
-                    GetLabelSlot44.Content = GameState.DefinedGoals(a)
-                    GetLabelSlot46.Content = GameState.DefinedDescriptions(a)
-                    GetLabelSlot48.Content = GameState.DefinedRequirements(a)
-                    GetLabelSlot50.Content = GameState.DefinedStartDates(a)
-                    GetLabelSlot52.Content = ErrorLogger.FormatNumber(GameState.DefinedRewardPoints(a))
-                    GetLabelSlot54.Content = GameState.DefinedEndDates(a)
+                    GetLabelSlot44.Content = RecordStore.StudioNames(a)
+                    GetLabelSlot46.Content = RecordStore.StudioRegions(a)
+                    GetLabelSlot48.Content = RecordStore.StudioDescriptions(a)
+                    GetLabelSlot50.Content = RecordStore.StudioOwners(a)
+                    GetLabelSlot52.Content = ErrorLogger.FormatNumber(RecordStore.StudioPrices(a))
+                    GetLabelSlot54.Content = RecordStore.StudioNotes(a)
                     Exit For
                 End If
             Next
