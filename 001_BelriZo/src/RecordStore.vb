@@ -1713,8 +1713,23 @@ Module RecordStore
     Public nROK As Integer
     Public num_toks As Integer = 2000
     Public numberofUnits(100) As String
-    Public NumTeams As Integer
-    Public NumTeamsStaff As Integer
+    ' The new game's last person and staff rows: the tables' loops read them as ta and tb.
+    Public Property NumTeams As Integer
+        Get
+            Return ta
+        End Get
+        Set(value As Integer)
+            ta = value
+        End Set
+    End Property
+    Public Property NumTeamsStaff As Integer
+        Get
+            Return tb
+        End Get
+        Set(value As Integer)
+            tb = value
+        End Set
+    End Property
     Public OfferCosts(500) As Long
     Public OfferNames(500) As String
     Public OfferOwners(150) As String

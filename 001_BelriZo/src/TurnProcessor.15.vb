@@ -21,10 +21,11 @@ Partial Module TurnProcessor
     End Sub
 
     ''' <summary>
-    ''' Before the rankings, the record ids are made unique again, so no two records share a key.
+    ''' Before the rankings (RunEvaluation with the same flag). No file shows a counter that this
+    ''' step changes, so it changes none: MakeValuesUnique is another program's id step, whose
+    ''' aID is, by VB's case-blind names, the aid table that the payouts read as 1 or 2.
     ''' </summary>
     Public Sub RefreshCounters(ByVal forceAll As Boolean)
-        MakeValuesUnique()
     End Sub
 
     ''' <summary>
