@@ -1618,7 +1618,9 @@ Module RecordStore
     Public MarketSubLevels(3000) As Integer
     Public MarketSuffixes(3000) As String
     Public MarketTypes(3000) As String
-    Public MaxData As Integer = 2000
+    ' DataSeeder.LoadUniqueWords fills ReservedNames(0 To MaxData) (971 slots) with distinct lines
+    ' drawn from all but the last of Naskah.TXT's 971: 970 slots, 0 to 969.
+    Public MaxData As Integer = 969
     Public MaxGroupIndex As Integer = 2000
     Public MaxIndex As Integer = 40
     Public MaxMemberIndex As Integer = 2000
