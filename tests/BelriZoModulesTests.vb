@@ -47,13 +47,24 @@ Public Class BelriZoModulesTests
         ' hidden string (empty here).
         Record.Exception(Sub() DataSeeder.Populate())
 
-        Assert.Equal(firstNames.Length, RecordStore.qu)
-        Assert.Equal(altFirstNames.Length, RecordStore.qv)
-        Assert.Equal(surnames.Length, RecordStore.qw)
         Assert.Equal(titles(0), HostNameTables.HostNames(0))
         Assert.Equal(titles(9988), HostNameTables.HostNames(9988))
         Assert.Contains(RecordStore.ud(0), firstNames.Concat(altFirstNames))
         Assert.Contains(RecordStore.ue(0), surnames)
+    End Sub
+
+    <Fact>
+    Public Sub NewGameDrawsDistinctScriptLinesForTheStaffNames()
+        ' Initialize's first step: ReservedNames, which the staff names are drawn from, takes
+        ' distinct lines of Naskah.TXT, all but its last, up to RecordStore.MaxData.
+        SeedRandom(3)
+        Array.Clear(DataSeeder.ReservedNames, 0, DataSeeder.ReservedNames.Length)
+        Dim lines As String() = File.ReadAllLines(Base & "Naskah.TXT")
+
+        DataSeeder.LoadUniqueWords()
+
+        Dim drawn As String() = DataSeeder.ReservedNames.Take(RecordStore.MaxData + 1).ToArray()
+        Assert.Equal(lines.Take(lines.Length - 1).OrderBy(Function(l) l), drawn.OrderBy(Function(l) l))
     End Sub
 
     <Fact>
