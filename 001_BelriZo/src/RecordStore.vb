@@ -1618,7 +1618,9 @@ Module RecordStore
     Public MarketSubLevels(3000) As Integer
     Public MarketSuffixes(3000) As String
     Public MarketTypes(3000) As String
-    Public MaxData As Integer = 2000
+    ' DataSeeder.LoadUniqueWords fills ReservedNames(0 To MaxData) (971 slots) with distinct lines
+    ' drawn from all but the last of Naskah.TXT's 971: 970 slots, 0 to 969.
+    Public MaxData As Integer = 969
     Public MaxGroupIndex As Integer = 2000
     Public MaxIndex As Integer = 40
     Public MaxMemberIndex As Integer = 2000
@@ -1713,8 +1715,23 @@ Module RecordStore
     Public nROK As Integer
     Public num_toks As Integer = 2000
     Public numberofUnits(100) As String
-    Public NumTeams As Integer
-    Public NumTeamsStaff As Integer
+    ' The new game's last person and staff rows: the tables' loops read them as ta and tb.
+    Public Property NumTeams As Integer
+        Get
+            Return ta
+        End Get
+        Set(value As Integer)
+            ta = value
+        End Set
+    End Property
+    Public Property NumTeamsStaff As Integer
+        Get
+            Return tb
+        End Get
+        Set(value As Integer)
+            tb = value
+        End Set
+    End Property
     Public OfferCosts(500) As Long
     Public OfferNames(500) As String
     Public OfferOwners(150) As String
