@@ -3,11 +3,10 @@ Imports System.Threading
 
 Partial Module TurnProcessor
     ''' <summary>
-    ''' The day's turn: the game date moves on one day. RunSync runs the steps that follow on the
-    ''' new date.
+    ''' The day's turn is counted. The date stays as it is through the whole run (RunSync's checks
+    ''' all format the same Now2); the caller moves it on after the run.
     ''' </summary>
     Private Sub RunTurn()
-        RecordStore.Now2 = RecordStore.Now2.AddDays(1)
         RunCount = RunCount + 1
     End Sub
 

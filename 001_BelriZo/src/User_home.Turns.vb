@@ -2,8 +2,8 @@ Imports System.Windows
 Imports System.Windows.Threading
 
 ''' <summary>
-''' The turn buttons of the home screen. A turn is one day (TurnProcessor.RunSync, whose RunTurn
-''' moves the game date on by a day); each button runs the turns its name says, then the home
+''' The turn buttons of the home screen. A turn is one day: TurnProcessor.RunSync on today's date,
+''' then the game date moves on a day; each button runs the turns its name says, then the home
 ''' screen shows the new state.
 ''' </summary>
 Partial Public NotInheritable Class User_home
@@ -18,6 +18,7 @@ Partial Public NotInheritable Class User_home
         Try
             For day As Integer = 1 To days
                 TurnProcessor.RunSync()
+                RecordStore.Now2 = RecordStore.Now2.AddDays(1)
             Next
             LoadItems(False)
             RefreshItemSlots()
