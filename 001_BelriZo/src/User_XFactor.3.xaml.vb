@@ -390,7 +390,7 @@ Partial Public NotInheritable Class User_XFactor
     ''' The culture is set as in RefreshSelection. Details are looked up by the text of the
     ''' selected item, not by its index.
     ''' </summary>
-    Private Sub LoadItemDetails(sender As Object, e As SelectionChangedEventArgs) Handles ComboBox11.SelectionChanged
+    Private Sub LoadItemDetails(sender As Object, e As SelectionChangedEventArgs) Handles PromoteArtistsCombo.SelectionChanged
 
         'Set the System Output Language
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
