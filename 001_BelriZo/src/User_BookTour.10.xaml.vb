@@ -42,10 +42,10 @@ Partial Public NotInheritable Class User_BookTour
 
         Try
             'Back
-            RecordStore.NowPage = StringDecoder.GetString(1203310405)
-            ' NowPage is set before GoBack is raised. The three other ResetSession handlers write
+            RecordStore.NavigationTarget = StringDecoder.GetString(1203310405)
+            ' The target is set before the flag the main window reads. The three other ResetSession handlers write
             ' the same key and flag, so change all four together.
-            RecordStore.GoBack = True
+            RecordStore.NavigationPending = True
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & ", more detail: " & ex.ToString)
         Finally
@@ -278,8 +278,8 @@ Partial Public NotInheritable Class User_BookTour
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
         Try
-            RecordStore.NowPage = StringDecoder.GetString(1203310405)
-            RecordStore.GoBack = True
+            RecordStore.NavigationTarget = StringDecoder.GetString(1203310405)
+            RecordStore.NavigationPending = True
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & ", more detail: " & ex.ToString)
         Finally
@@ -360,8 +360,8 @@ Partial Public NotInheritable Class User_BookTour
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
         Try
-            RecordStore.NowPage = StringDecoder.GetString(1203310405)
-            RecordStore.GoBack = True
+            RecordStore.NavigationTarget = StringDecoder.GetString(1203310405)
+            RecordStore.NavigationPending = True
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & ", more detail: " & ex.ToString)
         Finally
@@ -373,8 +373,8 @@ Partial Public NotInheritable Class User_BookTour
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
         Try
-            RecordStore.NowPage = StringDecoder.GetString(1203310405)
-            RecordStore.GoBack = True
+            RecordStore.NavigationTarget = StringDecoder.GetString(1203310405)
+            RecordStore.NavigationPending = True
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & ", more detail: " & ex.ToString)
         Finally

@@ -231,7 +231,7 @@ Partial Public Class User_BookTour
     End Sub
 
     ''' <summary>
-    ''' Sets the two RecordStore values that mark the tour as selected. SubmitTourSelectionRetry
+    ''' Hands the page to go on to to the main window, as the Back and Home buttons do. SubmitTourSelectionRetry
     ''' sets the same two values, and neither handler reads _selectedDates.
     ''' </summary>
     Private Sub SubmitTourSelection(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bComplete.Click
@@ -239,8 +239,8 @@ Partial Public Class User_BookTour
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            RecordStore.TourIsSelect = StringDecoder.GetString(1203310405)
-            RecordStore.Initialization = True
+            RecordStore.NavigationTarget = StringDecoder.GetString(1203310405)
+            RecordStore.NavigationPending = True
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         Finally
@@ -424,8 +424,8 @@ Partial Public Class User_BookTour
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            RecordStore.TourIsSelect = StringDecoder.GetString(1203310405)
-            RecordStore.Initialization = True
+            RecordStore.NavigationTarget = StringDecoder.GetString(1203310405)
+            RecordStore.NavigationPending = True
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         Finally

@@ -118,13 +118,13 @@ Partial Public NotInheritable Class User_XFactor
     End Sub
 
     ''' <summary>
-    ''' Only shared fields in RecordStore are set here, and the zoomed view is not opened in this
-    ''' handler. vopenZoomFlag is set last, after the other two values.
+    ''' Asks the main window for help topic 17, as the key handler does, through the same three
+    ''' RecordStore fields. The flag is set last, after the other two values.
     ''' </summary>
     Private Sub xZoomUser_IQ(ByVal e As Object, ByVal [as] As System.Windows.Input.MouseButtonEventArgs) Handles xZoomUser.MouseLeftButtonDown
-        RecordStore.vFlagCloseHandler = 17
-        RecordStore.vopenZoom = StringDecoder.GetString(1203310482)
-        RecordStore.vopenZoomFlag = True
+        RecordStore.CallHelpWindow = 17
+        RecordStore.HelpWindowContents = StringDecoder.GetString(1203310482)
+        RecordStore.HelpWindowToggle = True
     End Sub
 
 End Class
