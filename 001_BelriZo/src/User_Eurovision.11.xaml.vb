@@ -289,8 +289,9 @@ Partial Public NotInheritable Class User_Eurovision
                         End If
                     Next
                     IsLoaded = True
-                    ' _elapsedTicks is reset to 3 at the end of each voter's run.
-                    Owner._elapsedTicks = 3
+                    ' _elapsedTicks goes back to 0 at the end of each voter's run, so the next
+                    ' voter's announcement tick runs.
+                    Owner._elapsedTicks = 0
                     ' Voters are counted by _currentIndex. While it is 46 or less, the code shows
                     ' the standings, moves to the next voter and starts _hintTimer for the next
                     ' step.

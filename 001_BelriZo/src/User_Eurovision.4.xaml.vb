@@ -416,8 +416,8 @@ Partial Public NotInheritable Class User_Eurovision
 
 
         ' Each vote takes two ticks. Tick 0 shows an announcement line and swaps the buttons. Tick
-        ' 1 clears the board, shows the votes and hands over to the countdown timer. This method
-        ' never sets _elapsedTicks back to 0.
+        ' 1 clears the board, shows the votes and hands over to the countdown timer. LoadImages
+        ' sets _elapsedTicks back to 0 once the 12 points are given.
         If _elapsedTicks = 0 Then
 
             Dim strEurovisionMachineImage As String() = New String(7) {StringDecoder.GetString(1203248779) _
