@@ -226,9 +226,9 @@ Partial Public NotInheritable Class User_Eurovision
 
                 Next i
 
-                ' noTiming counts the filled slots in determineWin, so the random pick is meant to
-                ' come from those slots only.
-                eurovisionWinner = determineWin(CInt(ScoreHelpers.RandomBetween(0, noTiming)))
+                ' noTiming counts the filled slots in determineWin, and RandomBetween includes its
+                ' upper bound, so the pick runs to noTiming - 1 and comes from those slots only.
+                eurovisionWinner = determineWin(CInt(ScoreHelpers.RandomBetween(0, noTiming - 1)))
 
 
                 ' A summary is shown only for one or two matches. With two, it uses the first one
