@@ -64,70 +64,70 @@ Partial Public NotInheritable Class User_Eurovision
 
                     Select Case ItemCatalog.LastStatus
 
-                        Case "1"
+                        Case "4/6"
 
                             moltiplicatore_orchestra_premio = 0.5
 
-                        Case "2"
+                        Case "1/3"
 
                             moltiplicatore_orchestra_premio = 0.545454545454545D
 
-                        Case "3"
+                        Case "15/1"
 
                             moltiplicatore_orchestra_premio = 1.5
 
-                        Case "4"
+                        Case "10/1"
 
                             moltiplicatore_orchestra_premio = 1.5
 
-                        Case "5"
+                        Case "3/1"
 
                             moltiplicatore_orchestra_premio = 1.2
 
-                        Case "6"
+                        Case "22/1"
 
                             moltiplicatore_orchestra_premio = 1.25
 
-                        Case "7"
+                        Case "29/1"
 
                             moltiplicatore_orchestra_premio = 2
 
-                        Case "8"
+                        Case "33/1"
 
                             moltiplicatore_orchestra_premio = 2
 
-                        Case "9"
+                        Case "40/1"
 
                             moltiplicatore_orchestra_premio = 2.4
 
-                        Case "10"
+                        Case "150/1"
 
                             moltiplicatore_orchestra_premio = 4
 
-                        Case "11"
+                        Case "200/1"
 
                             moltiplicatore_orchestra_premio = 4
 
-                        Case "12"
+                        Case "500/1"
 
                             moltiplicatore_orchestra_premio = 3.33333333333333D
 
-                        Case "13"
+                        Case "1000/1"
 
                             moltiplicatore_orchestra_premio = 10
 
-                        Case "14"
+                        Case "2000/1"
 
                             moltiplicatore_orchestra_premio = 11
 
-                        Case "15"
+                        Case "5000/1"
 
                             moltiplicatore_orchestra_premio = 8.33333333333334D
 
                     End Select
 
-                    ' The prize is the ticks times the status multiplier. For example, 200 ticks
-                    ' at status "1" pays 200 * 0.5 = 100. Any status not listed leaves the
+                    ' The prize is the stake times the multiplier of the odds the bet screen stored. For example,
+                    ' 200 at "4/6" pays 200 * 0.5 = 100. Any odds not listed leave the
                     ' multiplier at 0, so a zero amount is still posted and mailed.
                     inizio_premio = ItemCatalog.ElapsedTicks * moltiplicatore_orchestra_premio
 
