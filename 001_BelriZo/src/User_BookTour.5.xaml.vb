@@ -224,13 +224,13 @@ Partial Public NotInheritable Class User_BookTour
                     For i = 0 To 2000
                         ' The minimum price is inclusive: with ttm 500, a product priced exactly
                         ' 500 is listed.
-                        If ProductNames(i) <> String.Empty AndAlso (ProductCategories(i) = ttd And ProductPrices(i) >= ttm) Then
+                        If ProductNames(i) <> String.Empty AndAlso (ProductDetails(i) = ttd And ProductPrices(i) >= ttm) Then
                             courseList.Items.Add(ProductNames(i))
                         End If
                     Next i
                 Else
                     For i = 0 To 2000
-                        If ProductNames(i) <> String.Empty AndAlso (ProductCodes(i) = ttp And ProductCategories(i) = ttd And ProductPrices(i) >= ttm) Then
+                        If ProductNames(i) <> String.Empty AndAlso (ProductCodes(i) = ttp And ProductDetails(i) = ttd And ProductPrices(i) >= ttm) Then
                             courseList.Items.Add(ProductNames(i))
                         End If
                     Next i
