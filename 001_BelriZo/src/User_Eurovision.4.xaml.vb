@@ -226,9 +226,9 @@ Partial Public NotInheritable Class User_Eurovision
 
                 Next i
 
-                ' noTiming counts the filled slots in determineWin, so the random pick is meant to
-                ' come from those slots only.
-                eurovisionWinner = determineWin(CInt(ScoreHelpers.RandomBetween(0, noTiming)))
+                ' noTiming counts the filled slots in determineWin, and RandomBetween includes its
+                ' upper bound, so the pick runs to noTiming - 1 and comes from those slots only.
+                eurovisionWinner = determineWin(CInt(ScoreHelpers.RandomBetween(0, noTiming - 1)))
 
 
                 ' A summary is shown only for one or two matches. With two, it uses the first one
@@ -416,8 +416,8 @@ Partial Public NotInheritable Class User_Eurovision
 
 
         ' Each vote takes two ticks. Tick 0 shows an announcement line and swaps the buttons. Tick
-        ' 1 clears the board, shows the votes and hands over to the countdown timer. This method
-        ' never sets _elapsedTicks back to 0.
+        ' 1 clears the board, shows the votes and hands over to the countdown timer. LoadImages
+        ' sets _elapsedTicks back to 0 once the 12 points are given.
         If _elapsedTicks = 0 Then
 
             Dim strEurovisionMachineImage As String() = New String(7) {StringDecoder.GetString(1203248779) _
