@@ -5,56 +5,57 @@ Partial Public NotInheritable Class User_Charts
 
     ''' <summary>
     ''' The release arrays this chart ranks, under the names PopulateCharts reads: title, artist,
-    ''' sales, the two times, peak, last position, label, genre and weeks on the chart.
+    ''' sales, the two times, peak, last position, label, genre and weeks on the chart. They are
+    ''' the columns that LoadCharts3 pages through for this chart (_chartIndex 5).
     ''' </summary>
     Private ReadOnly Property course As String()
         Get
-            Return RecordStore.Titles
+            Return RecordStore.ahn
         End Get
     End Property
     Private ReadOnly Property auth As String()
         Get
-            Return RecordStore.Artists
+            Return RecordStore.aib
         End Get
     End Property
     Private ReadOnly Property dvs As Long()
         Get
-            Return RecordStore.Sales
+            Return RecordStore.ajr
         End Get
     End Property
     Private ReadOnly Property det As Long()
         Get
-            Return RecordStore.StartTimes
+            Return RecordStore.ajz
         End Get
     End Property
     Private ReadOnly Property dct As Long()
         Get
-            Return RecordStore.EndTimes
+            Return RecordStore.akd
         End Get
     End Property
-    Private ReadOnly Property ttl As String()
+    Private ReadOnly Property ttl As Integer()
         Get
-            Return RecordStore.Peaks
+            Return RecordStore.akn
         End Get
     End Property
     Private ReadOnly Property drc As Integer()
         Get
-            Return RecordStore.LastPositions
+            Return RecordStore.ako
         End Get
     End Property
     Private ReadOnly Property fse As String()
         Get
-            Return RecordStore.RecordLabels
+            Return RecordStore.aho
         End Get
     End Property
     Private ReadOnly Property trms As String()
         Get
-            Return RecordStore.Genres
+            Return RecordStore.ahz
         End Get
     End Property
-    Private ReadOnly Property pps As Object()
+    Private ReadOnly Property pps As Integer()
         Get
-            Return RecordStore.ChartWeeks
+            Return RecordStore.akp
         End Get
     End Property
 

@@ -856,8 +856,8 @@ Module RecordStore
     Public ChargeAmounts(250) As Long
     Public ChargeOwners(250) As String
     Public Charisma(2000) As Integer
-    Public ChartSales(2000) As Long
-    Public ChartWeeks(2000) As String
+    Public ChartSales As Long() = afh
+    Public ChartWeeks As Integer() = akx
     Public CheckTab As Boolean
     Public ChildListingBYMO(1000) As String
     Public ChildListingPP(2000) As String
@@ -1094,7 +1094,7 @@ Module RecordStore
     Public EmployeeRetail(300) As Integer
     Public EmployeeSphere(300) As String
     Public EmployeeStartDate(300) As Date
-    Public EndTimes(2000) As Long
+    Public EndTimes As Long() = akf
     Public Enjoyment(2000) As String
     Public EntryAccounts(2000) As Object
     Public EntryActive(2000) As Boolean
@@ -1560,7 +1560,7 @@ Module RecordStore
     Public LastUsersScore_User(1000) As Double
     Public LastUsersUsernames(1000) As String
     Public LastUsersUsersurnames(1000) As String
-    Public LastWeekPositions(2000) As Integer
+    Public LastWeekPositions As Integer() = agb
     Public LeagueYear As Integer
     Public Level(2000) As Long
     Public Levels(2000) As Integer
@@ -1794,7 +1794,7 @@ Module RecordStore
     Public PBusinessOwner(1500) As String
     Public PBusinessTakeMats(1500) As Object
     Public PeakPositions(2000) As Integer
-    Public Peaks(2000) As String
+    Public Peaks As Integer() = akv
     Public PendingAction As String
     Public PendingActionDone As Boolean
     Public PendingFlag As Boolean
@@ -1917,9 +1917,9 @@ Module RecordStore
     Public PresidentReceives(500) As Long
     Public PresidentTax(500) As Double
     Public PreviousLabel(2000) As String
-    Public PreviousPositions(2000) As Integer
+    Public PreviousPositions As Integer() = akk
     Public PreviousSalary(2000) As Integer
-    Public PreviousSales(2000) As Long
+    Public PreviousSales As Long() = afs
     Public Price(2000) As Integer
     Public PricePrefix As String
     Public PrimaryActive(2000) As Object
@@ -2237,7 +2237,7 @@ Module RecordStore
     Public ReleaseContractEndDates(2000) As Date
     Public ReleaseCount(2000) As Double
     Public ReleaseCreatedDates(2000) As Date
-    Public ReleaseDates(2000) As String
+    Public ReleaseDates As Integer() = age
     Public ReleaseDeadlineDates(2000) As Date
     Public ReleaseDigitalDates(2000) As Date
     Public ReleaseDisciplineCosts(2000) As Long
@@ -2355,7 +2355,7 @@ Module RecordStore
     Public Salaries(2000) As Long
     Public Salary(2000) As Long
     Public Sales(2000) As Long
-    Public SalesCounts(2000) As Long
+    Public SalesCounts As Long() = afi
     Public SalesReleaseLevel(2000) As Integer
     Public SalesReleaseLevel2(2000) As Integer
     Public saveNotifySwitch As Boolean
@@ -2455,7 +2455,7 @@ Module RecordStore
     Public ShareRateC As Double
     Public ShareRateD As Double
     Public Shots(2000) As Integer
-    Public ShowCounts(2000) As Long
+    Public ShowCounts As Long() = aft
     Public ShutdownReason As String
     Public si As String
     Public Signatures(2000) As Boolean
@@ -2499,23 +2499,23 @@ Module RecordStore
     Public SlotOwners(2000) As String
     Public sMode As String
     Public sn(2000) As String
-    Public SongArtists(2000) As String
+    Public SongArtists As String() = aib
     Public SongAuthorLevels(2000) As Double
     Public SongCounts(2000) As Long
     Public SongFirstStats(500) As Long
     Public SongGenres(2000) As String
-    Public SongLabels(2000) As String
+    Public SongLabels As String() = aho
     Public SongPerformerLevels(2000) As Double
     Public SongPlacements(2000) As Long
     Public SongProductionLevels(2000) As Double
-    Public SongRangeEnd(2000) As Long
-    Public SongRangeStart(2000) As Long
-    Public SongRatings(2000) As String
-    Public SongSales(2000) As Long
+    Public SongRangeEnd As Long() = ake
+    Public SongRangeStart As Long() = aka
+    Public SongRatings As Integer() = akr
+    Public SongSales As Long() = ajs
     Public SongSecondStats(500) As Long
     Public SongSpeeds(500) As Object
     Public SongTitles(2000) As String
-    Public SongWeeks(2000) As String
+    Public SongWeeks As Integer() = akt
     Public Source(2000) As String
     Public SpecialRateA As Double
     Public SpecialRateB As Double
@@ -2549,7 +2549,7 @@ Module RecordStore
     Public StaffValues(300) As Object
     Public Stages(2000) As Integer
     Public StageStarted(200) As Boolean
-    Public StartTimes(2000) As Long
+    Public StartTimes As Long() = akb
     Public Stat1(2000) As Integer
     Public Stat2(2000) As Integer
     Public Stat3(2000) As Integer
@@ -2787,7 +2787,7 @@ Module RecordStore
     Public unitmultiplier(100) As Double
     Public UnitNames(100) As String
     Public UnitOwners(100) As String
-    Public UnitsSold(2000) As Long
+    Public UnitsSold As Long() = afp
     Public UnitTitles(100) As String
     Public uo(3000) As Boolean
     Public up(3000) As String
@@ -2900,7 +2900,7 @@ Module RecordStore
     Public Weekly_oProduceAlbum(2000) As String
     Public Weekly_pProduceAlbum(2000) As Boolean
     Public Weekly_sProduceAlbum(2000) As String
-    Public Weeks(2000) As String
+    Public Weeks As Integer() = akl
     Public WeeksOnChart(2000) As String
     Public wf(3000) As Date
     Public wg(3000) As Boolean
