@@ -134,6 +134,16 @@ Partial Public Class Login_page
                 RecordStore.DataChanged = False
                 ShowPage(RecordStore.StatusText)
             End If
+            ' The charts' release calendar and chart entries name the module to go on to.
+            If RecordStore.MC_SKIP_EVENTS = True Then
+                RecordStore.MC_SKIP_EVENTS = False
+                ShowPage(RecordStore.MC_SKIP_TEXT_MDLNAME)
+            End If
+            ' Scouting's "View all Staffs" leads to the staff screen.
+            If RecordStore.CheckTab = True Then
+                RecordStore.CheckTab = False
+                ShowPage("User_Staff.xaml")
+            End If
             ' A screen that closes itself hands back to the home screen.
             If RecordStore.CloseRequested = True Then
                 RecordStore.CloseRequested = False
