@@ -113,9 +113,48 @@ Friend Module CryptoHelper
         Return s_Tables(t, 3).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
-    Private Function StateArray(ByVal field As String) As Array
-        Return CType(GetType(AppState).GetField(field).GetValue(Nothing), Array)
+    Private Function StateField(ByVal field As String) As Reflection.FieldInfo
+        Return GetType(AppState).GetField(field)
     End Function
+
+    Private Function StateArray(ByVal field As String) As Array
+        Return CType(StateField(field).GetValue(Nothing), Array)
+    End Function
+
+    ''' <summary>
+    ''' Fills the fields that fieldOf finds (AppState's here, ValraRex's in AppGlobals) from the table
+    ''' of that name in the open file, a row per slot; a table the file lacks leaves them as they are.
+    ''' </summary>
+    Friend Sub ReadTable(ByVal con As SqliteConnection, ByVal table As String, ByVal fieldOf As Func(Of String, Reflection.FieldInfo))
+        Using cmd As SqliteCommand = con.CreateCommand
+            cmd.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE type = 'table' AND name = $name"
+            cmd.Parameters.AddWithValue("$name", table)
+            If CLng(cmd.ExecuteScalar) = 0 Then Exit Sub
+            cmd.CommandText = "SELECT * FROM [" & table & "]"
+            Using rd As SqliteDataReader = cmd.ExecuteReader
+                Dim iSlot As Integer = rd.GetOrdinal("Slot")
+                Do While rd.Read
+                    Dim slot As Integer = rd.GetInt32(iSlot)
+                    For c As Integer = 0 To rd.FieldCount - 1
+                        If c = iSlot OrElse rd.IsDBNull(c) Then Continue For
+                        Dim col As String() = rd.GetName(c).Split("_"c)
+                        Dim f As Reflection.FieldInfo = fieldOf(col(0))
+                        If Not f.FieldType.IsArray Then
+                            f.SetValue(Nothing, Convert.ChangeType(rd.GetValue(c), f.FieldType, CultureInfo.InvariantCulture))
+                            Continue For
+                        End If
+                        Dim a As Array = CType(f.GetValue(Nothing), Array)
+                        Dim v As Object = Convert.ChangeType(rd.GetValue(c), a.GetType.GetElementType, CultureInfo.InvariantCulture)
+                        If col.Length = 1 Then
+                            If slot <= a.GetUpperBound(0) Then a.SetValue(v, slot)
+                        ElseIf slot <= a.GetUpperBound(0) AndAlso CInt(col(1)) <= a.GetUpperBound(1) Then
+                            a.SetValue(v, slot, CInt(col(1)))
+                        End If
+                    Next
+                Loop
+            End Using
+        End Using
+    End Sub
 
     ''' <summary>
     ''' Empties every AppState array that the database tables hold, so the next file loads into clean
@@ -138,29 +177,7 @@ Friend Module CryptoHelper
         Using con As New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = path, .Mode = SqliteOpenMode.ReadOnly, .Pooling = False}.ToString)
             con.Open()
             For t As Integer = 0 To s_Tables.GetUpperBound(0)
-                Using cmd As SqliteCommand = con.CreateCommand
-                    cmd.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE type = 'table' AND name = $name"
-                    cmd.Parameters.AddWithValue("$name", s_Tables(t, 0))
-                    If CLng(cmd.ExecuteScalar) = 0 Then Continue For
-                    cmd.CommandText = "SELECT * FROM [" & s_Tables(t, 0) & "]"
-                    Using rd As SqliteDataReader = cmd.ExecuteReader
-                        Dim iSlot As Integer = rd.GetOrdinal("Slot")
-                        Do While rd.Read
-                            Dim slot As Integer = rd.GetInt32(iSlot)
-                            For c As Integer = 0 To rd.FieldCount - 1
-                                If c = iSlot OrElse rd.IsDBNull(c) Then Continue For
-                                Dim col As String() = rd.GetName(c).Split("_"c)
-                                Dim a As Array = StateArray(col(0))
-                                Dim v As Object = Convert.ChangeType(rd.GetValue(c), a.GetType.GetElementType, CultureInfo.InvariantCulture)
-                                If col.Length = 1 Then
-                                    If slot <= a.GetUpperBound(0) Then a.SetValue(v, slot)
-                                ElseIf slot <= a.GetUpperBound(0) AndAlso CInt(col(1)) <= a.GetUpperBound(1) Then
-                                    a.SetValue(v, slot, CInt(col(1)))
-                                End If
-                            Next
-                        Loop
-                    End Using
-                End Using
+                ReadTable(con, s_Tables(t, 0), AddressOf StateField)
             Next
         End Using
     End Sub
@@ -190,7 +207,7 @@ Friend Module CryptoHelper
                 Using tr As SqliteTransaction = con.BeginTransaction
                     For t As Integer = 0 To s_Tables.GetUpperBound(0)
                         Dim flag As Integer = CInt(s_Tables(t, 1))
-                        If flag = -1 OrElse flags(flag).GetValueOrDefault Then WriteTable(con, t)
+                        If flag = -1 OrElse flags(flag).GetValueOrDefault Then WriteTable(con, s_Tables(t, 0), s_Tables(t, 2), TableFields(t), AddressOf StateField)
                     Next
                     tr.Commit()
                 End Using
@@ -200,45 +217,62 @@ Friend Module CryptoHelper
         End Try
     End Sub
 
-    Private Sub WriteTable(ByVal con As SqliteConnection, ByVal t As Integer)
+    ''' <summary>
+    ''' Makes the table of that name in the open file, replacing one of that name: a column per field
+    ''' that fieldOf finds (a two-dimensional array a column per second index), and a row per slot
+    ''' whose entry in the key array is not empty, or with no key one row of single values. A table
+    ''' without fields stays empty.
+    ''' </summary>
+    Friend Sub WriteTable(ByVal con As SqliteConnection, ByVal table As String, ByVal keyName As String, ByVal fields As String(),
+                          ByVal fieldOf As Func(Of String, Reflection.FieldInfo))
         Dim cols As New List(Of String)
         Dim cells As New List(Of Object())
-        For Each field As String In TableFields(t)
-            Dim a As Array = StateArray(field)
-            Dim el As Type = a.GetType.GetElementType
+        For Each name As String In fields
+            Dim f As Reflection.FieldInfo = fieldOf(name)
+            Dim el As Type = If(f.FieldType.IsArray, f.FieldType.GetElementType, f.FieldType)
             Dim sqlType As String = "TEXT"
             If el Is GetType(Integer) OrElse el Is GetType(Long) OrElse el Is GetType(Boolean) Then sqlType = "INTEGER"
             If el Is GetType(Double) Then sqlType = "REAL"
-            If a.Rank = 1 Then
-                cols.Add(field & " " & sqlType)
-                cells.Add(New Object() {a, -1})
-            Else
+            Dim a As Array = If(f.FieldType.IsArray, CType(f.GetValue(Nothing), Array), Nothing)
+            If a IsNot Nothing AndAlso a.Rank = 2 Then
                 For j As Integer = 0 To a.GetUpperBound(1)
-                    cols.Add(field & "_" & j & " " & sqlType)
-                    cells.Add(New Object() {a, j})
+                    cols.Add(name & "_" & j & " " & sqlType)
+                    cells.Add(New Object() {f, j})
                 Next
+            Else
+                cols.Add(name & " " & sqlType)
+                cells.Add(New Object() {f, -1})
             End If
         Next
         Using cmd As SqliteCommand = con.CreateCommand
-            cmd.CommandText = "CREATE TABLE [" & s_Tables(t, 0) & "] (Slot INTEGER PRIMARY KEY" & If(cols.Count > 0, ", " & String.Join(", ", cols), "") & ")"
+            cmd.CommandText = "DROP TABLE IF EXISTS [" & table & "]"
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "CREATE TABLE [" & table & "] (Slot INTEGER PRIMARY KEY" & If(cols.Count > 0, ", " & String.Join(", ", cols), "") & ")"
             cmd.ExecuteNonQuery()
         End Using
-        If s_Tables(t, 2) = String.Empty Then Exit Sub
+        If cells.Count = 0 Then Exit Sub
 
-        Dim key As Array = StateArray(s_Tables(t, 2))
         Using cmd As SqliteCommand = con.CreateCommand
             Dim names As New List(Of String)
             For c As Integer = 0 To cells.Count
                 names.Add("$p" & c)
                 cmd.Parameters.Add(New SqliteParameter With {.ParameterName = "$p" & c})
             Next
-            cmd.CommandText = "INSERT INTO [" & s_Tables(t, 0) & "] VALUES (" & String.Join(", ", names) & ")"
-            For slot As Integer = 0 To key.GetUpperBound(0)
-                If CStr(key.GetValue(slot)) = String.Empty Then Continue For
+            cmd.CommandText = "INSERT INTO [" & table & "] VALUES (" & String.Join(", ", names) & ")"
+            Dim last As Integer = 0
+            Dim key As Array = Nothing
+            If keyName <> String.Empty Then
+                key = CType(fieldOf(keyName).GetValue(Nothing), Array)
+                last = key.GetUpperBound(0)
+            End If
+            For slot As Integer = 0 To last
+                If key IsNot Nothing AndAlso CStr(key.GetValue(slot)) = String.Empty Then Continue For
                 cmd.Parameters(0).Value = slot
                 For c As Integer = 0 To cells.Count - 1
-                    Dim a As Array = CType(cells(c)(0), Array)
-                    Dim v As Object = If(CInt(cells(c)(1)) = -1, a.GetValue(slot), a.GetValue(slot, CInt(cells(c)(1))))
+                    Dim f As Reflection.FieldInfo = CType(cells(c)(0), Reflection.FieldInfo)
+                    Dim j As Integer = CInt(cells(c)(1))
+                    Dim v As Object = f.GetValue(Nothing)
+                    If key IsNot Nothing Then v = If(j = -1, CType(v, Array).GetValue(slot), CType(v, Array).GetValue(slot, j))
                     cmd.Parameters(c + 1).Value = If(v, DBNull.Value)
                 Next
                 cmd.ExecuteNonQuery()

@@ -111,63 +111,10 @@ Friend Module AppGlobals
             con.Open()
             Using tr As SqliteTransaction = con.BeginTransaction
                 For t As Integer = 0 To s_Tables.GetUpperBound(0)
-                    If Ticked(t, flags) Then WriteTable(con, t)
+                    If Ticked(t, flags) Then CryptoHelper.WriteTable(con, s_Tables(t, 0), s_Tables(t, 2), TableFields(t), AddressOf Field)
                 Next
                 tr.Commit()
             End Using
-        End Using
-    End Sub
-
-    Private Sub WriteTable(ByVal con As SqliteConnection, ByVal t As Integer)
-        Dim cols As New List(Of String)
-        Dim cells As New List(Of Object())
-        For Each name As String In TableFields(t)
-            Dim f As Reflection.FieldInfo = Field(name)
-            Dim el As Type = If(f.FieldType.IsArray, f.FieldType.GetElementType, f.FieldType)
-            Dim sqlType As String = "TEXT"
-            If el Is GetType(Integer) OrElse el Is GetType(Long) OrElse el Is GetType(Boolean) Then sqlType = "INTEGER"
-            Dim a As Array = If(f.FieldType.IsArray, CType(f.GetValue(Nothing), Array), Nothing)
-            If a IsNot Nothing AndAlso a.Rank = 2 Then
-                For j As Integer = 0 To a.GetUpperBound(1)
-                    cols.Add(name & "_" & j & " " & sqlType)
-                    cells.Add(New Object() {f, j})
-                Next
-            Else
-                cols.Add(name & " " & sqlType)
-                cells.Add(New Object() {f, -1})
-            End If
-        Next
-        Using cmd As SqliteCommand = con.CreateCommand
-            cmd.CommandText = "DROP TABLE IF EXISTS [" & s_Tables(t, 0) & "]"
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "CREATE TABLE [" & s_Tables(t, 0) & "] (Slot INTEGER PRIMARY KEY, " & String.Join(", ", cols) & ")"
-            cmd.ExecuteNonQuery()
-        End Using
-        Using cmd As SqliteCommand = con.CreateCommand
-            Dim names As New List(Of String)
-            For c As Integer = 0 To cells.Count
-                names.Add("$p" & c)
-                cmd.Parameters.Add(New SqliteParameter With {.ParameterName = "$p" & c})
-            Next
-            cmd.CommandText = "INSERT INTO [" & s_Tables(t, 0) & "] VALUES (" & String.Join(", ", names) & ")"
-            Dim last As Integer = 0
-            Dim key As Array = Nothing
-            If s_Tables(t, 2) <> String.Empty Then
-                key = CType(Field(s_Tables(t, 2)).GetValue(Nothing), Array)
-                last = key.GetUpperBound(0)
-            End If
-            For slot As Integer = 0 To last
-                If key IsNot Nothing AndAlso CStr(key.GetValue(slot)) = String.Empty Then Continue For
-                cmd.Parameters(0).Value = slot
-                For c As Integer = 0 To cells.Count - 1
-                    Dim f As Reflection.FieldInfo = CType(cells(c)(0), Reflection.FieldInfo)
-                    Dim j As Integer = CInt(cells(c)(1))
-                    Dim v As Object = f.GetValue(Nothing)
-                    If key IsNot Nothing Then v = If(j = -1, CType(v, Array).GetValue(slot), CType(v, Array).GetValue(slot, j))
-                    cmd.Parameters(c + 1).Value = If(v, DBNull.Value)
-                Next
-                cmd.ExecuteNonQuery()
-            Next
         End Using
     End Sub
 
@@ -180,34 +127,7 @@ Friend Module AppGlobals
             con.Open()
             For t As Integer = 0 To s_Tables.GetUpperBound(0)
                 If Not Ticked(t, flags) Then Continue For
-                Using cmd As SqliteCommand = con.CreateCommand
-                    cmd.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE type = 'table' AND name = $name"
-                    cmd.Parameters.AddWithValue("$name", s_Tables(t, 0))
-                    If CLng(cmd.ExecuteScalar) = 0 Then Continue For
-                    cmd.CommandText = "SELECT * FROM [" & s_Tables(t, 0) & "]"
-                    Using rd As SqliteDataReader = cmd.ExecuteReader
-                        Dim iSlot As Integer = rd.GetOrdinal("Slot")
-                        Do While rd.Read
-                            Dim slot As Integer = rd.GetInt32(iSlot)
-                            For c As Integer = 0 To rd.FieldCount - 1
-                                If c = iSlot OrElse rd.IsDBNull(c) Then Continue For
-                                Dim col As String() = rd.GetName(c).Split("_"c)
-                                Dim f As Reflection.FieldInfo = Field(col(0))
-                                If Not f.FieldType.IsArray Then
-                                    f.SetValue(Nothing, Convert.ChangeType(rd.GetValue(c), f.FieldType, CultureInfo.InvariantCulture))
-                                    Continue For
-                                End If
-                                Dim a As Array = CType(f.GetValue(Nothing), Array)
-                                Dim v As Object = Convert.ChangeType(rd.GetValue(c), a.GetType.GetElementType, CultureInfo.InvariantCulture)
-                                If col.Length = 1 Then
-                                    If slot <= a.GetUpperBound(0) Then a.SetValue(v, slot)
-                                ElseIf slot <= a.GetUpperBound(0) AndAlso CInt(col(1)) <= a.GetUpperBound(1) Then
-                                    a.SetValue(v, slot, CInt(col(1)))
-                                End If
-                            Next
-                        Loop
-                    End Using
-                End Using
+                CryptoHelper.ReadTable(con, s_Tables(t, 0), AddressOf Field)
             Next
         End Using
     End Sub
