@@ -32,36 +32,25 @@ Partial Module TurnProcessor
     ''' CheckExpiredItems handles the other owners' items itself.
     ''' </summary>
     Private Sub RaiseUnitAlerts()
-        Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Dim i As Integer = 0
-        Try
-            For i = 0 To RecordStore.ItemMaxIndex
-                If RecordStore.ItemNames(i) <> String.Empty And RecordStore.ItemActive(i) = True And RecordStore.ItemOwners(i) = BatchProcessor.AccountCodes(0) Then
-                    If RecordStore.ItemCheckDates(i) = Nothing Or RecordStore.ItemCheckDates(i) < RecordStore.Now2 Then
-                        SessionTables.AddNotice(1, 1, RecordStore.ItemNames(i), String.Empty, String.Empty, BatchProcessor.AccountCodes(0), String.Empty, False, String.Empty, String.Empty)
-                    End If
-                End If
-            Next
-        Catch ex As Exception
-            ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
-        Finally
-            i = 0
-        End Try
+        RaiseAlerts(RecordStore.ItemMaxIndex, RecordStore.ItemNames, RecordStore.ItemActive, RecordStore.ItemOwners, RecordStore.ItemCheckDates)
     End Sub
 
     ''' <summary>
     ''' The same for the player's own active groups.
     ''' </summary>
     Private Sub RaiseGroupAlerts()
+        RaiseAlerts(RecordStore.GroupMaxIndex, RecordStore.GroupNames, RecordStore.GroupActive, RecordStore.GroupOwners, RecordStore.GroupCheckDates)
+    End Sub
+
+    Private Sub RaiseAlerts(ByVal maxIndex As Integer, ByVal names As String(), ByVal active As Boolean(), ByVal owners As String(), ByVal checkDates As Date())
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer = 0
         Try
-            For i = 0 To RecordStore.GroupMaxIndex
-                If RecordStore.GroupNames(i) <> String.Empty And RecordStore.GroupActive(i) = True And RecordStore.GroupOwners(i) = BatchProcessor.AccountCodes(0) Then
-                    If RecordStore.GroupCheckDates(i) = Nothing Or RecordStore.GroupCheckDates(i) < RecordStore.Now2 Then
-                        SessionTables.AddNotice(1, 1, RecordStore.GroupNames(i), String.Empty, String.Empty, BatchProcessor.AccountCodes(0), String.Empty, False, String.Empty, String.Empty)
+            For i = 0 To maxIndex
+                If names(i) <> String.Empty And active(i) = True And owners(i) = BatchProcessor.AccountCodes(0) Then
+                    If checkDates(i) = Nothing Or checkDates(i) < RecordStore.Now2 Then
+                        SessionTables.AddNotice(1, 1, names(i), String.Empty, String.Empty, BatchProcessor.AccountCodes(0), String.Empty, False, String.Empty, String.Empty)
                     End If
                 End If
             Next
