@@ -38,6 +38,15 @@ Module SessionTables
     Public NewsImportant() As Boolean = SessionLocked
 
     ''' <summary>
+    ''' A full mailbox or feed (rows 0 to 1000) drops its oldest row: each table moves up by one.
+    ''' </summary>
+    Private Sub DropOldest(ByVal ParamArray tables() As Array)
+        For Each table As Array In tables
+            Array.Copy(table, 1, table, 0, 1000)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Puts one e-mail into the mailbox. keep marks a mail that "delete all" keeps and whose action
     ''' (action, actionValue) User_home offers.
     ''' </summary>
@@ -47,19 +56,8 @@ Module SessionTables
             row = row + 1
         Loop
         If row > 1000 Then
-            For k As Integer = 0 To 999
-                SessionNotes(k) = SessionNotes(k + 1)
-                SessionExpiries(k) = SessionExpiries(k + 1)
-                SessionRoles(k) = SessionRoles(k + 1)
-                SessionScopes(k) = SessionScopes(k + 1)
-                SessionOrigins(k) = SessionOrigins(k + 1)
-                SessionFlagged(k) = SessionFlagged(k + 1)
-                SessionPinned(k) = SessionPinned(k + 1)
-                SessionLabels(k) = SessionLabels(k + 1)
-                SessionMarked(k) = SessionMarked(k + 1)
-                SessionTitles(k) = SessionTitles(k + 1)
-                SessionPaths(k) = SessionPaths(k + 1)
-            Next
+            DropOldest(SessionNotes, SessionExpiries, SessionRoles, SessionScopes, SessionOrigins, SessionFlagged, SessionPinned,
+                       SessionLabels, SessionMarked, SessionTitles, SessionPaths)
             row = 1000
         End If
         SessionNotes(row) = subject
@@ -85,15 +83,7 @@ Module SessionTables
             row = row + 1
         Loop
         If row > 1000 Then
-            For k As Integer = 0 To 999
-                NewsTitle(k) = NewsTitle(k + 1)
-                NewsDateTime(k) = NewsDateTime(k + 1)
-                NewsDescription(k) = NewsDescription(k + 1)
-                NewsImage(k) = NewsImage(k + 1)
-                NewsLabel(k) = NewsLabel(k + 1)
-                NewsDisplayonhome(k) = NewsDisplayonhome(k + 1)
-                NewsImportant(k) = NewsImportant(k + 1)
-            Next
+            DropOldest(NewsTitle, NewsDateTime, NewsDescription, NewsImage, NewsLabel, NewsDisplayonhome, NewsImportant)
             row = 1000
         End If
         NewsTitle(row) = title
