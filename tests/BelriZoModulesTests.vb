@@ -22,7 +22,7 @@ Public Class BelriZoModulesTests
         ' The state frmLoadNewgame.CreateDB sets for a Micro world dated 1 July 2011.
         SeedRandom(6)
         RecordStore.Now2 = #7/1/2011#
-        ScoreHelpers.LastResultCode = 20110701
+        ScoreHelpers.LastResultCode = RecordStore.Now2.Year
         RecordStore.NumTeams = 799 : RecordStore.NumTeamsStaff = 39 : RecordStore.MaxIndex = 40
         ScoreHelpers.RecordCountC = 0 : ScoreHelpers.RecordCountD = 799
         ScoreHelpers.CategoryCountsA(0) = CInt(799 * 69 / 100) + 1 : ScoreHelpers.CategoryCountsA(1) = 0
@@ -43,8 +43,9 @@ Public Class BelriZoModulesTests
 
         BatchProcessor.HelperStoryTypes()
         DataSeeder.LoadLines()
-        ' Populate names the first person, then stops at the birth date, whose separator is a
-        ' hidden string (empty here).
+        ' Populate names the first person, then stops at CDate of the birth date (RecordStore.uf):
+        ' its day, month and year are joined by a hidden separator, empty here, so the text
+        ' (e.g. "26101956") is no date and CDate throws.
         Record.Exception(Sub() DataSeeder.Populate())
 
         Assert.Equal(titles(0), HostNameTables.HostNames(0))

@@ -6,7 +6,7 @@ Imports System.Windows.Media.Imaging
 Partial Public NotInheritable Class User_home
     Inherits UserControl
 
-    Dim ItemImageTexts() As String
+    Dim ItemImageTexts(1000) As String
 
     ''' <summary>
     ''' Loads the named Q&A's for the 8 userinterface areas

@@ -84,8 +84,8 @@ Partial Public Class frmLoadNewgame
 
         Try
 
-            ' For example, a game date of 1 July 2011 becomes 20110701, which fits in an Integer.
-            ScoreHelpers.LastResultCode = CInt(Gamedate2.ToString("yyyyMMdd"))
+            ' The game's year, e.g. 2011 for 1 July 2011: the seeders draw birth years back from it.
+            ScoreHelpers.LastResultCode = Gamedate2.Year
 
             RecordStore.LeagueYear = 1
             RecordStore.CurrentDate = Gamedate2
