@@ -134,6 +134,30 @@ Partial Public Class Login_page
                 RecordStore.DataChanged = False
                 ShowPage(RecordStore.StatusText)
             End If
+            If RecordStore.rl = True Then
+                RecordStore.rl = False
+                ShowPage(RecordStore.rm)
+            End If
+            If RecordStore.statusflag = True Then
+                RecordStore.statusflag = False
+                ShowPage(RecordStore.statustext)
+            End If
+            If RecordStore.saveNotifySwitch = True Then
+                RecordStore.saveNotifySwitch = False
+                ShowPage(RecordStore.ModuleChoosen)
+            End If
+            If RecordStore.bTriggerModal = True Then
+                RecordStore.bTriggerModal = False
+                ShowPage(RecordStore.sMode)
+            End If
+            If RecordStore.RefreshYN = True Then
+                RecordStore.RefreshYN = False
+                ShowPage(RecordStore.refresh)
+            End If
+            If RecordStore.PendingFlag = True Then
+                RecordStore.PendingFlag = False
+                ShowPage(RecordStore.PendingValue)
+            End If
             ' The charts' release calendar and chart entries name the module to go on to.
             If RecordStore.MC_SKIP_EVENTS = True Then
                 RecordStore.MC_SKIP_EVENTS = False
