@@ -3,28 +3,44 @@ Imports System.Windows.Threading
 
 ''' <summary>
 ''' The turn buttons of the home screen. A turn is one day: TurnProcessor.RunSync on today's date,
-''' then the game date moves on a day; each button runs the turns its name says, then the home
-''' screen shows the new state.
+''' then the game date moves on a day; each button runs the turns its name says on a worker thread,
+''' one run at a time, then the home screen shows the new state.
 ''' </summary>
 Partial Public NotInheritable Class User_home
 
     Dim WithEvents ContinuousTurns As New DispatcherTimer With {.Interval = TimeSpan.FromSeconds(1)}
+    ' Set while a run's worker is going; a press or a tick meanwhile starts no other run.
+    Dim TurnsRunning As Boolean
 
     ''' <summary>
-    ''' Runs one turn per day in the given number of days, then refreshes the mails and the item
-    ''' slots from the new state.
+    ''' Starts a worker thread that runs one turn per day in the given number of days, unless a
+    ''' run is still going.
     ''' </summary>
     Private Sub RunTurns(ByVal days As Integer)
+        If TurnsRunning Then Return
+        TurnsRunning = True
+        Dim worker As New System.Threading.Thread(Sub() RunDays(days))
+        worker.Start()
+    End Sub
+
+    ''' <summary>
+    ''' The worker's run (RunSync sleeps 800 ms a day), then the mails and the item slots are
+    ''' refreshed from the new state on the screen's dispatcher.
+    ''' </summary>
+    Private Sub RunDays(ByVal days As Integer)
         Try
             For day As Integer = 1 To days
                 TurnProcessor.RunSync()
                 RecordStore.Now2 = RecordStore.Now2.AddDays(1)
             Next
-            LoadItems(False)
-            RefreshItemSlots()
+            Dispatcher.Invoke(New Action(Sub()
+                                             LoadItems(False)
+                                             RefreshItemSlots()
+                                         End Sub))
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & " ** " & ex.ToString)
         End Try
+        TurnsRunning = False
     End Sub
 
     ''' <summary>
@@ -55,7 +71,8 @@ Partial Public NotInheritable Class User_home
     End Sub
 
     ''' <summary>
-    ''' Continuous play: a turn each second until the button is pressed again or the screen goes.
+    ''' Continuous play: a turn each second until the button is pressed again or the screen goes;
+    ''' a tick while a run is going is skipped.
     ''' </summary>
     Private Sub bSimContinious_Click(sender As Object, e As RoutedEventArgs) Handles bSimContinious.Click
         If ContinuousTurns.IsEnabled Then
