@@ -280,7 +280,7 @@ Module RecordBuffers
 
     ''' <summary>
     ''' The stored value (xall) of the record for the selected group and number, so the same pair
-    ''' of keys reads the same value again; a missing record reads as 0 and is reported.
+    ''' of keys reads the same value again; a missing record reads as 0 and is not reported.
     ''' </summary>
     Public Function GetRecordValue(ByVal group As Double, ByVal number As Double) As Double
         Return ReadValue(CInt(group), CInt(number), "COALESCE(xall,0)", 0, 0, 0, 0)
