@@ -59,25 +59,23 @@ Partial Public Class Login_page
     End Sub
 
     ''' <summary>
+    ''' Clears a screen's flag and tells whether it was raised.
+    ''' </summary>
+    Private Shared Function TakeFlag(ByRef flag As Boolean) As Boolean
+        TakeFlag = flag
+        flag = False
+    End Function
+
+    ''' <summary>
     ''' Each flag is cleared before its page is shown, so a page that raises the flag again while
     ''' loading is shown on the next tick.
     ''' </summary>
     Private Sub FlagTimer_Tick(sender As Object, e As EventArgs) Handles FlagTimer.Tick
         Try
-            If GameState.loadLevel = True Then
-                GameState.loadLevel = False
-                ShowPage(GameState.Level)
-            End If
-            If GameState.ScreenChanged = True Then
-                GameState.ScreenChanged = False
-                ShowPage(GameState.CurrentScreen)
-            End If
-            If GameState.PageRequested = True Then
-                GameState.PageRequested = False
-                ShowPage(GameState.RequestedPage)
-            End If
-            If GameState.GoTo_CurrentSeason = True Then
-                GameState.GoTo_CurrentSeason = False
+            If TakeFlag(GameState.loadLevel) Then ShowPage(GameState.Level)
+            If TakeFlag(GameState.ScreenChanged) Then ShowPage(GameState.CurrentScreen)
+            If TakeFlag(GameState.PageRequested) Then ShowPage(GameState.RequestedPage)
+            If TakeFlag(GameState.GoTo_CurrentSeason) Then
                 Select Case GameState.rm_ShowName
                     Case "X Factor" : ShowPage("User_XFactor.xaml")
                     Case "Junior Eurovision" : ShowPage("User_Eurovision.xaml")
@@ -85,8 +83,7 @@ Partial Public Class Login_page
             End If
             ' "Up" brings the page on show up again; "Down" (the game is over) takes the game down
             ' to the title menu.
-            If GameState.Refreesh_Visibility = True Then
-                GameState.Refreesh_Visibility = False
+            If TakeFlag(GameState.Refreesh_Visibility) Then
                 If GameState.GVisibilty = "Down" Then
                     ScreenMenu.Visibility = Visibility.Collapsed
                     ScreenHost.Content = New User_first
@@ -96,83 +93,38 @@ Partial Public Class Login_page
                 End If
             End If
             ' The load screen hands back to the title menu, or to the game once a save is loaded.
-            If LoadGameState.OnlyCopyfinishLoadGame = True Then
-                LoadGameState.OnlyCopyfinishLoadGame = False
+            If TakeFlag(LoadGameState.OnlyCopyfinishLoadGame) Then
                 If LoadGameState.LoadMainWindowAfterSyncFinishState = LoadGameState.PageGamePentagramm Then ScreenMenu.Visibility = Visibility.Visible
                 ShowPage(LoadGameState.LoadMainWindowAfterSyncFinishState)
             End If
             ' The new world is built: the game's home screen and the screen entries come up.
-            If RecordStore.NewGameState = True Then
-                RecordStore.NewGameState = False
+            If TakeFlag(RecordStore.NewGameState) Then
                 ScreenMenu.Visibility = Visibility.Visible
                 ShowPage("User_home.xaml")
             End If
-            If RecordStore.HelpWindowToggle = True Then
-                RecordStore.HelpWindowToggle = False
+            If TakeFlag(RecordStore.HelpWindowToggle) Then
                 Dim help As New frmHelp
                 help.TopicNum = RecordStore.CallHelpWindow
                 ShowPopup(help)
             End If
-            If RecordStore.PopupPending = True Then
-                RecordStore.PopupPending = False
-                MsgBox(RecordStore.PopupMessage)
-            End If
-            If RecordStore.NoticePending = True Then
-                RecordStore.NoticePending = False
-                MsgBox(RecordStore.NoticeMessage)
-            End If
+            If TakeFlag(RecordStore.PopupPending) Then MsgBox(RecordStore.PopupMessage)
+            If TakeFlag(RecordStore.NoticePending) Then MsgBox(RecordStore.NoticeMessage)
             ' Screens that finish a job name the page to go on to with these flags.
-            If RecordStore.NavigationPending = True Then
-                RecordStore.NavigationPending = False
-                ShowPage(RecordStore.NavigationTarget)
-            End If
-            If RecordStore.StatusChanged = True Then
-                RecordStore.StatusChanged = False
-                ShowPage(RecordStore.StatusMessage)
-            End If
-            If RecordStore.DataChanged = True Then
-                RecordStore.DataChanged = False
-                ShowPage(RecordStore.StatusText)
-            End If
-            If RecordStore.rl = True Then
-                RecordStore.rl = False
-                ShowPage(RecordStore.rm)
-            End If
-            If RecordStore.statusflag = True Then
-                RecordStore.statusflag = False
-                ShowPage(RecordStore.statustext)
-            End If
-            If RecordStore.saveNotifySwitch = True Then
-                RecordStore.saveNotifySwitch = False
-                ShowPage(RecordStore.ModuleChoosen)
-            End If
-            If RecordStore.bTriggerModal = True Then
-                RecordStore.bTriggerModal = False
-                ShowPage(RecordStore.sMode)
-            End If
-            If RecordStore.RefreshYN = True Then
-                RecordStore.RefreshYN = False
-                ShowPage(RecordStore.refresh)
-            End If
-            If RecordStore.PendingFlag = True Then
-                RecordStore.PendingFlag = False
-                ShowPage(RecordStore.PendingValue)
-            End If
+            If TakeFlag(RecordStore.NavigationPending) Then ShowPage(RecordStore.NavigationTarget)
+            If TakeFlag(RecordStore.StatusChanged) Then ShowPage(RecordStore.StatusMessage)
+            If TakeFlag(RecordStore.DataChanged) Then ShowPage(RecordStore.StatusText)
+            If TakeFlag(RecordStore.rl) Then ShowPage(RecordStore.rm)
+            If TakeFlag(RecordStore.statusflag) Then ShowPage(RecordStore.statustext)
+            If TakeFlag(RecordStore.saveNotifySwitch) Then ShowPage(RecordStore.ModuleChoosen)
+            If TakeFlag(RecordStore.bTriggerModal) Then ShowPage(RecordStore.sMode)
+            If TakeFlag(RecordStore.RefreshYN) Then ShowPage(RecordStore.refresh)
+            If TakeFlag(RecordStore.PendingFlag) Then ShowPage(RecordStore.PendingValue)
             ' The charts' release calendar and chart entries name the module to go on to.
-            If RecordStore.MC_SKIP_EVENTS = True Then
-                RecordStore.MC_SKIP_EVENTS = False
-                ShowPage(RecordStore.MC_SKIP_TEXT_MDLNAME)
-            End If
+            If TakeFlag(RecordStore.MC_SKIP_EVENTS) Then ShowPage(RecordStore.MC_SKIP_TEXT_MDLNAME)
             ' Scouting's "View all Staffs" leads to the staff screen.
-            If RecordStore.CheckTab = True Then
-                RecordStore.CheckTab = False
-                ShowPage("User_Staff.xaml")
-            End If
+            If TakeFlag(RecordStore.CheckTab) Then ShowPage("User_Staff.xaml")
             ' A screen that closes itself hands back to the home screen.
-            If RecordStore.CloseRequested = True Then
-                RecordStore.CloseRequested = False
-                ShowPage("User_home.xaml")
-            End If
+            If TakeFlag(RecordStore.CloseRequested) Then ShowPage("User_home.xaml")
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & " ** " & ex.ToString)
         End Try
