@@ -15,10 +15,12 @@ Partial Module BatchProcessor
     ''' </summary>
     Public Sub PostTransaction(ByVal accountCode As String, ByVal category As String, ByVal amount As Long, ByVal reference As String, ByVal note As String)
         ' The thread culture is fixed so that the "/" separators in the log date and the output of
-        ' ScoreHelpers.FormatNumber are the same on every machine. The setting is not restored on
-        ' exit, so it stays in force for later code on this thread.
-        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
-        Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", True)
+        ' ScoreHelpers.FormatNumber are the same on every machine. The caller's setting is
+        ' restored on exit.
+        Dim savedCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Dim savedUICulture As CultureInfo = Thread.CurrentThread.CurrentUICulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", False)
+        Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", False)
         Dim accountIndex As Integer = 0
         Dim slot As Integer = 0
         Dim fee As Long = 0
@@ -252,6 +254,8 @@ Partial Module BatchProcessor
             ScoreHelpers.WriteErrorLog("Update Computation Data Error: " & ex.Message & Environment.NewLine & ex.ToString)
         Finally
             accountIndex = 0 : slot = 0 : fee = 0 : accountType = Nothing
+            Thread.CurrentThread.CurrentCulture = savedCulture
+            Thread.CurrentThread.CurrentUICulture = savedUICulture
         End Try
     End Sub
 
