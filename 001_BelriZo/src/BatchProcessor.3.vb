@@ -49,12 +49,8 @@ Partial Module BatchProcessor
                     History12(i, 0) = 0
                     ClearingDebits(i, 1) = ClearingDebits(i, 0)
                     ClearingDebits(i, 0) = 0
-                    History12(i, 1) = History12(i, 0)
-                    History12(i, 0) = 0
                     History13(i, 1) = History13(i, 0)
                     History13(i, 0) = 0
-                    ClearingCredits(i, 1) = ClearingCredits(i, 0)
-                    ClearingCredits(i, 0) = 0
                     ClearingCredits(i, 1) = ClearingCredits(i, 0)
                     ClearingCredits(i, 0) = 0
                     History17(i, 1) = History17(i, 0)
@@ -425,7 +421,7 @@ Partial Module BatchProcessor
             ' fills only the gaps. GeneratedNames and the item arrays need at least 251 entries.
             For i = 0 To 250
                 If GeneratedNames(i) = "" Then
-                    GeneratedNames(i) = firstNames(CInt(ScoreHelpers.RandomBetween(0, firstNameTop - 2))) + StringDecoder.GetString(1203339491) + lastNames(CInt(ScoreHelpers.RandomBetween(0, lastNameTop - 1)))
+                    GeneratedNames(i) = firstNames(CInt(ScoreHelpers.RandomBetween(0, firstNameTop))) + StringDecoder.GetString(1203339491) + lastNames(CInt(ScoreHelpers.RandomBetween(0, lastNameTop)))
                     found = False
                     ' The loop repeats until the category draw gives 1 to 4. Each label array must
                     ' cover every index RandomBetween can return for the bounds used with it.

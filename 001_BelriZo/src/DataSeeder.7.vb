@@ -60,10 +60,10 @@ Partial Module DataSeeder
                     If kind = 0 Then
                         ' The first name comes from qr when kind is 0, or from qt when kind is 1.
                         ' The upper bounds come from qu and qv.
-                        pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.qu - 2))
+                        pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.qu - 1))
                         RecordStore.ud(index) = RecordStore.qr(pick)
                     ElseIf kind = 1 Then
-                        pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.qv - 2))
+                        pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.qv - 1))
                         RecordStore.ud(index) = RecordStore.qt(pick)
                     End If
 

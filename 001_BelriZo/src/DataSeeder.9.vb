@@ -40,7 +40,7 @@ Partial Module DataSeeder
                 choice = 0
                 choice = CInt(ScoreHelpers.RandomBetween(1, 2))
                 If choice = 1 Then
-                    pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.FirstNameCountA - 2))
+                    pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.FirstNameCountA - 1))
                     BatchProcessor.GeneratedNames(index) = RecordStore.FirstNamesA(pick)
                     pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.SurnameCount - 1))
                     BatchProcessor.GeneratedNames(index) = BatchProcessor.GeneratedNames(index) & StringDecoder.GetString(1203339491) & RecordStore.Surnames(pick)
@@ -48,7 +48,7 @@ Partial Module DataSeeder
                     ' the list the name came from.
                     BatchProcessor.ItemCodes(index) = StringDecoder.GetString(1203307816)
                 ElseIf choice = 2 Then
-                    pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.FirstNameCountB - 2))
+                    pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.FirstNameCountB - 1))
                     BatchProcessor.GeneratedNames(index) = RecordStore.FirstNamesB(pick)
                     pick = CInt(ScoreHelpers.RandomBetween(0, RecordStore.SurnameCount - 1))
                     BatchProcessor.GeneratedNames(index) = BatchProcessor.GeneratedNames(index) & StringDecoder.GetString(1203339491) & RecordStore.Surnames(pick)

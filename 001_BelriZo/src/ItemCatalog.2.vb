@@ -433,13 +433,13 @@ Partial Module ItemCatalog
                 Do While Not Found
                     NameOrigin = CInt(ScoreHelpers.RandomBetween(0, 1))
                     If NameOrigin = 0 Then
-                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastFirstName - 2))
+                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastFirstName))
                         PlayerFirstNames(Index) = FirstNameList(Roll)
                     ElseIf NameOrigin = 1 Then
-                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastAltFirstName - 2))
+                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastAltFirstName))
                         PlayerFirstNames(Index) = AltFirstNameList(Roll)
                     End If
-                    Roll = CInt(ScoreHelpers.RandomBetween(0, LastSurname - 1))
+                    Roll = CInt(ScoreHelpers.RandomBetween(0, LastSurname))
                     PlayerSurnames(Index) = SurnameList(Roll)
                     Found = ScoreHelpers.IsUnregisteredUser(PlayerFirstNames(Index) & StringDecoder.GetString(1203339491) & PlayerSurnames(Index))
                 Loop
@@ -761,13 +761,13 @@ Partial Module ItemCatalog
                                         ' NameOrigin is not rolled again here. Every member draws
                                         ' from the list chosen for the last free player.
                                         If NameOrigin = 0 Then
-                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastFirstName - 2))
+                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastFirstName))
                                             PlayerFirstNames(Slot) = FirstNameList(Roll)
                                         ElseIf NameOrigin = 1 Then
-                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastAltFirstName - 2))
+                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastAltFirstName))
                                             PlayerFirstNames(Slot) = AltFirstNameList(Roll)
                                         End If
-                                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastSurname - 1))
+                                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastSurname))
                                         PlayerSurnames(Slot) = SurnameList(Roll)
                                         ' The name is kept only if it matches none of the
                                         ' first-name and surname pairs in RecordStore at 0 to
@@ -890,13 +890,13 @@ Partial Module ItemCatalog
                                     Found = False
                                     Do While Not Found
                                         If NameOrigin = 0 Then
-                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastFirstName - 2))
+                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastFirstName))
                                             PlayerFirstNames(Slot) = FirstNameList(Roll)
                                         ElseIf NameOrigin = 1 Then
-                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastAltFirstName - 2))
+                                            Roll = CInt(ScoreHelpers.RandomBetween(0, LastAltFirstName))
                                             PlayerFirstNames(Slot) = AltFirstNameList(Roll)
                                         End If
-                                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastSurname - 1))
+                                        Roll = CInt(ScoreHelpers.RandomBetween(0, LastSurname))
                                         PlayerSurnames(Slot) = SurnameList(Roll)
                                         For Check = 0 To RecordStore.LastRecordIndex
                                             If RecordStore.RecordFirstNames(Check) <> String.Empty Then
