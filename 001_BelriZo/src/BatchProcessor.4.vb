@@ -58,7 +58,7 @@ Partial Module BatchProcessor
                 ' The search for a replacement starts at slot 1, so slot 0 is never handed out. If
                 ' no slot is both unclaimed and differently named, the player keeps the old name
                 ' and newName stays empty. The old slot's claim is still cleared afterwards.
-                If CurrentNames(player) = GeneratedNames(index) Then
+                If newName = String.Empty AndAlso CurrentNames(player) = GeneratedNames(index) Then
                     oldName = GeneratedNames(index)
                     slot = 1
                     Do
