@@ -519,55 +519,55 @@ Partial Module BatchProcessor
                 '//==================================================Ekonomi
             ElseIf yt = StringDecoder.GetString(1203354629) Then
                 ' At antar 91 and above the bracket weights are kept unchanged. Lower antar cuts
-                ' the first weight by the listed percent. For example, weight 85 at antar 75
+                ' each weight by the listed percent. For example, weight 85 at antar 75
                 ' becomes 85 - 21.25 = 63.75, which is stored as 64 because rambo2 holds integers.
-                If antar >= 0 And antar <= 10 Then
+                If antar >= 0 And antar <= 20 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 95 / 100)                    ' Modif High Score
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 95 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 95 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)                    ' Modif High Score
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 95 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 95 / 100)
 
                 ElseIf antar >= 21 And antar <= 30 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 90 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 90 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 90 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 90 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 90 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 90 / 100)
 
                 ElseIf antar >= 31 And antar <= 40 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 75 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 75 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 75 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 75 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 75 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 75 / 100)
 
                 ElseIf antar >= 41 And antar <= 50 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 65 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 65 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 65 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 65 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 65 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 65 / 100)
 
                 ElseIf antar >= 51 And antar <= 60 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 55 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 55 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 55 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 55 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 55 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 55 / 100)
 
                 ElseIf antar >= 61 And antar <= 70 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 40 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 40 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 40 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 40 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 40 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 40 / 100)
 
                 ElseIf antar >= 71 And antar <= 80 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 25 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 25 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 25 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 25 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 25 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 25 / 100)
 
                 ElseIf antar >= 81 And antar <= 90 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 10 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 10 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 10 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 10 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 10 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 10 / 100)
 
                 ElseIf antar >= 91 Then
 
@@ -601,53 +601,53 @@ Partial Module BatchProcessor
 
                 '//==================================================Pendidkan 
             ElseIf yt = StringDecoder.GetString(1203354645) Then
-                If antar >= 0 And antar <= 10 Then
+                If antar >= 0 And antar <= 20 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 95 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 95 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 95 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 95 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 95 / 100)
 
                 ElseIf antar >= 21 And antar <= 30 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 90 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 90 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 90 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 90 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 90 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 90 / 100)
 
                 ElseIf antar >= 31 And antar <= 40 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 75 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 75 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 75 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 75 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 75 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 75 / 100)
 
                 ElseIf antar >= 41 And antar <= 50 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 65 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 65 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 65 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 65 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 65 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 65 / 100)
 
                 ElseIf antar >= 51 And antar <= 60 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 55 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 55 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 55 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 55 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 55 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 55 / 100)
 
                 ElseIf antar >= 61 And antar <= 70 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 40 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 40 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 40 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 40 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 40 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 40 / 100)
 
                 ElseIf antar >= 71 And antar <= 80 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 25 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 25 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 25 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 25 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 25 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 25 / 100)
 
                 ElseIf antar >= 81 And antar <= 90 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 10 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 10 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 10 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 10 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 10 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 10 / 100)
 
                 ElseIf antar >= 91 Then
 
@@ -678,53 +678,53 @@ Partial Module BatchProcessor
 
                 '//==================================================Teknik
             ElseIf yt = StringDecoder.GetString(1203354668) Then
-                If antar >= 0 And antar <= 10 Then
+                If antar >= 0 And antar <= 20 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 95 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 95 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 95 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 95 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 95 / 100)
 
                 ElseIf antar >= 21 And antar <= 30 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 90 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 90 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 90 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 90 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 90 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 90 / 100)
 
                 ElseIf antar >= 31 And antar <= 40 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 75 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 75 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 75 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 75 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 75 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 75 / 100)
 
                 ElseIf antar >= 41 And antar <= 50 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 65 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 65 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 65 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 65 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 65 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 65 / 100)
 
                 ElseIf antar >= 51 And antar <= 60 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 55 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 55 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 55 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 55 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 55 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 55 / 100)
 
                 ElseIf antar >= 61 And antar <= 70 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 40 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 40 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 40 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 40 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 40 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 40 / 100)
 
                 ElseIf antar >= 71 And antar <= 80 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 25 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 25 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 25 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 25 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 25 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 25 / 100)
 
                 ElseIf antar >= 81 And antar <= 90 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(0) * 10 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(0) * 10 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(0) * 10 / 100)
+                    rambo2(1) = rambo2(1) - (rambo2(1) * 10 / 100)
+                    rambo2(2) = rambo2(2) - (rambo2(2) * 10 / 100)
+                    rambo2(3) = rambo2(3) - (rambo2(3) * 10 / 100)
 
                 ElseIf antar >= 91 Then
 
