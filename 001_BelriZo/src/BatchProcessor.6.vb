@@ -105,7 +105,6 @@ Partial Module BatchProcessor
                                     remaining = amount - RecordStore.wj(index)
                                     RecordStore.wh(index) = String.Empty
                                     RecordStore.wj(index) = Nothing
-                                    remaining = amount - RecordStore.wj(index)
 
                                     Exit For
                                 Else
@@ -127,6 +126,7 @@ Partial Module BatchProcessor
                         RecordStore.wj(index) = Nothing
 
                     End If
+                    amount = remaining
                     If amount > 0 Then
                         If RecordStore.wi(index) <> String.Empty And RecordStore.wk(index) > 0 Then
 
@@ -137,7 +137,6 @@ Partial Module BatchProcessor
                                         remaining = amount - RecordStore.wk(index)
                                         RecordStore.wi(index) = String.Empty
                                         RecordStore.wk(index) = Nothing
-                                        remaining = amount - RecordStore.wk(index)
 
                                         Exit For
                                     Else
@@ -150,9 +149,9 @@ Partial Module BatchProcessor
 
                             Next
 
-                        ElseIf RecordStore.wh(index) <> String.Empty And RecordStore.wj(index) <= 0 Then
-                            RecordStore.wh(index) = String.Empty
-                            RecordStore.wj(index) = Nothing
+                        ElseIf RecordStore.wi(index) <> String.Empty And RecordStore.wk(index) <= 0 Then
+                            RecordStore.wi(index) = String.Empty
+                            RecordStore.wk(index) = Nothing
 
                         End If
                     End If
@@ -180,7 +179,6 @@ Partial Module BatchProcessor
                                     remaining = amount - RecordStore.abb(index)
                                     RecordStore.aay(index) = String.Empty
                                     RecordStore.abb(index) = Nothing
-                                    remaining = amount - RecordStore.abb(index)
 
                                     Exit For
                                 Else
@@ -202,6 +200,7 @@ Partial Module BatchProcessor
 
                     End If
 
+                    amount = remaining
                     If amount > 0 Then
                         If RecordStore.aaz(index) <> String.Empty And RecordStore.aba(index) > 0 Then
 
@@ -212,7 +211,6 @@ Partial Module BatchProcessor
                                         remaining = amount - RecordStore.aba(index)
                                         RecordStore.aaz(index) = String.Empty
                                         RecordStore.aba(index) = Nothing
-                                        remaining = amount - RecordStore.aba(index)
 
                                         Exit For
                                     Else
@@ -226,9 +224,9 @@ Partial Module BatchProcessor
                             Next
 
 
-                        ElseIf RecordStore.aay(index) <> String.Empty And RecordStore.abb(index) <= 0 Then
-                            RecordStore.aay(index) = String.Empty
-                            RecordStore.abb(index) = Nothing
+                        ElseIf RecordStore.aaz(index) <> String.Empty And RecordStore.aba(index) <= 0 Then
+                            RecordStore.aaz(index) = String.Empty
+                            RecordStore.aba(index) = Nothing
 
 
                         End If
