@@ -326,10 +326,10 @@ Partial Module BatchProcessor
 
                             'leere Einträge zählen
                             h = 0
-                            ' The count runs while this slot is still occupied, so it is not among
-                            ' the empty ones.
+                            ' The count runs while this slot is still occupied, so it is counted
+                            ' here with the empty ones and taken off again below.
                             For x = 0 To 3
-                                If ChoiceLabel1(x) = String.Empty Then h = h + 1
+                                If ChoiceLabel1(x) = String.Empty Or x = k Then h = h + 1
                             Next x
                             'einer weniger
                             h = h - 1
@@ -557,7 +557,7 @@ Partial Module BatchProcessor
                                 'leere Einträge zählen
                                 h = 0
                                 For x = 0 To 3
-                                    If ChoiceLabel1(x) = String.Empty Then h = h + 1
+                                    If ChoiceLabel1(x) = String.Empty Or x = k Then h = h + 1
                                 Next x
 
                                 'einer weniger
@@ -582,7 +582,7 @@ Partial Module BatchProcessor
                             'leere Einträge zählen
                             h = 0
                             For x = 0 To 3
-                                If ChoiceLabel1(x) = String.Empty Then h = h + 1
+                                If ChoiceLabel1(x) = String.Empty Or x = k Then h = h + 1
                             Next x
 
                             'einer weniger
