@@ -218,7 +218,7 @@ Partial Module BatchProcessor
                     Next
                     ' With no unclaimed names left, k stays 0 and the player keeps an empty name.
                     If k > 0 Then
-                        p = ScoreHelpers.RandomBetween(1, k)
+                        p = ScoreHelpers.RandomBetween(1, k) - 1
                         PrimaryNames(i) = charlisttwo(p)
                         ' The current name starts out the same as the primary name.
                         CurrentNames(i) = PrimaryNames(i)

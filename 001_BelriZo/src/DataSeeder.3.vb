@@ -203,7 +203,7 @@ Partial Module DataSeeder
                     For j = 1 To 10
                         For q As Integer = 0 To 500
                             If codePool(q) = String.Empty Then
-                                codePool(q) = fallbackCodes(CInt(ScoreHelpers.RandomBetween(1, draw)))
+                                codePool(q) = fallbackCodes(CInt(ScoreHelpers.RandomBetween(0, draw - 1)))
                                 codeCount += 1
                                 Exit For
                             End If
