@@ -846,7 +846,7 @@ Partial Module DataFileImporter
                         End If
                         RecordStore.aak(slot, 0) = CInt(fields(78))
                         RecordStore.aak(slot, 1) = CInt(fields(80))
-                        RecordStore.aak(slot, 2) = CInt(fields(84))
+                        RecordStore.aak(slot, 2) = CInt(fields(82))
                         RecordStore.aak(slot, 3) = CInt(fields(84))
                         RecordStore.aak(slot, 4) = CInt(fields(86))
                         RecordStore.aak(slot, 5) = CInt(fields(88))
@@ -1547,8 +1547,8 @@ Partial Module DataFileImporter
                         BatchProcessor.QualityWeights(slot) = CLng(fields(0))
                         BatchProcessor.PriceWeights(slot) = CLng(fields(2))
                         BatchProcessor.DemandWeights(slot) = CLng(fields(4))
-                        BatchProcessor.SlotFourTotals(slot) = CLng(fields(4))
-                        BatchProcessor.RiskWeights(slot) = CLng(fields(4))
+                        BatchProcessor.SlotFourTotals(slot) = CLng(fields(6))
+                        BatchProcessor.RiskWeights(slot) = CLng(fields(8))
                         Exit For
                     End If
                 Next
