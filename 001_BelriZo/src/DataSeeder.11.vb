@@ -1,4 +1,5 @@
 Imports System.Globalization
+Imports System.Linq
 Imports System.Threading
 
 Partial Module DataSeeder
@@ -254,10 +255,10 @@ Partial Module DataSeeder
             'decremento i fuori rosa
             outsquads = outsquads - existingCount
             ' A position already at its cap is redrawn without advancing created, so this loop
-            ' ends only while the open room left across the eight positions still covers what
-            ' remains to create. Goalkeepers counted above use up that room. If more than 4 of
-            ' them sit within their caps, fewer than 375 places remain and the draw repeats
-            ' without end.
+            ' reaches max(0) only while the open room left across the eight positions still covers
+            ' what remains to create. Goalkeepers counted above use up that room. If more than 4 of
+            ' them sit within their caps, fewer than 375 places remain and the loop stops once
+            ' every position is full.
             While created <> max(0)
                 canCreate = True
                 ' positionIndex indexes gk, gktot and the Case list below together, so its bounds
@@ -267,6 +268,7 @@ Partial Module DataSeeder
                 ' A full position is not an error; the draw is simply repeated on the next turn.
                 If gktot(positionIndex) >= gk(positionIndex) Then
                     canCreate = False
+                    If Enumerable.Range(0, gk.Length).All(Function(k) gktot(k) >= gk(k)) Then Exit While
                 End If
                 If canCreate Then
                     For playerIndex = 0 To 3000
@@ -470,8 +472,8 @@ Partial Module DataSeeder
             End While
             created = 0
             ' Same steps as the goalkeeper pass, with 30 caps of 45 against 1275 to create. More
-            ' than 75 counted players within their caps leave too little room, and the loop never
-            ' ends.
+            ' than 75 counted players within their caps leave too little room, and the loop stops
+            ' once every position is full.
             While created <> max(2)
                 canCreate = True
                 ' The bounds 0 and 29 must match the 30 entries of mid, midtot and the Case list
@@ -480,6 +482,7 @@ Partial Module DataSeeder
                 coinFlip = ScoreHelpers.RandomBetween(1, 2)
                 If midtot(positionIndex) >= mid(positionIndex) Then
                     canCreate = False
+                    If Enumerable.Range(0, mid.Length).All(Function(k) midtot(k) >= mid(k)) Then Exit While
                 End If
                 If canCreate Then
                     For playerIndex = 0 To 3000
@@ -615,8 +618,8 @@ Partial Module DataSeeder
             End While
             created = 0
             ' Same steps as the goalkeeper pass, with 29 caps of 44 against 1200 to create. More
-            ' than 76 counted players within their caps leave too little room, and the loop never
-            ' ends.
+            ' than 76 counted players within their caps leave too little room, and the loop stops
+            ' once every position is full.
             While created <> max(3)
                 canCreate = True
                 ' The bounds 0 and 28 must match the 29 entries of fow, fowtot and the Case list
@@ -625,6 +628,7 @@ Partial Module DataSeeder
                 coinFlip = ScoreHelpers.RandomBetween(1, 2)
                 If fowtot(positionIndex) >= fow(positionIndex) Then
                     canCreate = False
+                    If Enumerable.Range(0, fow.Length).All(Function(k) fowtot(k) >= fow(k)) Then Exit While
                 End If
                 If canCreate Then
                     For playerIndex = 0 To 3000
