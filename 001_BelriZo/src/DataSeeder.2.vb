@@ -23,6 +23,7 @@ Partial Module DataSeeder
         Dim slots(180) As String
         Dim picked = 0
         Dim retryCount = 80
+        Dim lastSlot = -1
 
         'FILL RANDOMLY ALL AVAILABLE SLOTS
         Try
@@ -30,7 +31,9 @@ Partial Module DataSeeder
             ' retried with a new random entry.
             For u = 0 To 180
                 If slots(u) = "" Then 'if nothing is assigned to this slot yet
-                    retryCount = 0
+                    If u <> lastSlot Then retryCount = 80
+                    lastSlot = u
+                    retryCount = retryCount - 1
                     picked = CInt(ScoreHelpers.RandomBetween(0, RecordStore.EntryCount))
                     ' An entry is eligible only when its status is not empty and differs from the
                     ' first account code.
@@ -46,17 +49,17 @@ Partial Module DataSeeder
                                 ' it repeats.
                                 If (slots(v) = slots(u) Or (Not ScoreHelpers.IsSpecialCode(RecordStore.EntryCode(picked)))) AndAlso RecordStore.EntryRestricted(picked) Then
                                     slots(u) = String.Empty
-                                    u = u - 1
+                                    If retryCount > 0 Then u = u - 1
                                     Exit For
                                 End If
                             Next v
                         End If
                     Else
-                        ' For u above zero, stepping back retries this slot; at zero, slot 0 is
-                        ' left empty and filling moves on to slot 1.
+                        ' For u above zero, stepping back retries this slot while retries remain;
+                        ' at zero, slot 0 is left empty and filling moves on to slot 1.
                         If u = 0 Then
                             u = 0
-                        Else
+                        ElseIf retryCount > 0 Then
                             u = u - 1
                         End If
                     End If
@@ -119,7 +122,7 @@ Partial Module DataSeeder
                 Loop While Not line Is Nothing
             End Using
         Catch ex As Exception
-
+            ScoreHelpers.WriteErrorLog("Question sys err (pz) - " & ex.Message & "%%" & ex.ToString)
         End Try
 
     End Sub
@@ -252,7 +255,7 @@ Partial Module DataSeeder
 
                 ' A rating outside 0 to 100 matches no branch, so tier stays 0.
                 If stat_rating >= 0 And stat_rating <= 10 Then
-                    tier = 1
+                    tier = 0
                 ElseIf stat_rating >= 11 And stat_rating <= 20 Then
                     tier = 1
                 ElseIf stat_rating >= 21 And stat_rating <= 30 Then
@@ -277,7 +280,7 @@ Partial Module DataSeeder
                 stat_rating = CInt(stat_sum / 4)
 
                 If stat_rating >= 0 And stat_rating <= 10 Then
-                    tier = 1
+                    tier = 0
                 ElseIf stat_rating >= 11 And stat_rating <= 20 Then
                     tier = 1
                 ElseIf stat_rating >= 21 And stat_rating <= 30 Then
