@@ -814,9 +814,15 @@ Partial Module DataSeeder
                         j += 1
                     End If
                 Next
-                ' j holds the number of non-empty ani slots. lootValue from the chosen slot is
-                ' posted to the player at the end.
-                pick = CInt(ScoreHelpers.RandomBetween(0, j))
+                ' j holds the number of non-empty ani slots; the draw picks one of them by its
+                ' place among them. lootValue from the chosen slot is posted to the player at the end.
+                pick = CInt(ScoreHelpers.RandomBetween(0, j - 1))
+                For i = 0 To 270
+                    If RecordStore.ani(i) <> String.Empty Then
+                        If pick = 0 Then pick = i : Exit For
+                        pick -= 1
+                    End If
+                Next
                 lootName = RecordStore.ani(pick)
                 lootValue = RecordStore.anr(pick)
                 ' One quarter of the four-stat sum, rounded half to even by CInt. A sum of 300
@@ -974,9 +980,9 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                ' Pool slots past poolCount were cleared to empty with value 0. A pick landing
-                ' there gives no item name, no owner and a charge of 0.
-                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount))
+                ' The pool is filled from slot 0, so slots 0 to poolCount - 1 are the candidates.
+                ' With none, the draw gives slot 0, which is empty with value 0.
+                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount - 1))
                 itemName0 = poolNames(poolPick)
                 itemTotal += poolValues(poolPick)
                 itemValues(0) = poolValues(poolPick)
@@ -1005,7 +1011,7 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount))
+                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount - 1))
                 itemName1 = poolNames(poolPick)
                 itemTotal += poolValues(poolPick)
                 itemValues(1) = poolValues(poolPick)
@@ -1034,7 +1040,7 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount))
+                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount - 1))
                 itemName2 = poolNames(poolPick)
                 itemTotal += poolValues(poolPick)
                 itemValues(2) = poolValues(poolPick)
@@ -1063,7 +1069,7 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount))
+                poolPick = CInt(ScoreHelpers.RandomBetween(0, poolCount - 1))
                 itemName3 = poolNames(poolPick)
                 itemTotal += poolValues(poolPick)
                 itemValues(3) = poolValues(poolPick)

@@ -110,8 +110,8 @@ Partial Module DataSeeder
         awardNames(4) = StringDecoder.GetString(1203347173)
         awardNames(5) = StringDecoder.GetString(1203354428)
         Try
-            ' An unset date (DateTime default) means the member has never run, so a record is
-            ' always built.
+            ' An unset date (DateTime default) means the member has never run, so the age test
+            ' is skipped.
             If RecordStore.LastRunDates(e) = Nothing Then
                 useDefaults = True
             ElseIf ScoreHelpers.RandomBetween(1, 3) = 3 Then
@@ -139,18 +139,20 @@ Partial Module DataSeeder
                 Do
                     ' Finds the member's most recently completed course row. latestDate starts at
                     ' the DateTime default, and rows with no completion date are skipped. If
-                    ' nothing matches, latestRow stays 0 and row 0 is used below.
+                    ' nothing matches, no record is built for this member.
                     If (RecordStore.CourseOwnerNames(itemIndex) = RecordStore.FirstNames(e) & " " & RecordStore.LastNames(e) And ScoreHelpers.IsSpecialCode(RecordStore.MemberCodes(e))) AndAlso (RecordStore.CourseCompletionDates(itemIndex) > latestDate And RecordStore.CourseCompletionDates(itemIndex) <> Nothing) Then
                         latestDate = RecordStore.CourseCompletionDates(itemIndex)
                         latestRow = itemIndex
                     End If
                     itemIndex += 1
                 Loop While itemIndex <= 2000
+                If latestDate = Nothing Then Exit Sub
                 hasResult = False
                 itemIndex = 0
                 Do
                     If RecordStore.CourseSubjects(latestRow, itemIndex) <> String.Empty Then
                         innerIndex = 0
+                        hasResult = False
                         Do
                             If RecordStore.EntrySubjects(innerIndex) = RecordStore.CourseSubjects(latestRow, itemIndex) And RecordStore.EntryOwnerNames(innerIndex) = RecordStore.FirstNames(e) & " " & RecordStore.LastNames(e) Then
                                 hasResult = True
@@ -185,6 +187,7 @@ Partial Module DataSeeder
                 Loop While slotIndex <= 15
                 ' openSubjects is filled from index 0 with no gaps, so indexes 0 to openCount - 1
                 ' are exactly the open subjects.
+                If openCount = 0 Then Exit Sub
                 pick = CInt(ScoreHelpers.RandomBetween(0, openCount - 1))
                 subjectIndex = CInt(openSubjects(pick))
                 itemIndex = 0
@@ -195,7 +198,16 @@ Partial Module DataSeeder
                     End If
                     innerIndex += 1
                 Loop While innerIndex <= 270
-                choice = CInt(ScoreHelpers.RandomBetween(0, itemIndex))
+                pickIndex = CInt(ScoreHelpers.RandomBetween(0, itemIndex - 1))
+                choice = 0
+                innerIndex = 0
+                Do
+                    If RecordStore.OptionNames(innerIndex) <> String.Empty And Not RecordStore.OptionUsed(innerIndex) Then
+                        If pickIndex = 0 Then choice = innerIndex : Exit Do
+                        pickIndex -= 1
+                    End If
+                    innerIndex += 1
+                Loop While innerIndex <= 270
                 optionName = RecordStore.OptionNames(choice)
                 optionValue = RecordStore.OptionValues(choice)
                 rowIndex = 0
@@ -326,6 +338,7 @@ Partial Module DataSeeder
                     choice = CInt(ScoreHelpers.RandomBetween(1, 5))
                     If choice = 2 Or choice = 4 Then
                         awardAmount = 50000
+                        awardGranted = True
                         choice = CInt(ScoreHelpers.RandomBetween(1, 4))
                         awardName = awardNames(choice)
                     Else
@@ -480,7 +493,7 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                 slotName1 = candidateNames(pickIndex)
                 slotTotal += candidateAmounts(pickIndex)
                 slotAmounts(0) = candidateAmounts(pickIndex)
@@ -509,7 +522,7 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                 slotName2 = candidateNames(pickIndex)
                 slotTotal += candidateAmounts(pickIndex)
                 slotAmounts(1) = candidateAmounts(pickIndex)
@@ -538,7 +551,7 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                 slotName3 = candidateNames(pickIndex)
                 slotTotal += candidateAmounts(pickIndex)
                 slotAmounts(2) = candidateAmounts(pickIndex)
@@ -567,7 +580,7 @@ Partial Module DataSeeder
                         Next
                     End If
                 Next
-                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                 slotName4 = candidateNames(pickIndex)
                 slotTotal += candidateAmounts(pickIndex)
                 slotAmounts(3) = candidateAmounts(pickIndex)
