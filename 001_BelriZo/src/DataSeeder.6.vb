@@ -504,7 +504,7 @@ Partial Module DataSeeder
                             RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
                             RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
                             RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
-                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
+                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 3)
                             RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
                             RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
 
@@ -868,7 +868,7 @@ Partial Module DataSeeder
                             RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
                             RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
                             RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
-                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
+                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 3)
                             RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
                             RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
 
@@ -1225,7 +1225,7 @@ Partial Module DataSeeder
                             RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
                             RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
                             RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
-                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
+                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 3)
                             RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
                             RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
 
@@ -1581,7 +1581,7 @@ Partial Module DataSeeder
                             RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
                             RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
                             RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
-                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
+                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 3)
                             RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
                             RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
 
@@ -1940,7 +1940,7 @@ Partial Module DataSeeder
                             RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
                             RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
                             RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
-                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
+                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 3)
                             RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
                             RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
 
@@ -2918,13 +2918,13 @@ Partial Module DataSeeder
                                 End If
                             Next
 
-                            RecordStore.zo(slot) = Math.Ceiling(RecordStore.zo(slot) / 4)
-                            RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 4)
-                            RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 4)
-                            RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 4)
-                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
-                            RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 4)
-                            RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 4)
+                            RecordStore.zo(slot) = Math.Ceiling(RecordStore.zo(slot) / 3)
+                            RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
+                            RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
+                            RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
+                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 3)
+                            RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
+                            RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
 
                         ElseIf proctorMode = 2 Then
 
@@ -2999,13 +2999,13 @@ Partial Module DataSeeder
                                 End If
                             Next
 
-                            RecordStore.zo(slot) = Math.Ceiling(RecordStore.zo(slot) / 3)
-                            RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
-                            RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
-                            RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
-                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
-                            RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
-                            RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
+                            RecordStore.zo(slot) = Math.Ceiling(RecordStore.zo(slot) / 2)
+                            RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 2)
+                            RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 2)
+                            RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 2)
+                            RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 2)
+                            RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 2)
+                            RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 2)
 
                         End If
 
@@ -3181,13 +3181,13 @@ Partial Module DataSeeder
                             End If
                         Next
 
-                        RecordStore.zo(slot) = Math.Ceiling(RecordStore.zo(slot) / 3)
-                        RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 3)
-                        RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 3)
-                        RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 3)
-                        RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 4)
-                        RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 3)
-                        RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 3)
+                        RecordStore.zo(slot) = Math.Ceiling(RecordStore.zo(slot) / 2)
+                        RecordStore.zp(slot) = Math.Ceiling(RecordStore.zp(slot) / 2)
+                        RecordStore.zq(slot) = Math.Ceiling(RecordStore.zq(slot) / 2)
+                        RecordStore.zr(slot) = Math.Ceiling(RecordStore.zr(slot) / 2)
+                        RecordStore.zs(slot) = Math.Ceiling(RecordStore.zs(slot) / 2)
+                        RecordStore.zt(slot) = Math.Ceiling(RecordStore.zt(slot) / 2)
+                        RecordStore.zu(slot) = Math.Ceiling(RecordStore.zu(slot) / 2)
 
                         ' aaa, zy and zz are set to 100 after the averaging, as in the other
                         ' categories.
