@@ -693,7 +693,7 @@ Partial Module DataSeeder
                                 'Now check if a matching unit can be found
                                 Dim matched As Boolean = False
                                 Dim coin As Integer = 0
-                                Do While found = False Or searchCount < 10
+                                Do While found = False And searchCount < 10
 
                                     coin = 0
                                     matched = False
