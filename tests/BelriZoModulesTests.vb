@@ -57,7 +57,7 @@ Public Class BelriZoModulesTests
     <Fact>
     Public Sub NewGameDrawsDistinctScriptLinesForTheStaffNames()
         ' Initialize's first step: ReservedNames, which the staff names are drawn from, takes
-        ' distinct lines of Naskah.TXT, all but its last, up to RecordStore.MaxData.
+        ' distinct lines of Naskah.TXT, its last line among them, up to RecordStore.MaxData.
         SeedRandom(3)
         Array.Clear(DataSeeder.ReservedNames, 0, DataSeeder.ReservedNames.Length)
         Dim lines As String() = File.ReadAllLines(Base & "Naskah.TXT")
@@ -65,7 +65,9 @@ Public Class BelriZoModulesTests
         DataSeeder.LoadUniqueWords()
 
         Dim drawn As String() = DataSeeder.ReservedNames.Take(RecordStore.MaxData + 1).ToArray()
-        Assert.Equal(lines.Take(lines.Length - 1).OrderBy(Function(l) l), drawn.OrderBy(Function(l) l))
+        Assert.Equal(drawn.Length, drawn.Distinct().Count())
+        Assert.Empty(drawn.Except(lines))
+        Assert.Contains(lines(lines.Length - 1), drawn)
     End Sub
 
     <Fact>

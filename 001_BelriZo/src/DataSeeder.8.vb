@@ -71,7 +71,7 @@ Partial Friend Module DataSeeder
                     ' values as there are empty slots, or this loop never ends.
                     Do Until Control = True
                         pilih = 0  're-used variabel pilih
-                        pilih = ScoreHelpers.RandomBetween(0, check_naskahtemp_length - 1)  're-used dari fungsi didalam
+                        pilih = ScoreHelpers.RandomBetween(0, check_naskahtemp_length)  're-used dari fungsi didalam
                         pilihan_temp = check_naskahtemp(pilih)
                         'cek apakah ada yang sama
                         For urut_pilih = 0 To RecordStore.MaxData

@@ -131,14 +131,14 @@ Partial Module DataSeeder
                 If CounterGenerationNewEmployer = 1 Then
                     ' These bounds come from the last filled index that LoadDataFiles records, so
                     ' the name lists must be loaded before this runs.
-                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightLastNameMale - 2))
+                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightLastNameMale))
                     RecordStore.EmployeeName(CounterEmployee) = RecordStore.LastNameMale(RandomIndex)
-                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightPatronymic - 1))
+                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightPatronymic))
                     RecordStore.EmployeeName(CounterEmployee) = RecordStore.EmployeeName(CounterEmployee) & StringDecoder.GetString(1203339491) & RecordStore.Patronymic(RandomIndex)
                 ElseIf CounterGenerationNewEmployer = 2 Then
-                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightLastNameFemale - 2))
+                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightLastNameFemale))
                     RecordStore.EmployeeName(CounterEmployee) = RecordStore.LastNameFemale(RandomIndex)
-                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightPatronymic - 1))
+                    RandomIndex = CInt(ScoreHelpers.RandomBetween(0, RecordStore.CountLeightPatronymic))
                     RecordStore.EmployeeName(CounterEmployee) = RecordStore.EmployeeName(CounterEmployee) & StringDecoder.GetString(1203339491) & RecordStore.Patronymic(RandomIndex)
                 End If
 

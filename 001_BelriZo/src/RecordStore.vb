@@ -1619,7 +1619,7 @@ Module RecordStore
     Public MarketSuffixes(3000) As String
     Public MarketTypes(3000) As String
     ' DataSeeder.LoadUniqueWords fills ReservedNames(0 To MaxData) (971 slots) with distinct lines
-    ' drawn from all but the last of Naskah.TXT's 971: 970 slots, 0 to 969.
+    ' drawn from Naskah.TXT's 971: 970 slots, 0 to 969.
     Public MaxData As Integer = 969
     Public MaxGroupIndex As Integer = 2000
     Public MaxIndex As Integer = 40
