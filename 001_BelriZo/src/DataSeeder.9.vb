@@ -33,6 +33,7 @@ Partial Module DataSeeder
                     Exit For
                 End If
             Next
+            If startIndex = 0 Then Exit Sub
 
             ' Every slot from the first empty one through 250 is overwritten, including filled
             ' slots that come after a gap.
@@ -109,9 +110,10 @@ Partial Module DataSeeder
         Dim playerAverage As Integer = 0
         Dim accountAverage As Integer = 0
         Dim candidateCount As Integer = 0
-        ' The cap is drawn once for the whole run, not per club, and is lowered to the candidate
-        ' count whenever a club has fewer candidates.
+        ' The cap is drawn once for the whole run, not per club, and each club's limit is the cap
+        ' lowered to the candidate count whenever that club has fewer candidates.
         Dim pickLimit As Integer = CInt(ScoreHelpers.RandomBetween(10, 12))
+        Dim clubLimit As Integer = 0
         Dim picked As Integer = 0
         Dim spare As Integer = CInt(ScoreHelpers.RandomBetween(3, 5))
         Dim matches As Boolean = False
@@ -174,17 +176,18 @@ Partial Module DataSeeder
                             End If
                         End If
                     Next
-                    If candidateCount <= pickLimit Then
-                        pickLimit = candidateCount
+                    clubLimit = pickLimit
+                    If candidateCount <= clubLimit Then
+                        clubLimit = candidateCount
                     End If
 
-                    For playerIndex = 1 To pickLimit
+                    For playerIndex = 1 To clubLimit
                         ' With no candidates the draw range is forced to a single slot; that slot
                         ' is empty and its index reads 0.
                         If candidateCount = 0 Then
                             candidateCount = 1
                         End If
-                        picked = candidateIndexes(ScoreHelpers.RandomBetween(1, candidateCount))
+                        picked = candidateIndexes(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                         ' An empty candidate slot reads as player 0, so such a pick is skipped
                         ' once player 0 is already assigned.
                         If picked = 0 And RecordStore.PlayerAssigned(0) = True Then Continue For
