@@ -189,6 +189,7 @@ Partial Module DataSeeder
                     RecordStore.EmployeeStartDate(CounterEmployee) = RecordStore.EmployeeStartDate(CounterEmployee).AddMonths(CInt(ScoreHelpers.RandomBetween(1, 4)))
                 End If
                 '--- Генерация ФИО Работника (END)
+                RecordStore.EmployeePayable(CounterEmployee) = 0
                 CounterGenerationNewEmployer = CInt(ScoreHelpers.RandomBetween(1, 4))
                 '--- Генерация Профессии Работника (START)
                 If CounterGenerationNewEmployer = 1 Then
@@ -198,8 +199,8 @@ Partial Module DataSeeder
                     RecordStore.EmployeeLogistics(CounterEmployee) = CInt(ScoreHelpers.RandomBetween(1, 60))
                     RecordStore.EmployeeRetail(CounterEmployee) = CInt(ScoreHelpers.RandomBetween(1, 60))
                     RecordStore.EmployeeFinance(CounterEmployee) = CInt(ScoreHelpers.RandomBetween(1, 60))
-                    ' EmployeePayable is added to, not assigned, so a regenerated slot keeps
-                    ' whatever it held before. Starting from zero, a sphere skill of 80,
+                    ' EmployeePayable is reset to zero above and then added to. Starting from
+                    ' zero, a sphere skill of 80,
                     ' programming lead 70, accounting 50 and security 60 add (80+70+50+60)×500 =
                     ' 130,000.
                     RecordStore.EmployeePayable(CounterEmployee) = RecordStore.EmployeePayable(CounterEmployee) + (RecordStore.Employeemanufacture(CounterEmployee) * 500)
