@@ -827,7 +827,7 @@ Partial Module TurnProcessor
                     st = CInt(ScoreHelpers.RandomBetween(16, 25))
                 ElseIf level > 6 And level <= 7 Then
                     st = CInt(ScoreHelpers.RandomBetween(25, 35))
-                ElseIf level > 8 And level <= 9 Then
+                ElseIf level > 7 And level <= 9 Then
                     st = CInt(ScoreHelpers.RandomBetween(35, 40))
                 ElseIf level > 9 And level <= 10 Then
                     st = CInt(ScoreHelpers.RandomBetween(40, 55))
@@ -839,7 +839,7 @@ Partial Module TurnProcessor
                     st = CInt(ScoreHelpers.RandomBetween(85, 95))
                 ElseIf level > 16 Then
                     ' The share test compares loz, the category rating chosen above, against 90.
-                    If loz >= 90 And level <= 16 Then
+                    If loz >= 90 Then
                         aza = True
                     Else
                         aza = False
@@ -1608,7 +1608,7 @@ Partial Module TurnProcessor
                                 stream = StringDecoder.GetString(1203345976)
                                 pos = p
                                 cta = 2
-                                total = total + LookupScore(2, 2, 1, p, StringDecoder.GetString(1203340676))
+                                total = total + LookupScore(2, 1, 2, p, StringDecoder.GetString(1203340676))
                                 total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.PartnerKey(p), StringDecoder.GetString(1203340676)))
                                 Exit For
                             End If
@@ -2549,6 +2549,7 @@ Partial Module TurnProcessor
                             If RecordStore.Source(i) = RecordStore.PaperName(p) And RecordStore.PaperName(p) <> String.Empty Then
                                 stream = StringDecoder.GetString(1203341519)
                                 pos = p
+                                cta = 1
                                 total = total + LookupScore(2, 2, 1, p, StringDecoder.GetString(1203340690))
                                 total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.PaperKey(p), StringDecoder.GetString(1203340690)))
                                 Exit For
