@@ -9,7 +9,7 @@ Module GameEngine
         Dim MoveonDirection As Integer = CInt(ScoreHelpers.RandomBetween(1, 2))
         Dim StartPer As Integer = CInt(ScoreHelpers.RandomBetween(10, 25))
 
-        Dim RndValue As Integer = 0
+        Dim RndValue As Long = 0
         Dim RealValue As Integer = 0
 
         Try
@@ -18,7 +18,7 @@ Module GameEngine
             If MoveonYesNo = 3 Then
                 'DirectionA 
                 If MoveonDirection = 1 Then
-                    RndValue = RecordStore.datacountry_Population * StartPer
+                    RndValue = CLng(RecordStore.datacountry_Population) * StartPer
                     RealValue = CInt(RndValue / 100)
                     RecordStore.datacountry_Population = RecordStore.datacountry_Population + RealValue
                     RndValue = 0
@@ -34,7 +34,7 @@ Module GameEngine
                 ElseIf MoveonDirection = 2 Then
 
                     'DirectionB
-                    RndValue = RecordStore.datacountry_Population * StartPer
+                    RndValue = CLng(RecordStore.datacountry_Population) * StartPer
                     RealValue = CInt(RndValue / 100)
                     RecordStore.datacountry_Population = RecordStore.datacountry_Population - RealValue
                     RndValue = 0
@@ -45,6 +45,7 @@ Module GameEngine
                         RealValue = 1
                     End If
                     RecordStore.datacountry_RecruitPool = RecordStore.datacountry_RecruitPool - RealValue
+                    If RecordStore.datacountry_RecruitPool < 0 Then RecordStore.datacountry_RecruitPool = 0
                     SessionTables.Sub_AddEventReport(1, 1, Language.Textenglish(2807), Language.TextEnglish(2927) & ScoreHelpers.FormatNumber(RealValue) & Language.TextEnglish(2808), Language.Textenglish(2739), BatchProcessor.AccountCodes(0), Language.textEnglish(2742), False, String.Empty, String.Empty)
 
                 End If
@@ -77,7 +78,7 @@ Module GameEngine
             For i = 0 To RecordStore.General_CountAntagonist
                 If RecordStore.gb_Antagonist_PeoplesName(i) <> String.Empty Then
 
-                    If CInt(ScoreHelpers.MonthsBetween(RecordStore.gb_Antagonist_Birthdate(i), #1/1/1700#)) > 18 And CInt(ScoreHelpers.MonthsBetween(RecordStore.gb_Antagonist_Birthdate(i), #1/1/1700#)) <= 25 Then
+                    If CInt(ScoreHelpers.MonthsBetween(RecordStore.gb_Antagonist_Birthdate(i), #1/1/1700#)) >= 18 And CInt(ScoreHelpers.MonthsBetween(RecordStore.gb_Antagonist_Birthdate(i), #1/1/1700#)) <= 25 Then
                         'GrowAdult
                         Dice = CInt(ScoreHelpers.RandomBetween(1, 4))
                         If Dice = 2 Then
