@@ -475,8 +475,8 @@ Partial Module ItemCatalog
                             temp = line.Split(","c)
                             ' Only the first two comma fields are kept, joined by a decoded
                             ' separator, and any later fields are ignored. A line with no comma
-                            ' makes temp(1) out of range, and that exception ends the whole load,
-                            ' keeping the lines already stored.
+                            ' is skipped and the load goes on with the next line.
+                            If temp.Length < 2 Then Exit Do
                             PageLines(j) = temp(0) & StringDecoder.GetString(1203355583) & temp(1)
                             Exit Do
                         Else
