@@ -131,11 +131,13 @@ Module ItemCatalog2
                 ' Only ItemNames decides whether a row is occupied, and a row whose name is
                 ' already empty is left unchanged.
                 If ItemNames(FeedbackCount) <> String.Empty Then
+                    ItemIds(FeedbackCount) = String.Empty
                     ItemNames(FeedbackCount) = String.Empty
                     ItemKinds(FeedbackCount) = String.Empty
                     ItemTypes(FeedbackCount) = String.Empty
                     ItemLevels(FeedbackCount) = String.Empty
                     ItemRarities(FeedbackCount) = String.Empty
+                    ItemGroups(FeedbackCount) = String.Empty
                     ItemNotes(FeedbackCount) = String.Empty
                 End If
             Next
