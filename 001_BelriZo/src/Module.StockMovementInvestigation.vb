@@ -483,12 +483,13 @@ Partial Module TurnProcessor
                     tourType = tourTypes(pick)
                     hasTour = True
                 ElseIf skillAverage >= 0 And skillAverage <= 29 Then
-                    ' Below 30, only a draw of 2 or 4 gives a 50000 value and a tour type. hasTour
-                    ' is not set True in this band, so the stored flag stays False in both
-                    ' outcomes. A negative average matches no band and leaves the tour empty.
+                    ' Below 30, only a draw of 2 or 4 gives a 50000 value and a tour type and sets
+                    ' hasTour True; any other draw leaves the stored flag False. A negative
+                    ' average matches no band and leaves the tour empty.
                     pick = CInt(ScoreHelpers.RandomBetween(1, 5))
                     If pick = 2 Or pick = 4 Then
                         tourValue = 50000
+                        hasTour = True
                         pick = CInt(ScoreHelpers.RandomBetween(1, 4))
                         tourType = tourTypes(pick)
                     Else
@@ -628,11 +629,9 @@ Partial Module TurnProcessor
                 Next
                 For innerIndex = 0 To 170
                     If RecordStore.PartnerNames(innerIndex) <> String.Empty And RecordStore.PartnerCategories(innerIndex) = StringDecoder.GetString(1203340776) And Not RecordStore.PartnerInactive(innerIndex) Then
-                        ' CInt rounds the factor to a whole number before multiplying, so a factor
-                        ' under 0.5 gives a share of 0 and 1.5 gives twice the target. The product
-                        ' also passes through CInt, so it must fit in Integer before it is kept as
-                        ' Long.
-                        partnerShareInt = CInt(CInt(RecordStore.PartnerFactors(innerIndex)) * targetA)
+                        ' The factor multiplies the target and the product passes through CInt,
+                        ' so it must fit in Integer before it is kept as Long.
+                        partnerShareInt = CInt(RecordStore.PartnerFactors(innerIndex) * targetA)
                         partnerShare = partnerShareInt
                         For scanIndex = 0 To 170
                             If partnerNames(scanIndex) = String.Empty Then
@@ -647,11 +646,10 @@ Partial Module TurnProcessor
                 Next
                 ' After the clearing loop, slots past the last filled one hold an empty name, a
                 ' share of 0 and an empty owner. Whatever the draw returns is used as is.
-                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount))
+                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerA = partnerNames(partnerPick)
-                ' partnerTotal sums the four chosen shares and is posted to the person as one
-                ' transaction at the payments step. chosenPartnerCosts keeps each share and its
-                ' owner for the separate postings at the end.
+                ' partnerTotal sums the four chosen shares. chosenPartnerCosts keeps each share
+                ' and its owner for the separate postings at the end, which charge the person.
                 partnerTotal = partnerTotal + partnerShares(partnerPick)
                 chosenPartnerCosts(0) = partnerShares(partnerPick)
                 chosenPartnerOwners(0) = partnerOwnersList(partnerPick)
@@ -667,7 +665,7 @@ Partial Module TurnProcessor
                 Next
                 For innerIndex = 0 To 170
                     If RecordStore.PartnerNames(innerIndex) <> String.Empty And RecordStore.PartnerCategories(innerIndex) = StringDecoder.GetString(1203340676) And Not RecordStore.PartnerInactive(innerIndex) Then
-                        partnerShareInt = CInt(CInt(RecordStore.PartnerFactors(innerIndex)) * targetB)
+                        partnerShareInt = CInt(RecordStore.PartnerFactors(innerIndex) * targetB)
                         partnerShare = partnerShareInt
                         For scanIndex = 0 To 170
                             If partnerNames(scanIndex) = String.Empty Then
@@ -680,7 +678,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount))
+                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerB = partnerNames(partnerPick)
                 partnerTotal = partnerTotal + partnerShares(partnerPick)
                 chosenPartnerCosts(1) = partnerShares(partnerPick)
@@ -697,7 +695,7 @@ Partial Module TurnProcessor
                 Next
                 For innerIndex = 0 To 170
                     If RecordStore.PartnerNames(innerIndex) <> String.Empty And RecordStore.PartnerCategories(innerIndex) = StringDecoder.GetString(1203340685) And Not RecordStore.PartnerInactive(innerIndex) Then
-                        partnerShareInt = CInt(CInt(RecordStore.PartnerFactors(innerIndex)) * targetC)
+                        partnerShareInt = CInt(RecordStore.PartnerFactors(innerIndex) * targetC)
                         partnerShare = partnerShareInt
                         For scanIndex = 0 To 170
                             If partnerNames(scanIndex) = String.Empty Then
@@ -710,7 +708,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount))
+                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerC = partnerNames(partnerPick)
                 partnerTotal = partnerTotal + partnerShares(partnerPick)
                 chosenPartnerCosts(2) = partnerShares(partnerPick)
@@ -727,7 +725,7 @@ Partial Module TurnProcessor
                 Next
                 For innerIndex = 0 To 170
                     If RecordStore.PartnerNames(innerIndex) <> String.Empty And RecordStore.PartnerCategories(innerIndex) = StringDecoder.GetString(1203340690) And Not RecordStore.PartnerInactive(innerIndex) Then
-                        partnerShareInt = CInt(CInt(RecordStore.PartnerFactors(innerIndex)) * targetD)
+                        partnerShareInt = CInt(RecordStore.PartnerFactors(innerIndex) * targetD)
                         partnerShare = partnerShareInt
                         For scanIndex = 0 To 170
                             If partnerNames(scanIndex) = String.Empty Then
@@ -740,7 +738,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount))
+                partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerD = partnerNames(partnerPick)
                 partnerTotal = partnerTotal + partnerShares(partnerPick)
                 chosenPartnerCosts(3) = partnerShares(partnerPick)
@@ -984,11 +982,10 @@ Partial Module TurnProcessor
                 ' studio price was not.
                 RecordStore.Balances(personIndex) = RecordStore.Balances(personIndex) - producerFee
 
-                ' Tour value, advance and the partner total are posted to the person even when
-                ' they are 0.
+                ' Tour value and advance are posted to the person even when they are 0.
                 BatchProcessor.PostTransaction(RecordStore.PersonAccounts(personIndex), StringDecoder.GetString(1203355090), tourValue, String.Empty, StringDecoder.GetString(1203337805) & RecordStore.FirstNames(personIndex) & StringDecoder.GetString(1203339491) & RecordStore.LastNames(personIndex))
                 BatchProcessor.PostTransaction(RecordStore.PersonAccounts(personIndex), StringDecoder.GetString(1203355030), advance, String.Empty, StringDecoder.GetString(1203337845) & RecordStore.FirstNames(personIndex) & StringDecoder.GetString(1203339491) & RecordStore.LastNames(personIndex))
-                BatchProcessor.PostTransaction(RecordStore.PersonAccounts(personIndex), StringDecoder.GetString(1203347585), partnerTotal, String.Empty, StringDecoder.GetString(1203337746) & RecordStore.FirstNames(personIndex) & StringDecoder.GetString(1203339491) & RecordStore.LastNames(personIndex))
+
                 ' The studio owner is paid only when the studio came from the priced list; a
                 ' studio the person owns leaves studioOwner empty.
                 If studioOwner <> String.Empty Then

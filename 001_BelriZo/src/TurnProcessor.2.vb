@@ -1823,9 +1823,9 @@ Partial Module TurnProcessor
                 Loop Until i > 2000
 
                 ' Venue, assistant and guest costs come straight off Balance. The partner, bonus,
-                ' sponsor, channel and supplier amounts below go through PostTransaction.
+                ' sponsor, channel and supplier amounts below go through PostTransaction; each
+                ' supplier share is charged to the person at the end.
                 RecordStore.Balance(person) = RecordStore.Balance(person) - (venueCost + assistantCost + guestCost)
-                BatchProcessor.PostTransaction(RecordStore.OwnerCode(person), StringDecoder.GetString(1203347585), supplyTotal, String.Empty, StringDecoder.GetString(1203337206) & RecordStore.FirstName(person) & StringDecoder.GetString(1203339491) & RecordStore.LastName(person))
                 ' partners(0) is skipped when it holds the person's own name from the bonus roll,
                 ' so the person never pays a fee to themselves.
                 If Not partners(0) = RecordStore.FirstName(person) & StringDecoder.GetString(1203339491) & RecordStore.LastName(person) And Not partners(0) = String.Empty Then
