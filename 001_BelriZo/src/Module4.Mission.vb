@@ -227,7 +227,7 @@ Partial Module RecordBuilder
                             If blnHasTag Then
                                 For intCrt2 = 0 To 3000
                                     If strCandidates(intCrt2) = String.Empty Then
-                                        strCandidates(intCrt2) = RecordStore.RecordNames(intCrt) & StringDecoder.GetString(1203339491) & RecordStore.RecordSuffixes(intCrt)
+                                        strCandidates(intCrt2) = RecordStore.GroupKeys(intCrt)
                                         ' A group's rating is the sum of its four ratings plus a
                                         ' random bonus, divided by 4. CInt rounds half to even, so
                                         ' for example 70 + 60 + 80 + 50 + 5 = 265, and 265 / 4 =
@@ -346,9 +346,10 @@ Partial Module RecordBuilder
                     blnOwnAdded = False
                     If intCandidateCount = 0 Then
                         ' With no candidates at all, the whole refresh runs again with the minimum
-                        ' rating set to 60. That call has its own locals and its own Try block.
+                        ' rating set to 60, unless it already is 60. That call has its own locals
+                        ' and its own Try block.
                         ' This call then carries on with its own empty shortlist.
-                        RefreshSlots(60)
+                        If intMinimumRating <> 60 Then RefreshSlots(60)
                     ElseIf intCandidateCount > 0 And intCandidateCount <= 3 Then
                         ' Running to intCandidateCount inclusive covers one position more than
                         ' there are candidates. The empty-name check skips that extra position.
@@ -436,17 +437,17 @@ Partial Module RecordBuilder
                     ' never be admitted.
                     If PendingAmount > 0 And PendingAmount < 125000 Then
                         intChanceLimit = 1
-                    ElseIf PendingAmount > 125001 And PendingAmount < 175000 Then
+                    ElseIf PendingAmount >= 125000 And PendingAmount < 175000 Then
                         intChanceLimit = 2
-                    ElseIf PendingAmount > 175001 And PendingAmount < 350000 Then
+                    ElseIf PendingAmount >= 175000 And PendingAmount < 350000 Then
                         intChanceLimit = 3
-                    ElseIf PendingAmount > 350001 And PendingAmount < 500000 Then
+                    ElseIf PendingAmount >= 350000 And PendingAmount < 500000 Then
                         intChanceLimit = 4
-                    ElseIf PendingAmount > 500001 And PendingAmount < 1000000 Then
+                    ElseIf PendingAmount >= 500000 And PendingAmount < 1000000 Then
                         intChanceLimit = 5
-                    ElseIf PendingAmount > 1000001 And PendingAmount < 3000000 Then
+                    ElseIf PendingAmount >= 1000000 And PendingAmount < 3000000 Then
                         intChanceLimit = 6
-                    ElseIf PendingAmount > 3000000 Then
+                    ElseIf PendingAmount >= 3000000 Then
                         intChanceLimit = 7
                     End If
 
@@ -527,10 +528,11 @@ Partial Module RecordBuilder
                             intCandidateCount = 9
                         End If
 
-                        ' The loop ends only when the number of slots filled in this call equals
-                        ' the number that were empty at the start. A pick that is already added,
+                        ' The loop ends when the number of slots filled in this call equals the
+                        ' number that were empty at the start, or when no slot is empty or no
+                        ' pick could fill one. A pick that is already added,
                         ' or that lands on an empty position, fills nothing and just rolls again.
-                        Do Until intFilledSlots = intEmptySlots
+                        Do Until intFilledSlots = intEmptySlots OrElse Not HasFillableSlot(intCandidateCount, strAddedKeys)
 
                             intRandom = CInt(ScoreHelpers.RandomBetween(0, intCandidateCount - 1))
                             blnIsNew = True
@@ -609,7 +611,7 @@ Partial Module RecordBuilder
                                                     Exit For
                                                 End If
                                             Next intCrt2
-                                            SessionTables.PostMessage(1, 1, StringDecoder.GetString(1203482439), StringDecoder.GetString(1203482466) & ActiveKeys(intCrt) & StringDecoder.GetString(1203482854) & ActiveValues(intCrt) & StringDecoder.GetString(1203482677) & ActiveLevels(intCrt), StringDecoder.GetString(1203254525), RecordStore.RecordOwners(intCrt2), StringDecoder.GetString(1203482508), False, String.Empty, String.Empty)
+                                            SessionTables.PostMessage(1, 1, StringDecoder.GetString(1203482439), StringDecoder.GetString(1203482466) & ActiveKeys(intCrt) & StringDecoder.GetString(1203482854) & ActiveValues(intCrt) & StringDecoder.GetString(1203482677) & ActiveLevels(intCrt), StringDecoder.GetString(1203254525), RecordStore.GroupOwners(ActiveStates(intCrt)), StringDecoder.GetString(1203482508), False, String.Empty, String.Empty)
                                             intFilledSlots = intFilledSlots + 1
                                             Exit For
                                         End If
@@ -663,5 +665,19 @@ Partial Module RecordBuilder
         End Try
 
     End Sub
+
+    Private Function HasFillableSlot(intPickCount As Integer, strAddedKeys() As String) As Boolean
+        Dim blnEmptySlot As Boolean = False
+        For intSlot As Integer = 0 To 3
+            If ActiveKeys(intSlot) = String.Empty Then blnEmptySlot = True
+        Next intSlot
+        If Not blnEmptySlot Then Return False
+        For intPick As Integer = 0 To intPickCount - 1
+            If EvictedKeys(intPick) <> String.Empty AndAlso Array.IndexOf(strAddedKeys, EvictedKeys(intPick)) < 0 AndAlso (EvictedReasons(intPick) = StringDecoder.GetString(1203345976) OrElse EvictedReasons(intPick) = StringDecoder.GetString(1203483131)) Then
+                Return True
+            End If
+        Next intPick
+        Return False
+    End Function
 
 End Module
