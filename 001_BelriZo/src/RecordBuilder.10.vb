@@ -30,8 +30,8 @@ Partial Module RecordBuilder
                     shl = id.Split("^"c)
                     ' Only even-numbered fields of the split line are read, up to index 288, so a
                     ' line needs at least 289 fields. A shorter line throws partway through, after
-                    ' zf(i) is already set. The slot then stays occupied with only its earlier
-                    ' fields filled, and the error is logged rather than rethrown.
+                    ' zf(i) is already set. The slot key is then cleared again so the slot counts
+                    ' as free, and the error is logged rather than rethrown.
                     RecordStore.zf(i) = CStr(shl(0))
                     RecordStore.zg(i) = CStr(shl(2))
                     RecordStore.zh(i) = CInt(shl(4))
@@ -249,6 +249,7 @@ Partial Module RecordBuilder
 
         Catch ex As Exception
             ' Failures are only logged, and the caller is not told that the record was not stored.
+            RecordStore.zf(i) = String.Empty
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
             i = Nothing
@@ -299,10 +300,9 @@ Partial Module RecordBuilder
                     ' nothing and the loop draws again.
                     shl = CInt(ScoreHelpers.RandomBetween(0, rnd))
                     For i = 0 To RecordStore.ta
-                        If RecordStore.ud(i) <> String.Empty Then
-                            ' With duplicate keys, the lowest index carrying that key gets the
-                            ' change, even if it was a different entry with the same key that
-                            ' passed the filter.
+                        If RecordStore.ud(i) <> String.Empty And RecordStore.ul(i) = False And RecordStore.up(i) = String.Empty Then
+                            ' With duplicate keys, the lowest eligible index carrying that key
+                            ' gets the change.
                             If RecordStore.ud(i) & StringDecoder.GetString(1203339491) & RecordStore.ue(i) = uncinema(shl) Then
                                 StateUpdater.ApplyRecordChange(1, i, 0)
                                 mobile = True
