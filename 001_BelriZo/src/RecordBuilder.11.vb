@@ -168,7 +168,7 @@ Partial Module RecordBuilder
                             If use_goodluck Then
                                 For int_item = 0 To 3000
                                     If itemsfound(int_item) = String.Empty Then
-                                        itemsfound(int_item) = RecordStore.MarketNames(by) & ", " & RecordStore.MarketSuffixes(by)
+                                        itemsfound(int_item) = RecordStore.WishNames(by)
                                         Levelfound(int_item) = RecordStore.WishLevelA(by) + RecordStore.WishLevelB(by) + RecordStore.WishLevelC(by) + RecordStore.WishLevelD(by) + CInt(ScoreHelpers.RandomBetween(1, 8))
                                         ' Integer "/" gives a Double, and CInt rounds it to the
                                         ' nearest whole number, with halves going to the even
@@ -318,20 +318,20 @@ Partial Module RecordBuilder
                         price_calc = price_calc + 500000
                     ElseIf Filters_Lvl >= 81 And Filters_Lvl <= 90 Then
                         price_calc = price_calc + 600000
-                    ElseIf Filters_Lvl >= 91 And Filters_Lvl <= 30 Then
+                    ElseIf Filters_Lvl >= 91 Then
                         price_calc = price_calc + 850000
                     End If
 
                     'Add sub filter
                     If RecordStore.WishLevelB(by) >= 81 And RecordStore.WishLevelB(by) <= 90 Then
                         price_calc = price_calc + 50000
-                    ElseIf RecordStore.WishLevelB(by) >= 91 And RecordStore.WishLevelB(by) <= 30 Then
+                    ElseIf RecordStore.WishLevelB(by) >= 91 Then
                         price_calc = price_calc + 75000
                     End If
                     'Add minor filter
                     If RecordStore.WishLevelC(by) >= 81 And RecordStore.WishLevelC(by) <= 90 Then
                         price_calc = price_calc + 75000
-                    ElseIf RecordStore.WishLevelC(by) >= 91 And RecordStore.WishLevelC(by) <= 30 Then
+                    ElseIf RecordStore.WishLevelC(by) >= 91 Then
                         price_calc = price_calc + 100000
                     End If
                     Exit For
@@ -386,19 +386,19 @@ Partial Module RecordBuilder
                         price_calc = price_calc + 400000
                     ElseIf Filters_Lvl >= 81 And Filters_Lvl <= 90 Then
                         price_calc = price_calc + 500000
-                    ElseIf Filters_Lvl >= 91 And Filters_Lvl <= 30 Then
+                    ElseIf Filters_Lvl >= 91 Then
                         price_calc = price_calc + 750000
                     End If
                     'Add sub filter
                     If RecordStore.MarketSubLevels(do_save) >= 81 And RecordStore.MarketSubLevels(do_save) <= 90 Then
                         price_calc = price_calc + 25000
-                    ElseIf RecordStore.MarketSubLevels(do_save) >= 91 And RecordStore.MarketSubLevels(do_save) <= 30 Then
+                    ElseIf RecordStore.MarketSubLevels(do_save) >= 91 Then
                         price_calc = price_calc + 50000
                     End If
                     'Add minor filter
                     If RecordStore.MarketMinorLevels(do_save) >= 81 And RecordStore.MarketMinorLevels(do_save) <= 90 Then
                         price_calc = price_calc + 50000
-                    ElseIf RecordStore.MarketMinorLevels(do_save) >= 91 And RecordStore.MarketMinorLevels(do_save) <= 30 Then
+                    ElseIf RecordStore.MarketMinorLevels(do_save) >= 91 Then
                         price_calc = price_calc + 75000
                     End If
                     Exit For
@@ -601,7 +601,7 @@ Partial Module RecordBuilder
                             End If
                         End If
                     Next
-                    For do_save = 0 To 250
+                    For do_save = 0 To 3000
                         If Not RecordStore.WishNames(do_save) = String.Empty Then
                             If RecordStore.WishNames(do_save) = ActiveKeys(by) Then
                                 RecordStore.WishNotes(do_save) = String.Empty
@@ -624,9 +624,9 @@ Partial Module RecordBuilder
             Next
             If done_reset Then RefreshSlots(91)
             ' The current page is dropped when it is empty or has no rank left. Its wish entries
-            ' in 0 to 250 are reset and disabled.
+            ' in 0 to 3000 are reset and disabled.
             If CurrentPageId = String.Empty Or PrimaryRank = 0 Then
-                For do_save = 0 To 250
+                For do_save = 0 To 3000
                     If Not RecordStore.WishNames(do_save) = String.Empty Then
                         If RecordStore.WishNames(do_save) = CurrentPageId Then
                             RecordStore.WishNotes(do_save) = String.Empty
@@ -693,10 +693,10 @@ Partial Module RecordBuilder
                     End If
                 End If
             Next
-            ' The loop ends only when o equals the number of free slots counted above. Each pass
-            ' places at most one entry, and a pass places nothing when the drawn entry is empty or
-            ' has another reason.
-            Do While o <> FreeSpace_Buy
+            ' The loop ends when o equals the number of free slots counted above, or when no
+            ' drawable entry is left. Each pass places at most one entry, and a pass places
+            ' nothing when the drawn entry is empty or has another reason.
+            Do While o <> FreeSpace_Buy And HasUsableEvicted(do_save - 1)
                 ' The drawn index reads EvictedKeys directly, so cleared entries inside the range
                 ' produce empty draws that place nothing.
                 by = CInt(ScoreHelpers.RandomBetween(0, (do_save - 1)))
@@ -714,6 +714,7 @@ Partial Module RecordBuilder
                                 ' level of 0 therefore leaves the slot looking stale to
                                 ' ReleaseStalePages, which releases it on its next call.
                                 ActiveMaxLevels(ss) = EvictedLevels(by)
+                                EvictedKeys(by) = Nothing
                                 o = o + 1
                                 Exit For
                             End If
@@ -722,10 +723,10 @@ Partial Module RecordBuilder
                         For ss = 0 To 3
                             If ActiveKeys(ss) = String.Empty Then
                                 ActiveKeys(ss) = EvictedKeys(by)
-                                For cd = 0 To 250
+                                For cd = 0 To 3000
                                     If RecordStore.WishNames(cd) = EvictedKeys(by) Then
                                         ' ActiveStates gets the index of the first wish entry
-                                        ' named like the key, from 0 to 250. If no wish entry
+                                        ' named like the key, from 0 to 3000. If no wish entry
                                         ' matches, the slot keeps whatever value it held before.
                                         ActiveStates(ss) = cd
                                         Exit For
@@ -734,6 +735,7 @@ Partial Module RecordBuilder
                                 ActiveValues(ss) = EvictedTicks(by)
                                 ActiveLevels(ss) = EvictedLevels(by)
                                 ActiveMaxLevels(ss) = EvictedLevels(by)
+                                EvictedKeys(by) = Nothing
                                 o = o + 1
                                 Exit For
                             End If
@@ -751,5 +753,13 @@ Partial Module RecordBuilder
             varToMuch = Nothing
         End Try
     End Sub
+    Private Function HasUsableEvicted(ByVal lastIndex As Integer) As Boolean
+        For entry As Integer = 0 To lastIndex
+            If Not EvictedKeys(entry) = String.Empty Then
+                If EvictedReasons(entry) = "M" Or EvictedReasons(entry) = StringDecoder.GetString(1203483131) Then Return True
+            End If
+        Next
+        Return False
+    End Function
 
 End Module

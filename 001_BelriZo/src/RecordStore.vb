@@ -2917,7 +2917,7 @@ Module RecordStore
     Public WishLevelD(3000) As Double
     Public WishModes(3000) As String
     Public WishNames(3000) As String
-    Public WishNotes(250) As String
+    Public WishNotes(3000) As String
     Public WishPrices(3000) As Long
     Public WishRounds(3000) As Integer
     Public WishRoundsLeft(3000) As Integer
