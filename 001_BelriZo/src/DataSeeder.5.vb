@@ -82,13 +82,13 @@ Module DataSeeder
                 d = ScoreHelpers.RandomBetween(1, 2)
 
                 If d = 1 Then
-                    s = ScoreHelpers.RandomBetween(0, RecordStore.fa - 2)
+                    s = ScoreHelpers.RandomBetween(0, RecordStore.fa - 1)
                     RecordStore.affName(a) = RecordStore.Telo(s)
                     t = ScoreHelpers.RandomBetween(0, RecordStore.Fname_s - 1)
                     RecordStore.affName(a) = RecordStore.affName(a) + StringDecoder.GetString(1203339491) + RecordStore.Fname_s_b(t)
                     RecordStore.affSex(a) = StringDecoder.GetString(1203307816)
                 ElseIf d = 2 Then
-                    s = ScoreHelpers.RandomBetween(0, RecordStore.ma - 2)
+                    s = ScoreHelpers.RandomBetween(0, RecordStore.ma - 1)
                     RecordStore.affName(a) = RecordStore.Telu(s)
                     t = ScoreHelpers.RandomBetween(0, RecordStore.Fname_s - 1)
                     RecordStore.affName(a) = RecordStore.affName(a) + StringDecoder.GetString(1203339491) + RecordStore.Fname_s_b(t)

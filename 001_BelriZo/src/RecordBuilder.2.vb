@@ -264,11 +264,11 @@ Partial Module RecordBuilder
                 Do Until done = True
                     Select Case category
                         Case StringDecoder.GetString(1203265983)
-                            temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexA - 2))
+                            temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexA))
                             firstName(row) = firstNamesA(temp)
                             groupLabel(row) = StringDecoder.GetString(1203307816)
                         Case StringDecoder.GetString(1203265858)
-                            temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexB - 2))
+                            temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexB))
                             firstName(row) = firstNamesB(temp)
                             groupLabel(row) = StringDecoder.GetString(1203311156)
                         Case StringDecoder.GetString(1203265961)
@@ -276,16 +276,16 @@ Partial Module RecordBuilder
                             ' use. groupLabel follows the list actually used, not the category.
                             coin = CInt(ScoreHelpers.RandomBetween(0, 1))
                             If coin = 0 Then
-                                temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexA - 2))
+                                temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexA))
                                 firstName(row) = firstNamesA(temp)
                                 groupLabel(row) = StringDecoder.GetString(1203307816)
                             ElseIf coin = 1 Then
-                                temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexB - 2))
+                                temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexB))
                                 firstName(row) = firstNamesB(temp)
                                 groupLabel(row) = StringDecoder.GetString(1203311156)
                             End If
                     End Select
-                    temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexC - 1))
+                    temp = CInt(ScoreHelpers.RandomBetween(0, lastIndexC))
                     lastName(row) = surnames(temp)
                     done = ScoreHelpers.IsUnregisteredUser(firstName(row) & StringDecoder.GetString(1203339491) & lastName(row))
                 Loop

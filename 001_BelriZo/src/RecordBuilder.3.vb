@@ -175,9 +175,9 @@ Partial Module RecordBuilder
                 ' earlier company in this call.
                 Do Until nameAccepted
                     pick = 0
-                    ' The bound passed is one below companyLast. Whether that index itself can be
-                    ' drawn depends on how RandomBetween treats its bounds.
-                    pick = CInt(ScoreHelpers.RandomBetween(0, companyLast - 1))
+                    ' RandomBetween includes both bounds, so every stored name up to companyLast
+                    ' can be drawn.
+                    pick = CInt(ScoreHelpers.RandomBetween(0, companyLast))
                     candidate = companyNames(pick)
                     For index = 0 To RecordStore.UsedNameLast
                         If RecordStore.UsedNames(index) = candidate Then
@@ -314,14 +314,13 @@ Partial Module RecordBuilder
                             Do Until nameFree
                                 Select Case firstNameList
                                     Case StringDecoder.GetString(1203307816)
-                                        ' First names are drawn with an upper bound two below the
-                                        ' last loaded index, last names with one below. Each list
-                                        ' needs enough lines that these bounds are not negative.
-                                        roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesALast - 2))
+                                        ' Names are drawn up to the last loaded index, so every
+                                        ' stored line can be drawn.
+                                        roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesALast))
                                         memberFirstNames(slot) = firstNamesA(roll)
                                         memberNameLists(slot) = StringDecoder.GetString(1203307816)
                                     Case StringDecoder.GetString(1203311156)
-                                        roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesBLast - 2))
+                                        roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesBLast))
                                         memberFirstNames(slot) = firstNamesB(roll)
                                         memberNameLists(slot) = StringDecoder.GetString(1203311156)
                                     Case StringDecoder.GetString(1203479905)
@@ -331,16 +330,16 @@ Partial Module RecordBuilder
                                         listPick = CInt(ScoreHelpers.RandomBetween(0, 1))
                                         Select Case listPick
                                             Case 0
-                                                roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesALast - 2))
+                                                roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesALast))
                                                 memberFirstNames(slot) = firstNamesA(roll)
                                                 memberNameLists(slot) = StringDecoder.GetString(1203307816)
                                             Case 1
-                                                roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesBLast - 2))
+                                                roll = CInt(ScoreHelpers.RandomBetween(0, firstNamesBLast))
                                                 memberFirstNames(slot) = firstNamesB(roll)
                                                 memberNameLists(slot) = StringDecoder.GetString(1203311156)
                                         End Select
                                 End Select
-                                roll = CInt(ScoreHelpers.RandomBetween(0, lastNamesLast - 1))
+                                roll = CInt(ScoreHelpers.RandomBetween(0, lastNamesLast))
                                 memberLastNames(slot) = lastNames(roll)
                                 nameFree = ScoreHelpers.IsUnregisteredUser(memberFirstNames(slot) & StringDecoder.GetString(1203339491) & memberLastNames(slot))
                             Loop
