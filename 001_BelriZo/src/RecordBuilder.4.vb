@@ -628,7 +628,7 @@ Partial Module RecordBuilder
                                             candKinds(scanIndex) = StringDecoder.GetString(1203308219)
                                             candSources(scanIndex) = StringDecoder.GetString(1203323440)
                                             candCodes(scanIndex) = RecordStore.EntryCodes(recordIndex)
-                                            candDates(scanIndex) = RecordStore.EntryDatesB(recordIndex)
+                                            candDates(scanIndex) = If(BatchProcessor.AccountTypes(0) = StringDecoder.GetString(1203340676), RecordStore.EntryDatesA(recordIndex), RecordStore.EntryDatesB(recordIndex))
                                             candidateCount = candidateCount + 1
                                             ' GoTo leaves the entry scan once the row is written.
                                             ' isFound is True, so the archive block below is
@@ -707,7 +707,6 @@ OutOfArchive:
                         Loop Until recordIndex > 1
                         slotIndex = slotIndex + 1
                     Loop Until slotIndex > 7
-                    Exit Do
                 End If
                 scanIndex = scanIndex + 1
             Loop Until scanIndex > 100
@@ -942,7 +941,7 @@ OutOfArchive:
                 If weekIndex = 8 Then
                     isPicked = False
                     Do Until isPicked = True
-                        thirdPick = poolKeys(CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1)))
+                        thirdPick = poolKeys(CInt(ScoreHelpers.RandomBetween(0, candidateCount + 1)))
                         If thirdPick <> String.Empty Then
                             scanIndex = 0
                             Do
@@ -967,7 +966,7 @@ OutOfArchive:
                 ElseIf weekIndex = 9 Then
                     isPicked = False
                     Do Until isPicked = True
-                        thirdPick = poolKeys(CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1)))
+                        thirdPick = poolKeys(CInt(ScoreHelpers.RandomBetween(0, candidateCount + 1)))
                         If thirdPick <> String.Empty Then
                             scanIndex = 0
                             Do
@@ -1053,14 +1052,15 @@ OutOfArchive:
                     End If
                 Next recordIndex
             Next scanIndex
-            ' Three names are drawn from the top rows into ArchiveNames and ArchiveOwners, indices
-            ' 0 to 2.
+            ' Up to three names are drawn from the top rows into ArchiveNames and ArchiveOwners,
+            ' indices 0 to 2.
             recordIndex = 0
             Do
                 isDrawn = False
+                If Array.TrueForAll(topKeys, AddressOf String.IsNullOrEmpty) Then Exit Do
                 ' Each draw repeats until it lands on a filled top slot, then empties that slot,
-                ' so the three names written are distinct. The loop ends only if at least three
-                ' top slots are filled within the range RandomBetween(0, 9) returns.
+                ' so the names written are distinct. Drawing stops early once no top slot is
+                ' left filled.
                 Do Until isDrawn = True
                     randomIndex = CInt(ScoreHelpers.RandomBetween(0, 9))
                     If topKeys(randomIndex) <> String.Empty Then
