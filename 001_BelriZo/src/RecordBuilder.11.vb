@@ -203,9 +203,9 @@ Partial Module RecordBuilder
 
                 If found_count >= 1 Then
                     ' o indexes the sorted arrays. Each unused slot keeps a level of 0 and an
-                    ' empty name, so which names the range 0..found_count can reach depends on
-                    ' where the comparer places those slots.
-                    o = CInt(ScoreHelpers.RandomBetween(0, found_count))
+                    ' empty name, and the descending sort puts those slots after the found
+                    ' ones, so the range 0..found_count - 1 holds the found names.
+                    o = CInt(ScoreHelpers.RandomBetween(0, found_count - 1))
                     CurrentPageId = tempitemname(o)
                     CurrentPageTicks = CInt(ScoreHelpers.RandomBetween(250000, 500000))
                     CurrentPageRetries = CInt(ScoreHelpers.RandomBetween(2, 3))

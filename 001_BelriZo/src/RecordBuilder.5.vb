@@ -47,7 +47,7 @@ Partial Module RecordBuilder
         Dim SortedWorks(11) As Double
 
         Dim WasWork As Boolean = False
-        Dim Works(11) As Integer
+        Dim Works(32) As Integer
         Dim comparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
 
@@ -571,6 +571,7 @@ Partial Module RecordBuilder
                         PM(rank) = QuarterCounts(j, 0)
                         PM(rank) = PM(rank) + QuarterCounts(j, 1)
                         PM(rank) = PM(rank) - 100
+                        Counter = Counter + 1
                         Exit For
                     End If
                 Next
@@ -578,11 +579,11 @@ Partial Module RecordBuilder
             End If
         Next
 
-        ' Array.Sort orders the PM keys with the comparer and moves ManagerName in step. All 12
-        ' slots take part, including unused ones with key 0 and name Nothing, so an empty name can
-        ' land among the first four; the loops below skip empty names. The order of equal keys is
+        ' Array.Sort orders the PM keys with the comparer and moves ManagerName in step. Only the
+        ' Counter filled slots take part, so unused ones with key 0 and name Nothing stay after
+        ' them; the loops below skip empty names. The order of equal keys is
         ' not guaranteed.
-        System.Array.Sort(PM, ManagerName, comparer)
+        System.Array.Sort(PM, ManagerName, 0, Counter, comparer)
 
 #End Region
 
@@ -629,8 +630,8 @@ Partial Module RecordBuilder
 
 #Region "OrderManagers"
 
-        ' The final weights are sorted with the same comparer, moving SortedManagers in step; all
-        ' 12 slots take part, as with PM.
+        ' The final weights are sorted with the same comparer, moving SortedManagers in step; as
+        ' with PM, only the Counter filled slots take part.
         For k = 0 To 3
             If PageNameList(k) <> String.Empty Then
                 For j = 0 To 3
@@ -643,7 +644,7 @@ Partial Module RecordBuilder
             End If
         Next
 
-        System.Array.Sort(SortedWorks, SortedManagers, comparer)
+        System.Array.Sort(SortedWorks, SortedManagers, 0, Counter, comparer)
 #End Region
 
 #Region "MakeExeption"
@@ -682,14 +683,14 @@ Partial Module RecordBuilder
 
 #End Region
         ' Two different entry indexes are drawn, one per team. The loop only ends once
-        ' RandomBetween(1, MaxCount) yields a second value, so PutManagers must have stored at
+        ' RandomBetween(0, MaxCount - 1) yields a second value, so PutManagers must have stored at
         ' least two entries.
-        ProjectsOnTime = ScoreHelpers.RandomBetween(1, MaxCount)
-        Competition = ScoreHelpers.RandomBetween(1, MaxCount)
+        ProjectsOnTime = ScoreHelpers.RandomBetween(0, MaxCount - 1)
+        Competition = ScoreHelpers.RandomBetween(0, MaxCount - 1)
 
         If ProjectsOnTime = Competition Then
             Do While (ProjectsOnTime = Competition)
-                Competition = ScoreHelpers.RandomBetween(1, MaxCount)
+                Competition = ScoreHelpers.RandomBetween(0, MaxCount - 1)
             Loop
         End If
 
