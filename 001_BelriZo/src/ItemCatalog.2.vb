@@ -678,9 +678,9 @@ Partial Module ItemCatalog
                         Next
                     End If
                 Next
-                SlotHeaders(SlotIndex) = HeaderPool(CInt(ScoreHelpers.RandomBetween(0, HeaderCount)))
+                SlotHeaders(SlotIndex) = HeaderPool(CInt(ScoreHelpers.RandomBetween(0, HeaderCount - 1)))
                 SlotFooters(SlotIndex) = FooterPool(CInt(ScoreHelpers.RandomBetween(0, FooterCount - 1)))
-                Notes(SlotIndex) = FooterPool(CInt(ScoreHelpers.RandomBetween(0, NoteCount)))
+                Notes(SlotIndex) = FooterPool(CInt(ScoreHelpers.RandomBetween(0, NoteCount - 1)))
                 ' HostNameTables.HostNames must have an entry at every index up to 9988.
                 HostIndex = CInt(ScoreHelpers.RandomBetween(0, 9988))
                 SlotTags(SlotIndex) = HostNameTables.HostNames(HostIndex)
@@ -1103,9 +1103,9 @@ Partial Module ItemCatalog
                         Next
                     End If
                 Next
-                SlotHeaders(SlotIndex) = HeaderPool(CInt(ScoreHelpers.RandomBetween(0, HeaderCount)))
-                SlotFooters(SlotIndex) = FooterPool(CInt(ScoreHelpers.RandomBetween(0, FooterCount)))
-                Notes(SlotIndex) = FooterPool(CInt(ScoreHelpers.RandomBetween(0, NoteCount)))
+                SlotHeaders(SlotIndex) = HeaderPool(CInt(ScoreHelpers.RandomBetween(0, HeaderCount - 1)))
+                SlotFooters(SlotIndex) = FooterPool(CInt(ScoreHelpers.RandomBetween(0, FooterCount - 1)))
+                Notes(SlotIndex) = FooterPool(CInt(ScoreHelpers.RandomBetween(0, NoteCount - 1)))
                 HostIndex = CInt(ScoreHelpers.RandomBetween(0, 9988))
                 SlotTags(SlotIndex) = HostNameTables.HostNames(HostIndex)
             Next

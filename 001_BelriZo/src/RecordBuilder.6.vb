@@ -299,13 +299,13 @@ Partial Module RecordBuilder
                                     DraftWidths(i, 0) = CalculateRiskScore(PageNames(pageIndex), fields(22), fields(26), fields(34), fields(30), Nothing, StringDecoder.GetString(1203341519))
                                     DraftWidths(i, 1) = CalculateRiskScore(PageNames(pageIndex), fields(22), fields(26), fields(34), fields(30), Nothing, StringDecoder.GetString(1203341519))
                                     DraftWidths(i, 2) = CalculateRiskScore(PageNames(pageIndex), fields(22), fields(26), fields(34), fields(30), Nothing, StringDecoder.GetString(1203341519))
-                                    If DraftWidths(i, 0) >= 0 And CellCounts(i, 0) <= 50 Then
+                                    If DraftWidths(i, 0) >= 0 And DraftWidths(i, 0) <= 50 Then
                                         DraftHeights(i, 0) = ScoreHelpers.RandomBetween(20, 40)
-                                    ElseIf CellCounts(i, 0) >= 51 And CellCounts(i, 0) <= 70 Then
+                                    ElseIf DraftWidths(i, 0) >= 51 And DraftWidths(i, 0) <= 70 Then
                                         DraftHeights(i, 0) = ScoreHelpers.RandomBetween(45, 60)
-                                    ElseIf CellCounts(i, 0) >= 71 And CellCounts(i, 0) <= 85 Then
+                                    ElseIf DraftWidths(i, 0) >= 71 And DraftWidths(i, 0) <= 85 Then
                                         DraftHeights(i, 0) = ScoreHelpers.RandomBetween(65, 80)
-                                    ElseIf CellCounts(i, 0) >= 86 And CellCounts(i, 0) <= 1000 Then
+                                    ElseIf DraftWidths(i, 0) >= 86 And DraftWidths(i, 0) <= 1000 Then
                                         DraftHeights(i, 0) = ScoreHelpers.RandomBetween(90, 100)
                                     End If
                                     If CInt(fields(24)) > 80 Then
@@ -314,13 +314,13 @@ Partial Module RecordBuilder
                                             DraftHeights(i, 0) = 100
                                         End If
                                     End If
-                                    If DraftWidths(i, 1) >= 0 And CellCounts(i, 1) <= 50 Then
+                                    If DraftWidths(i, 1) >= 0 And DraftWidths(i, 1) <= 50 Then
                                         DraftHeights(i, 1) = ScoreHelpers.RandomBetween(20, 40)
-                                    ElseIf CellCounts(i, 1) >= 51 And CellCounts(i, 1) <= 70 Then
+                                    ElseIf DraftWidths(i, 1) >= 51 And DraftWidths(i, 1) <= 70 Then
                                         DraftHeights(i, 1) = ScoreHelpers.RandomBetween(45, 60)
-                                    ElseIf CellCounts(i, 1) >= 71 And CellCounts(i, 1) <= 85 Then
+                                    ElseIf DraftWidths(i, 1) >= 71 And DraftWidths(i, 1) <= 85 Then
                                         DraftHeights(i, 1) = ScoreHelpers.RandomBetween(65, 80)
-                                    ElseIf CellCounts(i, 1) >= 86 And CellCounts(i, 1) <= 1000 Then
+                                    ElseIf DraftWidths(i, 1) >= 86 And DraftWidths(i, 1) <= 1000 Then
                                         DraftHeights(i, 1) = ScoreHelpers.RandomBetween(90, 100)
                                     End If
                                     If CInt(fields(24)) > 80 Then
@@ -329,13 +329,13 @@ Partial Module RecordBuilder
                                             DraftHeights(i, 1) = 100
                                         End If
                                     End If
-                                    If DraftWidths(i, 2) >= 0 And CellCounts(i, 2) <= 50 Then
+                                    If DraftWidths(i, 2) >= 0 And DraftWidths(i, 2) <= 50 Then
                                         DraftHeights(i, 2) = ScoreHelpers.RandomBetween(20, 40)
-                                    ElseIf CellCounts(i, 2) >= 51 And CellCounts(i, 2) <= 70 Then
+                                    ElseIf DraftWidths(i, 2) >= 51 And DraftWidths(i, 2) <= 70 Then
                                         DraftHeights(i, 2) = ScoreHelpers.RandomBetween(45, 60)
-                                    ElseIf CellCounts(i, 2) >= 71 And CellCounts(i, 2) <= 85 Then
+                                    ElseIf DraftWidths(i, 2) >= 71 And DraftWidths(i, 2) <= 85 Then
                                         DraftHeights(i, 2) = ScoreHelpers.RandomBetween(65, 80)
-                                    ElseIf CellCounts(i, 2) >= 86 And CellCounts(i, 2) <= 1000 Then
+                                    ElseIf DraftWidths(i, 2) >= 86 And DraftWidths(i, 2) <= 1000 Then
                                         DraftHeights(i, 2) = ScoreHelpers.RandomBetween(90, 100)
                                     End If
                                     If CInt(fields(24)) > 80 Then
@@ -500,9 +500,9 @@ Partial Module RecordBuilder
                 End If
                 i += 1
             Loop While i <= 2
-            ' Sorts the scores and moves each name with its score. All twelve slots take part in
-            ' the sort. Unfilled slots carry score 0 and a Nothing name.
-            Array.Sort(rankedScores, rankedNames, rankComparer)
+            ' Sorts the scores and moves each name with its score. Only the first three slots take
+            ' part in the sort. Unfilled slots carry score 0 and a Nothing name.
+            Array.Sort(rankedScores, rankedNames, 0, 3, rankComparer)
             shareTotal = 0
             i = 0
             Do
@@ -560,10 +560,11 @@ Partial Module RecordBuilder
             Do
                 If finalNames(0) = DraftNames(i) Then
                     Caption = DraftTitles(i, 2)
-                    ScratchKeyD = candidateKeys(ScoreHelpers.RandomBetween(0, candidateCount))
+                    ScratchKeyD = candidateKeys(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                     ScratchCountA = ScoreHelpers.RandomBetween(85, 100)
                     Height = ScoreHelpers.RandomBetween(85, 100)
                     Depth = ScoreHelpers.RandomBetween(85, 100)
+                    found = False
                     k = 0
                     Do
                         If Options(k) <> String.Empty Then
