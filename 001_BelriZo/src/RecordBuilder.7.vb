@@ -249,7 +249,7 @@ Partial Module RecordBuilder
 
                 ' Here group4 is the main band (up to 50), group2 adds up to 20 and group3 up to
                 ' 25; group1 is ignored.
-                Case "ULEAC", "RSA", "ABC", "CITY AND GUILDS"
+                Case "RSA", "ABC", "CITY AND GUILDS"
                     If group4 >= 0 And group4 <= 20 Then
                         chanceVal = chanceVal + 8
                     ElseIf group4 >= 21 And group4 <= 31 Then
