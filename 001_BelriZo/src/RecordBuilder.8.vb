@@ -65,15 +65,15 @@ Partial Module RecordBuilder
                         ' 3 and 2 give 5.
                         newpl += CInt(tmparr(4))
                         leaderskills(cc) = tmparr(0)
-                        ' Repeats until three leaders are found. Each pass scans characters from
-                        ' the highest index down. A character qualifies when its name is set, its
-                        ' status is not AccountCodes(0) and all four skill levels are at or below
-                        ' excl.
+                        ' Repeats until three leaders are found or a pass at ceiling 100 ends. Each
+                        ' pass scans characters from the highest index down. A character qualifies
+                        ' when its name is set, its status is not AccountCodes(0), all four skill
+                        ' levels are at or below excl and it is not already in leaderarr.
                         Do Until leadersskilled > 2
 
                             For ff = RecordStore.LastCharacterIndex To 0 Step -1
                                 If (RecordStore.CharacterNames(ff) <> String.Empty) And (RecordStore.CharacterStatus(ff) <> BatchProcessor.AccountCodes(0)) Then
-                                    If (RecordStore.SkillLevelsB(ff) <= excl) And (RecordStore.SkillLevelsA(ff) <= excl) And (RecordStore.SkillLevelsD(ff) <= excl) And (RecordStore.SkillLevelsC(ff) <= excl) Then
+                                    If (RecordStore.SkillLevelsB(ff) <= excl) And (RecordStore.SkillLevelsA(ff) <= excl) And (RecordStore.SkillLevelsD(ff) <= excl) And (RecordStore.SkillLevelsC(ff) <= excl) And (Array.IndexOf(leaderarr, RecordStore.CharacterNames(ff)) < 0) Then
 
                                         ' leaderarr has 11 slots (0 to 10). When all are taken,
                                         ' the name is not stored and the count does not grow.
@@ -88,11 +88,11 @@ Partial Module RecordBuilder
                                 End If
                             Next
 
-                            ' The ceiling rises only when a pass ends with one leader or none. It
-                            ' goes 70, 80, 90, then stays at 100. With exactly two found, the next
-                            ' pass uses the same ceiling.
-                            If leadersskilled <= 1 Then
+                            ' The ceiling rises when a pass ends with fewer than three leaders. It
+                            ' goes 70, 80, 90, then 100, and the search stops after a pass at 100.
+                            If leadersskilled <= 2 Then
                                 'didn't find enough
+                                If excl >= 100 Then Exit Do
                                 excl += 10
                                 If excl > 100 Then excl = 100
                             End If
@@ -111,6 +111,7 @@ Partial Module RecordBuilder
                                 ' 0, where it stays.
                                 cxzv -= 5
                                 If cxzv < 0 Then cxzv = 0
+                                pltx += 1
                                 For ff = RecordStore.LastCharacterIndex To 0 Step -1
                                     If (RecordStore.CharacterNames(ff) <> String.Empty) And (RecordStore.CharacterStatus(ff) <> BatchProcessor.AccountCodes(0)) Then
                                         If (RecordStore.SkillLevelsB(ff) <= cxzv) And (RecordStore.SkillLevelsA(ff) <= cxzv) And (RecordStore.SkillLevelsD(ff) <= cxzv) And (RecordStore.SkillLevelsC(ff) <= cxzv) Then
