@@ -37,7 +37,7 @@ Partial Module RecordBuilder
                     parts = recordData.Split("^"c)
                     ' ud is set before any conversion runs. If a later CDate, CInt, CLng or CBool
                     ' throws, or the record has too few fields, the fields already written stay in
-                    ' place and the slot counts as used.
+                    ' place, but ud is cleared again so the slot counts as free.
                     RecordStore.ud(index) = parts(0)
                     RecordStore.ue(index) = parts(2)
                     RecordStore.uf(index) = CDate(parts(4))
@@ -319,6 +319,9 @@ Partial Module RecordBuilder
         Catch ex As Exception
             ' Both the message and the full exception text, including the stack trace, are logged,
             ' and the exception is not rethrown to the caller.
+            If parts IsNot Nothing Then
+                RecordStore.ud(index) = String.Empty
+            End If
             ScoreHelpers.WriteErrorLog("Exception: " & ex.Message & ":" & ex.ToString)
         Finally
             index = 0
