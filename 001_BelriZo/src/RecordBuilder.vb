@@ -351,10 +351,10 @@ Partial Module RecordBuilder
                     If Not TextLine Is Nothing Then
                         parts = Nothing
                         ' Each line must split into at least seven "~" fields, because indexes 0,
-                        ' 2, 4 and 6 are read. A shorter line throws inside the Try. That ends the
-                        ' whole read: rows already stored are kept and the rest of the file is
-                        ' skipped.
+                        ' 2, 4 and 6 are read. A shorter line is skipped and reading goes on with
+                        ' the next line.
                         parts = TextLine.Split("~"c)
+                        If parts.Length < 7 Then Continue Do
                         ' A row goes to the first category equal to its field 0. If no category
                         ' matches, a new category is started only when the scan reaches slot 17
                         ' and that slot is still empty. Once all 18 slots hold names, rows for
@@ -511,17 +511,15 @@ Partial Module RecordBuilder
             Next
 
             Dim auxDate As DateTime
-            auxDate = StartDate
+            ' StartDate's day is moved into the current year once (29 February becomes 28
+            ' February in a common year), and the search then steps on from there, so stepping
+            ' past 31 December moves on to the next year.
+            auxDate = StartDate.AddYears(RecordStore.Now2.Year - StartDate.Year)
             Dim change As Boolean = False
             ' The search starts one day after StartDate, so StartDate itself never qualifies. If
             ' the formatted text can never equal the target, this loop does not end.
             Do While change = False
                 auxDate = auxDate.AddDays(1)
-                ' The year is forced back to the current year on every step. Stepping past 31
-                ' December therefore wraps to 1 January of the same year instead of moving on. If
-                ' StartDate is 28 February of a leap year and the current year is not a leap year,
-                ' this constructor throws and the week dates stay unset.
-                auxDate = New DateTime(RecordStore.Now2.Year, auxDate.Month, auxDate.Day)
                 ' The formatted text depends on the culture set at the top of this method, so
                 ' changing that culture can change which day matches.
                 If auxDate.ToString(StringDecoder.GetString(1203342498)) = StringDecoder.GetString(1203334136) Then
