@@ -2366,6 +2366,7 @@ Partial Module ScoreHelpers
                 SlotScheduler.HistoryPeriodNames(c, 2) = Nothing
                 SlotScheduler.HistoryPeriodNames(c, 3) = Nothing
                 SlotScheduler.HistoryPeriodNames(c, 4) = Nothing
+                SlotScheduler.HistoryPeriodAmounts(c, 0) = 0L
                 SlotScheduler.HistoryPeriodAmounts(c, 1) = 0L
                 SlotScheduler.HistoryPeriodAmounts(c, 2) = 0L
                 SlotScheduler.HistoryPeriodAmounts(c, 3) = 0L
@@ -3193,6 +3194,7 @@ Partial Module ScoreHelpers
                 ' Each of the four ratings goes to AdjustScore separately, so the owner's score
                 ' can move up to four times per call.
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
+                vx_Decrease = False
                 If RecordStore.afz(CInt(vx_Row)) <= 100 And RecordStore.afz(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 8))
                     vx_Decrease = True
@@ -3213,6 +3215,7 @@ Partial Module ScoreHelpers
                     vx_Points = CInt(RandomBetween(4, 8))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
+                vx_Decrease = False
                 If RecordStore.agh(CInt(vx_Row)) <= 100 And RecordStore.agh(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 8))
                     vx_Decrease = True
@@ -3233,6 +3236,7 @@ Partial Module ScoreHelpers
                     vx_Points = CInt(RandomBetween(4, 8))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
+                vx_Decrease = False
                 If RecordStore.agl(CInt(vx_Row)) <= 100 And RecordStore.agl(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 8))
                     vx_Decrease = True
@@ -3293,6 +3297,7 @@ Partial Module ScoreHelpers
                     vx_Points = CInt(RandomBetween(4, 10))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
+                vx_Decrease = False
                 If RecordStore.aki(CInt(vx_Row)) <= 100 And RecordStore.aki(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 10))
                     vx_Decrease = True
@@ -3313,6 +3318,7 @@ Partial Module ScoreHelpers
                     vx_Points = CInt(RandomBetween(4, 10))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
+                vx_Decrease = False
                 If RecordStore.akq(CInt(vx_Row)) <= 100 And RecordStore.akq(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 10))
                     vx_Decrease = True
@@ -3324,6 +3330,7 @@ Partial Module ScoreHelpers
                     vx_Decrease = True
                 ElseIf RecordStore.akq(CInt(vx_Row)) <= 49 And RecordStore.akq(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 3))
+                    vx_Decrease = True
                 ElseIf RecordStore.akq(CInt(vx_Row)) <= 29 And RecordStore.akq(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(3, 6))
                 ElseIf RecordStore.akq(CInt(vx_Row)) <= 19 And RecordStore.akq(CInt(vx_Row)) >= 11 Then
@@ -3332,6 +3339,7 @@ Partial Module ScoreHelpers
                     vx_Points = CInt(RandomBetween(4, 10))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
+                vx_Decrease = False
                 If RecordStore.aku(CInt(vx_Row)) <= 100 And RecordStore.aku(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 10))
                     vx_Decrease = True
