@@ -22,7 +22,7 @@ Partial Public NotInheritable Class User_Staff
 
             For iI1 = 0 To 300
 
-                If CStr(CourseComboBox.SelectedItem) = RecordStore.avx(iI1) Then
+                If RecordStore.avx(iI1) <> String.Empty And CStr(CourseComboBox.SelectedItem) = RecordStore.avx(iI1) Then
                     SetLabelSlot27.Content = RecordStore.avx(iI1)
 
                     GetLabelSlot29.Content = RecordStore.avy(iI1) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(RecordStore.avy(iI1), #1/1/1700#) & StringDecoder.GetString(1203249208)

@@ -310,7 +310,7 @@ Partial Public NotInheritable Class User_AlbumProduce
                 ' The first exact match in slots 0 to 500 wins. ProducerNames needs 501 entries
                 ' unless the name is found earlier; otherwise the out-of-range exception is logged
                 ' and the labels keep their previous values.
-                If CStr(ProducersListBox.SelectedItem) = RecordStore.ProducerNames(Count) Then
+                If RecordStore.ProducerNames(Count) <> String.Empty And CStr(ProducersListBox.SelectedItem) = RecordStore.ProducerNames(Count) Then
                     ProducerNameLabel.Content = RecordStore.ProducerNames(Count)
                     ProducerQualityLabel.Content = RecordStore.ProducerQualities(Count)
                     ProducerCommercialLabel.Content = RecordStore.ProducerCommercialValues(Count)

@@ -216,7 +216,7 @@ Public NotInheritable Class User_Manufacturers
 
             'Populate shows
             For count = 0 To 150
-                If CStr(ManufacturerListBox.SelectedItem) = RecordStore.tManuName(count) Then
+                If RecordStore.tManuName(count) <> String.Empty And CStr(ManufacturerListBox.SelectedItem) = RecordStore.tManuName(count) Then
                     DetailNameLabel.Content = RecordStore.tManuName(count)
                     DetailOwnedLabel.Content = RecordStore.tManuOwned(count)
                     DetailSizeLabel.Content = RecordStore.tManuSize(count)
@@ -607,7 +607,7 @@ Public NotInheritable Class User_Manufacturers
 
             'Show details
             For count = 0 To 150
-                If CStr(OwnedManufacturerListBox.SelectedItem) = RecordStore.tManuName(count) Then
+                If RecordStore.tManuName(count) <> String.Empty And CStr(OwnedManufacturerListBox.SelectedItem) = RecordStore.tManuName(count) Then
                     DestroyNameLabel.Content = RecordStore.tManuName(count)
                     DestroyOwnedLabel.Content = RecordStore.tManuOwned(count)
                     DestroySizeLabel.Content = RecordStore.tManuSize(count)

@@ -463,7 +463,7 @@ Partial Public NotInheritable Class User_People
             FirstGroupValueLabel.Content = String.Empty
 
             For int = 0 To 3000
-                If CStr(FirstComboBox.SelectedItem) = RecordStore.FirstGroupNames(int) Then
+                If RecordStore.FirstGroupNames(int) <> String.Empty And CStr(FirstComboBox.SelectedItem) = RecordStore.FirstGroupNames(int) Then
 
                     SummaryLabelFive.Content = RecordStore.FirstGroupNames(int)
                     ' CStr formats the start date with the culture set at the top of this method.
@@ -574,7 +574,7 @@ Partial Public NotInheritable Class User_People
             ' This range must match FillSecondList, or names listed there could never be found
             ' here.
             For int = 0 To 500
-                If CStr(SetComboBoxSlot38.SelectedItem) = RecordStore.SecondGroupNames(int) Then
+                If RecordStore.SecondGroupNames(int) <> String.Empty And CStr(SetComboBoxSlot38.SelectedItem) = RecordStore.SecondGroupNames(int) Then
 
                     SetLabelSlot43.Content = RecordStore.SecondGroupNames(int)
                     SetLabelSlot45.Content = CStr(RecordStore.SecondGroupStartDates(int)) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(RecordStore.SecondGroupStartDates(int), #1/1/1700#) & StringDecoder.GetString(1203249208)

@@ -381,7 +381,7 @@ Partial Public NotInheritable Class User_SingleReleases
             lbl_Sala_Sum_TIER.Content = String.Empty
             la_idx = 0
             For la_idx = 0 To 150 Step 1
-                If CStr(SetComboBox47.SelectedItem) = RecordStore.GM_ED_S_G(la_idx) Then
+                If RecordStore.GM_ED_S_G(la_idx) <> String.Empty And CStr(SetComboBox47.SelectedItem) = RecordStore.GM_ED_S_G(la_idx) Then
                     lbl_Sala_Sum_NTG.Content = RecordStore.GL_SbP_G(la_idx)
                     lbl_Sala_Sum_NES.Content = RecordStore.GL_SbE_G(la_idx)
                     lbl_Sala_Sum_BONUS.Content = RecordStore.GL_Bonus_G(la_idx)

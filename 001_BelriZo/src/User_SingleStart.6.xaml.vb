@@ -278,7 +278,7 @@ Suiv1:
                 ' Producer slots 0 through 500 are searched. The first exact, case-sensitive name
                 ' match fills the labels. If none matches, the labels keep what they showed
                 ' before.
-                If CStr(ProducerList.SelectedItem) = RecordStore.ProducerName(i) Then '--> Si ..
+                If RecordStore.ProducerName(i) <> String.Empty And CStr(ProducerList.SelectedItem) = RecordStore.ProducerName(i) Then '--> Si ..
                     ProducerNameLabel.Content = RecordStore.ProducerName(i)
                     ProducerQualityLabel.Content = RecordStore.ProducerQuality(i)
                     ProducerCommercialLabel.Content = RecordStore.ProducerCommercial(i)
