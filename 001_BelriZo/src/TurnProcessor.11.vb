@@ -51,13 +51,14 @@ Partial Module TurnProcessor
                 If RecordStore.qDate(idxDay) = RecordStore.Now2 Then
 
                     ' Find position in database
+                    qKanji = 0
+                    qIndex = 0
                     For idxMean = 0 To RecordStore.kanjiCount
                         ' kanjiCount is used as the last index, not as a count. The key is the
                         ' meaning, a separator and the kanji, and only the first match is kept.
                         If RecordStore.qMeaning(idxDay) = RecordStore.kanjiMeaning(idxMean) & StringDecoder.GetString(1203339491) & RecordStore.kanjiKanji(idxMean) Then
-                            ' qKanji and qIndex are not reset for each day record. If neither list
-                            ' matches, the type and index from the previous matched record are
-                            ' reused. Before any match they stay 0, and with a type of 0 no score
+                            ' qKanji and qIndex are reset to 0 for each day record. If neither list
+                            ' matches, they stay 0, and with a type of 0 no score
                             ' is rolled, no entries are added and no mastery value changes.
                             qKanji = 1
                             qIndex = idxMean
@@ -77,10 +78,11 @@ Partial Module TurnProcessor
                     Next
 
                     ' Store question type
+                    qState = False
+                    qX = String.Empty
                     For idxMean = 0 To 1000
                         ' Only the first match counts. If no entry from 0 to 1000 matches, qState
-                        ' and qX keep their values from the previous record, which are False and
-                        ' empty before any match.
+                        ' and qX stay False and empty for this record.
                         If RecordStore.qStateList(idxDay) = RecordStore.allKanjiList(idxMean) Then
                             qState = RecordStore.allKanjiListBool(idxMean)
                             qX = RecordStore.allKanjiListString(idxMean)
