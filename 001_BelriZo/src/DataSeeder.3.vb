@@ -287,11 +287,11 @@ Partial Module DataSeeder
                 For i = 0 To entryCount
                     joined = String.Empty
                     For j = 0 To entryCount
-                        If entryKeys(i) <> String.Empty Then
-                            If i = 0 Then
-                                joined = entryKeys(i) & StringDecoder.GetString(1203336582)
+                        If entryKeys(j) <> String.Empty Then
+                            If j = 0 Then
+                                joined = entryKeys(j) & StringDecoder.GetString(1203336582)
                             Else
-                                joined = joined & entryKeys(i) & StringDecoder.GetString(1203336582)
+                                joined = joined & entryKeys(j) & StringDecoder.GetString(1203336582)
                             End If
                         End If
                     Next

@@ -283,6 +283,7 @@ Partial Module TurnProcessor
                 ' No partner met the role and level filter. The fallback takes every named
                 ' partner, whatever their role or level.
                 If partnerCount = 0 Then
+                    counter = 0
                     n = 0
                     Do
                         If RecordStore.PartnerNames(n) <> String.Empty Then
@@ -423,6 +424,8 @@ Partial Module TurnProcessor
                 Loop Until r > 270
                 ' Finding any of the owner's own sponsors skips the bounded selection below.
                 If sponsorList(0) <> String.Empty Then
+                    sponsorName = sponsorList(0)
+                    sponsorOwner = RecordStore.OwnerCode(person)
                 Else
                     ' The four skills are averaged, and CInt rounds halves to the even integer.
                     ' Skills 70, 72, 71 and 70 sum to 283; 283 / 4 = 70.75 rounds to 71, which
@@ -495,11 +498,11 @@ Partial Module TurnProcessor
                     Loop Until s > 100
                     titleList = String.Empty
                     For n = 0 To trackCount
-                        If titles(i) <> String.Empty Then
-                            If i = 0 Then
-                                titleList = titles(i) & StringDecoder.GetString(1203336582)
+                        If titles(n) <> String.Empty Then
+                            If n = 0 Then
+                                titleList = titles(n) & StringDecoder.GetString(1203336582)
                             Else
-                                titleList = titleList & titles(i) & StringDecoder.GetString(1203336582)
+                                titleList = titleList & titles(n) & StringDecoder.GetString(1203336582)
                             End If
                         End If
                     Next
@@ -1162,15 +1165,15 @@ Partial Module TurnProcessor
                 For i = 0 To trackCount
                     avgScore = avgScore + scores(i)
                 Next
-                avgScore = CInt(avgScore / trackCount)
+                avgScore = CInt(avgScore / (trackCount + 1))
                 For i = 0 To trackCount
                     avgAltScore = avgAltScore + altScores(i)
                 Next
-                avgAltScore = CInt(avgAltScore / trackCount)
+                avgAltScore = CInt(avgAltScore / (trackCount + 1))
                 For i = 0 To trackCount
                     avgExtScore = avgExtScore + extScores(i)
                 Next
-                avgExtScore = CInt(avgExtScore / trackCount)
+                avgExtScore = CInt(avgExtScore / (trackCount + 1))
 
                 For n = 0 To trackCount
                     i = 0
@@ -1396,7 +1399,7 @@ Partial Module TurnProcessor
                     End If
                     n = n + 1
                 Loop Until n > 170
-                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount))
+                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyA = supplierList(supplyPick)
                 supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(0) = supplierCostList(supplyPick)
@@ -1435,7 +1438,7 @@ Partial Module TurnProcessor
                     End If
                     n = n + 1
                 Loop Until n > 170
-                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount))
+                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyB = supplierList(supplyPick)
                 supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(1) = supplierCostList(supplyPick)
@@ -1474,7 +1477,7 @@ Partial Module TurnProcessor
                     End If
                     n = n + 1
                 Loop Until n > 170
-                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount))
+                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyC = supplierList(supplyPick)
                 supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(2) = supplierCostList(supplyPick)
@@ -1512,7 +1515,7 @@ Partial Module TurnProcessor
                     End If
                     n = n + 1
                 Loop Until n > 170
-                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount))
+                supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyD = supplierList(supplyPick)
                 supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(3) = supplierCostList(supplyPick)

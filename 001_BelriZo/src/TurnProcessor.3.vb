@@ -369,8 +369,7 @@ Partial Module TurnProcessor
                     Next
                 End If
                 ' Places the owner already holds are listed by name only. When any are found, the
-                ' purchase block at 334 is skipped, and locationName, locationPrice and
-                ' locationOwner keep their empty or zero defaults.
+                ' purchase block at 334 is skipped and the first of them is used at no price.
                 For n = 0 To 270
                     If RecordStore.PlaceNames(n) <> String.Empty And RecordStore.PlaceOwners(n) = RecordStore.CompanyOwnerCodes(e) And Not RecordStore.PlaceIsTaken(n) Then
                         For k = 0 To 20
@@ -427,6 +426,8 @@ Partial Module TurnProcessor
                     locationName = locationNames(randomValue)
                     locationPrice = locationPrices(randomValue)
                     locationOwner = locationOwners(randomValue)
+                Else
+                    locationName = locationNames(0) : locationOwner = RecordStore.CompanyAccountCodes(e)
                 End If
                 For i = 0 To keyCount
                     joinedKeys = String.Empty

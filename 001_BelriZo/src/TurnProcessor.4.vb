@@ -169,8 +169,8 @@ Partial Module TurnProcessor
                     k = 0
 
                     ' Venues this participant already holds (not flagged in ans) come first. If
-                    ' any exist, the priced-venue branch below is skipped, so venueName stays
-                    ' empty and venueCost stays 0, and no venue payment is posted later.
+                    ' any exist, the priced-venue branch below is skipped, so the first of them
+                    ' is used, venueCost stays 0, and no venue payment is posted later.
                     Do While k <= 270
                         If RecordStore.ani(k) <> String.Empty And RecordStore.anp(k) = RecordStore.zj(e) And RecordStore.ans(k) = False Then
                             n = 0
@@ -286,6 +286,8 @@ Partial Module TurnProcessor
                         venueCost = venueCosts(pick)
                         venueOwner = venueOwners(pick)
 
+                    Else
+                        venueName = venueNames(0)
                     End If
 
                     optionCount = 0
@@ -599,10 +601,9 @@ Partial Module TurnProcessor
                         End If
                     Next n
 
-                    ' Slots from candidateCount upward were cleared just above. A roll equal to
-                    ' candidateCount therefore gives an empty name, a zero amount and no owner for
-                    ' this category.
-                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                    ' Slots from candidateCount upward were cleared just above, so the roll stays
+                    ' below candidateCount.
+                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                     pickedName1 = candidateNames(pickIndex)
                     totalCost += candidateAmounts(pickIndex)
                     pickedAmounts(0) = candidateAmounts(pickIndex)
@@ -629,7 +630,7 @@ Partial Module TurnProcessor
                         End If
                     Next n
 
-                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                     pickedName2 = candidateNames(pickIndex) : totalCost += candidateAmounts(pickIndex) : pickedAmounts(1) = candidateAmounts(pickIndex) : pickedOwners(1) = candidateOwners(pickIndex)
 
                     scaledAmount = 0 : candidateAmount = 0 : candidateCount = 0 : pickIndex = 0
@@ -656,7 +657,7 @@ Partial Module TurnProcessor
                         End If
                     Next n
 
-                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                     pickedName3 = candidateNames(pickIndex) : totalCost += candidateAmounts(pickIndex) : pickedAmounts(2) = candidateAmounts(pickIndex) : pickedOwners(2) = candidateOwners(pickIndex)
 
                     scaledAmount = 0 : candidateAmount = 0 : candidateCount = 0 : pickIndex = 0
@@ -678,7 +679,7 @@ Partial Module TurnProcessor
                         End If
                     Next n
 
-                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
+                    pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                     pickedName4 = candidateNames(pickIndex) : totalCost += candidateAmounts(pickIndex) : pickedAmounts(3) = candidateAmounts(pickIndex) : pickedOwners(3) = candidateOwners(pickIndex)
 
                     spare5 = 0 : spare3 = 0
