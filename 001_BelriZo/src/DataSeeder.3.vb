@@ -189,6 +189,7 @@ Partial Module DataSeeder
                 ' fallbackCodes, which holds 101; later ones find no slot and are dropped. Ten
                 ' codes are then drawn from that list into codePool.
                 If codeCount = 0 Then
+                    draw = 0
                     For j = 0 To 500
                         If RecordStore.aow(j) <> String.Empty Then
                             For p As Integer = 0 To 100
@@ -967,7 +968,7 @@ Partial Module DataSeeder
                         ' 2,147,483,647. For example, aqc 3000 times a loot0 of 1,000,000 gives
                         ' 3,000,000,000. The outer Catch then ends the method after the amn entry
                         ' records, the partner counters and xu(e) have already changed.
-                        itemAmount = CInt(CInt(RecordStore.aqc(j)) * loot0)
+                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot0)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then
@@ -998,7 +999,7 @@ Partial Module DataSeeder
                 Next
                 For j = 0 To 170
                     If Not (RecordStore.aqa(j) = String.Empty) And RecordStore.aqd(j) = StringDecoder.GetString(1203340676) And Not RecordStore.aqh(j) Then
-                        itemAmount = CInt(CInt(RecordStore.aqc(j)) * loot1)
+                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot1)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then
@@ -1027,7 +1028,7 @@ Partial Module DataSeeder
                 Next
                 For j = 0 To 170
                     If Not (RecordStore.aqa(j) = String.Empty) And RecordStore.aqd(j) = StringDecoder.GetString(1203340685) And Not RecordStore.aqh(j) Then
-                        itemAmount = CInt(CInt(RecordStore.aqc(j)) * loot2)
+                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot2)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then
@@ -1056,7 +1057,7 @@ Partial Module DataSeeder
                 Next
                 For j = 0 To 170
                     If Not (RecordStore.aqa(j) = String.Empty) And RecordStore.aqd(j) = StringDecoder.GetString(1203340690) And Not RecordStore.aqh(j) Then
-                        itemAmount = CInt(CInt(RecordStore.aqc(j)) * loot3)
+                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot3)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then

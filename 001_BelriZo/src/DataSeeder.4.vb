@@ -480,7 +480,7 @@ Partial Module DataSeeder
                         ' product above Integer.MaxValue throws OverflowException and ends the
                         ' whole run in the Catch block. For example, 3 units × 800,000 gives
                         ' 2,400,000, which fits, but 3,000 units × 1,000,000 overflows.
-                        slotValue = CInt(CInt(RecordStore.ActivityUnits(itemIndex)) * range1)
+                        slotValue = CInt(CDbl(RecordStore.ActivityUnits(itemIndex)) * range1)
                         slotAmount = slotValue
                         For innerIndex = 0 To 170
                             If candidateNames(innerIndex) = String.Empty Then
@@ -509,7 +509,7 @@ Partial Module DataSeeder
                 Next
                 For itemIndex = 0 To 170
                     If RecordStore.ActivityNames(itemIndex) <> String.Empty And RecordStore.ActivityTypes(itemIndex) = "Practical" And Not RecordStore.ActivityClosed(itemIndex) Then
-                        slotValue = CInt(CInt(RecordStore.ActivityUnits(itemIndex)) * range2)
+                        slotValue = CInt(CDbl(RecordStore.ActivityUnits(itemIndex)) * range2)
                         slotAmount = slotValue
                         For innerIndex = 0 To 170
                             If candidateNames(innerIndex) = String.Empty Then
@@ -538,7 +538,7 @@ Partial Module DataSeeder
                 Next
                 For itemIndex = 0 To 170
                     If RecordStore.ActivityNames(itemIndex) <> String.Empty And RecordStore.ActivityTypes(itemIndex) = "Lab" And Not RecordStore.ActivityClosed(itemIndex) Then
-                        slotValue = CInt(CInt(RecordStore.ActivityUnits(itemIndex)) * range3)
+                        slotValue = CInt(CDbl(RecordStore.ActivityUnits(itemIndex)) * range3)
                         slotAmount = slotValue
                         For innerIndex = 0 To 170
                             If candidateNames(innerIndex) = String.Empty Then
@@ -567,7 +567,7 @@ Partial Module DataSeeder
                 Next
                 For itemIndex = 0 To 170
                     If RecordStore.ActivityNames(itemIndex) <> String.Empty And RecordStore.ActivityTypes(itemIndex) = "Tutorial" And Not RecordStore.ActivityClosed(itemIndex) Then
-                        slotValue = CInt(CInt(RecordStore.ActivityUnits(itemIndex)) * range4)
+                        slotValue = CInt(CDbl(RecordStore.ActivityUnits(itemIndex)) * range4)
                         slotAmount = slotValue
                         For innerIndex = 0 To 170
                             If candidateNames(innerIndex) = String.Empty Then

@@ -1377,13 +1377,13 @@ Partial Module TurnProcessor
                     ' Only open suppliers whose type equals the first skill key code are
                     ' collected. Each cost is the supplier's units times budgetA.
                     If Not RecordStore.SupplierNames(n) = String.Empty And RecordStore.SupplierTypes(n) = StringDecoder.GetString(1203340776) And Not RecordStore.SupplierClosed(n) Then
-                        ' SupplierUnits is converted with CInt, and its product with budgetA is
-                        ' converted with CInt again. A product above Integer.MaxValue
+                        ' SupplierUnits is converted with CDbl, and its product with budgetA is
+                        ' converted with CInt. A product above Integer.MaxValue
                         ' (2,147,483,647) therefore raises OverflowException. For example, 3,000
                         ' units at a budget of 1,000,000 gives 3,000,000,000. The exception goes
                         ' to the Catch at the end, so the project record and every charge and
                         ' credit after this point are skipped.
-                        supplyUnitCost = CInt(CInt(RecordStore.SupplierUnits(n)) * budgetA)
+                        supplyUnitCost = CInt(CDbl(RecordStore.SupplierUnits(n)) * budgetA)
                         supplyCost = supplyUnitCost
                         r = 0
                         Do
@@ -1419,10 +1419,10 @@ Partial Module TurnProcessor
                 n = 0
                 Do
                     If Not RecordStore.SupplierNames(n) = String.Empty And RecordStore.SupplierTypes(n) = StringDecoder.GetString(1203340676) And Not RecordStore.SupplierClosed(n) Then
-                        ' Same double CInt as the first supplier type, here with budgetB. A units
+                        ' Same CDbl and CInt as the first supplier type, here with budgetB. A units
                         ' value times budgetB above 2,147,483,647 throws and ends the turn through
                         ' the Catch below.
-                        supplyUnitCost = CInt(CInt(RecordStore.SupplierUnits(n)) * budgetB)
+                        supplyUnitCost = CInt(CDbl(RecordStore.SupplierUnits(n)) * budgetB)
                         supplyCost = supplyUnitCost
                         r = 0
                         Do
@@ -1458,10 +1458,10 @@ Partial Module TurnProcessor
                 n = 0
                 Do
                     If Not RecordStore.SupplierNames(n) = String.Empty And RecordStore.SupplierTypes(n) = StringDecoder.GetString(1203340685) And Not RecordStore.SupplierClosed(n) Then
-                        ' Same double CInt with budgetC. An overflow here ends the turn after the
+                        ' Same CDbl and CInt with budgetC. An overflow here ends the turn after the
                         ' first two supplier types have been chosen, but before anything is
                         ' recorded or charged.
-                        supplyUnitCost = CInt(CInt(RecordStore.SupplierUnits(n)) * budgetC)
+                        supplyUnitCost = CInt(CDbl(RecordStore.SupplierUnits(n)) * budgetC)
                         supplyCost = supplyUnitCost
                         r = 0
                         Do
@@ -1497,9 +1497,9 @@ Partial Module TurnProcessor
                 n = 0
                 Do
                     If Not RecordStore.SupplierNames(n) = String.Empty And RecordStore.SupplierTypes(n) = StringDecoder.GetString(1203340690) And Not RecordStore.SupplierClosed(n) Then
-                        ' Same double CInt with budgetD. An overflow here also ends the turn
+                        ' Same CDbl and CInt with budgetD. An overflow here also ends the turn
                         ' before the project slot is written.
-                        supplyUnitCost = CInt(CInt(RecordStore.SupplierUnits(n)) * budgetD)
+                        supplyUnitCost = CInt(CDbl(RecordStore.SupplierUnits(n)) * budgetD)
                         supplyCost = supplyUnitCost
                         r = 0
                         Do

@@ -291,6 +291,7 @@ Partial Module TurnProcessor
                 ' With no qualifying contact, the pool is refilled with ten random picks from all
                 ' named contacts, so repeats are possible.
                 If namePoolCount = 0 Then
+                    roll = 0
                     For k = 0 To 500
                         If RecordStore.ContactNames(k) <> String.Empty Then
                             For idxA = 0 To 100
@@ -305,7 +306,7 @@ Partial Module TurnProcessor
                     For k = 1 To 10
                         For idxB = 0 To 500
                             If namePool(idxB) = String.Empty Then
-                                namePool(idxB) = fallbackNames(CInt(ScoreHelpers.RandomBetween(1, roll)))
+                                namePool(idxB) = fallbackNames(CInt(ScoreHelpers.RandomBetween(0, roll - 1)))
                                 namePoolCount = namePoolCount + 1
                                 Exit For
                             End If
@@ -334,7 +335,7 @@ Partial Module TurnProcessor
                     Next
                 Next
                 For i = 0 To 500
-                    If RecordStore.ItemNames(i) <> String.Empty And RecordStore.ItemPrices(i) <= RecordStore.StaffBalances(e) Then
+                    If RecordStore.ItemNames(i) <> String.Empty And RecordStore.ItemPrices(i) <= RecordStore.CompanyFunds(e) Then
                         For k = 0 To 500
                             If affordableItems(k) = String.Empty Then
                                 affordableItems(k) = RecordStore.ItemNames(i)
@@ -432,11 +433,11 @@ Partial Module TurnProcessor
                 For i = 0 To keyCount
                     joinedKeys = String.Empty
                     For k = 0 To keyCount
-                        If recordKeys(i) <> String.Empty Then
+                        If recordKeys(k) <> String.Empty Then
                             If i = 0 Then
-                                joinedKeys = recordKeys(i) & StringDecoder.GetString(1203336582)
+                                joinedKeys = recordKeys(k) & StringDecoder.GetString(1203336582)
                             Else
-                                joinedKeys = joinedKeys & recordKeys(i) & StringDecoder.GetString(1203336582)
+                                joinedKeys = joinedKeys & recordKeys(k) & StringDecoder.GetString(1203336582)
                             End If
                         End If
                     Next
@@ -713,12 +714,12 @@ Partial Module TurnProcessor
                 Next
                 For k = 0 To 170
                     If RecordStore.MediaNames(k) <> String.Empty And RecordStore.MediaCategories(k) = StringDecoder.GetString(1203340776) And Not RecordStore.MediaIsClosed(k) Then
-                        ' The inner CInt rounds the rate before multiplying, so a fractional rate
-                        ' of 2.5 counts as 2 and 0.4 counts as 0. The outer CInt throws
+                        ' The rate is multiplied before rounding, so a fractional rate such as
+                        ' 0.4 is kept. The outer CInt throws
                         ' OverflowException above 2,147,483,647; for example, rate 1432 times
                         ' budget 1,500,000 is 2,148,000,000. That exception reaches the handler at
                         ' 1112 after earlier writes have been made.
-                        mediaCostValue = CInt(CInt(RecordStore.MediaRates(k)) * budget0)
+                        mediaCostValue = CInt(CDbl(RecordStore.MediaRates(k)) * budget0)
                         mediaCost = mediaCostValue
                         For n = 0 To 170
                             If poolNames(n) = String.Empty Then
@@ -731,7 +732,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount))
+                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount - 1))
                 mediaName0 = poolNames(mediaPick)
                 totalMediaCost = totalMediaCost + poolCosts(mediaPick)
                 mediaCosts(0) = poolCosts(mediaPick)
@@ -747,7 +748,7 @@ Partial Module TurnProcessor
                 Next
                 For k = 0 To 170
                     If RecordStore.MediaNames(k) <> String.Empty And RecordStore.MediaCategories(k) = StringDecoder.GetString(1203340676) And Not RecordStore.MediaIsClosed(k) Then
-                        mediaCostValue = CInt(CInt(RecordStore.MediaRates(k)) * budget1)
+                        mediaCostValue = CInt(CDbl(RecordStore.MediaRates(k)) * budget1)
                         mediaCost = mediaCostValue
                         For n = 0 To 170
                             If poolNames(n) = String.Empty Then
@@ -760,7 +761,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount))
+                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount - 1))
                 mediaName1 = poolNames(mediaPick)
                 totalMediaCost = totalMediaCost + poolCosts(mediaPick)
                 mediaCosts(1) = poolCosts(mediaPick)
@@ -776,7 +777,7 @@ Partial Module TurnProcessor
                 Next
                 For k = 0 To 170
                     If RecordStore.MediaNames(k) <> String.Empty And RecordStore.MediaCategories(k) = StringDecoder.GetString(1203340685) And Not RecordStore.MediaIsClosed(k) Then
-                        mediaCostValue = CInt(CInt(RecordStore.MediaRates(k)) * budget2)
+                        mediaCostValue = CInt(CDbl(RecordStore.MediaRates(k)) * budget2)
                         mediaCost = mediaCostValue
                         For n = 0 To 170
                             If poolNames(n) = String.Empty Then
@@ -789,7 +790,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount))
+                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount - 1))
                 mediaName2 = poolNames(mediaPick)
                 totalMediaCost = totalMediaCost + poolCosts(mediaPick)
                 mediaCosts(2) = poolCosts(mediaPick)
@@ -805,7 +806,7 @@ Partial Module TurnProcessor
                 Next
                 For k = 0 To 170
                     If RecordStore.MediaNames(k) <> String.Empty And RecordStore.MediaCategories(k) = StringDecoder.GetString(1203340690) And Not RecordStore.MediaIsClosed(k) Then
-                        mediaCostValue = CInt(CInt(RecordStore.MediaRates(k)) * budget3)
+                        mediaCostValue = CInt(CDbl(RecordStore.MediaRates(k)) * budget3)
                         mediaCost = mediaCostValue
                         For n = 0 To 170
                             If poolNames(n) = String.Empty Then
@@ -818,7 +819,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount))
+                mediaPick = CInt(ScoreHelpers.RandomBetween(0, mediaCount - 1))
                 mediaName3 = poolNames(mediaPick)
                 totalMediaCost = totalMediaCost + poolCosts(mediaPick)
                 mediaCosts(3) = poolCosts(mediaPick)
@@ -878,9 +879,8 @@ Partial Module TurnProcessor
                 For n = 0 To 100
                     If partPool0(partPick) <> String.Empty And partPool0(partPick) = RecordStore.ComponentNames(n) Then
                         partNames(0) = RecordStore.ComponentNames(n)
-                        ' Unlike media at 625, this rounds the product rather than the rate. With
-                        ' rate 0.4 and budget 100,000 a part costs 40,000, where a media entry
-                        ' would cost 0.
+                        ' Like media at 625, this rounds the product rather than the rate. With
+                        ' rate 0.4 and budget 100,000 a part costs 40,000.
                         partCosts(0) = CLng(RecordStore.ComponentRates(n) * budget0)
                         partOwners(0) = RecordStore.ComponentOwners(n)
                         If RecordStore.ComponentOwners(n) = BatchProcessor.AccountCodes(0) Then

@@ -587,11 +587,10 @@ Partial Module TurnProcessor
                         ' and aqh is not set. Its price is scaled by that category's budget.
                         If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340776) And RecordStore.aqh(n) = False Then
 
-                            ' CInt(aqc) rounds the factor to a whole number before multiplying,
-                            ' using banker's rounding: 1.5 becomes 2 and 2.5 becomes 2. The
+                            ' The factor aqc is multiplied before rounding, so 1.5 stays 1.5. The
                             ' product must fit in an Integer (at most 2,147,483,647), or CInt
                             ' throws and the Catch ends the step.
-                            scaledAmount = CInt(CInt(RecordStore.aqc(n)) * budget1) : candidateAmount = scaledAmount
+                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget1) : candidateAmount = scaledAmount
 
                             For k = 0 To 170
                                 If candidateNames(k) = String.Empty Then
@@ -620,7 +619,7 @@ Partial Module TurnProcessor
                     For n = 0 To 170
                         If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340676) And RecordStore.aqh(n) = False Then
 
-                            scaledAmount = CInt(CInt(RecordStore.aqc(n)) * budget2) : candidateAmount = scaledAmount
+                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget2) : candidateAmount = scaledAmount
 
                             For k = 0 To 170
                                 If candidateNames(k) = String.Empty Then
@@ -645,7 +644,7 @@ Partial Module TurnProcessor
 
                         If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340685) And RecordStore.aqh(n) = False Then
 
-                            scaledAmount = CInt(CInt(RecordStore.aqc(n)) * budget3)
+                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget3)
 
                             candidateAmount = scaledAmount
 
@@ -670,7 +669,7 @@ Partial Module TurnProcessor
 
                     For n = 0 To 170
                         If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340690) And RecordStore.aqh(n) = False Then
-                            scaledAmount = CInt(CInt(RecordStore.aqc(n)) * budget4) : candidateAmount = scaledAmount
+                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget4) : candidateAmount = scaledAmount
                             For k = 0 To 170
                                 If candidateNames(k) = String.Empty Then
                                     candidateNames(k) = RecordStore.aqa(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.aqg(n) : candidateCount += 1 : Exit For
