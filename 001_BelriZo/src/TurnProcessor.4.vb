@@ -453,7 +453,7 @@ Partial Module TurnProcessor
                     ElseIf averageScore >= 0 And averageScore <= 29 Then
                         pick = CInt(ScoreHelpers.RandomBetween(1, 5))
                         If pick = 2 Or pick = 4 Then
-                            rewardAmount = 50000 : pick = CInt(ScoreHelpers.RandomBetween(1, 4)) : rewardLabel = rewardLabels(pick)
+                            rewardAmount = 50000 : pick = CInt(ScoreHelpers.RandomBetween(1, 4)) : rewardLabel = rewardLabels(pick) : rewardGranted = True
                         Else
                             rewardGranted = False : rewardAmount = 0 : rewardLabel = String.Empty
                         End If
