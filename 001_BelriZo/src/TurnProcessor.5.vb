@@ -1434,8 +1434,8 @@ Partial Module TurnProcessor
                             RecordStore.asy(employeeIndex) = RecordStore.asy(employeeIndex) + netAmount
                             RecordStore.atg(employeeIndex) = RecordStore.atg(employeeIndex) + cutAmount
                         ElseIf tableName = DB.OUEm Then
-                            RecordStore.aus(employeeIndex) = RecordStore.aus(employeeIndex) + netAmount
-                            RecordStore.ava(employeeIndex) = RecordStore.ava(employeeIndex) + cutAmount
+                            RecordStore.auu(employeeIndex) = RecordStore.auu(employeeIndex) + netAmount
+                            RecordStore.avc(employeeIndex) = RecordStore.avc(employeeIndex) + cutAmount
                         End If
                     End If
                     'Money Freez
