@@ -52,13 +52,13 @@ Partial Module TurnProcessor
                             If RecordStore.aex(i) <= tbKolRealProd Then
                                 tbSellerId = RecordStore.aex(i)
                                 RecordStore.aex(i) = 0
-                                ' The holding was just set to 0, so settlement receives the full
-                                ' net amount while the caller is told only the old holding.
-                                DistributeSettlement(1, i, tbKolRealProd - RecordStore.aex(i), StringDecoder.GetString(1203340776))
+                                ' The holding was just set to 0, so settlement receives the old
+                                ' holding, which is also what the caller is told.
+                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340776))
                                 kolAvto = tbSellerId
                                 ' The holding is already zero when the bonus runs, and the bonus
-                                ' gets the net amount rather than the amount actually taken.
-                                ApplyBonusPayout(i, RecordStore.agg(i), tbKolRealProd, StringDecoder.GetString(1203340776))
+                                ' gets the amount actually taken.
+                                ApplyBonusPayout(i, RecordStore.agg(i), tbSellerId, StringDecoder.GetString(1203340776))
                                 Return kolAvto
                             End If
                         End If
@@ -78,7 +78,7 @@ Partial Module TurnProcessor
                             If RecordStore.aey(i) <= tbKolRealProd Then
                                 tbSellerId = RecordStore.aey(i)
                                 RecordStore.aey(i) = 0
-                                DistributeSettlement(1, i, tbKolRealProd - RecordStore.aey(i), StringDecoder.GetString(1203340676))
+                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340676))
                                 kolAvto = tbSellerId
                                 ApplyBonusPayout(i, RecordStore.agc(i), tbKolRealProd, StringDecoder.GetString(1203340676))
                                 Return kolAvto
@@ -100,7 +100,7 @@ Partial Module TurnProcessor
                             If RecordStore.aez(i) <= tbKolRealProd Then
                                 tbSellerId = RecordStore.aez(i)
                                 RecordStore.aez(i) = 0
-                                DistributeSettlement(1, i, tbKolRealProd - RecordStore.aez(i), StringDecoder.GetString(1203340685))
+                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340685))
                                 kolAvto = tbSellerId
                                 ApplyBonusPayout(i, RecordStore.agk(i), tbKolRealProd, StringDecoder.GetString(1203340685))
                                 Return kolAvto
@@ -122,7 +122,7 @@ Partial Module TurnProcessor
                             If RecordStore.afa(i) <= tbKolRealProd Then
                                 tbSellerId = RecordStore.afa(i)
                                 RecordStore.afa(i) = 0
-                                DistributeSettlement(1, i, tbKolRealProd - RecordStore.afa(i), StringDecoder.GetString(1203340690))
+                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340690))
                                 kolAvto = tbSellerId
                                 ApplyBonusPayout(i, RecordStore.ago(i), tbKolRealProd, StringDecoder.GetString(1203340690))
                                 Return kolAvto
@@ -195,7 +195,7 @@ Partial Module TurnProcessor
                             If RecordStore.aji(i) <= tbKolRealProdazh2 Then
                                 tbKolRealProdazh = RecordStore.aji(i)
                                 RecordStore.aji(i) = 0
-                                kolAvto3 = tbKolRealProdazh2 - RecordStore.aji(i)
+                                kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340776))
                                 kolAvto = tbKolRealProdazh
                                 ' All four kinds in this function pass akp(i) to the bonus,
@@ -221,7 +221,7 @@ Partial Module TurnProcessor
                             If RecordStore.ajj(i) <= tbKolRealProdazh2 Then
                                 tbKolRealProdazh = RecordStore.ajj(i)
                                 RecordStore.ajj(i) = 0
-                                kolAvto3 = tbKolRealProdazh2 - RecordStore.ajj(i)
+                                kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340676))
                                 kolAvto = tbKolRealProdazh
                                 ApplySecondaryBonusPayout(i, RecordStore.akp(i), tbKolRealProdazh2, StringDecoder.GetString(1203340676))
@@ -244,7 +244,7 @@ Partial Module TurnProcessor
                             If RecordStore.ajk(i) <= tbKolRealProdazh2 Then
                                 tbKolRealProdazh = RecordStore.ajk(i)
                                 RecordStore.ajk(i) = 0
-                                kolAvto3 = tbKolRealProdazh2 - RecordStore.ajk(i)
+                                kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340685))
                                 kolAvto = tbKolRealProdazh
                                 ApplySecondaryBonusPayout(i, RecordStore.akp(i), tbKolRealProdazh2, StringDecoder.GetString(1203340685))
@@ -267,7 +267,7 @@ Partial Module TurnProcessor
                             If RecordStore.ajl(i) <= tbKolRealProdazh2 Then
                                 tbKolRealProdazh = RecordStore.ajl(i)
                                 RecordStore.ajl(i) = 0
-                                kolAvto3 = tbKolRealProdazh2 - RecordStore.ajl(i)
+                                kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340690))
                                 kolAvto = tbKolRealProdazh
                                 ApplySecondaryBonusPayout(i, RecordStore.akp(i), tbKolRealProdazh2, StringDecoder.GetString(1203340690))
