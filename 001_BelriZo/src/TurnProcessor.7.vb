@@ -406,7 +406,7 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agv(recordIndex) > 0 Then
+                                ElseIf level > 0 And RecordStore.agv(recordIndex) > 0 And level > RecordStore.agv(recordIndex) Then
                                     RecordStore.agv(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agv(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agv(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
@@ -434,7 +434,7 @@ Partial Module TurnProcessor
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.aki(recordIndex) <> 1 Then
                                             SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276400), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.ajq(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203276315), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203276341) & RecordStore.ahn(recordIndex))
-                                            EventLogger.az(StringDecoder.GetString(1203340972), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
+                                            EventLogger.az(StringDecoder.GetString(1203340972), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
                                             ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332374), RecordStore.aho(recordIndex))
                                         End If
                                         ' wt and aca record placing 1 for the matched slot; the
@@ -832,7 +832,7 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.ags(recordIndex) > 0 Then
+                                ElseIf level > 0 And RecordStore.ags(recordIndex) > 0 And level > RecordStore.agt(recordIndex) Then
                                     RecordStore.agt(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agt(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agt(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
@@ -1037,7 +1037,7 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agw(recordIndex) > 0 Then
+                                ElseIf level > 0 And RecordStore.agw(recordIndex) > 0 And level > RecordStore.agx(recordIndex) Then
                                     RecordStore.agx(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agx(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agx(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
@@ -1242,7 +1242,7 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agy(recordIndex) > 0 Then
+                                ElseIf level > 0 And RecordStore.agy(recordIndex) > 0 And level > RecordStore.agz(recordIndex) Then
                                     RecordStore.agz(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agz(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agz(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
