@@ -1912,7 +1912,7 @@ Module RecordStore
     Public PrepValue2(2000) As Integer
     Public PrepValue3(2000) As Integer
     Public PrepValue4(2000) As Integer
-    Public PresidentIncome(5) As Double
+    Public PresidentIncome(500) As Double
     Public PresidentName(500) As Object
     Public PresidentReceives(500) As Long
     Public PresidentTax(500) As Double

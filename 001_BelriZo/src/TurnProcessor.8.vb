@@ -28,11 +28,11 @@ Partial Module TurnProcessor
                         If RecordStore.gID(x1) = RecordStore.gID(x2) And x2 <> x1 Then
                             ' Only the lower-index slot of a duplicate pair is changed, and it is
                             ' raised by a random 1 to 25. For example, if gID(3) = 40 and gID(9) =
-                            ' 40, gID(3) becomes 41 to 65 and gID(9) keeps 40. A slot is changed
-                            ' at most once per call.
+                            ' 40, gID(3) becomes 41 to 65 and gID(9) keeps 40. A slot is raised
+                            ' again until it matches no other slot.
                             RecordStore.gID(x1) = RecordStore.gID(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -43,8 +43,8 @@ Partial Module TurnProcessor
                     For x2 = 0 To 2000
                         If RecordStore.mClaimID(x1) = RecordStore.mClaimID(x2) And x2 <> x1 Then
                             RecordStore.mClaimID(x1) = RecordStore.mClaimID(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -55,8 +55,8 @@ Partial Module TurnProcessor
                     For x2 = 0 To 2000
                         If RecordStore.aID(x1) = RecordStore.aID(x2) And x2 <> x1 Then
                             RecordStore.aID(x1) = RecordStore.aID(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -67,8 +67,8 @@ Partial Module TurnProcessor
                     For x2 = 0 To 2000
                         If RecordStore.mcID(x1) = RecordStore.mcID(x2) And x2 <> x1 Then
                             RecordStore.mcID(x1) = RecordStore.mcID(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -79,8 +79,8 @@ Partial Module TurnProcessor
                     For x2 = 0 To 2000
                         If RecordStore.gID2(x1) = RecordStore.gID2(x2) And x2 <> x1 Then
                             RecordStore.gID2(x1) = RecordStore.gID2(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -91,8 +91,8 @@ Partial Module TurnProcessor
                     For x2 = 0 To 2000
                         If RecordStore.mClaimID2(x1) = RecordStore.mClaimID2(x2) And x2 <> x1 Then
                             RecordStore.mClaimID2(x1) = RecordStore.mClaimID2(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -103,8 +103,8 @@ Partial Module TurnProcessor
                     For x2 = 0 To 2000
                         If RecordStore.aID2(x1) = RecordStore.aID2(x2) And x2 <> x1 Then
                             RecordStore.aID2(x1) = RecordStore.aID2(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -115,8 +115,8 @@ Partial Module TurnProcessor
                     For x2 = 0 To 2000
                         If RecordStore.mcID2(x1) = RecordStore.mcID2(x2) And x2 <> x1 Then
                             RecordStore.mcID2(x1) = RecordStore.mcID2(x2) + ScoreHelpers.RandomBetween(1, 25)
-                            x2 = 0
-                            Exit For
+                            x2 = -1
+                            Continue For
                         End If
                     Next
                 End If
@@ -218,8 +218,8 @@ Partial Module TurnProcessor
                         If RecordStore.cPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.cPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x2) / 100)
-                                    RecordStore.PresidentIncome(x2) += (b2 * RecordStore.PresidentTax(x2) / 100)
+                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -268,8 +268,8 @@ Partial Module TurnProcessor
                         If RecordStore.cPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.cPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x2) / 100)
-                                    RecordStore.PresidentIncome(x2) += (b2 * RecordStore.PresidentTax(x2) / 100)
+                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -299,7 +299,7 @@ Partial Module TurnProcessor
                                 b8 = b2 * RecordStore.Province_Tax_Income(x2) / 100
                                 For x3 = 0 To 1500
                                     If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                        b7 = b8 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b8 -= b7 : Exit For
+                                        b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
                                     End If
                                 Next
                                 RecordStore.Province_Funds(x2) += b8
@@ -318,7 +318,7 @@ Partial Module TurnProcessor
                                     b8 = z2 * RecordStore.Province_Tax_Income(x2) / 100
                                     For x3 = 0 To 1500
                                         If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                            b7 = b8 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b8 -= b7 : Exit For
+                                            b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
                                         End If
                                     Next
                                     RecordStore.Province_Funds(x2) += b8
@@ -381,8 +381,8 @@ Partial Module TurnProcessor
                         If RecordStore.pPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.pPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x2) / 100)
-                                    RecordStore.PresidentIncome(x2) += (b2 * RecordStore.PresidentTax(x2) / 100)
+                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -421,8 +421,8 @@ Partial Module TurnProcessor
                         If RecordStore.pPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.pPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x2) / 100)
-                                    RecordStore.PresidentIncome(x2) += (b2 * RecordStore.PresidentTax(x2) / 100)
+                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -447,7 +447,7 @@ Partial Module TurnProcessor
                                 b8 = b2 * RecordStore.Province_Tax_Income(x2) / 100
                                 For x3 = 0 To 1500
                                     If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                        b7 = b8 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b8 -= b7 : Exit For
+                                        b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
                                     End If
                                 Next
                                 RecordStore.Province_Funds(x2) += b8
@@ -463,7 +463,7 @@ Partial Module TurnProcessor
                                     b8 = z2 * RecordStore.Province_Tax_Income(x2) / 100
                                     For x3 = 0 To 1500
                                         If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                            b7 = b8 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b8 -= b7 : Exit For
+                                            b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
                                         End If
                                     Next
                                     RecordStore.Province_Funds(x2) += b8
