@@ -122,8 +122,8 @@ Partial Module TurnProcessor
                                 Next
                             End If
                         Next
-                        ' nl_ka_fus is set to zero only once per call. The sector pass below
-                        ' therefore starts from whatever the task pass added.
+                        ' nl_ka_fus is set to zero again before the sector pass below, so that
+                        ' pass does not start from whatever the task pass added.
                         share = share - nl_ka_fus
                         ' The tax rate comes from the first GOV_INCM_ID entry equal to the task's
                         ' ST_GOV. With no match, no tax is taken. For example, 5 percent of 360 is
@@ -222,6 +222,7 @@ Partial Module TurnProcessor
 
                 Next
 
+                nl_ka_fus = 0
                 ' sectors is the last valid index. The ElseIf fallback runs only on the final
                 ' pass, after a failed direct match.
                 For pos = 0 To sectors
@@ -350,7 +351,7 @@ Partial Module TurnProcessor
                                 Next
                                 share = share - nl_ka_fus
                                 For slot = 0 To 1500
-                                    If GOV_INCM_ID(slot) = SECT_GOV(Emp_vesyas(recordIndex)) Then
+                                    If GOV_INCM_ID(slot) = SECT_GOV_cont(Emp_vesyas(recordIndex)) Then
                                         taxAmount = share * GOV_INCM_PER(slot) / 100
                                         GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                         share = share - taxAmount
@@ -494,6 +495,7 @@ Partial Module TurnProcessor
                     End If
                 Next
 
+                nl_ka_fus = 0
                 ' The sector pass runs after the task pass on every vendor call, whether or not a
                 ' task matched.
                 For pos = 0 To sectors
