@@ -302,12 +302,13 @@ Partial Public NotInheritable Class User_Stocks
 
         Dim CanBuy As Boolean = True
         Dim i As Integer = 0
-        ' Price is computed before the Try, so a non-numeric fee or an overflow here leaves the
-        ' handler without reaching the error log. 2000000 * CInt(...) is done in Integer and
+        ' Price is computed at the top of the Try, so a non-numeric fee or an overflow there is
+        ' caught and logged. 2000000 * CInt(...) is done in Integer and
         ' overflows for a fee above 1073; only the sum with _accruedAmount is Long. Example: fee 3
         ' and accrued 500000 give 6500000.
-        Dim Price As Long = 2000000 * CInt(Me.User_Stocks_Txt_Fee.Text) + _accruedAmount
+        Dim Price As Long = 0
         Try
+            Price = 2000000 * CInt(Me.User_Stocks_Txt_Fee.Text) + _accruedAmount
             '##################################################################################
             If Me.User_Stocks_TxT_Stock.Text <> String.Empty Then
                 For i = 0 To RecordStore.MaxIndex
