@@ -591,6 +591,8 @@ Partial Public NotInheritable Class User_AdminStats
             Next
         End If
 
+        If partbandFound = False Then Exit Sub
+
         ' Ten entries are written per click. Their ids differ only in the X suffix (1 to 10) that
         ' follows the SetDigitBox text.
         For X = 1 To 10
@@ -645,14 +647,14 @@ Partial Public NotInheritable Class User_AdminStats
         Dim b1 As Integer
         b1 = 0
 
-        ' The artist is matched against the combo text, while the band is matched against
+        ' The artist and the band are both matched against
         ' txtArtistName. Neither comparison uses ToUpper. With no selection, b1 stays 0 and
         ' nothing is written below, but the message box still appears.
         Select Case SetArtistBandComboBox.SelectedIndex
             Case 0
                 b1 = 1
                 For b = 0 To RecordStore.ta
-                    If RecordStore.ud(b) & StringDecoder.GetString(1203339491) & RecordStore.ue(b) = SetArtistBandComboBox.Text Then
+                    If RecordStore.ud(b) & StringDecoder.GetString(1203339491) & RecordStore.ue(b) = txtArtistName.Text Then
                         I = b
                         partbandname = RecordStore.uk(b)
 
@@ -673,10 +675,11 @@ Partial Public NotInheritable Class User_AdminStats
 
 
         Dim xx As Integer
+        If Not IsNumeric(SetNoSongsBox.Text) Then Exit Sub
         Select Case SetProducedComboBox.SelectedIndex
             Case 0
                 If b1 = 1 Then
-                    ' CInt throws on non-numeric text, and this handler has no Try. A count of 0
+                    ' Only numeric text reaches CInt, and this handler has no Try. A count of 0
                     ' or less writes nothing.
                     For xx = 1 To CInt(SetNoSongsBox.Text)
                         ' HostNames must have an entry for every index RandomBetween(0, 9988) can
@@ -685,7 +688,7 @@ Partial Public NotInheritable Class User_AdminStats
                         For z = 0 To 1000
                             If RecordStore.yl(I, z) = String.Empty Then
 
-                                RecordStore.yl(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & SetArtistBandComboBox.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203302884) & True
+                                RecordStore.yl(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & txtArtistName.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203302884) & True
 
                                 Exit For
                             End If
@@ -697,7 +700,7 @@ Partial Public NotInheritable Class User_AdminStats
                         For z = 0 To 1000
                             If RecordStore.acx(I, z) = String.Empty Then
 
-                                RecordStore.acx(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & SetArtistBandComboBox.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203302884) & True
+                                RecordStore.acx(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & txtArtistName.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203302884) & True
 
                                 Exit For
                             End If
@@ -713,7 +716,7 @@ Partial Public NotInheritable Class User_AdminStats
                         For z = 0 To 1000
                             If RecordStore.yl(I, z) = String.Empty Then
 
-                                RecordStore.yl(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & SetArtistBandComboBox.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203337510) & False
+                                RecordStore.yl(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & txtArtistName.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203337510) & False
 
                                 Exit For
                             End If
@@ -725,7 +728,7 @@ Partial Public NotInheritable Class User_AdminStats
                         For z = 0 To 1000
                             If RecordStore.acx(I, z) = String.Empty Then
 
-                                RecordStore.acx(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & SetArtistBandComboBox.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203337510) & False
+                                RecordStore.acx(I, z) = TotalProduce & StringDecoder.GetString(1203355583) & txtArtistName.Text & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & b1 & StringDecoder.GetString(1203302852) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 100)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & partbandname & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & False & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203337510) & False
 
                                 Exit For
                             End If
