@@ -88,8 +88,8 @@ Partial Public NotInheritable Class User_AlbumProduce
                 ' A song kept by this test must then pass the level test: any one of its author,
                 ' production or performer level plus 5 must reach anno(0). For example, anno(0) 12
                 ' with levels 6, 7 and 8 passes, because 8 + 5 = 13.
-                If RecordStore.SongTitles(songIndex) <> String.Empty And RecordStore.SongPlacements(songIndex) <= availableSpace And RecordStore.SongGenres(songIndex) = "" Or
-                        (RecordStore.SongGenres(songIndex).ToUpper = genreFilter.ToUpper And RecordStore.SongTitles(songIndex) <> CurrentItem) Then
+                If RecordStore.SongTitles(songIndex) <> String.Empty And RecordStore.SongPlacements(songIndex) <= availableSpace And (RecordStore.SongGenres(songIndex) = "" Or
+                        (RecordStore.SongGenres(songIndex).ToUpper = genreFilter.ToUpper And RecordStore.SongTitles(songIndex) <> CurrentItem)) Then
                     'controllo sul genere controllo sulla collocazione
                     ' se arriva qui vuol dire che ha trovato un brano idoneo riconosciuto dunque controllo ora il livello
                     ' copio il brano nell'array
@@ -129,9 +129,8 @@ Partial Public NotInheritable Class User_AlbumProduce
                 End Select
             Else ' controllo il file dell'operatore indica il brano dell'operatore
                 ' The result indexes candidateTitles, whose filled slots are 0 to candidateCount -
-                ' 1. A value landing on an empty slot gives an empty title, which the next check
-                ' handles like having no candidates.
-                chosenIndex = ScoreHelpers.RandomBetween(0, candidateCount) ' candidateCount riporta il numero dei brani
+                ' 1.
+                chosenIndex = ScoreHelpers.RandomBetween(0, candidateCount - 1) ' candidateCount riporta il numero dei brani
                 chosenTitle = candidateTitles(chosenIndex) 'chosenIndex riporta la posizione del brano tra quelli registrati
                 chosenPlacement = candidatePlacements(chosenIndex)
             End If
@@ -172,11 +171,18 @@ Partial Public NotInheritable Class User_AlbumProduce
                     ' The pick fits, so it takes the slot and its placement joins the running
                     ' total. For example, TotalScore 200 plus 80 gives 280 against a limit of 300.
                     Sources(_currentIndex) = chosenTitle ' scrivo brano operatore 
-                    ImageCaptionLabel.Content = RecordStore.SongTitles(chosenIndex) ' brano
-                    CategoryLabel.Content = RecordStore.SongAuthorLevels(chosenIndex) ' autore
-                    PerformerLabel.Content = RecordStore.SongPerformerLevels(chosenIndex) ' interprete
-                    ConditionValueLabel.Content = RecordStore.SongProductionLevels(chosenIndex) ' produzione
-                    PlacementLabel.Content = ScoreHelpers.FormatNumber(RecordStore.SongPlacements(chosenIndex)) ' collocazione
+                    ImageCaptionLabel.Content = chosenTitle ' brano
+                    songIndex = 0
+                    Do
+                        If RecordStore.SongTitles(songIndex) = chosenTitle Then
+                            CategoryLabel.Content = RecordStore.SongAuthorLevels(songIndex) ' autore
+                            PerformerLabel.Content = RecordStore.SongPerformerLevels(songIndex) ' interprete
+                            ConditionValueLabel.Content = RecordStore.SongProductionLevels(songIndex) ' produzione
+                            Exit Do
+                        End If
+                        songIndex += 1
+                    Loop Until songIndex > 500
+                    PlacementLabel.Content = ScoreHelpers.FormatNumber(chosenPlacement) ' collocazione
                     TotalScore = TotalScore + chosenPlacement
                 ElseIf (TotalScore + chosenPlacement) > placementLimit Then ' sforo
                     ' Over the limit: the slot reverts to the main song, TotalScore is left
@@ -278,8 +284,8 @@ Partial Public NotInheritable Class User_AlbumProduce
             Do ' ciclo di salvataggio dei brani utili nell'array
                 ' Same level test as the slot picker: one of the three levels plus 5 must reach
                 ' anno(0).
-                If RecordStore.SongTitles(songIndex) <> String.Empty And RecordStore.SongPlacements(songIndex) <= maxPlacement And RecordStore.SongGenres(songIndex) = "" Or
-                        (RecordStore.SongGenres(songIndex).ToUpper = genreFilter.ToUpper) Then
+                If RecordStore.SongTitles(songIndex) <> String.Empty And RecordStore.SongPlacements(songIndex) <= maxPlacement And (RecordStore.SongGenres(songIndex) = "" Or
+                        (RecordStore.SongGenres(songIndex).ToUpper = genreFilter.ToUpper)) Then
                     ' controllo di livello molto basso per ogni scelta
                     If RecordStore.SongAuthorLevels(songIndex) + 5 >= anno(0) Or RecordStore.SongProductionLevels(songIndex) + 5 >= anno(0) Or RecordStore.SongPerformerLevels(songIndex) + 5 >= anno(0) Then
                         Dim slot As Integer = 0
@@ -310,9 +316,9 @@ Partial Public NotInheritable Class User_AlbumProduce
                         ElapsedTicks = 0
                 End Select
             Else ' controllo del brano operatore
-                ' As in the slot picker, the result must fall in 0 to candidateCount - 1 to hit a
-                ' filled slot.
-                chosenIndex = ScoreHelpers.RandomBetween(0, candidateCount) ' chosenIndex riporta il brano
+                ' As in the slot picker, the result falls in 0 to candidateCount - 1, a filled
+                ' slot.
+                chosenIndex = ScoreHelpers.RandomBetween(0, candidateCount - 1) ' chosenIndex riporta il brano
                 CurrentItem = candidateTitles(chosenIndex)
                 ElapsedTicks = candidatePlacements(chosenIndex)
             End If
