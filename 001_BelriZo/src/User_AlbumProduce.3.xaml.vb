@@ -6,6 +6,8 @@ Imports System.Globalization
 Partial Public NotInheritable Class User_AlbumProduce
     Inherits UserControl
 
+    Private _artistSharePaid As Boolean
+
     ''' <summary>
     ''' Moves the selected AlbumTitleBox title into the single list when it matches a Queue entry,
     ''' and lowers the count shown on ActionButton4.
@@ -364,12 +366,15 @@ Partial Public NotInheritable Class User_AlbumProduce
                 ' Each artist with a label name whose TheArtistLabel is this label gets AlbumCost
                 ' * ArtistSharePercent / 100. For example, 5000 at 12 percent adds 600. The loop
                 ' includes ArtistCount, so these arrays need ArtistCount + 1 entries. The amount
-                ' is added again on every Loaded event.
-                For x = 0 To RecordStore.ArtistCount
-                    If Not RecordStore.TheLabelName(x) = String.Empty And RecordStore.TheArtistLabel(x) = RecordStore.OwnLabelName(DataFileImporter.IntValueTwo) Then
-                        RecordStore.TheFunds(x) = RecordStore.TheFunds(x) + RecordStore.AlbumCost(DataFileImporter.IntValueTwo) * RecordStore.ArtistSharePercent(x) / 100
-                    End If
-                Next
+                ' is added only on the first Loaded event of this control.
+                If Not _artistSharePaid Then
+                    _artistSharePaid = True
+                    For x = 0 To RecordStore.ArtistCount
+                        If Not RecordStore.TheLabelName(x) = String.Empty And RecordStore.TheArtistLabel(x) = RecordStore.OwnLabelName(DataFileImporter.IntValueTwo) Then
+                            RecordStore.TheFunds(x) = RecordStore.TheFunds(x) + RecordStore.AlbumCost(DataFileImporter.IntValueTwo) * RecordStore.ArtistSharePercent(x) / 100
+                        End If
+                    Next
+                End If
                 SortingArray(0) = RecordStore.OwnComposingLevel(DataFileImporter.IntValueTwo)
                 SortingArray(1) = RecordStore.OwnSongwriterLevel(DataFileImporter.IntValueTwo)
                 SortingArray(2) = RecordStore.OwnVocalsLevel(DataFileImporter.IntValueTwo)
