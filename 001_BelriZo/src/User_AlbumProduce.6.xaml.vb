@@ -316,6 +316,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             RecommendationsPanel.Visibility = Visibility.Visible
             AllItemsPanel.Visibility = Visibility.Collapsed
             SlotPanel.Visibility = Visibility.Collapsed
+            DetailsPanel.Visibility = Visibility.Collapsed
             ExtraPanel.Visibility = Visibility.Collapsed
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
@@ -443,6 +444,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             RecommendationsPanel.Visibility = Visibility.Collapsed
             AllItemsPanel.Visibility = Visibility.Visible
             SlotPanel.Visibility = Visibility.Collapsed
+            DetailsPanel.Visibility = Visibility.Collapsed
             ExtraPanel.Visibility = Visibility.Collapsed
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
