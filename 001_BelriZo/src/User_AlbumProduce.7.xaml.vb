@@ -410,7 +410,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 						GetLabel38.Content = _itemNames(_currentIndex)
 					End If
 
-					If [Step] = 0 Or _currentIndex = _itemCount + 1 Then
+					If [Step] = 0 Or _currentIndex = _itemCount Then
 						GenreComboBox.Visibility = Windows.Visibility.Collapsed
 						ActionButton2.Visibility = Windows.Visibility.Collapsed
 						ActionButton3.Visibility = Windows.Visibility.Collapsed
