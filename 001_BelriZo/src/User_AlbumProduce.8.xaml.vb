@@ -61,7 +61,7 @@ Partial Public NotInheritable Class User_AlbumProduce
                         End If
                         songIndex += 1
                     Loop
-                    If Not Exists Then
+                    If Not Exists AndAlso Not ItemListBox3.Items.Contains(Queue(index)) Then
                         SongsList.Items.Add(Queue(index))
                     End If
                 End If
@@ -350,10 +350,10 @@ Partial Public NotInheritable Class User_AlbumProduce
                     End If
                 Next Count
 
-                ' The fee plus the pending total may equal the first balance but not exceed it, so
-                ' 20000 + 50000 passes against 70000. A name not found in slots 0 to 500 leaves
-                ' Find at 0.
-                If Find + _totalAmount <= BatchProcessor.BalanceTotals(0) Then
+                ' The fee plus the pending total, less any producer fee it replaces, may equal the
+                ' first balance but not exceed it, so 20000 + 50000 passes against 70000. A name
+                ' not found in slots 0 to 500 leaves Find at 0.
+                If Find - ElapsedTicks + _totalAmount <= BatchProcessor.BalanceTotals(0) Then
                     btn = MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2
                     Result = MsgBox(My.Resources.Lab_Aim & CStr(ProducerNameLabel.Content) & My.Resources.Lab_Weight, btn, My.Resources.Mod_MsgTitle_Info)
                     If Result = MsgBoxResult.Yes Then
@@ -436,6 +436,7 @@ Partial Public NotInheritable Class User_AlbumProduce
             Result = MsgBox(My.Resources.Lab_Aim & _currentKey & My.Resources.Mod_Price_300, btn, My.Resources.Mod_MsgTitle_Info)
             If Result = MsgBoxResult.Yes Then
                 CurrentItem = _currentKey
+                _totalAmount -= ElapsedTicks
                 ElapsedTicks = 0
 
                 If CStr(SetLabel04.Content) = String.Empty Then

@@ -310,9 +310,10 @@ Suiv1:
             Confirm = MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2 '--> Afficher un message d'alerte et d'information avec des boutons OUI ou NON et une réponse par défaut sur la deuxième réponse
             Reponse = MsgBox(StringDecoder.GetString(1203304157) & ReadyStatus & StringDecoder.GetString(1203303952), Confirm, StringDecoder.GetString(1203309703))   '--> Afficher le message d'avertissement, enregistrer la réponse
             If Reponse = vbYes Then             '--> Si ..
-                ' Choosing the ready status clears _fourthLongState, the fee held for a producer
-                ' choice. BaseAmount is not changed here.
+                ' Choosing the ready status takes _fourthLongState, the fee held for a producer
+                ' choice, back out of BaseAmount and clears it.
                 Category = ReadyStatus
+                BaseAmount = BaseAmount - _fourthLongState
                 _fourthLongState = 0
                 ' Details are loaded only while GetLabelSlot17 is empty, so a repeat confirmation
                 ' does not reload them.
@@ -372,10 +373,9 @@ Suiv1:
                         Exit For
                     End If
                 Next
-                ' The fee plus BaseAmount must not exceed BalanceTotals(0). BaseAmount still
-                ' includes any producer fee held from an earlier choice, so that old fee is also
-                ' counted in this check.
-                If (Ctrl2 + BaseAmount) <= BatchProcessor.BalanceTotals(0) Then    '--> Si ..
+                ' The fee plus BaseAmount, less any producer fee held from an earlier choice that
+                ' it replaces, must not exceed BalanceTotals(0).
+                If (Ctrl2 - _fourthLongState + BaseAmount) <= BatchProcessor.BalanceTotals(0) Then    '--> Si ..
                     Confirm = MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2 '--> Afficher un message d'alerte et d'information avec des boutons OUI ou NON et une réponse par défaut sur la deuxième réponse
                     Reponse = MsgBox(StringDecoder.GetString(1203304157) & CStr(ProducerNameLabel.Content) & StringDecoder.GetString(1203303952), Confirm, StringDecoder.GetString(1203309703))   '--> Afficher le message d'avertissement, enregistrer la réponse
                     If Reponse = vbYes Then             '--> Si ..
