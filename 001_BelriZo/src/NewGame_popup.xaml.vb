@@ -371,7 +371,7 @@ Partial Public Class frmNewgame_popup
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            Dim tmp As String = SpeedComboBox.Text
+            Dim tmp As String = CStr(SpeedComboBox.SelectedItem)
             If tmp = StringDecoder.GetString(1203347088) Then
                 GameState.toptime = 3000
                 GameState.tmr_decrease = 500

@@ -280,7 +280,13 @@ Partial Public NotInheritable Class User_AlbumRelease
             ' guard skips filtering then, and the Loaded handler runs the filter itself after
             ' setting both selections.
             If IsLoaded = True Then
-                FilterItemsByPriceBand(SetAlbumComboBox6.Text, ReleaseComboBox01.Text)
+                Dispatcher.BeginInvoke(New Action(Sub()
+                                                      Try
+                                                          FilterItemsByPriceBand(SetAlbumComboBox6.Text, ReleaseComboBox01.Text)
+                                                      Catch exFilter As Exception
+                                                          ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + exFilter.Message + StringDecoder.GetString(1203339491) + exFilter.ToString)
+                                                      End Try
+                                                  End Sub), System.Windows.Threading.DispatcherPriority.Background)
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)

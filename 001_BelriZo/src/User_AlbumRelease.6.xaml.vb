@@ -220,7 +220,7 @@ Partial Public NotInheritable Class User_AlbumRelease
             ' SelectionChanged can fire during initialisation before the other controls exist, so
             ' filtering waits until the control is loaded.
             If Me.IsLoaded Then
-                FilterItemsByPriceBand(Me.SetAlbumComboBox6.Text, Me.ReleaseComboBox01.Text)
+                Dispatcher.BeginInvoke(New Action(Sub() FilterItemsByPriceBand(Me.SetAlbumComboBox6.Text, Me.ReleaseComboBox01.Text)), System.Windows.Threading.DispatcherPriority.Background)
             End If
 
         Catch ex As Exception
