@@ -354,7 +354,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                     End If
                 Next
             End If
-            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
+            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
             ' The whole sum is rebuilt on every click, so the order in which formats are
             ' randomized does not matter. A format not yet randomized counts as its last value, 0
             ' at first. Example: Subtotal5 at 10500, Subtotal6 at 3000 and the rest at 0 total
@@ -416,7 +416,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                     End If
                 Next
             End If
-            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
+            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
             Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + cptarget_react)
 
         Catch ex As Exception
@@ -474,7 +474,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                     End If
                 Next
             End If
-            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
+            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
             Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + cptarget_react)
 
         Catch ex As Exception
@@ -533,8 +533,8 @@ Partial Public NotInheritable Class User_AlbumRelease
                     End If
                 Next
             End If
-            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
-            ' Rebuilt in full from all eight subtotals, like the other three randomize handlers,
+            cptarget_react = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
+            ' Rebuilt in full from all nine subtotals, like the other three randomize handlers,
             ' so any of the four buttons leaves the same total for the same stored values.
             Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + cptarget_react)
 

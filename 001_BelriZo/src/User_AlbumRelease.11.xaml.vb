@@ -39,7 +39,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
+                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
                 Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
             End If
         Catch ex As Exception
@@ -75,7 +75,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
+                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
                 Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
             End If
         Catch ex As Exception
@@ -111,7 +111,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
+                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
                 Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
             End If
         Catch ex As Exception
@@ -147,7 +147,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8
+                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
                 Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
             End If
         Catch ex As Exception
