@@ -127,7 +127,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                 ' the even number. For example, a rating of 65 at 45 points gives 65 - 42.25 =
                 ' 22.75, stored as 23. A rating of 5 at 0 to 10 points gives 0.25, stored as 0.
                 ' Points of 91 and up keep the full rating.
-                If _actual_points >= 0 And _actual_points <= 10 Then
+                If _actual_points >= 0 And _actual_points <= 20 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 95) / 100)
                     affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 95) / 100)
                     affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 95) / 100)
@@ -279,46 +279,46 @@ Partial Public NotInheritable Class User_AlbumRelease
                     affect_perc(3) = 100
                 End If
 
-                If _actual_points >= 0 And _actual_points <= 10 Then
+                If _actual_points >= 0 And _actual_points <= 20 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 95) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 95) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 95) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 95) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 95) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 95) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 95) / 100)
                 ElseIf _actual_points >= 21 And _actual_points <= 30 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 90) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 90) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 90) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 90) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 90) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 90) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 90) / 100)
                 ElseIf _actual_points >= 31 And _actual_points <= 40 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 75) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 75) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 75) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 75) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 75) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 75) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 75) / 100)
                 ElseIf _actual_points >= 41 And _actual_points <= 50 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 65) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 65) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 65) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 65) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 65) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 65) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 65) / 100)
                 ElseIf _actual_points >= 51 And _actual_points <= 60 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 55) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 55) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 55) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 55) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 55) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 55) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 55) / 100)
                 ElseIf _actual_points >= 61 And _actual_points <= 70 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 40) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 40) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 40) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 40) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 40) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 40) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 40) / 100)
                 ElseIf _actual_points >= 71 And _actual_points <= 80 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 25) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 25) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 25) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 25) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 25) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 25) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 25) / 100)
                 ElseIf _actual_points >= 81 And _actual_points <= 90 Then
                     affect_perc(0) = affect_perc(0) - ((affect_perc(0) * 10) / 100)
-                    affect_perc(1) = affect_perc(1) - ((affect_perc(0) * 10) / 100)
-                    affect_perc(2) = affect_perc(2) - ((affect_perc(0) * 10) / 100)
-                    affect_perc(3) = affect_perc(3) - ((affect_perc(0) * 10) / 100)
+                    affect_perc(1) = affect_perc(1) - ((affect_perc(1) * 10) / 100)
+                    affect_perc(2) = affect_perc(2) - ((affect_perc(2) * 10) / 100)
+                    affect_perc(3) = affect_perc(3) - ((affect_perc(3) * 10) / 100)
                 ElseIf _actual_points >= 91 Then
                 End If
 

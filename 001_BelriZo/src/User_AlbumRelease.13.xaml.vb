@@ -110,9 +110,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                     popCoeffArray(3) = 100
                 End If
 
-                ' Higher country popularity means a smaller cut. A popularity of 0 to 10 cuts
+                ' Higher country popularity means a smaller cut. A popularity of 0 to 20 cuts
                 ' 95%, 81 to 90 cuts 10%, and 91 or more leaves the ratings untouched.
-                If countryCoeff >= 0 And countryCoeff <= 10 Then
+                If countryCoeff >= 0 And countryCoeff <= 20 Then
                     ' Each rating loses the given percent. The Double result is rounded to the
                     ' nearest whole number, ties to even, when it is stored back in the
                     ' Integer slot, so small ratings can drop to zero. Example: rating 5 at
@@ -271,7 +271,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                 End If
 
                 ' Same cuts as the label path.
-                If countryCoeff >= 0 And countryCoeff <= 10 Then
+                If countryCoeff >= 0 And countryCoeff <= 20 Then
                     popCoeffArray(0) = popCoeffArray(0) - ((popCoeffArray(0) * 95) / 100)
                     popCoeffArray(1) = popCoeffArray(1) - ((popCoeffArray(1) * 95) / 100)
                     popCoeffArray(2) = popCoeffArray(2) - ((popCoeffArray(2) * 95) / 100)

@@ -252,10 +252,10 @@ Partial Public NotInheritable Class User_SingleReleases
                 End If
 
                 ' After the level cut the kept part of each percent is 5 percent at levels 0 to
-                ' 10, 10 at 21 to 30, 25 at 31 to 40, 35 at 41 to 50, 45 at 51 to 60, 60 at 61 to
+                ' 20, 10 at 21 to 30, 25 at 31 to 40, 35 at 41 to 50, 45 at 51 to 60, 60 at 61 to
                 ' 70, 75 at 71 to 80 and 90 at 81 to 90. Levels of 91 and above keep the band
                 ' percent unchanged.
-                If level >= 0 And level <= 10 Then
+                If level >= 0 And level <= 20 Then
                     ' Each level cut keeps what remains after removing the given share, then
                     ' rounds up. The division by 100 is floating point, so the fraction survives
                     ' until Math.Ceiling. A 65 percent band at level 35 gives 65 - 48.75 = 16.25,
@@ -415,7 +415,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
                 ' This is the same level table as mode 1, so a given level gives the same cut in
                 ' both modes.
-                If level >= 0 And level <= 10 Then
+                If level >= 0 And level <= 20 Then
                     percents(0) = Math.Ceiling(percents(0) - (percents(0) * 95) / 100)
                     percents(1) = Math.Ceiling(percents(1) - (percents(1) * 95) / 100)
                     percents(2) = Math.Ceiling(percents(2) - (percents(2) * 95) / 100)

@@ -112,7 +112,7 @@ Partial Public NotInheritable Class User_SingleReleases
                 ' = 0.25, which rounds up to 1; with per = 100 it gives 5. he = 85 with per = 85
                 ' gives 85 - 8.5 = 76.5, which rounds up to 77. An he of 91 or more keeps the
                 ' percentages unchanged.
-                If he >= 0 And he <= 10 Then
+                If he >= 0 And he <= 20 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 95) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 95) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 95) / 100))
@@ -257,7 +257,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
 
                 ' Same cut table as in mode 1, with the same rounding up.
-                If he >= 0 And he <= 10 Then
+                If he >= 0 And he <= 20 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 95) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 95) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 95) / 100))

@@ -100,7 +100,7 @@ Partial Public NotInheritable Class User_SingleReleases
                 ' Each branch keeps (100 - n)% of every band and rounds up, so a small group pays
                 ' least. For example, a band of 65 with 45 members gives Ceiling(65 - 42.25) = 23.
                 ' The empty branch for more than 90 members keeps the full band.
-                If students >= 0 And students <= 10 Then
+                If students >= 0 And students <= 20 Then
                     nfees(0) = Math.Ceiling(nfees(0) - (nfees(0) * 95) / 100)
                     nfees(1) = Math.Ceiling(nfees(1) - (nfees(1) * 95) / 100)
                     nfees(2) = Math.Ceiling(nfees(2) - (nfees(2) * 95) / 100)
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class User_SingleReleases
                     nfees(3) = 100
                 End If
 
-                If students >= 0 And students <= 10 Then
+                If students >= 0 And students <= 20 Then
                     nfees(0) = Math.Ceiling(nfees(0) - (nfees(0) * 95) / 100)
                     nfees(1) = Math.Ceiling(nfees(1) - (nfees(1) * 95) / 100)
                     nfees(2) = Math.Ceiling(nfees(2) - (nfees(2) * 95) / 100)
