@@ -103,7 +103,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
                 ' Preproduction Remainder Operation
                 '---------------------------------------------------------------------------------------------------------------------------------------------
-                If Remainder >= 0 And Remainder <= 10 Then
+                If Remainder >= 0 And Remainder <= 20 Then
                     ' The subtraction keeps a fraction of each percentage; 95 percent off leaves 5
                     ' percent. "/" is floating-point division and the result is stored in an
                     ' Integer, so it is rounded half to even. For example 10 gives 0.5 and becomes
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
                 ' Preproduction Remainder Operation
                 '---------------------------------------------------------------------------------------------------------------------------------------------
-                If Remainder >= 0 And Remainder <= 10 Then
+                If Remainder >= 0 And Remainder <= 20 Then
                     PreProductionCol(0) = PreProductionCol(0) - (PreProductionCol(0) * (75 + 20) / 100)
                     PreProductionCol(1) = PreProductionCol(1) - (PreProductionCol(1) * (75 + 20) / 100)
                     PreProductionCol(2) = PreProductionCol(2) - (PreProductionCol(2) * (75 + 20) / 100)
