@@ -177,7 +177,11 @@ Partial Public Class User_AlbumRelease
             txtbox_totaldays.Text = StringResources.GetString(1203363732)
             _pendingLevel = 0
         Else
-            _pendingLevel = CLng(txtbox_totaldays.Text)
+            Try
+                _pendingLevel = CLng(txtbox_totaldays.Text)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -217,7 +221,11 @@ Partial Public Class User_AlbumRelease
                 End If
             End If
         Else
-            BaseReward = CLng(txtbox_deadline.Text)
+            Try
+                BaseReward = CLng(txtbox_deadline.Text)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -355,7 +363,11 @@ Partial Public Class User_AlbumRelease
                 End If
             End If
         Else
-            BonusReward = CLng(txtbox_performer2RoyaltyPrice.Text)
+            Try
+                BonusReward = CLng(txtbox_performer2RoyaltyPrice.Text)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -476,7 +488,11 @@ Partial Public Class User_AlbumRelease
                 End If
             End If
         Else
-            PrizeTotal = CLng(txtbox_mixingMasteringPrice.Text)
+            Try
+                PrizeTotal = CLng(txtbox_mixingMasteringPrice.Text)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -595,8 +611,12 @@ Partial Public Class User_AlbumRelease
             FirstQuantity = 0
             fes.Value = 0
         Else
-            FirstQuantity = CLng(cbx_selfes.Text)
-            fes.Value = CDbl(FirstQuantity)
+            Try
+                FirstQuantity = CLng(cbx_selfes.Text)
+                fes.Value = CDbl(FirstQuantity)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 

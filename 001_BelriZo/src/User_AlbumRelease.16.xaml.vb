@@ -50,10 +50,14 @@ Partial Public NotInheritable Class User_AlbumRelease
             AlbumSlider2.Value = 0
         Else
             ' The box text is converted implicitly to Long using the culture set above.
-            SecondQuantity = AlbumTextBox3.Text
-            ' A Slider coerces Value into its Minimum..Maximum range, so the slider can show a
-            ' different number than the box and the field.
-            AlbumSlider2.Value = SecondQuantity
+            Try
+                SecondQuantity = AlbumTextBox3.Text
+                ' A Slider coerces Value into its Minimum..Maximum range, so the slider can show a
+                ' different number than the box and the field.
+                AlbumSlider2.Value = SecondQuantity
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -83,8 +87,12 @@ Partial Public NotInheritable Class User_AlbumRelease
             ThirdQuantity = 0
             AlbumSlider3.Value = 0
         Else
-            ThirdQuantity = AlbumTextBox4.Text
-            AlbumSlider3.Value = ThirdQuantity
+            Try
+                ThirdQuantity = AlbumTextBox4.Text
+                AlbumSlider3.Value = ThirdQuantity
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -113,8 +121,12 @@ Partial Public NotInheritable Class User_AlbumRelease
             FourthQuantity = 0
             AlbumSlider4.Value = 0
         Else
-            FourthQuantity = AlbumTextBox5.Text
-            AlbumSlider4.Value = FourthQuantity
+            Try
+                FourthQuantity = AlbumTextBox5.Text
+                AlbumSlider4.Value = FourthQuantity
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 

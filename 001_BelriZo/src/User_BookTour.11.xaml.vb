@@ -241,7 +241,11 @@ Partial Public NotInheritable Class User_BookTour
             TextBoxControl62.Text = StringDecoder.GetString(1203363732)
             DiscountTotal = 0
         Else
-            DiscountTotal = TextBoxControl62.Text
+            Try
+                DiscountTotal = TextBoxControl62.Text
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -269,7 +273,11 @@ Partial Public NotInheritable Class User_BookTour
             TextBoxControl58.Text = StringDecoder.GetString(1203363732)
             DiscountAmount = 0
         Else
-            DiscountAmount = TextBoxControl58.Text
+            Try
+                DiscountAmount = TextBoxControl58.Text
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -294,7 +302,11 @@ Partial Public NotInheritable Class User_BookTour
             SetNewsBudgetTextBox.Text = StringDecoder.GetString(1203363732)
             PenaltyTotal = 0
         Else
-            PenaltyTotal = SetNewsBudgetTextBox.Text
+            Try
+                PenaltyTotal = SetNewsBudgetTextBox.Text
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -319,7 +331,11 @@ Partial Public NotInheritable Class User_BookTour
             TextBoxControl66.Text = StringDecoder.GetString(1203363732)
             AdjustmentTotal = 0
         Else
-            AdjustmentTotal = TextBoxControl66.Text
+            Try
+                AdjustmentTotal = TextBoxControl66.Text
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 

@@ -530,8 +530,12 @@ Partial Public NotInheritable Class User_SingleReleases
             Quantity = 0
         Else
             ' CLng parses with the culture set above. CInt then throws OverflowException for a
-            ' value outside the Integer range, and this handler has no Try to catch it.
-            Quantity = CInt(CLng(InputTextBox.Text))
+            ' value outside the Integer range; text that can't be read leaves Quantity as it was.
+            Try
+                Quantity = CInt(CLng(InputTextBox.Text))
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 

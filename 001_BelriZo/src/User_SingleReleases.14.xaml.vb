@@ -32,9 +32,11 @@ Partial Public NotInheritable Class User_SingleReleases
                 End If
             End If
         Else
-            ' The conversion sits outside any Try, so text that CLng cannot convert raises out of
-            ' this handler instead of being logged.
-            BasePrice2 = CLng(SetTextBox13.Text)
+            Try
+                BasePrice2 = CLng(SetTextBox13.Text)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -162,7 +164,11 @@ Partial Public NotInheritable Class User_SingleReleases
                 End If
             End If
         Else
-            FeeB = CLng(SetTextBox17.Text)
+            Try
+                FeeB = CLng(SetTextBox17.Text)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -268,7 +274,11 @@ Partial Public NotInheritable Class User_SingleReleases
                 End If
             End If
         Else
-            Fee = CLng(SetTextBox09.Text)
+            Try
+                Fee = CLng(SetTextBox09.Text)
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -368,8 +378,12 @@ Partial Public NotInheritable Class User_SingleReleases
         Else
             ' Value is set to the converted amount so the control's own value matches the field
             ' the step buttons use.
-            CostA = CLng(RawStakeOneUpDown.Text)
-            RawStakeOneUpDown.Value = CostA
+            Try
+                CostA = CLng(RawStakeOneUpDown.Text)
+                RawStakeOneUpDown.Value = CostA
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -398,8 +412,12 @@ Partial Public NotInheritable Class User_SingleReleases
             CostB = 0
             RawStakeTwoUpDown.Value = 0
         Else
-            CostB = CLng(RawStakeTwoUpDown.Text)
-            RawStakeTwoUpDown.Value = CostB
+            Try
+                CostB = CLng(RawStakeTwoUpDown.Text)
+                RawStakeTwoUpDown.Value = CostB
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -422,8 +440,12 @@ Partial Public NotInheritable Class User_SingleReleases
             CostC = 0
             RawStakeThreeUpDown.Value = 0
         Else
-            CostC = CLng(RawStakeThreeUpDown.Text)
-            RawStakeThreeUpDown.Value = CostC
+            Try
+                CostC = CLng(RawStakeThreeUpDown.Text)
+                RawStakeThreeUpDown.Value = CostC
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
@@ -446,8 +468,12 @@ Partial Public NotInheritable Class User_SingleReleases
             CostD = 0
             RawStakeFourUpDown.Value = 0
         Else
-            CostD = CLng(RawStakeFourUpDown.Text)
-            RawStakeFourUpDown.Value = CostD
+            Try
+                CostD = CLng(RawStakeFourUpDown.Text)
+                RawStakeFourUpDown.Value = CostD
+            Catch ex As InvalidCastException
+            Catch ex As OverflowException
+            End Try
         End If
     End Sub
 
