@@ -307,9 +307,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         artSum = artSum + RecordStore.ArtistStyle(DataFileImporter.IntValueSix, index)
                         sSum = sSum + RecordStore.ArtistProfessionalism(DataFileImporter.IntValueSix, index)
                         realArtistSum = realArtistSum + RecordStore.ArtistGeneral(DataFileImporter.IntValueSix, index)
-                        ' Count ends as one past the highest filled slot. The averages below equal
-                        ' true averages only when the filled slots start at 0 with no gaps.
-                        Count = index + 1
+                        ' Count ends as the number of filled slots, so gaps in the table do not
+                        ' change the averages below.
+                        Count = Count + 1
                     End If
                 Next
 
@@ -423,10 +423,10 @@ Partial Public NotInheritable Class User_AlbumRelease
                         promoteOut = promoteOut + 600000
                 End Select
 
-                ' "/" here is Double division, so the average can be fractional. A value such as
-                ' 10.5 lies between two Case ranges, matches neither, and leaves rArt at 0. With
+                ' "/" here is Double division, so the average can be fractional. It is rounded
+                ' down to a whole number so that it always falls in one Case range. With
                 ' no named artist, Count stays 0, 0/0 gives NaN, and no Case matches.
-                Select Case (artSum / Count)
+                Select Case Math.Floor(artSum / Count)
                     Case 0 To 10
                         rArt = 22
                     Case 11 To 20
@@ -450,7 +450,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                 End Select
 
                 ' Adds the professionalism share of the cut, up to 25 points.
-                Select Case (sSum / Count)
+                Select Case Math.Floor(sSum / Count)
                     Case 0 To 10
                         rArt = rArt + 25
                     Case 11 To 20
@@ -474,7 +474,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                 End Select
 
                 ' Adds the general-rating share of the cut, up to 10 points.
-                Select Case (realArtistSum / Count)
+                Select Case Math.Floor(realArtistSum / Count)
                     Case 0 To 10
                         rArt = rArt + 10
                     Case 11 To 20

@@ -50,10 +50,9 @@ Partial Public NotInheritable Class User_SingleReleases
                         it = it + RecordStore.amh(DataFileImporter.IntValueSix, xout)
                         sr = sr + RecordStore.ami(DataFileImporter.IntValueSix, xout)
                         iv = iv + RecordStore.amj(DataFileImporter.IntValueSix, xout)
-                        ' t ends as the index of the last filled slot plus one, not the number of
-                        ' filled slots. With slots 0 and 3 filled, t is 4, and the empty slots in
-                        ' between still count in the averages below.
-                        t = xout + 1
+                        ' t ends as the number of filled slots, so gaps in the table do not
+                        ' change the averages below.
+                        t = t + 1
                     End If
                 Next
                 ' Any IntValueThree other than 1 or 2 leaves all four stats at 0. That gives the
@@ -165,10 +164,10 @@ Partial Public NotInheritable Class User_SingleReleases
                 End Select
 
                 ' The / operator on two Integers gives a Double, so averages like 10.5 are
-                ' possible. A value strictly between two bands, such as 10.5, matches no Case and
-                ' adds nothing. If no slot was filled, t is 0 and 0 / 0 gives NaN instead of an
-                ' error. NaN matches no band here or in the two blocks below, so the cut stays 0.
-                Select Case (it / t)
+                ' possible. It is rounded down so that it always falls in one band. If no slot was
+                ' filled, t is 0 and 0 / 0 gives NaN instead of an error. NaN matches no band here
+                ' or in the two blocks below, so the cut stays 0.
+                Select Case Math.Floor(it / t)
                     Case 0 To 10
                         distinct = 22
                     Case 11 To 20
@@ -193,7 +192,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
                 ' This adds to the percentage started above. The cut is largest when all three
                 ' averages are 10 or lower: 22 + 25 + 10 = 57 percent.
-                Select Case (sr / t)
+                Select Case Math.Floor(sr / t)
                     Case 0 To 10
                         distinct = distinct + 25
                     Case 11 To 20
@@ -216,7 +215,7 @@ Partial Public NotInheritable Class User_SingleReleases
                         distinct = distinct + 0
                 End Select
 
-                Select Case (iv / t)
+                Select Case Math.Floor(iv / t)
                     Case 0 To 10
                         distinct = distinct + 10
                     Case 11 To 20
