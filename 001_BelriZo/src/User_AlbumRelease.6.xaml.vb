@@ -120,17 +120,25 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Try
 
+            'Resets the general total.
+            BaseAmount = 0
+
             If Me.SetAlbumCheckBox1.IsChecked = True Then
 
-                'Sets the general total to an amount of "750,000".
-                BaseAmount = 750000
-
-            ElseIf Me.SetAlbumCheckBox1.IsChecked = False Then
-
-                'Sets the general total to an amount of "750,000".
-                BaseAmount = 750000
+                'Adds to the general total an amount of "750,000".
+                BaseAmount += 750000
 
             End If
+
+            'Adds the base of the selected recording type.
+            Select Case Me.SetAlbumListBox1.SelectedIndex
+                Case Is = 0
+                    BaseAmount += 250000
+                Case Is = 1
+                    BaseAmount += 100000
+                Case Is = 2
+                    BaseAmount += 20000
+            End Select
 
             'Shows the general total.
             Me.SetArtBudgetLabel.Content = ScoreHelpers.FormatNumber(BaseAmount)
