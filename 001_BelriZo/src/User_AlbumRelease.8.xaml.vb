@@ -370,8 +370,8 @@ Partial Public NotInheritable Class User_AlbumRelease
 
             ' Both sides of And are evaluated, so all four selections are read even when the first
             ' test already fails. The same message is shown whichever pair fails.
-            If GetAlbumButton2.SelectedItem IsNot String.Empty And GetAlbumButton3.SelectedItem IsNot String.Empty Then
-                If GetAlbumButton4.SelectedItem IsNot String.Empty And SelectArtist.SelectedItem IsNot String.Empty Then
+            If GetAlbumButton2.SelectedItem IsNot Nothing And GetAlbumButton3.SelectedItem IsNot Nothing Then
+                If GetAlbumButton4.SelectedItem IsNot Nothing And SelectArtist.SelectedItem IsNot String.Empty Then
                     Canvas1.Visibility = Windows.Visibility.Collapsed
                     Canvas22.Visibility = Windows.Visibility.Collapsed
                     GetAlbumButton1.Visibility = Windows.Visibility.Collapsed
