@@ -144,7 +144,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                                     RecordStore.ArtistUnderContract(_selectedIndex) = False
 
 
-                                    If RecordStore.ArtistContractReleasesLeft(_selectedIndex) = 1 Then
+                                    If RecordStore.ArtistContractReleasesLeft(_selectedIndex) = 0 Then
                                         messagetext = String.Concat(StringDecoder.GetString(1203304602), RecordStore.ArtistFirstNames(_selectedIndex), StringDecoder.GetString(1203339491), RecordStore.ArtistLastNames(_selectedIndex), StringDecoder.GetString(1203304629))
                                         SessionTables.AddNotification(1, _selectedIndex, String.Concat(RecordStore.ArtistFirstNames(_selectedIndex), StringDecoder.GetString(1203339491), RecordStore.ArtistLastNames(_selectedIndex), StringDecoder.GetString(1203304837)), messagetext, StringDecoder.GetString(1203342215), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203342227), False, String.Empty, String.Empty)
                                     End If
@@ -182,7 +182,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                                     Next
 
 
-                                    If RecordStore.LabelContractReleasesLeft(_selectedIndex) = 1 Then
+                                    If RecordStore.LabelContractReleasesLeft(_selectedIndex) = 0 Then
 
 
                                         messagetext = String.Concat(StringDecoder.GetString(1203304602), RecordStore.LabelNames(_selectedIndex), StringDecoder.GetString(1203305163))
