@@ -250,26 +250,42 @@ Partial Public Class User_AwardsFestivals
                     lblAward_TY_AP_List.Content = "Decided by: Public"
                     C = 0
                     Do Until C = 1001 'Seek for this year in CHOICE
-                        If C_A(C) Is lAwards_thisyear.SelectedItem And C_AY(C) = CInt(ThisYear.ToString("yyyy")) Then
+                        If C_A(C) = CStr(lAwards_thisyear.SelectedItem) And C_AY(C) = CInt(ThisYear.ToString("yyyy")) Then
                             A = 0
                             Do Until A = 10
                                 If C_Other(C, A) <> String.Empty Then
-                                    If lblAward_TY_AP_Nominee1.Content Is Nothing Then
+                                    If CStr(lblAward_TY_AP_Nominee1.Content) = String.Empty Then
                                         lblAward_TY_AP_Nominee1.Content = C_Other(C, A)
-                                    ElseIf lblAward_TY_AP_Nominee2.Content Is Nothing Then
+                                    ElseIf CStr(lblAward_TY_AP_Nominee2.Content) = String.Empty Then
                                         lblAward_TY_AP_Nominee2.Content = C_Other(C, A)
-                                    ElseIf lblAward_TY_AP_Nominee3.Content Is Nothing Then
+                                    ElseIf CStr(lblAward_TY_AP_Nominee3.Content) = String.Empty Then
                                         lblAward_TY_AP_Nominee3.Content = C_Other(C, A)
-                                    ElseIf lblAward_TY_AP_Nominee4.Content Is Nothing Then
+                                    ElseIf CStr(lblAward_TY_AP_Nominee4.Content) = String.Empty Then
                                         lblAward_TY_AP_Nominee4.Content = C_Other(C, A)
-                                    ElseIf lblAward_TY_AP_Nominee5.Content Is Nothing Then
+                                    ElseIf CStr(lblAward_TY_AP_Nominee5.Content) = String.Empty Then
                                         lblAward_TY_AP_Nominee5.Content = C_Other(C, A)
                                     End If
                                 End If
                                 A = A + 1
                             Loop
-                            If C_Other(C, lAward_TY_Awards.SelectedIndex) <> String.Empty Then
-                                lblAward_TY_AP_Nominee1.Content = C_Other(C, lAward_TY_Awards.SelectedIndex)
+                            A = 0
+                            Do Until A = 21 'Find Award_TY ID
+                                If A_name(A) Is lAwards_thisyear.SelectedItem Then
+                                    Ac = A
+                                    Exit Do
+                                End If
+                                A = A + 1
+                            Loop
+                            A = 0
+                            Do Until A = 10 'Find first grouped category slot
+                                If A_NA(Ac, A) <> 999 AndAlso A_Fest(A_NA(Ac, A)) = 2 Then
+                                    Fc = A
+                                    Exit Do
+                                End If
+                                A = A + 1
+                            Loop
+                            If C_Other(C, Fc) <> String.Empty Then
+                                lblAward_TY_AP_Nominee1.Content = C_Other(C, Fc)
                             End If
                             Exit Do
                         End If
@@ -430,15 +446,15 @@ Partial Public Class User_AwardsFestivals
                             A = 0
                             Do Until A = 10
                                 If C_Other(C, A) <> String.Empty Then
-                                    If lAward_LY_NomList1.Content Is Nothing Then
+                                    If CStr(lAward_LY_NomList1.Content) = String.Empty Then
                                         lAward_LY_NomList1.Content = C_Other(C, A)
-                                    ElseIf lAward_LY_NomList2.Content Is Nothing Then
+                                    ElseIf CStr(lAward_LY_NomList2.Content) = String.Empty Then
                                         lAward_LY_NomList2.Content = C_Other(C, A)
-                                    ElseIf lAward_LY_NomList3.Content Is Nothing Then
+                                    ElseIf CStr(lAward_LY_NomList3.Content) = String.Empty Then
                                         lAward_LY_NomList3.Content = C_Other(C, A)
-                                    ElseIf lAward_LY_NomList4.Content Is Nothing Then
+                                    ElseIf CStr(lAward_LY_NomList4.Content) = String.Empty Then
                                         lAward_LY_NomList4.Content = C_Other(C, A)
-                                    ElseIf lAward_LY_NomList5.Content Is Nothing Then
+                                    ElseIf CStr(lAward_LY_NomList5.Content) = String.Empty Then
                                         lAward_LY_NomList5.Content = C_Other(C, A)
                                     End If
                                 End If
@@ -587,6 +603,7 @@ Partial Public Class User_AwardsFestivals
             cThisYearsFestivals.Visibility = System.Windows.Visibility.Hidden
             cLastYearsFestivals.Visibility = System.Windows.Visibility.Hidden
             cAwards_thisyear.Visibility = System.Windows.Visibility.Visible
+            cAwards_lastyear.Visibility = System.Windows.Visibility.Hidden
         Catch ex As Exception
             Log("An error occurred in User_AwardsFestivals user control. Error message : " & ex.Message & " " & ex.ToString)
         Finally
