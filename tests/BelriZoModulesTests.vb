@@ -78,6 +78,7 @@ Public Class BelriZoModulesTests
         BatchProcessor.History01(2, 0) = 700 : BatchProcessor.History01(2, 1) = 5 : BatchProcessor.History01(2, 2) = 900
         BatchProcessor.CostLedger(2, 0) = 300 : BatchProcessor.CostLedger(2, 1) = 0
         BatchProcessor.GrandTotals(2, 0) = 1000 : BatchProcessor.GrandTotals(2, 2) = 1000
+        BatchProcessor.History12(2, 0) = 400 : BatchProcessor.ClearingCredits(2, 0) = 250
 
         BatchProcessor.ProcessDailyLedgers()
 
@@ -85,6 +86,9 @@ Public Class BelriZoModulesTests
         Assert.Equal(0L, BatchProcessor.History01(2, 0))
         Assert.Equal(300L, BatchProcessor.CostLedger(2, 1))
         Assert.Equal(1000L, BatchProcessor.GrandTotals(2, 1))
+        ' Each ledger rolls once, so no previous period is overwritten by the zeroed column.
+        Assert.Equal(400L, BatchProcessor.History12(2, 1))
+        Assert.Equal(250L, BatchProcessor.ClearingCredits(2, 1))
         ' Column 2 is the running total and stays.
         Assert.Equal(900L, BatchProcessor.History01(2, 2))
     End Sub
