@@ -117,6 +117,24 @@ Public Class BelriZoModulesTests
         Assert.Equal(0L, BatchProcessor.BalanceTotals(4))
     End Sub
 
+    <Fact>
+    Public Sub UsageDrawsTheSecondCreditOnlyForWhatTheFirstLeaves()
+        RecordStore.MaxIndex = 40
+        BatchProcessor.AccountCodes(6) = "U6"
+        ' 500 against credits of 300 and 100 leaves 100 owed, both credits used up.
+        RecordStore.wg(7) = True : RecordStore.wh(7) = "U6" : RecordStore.wj(7) = 300 : RecordStore.wi(7) = "U6" : RecordStore.wk(7) = 100
+        Assert.Equal(100L, BatchProcessor.ApplyUsage(1, 7, 500))
+        Assert.Equal(String.Empty, RecordStore.wi(7))
+        ' 100 against a credit of 300 is covered there; the second credit stays.
+        RecordStore.wh(7) = "U6" : RecordStore.wj(7) = 300 : RecordStore.wi(7) = "U6" : RecordStore.wk(7) = 50
+        Assert.Equal(0L, BatchProcessor.ApplyUsage(1, 7, 100))
+        Assert.Equal(200L, RecordStore.wj(7))
+        Assert.Equal(50L, RecordStore.wk(7))
+        ' The posting kind settles the same way.
+        RecordStore.aax(7) = True : RecordStore.aay(7) = "U6" : RecordStore.abb(7) = 300 : RecordStore.aaz(7) = "U6" : RecordStore.aba(7) = 100
+        Assert.Equal(100L, BatchProcessor.ApplyUsage(2, 7, 500))
+    End Sub
+
     <Theory>
     <InlineData(1500000L, 64)>
     <InlineData(-1500000L, 45)>
