@@ -71,6 +71,26 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub NewGameGivesAnUnnamedPlayerTheOnlyFreeProfile()
+        ' RefreshAssignments: a player without a name takes an unclaimed generated name.
+        RecordStore.MaxIndex = 40
+        For i As Integer = 1 To 40
+            BatchProcessor.PrimaryNames(i) = "Named" & i
+        Next
+        BatchProcessor.PrimaryNames(5) = String.Empty : BatchProcessor.AccountCodes(5) = "N5"
+        Array.Clear(BatchProcessor.GeneratedNames, 0, BatchProcessor.GeneratedNames.Length)
+        Array.Clear(BatchProcessor.Claims, 0, BatchProcessor.Claims.Length)
+        BatchProcessor.GeneratedNames(1) = "Ann Lee"
+
+        BatchProcessor.RefreshAssignments()
+
+        Assert.Equal("Ann Lee", BatchProcessor.PrimaryNames(5))
+        Assert.Equal("Ann Lee", BatchProcessor.CurrentNames(5))
+        Assert.Equal("N5", BatchProcessor.Claims(1))
+        Assert.Null(BatchProcessor.Claims(2))
+    End Sub
+
+    <Fact>
     Public Sub TurnRollsEachLedgerIntoThePreviousPeriod()
         RecordStore.MaxIndex = 40
         RecordStore.Now2 = #8/1/2011#
