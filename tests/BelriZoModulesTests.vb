@@ -174,6 +174,19 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub MarketEventShrinksALargePopulationAndKeepsTheRecruitPoolAtZero()
+        ' Seed 13 draws the event (3), the shrinking direction (2) and 23 percent.
+        SeedRandom(13)
+        RecordStore.datacountry_Population = 1000000000
+        RecordStore.datacountry_RecruitPool = 0
+
+        GameEngine.ApplyMarketEvent()
+
+        Assert.Equal(770000000.0, RecordStore.datacountry_Population)
+        Assert.Equal(0.0, RecordStore.datacountry_RecruitPool)
+    End Sub
+
+    <Fact>
     Public Sub ReleaseRateIsBandedOnTheHighestOfTheFourScores()
         ' GetRate sorts the person's four scores with the reverse comparer and bands the first.
         RecordStore.vi(5) = 30 : RecordStore.vj(5) = 85 : RecordStore.vl(5) = 50 : RecordStore.vk(5) = 10
