@@ -187,6 +187,19 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub PayoutScoreFallsForHighRatingsAndRisesForLowOnes()
+        ' ApplyScoreTotals mode 2 (a payout's closing day): the owner of row 7 is staff row 3.
+        ' Seed 1 draws 6 off for 95, 4 on for 5, 2 off for 40 and 9 on for 5: 50 - 6 + 4 - 2 + 9.
+        SeedRandom(1)
+        RecordStore.zf(3) = "Owner Z" : RecordStore.aib(7) = "Owner Z" : RecordStore.aaa(3) = 50
+        RecordStore.akm(7) = 95 : RecordStore.aki(7) = 5 : RecordStore.akq(7) = 40 : RecordStore.aku(7) = 5
+
+        ScoreHelpers.ApplyScoreTotals(7, 2)
+
+        Assert.Equal(55, RecordStore.aaa(3))
+    End Sub
+
+    <Fact>
     Public Sub ReleaseRateIsBandedOnTheHighestOfTheFourScores()
         ' GetRate sorts the person's four scores with the reverse comparer and bands the first.
         RecordStore.vi(5) = 30 : RecordStore.vj(5) = 85 : RecordStore.vl(5) = 50 : RecordStore.vk(5) = 10
