@@ -91,6 +91,16 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub NewGameDrawsLowRatedPeoplesValuesFromTheLowestTier()
+        ' A person whose four ratings average 0 to 10 is in tier 0 (InitializeTiers): a Moderate
+        ' value lies between 5,000 and 50,000; tier 1 starts at 60,000.
+        SeedRandom(8)
+        DataSeeder.InitializeTiers()
+        Dim value As Long = DataSeeder.ComputeTierValue(2, 0, "Moderate", 5, 8, 6, 4)
+        Assert.InRange(value, 5000L, 50000L)
+    End Sub
+
+    <Fact>
     Public Sub TurnRollsEachLedgerIntoThePreviousPeriod()
         RecordStore.MaxIndex = 40
         RecordStore.Now2 = #8/1/2011#
