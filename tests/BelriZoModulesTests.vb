@@ -101,6 +101,23 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub WorldLoadKeepsTheProfilesWhenNoSlotIsFree()
+        ' GenerateRecords, run after the world file's profiles are loaded, fills the free slots
+        ' from 1 to 250; with none free the loaded profiles stay, slot 0 too.
+        SeedRandom(4)
+        BatchProcessor.HelperStoryTypes()
+        For i As Integer = 0 To 250
+            BatchProcessor.GeneratedNames(i) = "Loaded " & i
+        Next
+
+        DataSeeder.GenerateRecords()
+
+        Assert.Equal("Loaded 0", BatchProcessor.GeneratedNames(0))
+        Assert.Equal("Loaded 250", BatchProcessor.GeneratedNames(250))
+        Array.Clear(BatchProcessor.GeneratedNames, 0, BatchProcessor.GeneratedNames.Length)
+    End Sub
+
+    <Fact>
     Public Sub TurnRollsEachLedgerIntoThePreviousPeriod()
         RecordStore.MaxIndex = 40
         RecordStore.Now2 = #8/1/2011#
