@@ -233,4 +233,44 @@ Public Class BelriZoModulesTests
         Assert.Equal(1.29, BatchProcessor.GetRate(1, 5))
     End Sub
 
+    ''' <summary>An option record as BuildRecords and BuildRecords2 write it: 309 "^" fields.</summary>
+    Private Shared Function OptionRecord(ByVal firstName As String, ByVal lastName As String) As String
+        Dim fields As String() = Enumerable.Repeat("50", 309).ToArray()
+        fields(0) = firstName : fields(2) = lastName : fields(4) = "2011-07-01" : fields(308) = "Co"
+        Return String.Join("^", fields)
+    End Function
+
+    <Fact>
+    Public Sub SimulationRoundDropsOneOfTwoTeamsWhoseRecordsFollowTheSoloRecords()
+        ' Week 8's round between two teams. BuildRecords2 stores group members after the nine
+        ' solo and three company records, so their option records sit at Options(12) and (13).
+        ' A team is named by fields 0 and 2 joined by a hidden separator (empty here). Their
+        ' grades are hidden text too, so each period scores only the baseline of 5 to 10: both
+        ' teams end with a negative PM and weight.
+        SeedRandom(8)
+        Array.Clear(RecordBuilder.Categories, 0, RecordBuilder.Categories.Length)
+        Array.Clear(RecordBuilder.Labels, 0, RecordBuilder.Labels.Length)
+        Array.Clear(RecordBuilder.Options, 0, RecordBuilder.Options.Length)
+        Array.Clear(RecordBuilder.LocalEntries, 0, RecordBuilder.LocalEntries.Length)
+        Array.Clear(RecordBuilder.ActiveKeys, 0, RecordBuilder.ActiveKeys.Length)
+        Array.Clear(RecordBuilder.PageNameList, 0, RecordBuilder.PageNameList.Length)
+        Array.Clear(RecordBuilder.PageFlagsB, 0, RecordBuilder.PageFlagsB.Length)
+        Array.Clear(RecordBuilder.QuarterWeights, 0, RecordBuilder.QuarterWeights.Length)
+        Array.Clear(RecordBuilder.DraftNames, 0, RecordBuilder.DraftNames.Length)
+        ' Two songs of one category for the teams to draw.
+        RecordBuilder.Categories(0) = "Pop" : RecordBuilder.Labels(0, 0) = "Cover" : RecordBuilder.Labels(0, 1) = "Ballad"
+        RecordBuilder.Options(12) = OptionRecord("Ann", "Lee")
+        RecordBuilder.Options(13) = OptionRecord("Bo", "Kim")
+        RecordBuilder.PageNameList(0) = "AnnLee" : RecordBuilder.PageNameList(1) = "BoKim"
+
+        RecordBuilder.RunSimulation()
+
+        ' No category is active, so the round is a tie and the team with the lower final weight
+        ' is flagged; the other one is drafted.
+        Assert.Equal(1, RecordBuilder.PageFlagsB.Count(Function(flag) flag))
+        Dim dropped As Integer = If(RecordBuilder.PageFlagsB(0), 0, 1)
+        Assert.True(RecordBuilder.QuarterWeights(dropped) < RecordBuilder.QuarterWeights(1 - dropped))
+        Assert.Equal(RecordBuilder.PageNameList(1 - dropped), RecordBuilder.DraftNames(0))
+    End Sub
+
 End Class
