@@ -273,4 +273,51 @@ Public Class BelriZoModulesTests
         Assert.Equal(RecordBuilder.PageNameList(1 - dropped), RecordBuilder.DraftNames(0))
     End Sub
 
+    ''' <summary>No current page, no active slot, and empty market and wish tables.</summary>
+    Private Shared Sub ClearPageTables()
+        RecordBuilder.CurrentPageId = String.Empty
+        Array.Clear(RecordBuilder.ActiveKeys, 0, RecordBuilder.ActiveKeys.Length)
+        Array.Clear(RecordStore.MarketNames, 0, RecordStore.MarketNames.Length)
+        Array.Clear(RecordStore.MarketExcluded, 0, RecordStore.MarketExcluded.Length)
+        Array.Clear(RecordStore.MarketPrices, 0, RecordStore.MarketPrices.Length)
+        Array.Clear(RecordStore.WishNames, 0, RecordStore.WishNames.Length)
+        Array.Clear(RecordStore.WishActive, 0, RecordStore.WishActive.Length)
+    End Sub
+
+    <Fact>
+    Public Sub PageSearchPricesATopLevelMarketEntryInTheTopBand()
+        ' The page search takes the one market entry of the traded category whose level meets the
+        ' minimum, and prices it from the average of its four levels: 95 is the top band. Its code
+        ' is hidden text (empty here), which IsSpecialCode accepts.
+        SeedRandom(5)
+        ClearPageTables()
+        RecordStore.TradeMode = "Location"
+        RecordStore.MarketNames(0) = "Abbey Road" : RecordStore.MarketSuffixes(0) = "London"
+        RecordStore.MarketCategories(0) = "Location" : RecordStore.MarketTypes(0) = "Studio"
+        RecordStore.MarketLevelA(0) = 95 : RecordStore.MarketLevelB(0) = 95 : RecordStore.MarketLevelC(0) = 95 : RecordStore.MarketLevelD(0) = 95
+        RecordStore.MarketSubLevels(0) = 0 : RecordStore.MarketMinorLevels(0) = 0
+
+        RecordBuilder.RefreshPages(85)
+
+        Assert.Equal("Abbey Road, London", RecordBuilder.CurrentPageId)
+        Assert.Equal(750000L, RecordStore.MarketPrices(0))
+    End Sub
+
+    <Fact>
+    Public Sub PageSearchTakesATaggedWishAsTheCurrentPage()
+        ' With no market entry in reach, the page search takes the wish that carries the page tag
+        ' (hidden text, empty here, as are the wish's tags) and marks that wish active.
+        SeedRandom(5)
+        ClearPageTables()
+        RecordStore.TradeMode = "Location"
+        RecordStore.WishNames(0) = "Gold Disc" : RecordStore.WishStatus(0) = String.Empty : RecordStore.WishDisabled(0) = False
+        RecordStore.WishLevelA(0) = 60 : RecordStore.WishLevelB(0) = 60 : RecordStore.WishLevelC(0) = 60 : RecordStore.WishLevelD(0) = 60
+
+        RecordBuilder.RefreshPages(85)
+
+        Assert.Equal("Gold Disc", RecordBuilder.CurrentPageId)
+        Assert.True(RecordStore.WishActive(0))
+        Assert.Equal(RecordBuilder.CurrentPageTicks, RecordStore.WishPrices(0))
+    End Sub
+
 End Class
