@@ -141,6 +141,33 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub RankingSendsTheLevelNoticeOnlyWhenTheLevelRises()
+        ' A record of the player's, already first and past the 600000 step, stands at level 3 of
+        ' the 400000 step: 1,350,000 turnover.
+        RecordStore.MaxIndex = 40
+        RecordStore.Now2 = #8/1/2011#
+        BatchProcessor.AccountCodes(0) = "P0"
+        Const r As Integer = 1990
+        RecordStore.adg(r) = "Rain Song" : RecordStore.adl(r) = "The Testers" : RecordStore.adh(r) = "P0"
+        RecordStore.afh(r) = 5000 : RecordStore.afz(r) = 1
+        RecordStore.afp(r) = 1350000 : RecordStore.aft(r) = 0
+        RecordStore.agu(r) = 2 : RecordStore.agv(r) = 3
+        Array.Clear(SessionTables.SessionNotes, 0, 1001)
+        Dim notices = Function() SessionTables.SessionNotes.Count(Function(n) n IsNot Nothing AndAlso n.StartsWith("The Testers"))
+
+        TurnProcessor.RunEvaluation(True)
+        Assert.Equal(3, RecordStore.agv(r))
+        Assert.Equal(0, notices())
+
+        ' 1,600,000 is level 4: the notice goes out once.
+        RecordStore.afp(r) = 1600000
+        TurnProcessor.RunEvaluation(True)
+        Assert.Equal(4, RecordStore.agv(r))
+        Assert.Equal(1, notices())
+        RecordStore.afh(r) = 0
+    End Sub
+
+    <Fact>
     Public Sub PostTransactionChangesTheNamedBalanceAndRefusesUnknownOnes()
         RecordStore.MaxIndex = 40
         RecordStore.Now2 = #7/1/2011#
