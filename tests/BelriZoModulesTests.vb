@@ -168,6 +168,24 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub ReviewScoresOnlyTheDueRecordsWhoseItemIsFound()
+        ' Two reviews are due today: the first names kanji item 5 (meaning, a hidden separator,
+        ' empty here, and the kanji), the second names no item.
+        SeedRandom(4)
+        RecordStore.Now2 = #8/2/2011#
+        Array.Clear(RecordStore.qDate, 0, RecordStore.qDate.Length)
+        RecordStore.kanjiMeaning(5) = "water" : RecordStore.kanjiKanji(5) = "W"
+        RecordStore.qDate(0) = RecordStore.Now2 : RecordStore.qMeaning(0) = "waterW" : RecordStore.qInt(0) = 0
+        RecordStore.qDate(1) = RecordStore.Now2 : RecordStore.qMeaning(1) = "fire" : RecordStore.qInt(1) = 0
+
+        TurnProcessor.Recalculate()
+
+        ' Item 5 has no counts yet, so its score is rolled from 11 to 100; the second gets none.
+        Assert.InRange(RecordStore.qInt(0), 11, 100)
+        Assert.Equal(0, RecordStore.qInt(1))
+    End Sub
+
+    <Fact>
     Public Sub PostTransactionChangesTheNamedBalanceAndRefusesUnknownOnes()
         RecordStore.MaxIndex = 40
         RecordStore.Now2 = #7/1/2011#
