@@ -365,4 +365,47 @@ Public Class BelriZoModulesTests
         Assert.Equal(RecordBuilder.CurrentPageTicks, RecordStore.WishPrices(0))
     End Sub
 
+    ''' <summary>
+    ''' RefreshSlots' state with slots 0 to 2 taken and slot 3 free, no candidates, nothing
+    ''' evicted and nothing pending. The hidden texts are empty, so every record and group is in
+    ''' the one region and category, every group carries the tag and an empty code is special.
+    ''' </summary>
+    Private Shared Sub ClearSlotState()
+        Array.Clear(RecordStore.RecordNames, 0, RecordStore.RecordNames.Length)
+        Array.Clear(RecordStore.RecordSuffixes, 0, RecordStore.RecordSuffixes.Length)
+        Array.Clear(RecordStore.RecordCodes, 0, RecordStore.RecordCodes.Length)
+        Array.Clear(RecordStore.RecordCategories, 0, RecordStore.RecordCategories.Length)
+        Array.Clear(RecordStore.RecordRegions, 0, RecordStore.RecordRegions.Length)
+        Array.Clear(RecordStore.RecordOwners, 0, RecordStore.RecordOwners.Length)
+        Array.Clear(RecordStore.IsTracked, 0, RecordStore.IsTracked.Length)
+        Array.Clear(RecordStore.IsActive, 0, RecordStore.IsActive.Length)
+        Array.Clear(RecordStore.GroupKeys, 0, RecordStore.GroupKeys.Length)
+        Array.Clear(RecordStore.GroupIsTracked, 0, RecordStore.GroupIsTracked.Length)
+        Array.Clear(RecordStore.GroupOwners, 0, RecordStore.GroupOwners.Length)
+        Array.Clear(RecordStore.GroupTags, 0, RecordStore.GroupTags.Length)
+        Array.Clear(RecordBuilder.EvictedKeys, 0, RecordBuilder.EvictedKeys.Length)
+        Array.Clear(RecordBuilder.EvictedReasons, 0, RecordBuilder.EvictedReasons.Length)
+        Array.Clear(RecordBuilder.EvictedLevels, 0, RecordBuilder.EvictedLevels.Length)
+        RecordStore.RecordCount = 250
+        RecordStore.CurrentRegion = Nothing
+        BatchProcessor.AccountCodes(0) = "P0"
+        RecordBuilder.ActiveKeys(0) = "K0" : RecordBuilder.ActiveKeys(1) = "K1" : RecordBuilder.ActiveKeys(2) = "K2" : RecordBuilder.ActiveKeys(3) = Nothing
+        RecordBuilder.PendingKey = Nothing : RecordBuilder.PendingAmount = 0
+    End Sub
+
+    <Fact>
+    Public Sub RefreshSlotsShortlistsATaggedGroupUnderItsOwnKey()
+        SeedRandom(4)
+        ClearSlotState()
+        RecordStore.GroupKeys(5) = "Gold"
+        RecordStore.GroupRatingA(5) = 60 : RecordStore.GroupRatingB(5) = 60 : RecordStore.GroupRatingC(5) = 60 : RecordStore.GroupRatingD(5) = 60
+        ' The record at the group's index is tracked, so it is no candidate itself.
+        RecordStore.RecordNames(5) = "Rex" : RecordStore.RecordSuffixes(5) = "Ray" : RecordStore.IsTracked(5) = True
+
+        RecordBuilder.RefreshSlots(60)
+
+        Assert.Equal("Gold", RecordBuilder.EvictedKeys(0))
+        Assert.Equal("Gold", RecordBuilder.ActiveKeys(3))
+    End Sub
+
 End Class
