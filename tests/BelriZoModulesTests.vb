@@ -408,4 +408,22 @@ Public Class BelriZoModulesTests
         Assert.Equal("Gold", RecordBuilder.ActiveKeys(3))
     End Sub
 
+    <Fact>
+    Public Sub RefreshSlotsAdmitsAPendingAmountOnABandEdge()
+        ' Ten level draws for the evicted list, then a roll of 2.
+        SeedRandom(12)
+        ClearSlotState()
+        RecordStore.RecordNames(1) = "Ann" : RecordStore.RecordSuffixes(1) = "Lee" : RecordStore.RecordOwners(1) = "X1"
+        RecordStore.PrimaryRatings(1) = 70
+        RecordStore.RecordNames(2) = "Bob" : RecordStore.RecordSuffixes(2) = "Ray" : RecordStore.IsTracked(2) = True
+        ' 125000 opens the second band, a limit of 2: a roll of 1 or 2 admits the pending record.
+        RecordBuilder.PendingKey = "BobRay" : RecordBuilder.PendingAmount = 125000
+
+        RecordBuilder.RefreshSlots(60)
+
+        Assert.Equal("BobRay", RecordBuilder.ActiveKeys(3))
+        Assert.True(RecordStore.IsActive(2))
+        Assert.Equal(String.Empty, RecordBuilder.PendingKey)
+    End Sub
+
 End Class
