@@ -6,7 +6,7 @@ Imports System.Threading
 
 Partial Module RecordBuilder
 
-    Public EvictedLevels() As Integer
+    Public EvictedLevels(9) As Integer
 
     ''' <summary>
     ''' Refreshes the four active slots when at least one is empty. ActiveKeys, ActiveStates,
