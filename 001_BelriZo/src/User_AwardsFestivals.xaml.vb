@@ -243,6 +243,15 @@ Partial Public Class User_AwardsFestivals
                 lblAward_TY_AP_Nominee5.Content = String.Empty
                 lblAward_TY_AP_winner.Content = String.Empty
 
+                A = 0
+                Do Until A = 21 'Find Award_TY ID
+                    If A_name(A) Is lAwards_thisyear.SelectedItem Then
+                        Ac = A
+                        Exit Do
+                    End If
+                    A = A + 1
+                Loop
+
                 ' "All Other Fests" is added as a literal in AThisyears_selChanged. .NET interns
                 ' string literals, so this Is check matches that item.
                 If lAward_TY_Awards.SelectedItem Is "All Other Fests" Then
@@ -265,14 +274,6 @@ Partial Public Class User_AwardsFestivals
                                     ElseIf CStr(lblAward_TY_AP_Nominee5.Content) = String.Empty Then
                                         lblAward_TY_AP_Nominee5.Content = C_Other(C, A)
                                     End If
-                                End If
-                                A = A + 1
-                            Loop
-                            A = 0
-                            Do Until A = 21 'Find Award_TY ID
-                                If A_name(A) Is lAwards_thisyear.SelectedItem Then
-                                    Ac = A
-                                    Exit Do
                                 End If
                                 A = A + 1
                             Loop
@@ -304,14 +305,6 @@ Partial Public Class User_AwardsFestivals
                                 ' C_AY holds years as integers, so the "yyyy" text is turned into
                                 ' an Integer before the compare.
                                 If C_A(C) = CStr(lAwards_thisyear.SelectedItem) And C_AY(C) = CInt(ThisYear.ToString("yyyy")) Then
-                                    A = 0
-                                    Do Until A = 21 'Find Award_TY ID
-                                        If A_name(A) Is lAwards_thisyear.SelectedItem Then
-                                            Ac = A
-                                            Exit Do
-                                        End If
-                                        A = A + 1
-                                    Loop
                                     A = 0
                                     Do Until A = 10 'Find Festival_TY ID
                                         ' Fc is the slot, 0 to 9, in the award's row of A_NA. The
