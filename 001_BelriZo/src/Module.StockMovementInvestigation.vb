@@ -33,7 +33,6 @@ Partial Module TurnProcessor
         Dim extraCostC As Long = 0
         Dim extraCostD As Long = 0
 
-        Dim partnerTotal As Long = 0
         Dim partnerA As String = String.Empty
         Dim partnerB As String = String.Empty
         Dim partnerC As String = String.Empty
@@ -614,7 +613,6 @@ Partial Module TurnProcessor
                 End If
 
                 '********* Partners *********
-                partnerTotal = 0
                 partnerShareInt = 0
                 partnerShare = 0
                 partnerCount = 0
@@ -648,9 +646,8 @@ Partial Module TurnProcessor
                 ' share of 0 and an empty owner. Whatever the draw returns is used as is.
                 partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerA = partnerNames(partnerPick)
-                ' partnerTotal sums the four chosen shares. chosenPartnerCosts keeps each share
-                ' and its owner for the separate postings at the end, which charge the person.
-                partnerTotal = partnerTotal + partnerShares(partnerPick)
+                ' chosenPartnerCosts keeps each share and its owner for the separate postings at
+                ' the end, which charge the person.
                 chosenPartnerCosts(0) = partnerShares(partnerPick)
                 chosenPartnerOwners(0) = partnerOwnersList(partnerPick)
 
@@ -680,7 +677,6 @@ Partial Module TurnProcessor
                 Next
                 partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerB = partnerNames(partnerPick)
-                partnerTotal = partnerTotal + partnerShares(partnerPick)
                 chosenPartnerCosts(1) = partnerShares(partnerPick)
                 chosenPartnerOwners(1) = partnerOwnersList(partnerPick)
 
@@ -710,7 +706,6 @@ Partial Module TurnProcessor
                 Next
                 partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerC = partnerNames(partnerPick)
-                partnerTotal = partnerTotal + partnerShares(partnerPick)
                 chosenPartnerCosts(2) = partnerShares(partnerPick)
                 chosenPartnerOwners(2) = partnerOwnersList(partnerPick)
 
@@ -740,7 +735,6 @@ Partial Module TurnProcessor
                 Next
                 partnerPick = CInt(ScoreHelpers.RandomBetween(0, partnerCount - 1))
                 partnerD = partnerNames(partnerPick)
-                partnerTotal = partnerTotal + partnerShares(partnerPick)
                 chosenPartnerCosts(3) = partnerShares(partnerPick)
                 chosenPartnerOwners(3) = partnerOwnersList(partnerPick)
 

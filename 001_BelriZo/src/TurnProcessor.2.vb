@@ -87,7 +87,6 @@ Partial Module TurnProcessor
         Dim supplyB As String = String.Empty
         Dim supplyC As String = String.Empty
         Dim supplyD As String = String.Empty
-        Dim supplyTotal As Long = 0
         Dim supplyCosts(3) As Long
         Dim supplyOwners(3) As String
         Dim supplierList(170) As String
@@ -1360,7 +1359,6 @@ Partial Module TurnProcessor
 
                 ' The supplier lists are cleared before each of the four supplier types, so a
                 ' supplier of one type never stays in the pool for the next.
-                supplyTotal = 0
                 supplyUnitCost = 0
                 supplyCost = 0
                 supplyCount = 0
@@ -1401,7 +1399,6 @@ Partial Module TurnProcessor
                 Loop Until n > 170
                 supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyA = supplierList(supplyPick)
-                supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(0) = supplierCostList(supplyPick)
                 supplyOwners(0) = supplierOwnerList(supplyPick)
 
@@ -1440,7 +1437,6 @@ Partial Module TurnProcessor
                 Loop Until n > 170
                 supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyB = supplierList(supplyPick)
-                supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(1) = supplierCostList(supplyPick)
                 supplyOwners(1) = supplierOwnerList(supplyPick)
 
@@ -1479,7 +1475,6 @@ Partial Module TurnProcessor
                 Loop Until n > 170
                 supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyC = supplierList(supplyPick)
-                supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(2) = supplierCostList(supplyPick)
                 supplyOwners(2) = supplierOwnerList(supplyPick)
 
@@ -1517,7 +1512,6 @@ Partial Module TurnProcessor
                 Loop Until n > 170
                 supplyPick = CInt(ScoreHelpers.RandomBetween(0, supplyCount - 1))
                 supplyD = supplierList(supplyPick)
-                supplyTotal = supplyTotal + supplierCostList(supplyPick)
                 supplyCosts(3) = supplierCostList(supplyPick)
                 supplyOwners(3) = supplierOwnerList(supplyPick)
 
