@@ -299,8 +299,8 @@ Partial Public NotInheritable Class User_BookTour
                 xyz = 0
                 Do While xyz <= 25
                     ' The same reference rule applies here. The scan stops on the first match, so
-                    ' the earliest duplicate wins, and when nothing matches TourIndex keeps its
-                    ' earlier value.
+                    ' the earliest duplicate wins. When nothing matches, xyz ends at 26, TourIndex
+                    ' keeps its earlier value and the panels stay as they are.
                     If cbx_Hotel1.SelectedItem Is RecordStore.laHotel(xyz) Then
                         TourIndex = xyz
                         Exit Do
@@ -309,7 +309,7 @@ Partial Public NotInheritable Class User_BookTour
                     End If
                 Loop
 
-                If TourIndex <> 9999 Then
+                If xyz <= 25 Then
                     ' Stack Panel Master Size
                     stp_Row1.Visibility = Windows.Visibility.Hidden
                     stp_Row2.Visibility = Windows.Visibility.Hidden
@@ -529,7 +529,9 @@ Partial Public NotInheritable Class User_BookTour
 
         Try
             If Me.IsLoaded Then
-                BaseCost -= 500000
+                If BaseCost >= 500000 Then
+                    BaseCost -= 500000
+                End If
                 lb_Row1Hotel1Kids06Price.Content = ScoreHelpers.FormatNumber(BaseCost)
             End If
         Catch ex As Exception
