@@ -471,7 +471,7 @@ Partial Public NotInheritable Class User_BookTour
 
     ''' <summary>
     ''' Lowers the second amount by the step of its current tier. There is no separate tier above
-    ''' 200,000, so every value up to 1,000,000 there drops by 25,000.
+    ''' 200,000, so every value there drops by 25,000.
     ''' </summary>
     Private Sub DecreaseSecondAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bTVBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -489,7 +489,7 @@ Partial Public NotInheritable Class User_BookTour
                 DiscountAmount = DiscountAmount - 15000
             ElseIf DiscountAmount >= 100001 And DiscountAmount <= 200000 Then
                 DiscountAmount = DiscountAmount - 20000
-            ElseIf DiscountAmount >= 200001 And DiscountAmount <= 1000000 Then
+            ElseIf DiscountAmount >= 200001 Then
                 DiscountAmount = DiscountAmount - 25000
             End If
             TextBoxControl58.Text = DiscountAmount
@@ -609,7 +609,7 @@ Partial Public NotInheritable Class User_BookTour
 
     ''' <summary>
     ''' Lowers the third amount by the step of its current tier, with 25,000 for every value above
-    ''' 200,000 up to 1,000,000.
+    ''' 200,000.
     ''' </summary>
     Private Sub DecreaseThirdAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles WebBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -628,7 +628,7 @@ Partial Public NotInheritable Class User_BookTour
                 AdjustmentTotal = AdjustmentTotal - 15000
             ElseIf AdjustmentTotal >= 100001 And AdjustmentTotal <= 200000 Then
                 AdjustmentTotal = AdjustmentTotal - 20000
-            ElseIf AdjustmentTotal >= 200001 And AdjustmentTotal <= 1000000 Then
+            ElseIf AdjustmentTotal >= 200001 Then
                 AdjustmentTotal = AdjustmentTotal - 25000
             End If
             TextBoxControl66.Text = AdjustmentTotal
