@@ -49,7 +49,7 @@ Partial Public NotInheritable Class User_BookTour
 
                 For i = 0 To datesSet - 1
                     ' Only empty slots (the default Date value) are filled. Slots already set are
-                    ' kept and do not move newDate forward.
+                    ' kept, and later dates are stepped from them.
                     If (_selectedDates(i) = #12:00:00 AM#) Then
                         If (i = 0) Then
                             ex1stW3Data = False
@@ -107,6 +107,8 @@ Partial Public NotInheritable Class User_BookTour
                             Loop
                             _selectedDates(i) = newDate
                         End If
+                    Else
+                        newDate = _selectedDates(i)
                     End If
                 Next
 
