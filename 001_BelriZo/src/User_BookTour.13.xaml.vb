@@ -41,14 +41,15 @@ Partial Public NotInheritable Class User_BookTour
 
         '-----Sort-----
         Dim bbb As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-        ' This is parsed outside the Try, so text that CInt cannot convert raises
-        ' InvalidCastException out of this handler instead of reaching the error log. CInt rounds
+        ' This is parsed at the start of the Try, so text that CInt cannot convert raises
+        ' InvalidCastException, which reaches the error log. CInt rounds
         ' a value halfway between two whole numbers to the even one, so 2.5 gives 2. Zero or a
         ' negative number makes the pick and copy loops below run no times.
-        Dim jumlahHotel As Integer = CInt(longUpDown01.Text)
+        Dim jumlahHotel As Integer = 0
         Dim itemHotel As String = String.Empty
 
         Try
+            jumlahHotel = CInt(longUpDown01.Text)
             ' Index 0 selects the value that drives the random branch below. Indexes 1 to 4 each
             ' select a group value that is also compared with RecordStore.HotelGroups. Any other
             ' SelectedIndex, such as -1 with nothing selected, leaves tempHotel as String.Empty.
@@ -71,7 +72,7 @@ Partial Public NotInheritable Class User_BookTour
 
             If (response = MsgBoxResult.Yes) Then
                 ' This stays True while the arrays and buttons are rebuilt. It is set back to
-                ' False only at the end of this Yes path.
+                ' False at the end of this Yes path, or in Finally if the rebuild fails.
                 _isRestoring = True
                 ' Clearing is needed because every fill loop below takes the first free slot.
                 ' Leftovers from an earlier run would hold slots and be sorted in with the new
@@ -82,6 +83,7 @@ Partial Public NotInheritable Class User_BookTour
                     ProductDetails(j) = Nothing
                     ProductPrices(j) = 0
                 Next
+                Array.Clear(BookingNames, 0, BookingNames.Length)
 
                 ' The count for the chosen group comes from the Double tables when IntValueThree
                 ' is 1 and from the Triple tables when it is 2, indexed by IntValueTwo. With any
@@ -165,14 +167,14 @@ Partial Public NotInheritable Class User_BookTour
                             Next
                         Next
 
-                        ' Prices are the sort keys and ProductNames moves with them, so each name
-                        ' stays beside its price. Unused slots, with price 0 and name Nothing, are
+                        ' Prices are the sort keys and the names, codes and details move with them,
+                        ' so each row stays beside its price. Unused slots, with price 0 and name Nothing, are
                         ' sorted with the rest. Whether they land before or after the filled slots
                         ' depends on the order bbb defines.
-                        Array.Sort(ProductPrices, ProductNames, bbb)
-                        ' BookingNames is not cleared in this method. Only indexes 0 to
-                        ' jumlahHotel - 1 are overwritten, and higher entries keep what they held
-                        ' before. BookingNames must have at least jumlahHotel elements, and
+                        SortProductsByPrice(bbb)
+                        ' BookingNames is cleared above. Only indexes 0 to
+                        ' jumlahHotel - 1 are filled here, and higher entries stay empty.
+                        ' BookingNames must have at least jumlahHotel elements, and
                         ' entries past index 19 are never shown by the buttons below.
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
@@ -323,7 +325,7 @@ Partial Public NotInheritable Class User_BookTour
 
                         ' This is the same sort and copy as in the random branch, and the notes
                         ' there apply.
-                        Array.Sort(ProductPrices, ProductNames, bbb)
+                        SortProductsByPrice(bbb)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
@@ -456,7 +458,7 @@ Partial Public NotInheritable Class User_BookTour
                             End If
                         Next
 
-                        Array.Sort(ProductPrices, ProductNames, bbb)
+                        SortProductsByPrice(bbb)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
@@ -590,7 +592,7 @@ Partial Public NotInheritable Class User_BookTour
                             End If
                         Next
 
-                        Array.Sort(ProductPrices, ProductNames, bbb)
+                        SortProductsByPrice(bbb)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
@@ -724,15 +726,21 @@ Partial Public NotInheritable Class User_BookTour
                             End If
                         Next
 
-                        Array.Sort(ProductPrices, ProductNames, bbb)
+                        SortProductsByPrice(bbb)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
                 End Select
 
+                ' The twenty buttons are blanked first, so a slot past this run's hotels shows no
+                ' name from an earlier run.
+                For Each slotButton As Button In New Button() {TourButton09, TourButton10, TourButton11, TourButton12, TourButton13, TourButton14, TourButton15, TourButton16, TourButton17, TourButton18, TourButton22, TourButton23, TourButton24, button02, button03, button28, TourButton25, TourButton20, TourButton21, TourButton19}
+                    slotButton.Content = String.Empty
+                Next
+
                 ' Each slot is tested on its own, so an empty name skips that button but the later
                 ' slots are still checked. Nothing also fails this <> test under VB string
-                ' comparison. A button whose test fails keeps its previous Content.
+                ' comparison. A button whose test fails stays blank.
                 If (BookingNames(0) <> String.Empty) Then
                     TourButton09.Content = BookingNames(0)
                     ' The slot handlers receive the sender and e of this start click, not of their
@@ -847,6 +855,7 @@ Partial Public NotInheritable Class User_BookTour
             ' the user gets no message from this handler.
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
+            If (response = MsgBoxResult.Yes) Then _isRestoring = False
             i = Nothing
             k = Nothing
             j = Nothing
@@ -867,6 +876,14 @@ Partial Public NotInheritable Class User_BookTour
             itemHotel = Nothing
 
         End Try
+    End Sub
+
+    Private Sub SortProductsByPrice(comparer As LegacyRecordTables.ReverseCaseInsensitiveComparer)
+        Dim keys As Array = CType(ProductPrices.Clone(), Array)
+        Array.Sort(keys, ProductCodes, comparer)
+        keys = CType(ProductPrices.Clone(), Array)
+        Array.Sort(keys, ProductDetails, comparer)
+        Array.Sort(ProductPrices, ProductNames, comparer)
     End Sub
 
 End Class
