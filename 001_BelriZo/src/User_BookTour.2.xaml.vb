@@ -170,7 +170,7 @@ Partial Public Class User_BookTour
           New List(Of KeyValuePair(Of String, Long)) From { _
            New KeyValuePair(Of String, Long)(StringDecoder.GetString(1203241914), RemainingShare), _
            New KeyValuePair(Of String, Long)(StringDecoder.GetString(1203241812), MatchedShare), _
-           New KeyValuePair(Of String, Long)(StringDecoder.GetString(1203241837), TourIndex), _
+           New KeyValuePair(Of String, Long)(StringDecoder.GetString(1203241837), CommissionRate), _
            New KeyValuePair(Of String, Long)(StringDecoder.GetString(1203241732), DepositPercent), _
            New KeyValuePair(Of String, Long)(StringDecoder.GetString(1203241749), FixedShare)}
         Chart50.DataContext = values
@@ -228,7 +228,6 @@ Partial Public Class User_BookTour
             ' otherwise each recalculation would add onto the last one.
             CategoryCostTotal = 0
             ServiceFeeTotal = 0
-            NetProfit = 0
             CategoryCostTotal = 0
             ServiceFeeTotal = 0
             TaxTotal = 0
