@@ -28,6 +28,8 @@ Partial Public NotInheritable Class User_BookTour
         ' Any exception is logged and swallowed, so the list keeps whatever was added before the
         ' failure.
         Try
+            Dim scoreChoice As Integer = listBox05.SelectedIndex
+            Dim scoreItem As Object = listBox05.Items.CurrentItem
             listBox05.Items.Clear()
             listBox07.Items.Clear()
             label182.Content = String.Empty
@@ -51,6 +53,7 @@ Partial Public NotInheritable Class User_BookTour
                 ' The loop includes PersonCount itself, so the person arrays need PersonCount + 1
                 ' entries. An empty first name marks an unused row.
                 For index = 0 To RecordStore.PersonCount
+                    isBooked = False
                     ' The full name, built from first name, separator and last name, is the key
                     ' used both to leave out the selected entry and to find its scheduler slot.
                     If String.Concat(RecordStore.FirstNames(index), StringDecoder.GetString(1203339491), RecordStore.LastNames(index)) <> SelectedKey _
@@ -59,7 +62,7 @@ Partial Public NotInheritable Class User_BookTour
 
                         ' Positions 0 and 1 both compare Score1. Position 3 uses Score4 and
                         ' position 4 uses Score3.
-                        Select Case listBox05.SelectedIndex
+                        Select Case scoreChoice
                             Case 0
                                 ownScore = RecordStore.Score1(DataFileImporter.IntValueTwo)
                                 otherScore = RecordStore.Score1(index)
@@ -117,22 +120,23 @@ Partial Public NotInheritable Class User_BookTour
                 ' TeamCount is inclusive, like PersonCount above, and an empty team name marks an
                 ' unused row.
                 For index = 0 To RecordStore.TeamCount
+                    isBooked = False
                     If RecordStore.TeamNames(index) <> SelectedKey _
                         AndAlso (Not RecordStore.TeamNames(index) = String.Empty And RecordStore.TeamGroupCodes(index) = groupKey) Then
 
-                        If listBox05.Items.CurrentItem Is StringDecoder.GetString(1203340776) Then
+                        If Object.Equals(scoreItem, StringDecoder.GetString(1203340776)) Then
                             ownScore = RecordStore.TeamScore1(DataFileImporter.IntValueTwo)
                             otherScore = RecordStore.TeamScore1(index)
-                        ElseIf listBox05.Items.CurrentItem Is StringDecoder.GetString(1203340676) Then
+                        ElseIf Object.Equals(scoreItem, StringDecoder.GetString(1203340676)) Then
                             ownScore = RecordStore.TeamScore2(DataFileImporter.IntValueTwo)
                             otherScore = RecordStore.TeamScore2(index)
-                        ElseIf listBox05.Items.CurrentItem Is StringDecoder.GetString(1203340685) Then
+                        ElseIf Object.Equals(scoreItem, StringDecoder.GetString(1203340685)) Then
                             ownScore = RecordStore.TeamScore4(DataFileImporter.IntValueTwo)
                             otherScore = RecordStore.TeamScore4(index)
-                        ElseIf listBox05.Items.CurrentItem Is StringDecoder.GetString(1203340690) Then
+                        ElseIf Object.Equals(scoreItem, StringDecoder.GetString(1203340690)) Then
                             ownScore = RecordStore.TeamScore3(DataFileImporter.IntValueTwo)
                             otherScore = RecordStore.TeamScore3(index)
-                        ElseIf listBox05.Items.CurrentItem Is StringDecoder.GetString(1203324620) Then
+                        ElseIf Object.Equals(scoreItem, StringDecoder.GetString(1203324620)) Then
                             ownScore = RecordStore.TeamScore1(DataFileImporter.IntValueTwo)
                             otherScore = RecordStore.TeamScore1(index)
                         End If
@@ -170,7 +174,7 @@ Partial Public NotInheritable Class User_BookTour
                             Next slot
 
                             If isBooked Then
-                                Exit For
+                                Continue For
                             End If
 
                             listBox05.Items.Add(RecordStore.TeamNames(index))
