@@ -28,8 +28,8 @@ Partial Public NotInheritable Class User_BookTour
             ' CLng reads the minimum price using the culture set above. Non-numeric text throws
             ' before the list is cleared, so the old list stays on screen.
             Balance = CLng(Me.longUpDown01.Text)
-            Me.listBox05.Items.Clear()
             If selection = String.Empty Then selection = CStr(Me.listBox05.Items(Me.listBox05.SelectedIndex))
+            Me.listBox05.Items.Clear()
 
             ' Every call starts from empty Product arrays. Each must hold at least 2001 elements,
             ' or the index error ends the run in the Catch block. A string slot set to Nothing
