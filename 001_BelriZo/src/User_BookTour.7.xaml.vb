@@ -331,8 +331,8 @@ Partial Public NotInheritable Class User_BookTour
             SetLabel23.Content = String.Empty
             SetLabel24.Content = String.Empty
 
-            ' With an empty list, nothing is searched and the labels stay cleared.
-            If SetListBox07.Items.Count > 0 Then
+            ' With an empty list or no selection, nothing is searched and the labels stay cleared.
+            If SetListBox07.Items.Count > 0 AndAlso SetListBox07.SelectedItem IsNot Nothing Then
 
                 ' TourCount is the last index here too, the same as in
                 ' OnDestinationSelectionChanged.
