@@ -223,7 +223,7 @@ Partial Public NotInheritable Class User_BookTour
 
             ' A slot whose label ends up empty also blanks its group, status and name entries, so
             ' the three arrays keep no details for a slot that shows nothing.
-            If PriceLabel25.Content.ToString = String.Empty Then
+            If CStr(PriceLabel25.Content) = String.Empty Then
                 BookingGroups(0) = String.Empty
                 BookingStatuses(0) = String.Empty
                 BookingNames(0) = String.Empty
@@ -263,7 +263,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If PriceLabel26.Content.ToString = String.Empty Then
+            If CStr(PriceLabel26.Content) = String.Empty Then
                 BookingGroups(1) = String.Empty
                 BookingStatuses(1) = String.Empty
                 BookingNames(1) = String.Empty
@@ -303,7 +303,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If txt_studentname2.Content.ToString = String.Empty Then
+            If CStr(txt_studentname2.Content) = String.Empty Then
                 BookingGroups(2) = String.Empty
                 BookingStatuses(2) = String.Empty
                 BookingNames(2) = String.Empty
@@ -343,7 +343,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If PriceLabel28.Content.ToString = String.Empty Then
+            If CStr(PriceLabel28.Content) = String.Empty Then
                 BookingGroups(3) = String.Empty
                 BookingStatuses(3) = String.Empty
                 BookingNames(3) = String.Empty
@@ -382,7 +382,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel02.Content.ToString = String.Empty Then
+            If CStr(TourLabel02.Content) = String.Empty Then
                 BookingGroups(4) = String.Empty
                 BookingStatuses(4) = String.Empty
                 BookingNames(4) = String.Empty
@@ -421,7 +421,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel03.Content.ToString = String.Empty Then
+            If CStr(TourLabel03.Content) = String.Empty Then
                 BookingGroups(5) = String.Empty
                 BookingStatuses(5) = String.Empty
                 BookingNames(5) = String.Empty
@@ -460,7 +460,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel04.Content.ToString = String.Empty Then
+            If CStr(TourLabel04.Content) = String.Empty Then
                 BookingGroups(6) = String.Empty
                 BookingStatuses(6) = String.Empty
                 BookingNames(6) = String.Empty
@@ -500,7 +500,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel05.Content.ToString = String.Empty Then
+            If CStr(TourLabel05.Content) = String.Empty Then
                 BookingGroups(7) = String.Empty
                 BookingStatuses(7) = String.Empty
                 BookingNames(7) = String.Empty
@@ -539,7 +539,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel06.Content.ToString = String.Empty Then
+            If CStr(TourLabel06.Content) = String.Empty Then
                 BookingGroups(8) = String.Empty
                 BookingStatuses(8) = String.Empty
                 BookingNames(8) = String.Empty
@@ -579,7 +579,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel07.Content.ToString = String.Empty Then
+            If CStr(TourLabel07.Content) = String.Empty Then
                 BookingGroups(9) = String.Empty
                 BookingStatuses(9) = String.Empty
                 BookingNames(9) = String.Empty
@@ -619,7 +619,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel11.Content.ToString = String.Empty Then
+            If CStr(TourLabel11.Content) = String.Empty Then
                 BookingGroups(10) = String.Empty
                 BookingStatuses(10) = String.Empty
                 BookingNames(10) = String.Empty
