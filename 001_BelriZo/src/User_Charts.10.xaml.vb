@@ -129,9 +129,9 @@ Partial Public NotInheritable Class User_Charts
                 ' sales and 61991 the tenth highest; rows 1 to 10 read 62000 down to 61991.
                 ' Unfilled slots have sales 0 and a title of Nothing, which VB string comparison
                 ' treats as equal to String.Empty, so the title check never shows an empty slot.
-                ' If several entries share a sales figure, every row asking for it shows the
-                ' lowest-index match. A row whose figure matches no titled entry keeps its
-                ' placeholder.
+                ' If several entries share a sales figure, each row asking for it shows the
+                ' lowest-index match not yet shown, since a shown entry's title is cleared. A row
+                ' whose figure matches no titled entry keeps its placeholder.
                 If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(62000)) Then
                     Sales1Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(62000)))
                     ' Titles and artists longer than 42 characters are cut to their first 42.
@@ -156,6 +156,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border1.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -180,6 +181,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border2.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -204,6 +206,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border3.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -228,6 +231,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border4.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -252,6 +256,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border5.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -276,6 +281,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border6.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -300,6 +306,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border7.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -324,6 +331,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border8.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
@@ -348,6 +356,7 @@ Partial Public NotInheritable Class User_Charts
                     Else
                         Border9.Visibility = Visibility.Collapsed
                     End If
+                    ChartTitles(Index) = Nothing
                     Exit For
                 End If
             Next
