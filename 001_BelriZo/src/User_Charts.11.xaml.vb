@@ -2025,7 +2025,7 @@ Partial Public Class User_Charts
                         ' with no separator, equals _secondKeys at that position. Rows 0 to 2000
                         ' are checked, and the first match wins.
                         If RecordStore.ajr(row) = _secondValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex) Then
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 5 comes from ajz and akd.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2071,7 +2071,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2109,7 +2109,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2147,7 +2147,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2185,7 +2185,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2223,7 +2223,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2261,7 +2261,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2299,7 +2299,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2337,7 +2337,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2377,7 +2377,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajr(row) = _secondValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2450,7 +2450,7 @@ Partial Public Class User_Charts
                         ' Match on ajq and on ahn joined to aib against _fourthKeys. The first
                         ' match in rows 0 to 2000 wins.
                         If RecordStore.ajq(row) = _fourthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex) Then
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 6 comes from ajy and akc.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2491,7 +2491,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2529,7 +2529,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2567,7 +2567,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2605,7 +2605,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2643,7 +2643,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2681,7 +2681,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2719,7 +2719,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2757,7 +2757,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2797,7 +2797,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajq(row) = _fourthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2870,7 +2870,7 @@ Partial Public Class User_Charts
                         ' Match on ajs and on ahn joined to aib against _sixthKeys. The first
                         ' match in rows 0 to 2000 wins.
                         If RecordStore.ajs(row) = _sixthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex) Then
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 7 comes from aka and ake.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -2911,7 +2911,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -2949,7 +2949,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -2987,7 +2987,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3025,7 +3025,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3063,7 +3063,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3101,7 +3101,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3139,7 +3139,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3177,7 +3177,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3217,7 +3217,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajs(row) = _sixthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3290,7 +3290,7 @@ Partial Public Class User_Charts
                         ' Match on ajt and on ahn joined to aib against _eighthKeys. The first
                         ' match in rows 0 to 2000 wins.
                         If RecordStore.ajt(row) = _eighthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex) Then
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 8 comes from akb and akf.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3331,7 +3331,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3369,7 +3369,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3407,7 +3407,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3445,7 +3445,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3483,7 +3483,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3521,7 +3521,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3559,7 +3559,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3597,7 +3597,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3637,7 +3637,7 @@ Partial Public Class User_Charts
                     row = 0
                     Do
                         If RecordStore.ajt(row) = _eighthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
