@@ -322,13 +322,34 @@ Partial Public Class User_Charts
     End Sub
 
     ''' <summary>
-    ''' Reloads through LoadTopTen, the view 1 loader, whatever view _chartIndex holds.
+    ''' Reloads through the loader of the view that _chartIndex holds, LoadTopTen for view 1.
     ''' </summary>
     Private Sub ReloadCurrentView(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ReloadButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
-            LoadTopTen()
+            Select Case _chartIndex
+                Case 2
+                    PopulateCharts2()
+                Case 3
+                    PopulateCharts3()
+                Case 4
+                    PopulateTopTen()
+                Case 5
+                    PopulateCharts()
+                Case 6
+                    LoadChartEntries()
+                Case 7
+                    LoadCharts()
+                Case 8
+                    LoadCharts2()
+                Case 9
+                    PopulateChart()
+                Case 10
+                    LoadRecords()
+                Case Else
+                    LoadTopTen()
+            End Select
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
