@@ -44,6 +44,9 @@ Partial Public NotInheritable Class User_Charts
             ' Indices 0 to 9 after the sort become rows 1 to 10, so the row order is whatever
             ' order NumComp produces. The sales column is written here, before any row search, so
             ' it shows even when no song is found for that row.
+            ' Every row is emptied first, so a row whose search below finds no song shows blank
+            ' cells and no highlight.
+            ClearChartRows()
             Sales1Label.Content = ScoreHelpers.FormatPlainNumber(_sixthValues(0))
             Sales2Label.Content = ScoreHelpers.FormatPlainNumber(_sixthValues(1))
             Sales3Label.Content = ScoreHelpers.FormatPlainNumber(_sixthValues(2))
@@ -61,7 +64,7 @@ Partial Public NotInheritable Class User_Charts
             For k = 0 To 2000
                 ' Songs with an empty title are never shown. If the sorted entry at this position
                 ' came from an empty slot, no k matches. The row's labels, tooltips and border
-                ' then keep whatever they held before.
+                ' then stay as emptied above.
                 If RecordStore.SongTitles(k) <> "" Then
                     ' Both sales and key must match. Matching on sales alone would pick any other
                     ' song with the same figure. If two songs share both sales and key, the lowest
@@ -473,6 +476,33 @@ Partial Public NotInheritable Class User_Charts
             i = Nothing
             NumComp = Nothing
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Empties all ten rows: content and tooltips blank, highlight collapsed.
+    ''' </summary>
+    Private Sub ClearChartRows()
+        ClearChartRow(Border1, New System.Windows.Controls.ContentControl() {GetStatusLabel33, GetStatusLabel43, Sales1Label, Labels1Label}, GetStatusLabel13, GetStatusLabel23, Genre1Label, Weeks1Label)
+        ClearChartRow(Border2, New System.Windows.Controls.ContentControl() {GetStatusLabel34, GetStatusLabel44, Sales2Label, Labels2Label}, GetStatusLabel14, GetStatusLabel24, Genre2Label, Weeks2Label)
+        ClearChartRow(Border3, New System.Windows.Controls.ContentControl() {GetStatusLabel35, GetStatusLabel45, Sales3Label, Labels3Label}, GetStatusLabel15, GetStatusLabel25, Genre3Label, Weeks3Label)
+        ClearChartRow(Border4, New System.Windows.Controls.ContentControl() {GetStatusLabel36, GetStatusLabel46, Sales4Label, Labels4Label}, GetStatusLabel16, GetStatusLabel26, Genre4Label, Weeks4Label)
+        ClearChartRow(Border5, New System.Windows.Controls.ContentControl() {GetStatusLabel37, GetStatusLabel47, Sales5Label, Labels5Label}, GetStatusLabel17, GetStatusLabel27, Genre5Label, Weeks5Label)
+        ClearChartRow(Border6, New System.Windows.Controls.ContentControl() {GetStatusLabel38, GetStatusLabel48, Sales6Label, Labels6Label}, GetStatusLabel18, GetStatusLabel28, Genre6Label, Weeks6Label)
+        ClearChartRow(Border7, New System.Windows.Controls.ContentControl() {GetStatusLabel39, GetStatusLabel49, Sales7Label, Labels7Label}, GetStatusLabel19, GetStatusLabel29, Genre7Label, Weeks7Label)
+        ClearChartRow(Border8, New System.Windows.Controls.ContentControl() {GetStatusLabel40, GetStatusLabel50, Sales8Label, Labels8Label}, GetStatusLabel20, GetStatusLabel30, Genre8Label, Weeks8Label)
+        ClearChartRow(Border9, New System.Windows.Controls.ContentControl() {GetStatusLabel41, GetStatusLabel51, Sales9Label, Labels9Label}, GetStatusLabel21, GetStatusLabel31, Genre9Label, Weeks9Label)
+        ClearChartRow(Border10, New System.Windows.Controls.ContentControl() {GetStatusLabel42, Artist10Label, Sales10Label, Labels10Label}, GetStatusLabel22, GetStatusLabel32, Genre10Label, Weeks10Label)
+    End Sub
+
+    Private Sub ClearChartRow(border As UIElement, tipped As System.Windows.Controls.ContentControl(), ParamArray plain As System.Windows.Controls.ContentControl())
+        border.Visibility = Visibility.Collapsed
+        For Each cell In tipped
+            cell.Content = Nothing
+            cell.ToolTip = Nothing
+        Next
+        For Each cell In plain
+            cell.Content = Nothing
+        Next
     End Sub
 #End Region
 
