@@ -157,6 +157,7 @@ Partial Public Class User_Charts
                             Border1.Visibility = Visibility.Collapsed
                         End If
 
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -186,6 +187,7 @@ Partial Public Class User_Charts
                             Border2.Visibility = Visibility.Collapsed
                         End If
 
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -213,6 +215,7 @@ Partial Public Class User_Charts
                             Border3.Visibility = Visibility.Collapsed
                         End If
 
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -239,6 +242,7 @@ Partial Public Class User_Charts
                         Else
                             Border4.Visibility = Visibility.Collapsed
                         End If
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -265,6 +269,7 @@ Partial Public Class User_Charts
                         Else
                             Border5.Visibility = Visibility.Collapsed
                         End If
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -291,6 +296,7 @@ Partial Public Class User_Charts
                         Else
                             Border6.Visibility = Visibility.Collapsed
                         End If
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -317,6 +323,7 @@ Partial Public Class User_Charts
                         Else
                             Border7.Visibility = Visibility.Collapsed
                         End If
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -343,6 +350,7 @@ Partial Public Class User_Charts
                         Else
                             Border8.Visibility = Visibility.Collapsed
                         End If
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
@@ -369,6 +377,7 @@ Partial Public Class User_Charts
                         Else
                             Border9.Visibility = Visibility.Collapsed
                         End If
+                        CNews_A(act_e) = String.Empty
                         Exit For
                     End If
                 End If
