@@ -376,10 +376,11 @@ Public NotInheritable Class User_DisplayAwards
                             If str_Data.Length = 1 Then
                                 lblPerArtist.Content = str_Data(0)
                             ElseIf str_Data.Length > 1 Then
-                                ' With more than one field, this shows the third field, a
-                                ' separator, then the first. For example, "a#b#c" shows c, the
-                                ' separator, then a, and b is never shown.
-                                lblPerArtist.Content = str_Data(2) & StringDecoder.GetString(1203244042) & str_Data(0)
+                                ' With more than one field, this shows the third field (or the
+                                ' second when there are only two), a separator, then the first.
+                                ' For example, "a#b#c" shows c, the separator, then a, and b is
+                                ' never shown.
+                                lblPerArtist.Content = str_Data(Math.Min(2, str_Data.Length - 1)) & StringDecoder.GetString(1203244042) & str_Data(0)
                             End If
 
                         Else
@@ -466,16 +467,16 @@ Public NotInheritable Class User_DisplayAwards
                     lblWinnerlabel.Content = StringDecoder.GetString(1203311305)
                 End If
 
-                ' Hiding the button stops a second click from advancing dispAward again for the
-                ' same award.
-                bReveal.Visibility = Visibility.Collapsed
-
                 'Exit Loops
                 Exit For
 
             End If
 
         Next
+
+        ' Hiding the button stops a second click from advancing dispAward again for the
+        ' same award.
+        bReveal.Visibility = Visibility.Collapsed
 
         'Update displayember
         dispAward += 1
