@@ -254,8 +254,8 @@ Public NotInheritable Class User_distributors
         End Try
     End Sub
     ''' <summary>
-    ''' Checks run in this order: capacity chosen, balance covers 15 times lastBuildCost, at least
-    ''' one region, name not in use, both price fields filled. Each failure shows its own message
+    ''' Checks run in this order: name filled, capacity chosen, balance covers 15 times lastBuildCost,
+    ''' at least one region, name not in use, both price fields filled. Each failure shows its own message
     ''' and stores or charges nothing.
     ''' </summary>
     Private Sub BuildButton_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles BuildButton.Click
@@ -269,6 +269,10 @@ Public NotInheritable Class User_distributors
         Dim i As Integer = 0
         '------------------
         Try
+            If DistributorNameTextBox.Text = String.Empty Then
+                MsgBox("Name Required")
+                Exit Sub
+            End If
 
             '--MAKE SURE NAME IS NOT DUPLICATE
             i = 0
