@@ -70,9 +70,6 @@ Partial Public NotInheritable Class User_Eurovision
         RecordStore.zi(index) = False
         RecordStore.zj(index) = String.Empty
 
-        RecordStore.zk(index) = temArr(10)
-        RecordStore.zl(index) = temArr(12)
-
         RecordStore.zm(index, 0) = String.Empty
         RecordStore.zm(index, 1) = String.Empty
         RecordStore.zm(index, 2) = String.Empty
@@ -263,6 +260,13 @@ Partial Public NotInheritable Class User_Eurovision
                                     RecordStore.vk(al) = ScoreHelpers.RandomBetween(1, 5)
                                     RecordStore.ug(al) = "Founded"
                                     temp = ScoreHelpers.RandomBetween(1, 4)
+                                    If temp = 1 Or temp = 2 Then
+                                        RecordStore.uh(al) = "Individual Coach"
+                                    ElseIf temp = 3 Then
+                                        RecordStore.uh(al) = "Club Manager"
+                                    ElseIf temp = 4 Then
+                                        RecordStore.uh(al) = "Club Chairman"
+                                    End If
                                 Else
                                     RecordStore.vi(al) = ScoreHelpers.RandomBetween(1, 10)
                                     RecordStore.vj(al) = ScoreHelpers.RandomBetween(15, 25)
