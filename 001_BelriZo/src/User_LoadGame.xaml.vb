@@ -265,6 +265,7 @@ Public NotInheritable Class User_LoadGame
                     lblGamedate.Content = String.Empty
                     lblGameCharacter.Content = String.Empty
                     lblGamelabelname.Content = String.Empty
+                    lblGameVersion.Content = String.Empty
 
                 End If
 
@@ -346,6 +347,7 @@ Public NotInheritable Class User_LoadGame
                         lblGamedate.Content = String.Empty
                         lblGameCharacter.Content = String.Empty
                         lblGamelabelname.Content = String.Empty
+                        lblGameVersion.Content = String.Empty
 
                         MsgBox(MsgdeleteAllFinish, MsgBoxStyle.OkOnly)
 
@@ -416,6 +418,9 @@ Public NotInheritable Class User_LoadGame
 
 
                     bgrWorker.WorkerReportsProgress = True
+                    RemoveHandler bgrWorker.DoWork, AddressOf StartBackgroundWorkerAnimationPent
+                    RemoveHandler bgrWorker.RunWorkerCompleted, AddressOf bgrWorker_RunWorkerCompleted
+                    RemoveHandler bgrWorker.ProgressChanged, AddressOf bgrWorker_ProgressChanged
                     AddHandler bgrWorker.DoWork, AddressOf StartBackgroundWorkerAnimationPent
                     AddHandler bgrWorker.RunWorkerCompleted, AddressOf bgrWorker_RunWorkerCompleted
                     AddHandler bgrWorker.ProgressChanged, AddressOf bgrWorker_ProgressChanged
@@ -425,6 +430,9 @@ Public NotInheritable Class User_LoadGame
 
 
                     bgrCopyFiles.WorkerReportsProgress = True
+                    RemoveHandler bgrCopyFiles.DoWork, AddressOf DoCopyPictures
+                    RemoveHandler bgrCopyFiles.RunWorkerCompleted, AddressOf OnRunWorkerCompleted
+                    RemoveHandler bgrCopyFiles.ProgressChanged, AddressOf OnProgressChanged
                     AddHandler bgrCopyFiles.DoWork, AddressOf DoCopyPictures
                     AddHandler bgrCopyFiles.RunWorkerCompleted, AddressOf OnRunWorkerCompleted
                     AddHandler bgrCopyFiles.ProgressChanged, AddressOf OnProgressChanged
