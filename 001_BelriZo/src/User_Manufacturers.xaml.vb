@@ -394,7 +394,8 @@ Public NotInheritable Class User_Manufacturers
 
             'Populate new items
             For count = 0 To 150
-                If Not RecordStore.tManuName(count) = String.Empty And RecordStore.tManuType(count) = m_filter Then
+                If Not RecordStore.tManuName(count) = String.Empty And RecordStore.tManuType(count) = m_filter _
+                    And Not RecordStore.tManuDestroyed(count) Then
                     ManufacturerListBox.Items.Add(RecordStore.tManuName(count))
                 End If
             Next
@@ -467,19 +468,21 @@ Public NotInheritable Class User_Manufacturers
 
             ResetButton.Visibility = Visibility.Visible
             DestroyCanvas.Visibility = Visibility.Hidden
+            SizeComboBox.Visibility = Visibility.Visible
 
             DestroyButton.Visibility = Visibility.Hidden
             DestroyTitleLabel.Visibility = Visibility.Hidden
             DestroyCostLabel.Visibility = Visibility.Hidden
 
             ' These assignments don't raise DropDownClosed, so m_cf, m_selectCost, OutputLabel and
-            ' CostLabel are not recomputed until the player closes a drop-down. Items(0) needs
+            ' CostLabel are recomputed below once m_isSelected is set. Items(0) needs
             ' each combo box to hold at least one item, or the exception is logged.
             SizeComboBox.SelectedItem = SizeComboBox.Items(0)
             QualityComboBox.SelectedItem = QualityComboBox.Items(0)
             RegionComboBox.SelectedItem = RegionComboBox.Items(0)
 
             m_isSelected = True
+            QualityComboBox_DropDownClosed(sender, e)
             ManuNameTextBox.Focus()
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
@@ -522,10 +525,10 @@ Public NotInheritable Class User_Manufacturers
                 ' no message is shown.
                 For count As Integer = 0 To 150
                     If RecordStore.tManuName(count) = String.Empty Then
-                        RecordStore.tManuName(count) = ManuNameTextBox.Text
                         ' OutputLabel must hold text that CLng can parse under the thread culture
-                        ' set above.
+                        ' set above. The cost is read before the name is stored.
                         RecordStore.tManuCost(count) = CLng(OutputLabel.Content)
+                        RecordStore.tManuName(count) = ManuNameTextBox.Text
                         RecordStore.tManuType(count) = CStr(RegionComboBox.SelectionBoxItem)
                         ' Owner is the current account, which is the value DestroyManuButton_Click
                         ' filters on.
@@ -546,6 +549,7 @@ Public NotInheritable Class User_Manufacturers
                         SizeComboBox.SelectedItem = SizeComboBox.Items(0)
                         QualityComboBox.SelectedItem = QualityComboBox.Items(1)
                         RegionComboBox.SelectedItem = RegionComboBox.Items(1)
+                        QualityComboBox_DropDownClosed(sender, e)
 
                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333524), BatchProcessor.AccountCodes(0))
                         ItemCatalog2.AddItemScore(RecordStore.tActivityTitle & StringDecoder.GetString(1203339491) & RecordStore.tActivityDetail, StringDecoder.GetString(1203333814))
@@ -554,7 +558,7 @@ Public NotInheritable Class User_Manufacturers
                     End If
                 Next
             Else
-                If m_invalid = True Then
+                If m_selectCost <= BatchProcessor.BalanceTotals(0) Then
                     MsgBox(StringDecoder.GetString(1203255625))
                 End If
             End If
@@ -571,11 +575,12 @@ Public NotInheritable Class User_Manufacturers
 
         Try
             ManuNameTextBox.Text = String.Empty
-            ' Doesn't raise DropDownClosed, so OutputLabel, CostLabel and m_selectCost keep their
-            ' last values.
+            ' Doesn't raise DropDownClosed, so OutputLabel, CostLabel and m_selectCost are
+            ' recomputed below.
             SizeComboBox.SelectedItem = SizeComboBox.Items(0)
             QualityComboBox.SelectedItem = QualityComboBox.Items(0)
             RegionComboBox.SelectedItem = RegionComboBox.Items(0)
+            QualityComboBox_DropDownClosed(sender, e)
 
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
@@ -607,7 +612,7 @@ Public NotInheritable Class User_Manufacturers
 
             'Show details
             For count = 0 To 150
-                If RecordStore.tManuName(count) <> String.Empty And CStr(OwnedManufacturerListBox.SelectedItem) = RecordStore.tManuName(count) Then
+                If RecordStore.tManuName(count) <> String.Empty And CStr(OwnedManufacturerListBox.SelectedItem) = RecordStore.tManuName(count) And Not RecordStore.tManuDestroyed(count) Then
                     DestroyNameLabel.Content = RecordStore.tManuName(count)
                     DestroyOwnedLabel.Content = RecordStore.tManuOwned(count)
                     DestroySizeLabel.Content = RecordStore.tManuSize(count)
@@ -723,8 +728,8 @@ Public NotInheritable Class User_Manufacturers
                             'destroy manufacturer
                             For count = 0 To 150
                                 ' The record is only flagged as destroyed, not cleared. Only the
-                                ' first slot with this owner and name is flagged.
-                                If Not RecordStore.tManuName(count) = String.Empty Then
+                                ' first live slot with this owner and name is flagged.
+                                If Not RecordStore.tManuName(count) = String.Empty And Not RecordStore.tManuDestroyed(count) Then
                                     If RecordStore.tManuOwned(count) = BatchProcessor.AccountCodes(0) And
                                         RecordStore.tManuName(count) = CStr(DestroyNameLabel.Content) Then
                                         RecordStore.tManuDestroyed(count) = True
