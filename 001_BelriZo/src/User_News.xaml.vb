@@ -61,6 +61,7 @@ Public NotInheritable Class User_News
     Dim ScrollXNews As Integer
     Dim strNews As String
     Dim isChecked As Boolean = False
+    Dim NewsRangeReset As Boolean = False
 
     ''' <summary>
     ''' Rebuilds the filtered, newest-first list from the NewsDateTime, NewsDescription, NewsTitle,
@@ -193,6 +194,7 @@ Public NotInheritable Class User_News
             ' In VB, / on integers gives a Double, so this is a true page count. For example, 12
             ' articles give 12 / 5 = 2.4, which rounds up to 3 pages and a range of 1..3. Zero to
             ' five articles give a range of 1..1.
+            NewsRangeReset = True
             ScrollNews.Maximum = Math.Ceiling(TotalArticlesNO / 5)
             If Math.Ceiling(TotalArticlesNO / 5) <= 1 Then
                 ScrollNews.Minimum = 1
@@ -201,6 +203,8 @@ Public NotInheritable Class User_News
                 ScrollNews.Maximum = Math.Ceiling(TotalArticlesNO / 5)
                 ScrollNews.Minimum = 1
             End If
+            ScrollNews.Value = ScrollNews.Minimum
+            NewsRangeReset = False
 
             Dim NewsArticleDateTimeComparer As New ArticleDateTimeComparer
             ' Array.Sort reorders only the key array (dates) and the one items array passed with
@@ -218,7 +222,7 @@ Public NotInheritable Class User_News
                     For y = 0 To 1000
                         If NewsArticleStr(i) = NewsDescription(y) And NewsArticleDateTime(i) = NewsDateTime(y) Then
                             NewsArticleImageStr(i) = NewsTitle(y)
-                            NewsArticleImportance(i) = NewsArticleImportance(y)
+                            NewsArticleImportance(i) = NewsImportant(y)
                         End If
                     Next
                 End If
@@ -400,6 +404,11 @@ Public NotInheritable Class User_News
         Dim i As Integer = 0
         Dim y As Integer = 0
         Try
+            Array.Clear(NewsArticleStr, NewsArticleStr.GetLowerBound(0), NewsArticleStr.Length)
+            Array.Clear(NewsArticleDateTime, NewsArticleDateTime.GetLowerBound(0), NewsArticleDateTime.Length)
+            Array.Clear(NewsArticleImageStr, NewsArticleImageStr.GetLowerBound(0), NewsArticleImageStr.Length)
+            Array.Clear(NewsArticleImportance, NewsArticleImportance.GetLowerBound(0), NewsArticleImportance.Length)
+            TotalArticlesNO = 0
             lblNews1.Content = String.Empty
             INewsimage1.Source = Nothing
             lblNews2.Content = String.Empty
@@ -412,7 +421,7 @@ Public NotInheritable Class User_News
             INewsimage5.Source = Nothing
             If e = "Show All" Then
                 For i = 0 To 1000
-                    If Not NewsDateTime(i) = Nothing Then
+                    If Not NewsDateTime(i) = Nothing And (isChecked = False Or NewsImportant(i) = True) Then
                         NewsArticleDateTime(i) = NewsDateTime(i)
                         NewsArticleStr(i) = NewsDescription(i)
                         NewsArticleImportance(i) = NewsImportant(i)
@@ -421,7 +430,7 @@ Public NotInheritable Class User_News
                 Next
             Else
                 For i = 0 To 1000
-                    If Not NewsDateTime(i) = Nothing And NewsLabel(i) = cboTypes.Text Then
+                    If Not NewsDateTime(i) = Nothing And NewsLabel(i) = cboTypes.Text And (isChecked = False Or NewsImportant(i) = True) Then
                         NewsArticleDateTime(i) = NewsDateTime(i)
                         NewsArticleStr(i) = NewsDescription(i)
                         NewsArticleImportance(i) = NewsImportant(i)
@@ -437,7 +446,7 @@ Public NotInheritable Class User_News
                     For y = 0 To 1000
                         If NewsArticleStr(i) = NewsDescription(y) And NewsArticleDateTime(i) = NewsDateTime(y) Then
                             NewsArticleImageStr(i) = NewsTitle(y)
-                            NewsArticleImportance(i) = NewsArticleImportance(y)
+                            NewsArticleImportance(i) = NewsImportant(y)
                         End If
                     Next
                 End If
@@ -473,7 +482,7 @@ Public NotInheritable Class User_News
                 Next
 
             Else
-                FixezNewsMoved(0) = 5
+                FixezNewsMoved(0) = 0
             End If
             '''''''''''''''''''''''''NewsTile1
             If TotalArticlesNO >= FixezNews(1) + 5 Then
@@ -616,6 +625,11 @@ Public NotInheritable Class User_News
         Dim i As Integer = 0
         Dim y As Integer = 0
         Try
+            Array.Clear(NewsArticleStr, NewsArticleStr.GetLowerBound(0), NewsArticleStr.Length)
+            Array.Clear(NewsArticleDateTime, NewsArticleDateTime.GetLowerBound(0), NewsArticleDateTime.Length)
+            Array.Clear(NewsArticleImageStr, NewsArticleImageStr.GetLowerBound(0), NewsArticleImageStr.Length)
+            Array.Clear(NewsArticleImportance, NewsArticleImportance.GetLowerBound(0), NewsArticleImportance.Length)
+            TotalArticlesNO = 0
             lblNews1.Content = String.Empty
             INewsimage1.Source = Nothing
             lblNews2.Content = String.Empty
@@ -628,7 +642,7 @@ Public NotInheritable Class User_News
             INewsimage5.Source = Nothing
             If e = "Show All" Then
                 For i = 0 To 1000
-                    If Not NewsDateTime(i) = Nothing Then
+                    If Not NewsDateTime(i) = Nothing And (isChecked = False Or NewsImportant(i) = True) Then
                         NewsArticleDateTime(i) = NewsDateTime(i)
                         NewsArticleStr(i) = NewsDescription(i)
                         NewsArticleImportance(i) = NewsImportant(i)
@@ -637,7 +651,7 @@ Public NotInheritable Class User_News
                 Next
             Else
                 For i = 0 To 1000
-                    If Not NewsDateTime(i) = Nothing And NewsLabel(i) = cboTypes.Text Then
+                    If Not NewsDateTime(i) = Nothing And NewsLabel(i) = cboTypes.Text And (isChecked = False Or NewsImportant(i) = True) Then
                         NewsArticleDateTime(i) = NewsDateTime(i)
                         NewsArticleStr(i) = NewsDescription(i)
                         NewsArticleImportance(i) = NewsImportant(i)
@@ -653,7 +667,7 @@ Public NotInheritable Class User_News
                     For y = 0 To 1000
                         If NewsArticleStr(i) = NewsDescription(y) And NewsArticleDateTime(i) = NewsDateTime(y) Then
                             NewsArticleImageStr(i) = NewsTitle(y)
-                            NewsArticleImportance(i) = NewsArticleImportance(y)
+                            NewsArticleImportance(i) = NewsImportant(y)
                         End If
                     Next
                 End If
@@ -1071,24 +1085,27 @@ Public NotInheritable Class User_News
     End Sub
 
     ''' <summary>
-    ''' The direction of the change picks the page: a lower value goes back and a higher one goes
-    ''' forward. Each event moves exactly one page, whatever the size of the change, so a jump from
-    ''' 1 to 3 still moves one page.
+    ''' The page shown follows the scroll value rounded to a whole number: a lower value goes back
+    ''' and a higher one goes forward. Each event moves by the difference of the rounded values, so
+    ''' a jump from 1 to 3 moves two pages and a small step moves none until it crosses a page.
     ''' </summary>
     Private Sub ScrollNews_ValueChanged(sender As System.Object, e As System.Windows.RoutedPropertyChangedEventArgs(Of Double)) Handles ScrollNews.ValueChanged
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", True)
         Try
 
-            ' Changes raised before the control is loaded, or while the range is 0 or less, are
-            ' ignored.
-            If Not ScrollNews.Maximum <= 0 And Me.IsLoaded Then
-                If e.NewValue < e.OldValue Then
+            ' Changes raised before the control is loaded, while the range is 0 or less, or while
+            ' LoadNews0 resets the range, are ignored.
+            If Not ScrollNews.Maximum <= 0 And Me.IsLoaded And Not NewsRangeReset Then
+                Dim pageStep As Integer = CInt(Math.Round(e.NewValue) - Math.Round(e.OldValue))
+                Do While pageStep < 0
                     LoadNewsBack(strNews)
-
-                ElseIf e.NewValue > e.OldValue Then
+                    pageStep = pageStep + 1
+                Loop
+                Do While pageStep > 0
                     LoadNews(strNews)
-                End If
+                    pageStep = pageStep - 1
+                Loop
             End If
 
         Catch ex As Exception
@@ -1137,14 +1154,14 @@ Public NotInheritable Class User_News
     End Sub
 
     ''' <summary>
-    ''' Only the flag is cleared here. The list is not rebuilt until the next LoadNews0 call, such
-    ''' as a category change or a delete.
+    ''' Unticking the box rebuilds the list at once, showing all articles again.
     ''' </summary>
     Private Sub cbkYourLabels_Unchecked(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles cbkYourLabels.Unchecked
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", True)
         Try
             isChecked = False
+            LoadNews0(strNews)
         Catch ex As Exception
             MessageToUserLogErrors(My.Resources.ProblemWasFound + ex.Message + My.Resources.MoreInformation + ex.ToString)
         Finally
