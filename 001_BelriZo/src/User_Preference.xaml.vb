@@ -33,6 +33,7 @@ Public NotInheritable Class User_Preference
     Dim CustomerMarketEmailForUserName As String
     Dim CustomerMarketPasswordForPassword As String
     Dim CustomerMarketLevel As Integer
+    Dim SaveFailed As Boolean
 
     Public _dataDirectory As String
 
@@ -280,10 +281,13 @@ Public NotInheritable Class User_Preference
 
             If o.sb = 1 Then
                 REasy.IsChecked = True
+                CustomerMarketNoOfStaffType = 1
             ElseIf o.sb = 2 Then
                 RNormal.IsChecked = True
+                CustomerMarketNoOfStaffType = 2
             ElseIf o.sb = 3 Then
                 RHard.IsChecked = True
+                CustomerMarketNoOfStaffType = 3
             End If
 
             CustomerMarketHaveStaff = o.sc
@@ -532,11 +536,16 @@ Public NotInheritable Class User_Preference
         Dim CustomerMarketPassword As String = String.Empty
         Dim CustomerMarketEmail As String = String.Empty
         Dim Result As String = String.Empty
+        SaveFailed = False
 
         Dim XmlSettings As New XmlWriterSettings
         Dim mXmlWriter As System.Xml.XmlWriter = System.Xml.XmlWriter.Create(StringDecoder.GetString(1203308002), XmlSettings)
         Dim TextToEncrypt As String
-        TextToEncrypt = DatabaseManager.ComputeSha1Hex(txtUsername.Text.ToLower & txtPassword.Password.ToLower)
+        If txtPassword.Password <> String.Empty AndAlso txtPassword.Password = CustomerMarketPasswordForPassword Then
+            TextToEncrypt = CustomerMarketPasswordForPassword
+        Else
+            TextToEncrypt = DatabaseManager.ComputeSha1Hex(txtUsername.Text.ToLower & txtPassword.Password.ToLower)
+        End If
 
         Try
             '------Capture Data To Transfer--------
@@ -545,7 +554,7 @@ Public NotInheritable Class User_Preference
             CustomerMarketName = txtSurname.Text
 
             Dim TempCustomerMarketCompanyStartingDate As DateTime = Nothing
-            If DAge.SelectedDate = TempCustomerMarketCompanyStartingDate Then
+            If DAge.SelectedDate.GetValueOrDefault() = TempCustomerMarketCompanyStartingDate Then
                 CustomerMarketCompanyStartingDate = CDate(StringDecoder.GetString(1203256778))
             Else
                 CustomerMarketCompanyStartingDate = DAge.SelectedDate
@@ -594,7 +603,7 @@ Public NotInheritable Class User_Preference
                 CustomerMarketEnablePopulateCombo = False
             End If
 
-            CustomerMarketScoreStartingDate = DStartDate.SelectedDate
+            CustomerMarketScoreStartingDate = DStartDate.SelectedDate.GetValueOrDefault()
 
             If cbkDefaultData.IsChecked = True Then
                 CustomerMarketEnableAutoSave = True
@@ -762,6 +771,7 @@ Public NotInheritable Class User_Preference
             End With
 
         Catch ex As Exception
+            SaveFailed = True
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         Finally
             CustomerMarketString = 0
@@ -769,6 +779,7 @@ Public NotInheritable Class User_Preference
             CustomerMarketEmail = Nothing
             Result = Nothing
             XmlSettings = Nothing
+            If mXmlWriter IsNot Nothing Then mXmlWriter.Close()
             mXmlWriter = Nothing
         End Try
 
@@ -1004,7 +1015,7 @@ Public NotInheritable Class User_Preference
 
         Try
             Call Save_xmlFile()
-            Call MsgBox(StringDecoder.GetString(1203256708), MsgBoxStyle.OkOnly)
+            If Not SaveFailed Then Call MsgBox(StringDecoder.GetString(1203256708), MsgBoxStyle.OkOnly)
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         Finally
