@@ -370,6 +370,7 @@ Public NotInheritable Class User_Scouting
                     CNat.Visibility = Visibility.Visible
                     cboContinent.Visibility = Visibility.Hidden
                     cboContinent.Text = String.Empty
+                    CNat_SelectionChanged(CNat, Nothing)
                 Case 1
                     CNat.Visibility = Visibility.Hidden
                     cboContinent.Visibility = Visibility.Visible
@@ -389,7 +390,7 @@ Public NotInheritable Class User_Scouting
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
-        Dim NumberOfStaff As Integer = CInt(SNumberofStaff.Text())
+        Dim NumberOfStaff As Integer = CInt(Val(SNumberofStaff.Text()))
         Try
             ' Nothing or empty selection, as during the reset in bConfirm_Click, keeps the
             ' previous price and rate.
@@ -443,7 +444,7 @@ Public NotInheritable Class User_Scouting
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
-        Dim NumberOfStaff As Integer = CInt(SNumberofStaff.Text())
+        Dim NumberOfStaff As Integer = CInt(Val(SNumberofStaff.Text()))
 
         Try
             ' Continent tiers: index 0 is 40000 over 12 months, 1 and 2 are 30000 over 10, 3 is
@@ -495,7 +496,7 @@ Public NotInheritable Class User_Scouting
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
-        Dim NumberOfStaff As Integer = CInt(SNumberofStaff.Text())
+        Dim NumberOfStaff As Integer = CInt(Val(SNumberofStaff.Text()))
 
         Try
             If NumberOfStaff <> Nothing Then
@@ -525,7 +526,7 @@ Public NotInheritable Class User_Scouting
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
         Dim i As Integer = 0
-        Dim NumberOfStaff As Integer = CInt(SNumberofStaff.Text())
+        Dim NumberOfStaff As Integer = CInt(Val(SNumberofStaff.Text()))
         Dim ConfirmMode As Boolean = False
         Try
             ' A new task is allowed only if some slot is free. The i = 3 branch just leaves
