@@ -116,7 +116,7 @@ ErrorExit:
             BetOddsLabel.Content = String.Empty
             PotentialWinLabel.Content = String.Empty
             ' Betting starts disabled with placeholder text. It is enabled only inside the date
-            ' window below.
+            ' window below, where the stake box shows its value again.
             cboTop5Bet.IsEnabled = False
             iBetAmount.Text = ("Event Not Available For Betting")
             ' The window runs from Jan 1 to May 5 of the game year, both ends included. The upper
@@ -124,6 +124,7 @@ ErrorExit:
             ' moments on May 5 fall outside.
             If RecordStore.Now2 >= CDate("Jan 1 " & RecordStore.Now2.Year) And RecordStore.Now2 <= CDate("May 5 " & RecordStore.Now2.Year) Then
                 cboTop5Bet.IsEnabled = True
+                iBetAmount.Text = iBetAmount.Value.ToString()
                 For finder = 0 To 46
                     ' Two passes build one ranking. The first pass takes "^" records from
                     ' SlotNames, with the name in field 8. The second takes records from
@@ -628,7 +629,8 @@ ErrorExit:
                         lblHistory_City.Content = ItemCatalog.Alternates(z)
                         Dim temp As String = ItemCatalog.Aliases(z)
                         splitter = temp.Split("^")
-                        ' The winner name is the first "^" field of the Aliases record.
+                        ' The winner name is the first "^" field of the Aliases record: a solo
+                        ' winner is stored there as first name, " - ", last name.
                         HistoryWinnerLabel.Content = splitter(0)
                         HistoryRepresentingLabel.Content = ItemCatalog.Samples(z)
                         ' res tracks whether a person or group matched, so the group search and
@@ -636,7 +638,7 @@ ErrorExit:
                         res = False
                         'Function for still being active
                         For s = 0 To RecordStore.PersonCount
-                            If Not RecordStore.PersonFirstNames(s) = String.Empty And RecordStore.PersonFirstNames(s) & "^" & RecordStore.PersonLastNames(s) = splitter(0) Then
+                            If Not RecordStore.PersonFirstNames(s) = String.Empty And RecordStore.PersonFirstNames(s) & " - " & RecordStore.PersonLastNames(s) = splitter(0) Then
                                 ' Country_Other_Scores compares against this exact text, so both
                                 ' must change together.
                                 HistoryStillAroundLabel.Content = "Yes, Still Around!"
