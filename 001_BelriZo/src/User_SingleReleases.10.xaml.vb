@@ -169,7 +169,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ElseIf SearchingR >= 71 And SearchingR <= 80 Then
                 ExtraA = ScoreHelpers.RandomBetween(6500, 8000)
             ElseIf SearchingR >= 81 And SearchingR <= 90 Then
-                ExtraA = ScoreHelpers.RandomBetween(9000, 9900)
+                ExtraA = ScoreHelpers.RandomBetween(8000, 9900)
             ElseIf SearchingR >= 90 Then
                 ExtraA = ScoreHelpers.RandomBetween(9900, 10000)
             End If
