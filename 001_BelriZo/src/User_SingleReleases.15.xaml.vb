@@ -335,8 +335,9 @@ Partial Public NotInheritable Class User_SingleReleases
 
         Try
             ' Each click lowers BasePrice by a fixed 750,000, for example from 3,000,000 to
-            ' 2,250,000.
+            ' 2,250,000, flooring at zero like the other decrease handlers.
             BasePrice = BasePrice - 750000
+            If BasePrice < 0 Then BasePrice = 0
 
             ActionButton122.Content = ErrorLogger.FormatNumber(BasePrice)
 
