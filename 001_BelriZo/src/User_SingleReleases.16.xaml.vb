@@ -21,6 +21,8 @@ Partial Public NotInheritable Class User_SingleReleases
             SetLabel60.Content = String.Empty
             SetLabel62.Content = String.Empty
             SetLabel64.Content = String.Empty
+            AmountSlots(3) = 0
+            NameSlots(3) = String.Empty
             ct = 0
             ' Scans slots 0 to 100 inclusive (101 entries) and stops at the first name that
             ' matches. Empty names never match.
@@ -49,8 +51,8 @@ Partial Public NotInheritable Class User_SingleReleases
                 End If
                 ct += 1
             Loop Until ct > 100
-            ' Runs even when nothing matched. In that case slot 3 keeps its earlier amount and
-            ' still counts. For example, 1000 + 2000 + 500 + 6000 gives 9500.
+            ' Runs even when nothing matched. In that case slot 3 was reset above and adds
+            ' nothing. For example, 1000 + 2000 + 500 + 6000 gives 9500.
             SetLabel64.Content = ScoreHelpers.FormatNumber(AmountSlots(0) + AmountSlots(1) + AmountSlots(2) + AmountSlots(3))
         Catch ex As Exception
             ' Any failure in the scan or the formatting is logged, not shown. Labels cleared above
