@@ -143,9 +143,9 @@ Partial Public NotInheritable Class User_SingleReleases
 
                             If (array_sort(g) = String.Empty) Then
 
-                                ' Only the first 11 matches are kept: once every slot holds an
-                                ' entry, later matching releases find no empty slot and are
-                                ' dropped. Unset slots are Nothing, which compares equal to
+                                ' Only 11 entries are kept: once every slot holds an entry, a
+                                ' later matching release replaces the oldest one if it is
+                                ' newer. Unset slots are Nothing, which compares equal to
                                 ' String.Empty in Visual Basic, so they count as free.
                                 array_sort(g) = (datatextagendaraw(2) + StringDecoder.GetString(1203355583) + datatextagendaraw(134) + StringDecoder.GetString(1203355583) + datatextagendaraw(132) + StringDecoder.GetString(1203355583) + datatextagendaraw(136) + StringDecoder.GetString(1203355583) + datatextagendaraw(138))
                                 ' this time we're taking the date from the start here
@@ -158,6 +158,23 @@ Partial Public NotInheritable Class User_SingleReleases
                             End If
 
                         Next
+
+                        If (g > 10) Then
+
+                            Dim oldest As Integer = 0
+
+                            For k As Integer = 1 To 10 Step 1
+                                If (computertime(k) < computertime(oldest)) Then
+                                    oldest = k
+                                End If
+                            Next
+
+                            If (CDate(datatextagendaraw(110)) > computertime(oldest)) Then
+                                array_sort(oldest) = (datatextagendaraw(2) + StringDecoder.GetString(1203355583) + datatextagendaraw(134) + StringDecoder.GetString(1203355583) + datatextagendaraw(132) + StringDecoder.GetString(1203355583) + datatextagendaraw(136) + StringDecoder.GetString(1203355583) + datatextagendaraw(138))
+                                computertime(oldest) = CDate(datatextagendaraw(110))
+                            End If
+
+                        End If
 
                     End If
 
