@@ -13,6 +13,11 @@ Partial Public NotInheritable Class User_SingleReleases
         Dim i As Integer = 0
 
         Try
+            SlotCanvas32.Items.Clear()
+            GroupMaterialBox.Items.Clear()
+            SlotCanvas35.Items.Clear()
+            SlotCanvas38.Items.Clear()
+
             ' Entries 0 to 150 must exist in both arrays.
             For i = 0 To 150
 
