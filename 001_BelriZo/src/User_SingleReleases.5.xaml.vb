@@ -258,9 +258,11 @@ Partial Public NotInheritable Class User_SingleReleases
                     If ReleaseCheckBox.IsChecked = prima_de_start Then
                         Budget = Budget + 1000000
                     End If
+                Else
+                    OnLevelSelectionChanged(e, Nothing)
                 End If
-                ' If a tier was already chosen, Budget keeps its last value and is only
-                ' redisplayed.
+                ' If a tier was already chosen, Budget is priced again from that tier before it
+                ' is displayed.
                 ActionButton21.Content = ScoreHelpers.FormatNumber(Budget)
             Else
                 prima_de_start = False
