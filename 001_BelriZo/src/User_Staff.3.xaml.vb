@@ -466,9 +466,17 @@ Partial Public NotInheritable Class User_Staff
             BatchProcessor.CategoryScoresA(0, 3) = CInt(LimitLongUpDown.Text)
 
 
-            ' This assigns rather than adds, so any amount AddSelectedItem or ReturnItemSlotOne
-            ' moved into Incomes(0) is replaced by the weighted total.
+            ' The weighted total replaces Incomes(0), and the share AddSelectedItem added for the
+            ' staff member in the first role is added back, so ReturnItemSlotOne removes only it.
             BatchProcessor.Incomes(0) = u
+            If BatchProcessor.UnitNotes2(0) <> String.Empty Then
+                For n As Int32 = 0 To 300
+                    If RecordStore.ItemNames(n) = BatchProcessor.UnitNotes2(0) Then
+                        BatchProcessor.Incomes(0) += CLng(RecordStore.ItemCosts(n) / 12)
+                        Exit For
+                    End If
+                Next
+            End If
             Call ShowRecord(0)
             Call UpdateTotals(0)
 
