@@ -30,14 +30,14 @@ Partial Public NotInheritable Class User_Stocks
         stockAverage = (BatchProcessor.IncomeRatings(stockIndex) + BatchProcessor.CreditRatings(stockIndex) + BatchProcessor.Agility(stockIndex) + BatchProcessor.ExpenseRatings(stockIndex)) / 4
         parentAverage = (BatchProcessor.IncomeRatings(0) + BatchProcessor.CreditRatings(0) + BatchProcessor.Agility(0) + BatchProcessor.ExpenseRatings(0)) / 4
         averageGap = stockAverage - parentAverage
-        heldAmount = 2000000 * BatchProcessor.UnitSlot5(stockIndex)
-        ' If the text is not numeric, CInt throws here, and the Catch block returns False.
-        requestedAmount = 2000000 * CInt(GetChartBorder().Text)
-        ' The 2000000 factor cancels out, so this is held units divided by requested units, times
-        ' 100. Example: 3 held and 4 requested gives 75. When 0 are requested, the Double result
-        ' is Infinity or NaN, the conversion to Integer throws, and the function returns False.
-        holdingRatio = (heldAmount / requestedAmount) * 100
         Try
+            heldAmount = 2000000 * BatchProcessor.UnitSlot5(stockIndex)
+            ' If the text is not numeric, CInt throws here, and the Catch block returns False.
+            requestedAmount = 2000000 * CInt(GetChartBorder().Text)
+            ' The 2000000 factor cancels out, so this is held units divided by requested units, times
+            ' 100. Example: 3 held and 4 requested gives 75. When 0 are requested, the Double result
+            ' is Infinity or NaN, the conversion to Integer throws, and the function returns False.
+            holdingRatio = (heldAmount / requestedAmount) * 100
             ' The bands are strict. A gap of exactly 0, 20 or 21 matches no branch, so isAllowed
             ' stays False. A negative gap needs only a small holding ratio, and a gap from 1 to 19
             ' needs a larger one.
@@ -425,9 +425,9 @@ Partial Public NotInheritable Class User_Stocks
                 BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), "holdAccStatUpdated", CLng(GetChartImage().Text), String.Empty, "User Stock") ' important...
                 ' update status...
                 BatchProcessor.UnitSlot3(0) = BatchProcessor.UnitSlot3(0) + CInt(GetTotalValueLabel().Content)
-                ' Above 100 the value resets to 0, not to 100.
+                ' Above 100 the value is capped at 100.
                 If BatchProcessor.UnitSlot3(0) > 100 Then
-                    BatchProcessor.UnitSlot3(0) = 0
+                    BatchProcessor.UnitSlot3(0) = 100
                 End If
                 ' UnitSlot4 is floored at 0.
                 BatchProcessor.UnitSlot4(0) = BatchProcessor.UnitSlot4(0) - CInt(GetTotalValueLabel().Content)
