@@ -97,8 +97,9 @@ Partial Public NotInheritable Class User_Stocks
         Try
             If nn.Text <> String.Empty Then
                 bn.Content = ScoreHelpers.FormatNumber(GetTierAmount(nn.Text))
-                ' Shows 2,000,000 per unit of stake, so a stake of 10 shows 20,000,000.
-                k = 2000000 * CLng(nn.Text)
+                ' Shows 2,000,000 per unit of stake plus the fee tier, so a stake of 10 shows
+                ' 20,000,000 + 500,000 = 20,500,000.
+                k = 2000000 * CLng(nn.Text) + _accruedAmount
                 f.Content = FormatUnsignedNumber(k)
             End If
         Catch ex As Exception
@@ -142,13 +143,16 @@ Partial Public NotInheritable Class User_Stocks
             bn.Content = ScoreHelpers.FormatNumber(GetTierAmount(nn.Minimum))
             ' The total cost is 2,000,000 per unit plus the fee tier. A stake of 75 gives
             ' 150,000,000 + 2,000,000 = 152,000,000.
-            f.Content = ScoreHelpers.FormatNumber(2000000 * CInt(nn.Text) + _accruedAmount)
+            f.Content = ScoreHelpers.FormatNumber(2000000 * CLng(nn.Text) + _accruedAmount)
 
             vap.Content = String.Empty
             vatp.Content = String.Empty
 
             ' A positive own value puts the company itself in the first row. Otherwise the first
             ' filled holding takes that row.
+            tel1.Content = String.Empty
+            vtel1.Content = String.Empty
+            pts1.Content = String.Empty
             If UnitSlot3(m) > 0 Then
                 tel1.Content = txsn.SelectedItem
                 vtel1.Content = UnitSlot3(m) & My.Resources.eurm
@@ -386,7 +390,7 @@ Partial Public NotInheritable Class User_Stocks
             If nn.Text <> String.Empty Then
                 ' Relies on _accruedAmount still matching the current stake. It is refreshed each
                 ' time the stake or the selected company changes.
-                If BalanceTotals(0) >= 2000000 * CInt(nn.Text) + _accruedAmount Then
+                If BalanceTotals(0) >= 2000000 * CLng(nn.Text) + _accruedAmount Then
                     ' Clears the marks and totals from the previous run so they are not shown
                     ' during the wait.
                     pts1.Content = String.Empty
