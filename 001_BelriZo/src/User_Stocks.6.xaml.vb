@@ -176,7 +176,7 @@ Partial Public NotInheritable Class User_Stocks
                         ' The transaction is posted before UnitTags is rewritten. If posting
                         ' throws, the saved holdings stay unchanged.
                         PostTransaction(AccountCodes(0), "Sold", val, "Sold", "Used selling program")
-                        UnitTags(0) = line22(0) & "¬" & line2222(0) & "¬" & line2223(0) & "¬" & line3(0) & "¬" & line4(0) & "¬" & line5(0) & "¬" & line22(1) & "¬" & line2222(1) & "¬" & line2223(1) & "¬" & line3(1) & "¬" & line4(1) & "¬" & line5(1) & "¬" & line22(2) & "¬" & line2222(2) & "¬" & line2223(2) & "¬" & line3(2) & "¬" & line4(2) & "¬" & line5(2)
+                        UnitTags(0) = line22(0) & "¬¬" & line2222(0) & "¬¬" & line2223(0) & "¬¬" & line3(0) & "¬¬" & line4(0) & "¬¬" & line5(0) & "¬¬" & line22(1) & "¬¬" & line2222(1) & "¬¬" & line2223(1) & "¬¬" & line3(1) & "¬¬" & line4(1) & "¬¬" & line5(1) & "¬¬" & line22(2) & "¬¬" & line2222(2) & "¬¬" & line2223(2) & "¬¬" & line3(2) & "¬¬" & line4(2) & "¬¬" & line5(2)
                         val = 0
                         click17.Content = String.Empty
                         click177.Content = String.Empty
@@ -196,7 +196,7 @@ Partial Public NotInheritable Class User_Stocks
                         line4(1) = 0
                         line5(1) = 0
                         PostTransaction(AccountCodes(0), "Sold", val, "Sold", "Used sell program")
-                        UnitTags(0) = line22(0) & "¬" & line2222(0) & "¬" & line2223(0) & "¬" & line3(0) & "¬" & line4(0) & "¬" & line5(0) & "¬" & line22(1) & "¬" & line2222(1) & "¬" & line2223(1) & "¬" & line3(1) & "¬" & line4(1) & "¬" & line5(1) & "¬" & line22(2) & "¬" & line2222(2) & "¬" & line2223(2) & "¬" & line3(2) & "¬" & line4(2) & "¬" & line5(2)
+                        UnitTags(0) = line22(0) & "¬¬" & line2222(0) & "¬¬" & line2223(0) & "¬¬" & line3(0) & "¬¬" & line4(0) & "¬¬" & line5(0) & "¬¬" & line22(1) & "¬¬" & line2222(1) & "¬¬" & line2223(1) & "¬¬" & line3(1) & "¬¬" & line4(1) & "¬¬" & line5(1) & "¬¬" & line22(2) & "¬¬" & line2222(2) & "¬¬" & line2223(2) & "¬¬" & line3(2) & "¬¬" & line4(2) & "¬¬" & line5(2)
                         val = 0
                         click17.Content = String.Empty
                         click177.Content = String.Empty
@@ -216,7 +216,7 @@ Partial Public NotInheritable Class User_Stocks
                         line4(2) = 0
                         line5(2) = 0
                         PostTransaction(AccountCodes(0), "Sold", val, "Sold", "Used sell program")
-                        UnitTags(0) = line22(0) & "¬" & line2222(0) & "¬" & line2223(0) & "¬" & line3(0) & "¬" & line4(0) & "¬" & line5(0) & "¬" & line22(1) & "¬" & line2222(1) & "¬" & line2223(1) & "¬" & line3(1) & "¬" & line4(1) & "¬" & line5(1) & "¬" & line22(2) & "¬" & line2222(2) & "¬" & line2223(2) & "¬" & line3(2) & "¬" & line4(2) & "¬" & line5(2)
+                        UnitTags(0) = line22(0) & "¬¬" & line2222(0) & "¬¬" & line2223(0) & "¬¬" & line3(0) & "¬¬" & line4(0) & "¬¬" & line5(0) & "¬¬" & line22(1) & "¬¬" & line2222(1) & "¬¬" & line2223(1) & "¬¬" & line3(1) & "¬¬" & line4(1) & "¬¬" & line5(1) & "¬¬" & line22(2) & "¬¬" & line2222(2) & "¬¬" & line2223(2) & "¬¬" & line3(2) & "¬¬" & line4(2) & "¬¬" & line5(2)
                         val = 0
                         click17.Content = String.Empty
                         click177.Content = String.Empty
