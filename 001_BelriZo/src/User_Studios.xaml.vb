@@ -86,7 +86,6 @@ Public NotInheritable Class User_Studios
                         If onlyO = True Then
                             If RecordStore.studios_owner(x) = BatchProcessor.AccountCodes(0) Then
                                 Me.studiosList.Items.Add(RecordStore.studios_Names(x))
-                                Exit Sub
                             End If
                         Else
                             Me.studiosList.Items.Add(RecordStore.studios_Names(x))
@@ -532,8 +531,8 @@ Public NotInheritable Class User_Studios
         Dim lErr As Boolean = True
 
         Try
-            For x = 0 To 250
-                If RecordStore.studios_owner(x) = BatchProcessor.AccountCodes(0) And RecordStore.studios_ListSatus(x) = Me.cboRegion.SelectedIndex.ToString Then
+            For x = 0 To 270
+                If RecordStore.studios_owner(x) = BatchProcessor.AccountCodes(0) And Not RecordStore.studios_sold(x) And RecordStore.studios_ListSatus(x) = CStr(Me.cboRegion.SelectionBoxItem) Then
                     lErr = False
                     MsgBox("This studio slot is already occupied, please choose another one.")
                     Exit For
@@ -609,9 +608,10 @@ Public NotInheritable Class User_Studios
 
             Me.studioNameBox.Text = String.Empty
             ' Selecting item 0 raises cboRegion_SelectionChanged only if the index actually
-            ' changes. In that case the country list is refilled before the next line selects its
-            ' first item.
+            ' changes, so the handler is also called directly to refill the country list before
+            ' the next line selects its first item.
             Me.cboRegion.SelectedItem = Me.cboRegion.Items(0)
+            cboRegion_SelectionChanged(Me.cboRegion, Nothing)
             Me.buildCountriesCombo.SelectedItem = Me.buildCountriesCombo.Items(0)
 
             Me.ratingSlider.Value = 1
@@ -661,7 +661,7 @@ Public NotInheritable Class User_Studios
             Me.destroyCostLabel.Content = String.Empty
             If CStr(Me.studioListBox.SelectedItem) IsNot Nothing Then
                 For x = 0 To 270
-                    If RecordStore.studios_Names(x) = CStr(Me.studioListBox.SelectedItem) Then
+                    If RecordStore.studios_Names(x) = CStr(Me.studioListBox.SelectedItem) And Not RecordStore.studios_sold(x) Then
                         Me.destroyNameLabel.Content = RecordStore.studios_Names(x)
                         Me.lblDestroy_Owned.Content = RecordStore.studios_owner(x)
                         Me.destroyRatingLabel.Content = RecordStore.studios_Rating(x)
@@ -750,7 +750,7 @@ Public NotInheritable Class User_Studios
                         BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203349504), DestroyStudio, StringDecoder.GetString(1203349504), StringDecoder.GetString(1203265123))
                         For x = 0 To 270
                             If RecordStore.studios_Names(x) <> String.Empty Then
-                                If RecordStore.studios_owner(x) = BatchProcessor.AccountCodes(0) And RecordStore.studios_Names(x) = CStr(Me.destroyNameLabel.Content) Then
+                                If RecordStore.studios_owner(x) = BatchProcessor.AccountCodes(0) And Not RecordStore.studios_sold(x) And RecordStore.studios_Names(x) = CStr(Me.destroyNameLabel.Content) Then
                                     ' The studio is marked sold instead of cleared, so its name
                                     ' stays non-empty and buildButton_Click, which only fills
                                     ' slots whose name is empty, never reuses this slot. fillList
