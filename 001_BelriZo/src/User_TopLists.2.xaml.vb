@@ -29,7 +29,7 @@ Partial Public NotInheritable Class User_TopLists
         ' 10001 = 11002 rows, so a free slot is always found.
         Dim usernames(13000) As String
         ' This array runs parallel to usernames: recordings(i) is the total for usernames(i).
-        ' Unused slots keep their default of 0 and still take part in the sort.
+        ' Unused slots keep their default of 0 and are left out of the sort.
         Dim recordings(13000) As Long
         ' Every exception from the build, the sort or the lookups ends up in the Catch below, so
         ' none leaves this method from this block.
@@ -90,13 +90,14 @@ Partial Public NotInheritable Class User_TopLists
             Dim recordComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
             ' Array.Sort with a keys array and an items array reorders usernames together with
             ' recordings, so each name keeps its own total. The sort is not stable, so entries
-            ' with equal totals can come out in any order. The unused slots, whose total is 0, are
-            ' mixed among real entries that also total 0.
-            Array.Sort(recordings, usernames, recordComparer)
+            ' with equal totals can come out in any order. Only the filled slots at the front are
+            ' sorted, so the unused slots stay after every real entry.
+            Array.Sort(recordings, usernames, 0, Array.IndexOf(Of String)(usernames, Nothing), recordComparer)
             ' A rank whose sorted entry is an unused slot goes to the Else branch and is blanked.
             ' Otherwise the lists are searched in the order current, stored, unactivated,
             ' archived, and the first list with a match wins.
             If usernames(0) <> String.Empty Then
+                GetLabel52.Content = String.Empty
                 ' The bound is inclusive, so the current-user arrays need MainLoadUsers_Count + 1
                 ' elements.
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
@@ -118,9 +119,9 @@ Partial Public NotInheritable Class User_TopLists
                     End If
                 Next
                 ' The identifier label also serves as the found flag: the next list is searched
-                ' only while it is still empty. Nothing in this method clears it first, so text
-                ' left from an earlier fill skips every fallback. Content of Nothing also counts
-                ' as empty here.
+                ' only while it is still empty. It is cleared before the current users are
+                ' searched, so text left from an earlier fill does not skip the fallbacks. Content
+                ' of Nothing also counts as empty here.
                 If CStr(GetLabel52.Content) = String.Empty Then
                     ' This bound is fixed, so the StoredUsers arrays need at least 1001 rows.
                     For mainCount = 0 To 1000
@@ -152,8 +153,8 @@ Partial Public NotInheritable Class User_TopLists
                         End If
                     Next
                 End If
-                ' This is the last fallback. If it also finds nothing, this rank's four labels
-                ' stay as they were and its total is not shown.
+                ' This is the last fallback. If it also finds nothing, this rank's identifier
+                ' stays blank, its other three labels stay as they were and its total is not shown.
                 If CStr(GetLabel52.Content) = String.Empty Then
                     ' This bound is fixed, so ArchivedUsers_UserNames needs at least 251 rows.
                     For mainCount = 0 To 250
@@ -178,6 +179,7 @@ Partial Public NotInheritable Class User_TopLists
             ' label that gates its fallbacks, and each later block follows the same pattern for
             ' the next index.
             If usernames(1) <> String.Empty Then
+                GetLabel60.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(1) Then
                         GetLabel59.Content = "UserID/Names"
@@ -228,6 +230,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 3, index 2; GetLabel64 gates the fallbacks.
             If usernames(2) <> String.Empty Then
+                GetLabel64.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(2) Then
                         RankTitleLabel3.Content = "UserID/Names"
@@ -278,6 +281,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 4, index 3; GetLabel68 gates the fallbacks.
             If usernames(3) <> String.Empty Then
+                GetLabel68.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(3) Then
                         GetLabel67.Content = "UserID/Names"
@@ -328,6 +332,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 5, index 4; GetLabel72 gates the fallbacks.
             If usernames(4) <> String.Empty Then
+                GetLabel72.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(4) Then
                         GetLabel71.Content = "UserID/Names"
@@ -378,6 +383,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 6, index 5; GetLabel76 gates the fallbacks.
             If usernames(5) <> String.Empty Then
+                GetLabel76.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(5) Then
                         GetLabel75.Content = "UserID/Names"
@@ -428,6 +434,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 7, index 6; GetLabel80 gates the fallbacks.
             If usernames(6) <> String.Empty Then
+                GetLabel80.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(6) Then
                         GetLabel79.Content = "UserID/Names"
@@ -479,6 +486,7 @@ Partial Public NotInheritable Class User_TopLists
             ' Rank 8, index 7; GetLabel84 gates the fallbacks, and the real name goes to
             ' RankNameLabel8.
             If usernames(7) <> String.Empty Then
+                GetLabel84.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(7) Then
                         GetLabel83.Content = "UserID/Names"
@@ -529,6 +537,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 9, index 8; GetLabel88 gates the fallbacks.
             If usernames(8) <> String.Empty Then
+                GetLabel88.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(8) Then
                         GetLabel87.Content = "UserID/Names"
@@ -579,6 +588,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 10, index 9; TopListLabel03 gates the fallbacks.
             If usernames(9) <> String.Empty Then
+                TopListLabel03.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(9) Then
                         TopListLabel02.Content = "UserID/Names"
@@ -629,6 +639,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 11, index 10; TopListLabel072 gates the fallbacks.
             If usernames(10) <> String.Empty Then
+                TopListLabel072.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(10) Then
                         TopListLabel063.Content = "UserID/Names"
@@ -679,6 +690,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 12, index 11; TopListLabel112 gates the fallbacks.
             If usernames(11) <> String.Empty Then
+                TopListLabel112.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(11) Then
                         TopListLabel103.Content = "UserID/Names"
@@ -729,6 +741,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 13, index 12; TopListLabel152 gates the fallbacks.
             If usernames(12) <> String.Empty Then
+                TopListLabel152.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(12) Then
                         TopListLabel14.Content = "UserID/Names"
@@ -779,6 +792,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
             ' Rank 14, index 13; TopListLabel192 gates the fallbacks.
             If usernames(13) <> String.Empty Then
+                TopListLabel192.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(13) Then
                         RankTitleLabel14.Content = "UserID/Names"
@@ -830,6 +844,7 @@ Partial Public NotInheritable Class User_TopLists
             ' Rank 15, index 14, is the last one shown. Entries sorted below it are never
             ' displayed, and TopListLabel232 gates its fallbacks.
             If usernames(14) <> String.Empty Then
+                TopListLabel232.Content = String.Empty
                 For mainCount = 0 To RecordStore.MainLoadUsers_Count
                     If RecordStore.CurrentUsers_UserNames(mainCount) & "_:_)" & RecordStore.CurrentUsers_UserIds(mainCount) = usernames(14) Then
                         TopListLabel222.Content = "UserID/Names"
