@@ -129,6 +129,7 @@ Partial Public Class User_TopLists
             ' four controls of that rank are cleared in the Else branch.
             If Not sortKeys(0) = String.Empty Then
                 'TEIL 1
+                TopListLabel193.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     ' The display name and flag are found by searching the sources again in a
                     ' fixed order: yearly, then PP, then monthly, then PPMO. The first matching
@@ -213,6 +214,7 @@ Partial Public Class User_TopLists
             ' (total).
             If Not sortKeys(1) = String.Empty Then
                 'TEIL 2
+                TopListLabel273.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(1) Then
                         Top2TypeDesc.Content = StringDecoder.GetString(1203265443)
@@ -272,6 +274,7 @@ Partial Public Class User_TopLists
             ' TopListLabel32 (flag), TopListLabel33 (total).
             If Not sortKeys(2) = String.Empty Then
                 'TEIL 3
+                TopListLabel313.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(2) Then
                         Top3TypeDesc.Content = StringDecoder.GetString(1203265460)
@@ -330,6 +333,7 @@ Partial Public Class User_TopLists
             ' TopListLabel36 (flag), TopListLabel373 (total).
             If Not sortKeys(3) = String.Empty Then
                 'TEIL 4
+                TopListLabel353.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(3) Then
                         TopListLabel343.Content = StringDecoder.GetString(1203265469)
@@ -388,6 +392,7 @@ Partial Public Class User_TopLists
             ' (flag), TopListLabel413 (total).
             If Not sortKeys(4) = String.Empty Then
                 'TEIL 5
+                TopListLabel39.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(4) Then
                         TopListLabel382.Content = StringDecoder.GetString(1203265350)
@@ -446,6 +451,7 @@ Partial Public Class User_TopLists
             ' TopListLabel44 (flag), Top6Count (total).
             If Not sortKeys(5) = String.Empty Then
                 'TEIL 6
+                TopListLabel432.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(5) Then
                         TopListLabel423.Content = StringDecoder.GetString(1203265359)
@@ -504,6 +510,7 @@ Partial Public Class User_TopLists
             ' TopListLabel48 (flag), TopListLabel49 (total).
             If Not sortKeys(6) = String.Empty Then
                 'TEIL 7
+                TopListLabel473.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(6) Then
                         TopListLabel462.Content = StringDecoder.GetString(1203265360)
@@ -562,6 +569,7 @@ Partial Public Class User_TopLists
             ' TopListLabel52 (flag), TopListLabel532 (total).
             If Not sortKeys(7) = String.Empty Then
                 'TEIL 8
+                Top8Location.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(7) Then
                         TopListLabel502.Content = StringDecoder.GetString(1203265369)
@@ -620,6 +628,7 @@ Partial Public Class User_TopLists
             ' TopListLabel562 (flag), TopListLabel57 (total).
             If Not sortKeys(8) = String.Empty Then
                 'TEIL 9
+                TopListLabel552.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(8) Then
                         TopListLabel542.Content = StringDecoder.GetString(1203265378)
@@ -678,6 +687,7 @@ Partial Public Class User_TopLists
             ' TopListLabel603 (flag), Top10Count (total).
             If Not sortKeys(9) = String.Empty Then
                 'TEIL 10
+                TopListLabel59.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(9) Then
                         Top10TypeDesc.Content = StringDecoder.GetString(1203265387)
@@ -736,6 +746,7 @@ Partial Public Class User_TopLists
             ' TopListLabel643 (flag), TopListLabel65 (total).
             If Not sortKeys(10) = String.Empty Then
                 'TEIL 11
+                TopListLabel632.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(10) Then
                         TopListLabel62.Content = StringDecoder.GetString(1203265405)
@@ -794,6 +805,7 @@ Partial Public Class User_TopLists
             ' TopListLabel68 (flag), TopListLabel69 (total).
             If Not sortKeys(11) = String.Empty Then
                 'TEIL 12
+                Top12Location.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(11) Then
                         TopListLabel662.Content = StringDecoder.GetString(1203265287)
@@ -852,6 +864,7 @@ Partial Public Class User_TopLists
             ' TopListLabel722 (flag), TopListLabel73 (total).
             If Not sortKeys(12) = String.Empty Then
                 'TEIL 13
+                TopListLabel71.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(12) Then
                         TopListLabel702.Content = StringDecoder.GetString(1203265289)
@@ -910,6 +923,7 @@ Partial Public Class User_TopLists
             ' TopListLabel76 (flag), TopListLabel77 (total).
             If Not sortKeys(13) = String.Empty Then
                 'TEIL 14
+                TopListLabel752.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(13) Then
                         TopListLabel742.Content = StringDecoder.GetString(1203265299)
@@ -969,6 +983,7 @@ Partial Public Class User_TopLists
             ' TopListLabel80 (flag), TopListLabel813 (total).
             If Not sortKeys(14) = String.Empty Then
                 'TEIL 15
+                Top15Location.Content = String.Empty
                 For i = 0 To RecordStore.TotalCountYR
                     If RecordStore.ParentListingYR(i) & StringDecoder.GetString(1203339491) & RecordStore.ChildListingYR(i) = sortKeys(14) Then
                         TopListLabel78.Content = StringDecoder.GetString(1203265317)
