@@ -39,7 +39,7 @@ Partial Public NotInheritable Class User_TopLists
 
         Dim szamlalo As Integer = 0
 
-        ' Both arrays hold 3001 slots, but only indices 0 to 500 are ever filled. The other 2500
+        ' Both arrays hold 3001 slots, but only indices 0 to 751 are ever filled. The other 2249
         ' keep Nothing and 0 and still take part in the sort. The two arrays must stay the same
         ' length and index-aligned, since the sort pairs them slot by slot.
         Dim felhasznalonevek(3000) As String
@@ -57,8 +57,8 @@ Partial Public NotInheritable Class User_TopLists
 
             For szamlalo = 0 To 250
                 If Not TOP20_jatekosok_64(szamlalo) = String.Empty Then
-                    felhasznalonevek(szamlalo) = TOP20_jatekosok_64(szamlalo)
-                    top20k1_64_elok(szamlalo) = TOP20_k1pont_64(szamlalo)
+                    felhasznalonevek(501 + szamlalo) = TOP20_jatekosok_64(szamlalo)
+                    top20k1_64_elok(501 + szamlalo) = TOP20_k1pont_64(szamlalo)
                 End If
             Next
 
@@ -73,6 +73,7 @@ Partial Public NotInheritable Class User_TopLists
             ' example, felhasznalonevek(0) becomes "1." and felhasznalonevek(14) becomes "15.". An
             ' empty name clears all four labels of the row.
             If Not felhasznalonevek(0) = String.Empty Then
+                TopListLabel42.Content = String.Empty
 
                 ' The row's text comes from the table entry found by name, not from the sorted
                 ' arrays, so the points shown are that entry's own points. The first table is
@@ -120,6 +121,7 @@ Partial Public NotInheritable Class User_TopLists
             ' row's logic must be made in all fifteen blocks, or ranks will fill and clear
             ' differently.
             If Not felhasznalonevek(1) = String.Empty Then
+                TopListLabel50.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(1) Then
@@ -153,6 +155,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(2) = String.Empty Then
+                TopListLabel54.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(2) Then
@@ -186,6 +189,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(3) = String.Empty Then
+                TopListLabel582.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(3) Then
@@ -219,6 +223,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(4) = String.Empty Then
+                TopListLabel622.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(4) Then
@@ -252,6 +257,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(5) = String.Empty Then
+                TopListLabel66.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(5) Then
@@ -284,6 +290,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(6) = String.Empty Then
+                TopListLabel703.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(6) Then
@@ -316,6 +323,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(7) = String.Empty Then
+                TopListLabel743.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(7) Then
@@ -349,6 +357,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(8) = String.Empty Then
+                top20_v9t2_f.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(8) Then
@@ -382,6 +391,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(9) = String.Empty Then
+                TopListLabel82.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(9) Then
@@ -415,6 +425,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(10) = String.Empty Then
+                TopListLabel86.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(10) Then
@@ -448,6 +459,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(11) = String.Empty Then
+                TopListLabel023.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(11) Then
@@ -481,6 +493,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(12) = String.Empty Then
+                TopListLabel062.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(12) Then
@@ -514,6 +527,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(13) = String.Empty Then
+                TopListLabel10.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(13) Then
@@ -547,6 +561,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Not felhasznalonevek(14) = String.Empty Then
+                TopListLabel143.Content = String.Empty
 
                 For szamlalo = 0 To 500
                     If TOP20_jatekosok(szamlalo) = felhasznalonevek(14) Then
