@@ -95,11 +95,12 @@ Partial Public NotInheritable Class User_TopLists
             ' them.
             Array.Sort(arr2, arr, myComparer)
 
-            ' Row 1 is cleared when the top entry has no name. When it has one, nothing clears the
-            ' row first. The fallback checks below read the name label, so that label must be
+            ' Row 1 is cleared when the top entry has no name. When it has one, only the name label
+            ' is cleared first. The fallback checks below read the name label, so that label must be
             ' empty on entry for guests, partners and visitors to be searched. A name found in no
-            ' list leaves the row with whatever it held before.
+            ' list leaves the name blank and the other labels as they were.
             If arr(0) <> String.Empty Then
+                GetTopListLabel60().Content = String.Empty
                 ' The member search runs through index MemberCount inclusive, so the member arrays
                 ' need MemberCount + 1 elements. A match needs first name, one space and last name
                 ' to equal the listed name exactly.
@@ -165,7 +166,7 @@ Partial Public NotInheritable Class User_TopLists
 
             Else
                 ' An empty or Nothing name at this rank clears all four labels. This is the only
-                ' place a row is reset.
+                ' place a whole row is reset.
                 GetTopListLabel59().Content = String.Empty
                 GetTopListLabel60().Content = String.Empty
                 GetTopListLabel61().Content = String.Empty
@@ -175,6 +176,7 @@ Partial Public NotInheritable Class User_TopLists
             ' Rows 2 and 3 follow the same steps as row 1, with labels 67 to 70 and 71 to 74.
             ' Labels 63 to 66 are not touched by this method.
             If arr(1) <> String.Empty Then
+                GetTopListLabel68().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(1) Then
                         GetTopListLabel67().Content = "2"
@@ -228,6 +230,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(2) <> String.Empty Then
+                GetTopListLabel72().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(2) Then
                         GetTopListLabel71().Content = "3"
@@ -281,6 +284,7 @@ Partial Public NotInheritable Class User_TopLists
             ' order rank, name, profile id, total. Rank n starts at GetLabel(4n − 14); for
             ' example, rank 4 uses 2 to 5 and rank 15 uses 46 to 49.
             If arr(3) <> String.Empty Then
+                GetLabel3().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(3) Then
                         GetLabel2().Content = "4"
@@ -331,6 +335,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(4) <> String.Empty Then
+                GetLabel7().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(4) Then
                         GetLabel6().Content = "5"
@@ -381,6 +386,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(5) <> String.Empty Then
+                GetLabel11().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(5) Then
                         GetLabel10().Content = "6"
@@ -431,6 +437,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(6) <> String.Empty Then
+                GetLabel15().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(6) Then
                         GetLabel14().Content = "7"
@@ -482,6 +489,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(7) <> String.Empty Then
+                GetLabel19().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(7) Then
                         GetLabel18().Content = "8"
@@ -532,6 +540,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(8) <> String.Empty Then
+                GetLabel23().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(8) Then
                         GetLabel22().Content = "9"
@@ -582,6 +591,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(9) <> String.Empty Then
+                GetLabel27().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(9) Then
                         GetLabel26().Content = "10"
@@ -633,6 +643,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(10) <> String.Empty Then
+                GetLabel31().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(10) Then
                         GetLabel30().Content = "11"
@@ -683,6 +694,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(11) <> String.Empty Then
+                GetLabel35().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(11) Then
                         GetLabel34().Content = "12"
@@ -733,6 +745,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(12) <> String.Empty Then
+                GetLabel39().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(12) Then
                         GetLabel38().Content = "13"
@@ -783,6 +796,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If arr(13) <> String.Empty Then
+                GetLabel43().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(13) Then
                         GetLabel42().Content = "14"
@@ -835,6 +849,7 @@ Partial Public NotInheritable Class User_TopLists
             ' Rank 15 is the last row shown. Entries from index 15 onward are sorted but never
             ' displayed.
             If arr(14) <> String.Empty Then
+                GetLabel47().Content = String.Empty
                 For cnt = 0 To RecordStore.MemberCount
                     If RecordStore.MemberFirstNames(cnt) & " " & RecordStore.MemberLastNames(cnt) = arr(14) Then
                         GetLabel46().Content = "15"
