@@ -145,6 +145,7 @@ Partial Public NotInheritable Class User_TopLists
 
             'Insgesamt, TopScorer
             If Namen(0) <> String.Empty Then
+                TopListLabel842.Content = String.Empty
                 ' Each rank is looked up in the order current, temporary, last users, deleted, and
                 ' the first match wins. If the same name text is in more than one source, the
                 ' votes come from the first source in that order, while the score shown is always
@@ -162,10 +163,10 @@ Partial Public NotInheritable Class User_TopLists
                 Next
 
                 ' Each fallback search runs only while this rank's name label is still empty,
-                ' meaning no earlier source matched. This relies on the label holding an empty
-                ' string or Nothing when the block starts. CStr of Nothing content also compares
-                ' equal to String.Empty here, because VB treats a Nothing string as empty in
-                ' comparisons.
+                ' meaning no earlier source matched. The label is cleared when the block starts, so
+                ' text from an earlier fill does not skip them. CStr of Nothing content also
+                ' compares equal to String.Empty here, because VB treats a Nothing string as empty
+                ' in comparisons.
                 If CStr(TopListLabel842.Content) = String.Empty Then
                     For i = 0 To RecordStore.T_UsernamesCount
                         If (RecordStore.T_Usernames(i)) = Namen(0) Then
@@ -217,6 +218,7 @@ Partial Public NotInheritable Class User_TopLists
             ' block the second label, which receives the name, decides whether the fallback
             ' searches run.
             If Namen(1) <> String.Empty Then
+                GetTopListLabel04.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(1) Then
                         GetTopListLabel03.Content = StringDecoder.GetString(1203265443)
@@ -270,6 +272,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(2) <> String.Empty Then
+                GetTopListLabel08.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(2) Then
                         GetTopListLabel07.Content = StringDecoder.GetString(1203265460)
@@ -323,6 +326,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(3) <> String.Empty Then
+                GetTopListLabel12.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(3) Then
                         GetTopListLabel11.Content = StringDecoder.GetString(1203265469)
@@ -376,6 +380,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(4) <> String.Empty Then
+                GetTopListLabel16.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(4) Then
                         GetTopListLabel15.Content = StringDecoder.GetString(1203265350)
@@ -429,6 +434,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(5) <> String.Empty Then
+                lbl_TopList2_Top6_User.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(5) Then
                         GetTopListLabel19.Content = StringDecoder.GetString(1203265359)
@@ -483,6 +489,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(6) <> String.Empty Then
+                GetTopListLabel24.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(6) Then
                         GetTopListLabel23.Content = StringDecoder.GetString(1203265360)
@@ -537,6 +544,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(7) <> String.Empty Then
+                GetTopListLabel28.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(7) Then
                         GetTopListLabel27.Content = StringDecoder.GetString(1203265369)
@@ -590,6 +598,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(8) <> String.Empty Then
+                GetTopListLabel32.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(8) Then
                         GetTopListLabel31.Content = StringDecoder.GetString(1203265378)
@@ -643,6 +652,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(9) <> String.Empty Then
+                lbl_TopList2_Top10_User.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(9) Then
                         lbl_TopList2_Top10.Content = StringDecoder.GetString(1203265387)
@@ -697,6 +707,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(10) <> String.Empty Then
+                GetTopListLabel40.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(10) Then
                         lbl_TopList2_Top11.Content = StringDecoder.GetString(1203265405)
@@ -752,6 +763,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(11) <> String.Empty Then
+                GetTopListLabel44.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(11) Then
                         GetTopListLabel43.Content = StringDecoder.GetString(1203265287)
@@ -805,6 +817,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(12) <> String.Empty Then
+                GetTopListLabel48.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(12) Then
                         GetTopListLabel47.Content = StringDecoder.GetString(1203265289)
@@ -858,6 +871,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(13) <> String.Empty Then
+                GetTopListLabel52.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(13) Then
                         GetTopListLabel51.Content = StringDecoder.GetString(1203265299)
@@ -913,6 +927,7 @@ Partial Public NotInheritable Class User_TopLists
             End If
 
             If Namen(14) <> String.Empty Then
+                GetTopListLabel56.Content = String.Empty
                 For i = 0 To RecordStore.AllUsernamesCount
                     If (RecordStore.AllUsernames(i) + StringDecoder.GetString(1203339491) + RecordStore.AllUsersurnames(i)) = Namen(14) Then
                         lbl_TopList2_Top15.Content = StringDecoder.GetString(1203265317)
