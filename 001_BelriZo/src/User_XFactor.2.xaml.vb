@@ -61,6 +61,7 @@ Partial Public NotInheritable Class User_XFactor
             Label112.Content = String.Empty
             Label153.Content = String.Empty
             Label172.Content = String.Empty
+            Label084.Content = String.Empty
             Image13.Source = Nothing
             ' An empty selection takes no branch and leaves the cleared display.
             If actv = String.Empty Then
