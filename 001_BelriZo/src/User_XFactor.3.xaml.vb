@@ -132,9 +132,10 @@ Partial Public NotInheritable Class User_XFactor
                                         Label66.Content = RecordBuilder.PageOwnersA(ComboBox11.SelectedIndex, 1)
                                     End If
                                     _firstAnswer = RecordBuilder.PageOwnersB(ComboBox11.SelectedIndex, 0)
+                                    _firstAmount = 0
+                                    _firstLabel = Nothing
                                     ' If no cell matches the owner name, _firstAmount and
-                                    ' _firstLabel keep the values of an earlier selection,
-                                    ' because these fields are never reset.
+                                    ' _firstLabel keep the 0 and Nothing set just above.
                                     For I = 0 To 11
                                         If RecordBuilder.Cells(ComboBox11.SelectedIndex, I) = _firstAnswer Then
                                             _firstAmount = RecordBuilder.CellPriorities(ComboBox11.SelectedIndex, I)
@@ -143,8 +144,10 @@ Partial Public NotInheritable Class User_XFactor
                                         End If
                                     Next
                                     _secondAnswer = RecordBuilder.PageOwnersB(ComboBox11.SelectedIndex, 1)
+                                    _secondAmount = 0
+                                    _secondNote = Nothing
                                     ' This is the same lookup for the second option; without a
-                                    ' match the previous amount and note stay.
+                                    ' match the amount and note stay 0 and Nothing.
                                     For I = 0 To 11
                                         If RecordBuilder.Cells(ComboBox11.SelectedIndex, I) = _secondAnswer Then
                                             _secondAmount = RecordBuilder.CellPriorities(ComboBox11.SelectedIndex, I)
