@@ -31,6 +31,10 @@ Partial Public NotInheritable Class User_XFactor
             Label63.Content = String.Empty
             Label652.Content = String.Empty
             Label712.Content = String.Empty
+            MatchLabel1.Content = String.Empty
+            Label62.Content = String.Empty
+            MatchLabel3.Content = String.Empty
+            Label662.Content = String.Empty
 
             'Checks to make sure that an item was selected from the ComboBox
             If ComboBox11.SelectedIndex <> -1 Then
@@ -57,9 +61,9 @@ Partial Public NotInheritable Class User_XFactor
                             Label543.Content = _firstLabel
                             ProgressBar56.Value = _firstAmount
                             Label592.Content = RecordBuilder.ActiveKeys(0)
-                            SecondKeyLabel.Content = RecordBuilder.ActiveKeys(0)
-                            Label63.Content = RecordBuilder.ActiveKeys(0)
-                            Label652.Content = RecordBuilder.ActiveKeys(0)
+                            SecondKeyLabel.Content = RecordBuilder.ActiveKeys(1)
+                            Label63.Content = RecordBuilder.ActiveKeys(2)
+                            Label652.Content = RecordBuilder.ActiveKeys(3)
 
                             ' Looks for the first of the 12 cells in the selected row that equals
                             ' the first answer. Exit For means the four-slot count below runs at
