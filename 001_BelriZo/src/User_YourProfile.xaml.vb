@@ -166,7 +166,7 @@ Public NotInheritable Class User_YourProfile
             If NoticeShown07 Then '7
                 LoadSingleAchievement(My.Resources.ResourceStrings.AdvertisementCreatedText)
             End If
-            If NoticeShown07 Then '8
+            If NoticeShown08 Then '8
                 LoadSingleAchievement(My.Resources.ResourceStrings.FinancialEventText)
             End If
             If NoticeShown09 Then '9
@@ -208,7 +208,7 @@ Public NotInheritable Class User_YourProfile
             If NoticeShown21 Then '21
                 LoadSingleAchievement(My.Resources.ResourceStrings.KearnFreebieText)
             End If
-            If NoticeShown23 Then    '22
+            If NoticeShown22 Then    '22
                 LoadSingleAchievement(My.Resources.ResourceStrings.ViciousLinkText)
             End If
             If NoticeShown23 Then  '23
