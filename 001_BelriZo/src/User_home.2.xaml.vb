@@ -259,9 +259,9 @@ Partial Public NotInheritable Class User_home
                 NoEmailsLabel.Visibility = Windows.Visibility.Hidden
             End If
 
-            ' Slot n (1 to 8) searches from SlotOffset + n - 1 for the first entry that passes the
-            ' subject filter. Without a filter the entries are packed, so slot n shows entry
-            ' SlotOffset + n - 1.
+            ' Slot 1 searches from SlotOffset, and each later slot from just after the entry the
+            ' slot before it found, for the first entry that passes the subject filter. Without a
+            ' filter the entries are packed, so slot n shows entry SlotOffset + n - 1.
             For m_intCurrentRowQuestionsBox = SlotOffset To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
@@ -312,9 +312,9 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            ' Slots 2 to 8 repeat the slot 1 logic, each starting one index later. A change to one
-            ' slot has to be made in all eight.
-            For m_intCurrentRowQuestionsBox = SlotOffset + 1 To 1000
+            ' Slots 2 to 8 repeat the slot 1 logic, each starting just after the index the previous
+            ' slot stopped at. A change to one slot has to be made in all eight.
+            For m_intCurrentRowQuestionsBox = m_intCurrentRowQuestionsBox + 1 To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
                     m_bInFilteredSubject = False
@@ -354,7 +354,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For m_intCurrentRowQuestionsBox = SlotOffset + 2 To 1000
+            For m_intCurrentRowQuestionsBox = m_intCurrentRowQuestionsBox + 1 To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
                     m_bInFilteredSubject = False
@@ -394,7 +394,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For m_intCurrentRowQuestionsBox = SlotOffset + 3 To 1000
+            For m_intCurrentRowQuestionsBox = m_intCurrentRowQuestionsBox + 1 To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
                     m_bInFilteredSubject = False
@@ -434,7 +434,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For m_intCurrentRowQuestionsBox = SlotOffset + 4 To 1000
+            For m_intCurrentRowQuestionsBox = m_intCurrentRowQuestionsBox + 1 To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
                     m_bInFilteredSubject = False
@@ -474,7 +474,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For m_intCurrentRowQuestionsBox = SlotOffset + 5 To 1000
+            For m_intCurrentRowQuestionsBox = m_intCurrentRowQuestionsBox + 1 To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
                     m_bInFilteredSubject = False
@@ -514,7 +514,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For m_intCurrentRowQuestionsBox = SlotOffset + 6 To 1000
+            For m_intCurrentRowQuestionsBox = m_intCurrentRowQuestionsBox + 1 To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
                     m_bInFilteredSubject = False
@@ -554,7 +554,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For m_intCurrentRowQuestionsBox = SlotOffset + 7 To 1000
+            For m_intCurrentRowQuestionsBox = m_intCurrentRowQuestionsBox + 1 To 1000
                 'Laat alleen die Q&A's zien waar de via Filter aangepaste Listbox voor geselecteerd is (of als er niks is geselecteerd of de eerste regel "<alle vakken>" actief is dan alles wordt getoond)
                 If Not ItemNames(m_intCurrentRowQuestionsBox) = String.Empty Then
                     m_bInFilteredSubject = False
