@@ -17,11 +17,11 @@ Public Class frmDotnet
     End Sub
 
     ''' <summary>
-    ''' End stops the process at once, so Unloaded and other close handlers never run and the owner
-    ''' is not re-enabled.
+    ''' Closes only this dialog, so Unloaded and other close handlers run and the owner
+    ''' is re-enabled.
     ''' </summary>
     Private Sub bttnclose(sender As Object, e As RoutedEventArgs) Handles bClose.Click
-        End
+        Me.Close()
     End Sub
     ''' <summary>
     ''' Undoes onloaded; Owner must still be set here or this throws.
