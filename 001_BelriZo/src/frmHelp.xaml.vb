@@ -12,7 +12,7 @@ Public Class frmHelp
 
     ''' <summary>
     ''' Fills lblTopic and RHelp for TopicNum 1 to 17. Any other value leaves both as they were. The
-    ''' owner stays disabled until bClose_Click enables it again.
+    ''' owner stays disabled until this window closes.
     ''' </summary>
     Private Sub initializeTheWindow(ByVal e As System.Object, ByVal Z As System.Windows.RoutedEventArgs) Handles MyBase.Loaded
 
@@ -151,10 +151,15 @@ Public Class frmHelp
 
     Private Sub bClose_Click(ByVal e As System.Object, ByVal Z As System.Windows.RoutedEventArgs) Handles bClose.Click
 
-        ' This is the only place in this class that enables the owner again.
-        Owner.Focus()
+        ' The owner is also enabled again when the window is closed any other way.
         Owner.IsEnabled = True
+        Owner.Focus()
         Me.Close()
 
+    End Sub
+
+    Private Sub frmHelp_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        Owner.IsEnabled = True
+        Owner.Focus()
     End Sub
 End Class
