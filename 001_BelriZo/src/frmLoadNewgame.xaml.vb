@@ -16,7 +16,7 @@ Partial Public Class frmLoadNewgame
 
     ''' <summary>
     ''' The worker starts after the window is first drawn, so the progress bar is visible from 0. If
-    ''' the old save file cannot be deleted, the error is logged and the worker never starts.
+    ''' the old save file cannot be deleted, the error is logged, the worker never starts and the window closes.
     ''' </summary>
     Private Sub frmLoadNewgame_ContentRendered(ByVal e As Object, ByVal as2 As EventArgs) Handles Me.ContentRendered
         ' Worker threads in .NET 4.0 do not take this culture from the UI thread, so each handler
@@ -43,6 +43,8 @@ Partial Public Class frmLoadNewgame
 
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error:" & ex.Message & vbNewLine & ex.ToString())
+            MessageBox.Show(Me, ex.Message)
+            Me.Close()
 
         Finally
             strDBFile = Nothing
@@ -51,6 +53,9 @@ Partial Public Class frmLoadNewgame
     End Sub
 
     Private Sub bw_RunWorkerCompleted(ByVal e As Object, ByVal as2 As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If PProgress.Value < 100 Then
+            Me.Close()
+        End If
     End Sub
 
 
@@ -60,10 +65,10 @@ Partial Public Class frmLoadNewgame
 
         Try
 
-            ' This runs on the UI thread. It reads status as set by the worker, so each step
-            ' assigns status before reporting.
+            ' This runs on the UI thread. It reads the status text passed with each report, so each
+            ' step assigns status before reporting.
             PProgress.Value = as2.ProgressPercentage
-            lblProgress.Content = status
+            lblProgress.Content = as2.UserState
 
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error:" & ex.Message & vbNewLine & ex.ToString())
@@ -97,7 +102,7 @@ Partial Public Class frmLoadNewgame
             ScoreHelpers.LoadLabelTables()
 
             status = "Creating Database"
-            bw.ReportProgress(5)
+            bw.ReportProgress(5, status)
 
             Select Case Dbsize
                 ' The numbers here must match the team and staff sizes set for the same preset
@@ -109,7 +114,7 @@ Partial Public Class frmLoadNewgame
             End Select
 
             status = "Initializing Variables"
-            bw.ReportProgress(10)
+            bw.ReportProgress(10, status)
 
             ' An unmatched Dbsize leaves NumTeams, NumTeamsStaff and SelectedDBSizeNumeric at
             ' their previous values.
@@ -155,18 +160,18 @@ Partial Public Class frmLoadNewgame
 
 
             status = "Creating Styles"
-            bw.ReportProgress(20)
+            bw.ReportProgress(20, status)
 
             BatchProcessor.HelperStoryTypes()
 
             status = "Setting up Leagues"
-            bw.ReportProgress(30)
+            bw.ReportProgress(30, status)
 
             TurnProcessor.ReservedCount = 4
             DataSeeder.LoadLines()
 
             status = "Setting up Players"
-            bw.ReportProgress(35)
+            bw.ReportProgress(35, status)
 
             progress = 45
 
@@ -197,36 +202,36 @@ Partial Public Class frmLoadNewgame
             ScoreHelpers.InitializeCategoryCounts()
 
             status = "Creating Players"
-            bw.ReportProgress(50)
+            bw.ReportProgress(50, status)
 
             DataSeeder.Populate()
             DataSeeder.Initialize()
 
             status = "Creating Managers"
-            bw.ReportProgress(60)
+            bw.ReportProgress(60, status)
 
             DataSeeder.GenerateScenario()
 
             status = "Creating Staff"
-            bw.ReportProgress(70)
+            bw.ReportProgress(70, status)
 
             status = "Creating Dynamic Assistants"
             DataSeeder.RunStartup()
-            bw.ReportProgress(80)
+            bw.ReportProgress(80, status)
 
             status = "Creating Scouts"
             DataSeeder.BuildPairings()
-            bw.ReportProgress(90)
+            bw.ReportProgress(90, status)
 
             status = "Finalizing Database"
             DataSeeder.ValidateRecords()
 
             status = "Database Created"
-            bw.ReportProgress(100)
+            bw.ReportProgress(100, status)
 
         Catch ex As Exception
-            ' A failure is only logged. Progress then never reaches 100, so the window does not
-            ' close itself.
+            ' A failure is only logged. Progress then never reaches 100, so the completed handler
+            ' closes the window.
             ScoreHelpers.WriteErrorLog("Error:" & ex.Message & vbNewLine & ex.ToString())
         Finally
         End Try
