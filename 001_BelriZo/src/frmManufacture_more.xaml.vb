@@ -134,8 +134,8 @@ Public Partial Class frmManufacture_more
             If gwas(1) Then
             Else
                 If Not gwas(1) Then
-                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendUSA, pers.msidhc(0), txtManufactBoost)
-                    ccreate_finance_cost(gvres(1), txtManufactBoost_1, artnospendUSA, gvres(1), txtManufactBoost)
+                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendEu, pers.msidhc(0), txtManufactBoost)
+                    ccreate_finance_cost(gvres(1), txtManufactBoost_1, artnospendEu, gvres(1), txtManufactBoost)
                 End If
 
             End If
@@ -143,8 +143,8 @@ Public Partial Class frmManufacture_more
             If gwas(2) Then
             Else
                 If Not gwas(2) Then
-                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendUSA, pers.msidhc(0), txtManufactBoost)
-                    ccreate_finance_cost(gvres(2), txtManufactBoost_1, artnospendUSA, gvres(2), txtManufactBoost)
+                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendUK, pers.msidhc(0), txtManufactBoost)
+                    ccreate_finance_cost(gvres(2), txtManufactBoost_1, artnospendUK, gvres(2), txtManufactBoost)
                 End If
 
             End If
@@ -152,8 +152,8 @@ Public Partial Class frmManufacture_more
             If gwas(3) Then
             Else
                 If Not gwas(3) Then
-                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendUSA, pers.msidhc(0), txtManufactBoost)
-                    ccreate_finance_cost(gvres(3), txtManufactBoost_1, artnospendUSA, gvres(3), txtManufactBoost)
+                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendAsia, pers.msidhc(0), txtManufactBoost)
+                    ccreate_finance_cost(gvres(3), txtManufactBoost_1, artnospendAsia, gvres(3), txtManufactBoost)
                 End If
 
             End If
@@ -348,24 +348,25 @@ Public Partial Class frmManufacture_more
         o3.info = String.Empty
     End Sub
     Private Sub chgDisUSA(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles txtDisUSA.ValueChanged
-        Dim nr As Long = txtDisUSA.Text
+        Dim nr As Long = 0
         Dim cost As Long = 0
-        If Not txtDisUSA.Text = String.Empty And txtDisUSA.Text >= 0 Then
+        If Not txtDisUSA.Text = String.Empty AndAlso txtDisUSA.Text >= 0 Then
+            nr = txtDisUSA.Text
             Dim i As Integer = 0
             Do
-                ' Looks up material gres(3) in indexes 0 to 150. With no match, the labels and the
+                ' Looks up material gres(0) in indexes 0 to 150. With no match, the labels and the
                 ' stored region cost keep their previous values.
-                If gres(3) = a_id(i) Then
+                If gres(0) = a_id(i) Then
                     If a_ort(i) = txtcountry.de_De Then
-                        ' At confirmation, gwas(3) = True (the material is located in
+                        ' At confirmation, gwas(0) = True (the material is located in
                         ' txtcountry.de_De) skips booking for that material.
-                        gwas(3) = True
+                        gwas(0) = True
                     Else
-                        gwas(3) = False
+                        gwas(0) = False
                     End If
 
-                    ' gvres(3) is used as the second booking target at confirmation.
-                    gvres(3) = a_ort(i)
+                    ' gvres(0) is used as the second booking target at confirmation.
+                    gvres(0) = a_ort(i)
                     ' Quantity times unit price: 250 units at an a_preis of 12 give 3000.
                     cost = nr * a_preis(i)
 
@@ -387,18 +388,19 @@ Public Partial Class frmManufacture_more
 
     Private Sub chgDisEu(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles txtDisEuro.ValueChanged
 
-        Dim nr As Long = txtDisEuro.Text
+        Dim nr As Long = 0
         Dim cost As Long = 0
-        If Not txtDisEuro.Text = String.Empty And txtDisEuro.Text >= 0 Then
+        If Not txtDisEuro.Text = String.Empty AndAlso txtDisEuro.Text >= 0 Then
+            nr = txtDisEuro.Text
             Dim i As Integer = 0
             Do
-                If gres(3) = a_id(i) Then
+                If gres(1) = a_id(i) Then
                     If a_ort(i) = txtcountry.de_De Then
-                        gwas(3) = True
+                        gwas(1) = True
                     Else
-                        gwas(3) = False
+                        gwas(1) = False
                     End If
-                    gvres(3) = a_ort(i)
+                    gvres(1) = a_ort(i)
                     cost = nr * a_preis(i)
 
                     artnospendEu = cost
@@ -418,18 +420,19 @@ Public Partial Class frmManufacture_more
 
 
     Private Sub chgDisUK(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles txtDisUK.ValueChanged
-        Dim nr As Long = txtDisUK.Text
+        Dim nr As Long = 0
         Dim cost As Long
-        If Not txtDisUK.Text = String.Empty And txtDisUK.Text >= 0 Then
+        If Not txtDisUK.Text = String.Empty AndAlso txtDisUK.Text >= 0 Then
+            nr = txtDisUK.Text
             Dim i As Integer = 0
             Do
-                If gres(3) = a_id(i) Then
+                If gres(2) = a_id(i) Then
                     If a_ort(i) = txtcountry.de_De Then
-                        gwas(3) = True
+                        gwas(2) = True
                     Else
-                        gwas(3) = False
+                        gwas(2) = False
                     End If
-                    gvres(3) = a_ort(i)
+                    gvres(2) = a_ort(i)
                     cost = nr * a_preis(i)
 
                     artnospendUK = cost
@@ -448,9 +451,10 @@ Public Partial Class frmManufacture_more
     End Sub
 
     Private Sub chgDisAsia(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles txtDisAsia.ValueChanged
-        Dim nr As Long = txtDisAsia.Text
+        Dim nr As Long = 0
         Dim cost As Long
-        If Not txtDisAsia.Text = String.Empty And txtDisAsia.Text >= 0 Then
+        If Not txtDisAsia.Text = String.Empty AndAlso txtDisAsia.Text >= 0 Then
+            nr = txtDisAsia.Text
             Dim i As Integer = 0
             Do
                 If gres(3) = a_id(i) Then
