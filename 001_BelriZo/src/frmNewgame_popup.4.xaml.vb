@@ -17,7 +17,7 @@ Partial Public Class frmNewgame_popup
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringResources.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
-        Dim text As String = Me.LanguageComboBox.SelectedValue.ToString
+        Dim text As String = Convert.ToString(Me.LanguageComboBox.SelectedValue)
         Try
             Call PopulateItemsByKey(text)
 
@@ -460,6 +460,7 @@ Partial Public Class frmNewgame_popup
             Me.EndDatePicker.DisplayDateEnd = Now.AddDays(1)
             Me.EndDatePicker.Focus()
         Catch ex As Exception
+            ErrorLogger.WriteErrorLog(StringResources.GetString(1203341522) & ex.Message & StringResources.GetString(1203339491) & ex.ToString)
         Finally
         End Try
     End Sub
