@@ -11,9 +11,9 @@ Partial Public Class frmNewgame_popup
         Dim input_ok As Boolean = True
         Try
             ' The empty check comes first so CDate is never given an empty string. Unparsable text
-            ' still makes CDate throw, which jumps to the Catch, so the error is only logged and
-            ' no message box appears.
-            If Not EndDatePicker.Text = String.Empty AndAlso Not CDate(EndDatePicker.Text) = Date.MinValue Then
+            ' fails the IsDate check before CDate runs, so it is treated as invalid input and the
+            ' message box appears.
+            If Not EndDatePicker.Text = String.Empty AndAlso IsDate(EndDatePicker.Text) AndAlso Not CDate(EndDatePicker.Text) = Date.MinValue Then
             Else
                 input_ok = False
             End If
@@ -38,9 +38,9 @@ Partial Public Class frmNewgame_popup
                 UnitLabel.Visibility = Windows.Visibility.Hidden
                 PasswordLabel.Visibility = Windows.Visibility.Hidden
                 ServerSelectLabel.Visibility = Windows.Visibility.Hidden
-                ' On success every hint is hidden except FilePathLabel, and focus returns to the
+                ' On success every hint is hidden, and focus returns to the
                 ' class combo.
-                FilePathLabel.Visibility = Windows.Visibility.Visible
+                FilePathLabel.Visibility = Windows.Visibility.Hidden
                 ClassComboBox.Focus()
                 ' The last step, the leaderboard, follows.
                 OverlayCanvas.Visibility = Windows.Visibility.Hidden
@@ -368,12 +368,8 @@ Partial Public Class frmNewgame_popup
             ' No selection or this one named item counts as having no account.
             If AccountComboBox.SelectedIndex = -1 Or CStr(AccountComboBox.SelectedItem) = StringDecoder.GetString(1203311305) Then
                 UnitLabel.Visibility = Windows.Visibility.Visible
-                ' The default balance is written only while the combos are locked. They are locked
-                ' only when the profile branch above ran.
-                If DifficultyComboBox.IsEnabled = True Then
-                Else
-                    Me.BalanceUpDown.Text = StringDecoder.GetString(1203363732)
-                End If
+                ' The default balance is written whether or not the combos are locked.
+                Me.BalanceUpDown.Text = StringDecoder.GetString(1203363732)
             Else
                 ' The fixed range 0 to 40 needs at least 41 entries in AccountCodes and
                 ' BalanceTotals. With no match the balance text keeps its previous value.
