@@ -44,9 +44,9 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            ' An empty label blanks all three entries of the slot. If the label content is
-            ' Nothing, ToString throws instead, the catch logs it and nothing is blanked.
-            If TourLabel12.Content.ToString = String.Empty Then
+            ' An empty label, or one whose content is Nothing, blanks all three entries of the
+            ' slot.
+            If CStr(TourLabel12.Content) = String.Empty Then
                 BookingGroups(11) = String.Empty
                 BookingStatuses(11) = String.Empty
                 BookingNames(11) = String.Empty
@@ -90,7 +90,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel13.Content.ToString = String.Empty Then
+            If CStr(TourLabel13.Content) = String.Empty Then
                 BookingGroups(12) = String.Empty
                 BookingStatuses(12) = String.Empty
                 BookingNames(12) = String.Empty
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel14.Content.ToString = String.Empty Then
+            If CStr(TourLabel14.Content) = String.Empty Then
                 BookingGroups(13) = String.Empty
                 BookingStatuses(13) = String.Empty
                 BookingNames(13) = String.Empty
@@ -172,7 +172,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel15.Content.ToString = String.Empty Then
+            If CStr(TourLabel15.Content) = String.Empty Then
                 BookingGroups(14) = String.Empty
                 BookingStatuses(14) = String.Empty
                 BookingNames(14) = String.Empty
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel16.Content.ToString = String.Empty Then
+            If CStr(TourLabel16.Content) = String.Empty Then
                 BookingGroups(15) = String.Empty
                 BookingStatuses(15) = String.Empty
                 BookingNames(15) = String.Empty
@@ -257,7 +257,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel11.Content.ToString = String.Empty Then
+            If CStr(TourLabel11.Content) = String.Empty Then
                 BookingGroups(16) = String.Empty
                 BookingStatuses(16) = String.Empty
                 BookingNames(16) = String.Empty
@@ -301,7 +301,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel09.Content.ToString = String.Empty Then
+            If CStr(TourLabel09.Content) = String.Empty Then
                 BookingGroups(17) = String.Empty
                 BookingStatuses(17) = String.Empty
                 BookingNames(17) = String.Empty
@@ -345,7 +345,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel10.Content.ToString = String.Empty Then
+            If CStr(TourLabel10.Content) = String.Empty Then
                 BookingGroups(18) = String.Empty
                 BookingStatuses(18) = String.Empty
                 BookingNames(18) = String.Empty
@@ -389,7 +389,7 @@ Partial Public NotInheritable Class User_BookTour
                 Next
             End If
 
-            If TourLabel08.Content.ToString = String.Empty Then
+            If CStr(TourLabel08.Content) = String.Empty Then
                 BookingGroups(19) = String.Empty
                 BookingStatuses(19) = String.Empty
                 BookingNames(19) = String.Empty
