@@ -96,6 +96,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' Sales figures come straight from the sorted array, before any lookup. They are set
             ' even when the matching loop below finds nothing for that row.
+            ClearChartRows()
             Sales1Label.Content = ScoreHelpers.FormatPlainNumber(_secondValues(0))
             Sales2Label.Content = ScoreHelpers.FormatPlainNumber(_secondValues(1))
             Sales3Label.Content = ScoreHelpers.FormatPlainNumber(_secondValues(2))
@@ -110,8 +111,8 @@ Partial Public NotInheritable Class User_Charts
             For z As Integer = 0 To 2000
                 ' Entries with an empty title are skipped. In Visual Basic, "=" also treats
                 ' Nothing as equal to String.Empty, so unset titles are skipped too. If such an
-                ' entry ranks in the top ten, no match is found and that row keeps whatever it
-                ' showed before, although its sales label was already updated above.
+                ' entry ranks in the top ten, no match is found and that row stays blank, although
+                ' its sales label was already updated above.
                 If course(z) = String.Empty Then Continue For
                 ' A row is found again by matching both its sales and its joined key, and the
                 ' lowest matching index wins. Two entries with the same sales and the same joined

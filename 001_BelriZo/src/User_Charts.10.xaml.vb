@@ -91,8 +91,10 @@ Partial Public NotInheritable Class User_Charts
             ' figure back to its title, artist, label and genre.
             Dim itemp As ArrayList = New ArrayList(ChartSales)
             itemp.Sort()
-            ' Every row and week label is reset to the same placeholder before filling. A row left
-            ' without a match then shows that placeholder instead of text from an earlier load.
+            ' Every row is emptied, and its status and week labels are reset to the same
+            ' placeholder before filling. A row left without a match then shows blank cells and
+            ' that placeholder instead of text from an earlier load.
+            ClearChartRows()
             GetStatusLabel13.Content = StringDecoder.GetString(1203329813)
             GetStatusLabel14.Content = StringDecoder.GetString(1203329813)
             GetStatusLabel15.Content = StringDecoder.GetString(1203329813)
@@ -131,7 +133,7 @@ Partial Public NotInheritable Class User_Charts
                 ' treats as equal to String.Empty, so the title check never shows an empty slot.
                 ' If several entries share a sales figure, each row asking for it shows the
                 ' lowest-index match not yet shown, since a shown entry's title is cleared. A row
-                ' whose figure matches no titled entry keeps its placeholder.
+                ' whose figure matches no titled entry stays blank with its placeholder.
                 If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(62000)) Then
                     Sales1Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(62000)))
                     ' Titles and artists longer than 42 characters are cut to their first 42.

@@ -193,6 +193,7 @@ Partial Public Class User_Charts
                 ' age and agf in its first two columns, the range from afp to aft in its tooltips,
                 ' and agg as weeks.
                 Case 1
+                    ClearChartRows()
 
                     ' Only the exact values 1 to 10 select a page. Any other value, including one
                     ' between two whole numbers, leaves firstIndex at 0.
@@ -309,9 +310,8 @@ Partial Public Class User_Charts
                             Exit Do
                         End If
                         ' This is reached only while no match has been found. When row 2000 passes
-                        ' without a match, the loop ends quietly. That row of the page then keeps
-                        ' the cells and marker from the previous page, and only its sales label
-                        ' above has changed.
+                        ' without a match, the loop ends quietly. That row of the page then stays
+                        ' blank, as ClearChartRows left it, and only its sales label above is set.
                         row += 1
                     Loop While row <= 2000
 
@@ -671,6 +671,7 @@ Partial Public Class User_Charts
                 ' and agb in the first two columns and agc as weeks, the column copied into
                 ' songStat2. Its range tooltip reads afp and aft, the same columns chart 1 reads.
                 Case 2
+                    ClearChartRows()
 
                     ' Chart 2 uses the same page mapping as chart 1: pages 1 to 10, positions 0 to
                     ' 99.
@@ -1112,6 +1113,7 @@ Partial Public Class User_Charts
                 ' tooltip reads afr and afv, its first two columns show agi and agj, and it shows
                 ' agk as weeks, the column copied into songStat3.
                 Case 3
+                    ClearChartRows()
 
                     ' Chart 3 has pages 1 to 10, positions 0 to 99.
                     If SetScrollBar.Value = 1 Then
@@ -1550,6 +1552,7 @@ Partial Public Class User_Charts
                 ' tooltip reads afs and afw, its first two columns show agm and agn, and it shows
                 ' ago as weeks, the column copied into songStat4.
                 Case 4
+                    ClearChartRows()
 
                     ' Chart 4 has pages 1 to 10, positions 0 to 99.
                     If SetScrollBar.Value = 1 Then
@@ -1989,6 +1992,7 @@ Partial Public Class User_Charts
                 ' key. It shows ajz to akd as the range, akn and ako in the first two columns, aho
                 ' as label, ahz as genre, and akp as weeks, the column copied into albumStat1.
                 Case 5
+                    ClearChartRows()
 
                     ' Charts 5 to 8 have only four pages, positions 0 to 39. A scrollbar value of
                     ' 5 to 10 matches no branch here and shows the first page.
@@ -2416,6 +2420,7 @@ Partial Public Class User_Charts
                 ' album-side columns. It shows ajy to akc as the range, akj and akk in the first
                 ' two columns, and akl as weeks, the column copied into albumStat2.
                 Case 6
+                    ClearChartRows()
 
                     ' Chart 6 has four pages, positions 0 to 39. Other scrollbar values show the
                     ' first page.
@@ -2836,6 +2841,7 @@ Partial Public Class User_Charts
                 ' album-side columns. It shows aka to ake as the range, akr and aks in the first
                 ' two columns, and akt as weeks, the column copied into albumStat3.
                 Case 7
+                    ClearChartRows()
 
                     ' Chart 7 has four pages, positions 0 to 39. Other scrollbar values show the
                     ' first page.
@@ -3256,6 +3262,7 @@ Partial Public Class User_Charts
                 ' album-side columns. It shows akb to akf as the range, akv and akw in the first
                 ' two columns, and akx as weeks, the column copied into albumStat4.
                 Case 8
+                    ClearChartRows()
 
                     ' Chart 8 has four pages, positions 0 to 39. Other scrollbar values show the
                     ' first page.

@@ -45,6 +45,7 @@ Partial Public NotInheritable Class User_Charts
             Array.Sort(Rankings, RankLabels, comparer)
             ' The sales figures come from the sorted keys, before the matching rows are found. A
             ' place can therefore show sales even when the search below finds no row for it.
+            ClearChartRows()
             Sales1Label.Content = ScoreHelpers.FormatPlainNumber(Rankings(0))
             Sales2Label.Content = ScoreHelpers.FormatPlainNumber(Rankings(1))
             Sales3Label.Content = ScoreHelpers.FormatPlainNumber(Rankings(2))
@@ -60,7 +61,8 @@ Partial Public NotInheritable Class User_Charts
             ' the same joined title and artist text as the sorted entry. Exit For stops at the
             ' first match, so when rows tie on both, the lowest row index fills the place. Rows
             ' with an empty title are skipped. If the entry for this place came from such a row,
-            ' nothing matches, and the place keeps whatever it showed before.
+            ' nothing matches, and the place stays as ClearChartRows left it, blank but for its
+            ' sales.
             For rowIndex As Integer = 0 To 2000
                 If RecordStore.SongTitles(rowIndex) <> String.Empty AndAlso (RecordStore.SalesCounts(rowIndex) = Rankings(0) And RecordStore.SongTitles(rowIndex) & RecordStore.ArtistNames(rowIndex, 0) = RankLabels(0)) Then
                     ' The tooltip shows the full joined text, because the content below may be

@@ -55,6 +55,7 @@ Partial Public NotInheritable Class User_Charts
             ' From here the arrays are sorted, with indices 0 to 9 as rows one to ten and each
             ' label still paired with its own key. The sales cells are set before any lookup, so
             ' they update even when a row's record is never found.
+            ClearChartRows()
             Sales1Label.Content = ScoreHelpers.FormatPlainNumber(_sortKeys(0))
             Sales2Label.Content = ScoreHelpers.FormatPlainNumber(_sortKeys(1))
             Sales3Label.Content = ScoreHelpers.FormatPlainNumber(_sortKeys(2))
@@ -71,7 +72,7 @@ Partial Public NotInheritable Class User_Charts
 
                 ' In Visual Basic, = String.Empty is also true for Nothing, so slots with a
                 ' missing or empty title are skipped. If such a slot sorts into the top ten, that
-                ' row keeps its earlier cells in every column but sales.
+                ' row stays blank in every column but sales.
                 If RecordStore.Titles(si) = String.Empty Then
 
                 Else

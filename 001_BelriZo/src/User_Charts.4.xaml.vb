@@ -55,6 +55,7 @@ Partial Public NotInheritable Class User_Charts
             ' alongside, so indexes 0 to 9 are read as ranks 1 to 10. Only that comparer decides
             ' which sales count as rank 1, since the default Long order would be ascending.
             ' Array.Sort is not stable, so songs with equal sales can swap places between loads.
+            ClearChartRows()
             Sales1Label.Content = ScoreHelpers.FormatPlainNumber(_fourthValues(0))
             Sales2Label.Content = ScoreHelpers.FormatPlainNumber(_fourthValues(1))
             Sales3Label.Content = ScoreHelpers.FormatPlainNumber(_fourthValues(2))
@@ -77,7 +78,7 @@ Partial Public NotInheritable Class User_Charts
                     ' whose sales and title-plus-artist text both match. Sales alone would not
                     ' tell apart two songs with equal sales. If two ranks carry the same sales and
                     ' the same text, both rows show the first matching entry. If nothing matches,
-                    ' the row keeps whatever it showed before.
+                    ' the row stays blank but for its sales.
                     If RecordStore.Sales(number) = _fourthValues(0) And String.Concat(RecordStore.Titles(number), RecordStore.Artists(number)) = _fourthKeys(0) Then
 
                         ' The title tooltip takes the full joined key rather than the title alone,

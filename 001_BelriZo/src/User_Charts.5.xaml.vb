@@ -55,8 +55,8 @@ Partial Public NotInheritable Class User_Charts
 
 
             ' Sales figures come straight from the sorted array, apart from the row loops. A row
-            ' whose record is not found still shows the new sales figure next to its old title,
-            ' artist and other cells.
+            ' whose record is not found still shows the new sales figure next to blank cells.
+            Me.ClearChartRows()
             Me.Sales1Label.Content = ScoreHelpers.FormatPlainNumber(_fifthValues(0))
             Me.Sales2Label.Content = ScoreHelpers.FormatPlainNumber(_fifthValues(1))
             Me.Sales3Label.Content = ScoreHelpers.FormatPlainNumber(_fifthValues(2))
@@ -82,7 +82,7 @@ Partial Public NotInheritable Class User_Charts
                     ' A record must match both its sales value and its joined title and artist,
                     ' because sales alone can tie. The first record in store order that meets both
                     ' wins, and Exit Do stops the scan. If no record matches, every control in
-                    ' this row except the sales figure keeps what it showed before this call.
+                    ' this row except the sales figure stays blank.
                     If RecordStore.afj(i) = _fifthValues(0) And (RecordStore.adg(i) & RecordStore.adl(i)) = _fifthKeys(0) Then
                         ' The title cell's tooltip holds the full joined key without truncation,
                         ' so a title cut at 42 characters below can still be read in full.

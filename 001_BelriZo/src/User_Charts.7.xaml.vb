@@ -29,8 +29,7 @@ Partial Public NotInheritable Class User_Charts
                 ' The key is the title joined directly to the artist, with no separator. Slots
                 ' with an empty title are still copied in and sorted like any other slot. The row
                 ' searches below skip them, so if such a slot ranks in the top ten, only that
-                ' row's sales figure is set. The other cells in the row keep whatever they showed
-                ' before.
+                ' row's sales figure is set. The other cells in the row stay blank.
                 _seventhKeys(index) = RecordStore.Titles(index) & RecordStore.Artists(index)
                 _seventhValues(index) = RecordStore.Sales(index)
                 index = index + 1
@@ -41,7 +40,8 @@ Partial Public NotInheritable Class User_Charts
             ' first. Any other order changes who appears on the chart.
             Array.Sort(_seventhValues, _seventhKeys, comparer)
             ' The ten sales figures are written before any row search runs. If a search later
-            ' finds no match, the row still shows the new sales figure beside older text.
+            ' finds no match, the row shows the new sales figure beside blank cells.
+            ClearChartRows()
             Sales1Label.Content = ScoreHelpers.FormatPlainNumber(_seventhValues(0))
             Sales2Label.Content = ScoreHelpers.FormatPlainNumber(_seventhValues(1))
             Sales3Label.Content = ScoreHelpers.FormatPlainNumber(_seventhValues(2))
@@ -67,7 +67,7 @@ Partial Public NotInheritable Class User_Charts
                     ' sorted entry. The search stops at the first match, so the lowest index wins.
                     ' If two slots hold the same key and the same sales, both rows that rank them
                     ' show that first slot's details. If nothing in 0 to 2000 matches, the loop
-                    ' ends quietly and this row's text and highlight are left unchanged.
+                    ' ends quietly and this row stays blank, with no highlight.
                     If RecordStore.Sales(idx1) = _seventhValues(0) And RecordStore.Titles(idx1) & RecordStore.Artists(idx1) = _seventhKeys(0) Then
                         ' The title tooltip gets the full joined key with no length limit, so it
                         ' still shows text that the truncated title cell cuts off.

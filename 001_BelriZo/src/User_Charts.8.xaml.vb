@@ -52,6 +52,7 @@ Partial Public Class User_Charts
             ' Sales labels are filled straight from the sorted array before any lookup. They
             ' therefore show the top ten values even for a slot whose record is never matched
             ' below.
+            ClearChartRows()
             Sales1Label.Content = ScoreHelpers.FormatPlainNumber(_eighthValues(0))
 
             Sales2Label.Content = ScoreHelpers.FormatPlainNumber(_eighthValues(1))
@@ -76,7 +77,7 @@ Partial Public Class User_Charts
 
                 ' In Visual Basic a Nothing string compares equal to String.Empty, so this skips
                 ' both empty and Nothing titles. A top-ten slot whose key came from such a record
-                ' never matches, and that row keeps whatever it showed before.
+                ' never matches, and that row stays blank but for its sales.
                 If RecordStore.Titles(p) <> String.Empty Then
                     ' The record is found again by matching both sales and the joined
                     ' title-and-artist key, and Exit For takes the first hit. Two records with the

@@ -97,6 +97,7 @@ Partial Public Class User_Charts
 
             ' Every status and weeks label is reset to the same text before the rows are filled.
             ' The ten-row blocks below never write these labels.
+            ClearChartRows()
             GetStatusLabel13.Content = StringDecoder.GetString(1203329813)
             GetStatusLabel14.Content = StringDecoder.GetString(1203329813)
             GetStatusLabel15.Content = StringDecoder.GetString(1203329813)
@@ -129,7 +130,7 @@ Partial Public Class User_Charts
             Weeks10Label.Content = StringDecoder.GetString(1203329813)
 
             ' Row one takes the first filled slot whose key equals the largest key. If no filled
-            ' slot has that key, the row's labels keep whatever they already held.
+            ' slot has that key, the row stays blank apart from the reset labels above.
             For act_e = 0 To 83000 Step 1
                 If CNews_A(act_e) <> String.Empty Then
                     If CNews_Sequence_Long(act_e) = CLng(al(83000)) Then
