@@ -85,6 +85,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 1 uses GetTopListButton01 to 04 for rank text, name, group and time. An
             ' empty name at this index clears all four.
             If Not crc_value_final(0) = String.Empty Then
+                GetTopListButton02.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     ' Rows find their record by comparing the rebuilt name text, not by
                     ' position. When two entries share the same first and last name, every
@@ -93,7 +94,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
                     ' present in both sources always shows the RecordStore data.
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(0) Then
                         ' The rank text is written only inside a match. A ranked name found in
-                        ' neither source leaves all four cells of this row unchanged.
+                        ' neither source leaves the name cell blank and the other three unchanged.
                         GetTopListButton01.Content = StringDecoder.GetString(1203265434)
                         GetTopListButton02.Content = RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X)
                         ' A record with a code takes its group text from the code table; a
@@ -126,9 +127,9 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
                 Next
                 ' The second source is searched only when the name cell is still empty after
                 ' the first scan. CStr of unset Content gives Nothing, which compares equal to
-                ' String.Empty, so an untouched cell counts as empty. This fallback therefore
-                ' depends on the cell starting empty: text left from an earlier call is not
-                ' empty, and the Extra search is then skipped.
+                ' String.Empty, so an untouched cell counts as empty. The cell is cleared when
+                ' the rank starts, so text left from an earlier call does not skip the Extra
+                ' search.
                 If CStr(GetTopListButton02.Content) = String.Empty Then
                     ' Reached only when the name was not found in the first source. Here the
                     ' entry type, not a code, decides the group text.
@@ -157,6 +158,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 2 uses GetTopListButton09, TopList2NickNameLable, TopList2CMELable and
             ' TopList2TimeLable, filled by the same rules as rank 1.
             If Not crc_value_final(1) = String.Empty Then
+                TopList2NickNameLable.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(1) Then
                         GetTopListButton09.Content = StringDecoder.GetString(1203265443)
@@ -204,6 +206,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 3 uses TopList3NameLable, TopList3NickNameLable, TopList3CMELable and
             ' TopList3TimeLable.
             If Not crc_value_final(2) = String.Empty Then
+                TopList3NickNameLable.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(2) Then
                         TopList3NameLable.Content = StringDecoder.GetString(1203265460)
@@ -251,6 +254,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 4 uses TopList4NameLable, TopList4NickNameLable, TopList4CMELable and
             ' TopList4TimeLable.
             If Not crc_value_final(3) = String.Empty Then
+                TopList4NickNameLable.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(3) Then
                         TopList4NameLable.Content = StringDecoder.GetString(1203265469)
@@ -298,6 +302,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 5 uses TopList5NameLable, TopList5NickNameLable, TopList5CMELable and
             ' TopList5TimeLable.
             If Not crc_value_final(4) = String.Empty Then
+                TopList5NickNameLable.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(4) Then
                         TopList5NameLable.Content = StringDecoder.GetString(1203265350)
@@ -346,6 +351,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' TopListLabel042. The name cell checked before the Extra search is
             ' TopListLabel022.
             If Not crc_value_final(5) = String.Empty Then
+                TopListLabel022.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(5) Then
                         TopList6NameLable.Content = StringDecoder.GetString(1203265359)
@@ -394,6 +400,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' TopList7TimeLable. The name cell checked before the Extra search is
             ' TopListLabel06.
             If Not crc_value_final(6) = String.Empty Then
+                TopListLabel06.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(6) Then
                         TopListLabel05.Content = StringDecoder.GetString(1203265360)
@@ -441,6 +448,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 8 uses TopList8NameLable, TopListLabel102, TopListLabel113 and
             ' TopListLabel123.
             If Not crc_value_final(7) = String.Empty Then
+                TopListLabel102.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(7) Then
                         TopList8NameLable.Content = StringDecoder.GetString(1203265369)
@@ -488,6 +496,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 9 uses TopListLabel133, TopListLabel142, TopListLabel15 and
             ' TopListLabel162.
             If Not crc_value_final(8) = String.Empty Then
+                TopListLabel142.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(8) Then
                         TopListLabel133.Content = StringDecoder.GetString(1203265378)
@@ -534,6 +543,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             End If
             ' Rank 10 uses TopListLabel17, TopListLabel18, TopListLabel19 and TopListLabel203.
             If Not crc_value_final(9) = String.Empty Then
+                TopListLabel18.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(9) Then
                         TopListLabel17.Content = StringDecoder.GetString(1203265387)
@@ -581,6 +591,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 11 uses TopListLabel21, TopList11NickNameLable, TopListLabel23 and
             ' TopListLabel243.
             If Not crc_value_final(10) = String.Empty Then
+                TopList11NickNameLable.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(10) Then
                         TopListLabel21.Content = StringDecoder.GetString(1203265405)
@@ -628,6 +639,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 12 uses TopList12NameLable, TopList12NickNameLable, TopListLabel27 and
             ' TopListLabel282.
             If Not crc_value_final(11) = String.Empty Then
+                TopList12NickNameLable.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(11) Then
                         TopList12NameLable.Content = StringDecoder.GetString(1203265287)
@@ -675,6 +687,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 13 uses TopListLabel293, TopListLabel302, TopListLabel31 and
             ' TopListLabel323.
             If Not crc_value_final(12) = String.Empty Then
+                TopListLabel302.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(12) Then
                         TopListLabel293.Content = StringDecoder.GetString(1203265289)
@@ -722,6 +735,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 14 uses TopListLabel333, TopListLabel34, TopListLabel352 and
             ' TopListLabel362.
             If Not crc_value_final(13) = String.Empty Then
+                TopListLabel34.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(13) Then
                         TopListLabel333.Content = StringDecoder.GetString(1203265299)
@@ -769,6 +783,7 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' Rank 15 uses TopListLabel372, TopList15NickNameLable, TopListLabel392 and
             ' TopListLabel402. Sorted positions past index 14 are never shown.
             If Not crc_value_final(14) = String.Empty Then
+                TopList15NickNameLable.Content = String.Empty
                 For X = 0 To RecordStore.RecordUpperBound
                     If RecordStore.RecordFirstNames(X) + StringDecoder.GetString(1203339491) + RecordStore.RecordLastNames(X) = crc_value_final(14) Then
                         TopListLabel372.Content = StringDecoder.GetString(1203265317)
