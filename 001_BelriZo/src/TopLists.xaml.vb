@@ -466,8 +466,9 @@ Partial Public NotInheritable Class User_TopLists
             'sort list
             Dim xT As New LegacyRecordTables.ReverseCaseInsensitiveComparer
             ' Sorts the totals and moves each account code with its total, so name row n and
-            ' points row n stay paired.
-            Array.Sort(lng_TotalList_monthlypoints, sa_TotalList_monthlyCombined, xT)
+            ' points row n stay paired. Only the filled slots at the front are sorted, so empty
+            ' ones stay last.
+            Array.Sort(lng_TotalList_monthlypoints, sa_TotalList_monthlyCombined, 0, sa_TotalList_monthlyCombined.Count(Function(n) n IsNot Nothing), xT)
 
             ' Fixed rank texts, using the same strings as the main list's rank column.
             lbl_star31.Content = StringDecoder.GetString(1203265434)
@@ -580,8 +581,8 @@ Partial Public NotInheritable Class User_TopLists
             'sort list
             Dim xT As New LegacyRecordTables.ReverseCaseInsensitiveComparer
             ' Sorts the totals and carries each account code with its total, so each name keeps
-            ' its score.
-            Array.Sort(lng_TotalList_weeklyPoints, sa_TotalList_weeklyCombined, xT)
+            ' its score. Only the filled slots at the front are sorted, so empty ones stay last.
+            Array.Sort(lng_TotalList_weeklyPoints, sa_TotalList_weeklyCombined, 0, sa_TotalList_weeklyCombined.Count(Function(n) n IsNot Nothing), xT)
 
             ' The label names here are not in sequence, but the assignment order is rank 1 to 15.
             ' The same holds for the name and points blocks below, so index n must go to the n-th

@@ -24,7 +24,7 @@ Partial Public Class User_TopLists
         ' the slot search below treats Nothing as a free slot.
         Dim sortKeys(4000) As String
         ' Runs parallel to sortKeys: sortValues(n) holds the total for sortKeys(n). Unfilled slots
-        ' keep 0, which is also what they are sorted by.
+        ' keep 0 and are left out of the sort.
         Dim sortValues(4000) As Int64
         ' Any exception from here on stops filling at that point. Ranks set before the failure
         ' keep their new contents, and later ranks keep whatever they showed before the call.
@@ -122,9 +122,9 @@ Partial Public Class User_TopLists
             Dim isc As New LegacyRecordTables.ReverseCaseInsensitiveComparer
             ' Array.Sort with two arrays orders sortValues using isc and moves each sortKeys entry
             ' along with its value, so a key stays paired with its total. Index 0 after this call
-            ' is shown as rank 1, index 14 as rank 15. Slots that were never filled take part in
-            ' the sort with value 0 and key Nothing.
-            Array.Sort(sortValues, sortKeys, isc)
+            ' is shown as rank 1, index 14 as rank 15. Only the filled slots at the front are
+            ' sorted, so slots that were never filled stay after every real entry.
+            Array.Sort(sortValues, sortKeys, 0, sortKeys.Count(Function(k) k IsNot Nothing), isc)
             ' A rank is shown only if the sort left a non-empty key in its slot. Otherwise all
             ' four controls of that rank are cleared in the Else branch.
             If Not sortKeys(0) = String.Empty Then

@@ -76,12 +76,11 @@ Or RecordStore.ExtraLevels(X) = StringDecoder.GetString(1203324177) Or RecordSto
             ' sorting is shown as rank 1.
             Dim comparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
             ' Array.Sort reorders the names in step with their times, so index N of both
-            ' arrays always describes one entry. All 3001 slots take part, and unused ones
-            ' carry time 0 and a Nothing name. The rows below read indexes 0 to 14 as ranks 1
-            ' to 15, so they show only real entries if the comparer orders those unused slots
-            ' after every real time. Array.Sort is not stable, so entries with equal times may
-            ' come out in either order from one call to the next.
-            System.Array.Sort(time_value_final, crc_value_final, comparer)
+            ' arrays always describes one entry. Only the filled slots at the front are sorted;
+            ' unused ones carry time 0 and a Nothing name and stay after every real entry. The
+            ' rows below read indexes 0 to 14 as ranks 1 to 15. Array.Sort is not stable, so
+            ' entries with equal times may come out in either order from one call to the next.
+            System.Array.Sort(time_value_final, crc_value_final, 0, crc_value_final.Count(Function(n) n IsNot Nothing), comparer)
             ' Rank 1 uses GetTopListButton01 to 04 for rank text, name, group and time. An
             ' empty name at this index clears all four.
             If Not crc_value_final(0) = String.Empty Then

@@ -28,7 +28,7 @@ Partial Public NotInheritable Class User_TopLists
         Dim cnt2 As Integer = 0
         ' VB array bounds are inclusive, so each array holds 12001 entries. At most 1001 slot
         ' entries plus 10001 history entries, 11002 in all, can be added, which always fits.
-        ' Unused elements keep Nothing as name and 0 as total, and they take part in the sort.
+        ' Unused elements keep Nothing as name and 0 as total, and are left out of the sort.
         Dim arr(12000) As String
         ' Index i here holds the total for the name at index i of arr; the sort keeps each pair
         ' together.
@@ -89,11 +89,10 @@ Partial Public NotInheritable Class User_TopLists
             ' Rank order comes only from this comparer applied to the totals; names play no part
             ' in it.
             Dim myComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
-            ' Totals and names are sorted together over all 12001 elements, unused ones included.
-            ' Array.Sort is not stable, so names with equal totals can come out in any order. A
-            ' real entry whose total equals the 0 of unused elements can also land after one of
-            ' them.
-            Array.Sort(arr2, arr, myComparer)
+            ' Totals and names are sorted together over the filled elements at the front only, so
+            ' unused ones stay after every real entry. Array.Sort is not stable, so names with
+            ' equal totals can come out in any order.
+            Array.Sort(arr2, arr, 0, Array.IndexOf(Of String)(arr, Nothing), myComparer)
 
             ' Row 1 is cleared when the top entry has no name. When it has one, only the name label
             ' is cleared first. The fallback checks below read the name label, so that label must be

@@ -24,8 +24,8 @@ Partial Public NotInheritable Class User_TopLists
         Dim i As Integer = 0
         Dim j As Integer = 0
         ' Upper bound 4000 gives 4001 slots, 0 to 4000, shared by all four sources. Unused slots
-        ' keep a Nothing name and a score of 0 and still go through the sort, so they rank
-        ' alongside users whose total is 0.
+        ' keep a Nothing name and a score of 0 and are left out of the sort, so they rank after
+        ' every user.
         Dim Namen(4000) As String
         Dim Score(4000) As Long
 
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class User_TopLists
             ' total. The rank blocks below treat index 0 as first place, so this comparer must put
             ' the largest score first. The sort is not stable, so users with equal totals do not
             ' keep the order in which they were added.
-            Array.Sort(Score, Namen, dscomparer)
+            Array.Sort(Score, Namen, 0, Namen.Count(Function(n) n IsNot Nothing), dscomparer)
 
             'Insgesamt, TopScorer
             If Namen(0) <> String.Empty Then

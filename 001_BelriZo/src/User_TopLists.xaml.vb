@@ -32,8 +32,8 @@ Partial Public NotInheritable Class User_TopLists
             Next
             Dim comparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
             ' The balances are the sort keys and names move with them, so each name keeps its
-            ' balance.
-            Array.Sort(reu, re, comparer)
+            ' balance. Only the filled slots at the front are sorted, so empty ones stay last.
+            Array.Sort(reu, re, 0, re.Count(Function(n) n IsNot Nothing), comparer)
             TopListFixedName1.Content = "Morgenstern7"
             TopListLabel322.Content = "Talwind"
             TopListLabel35.Content = "Brückenbauer"
