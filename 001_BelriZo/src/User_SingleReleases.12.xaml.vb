@@ -162,22 +162,22 @@ Partial Public NotInheritable Class User_SingleReleases
                 q(2) = add / 4
                 q(3) = add / 4
                 ' Since 62,500 is a multiple of 100, each share is exactly 625 * per with no
-                ' rounding; per 77 gives 48,125. The fee reaches at most 4 * 62,500 = 250,000,
-                ' when all four percentages are 100.
+                ' rounding; per 77 gives 48,125. The share sum reaches at most 4 * 62,500 =
+                ' 250,000, when all four percentages are 100.
                 q(0) = (q(0) * per(0)) / 100
                 q(1) = (q(1) * per(1)) / 100
                 q(2) = (q(2) * per(2)) / 100
                 q(3) = (q(3) * per(3)) / 100
+
+                ' FeeB is the sum of the four shares. For example, percentages 1, 5, 77 and 100
+                ' give 625 + 3,125 + 48,125 + 62,500 = 114,375; the bonus minimum may raise it.
+                FeeB = q(0) + q(1) + q(2) + q(3)
 
                 If DataFileImporter.IntValueThree = 1 Then
                     If RecordStore.Mode1Bonus(DataFileImporter.IntValueTwo) > 0 AndAlso FeeB < Math.Ceiling((800000 * RecordStore.Mode1Bonus(DataFileImporter.IntValueTwo)) / 100) Then
                         FeeB = Math.Ceiling((800000 * RecordStore.Mode1Bonus(DataFileImporter.IntValueTwo)) / 100)
                     End If
                 End If
-
-                ' FeeB is the sum of the four shares. For example, percentages 1, 5, 77 and 100
-                ' give 625 + 3,125 + 48,125 + 62,500 = 114,375.
-                FeeB = q(0) + q(1) + q(2) + q(3)
 
                 ' The text box is updated before the total is formed, so a failure in the lines
                 ' below still leaves the new fee shown.
@@ -311,13 +311,13 @@ Partial Public NotInheritable Class User_SingleReleases
                 q(2) = (q(2) * per(2)) / 100
                 q(3) = (q(3) * per(3)) / 100
 
+                FeeB = q(0) + q(1) + q(2) + q(3)
+
                 If DataFileImporter.IntValueThree = 2 Then
                     If RecordStore.Mode2Bonus(DataFileImporter.IntValueTwo) > 0 AndAlso FeeB < Math.Ceiling((800000 * RecordStore.Mode2Bonus(DataFileImporter.IntValueTwo)) / 100) Then
                         FeeB = Math.Ceiling((800000 * RecordStore.Mode2Bonus(DataFileImporter.IntValueTwo)) / 100)
                     End If
                 End If
-
-                FeeB = q(0) + q(1) + q(2) + q(3)
 
                 SetTextBox17.Text = FeeB
                 GrandTotal = BasePrice2 + FeeB + Fee
