@@ -158,6 +158,10 @@ Partial Public NotInheritable Class User_SingleReleases
                 final_cost(2) = CLng((final_cost(2) * nfees(2)) / 100)
                 final_cost(3) = CLng((final_cost(3) * nfees(3)) / 100)
 
+                ' The fee is the sum of the four quarters, raised to the minimum fee below when
+                ' the pm score is positive.
+                Fee = final_cost(0) + final_cost(1) + final_cost(2) + final_cost(3)
+
                 If DataFileImporter.IntValueThree = 1 Then
                     If RecordStore.m_p_pm_Array(DataFileImporter.IntValueTwo) > 0 Then
                         If Fee < Math.Ceiling((1500000 * RecordStore.m_p_pm_Array(DataFileImporter.IntValueTwo)) / 100) Then
@@ -166,8 +170,6 @@ Partial Public NotInheritable Class User_SingleReleases
                     End If
                 End If
 
-                ' The fee is the sum of the four quarters, so it never exceeds 500000.
-                Fee = final_cost(0) + final_cost(1) + final_cost(2) + final_cost(3)
                 SetTextBox09.Text = Fee
 
                 ' BasePrice2 and FeeB are not set here. The total uses whatever they hold, which
@@ -296,6 +298,8 @@ Partial Public NotInheritable Class User_SingleReleases
                 final_cost(2) = CLng((final_cost(2) * nfees(2)) / 100)
                 final_cost(3) = CLng((final_cost(3) * nfees(3)) / 100)
 
+                Fee = final_cost(0) + final_cost(1) + final_cost(2) + final_cost(3)
+
                 If DataFileImporter.IntValueThree = 2 Then
                     If RecordStore.m_h_pm_Array(DataFileImporter.IntValueTwo) > 0 Then
                         If Fee < Math.Ceiling((1500000 * RecordStore.m_h_pm_Array(DataFileImporter.IntValueTwo)) / 100) Then
@@ -304,7 +308,6 @@ Partial Public NotInheritable Class User_SingleReleases
                     End If
                 End If
 
-                Fee = final_cost(0) + final_cost(1) + final_cost(2) + final_cost(3)
                 SetTextBox09.Text = Fee
 
                 GrandTotal = (BasePrice2) + (FeeB) + Fee
@@ -372,9 +375,9 @@ Partial Public NotInheritable Class User_SingleReleases
                                 If DataFileImporter.IntValueThree = 1 Then
                                     ' The score average is the same for every title in this batch.
                                     ' CInt rounds it to the nearest even number at .5.
-                                    subpercent = CInt((RecordStore.m_p_Array(DataFileImporter.IntValueThree) + RecordStore.i_p_Array(DataFileImporter.IntValueThree) + RecordStore.b_p_Array(DataFileImporter.IntValueThree) + RecordStore.c_p_Array(DataFileImporter.IntValueThree)) / 4)
+                                    subpercent = CInt((RecordStore.m_p_Array(DataFileImporter.IntValueTwo) + RecordStore.i_p_Array(DataFileImporter.IntValueTwo) + RecordStore.b_p_Array(DataFileImporter.IntValueTwo) + RecordStore.c_p_Array(DataFileImporter.IntValueTwo)) / 4)
                                 ElseIf DataFileImporter.IntValueThree = 2 Then
-                                    subpercent = CInt((RecordStore.m_h_Array(DataFileImporter.IntValueThree) + RecordStore.i_h_Array(DataFileImporter.IntValueThree) + RecordStore.b_h_Array(DataFileImporter.IntValueThree) + RecordStore.c_h_Array(DataFileImporter.IntValueThree)) / 4)
+                                    subpercent = CInt((RecordStore.m_h_Array(DataFileImporter.IntValueTwo) + RecordStore.i_h_Array(DataFileImporter.IntValueTwo) + RecordStore.b_h_Array(DataFileImporter.IntValueTwo) + RecordStore.c_h_Array(DataFileImporter.IntValueTwo)) / 4)
                                 End If
 
                                 ' For example, take a price of 1000, a discount of 200 and an
