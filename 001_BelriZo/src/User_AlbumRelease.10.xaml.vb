@@ -323,7 +323,7 @@ Partial Public NotInheritable Class User_AlbumRelease
             ElseIf weight_react >= 71 And weight_react <= 80 Then
                 _firstQuantity = ScoreHelpers.RandomBetween(6500, 8000)
             ElseIf weight_react >= 81 And weight_react <= 90 Then
-                _firstQuantity = ScoreHelpers.RandomBetween(9000, 9900)
+                _firstQuantity = ScoreHelpers.RandomBetween(8000, 9900)
             ElseIf weight_react >= 90 Then
                 _firstQuantity = ScoreHelpers.RandomBetween(9900, 10000)
             End If
