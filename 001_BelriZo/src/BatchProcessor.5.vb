@@ -243,7 +243,7 @@ Partial Module BatchProcessor
                     TotalOreng = ScoreHelpers.RandomBetween(6500, 8000)
 
                 ElseIf antar >= 81 And antar <= 90 Then
-                    TotalOreng = ScoreHelpers.RandomBetween(9000, 9900)
+                    TotalOreng = ScoreHelpers.RandomBetween(8000, 9900)
 
                 ElseIf antar >= 90 Then
                     TotalOreng = ScoreHelpers.RandomBetween(9900, 10000)
