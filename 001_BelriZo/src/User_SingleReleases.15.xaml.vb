@@ -386,10 +386,11 @@ Partial Public NotInheritable Class User_SingleReleases
             UnitLabel1.Content = String.Empty
             SetLabel35.Content = String.Empty
             ' The total is blanked here and rebuilt after the loop from all four AmountSlots
-            ' entries, so AmountSlots must hold at least four elements. When no item matches,
-            ' this slot's labels stay blank but its AmountSlots entry keeps its earlier value,
-            ' so the total still counts the previous choice.
+            ' entries, so AmountSlots must hold at least four elements. This slot is reset too,
+            ' so when no item matches it adds nothing to the total.
             SetLabel64.Content = String.Empty
+            AmountSlots(0) = 0
+            NameSlots(0) = String.Empty
 
 
             For counter = 0 To 100 Step 1
@@ -443,8 +444,10 @@ Partial Public NotInheritable Class User_SingleReleases
             SetLabel42.Content = String.Empty
             SetLabel44.Content = String.Empty
             ' Blanked like slot one's total and rebuilt from all four AmountSlots entries
-            ' after the loop.
+            ' after the loop; this slot is reset like slot one's.
             SetLabel64.Content = String.Empty
+            AmountSlots(1) = 0
+            NameSlots(1) = String.Empty
 
 
             For counter = 0 To 100 Step 1
@@ -492,8 +495,10 @@ Partial Public NotInheritable Class User_SingleReleases
             SetLabel51.Content = String.Empty
             SetLabel53.Content = String.Empty
             ' Blanked like slot one's total and rebuilt from all four AmountSlots entries
-            ' after the loop.
+            ' after the loop; this slot is reset like slot one's.
             SetLabel64.Content = String.Empty
+            AmountSlots(2) = 0
+            NameSlots(2) = String.Empty
 
 
             For counter = 0 To 100 Step 1
