@@ -160,7 +160,7 @@ Partial Public NotInheritable Class User_home
             Next
 
 
-            For i = SlotOffset + 1 To 1000 Step 1
+            For i = i + 1 To 1000 Step 1
                 If ItemNames(i) <> String.Empty Then
                     showItem = False
                     If (Me.GradeComboBox.SelectedIndex = -1 Or Me.GradeComboBox.SelectedIndex = 0) Then
@@ -197,7 +197,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For i = SlotOffset + 2 To 1000 Step 1
+            For i = i + 1 To 1000 Step 1
                 If ItemNames(i) <> String.Empty Then
                     showItem = False
                     If (Me.GradeComboBox.SelectedIndex = -1 Or Me.GradeComboBox.SelectedIndex = 0) Then
@@ -234,7 +234,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For i = SlotOffset + 3 To 1000 Step 1
+            For i = i + 1 To 1000 Step 1
                 If ItemNames(i) <> String.Empty Then
                     showItem = False
                     If (Me.GradeComboBox.SelectedIndex = -1 Or Me.GradeComboBox.SelectedIndex = 0) Then
@@ -271,7 +271,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For i = SlotOffset + 4 To 1000 Step 1
+            For i = i + 1 To 1000 Step 1
                 If ItemNames(i) <> String.Empty Then
                     showItem = False
                     If (Me.GradeComboBox.SelectedIndex = -1 Or Me.GradeComboBox.SelectedIndex = 0) Then
@@ -308,7 +308,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For i = SlotOffset + 5 To 1000 Step 1
+            For i = i + 1 To 1000 Step 1
                 If ItemNames(i) <> String.Empty Then
                     showItem = False
                     If (Me.GradeComboBox.SelectedIndex = -1 Or Me.GradeComboBox.SelectedIndex = 0) Then
@@ -345,7 +345,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For i = SlotOffset + 6 To 1000 Step 1
+            For i = i + 1 To 1000 Step 1
                 If ItemNames(i) <> String.Empty Then
                     showItem = False
                     If (Me.GradeComboBox.SelectedIndex = -1 Or Me.GradeComboBox.SelectedIndex = 0) Then
@@ -381,7 +381,7 @@ Partial Public NotInheritable Class User_home
                 End If
             Next
 
-            For i = SlotOffset + 7 To 1000 Step 1
+            For i = i + 1 To 1000 Step 1
                 If ItemNames(i) <> String.Empty Then
                     showItem = False
                     If (Me.GradeComboBox.SelectedIndex = -1 Or Me.GradeComboBox.SelectedIndex = 0) Then
