@@ -64,6 +64,20 @@ Public NotInheritable Class User_News
     Dim NewsRangeReset As Boolean = False
 
     ''' <summary>
+    ''' Each Clear runs from the lower bound over the full length. Strings become Nothing, dates
+    ''' DateTime.MinValue and flags False, so articles kept by the previous filter or page cannot
+    ''' reach the sort.
+    ''' </summary>
+    Private Sub ClearArticles()
+        Array.Clear(NewsArticleStr, NewsArticleStr.GetLowerBound(0), NewsArticleStr.Length)
+        Array.Clear(NewsArticleDateTime, NewsArticleDateTime.GetLowerBound(0), NewsArticleDateTime.Length)
+        Array.Clear(NewsArticleImageStr, NewsArticleImageStr.GetLowerBound(0), NewsArticleImageStr.Length)
+        Array.Clear(NewsArticleImportance, NewsArticleImportance.GetLowerBound(0), NewsArticleImportance.Length)
+        Array.Clear(NewsArticleLabel, NewsArticleLabel.GetLowerBound(0), NewsArticleLabel.Length)
+        TotalArticlesNO = 0
+    End Sub
+
+    ''' <summary>
     ''' Rebuilds the filtered, newest-first list from the NewsDateTime, NewsDescription, NewsTitle,
     ''' NewsImportant and NewsLabel arrays and fills the five tiles with the first page. e is either
     ''' "Show All" or a category label taken from cboTypes.
@@ -76,15 +90,7 @@ Public NotInheritable Class User_News
         Dim i As Integer = 0
         Dim y As Integer = 0
         Try
-            ' Each Clear runs from the lower bound over the full length. Strings become Nothing,
-            ' dates DateTime.MinValue and flags False, so articles kept by the previous filter
-            ' cannot reach the sort.
-            Array.Clear(NewsArticleStr, NewsArticleStr.GetLowerBound(0), NewsArticleStr.Length)
-            Array.Clear(NewsArticleDateTime, NewsArticleDateTime.GetLowerBound(0), NewsArticleDateTime.Length)
-            Array.Clear(NewsArticleImageStr, NewsArticleImageStr.GetLowerBound(0), NewsArticleImageStr.Length)
-            Array.Clear(NewsArticleImportance, NewsArticleImportance.GetLowerBound(0), NewsArticleImportance.Length)
-            Array.Clear(NewsArticleLabel, NewsArticleLabel.GetLowerBound(0), NewsArticleLabel.Length)
-            TotalArticlesNO = 0
+            ClearArticles()
             lblNews1.Content = String.Empty
             INewsimage1.Source = Nothing
             lblNews2.Content = String.Empty
@@ -404,11 +410,7 @@ Public NotInheritable Class User_News
         Dim i As Integer = 0
         Dim y As Integer = 0
         Try
-            Array.Clear(NewsArticleStr, NewsArticleStr.GetLowerBound(0), NewsArticleStr.Length)
-            Array.Clear(NewsArticleDateTime, NewsArticleDateTime.GetLowerBound(0), NewsArticleDateTime.Length)
-            Array.Clear(NewsArticleImageStr, NewsArticleImageStr.GetLowerBound(0), NewsArticleImageStr.Length)
-            Array.Clear(NewsArticleImportance, NewsArticleImportance.GetLowerBound(0), NewsArticleImportance.Length)
-            TotalArticlesNO = 0
+            ClearArticles()
             lblNews1.Content = String.Empty
             INewsimage1.Source = Nothing
             lblNews2.Content = String.Empty
@@ -625,11 +627,7 @@ Public NotInheritable Class User_News
         Dim i As Integer = 0
         Dim y As Integer = 0
         Try
-            Array.Clear(NewsArticleStr, NewsArticleStr.GetLowerBound(0), NewsArticleStr.Length)
-            Array.Clear(NewsArticleDateTime, NewsArticleDateTime.GetLowerBound(0), NewsArticleDateTime.Length)
-            Array.Clear(NewsArticleImageStr, NewsArticleImageStr.GetLowerBound(0), NewsArticleImageStr.Length)
-            Array.Clear(NewsArticleImportance, NewsArticleImportance.GetLowerBound(0), NewsArticleImportance.Length)
-            TotalArticlesNO = 0
+            ClearArticles()
             lblNews1.Content = String.Empty
             INewsimage1.Source = Nothing
             lblNews2.Content = String.Empty
