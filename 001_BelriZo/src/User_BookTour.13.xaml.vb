@@ -71,8 +71,8 @@ Partial Public NotInheritable Class User_BookTour
             response = MsgBox(StringDecoder.GetString(1203243654), style, StringDecoder.GetString(1203309703))
 
             If (response = MsgBoxResult.Yes) Then
-                ' This stays True while the arrays and buttons are rebuilt. It is set back to
-                ' False at the end of this Yes path, or in Finally if the rebuild fails.
+                ' This stays True while the arrays and buttons are rebuilt. Finally sets it back
+                ' to False, whether the rebuild ends or fails.
                 _isRestoring = True
                 ' Clearing is needed because every fill loop below takes the first free slot.
                 ' Leftovers from an earlier run would hold slots and be sorted in with the new
@@ -847,7 +847,6 @@ Partial Public NotInheritable Class User_BookTour
                     TourButton19.Content = BookingNames(19)
                     SelectSlot19Click(sender, e)
                 End If
-                _isRestoring = False
             End If
 
         Catch ex As Exception
@@ -855,7 +854,7 @@ Partial Public NotInheritable Class User_BookTour
             ' the user gets no message from this handler.
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            If (response = MsgBoxResult.Yes) Then _isRestoring = False
+            _isRestoring = False
             i = Nothing
             k = Nothing
             j = Nothing
