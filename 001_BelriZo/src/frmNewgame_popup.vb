@@ -107,8 +107,8 @@ Partial Public Class frmNewgame_popup
         selectI = StringDecoder.GetString(1203312710) & MySqlHelper.EscapeString(txtUser.Text) & StringDecoder.GetString(1203312767) & newHash & StringDecoder.GetString(1203312658)
 
         cmdI = New MySqlCommand(selectI, DatabaseManager.DbConnection)
-        readerI = cmdI.ExecuteReader()
         Try
+            readerI = cmdI.ExecuteReader()
             If txtUser.Text <> String.Empty And txtPass.Password <> String.Empty Then
                 If readerI.Read() Then
                     _databasePageShown = True
@@ -163,12 +163,13 @@ Partial Public Class frmNewgame_popup
 
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
+            MsgBox(ex.Message)
         Finally
             DatabaseManager.CloseConnection()
             RecordStore._Password = Nothing
             selectI = Nothing
             cmdI.Dispose()
-            readerI.Dispose()
+            If readerI IsNot Nothing Then readerI.Dispose()
         End Try
     End Sub
     Private Sub OnAccountNameChanged(e As Object, as1 As TextChangedEventArgs) Handles txtNickname.TextChanged
@@ -189,9 +190,9 @@ Partial Public Class frmNewgame_popup
         selectI = StringDecoder.GetString(1203312710) & MySqlHelper.EscapeString(txtUser.Text) & StringDecoder.GetString(1203312767) & newHash & StringDecoder.GetString(1203312658)
 
         cmdI = New MySqlCommand(selectI, DatabaseManager.DbConnection)
-        readerI = cmdI.ExecuteReader()
 
         Try
+            readerI = cmdI.ExecuteReader()
             If txtNickname.Text <> String.Empty Then
                 If txtUser.Text <> String.Empty And txtPass.Password <> String.Empty Then
                     If readerI.Read() Then
@@ -241,13 +242,13 @@ Partial Public Class frmNewgame_popup
                         Exit Sub
                     End If
                     If _databasePageShown = False Then
-                        MsgBox(StringDecoder.GetString(1203313853))
+                        HandleWarningLabel.Content = StringDecoder.GetString(1203313853)
+                        HandleWarningLabel.Foreground = Brushes.Red
                         Exit Sub
                     End If
                 Else
                     HandleWarningLabel.Content = StringDecoder.GetString(1203314058)
                     HandleWarningLabel.Foreground = Brushes.Red
-                    MsgBox(StringDecoder.GetString(1203313681))
                     Exit Sub
                 End If
             Else
@@ -260,7 +261,7 @@ Partial Public Class frmNewgame_popup
             RecordStore._Password = Nothing
             selectI = Nothing
             cmdI.Dispose()
-            readerI.Dispose()
+            If readerI IsNot Nothing Then readerI.Dispose()
         End Try
     End Sub
     Private Sub OnClearListClicked(e As Object, as1 As RoutedEventArgs) Handles ClearButton.Click
