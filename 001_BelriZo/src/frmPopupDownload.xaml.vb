@@ -31,6 +31,8 @@ Partial Public Class frmPopupDownload
             Owner.IsEnabled = False
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message + " ** " + ex.ToString)
+            MsgBox(ex.Message)
+            Me.Close()
         Finally
         End Try
 
@@ -61,6 +63,7 @@ Partial Public Class frmPopupDownload
             End Using
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message + " ** " + ex.ToString)
+            Throw
         Finally
         End Try
     End Sub
@@ -141,6 +144,10 @@ Partial Public Class frmPopupDownload
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message + " ** " + ex.ToString)
+            MsgBox(ex.Message)
+            Owner.IsEnabled = True
+            Owner.Focus()
+            Me.Close()
         Finally
             Path = Nothing
         End Try
