@@ -256,13 +256,14 @@ Public Class frmRegisterAccount
         If txtUsername.Text = String.Empty Then
             bUsername.Visibility = Windows.Visibility.Visible
         Else
-            Dim reader As MySqlDataReader
-            Dim command As MySqlCommand
+            Dim reader As MySqlDataReader = Nothing
+            Dim command As MySqlCommand = Nothing
             Dim cmd As String
 
             bUsername.Visibility = Windows.Visibility.Hidden
 
             DatabaseManager.OpenConnection()
+            Try
 
             'verify if the username exists or not
             cmd = StringDecoder.GetString(1203316337) + MySqlHelper.EscapeString(txtUsername.Text) + StringDecoder.GetString(1203312658)
@@ -279,11 +280,15 @@ Public Class frmRegisterAccount
 
             Do While reader.Read()
             Loop
-            reader.Close()
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            Finally
+            If reader IsNot Nothing Then reader.Close()
             DatabaseManager.CloseConnection()
-            reader.Dispose()
-            command.Dispose()
-            reader.Dispose()
+            If reader IsNot Nothing Then reader.Dispose()
+            If command IsNot Nothing Then command.Dispose()
+            If reader IsNot Nothing Then reader.Dispose()
+            End Try
             cmd = Nothing
 
         End If
@@ -345,6 +350,8 @@ Public Class frmRegisterAccount
             End If
         Catch ex As Exception
             DatabaseManager.CloseConnection()
+            MsgBox(ex.Message)
+            keepOpen = True
         Finally
 
             DatabaseManager.CloseConnection()
@@ -361,7 +368,7 @@ Public Class frmRegisterAccount
 
     Private Sub DatePicker1_GotFocus(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles DatePicker1.LostFocus
 
-        Dim today As Boolean? = (DatePicker1.SelectedDate = Date.MinValue)
+        Dim today As Boolean? = (Not DatePicker1.SelectedDate.HasValue OrElse DatePicker1.SelectedDate = Date.MinValue)
 
         If today = True Then
             bDate.Visibility = Windows.Visibility.Visible
