@@ -155,7 +155,10 @@ Partial Public NotInheritable Class Control_Edit_Artists
         Try
 
             ' Basic Artist Data
-            AppState.TextList8(x2project) = GenreComboBox.Text
+            Dim n2 As String = GenreComboBox.Text
+            Dim n2suffix As String = StringTable.GetString(1090255256) & AppState.TextList9(x2project)
+            If n2.EndsWith(n2suffix, StringComparison.Ordinal) Then n2 = n2.Substring(0, n2.Length - n2suffix.Length)
+            AppState.TextList8(x2project) = n2
             AppState.TextList9(x2project) = DetailTextBox.Text
             ' CDate throws on empty or unparsable picker text, which ends the save at this point.
             AppState.StampList2(x2project) = CDate(BirthDatePicker.Text)
@@ -287,7 +290,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     AppState.LongList34(x2project) = 0
                     AppState.TextList26(x2project) = String.Empty
                 End If
-                GenreComboBox.Items(GenreComboBox.SelectedIndex) = AppState.TextList8(x2project) & StringTable.GetString(1090255256) & AppState.TextList9(x2project)
+                s2 = GenreComboBox.SelectedIndex
+                GenreComboBox.Items(s2) = AppState.TextList8(x2project) & StringTable.GetString(1090255256) & AppState.TextList9(x2project)
+                GenreComboBox.SelectedIndex = s2
 
             Else
                 If (SetCheckBox03.IsChecked = False) Then
@@ -327,8 +332,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
             End If
 
             ' Runs after both branches, so the fields below end up with these values. In the end
-            ' FlagList17 is always False, and FlagList15 is True only when the second
-            ' SetComboBox07 option is chosen.
+            ' FlagList15 is True only when the second
+            ' SetComboBox07 option is chosen; FlagList17 stays True only when the box is ticked and
+            ' that option is chosen.
             AppState.IntList33(x2project) = CInt(SetIntegerUpDown15.Text)
 
             ' No selection or an empty item leaves FlagList4 and TextList17 unchanged. They are
@@ -349,7 +355,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
             AppState.StampList9(x2project) = Nothing
 
 
-            AppState.FlagList17(x2project) = False
+            If Not (SetCheckBox03.IsChecked = True) Then AppState.FlagList17(x2project) = False
 
             If (SetCheckBox01.IsChecked = True) Then
                 AppState.FlagList18(x2project) = True
