@@ -127,6 +127,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
                         If SetComboBox09.SelectedIndex > -1 Then
                             TimeinTime = True
                         Else
+                            TimeinTime = False
                             MsgBox("Im Zeitraum - Es fehlen einige Angaben - Daher kann dieser nicht mit aufgenommen werden")
                         End If
                     Else
@@ -184,8 +185,6 @@ Partial Public NotInheritable Class Control_Edit_Artists
                             ' DeleteSelectedArtist are reused. If all 3001 slots (0 to 3000) are
                             ' taken, nothing is written and no message appears.
                             If AppState.TextList8(i) = String.Empty Then
-                                AppState.TextList8(i) = NameTextBox.Text
-                                AppState.TextList9(i) = DetailTextBox.Text
                                 ' CDate parses the picker text with the German culture set above.
                                 ' Unparsable text throws into the catch.
                                 AppState.StampList2(i) = CDate(BirthDatePicker.Text)
@@ -332,6 +331,8 @@ Partial Public NotInheritable Class Control_Edit_Artists
                                 ' The slot is already filled when this line runs, so an exception
                                 ' from here on leaves the record stored. The new entry text uses
                                 ' the same name "/" detail key that the lookups compare against.
+                                AppState.TextList8(i) = NameTextBox.Text
+                                AppState.TextList9(i) = DetailTextBox.Text
                                 ArtistListBox.Items(ArtistListBox.SelectedIndex) = NameTextBox.Text & "/" & DetailTextBox.Text
                                 PopulateEntries(String.Empty)
                                 ArtistListBox.SelectedIndex = ArtistListBox.Items.Count - 1
