@@ -41,8 +41,8 @@ Public NotInheritable Class Control_Edit_Award_Elements
 
             AppState.TextList163(i) = ElementNameTextBox.Text
             ' Stored as index + 1 so that 0 can mark a deleted slot. For example, the third
-            ' category (index 2) is stored as 3. The restore at 181 maps only 1 to 5 back, so
-            ' categories at index 5 or higher come back unselected.
+            ' category (index 2) is stored as 3. The restore maps each stored value back to the
+            ' index it came from.
             AppState.IntList333(i) = TypeComboBox.SelectedIndex + 1
             AppState.TextList164(i) = GenreComboBox.Text
 
@@ -214,13 +214,15 @@ Public NotInheritable Class Control_Edit_Award_Elements
                         TypeComboBox.SelectedIndex = 3
                     ElseIf AppState.IntList333(i) = 5 Then
                         TypeComboBox.SelectedIndex = 4
+                    ElseIf AppState.IntList333(i) > 5 Then
+                        TypeComboBox.SelectedIndex = AppState.IntList333(i) - 1
                     End If
 
-                    If AppState.IntList334(i) = 0 Then
+                    If AppState.TextList167(i) = "N/A" Then
                         ReleaseTypeComboBox.SelectedIndex = 0
-                    ElseIf AppState.IntList334(i) = 1 Then
+                    ElseIf AppState.TextList167(i) = "Artist" Then
                         ReleaseTypeComboBox.SelectedIndex = 1
-                    ElseIf AppState.IntList334(i) = 2 Then
+                    ElseIf AppState.TextList167(i) = "MUSICGENRE" Then
                         ReleaseTypeComboBox.SelectedIndex = 2
                     Else
                         ReleaseTypeComboBox.SelectedIndex = 0
@@ -365,9 +367,9 @@ Public NotInheritable Class Control_Edit_Award_Elements
         Try
 
             ' Each test reads as (x = String.Empty) = False, meaning "not empty". With no
-            ' selection in the list or any of these combos, ToString throws, the catch only logs
-            ' it, and no message is shown.
-            If (ElementNameTextBox.Text = String.Empty = False) And (ElementsList.SelectedItem.ToString = String.Empty = False) And (GenderComboBox.SelectedItem.ToString = String.Empty = False) And (GenreComboBox.SelectedItem.ToString = String.Empty = False) And (ElementAorSComboBox.SelectedItem.ToString = String.Empty = False) And (ContinentComboBox.SelectedItem.ToString = String.Empty = False) Then
+            ' selection in the list or any of these combos, Convert.ToString gives an empty
+            ' string, so the test fails and the message below is shown.
+            If (ElementNameTextBox.Text = String.Empty = False) And (System.Convert.ToString(ElementsList.SelectedItem) = String.Empty = False) And (System.Convert.ToString(GenderComboBox.SelectedItem) = String.Empty = False) And (System.Convert.ToString(GenreComboBox.SelectedItem) = String.Empty = False) And (System.Convert.ToString(ElementAorSComboBox.SelectedItem) = String.Empty = False) And (System.Convert.ToString(ContinentComboBox.SelectedItem) = String.Empty = False) Then
                 ValidationElement = True
             End If
             If ValidationElement = True Then
@@ -382,9 +384,14 @@ Public NotInheritable Class Control_Edit_Award_Elements
                         End If
                     Next
                     For i = 0 To 100
+                        If AppState.TextList163(i) = varElmt Then
+                            MsgBox("Já existe um elemento com este nome!")
+                            Exit Sub
+                        End If
+                    Next
+                    For i = 0 To 100
                         ' The first empty or deleted slot takes a new entry. If all 101 slots are
-                        ' filled, nothing is stored, and the reload at 387 drops the entry from
-                        ' the list.
+                        ' filled, nothing is stored and a message is shown below.
                         If AppState.TextList163(i) = String.Empty Then
                             AppState.TextList163(i) = varElmt
                             AppState.IntList333(i) = TypeComboBox.SelectedIndex + 1
@@ -426,12 +433,16 @@ Public NotInheritable Class Control_Edit_Award_Elements
                             Exit For
                         End If
                     Next
+                    If i > 100 Then
+                        MsgBox("Não há espaço para novos elementos!")
+                        Exit Sub
+                    End If
 
-                    ' The list is rebuilt in slot order right after this. The last item is the new
-                    ' entry only when no filled slot follows the one used.
+                    ' The list is rebuilt in slot order right after this, and the new entry is
+                    ' then selected by its name.
                     ElementsList.Items(ElementsList.SelectedIndex) = ElementNameTextBox.Text
                     LoadElements()
-                    ElementsList.SelectedIndex = ElementsList.Items.Count - 1
+                    ElementsList.SelectedIndex = ElementsList.Items.IndexOf(varElmt)
 
                 End If
 
