@@ -402,6 +402,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                     ' This group does not set labels or visibility. Field5 is looked up first with
                     ' role 690599415, and whether it got a value picks the layout: item 7 when it
                     ' did, item 6 when not.
+                    TextBox_Field5.Text = String.Empty
                     For should_not_diff_loop = 0 To 3000
                         If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599415) Then TextBox_Field5.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
                     Next
