@@ -25,13 +25,14 @@ Partial Public NotInheritable Class Control_Edit_Bands
         Dim K As Integer = 0
         Dim Show_Error As Boolean = False, Band_Index As Integer = 0
         Dim IsDynamicCont As Boolean = False
+        Dim Level_Missing As Boolean = False
 
         Try
             ' This check runs before any validation. If the selected classi item matches any of
             ' the 501 band names (indices 0 to 500), the band is edited through UpdateBand and
             ' nothing below runs.
             For I = 0 To 500
-                If Global.W.bandn(I) = classi.SelectedItem Then
+                If classi.SelectedItem IsNot Nothing AndAlso Global.W.bandn(I) = classi.SelectedItem Then
                     UpdateBand(I)
                     Exit Sub
                 End If
@@ -54,9 +55,8 @@ Partial Public NotInheritable Class Control_Edit_Bands
                         ' entry must also not be linked yet (lopp(K) False).
                         If Global.W.lb(K) + wst7 + Global.W.lep(K) = term7.Text AndAlso (Global.W.low(K) = bandhigh And Not Global.W.lopp(K)) Then
                             ' Show_Error becomes True when a match is found, and the save below
-                            ' runs only while it is True. A single matching box is enough to allow
-                            ' the save. The loops for the other boxes still run but do not set it
-                            ' back to False.
+                            ' runs only while it is True. A box that matches no entry blocks the
+                            ' save, even when the other boxes matched.
                             Show_Error = True
                             Exit Do
                         End If
@@ -64,7 +64,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                         ' Each scan covers indices 0 to 3000 inclusive, so the lb, lep, low and
                         ' lopp tables must hold at least 3001 entries. The scan stops at the first
                         ' match.
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -79,7 +79,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -94,7 +94,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -109,7 +109,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -129,7 +129,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -159,7 +159,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -178,7 +178,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -193,7 +193,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -208,7 +208,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -227,7 +227,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -261,7 +261,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -276,7 +276,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -303,7 +303,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -332,7 +332,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -346,7 +346,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -360,7 +360,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -386,7 +386,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -415,7 +415,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -429,7 +429,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -443,7 +443,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -460,7 +460,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -475,7 +475,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -489,7 +489,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -503,7 +503,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -517,7 +517,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                             Exit Do
                         End If
                         K += 1
-                        If K > 3000 Then Exit Do
+                        If K > 3000 Then Level_Missing = True : Exit Do
                     Loop
                 Else
                     MsgBox(pass_error)
@@ -526,6 +526,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
             End If
 
+            If Level_Missing Then Show_Error = False
 
             ' These four checks all run, so several messages can appear in one click. Any failing
             ' check clears Show_Error, which blocks the save even if a level matched. A missing
