@@ -179,12 +179,31 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
                     End If
 
+                    For q = 0 To 3000
+                        If Town.Char_FirstName(q) & Town.tt.Stat.Text140 & Town.Char_LastName(q) = cboBandMember5.Text Then
+                            Town.Char_In_Band_ID(q) = False
+                            Town.Char_Band_Name(q) = String.Empty
+                            Town.Char_Band_X(q) = 0
+                            Town.Char_Band_Y(q) = 0
+                            Town.Char_Band_Loot3(q) = 0
+                            Town.Char_Band_Loot1(q) = 0
+                            Town.Char_Band_Loot5(q) = 0
+                            Town.Char_Band_Loot4(q) = 0
+                            Town.Char_Band_Loot2(q) = 0
+                            Town.Char_Band_Slot(q) = 0
+                            Town.Char_Band_Role(q) = String.Empty
+                            Town.Char_Is_Band_Leader(q) = False
+                            Exit For
+                        End If
+                    Next
+
                     ' The member boxes are cleared only after all the freeing loops, because each
                     ' loop matches on one of these texts.
                     cboBandMember1.Text = Nothing
                     cboBandMember2.Text = Nothing
                     cboBandMember3.Text = Nothing
                     cboBandMember4.Text = Nothing
+                    cboBandMember5.Text = Nothing
                     cboBandMember4_Section.SelectedIndex = 0
                     cboBands.Focus()
                     Exit For
@@ -204,7 +223,11 @@ Partial Public NotInheritable Class Control_Edit_Bands
     ''' Runs on Loaded and rebuilds the list of characters of the chosen type that are not yet in a
     ''' band.
     ''' </summary>
-    Private Sub cboBandMember1_SelectionChanged_1(sender As Object, e As SelectionChangedEventArgs) Handles Me.Loaded
+    Private Sub Control_Edit_Bands_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
+        cboBandMember1_SelectionChanged_1(sender, Nothing)
+    End Sub
+
+    Private Sub cboBandMember1_SelectionChanged_1(sender As Object, e As SelectionChangedEventArgs)
         Dim i As Integer = 0, myType As String = String.Empty
         Try
 
@@ -381,7 +404,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
         Try
             For i = 0 To 3000
                 ' Slot 5 uses the same role check as the other slots. The delete handler frees
-                ' only members 1 to 4.
+                ' members 1 to 5.
                 If Town.Char_FirstName(i) & Town.tt.Stat.Text140 & Town.Char_LastName(i) = CStr(cboAvailableMembers.SelectedItem) Then
                     If Town.Char_AI_Type(i) & "" = CStr(lblBand5_Role.Content) Then
                         cboBandMember5.Text = Town.Char_FirstName(i) & Town.tt.Stat.Text140 & Town.Char_LastName(i)
