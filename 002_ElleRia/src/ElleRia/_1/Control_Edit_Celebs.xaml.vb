@@ -122,6 +122,7 @@ Public NotInheritable Class Control_Edit_Celebs
                 ' Otherwise the contract fields are zeroed.
                 If Not CStr(ContractShowComboBox.SelectedItem) = String.Empty And Not CStr(ContractShowComboBox.SelectedItem) = "N" Then
                     AppState.TextList183(e) = CStr(ContractShowComboBox.SelectedItem)
+                    AppState.TextList184(e) = CStr(CurrentRoleComboBox.SelectedItem)
                     AppState.IntList341(e) = CInt(CurrentLengthUpDown.Text)
                     AppState.StampList40(e) = Nothing
                     AppState.LongList205(e) = CLng(ContractSalaryUpDown.Text)
@@ -130,6 +131,7 @@ Public NotInheritable Class Control_Edit_Celebs
                     ' The contract length is written to both length tables.
                     AppState.IntList346(e) = CInt(CurrentLengthUpDown.Text)
                 Else
+                    AppState.TextList184(e) = String.Empty
                     AppState.TextList183(e) = String.Empty
                     AppState.IntList341(e) = 0
                     AppState.StampList40(e) = Nothing
@@ -1139,7 +1141,7 @@ Public NotInheritable Class Control_Edit_Celebs
                 For i = 0 To 250
                     ' The lookup uses the name box, not the list selection. A name edited and not
                     ' yet saved matches no slot, and nothing is deleted.
-                    If AppState.CelebNames(i) = CelebNameTextBox.Text Then
+                    If Not CelebNameTextBox.Text = String.Empty AndAlso AppState.CelebNames(i) = CelebNameTextBox.Text Then
                         ' Setting the name to Nothing is what frees the slot for the add path and
                         ' hides it from the list rebuild.
                         AppState.CelebNames(i) = Nothing
