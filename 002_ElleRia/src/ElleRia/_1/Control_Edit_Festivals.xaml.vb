@@ -235,8 +235,8 @@ Public NotInheritable Class Control_Edit_Festivals
 
                 For i = 0 To 20
 
-                    ' The slot is found by the name box text, and only the first match is cleared.
-                    If AppState.TextList168(i) = FestivalNameBox.Text Then
+                    ' The slot is found by the selected row text, and only the first match is cleared.
+                    If AppState.TextList168(i) = CStr(FestivalList.SelectedItem) Then
                         AppState.TextList168(i) = Nothing
                         AppState.StampList38(i) = Nothing
                         AppState.IntList335(i) = Nothing
@@ -259,6 +259,7 @@ Public NotInheritable Class Control_Edit_Festivals
                     End If
                 Next i
             End If
+            Count_Totalfestivals()
 
         Catch ex As Exception
             CryptoHelper.ReportError("Err:" & ex.Message & vbCrLf & ex.ToString)
