@@ -1007,8 +1007,8 @@ Public NotInheritable Class Control_Edit_NewBands
    ''' <summary>
    ''' Save. If a stored band already has the name in txtBandName, that record is updated through
    ''' mNewBand and nothing else runs. Records are matched by name, not by mCurrentBand, so editing
-   ''' the name of a loaded band goes down the create path. An empty name matches the first unused
-   ''' slot, since Nothing equals String.Empty in VB comparison.
+   ''' the name of a loaded band goes down the create path. An empty name is refused and nothing is
+   ''' saved.
    ''' </summary>
    Private Sub m2AddCreateBands(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles bSave.Click
 
@@ -1022,6 +1022,7 @@ Public NotInheritable Class Control_Edit_NewBands
       Dim mok As Boolean = True
       Dim mTemp As Boolean = False
       Try
+         If txtBandName.Text = String.Empty Then Exit Sub
          For i = 0 To 500
             If AppState.TextList28(i) = txtBandName.Text Then
                mNewBand(i)
@@ -1111,7 +1112,7 @@ Public NotInheritable Class Control_Edit_NewBands
                   ' A new band has no earlier members to release, so each pick is only looked up
                   ' by joined name and given the band's terms.
                   AppState.IntList58(i) = mMemberSlots
-                  For iii = 0 To mMemberSlots
+                  For iii = 0 To mMemberSlots - 1
                      For ii = 0 To 3000
                         If AppState.TextList8(ii) <> String.Empty Then
                            If AppState.TextList8(ii) & StringTable.GetText(1090255256) & AppState.TextList9(ii) = mNewMembers(iii) Then
@@ -1667,13 +1668,15 @@ Public NotInheritable Class Control_Edit_NewBands
                         ' The split is on a space, while the duplicate test joins with the
                         ' string-table separator, so the two agree only when that separator is a
                         ' single space. Only the first two words are kept: "First Middle Last"
-                        ' stores "First" and "Middle". With one word, mParts(1) does not exist and
-                        ' the Catch reports it after IntList9 and TextList8 of the slot are
-                        ' already set.
+                        ' stores "First" and "Middle". With one word, TextList9 is stored empty.
                         mParts = txtRandomArtist.Text.Split(" "c)
                         AppState.IntList9(i) = i
                         AppState.TextList8(i) = mParts(0)
-                        AppState.TextList9(i) = mParts(1)
+                        If mParts.Length > 1 Then
+                           AppState.TextList9(i) = mParts(1)
+                        Else
+                           AppState.TextList9(i) = String.Empty
+                        End If
                         lblCurrentMember.Content = AppState.TextList8(i) & StringTable.GetText(1090255256) & AppState.TextList9(i)
                         ' The day is drawn from 1 to 28 so the date is valid in every month,
                         ' February included. PadLeft followed by CInt returns the same number: 7
