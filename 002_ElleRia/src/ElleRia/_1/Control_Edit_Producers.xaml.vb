@@ -57,7 +57,6 @@ Public NotInheritable Class Control_Edit_Producers
 
                 CboCountry.Items.Clear()
                 CboCountry.Items.Add("Audio Book (Abridged)")
-                CboCountry.Items.Add("Audio Book (Other)")
                 CboCountry.Items.Add("Audio Book (Unabridged)")
                 CboCountry.Items.Add("Audio Book (Language Learning)")
                 CboCountry.Items.Add("Audio Book (Classics)")
@@ -205,19 +204,26 @@ Public NotInheritable Class Control_Edit_Producers
 
             ' CInt and CLng throw on an empty or non-numeric box. The catch reports the error and
             ' the list row is not renamed.
-            AppState.IntList182(currentArticleIndex) = CInt(ICommercial.Text)
-            AppState.LongList122(currentArticleIndex) = CLng(IFee.Text)
+            Dim newCommercial As Integer = CInt(ICommercial.Text)
+            Dim newFee As Long = CLng(IFee.Text)
+            Dim newMarketing As Integer = CInt(IMarketing.Text)
+            Dim newQuality As Integer = CInt(IQuality.Text)
+            Dim newRating As Integer = CInt(IRating.Text)
+            Dim newRoyalty As Integer = CInt(IRoyalty.Text)
+            Dim newDate As Date = CDate(DProducerdate.Text)
+            AppState.IntList182(currentArticleIndex) = newCommercial
+            AppState.LongList122(currentArticleIndex) = newFee
             ' This slot is always reset to zero on save. No control on this screen feeds it.
             AppState.LongList123(currentArticleIndex) = 0
-            AppState.IntList183(currentArticleIndex) = CInt(IMarketing.Text)
+            AppState.IntList183(currentArticleIndex) = newMarketing
             AppState.TextList70(currentArticleIndex) = TxtProducername.Text
-            AppState.IntList184(currentArticleIndex) = CInt(IQuality.Text)
-            AppState.IntList181(currentArticleIndex) = CInt(IRating.Text)
-            AppState.IntList185(currentArticleIndex) = CInt(IRoyalty.Text)
+            AppState.IntList184(currentArticleIndex) = newQuality
+            AppState.IntList181(currentArticleIndex) = newRating
+            AppState.IntList185(currentArticleIndex) = newRoyalty
             AppState.TextList71(currentArticleIndex) = CStr(CboGenre.SelectedItem)
             AppState.TextList73(currentArticleIndex) = CStr(CboContinent.SelectedItem)
             AppState.TextList74(currentArticleIndex) = CStr(CboCountry.SelectedItem)
-            AppState.StampList25(currentArticleIndex) = CDate(DProducerdate.Text)
+            AppState.StampList25(currentArticleIndex) = newDate
             AppState.TextList72(currentArticleIndex) = CStr(CboGender.SelectedItem)
 
             ' Renaming the row in place keeps the list in the same order without a reload.
@@ -311,25 +317,25 @@ Public NotInheritable Class Control_Edit_Producers
                 Next
             End If
 
-            LProducers.Items.Clear()
-            LProducers.Items.Add("New")
-            LProducers.Items.Add("Twinkle")
-            LProducers.Items.Add("Bubble")
-            LProducers.Items.Add("Marbel")
-            LProducers.Items.Add("Quartz")
-            LProducers.Items.Add("Ruby")
-            LProducers.Items.Add("Emerald")
-            LProducers.Items.Add("Diamond")
-            LProducers.Items.Add("Artist")
-            LProducers.Items.Add("Author")
-            LProducers.Items.Add("Producer")
-            LProducers.Items.Add("Professor")
-            LProducers.Items.Add("Entry 13")
-            LProducers.Items.Add("Entry 14")
-            LProducers.Items.Add("Entry 15")
-            LProducers.Items.Add("Entry 16")
-            LProducers.Items.Add("Entry 17")
-            LProducers.Items.Add("Entry 18")
+            CboGenre.Items.Clear()
+            CboGenre.Items.Add("New")
+            CboGenre.Items.Add("Twinkle")
+            CboGenre.Items.Add("Bubble")
+            CboGenre.Items.Add("Marbel")
+            CboGenre.Items.Add("Quartz")
+            CboGenre.Items.Add("Ruby")
+            CboGenre.Items.Add("Emerald")
+            CboGenre.Items.Add("Diamond")
+            CboGenre.Items.Add("Artist")
+            CboGenre.Items.Add("Author")
+            CboGenre.Items.Add("Producer")
+            CboGenre.Items.Add("Professor")
+            CboGenre.Items.Add("Entry 13")
+            CboGenre.Items.Add("Entry 14")
+            CboGenre.Items.Add("Entry 15")
+            CboGenre.Items.Add("Entry 16")
+            CboGenre.Items.Add("Entry 17")
+            CboGenre.Items.Add("Entry 18")
 
             ' Statistik
             ProducersStatistik()
@@ -411,6 +417,7 @@ Public NotInheritable Class Control_Edit_Producers
                 IRoyalty.Text = String.Empty
 
                 CboGender.SelectedIndex = 0
+                CboContinent.SelectedIndex = 0
                 ' Refills the genre box with the Book list before choosing its first entry.
                 ProducersGenreRefresh("Book")
                 CboCountry.SelectedIndex = 0
@@ -460,10 +467,10 @@ Public NotInheritable Class Control_Edit_Producers
                 ' Set to Nothing
                 For BombArticleNumber = 0 To 500
 
-                    ' The slot is found by the name in the text box, and only the first slot with
+                    ' The slot is found by the selected list name, and only the first slot with
                     ' that name is cleared. Setting the name to Nothing makes the slot count as
                     ' free for SaveArticle.
-                    If AppState.TextList70(BombArticleNumber) = TxtProducername.Text Then
+                    If AppState.TextList70(BombArticleNumber) = CType(LProducers.SelectedItem, String) Then
 
                         AppState.IntList182(BombArticleNumber) = 0
                         AppState.LongList122(BombArticleNumber) = 0
@@ -642,23 +649,31 @@ Public NotInheritable Class Control_Edit_Producers
                     ' count as free.
                     If AppState.TextList70(CX) = (String.Empty) Then
 
+                        Dim newCommercial As Integer = CInt(ICommercial.Text)
+                        Dim newFee As Long = CLng(IFee.Text)
+                        Dim newMarketing As Integer = CInt(IMarketing.Text)
+                        Dim newQuality As Integer = CInt(IQuality.Text)
+                        Dim newRating As Integer = CInt(IRating.Text)
+                        Dim newRoyalty As Integer = CInt(IRoyalty.Text)
+                        Dim newDate As Date = CDate(DProducerdate.Text)
+
                         ' Main Details
-                        AppState.IntList182(CX) = CInt(ICommercial.Text)
-                        AppState.LongList122(CX) = CLng(IFee.Text)
+                        AppState.IntList182(CX) = newCommercial
+                        AppState.LongList122(CX) = newFee
                         AppState.LongList123(CX) = 0
-                        AppState.IntList183(CX) = CInt(IMarketing.Text)
+                        AppState.IntList183(CX) = newMarketing
                         AppState.TextList70(CX) = TxtProducername.Text
 
                         ' Statistik
-                        AppState.IntList184(CX) = CInt(IQuality.Text)
-                        AppState.IntList181(CX) = CInt(IRating.Text)
-                        AppState.IntList185(CX) = CInt(IRoyalty.Text)
+                        AppState.IntList184(CX) = newQuality
+                        AppState.IntList181(CX) = newRating
+                        AppState.IntList185(CX) = newRoyalty
 
                         AppState.TextList71(CX) = CStr(CboGenre.SelectedItem)
                         AppState.TextList73(CX) = CStr(CboContinent.SelectedItem)
                         AppState.TextList74(CX) = CStr(CboCountry.SelectedItem)
 
-                        AppState.StampList25(CX) = CDate(DProducerdate.Text)
+                        AppState.StampList25(CX) = newDate
                         AppState.TextList72(CX) = CStr(CboGender.SelectedItem)
 
                         LProducers.Items(LProducers.SelectedIndex) = TxtProducername.Text
