@@ -72,6 +72,7 @@ Partial Public Class Control_Edit_Promotions
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
         Try
+            Dim rating As Integer = RatingUpDown.Text
             Select Case DayComboBox.SelectedIndex
 
                 Case 0
@@ -102,9 +103,9 @@ Partial Public Class Control_Edit_Promotions
 
             AppState.TextList84(selection) = BioTextBox.Text
             AppState.FlagList51(selection) = LiveCheckBox.IsChecked
-            ' The rating text is converted to Integer implicitly. Non-numeric text throws here,
-            ' after the day, bio and live flag of this slot are already written.
-            AppState.IntList199(selection) = RatingUpDown.Text
+            ' The rating text is converted to Integer at the start of the Try. Non-numeric text
+            ' throws there, before any field of this slot is written.
+            AppState.IntList199(selection) = rating
             AppState.TextList81(selection) = PromotionNameBox.Text
 
             ' An index outside 0-3 matches no Case and leaves the slot's previous region; the day
@@ -214,10 +215,11 @@ Partial Public Class Control_Edit_Promotions
 
             count_total_promocodes()
 
-            ' This list is rebuilt with only "<No Image>"; the image files are added only by
-            ' Onstartup.
-            ImageComboBox.Items.Clear()
-            ImageComboBox.Items.Add("<No Image>")
+            ' "<No Image>" is added once, while this list is still empty; the image files are
+            ' added only by Onstartup and are kept when the promotion list is rebuilt.
+            If ImageComboBox.Items.Count = 0 Then
+                ImageComboBox.Items.Add("<No Image>")
+            End If
 
         Catch err As Exception
             Write_IssueReport("Error Code: " & err.Message & Chr(13) & _
@@ -233,8 +235,8 @@ Partial Public Class Control_Edit_Promotions
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
-        ' This must run before Onstartup, because it clears ImageComboBox. In this order the
-        ' placeholder stays at index 0 and the files follow it.
+        ' This must run before Onstartup, because it adds the placeholder to the empty
+        ' ImageComboBox. In this order the placeholder stays at index 0 and the files follow it.
         Order_Artists(String.Empty)
         Onstartup()
 
@@ -296,9 +298,9 @@ Partial Public Class Control_Edit_Promotions
 
                 j = 0
                 Do While j <= 500
-                    ' The slot is found by the name box text, not by the list selection. The first
+                    ' The slot is found by the list selection, not by the name box text. The first
                     ' slot with that name is cleared; if none matches, nothing is removed.
-                    If AppState.TextList81(j) = PromotionNameBox.Text Then
+                    If AppState.TextList81(j) = CStr(PromotionList.SelectedItem) Then
                         AppState.IntList198(j) = 0
                         AppState.TextList83(j) = Nothing
                         AppState.TextList84(j) = Nothing
@@ -492,10 +494,14 @@ Partial Public Class Control_Edit_Promotions
                         End If
 
                         ' The rename only lasts until Order_Artists rebuilds the list from the
-                        ' slots; then the last entry of the rebuilt list is selected.
+                        ' slots; then the entry with the saved name is selected.
                         PromotionList.Items(PromotionList.SelectedIndex) = PromotionNameBox.Text
-                        Order_Artists(String.Empty)
-                        PromotionList.SelectedIndex = PromotionList.Items.Count - 1
+                        If AlphaTextBlock.Text = " Clear" Then
+                            Order_Artists(" A-Z")
+                        Else
+                            Order_Artists(String.Empty)
+                        End If
+                        PromotionList.SelectedItem = AppState.TextList81(i)
                         Exit Do
                     End If
                     i = i + 1
