@@ -348,6 +348,7 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
             ' culture set above.
             Me.dWriterDate.Text = Now.AddYears(-20)
             Me.cboGender.SelectedIndex = 0
+            Me.cboContinent.SelectedIndex = 0
             Me.bWriterFilter(StringTable.amp(1090255248))
             ' For this continent bWriterFilter selects the last country, so the first one is
             ' chosen again here.
@@ -382,9 +383,9 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
          End If
 
          For j = 0 To 500
-            ' The match is on the name in the text box, not on the list selection. With duplicate
+            ' The match is on the list selection, not on the name in the text box. With duplicate
             ' names, only the lowest slot is cleared.
-            If AppState.TextList92(j) = Me.txtWritername.Text Then
+            If AppState.TextList92(j) = CStr(Me.lWriters.SelectedItem) Then
 
                ' Setting every parallel array to Nothing frees the slot for reuse by bSave_Click.
                AppState.IntList205(j) = Nothing
@@ -439,7 +440,7 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
             For i = 0 To 500
                ' An existing writer is matched by the selected list text and updated in place.
                ' Anything else, such as the placeholder, falls through to the first free slot.
-               If AppState.TextList92(i) = Me.lWriters.SelectedItem Then
+               If AppState.TextList92(i) <> String.Empty AndAlso AppState.TextList92(i) = Me.lWriters.SelectedItem Then
                   UpdateNewWriter(i)
                   Exit Sub
                End If
@@ -450,7 +451,6 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
                If AppState.TextList92(i) = String.Empty Then
                   'Add Writer
                   AppState.IntList205(i) = i
-                  AppState.TextList92(i) = Me.txtWritername.Text
                   AppState.IntList206(i) = Me.iCommercial.Text
                   AppState.IntList207(i) = Me.iMarketing.Text
                   AppState.IntList208(i) = Me.iQuality.Text
@@ -462,11 +462,12 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
                   AppState.TextList96(i) = Me.cboCountry.SelectedItem
                   AppState.StampList27(i) = Me.dWriterDate.Text
                   AppState.TextList94(i) = Me.cboGender.SelectedItem
+                  AppState.TextList92(i) = Me.txtWritername.Text
                   ' The list is rebuilt in slot order right after, so this rename is only seen
                   ' until bAddWriterAr clears the list.
-                  Me.lWriters.Items.Item(Me.lWriters.SelectedIndex) = Me.txtWritername.Text
+                  If Me.lWriters.SelectedIndex >= 0 Then Me.lWriters.Items.Item(Me.lWriters.SelectedIndex) = Me.txtWritername.Text
                   bAddWriterAr(String.Empty)
-                  Me.lWriters.SelectedIndex = Me.lWriters.Items.Count - 1
+                  Me.lWriters.SelectedItem = AppState.TextList92(i)
                   Exit For
                End If
             Next
