@@ -72,11 +72,12 @@ Public NotInheritable Class Control_Main
 
         Dim p As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246280))
         Dim q As String = p.FullName
+        Dim previousFile As String = AppState.TextValue1
 
         Try
             If lDatabases.SelectedIndex <> -1 Then
                 ' The previous data is cleared before the new file loads. The path is stored
-                ' before loading, so it holds the new path even if the load fails.
+                ' before loading; if the load fails, the previous file is restored below.
                 CryptoHelper.ClearData()
                 AppState.TextValue1 = q & CStr(lDatabases.SelectedItem)
                 CryptoHelper.LoadFile(AppState.TextValue1)
@@ -89,9 +90,21 @@ Public NotInheritable Class Control_Main
             End If
         Catch ex As Exception
             CryptoHelper.LogError(StringTable.GetString(1090255281) & ex.Message & StringTable.GetString(1090255256) & ex.ToString)
+            CryptoHelper.ClearData()
+            AppState.TextValue1 = previousFile
+            If Not String.IsNullOrEmpty(previousFile) Then
+                Try
+                    CryptoHelper.LoadFile(previousFile)
+                Catch reloadEx As Exception
+                    CryptoHelper.ClearData()
+                    CryptoHelper.LogError(StringTable.GetString(1090255281) & reloadEx.Message & StringTable.GetString(1090255256) & reloadEx.ToString)
+                End Try
+            End If
+            MsgBox(ex.Message)
         Finally
             p = Nothing
             q = Nothing
+            previousFile = Nothing
         End Try
 
     End Sub
