@@ -283,7 +283,7 @@ Partial Public NotInheritable Class UAward_Elements
                     Next
 
                     ' A new name takes the first free slot. If all 101 slots are taken, nothing is
-                    ' stored, and the rebuild below drops the list entry.
+                    ' stored and a message is shown.
                     For vLoopCnt = 0 To 100
                         If vElementName(vLoopCnt) = String.Empty Then
                             vElementName(vLoopCnt) = vCheckElementName
@@ -316,6 +316,10 @@ Partial Public NotInheritable Class UAward_Elements
                             Exit For
                         End If
                     Next
+                    If vLoopCnt > 100 Then
+                        MsgBox("All element slots are in use. The element was not saved.")
+                        Exit Sub
+                    End If
 
                     ' This needs a selected list item. Otherwise SelectedIndex is -1 and the
                     ' assignment throws.
@@ -323,9 +327,8 @@ Partial Public NotInheritable Class UAward_Elements
                     ' The rebuild replaces the list, including the placeholder, with the names
                     ' held in the slots.
                     UAward_Elements_New()
-                    ' After the rebuild this selects the entry from the highest filled slot. That
-                    ' is not always the one just saved.
-                    lElements.SelectedIndex = lElements.Items.Count - 1
+                    ' After the rebuild this selects the entry of the element just saved.
+                    lElements.SelectedItem = vCheckElementName
 
                 End If
             Else
