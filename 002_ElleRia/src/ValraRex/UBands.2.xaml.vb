@@ -252,9 +252,19 @@ Partial Public NotInheritable Class UBands
                 Exit Sub
             End If
 gp:
-            ' found is one flag shared by every slot and is never reset, so a single slot matching
-            ' its role is enough to reach the write below. A size index other than 0 to 3 leaves
+            ' found is recomputed here so that every slot of the chosen size must name a member
+            ' with its role to reach the write below. A size index other than 0 to 3 leaves
             ' it False, and nothing is stored.
+            Select Case cbBand3.SelectedIndex
+                Case 0
+                    found = slotOk(cbBand1.Text, g.rp(956530835)) AndAlso slotOk(cbBand2.Text, g.rp(956530780)) AndAlso slotOk(cbBand3.Text, g.rp(956530786)) AndAlso slotOk(cbBand4.Text, g.rp(956530830))
+                Case 1
+                    found = slotOk(cbBand1.Text, g.rp(956530835)) AndAlso slotOk(cbBand2.Text, g.rp(956530780)) AndAlso slotOk(cbBand3.Text, g.rp(956530786))
+                Case 2
+                    found = slotOk(cbBand1.Text, g.rp(956530808)) AndAlso slotOk(cbBand2.Text, g.rp(956530808))
+                Case 3
+                    found = slotOk(cbBand1.Text, g.rp(956530795)) AndAlso slotOk(cbBand2.Text, g.rp(956530835))
+            End Select
             If found = True Then
                 d.fj(e) = txtName.Text
                 d.fo(e) = CStr(txtName.SelectedItem)
@@ -282,9 +292,9 @@ gp:
                 d.gt(e) = CLng(udSetting10.Text)
                 d.gx(e) = CInt(udSetting11.Text)
                 d.gw(e) = CLng(cbType.Text)
-                ' A SelectedItem of Nothing throws here and lands in the Catch. An empty string
-                ' clears the optional value and its flag together.
-                If cbBand4.SelectedItem.ToString <> String.Empty Then
+                ' A SelectedItem of Nothing or an empty string clears the optional value and its
+                ' flag together.
+                If CStr(cbBand4.SelectedItem) <> String.Empty Then
                     d.fn(e) = cbBand4.SelectedItem.ToString
                     d.fm(e) = True
                 Else
@@ -310,7 +320,7 @@ gp:
                         ' dk and di are reset to zero on every member row written.
                         d.dk(index) = 0
                         d.di(index) = 0
-                        If cbBand4.SelectedItem.ToString <> String.Empty Then
+                        If CStr(cbBand4.SelectedItem) <> String.Empty Then
                             d.bw(index) = cbBand4.SelectedItem.ToString
                             d.bv(index) = True
                         Else
@@ -336,7 +346,7 @@ gp:
                         d.dl(index) = CLng(cbType.Text)
                         d.dk(index) = 0
                         d.di(index) = 0
-                        If cbBand4.SelectedItem.ToString <> String.Empty Then
+                        If CStr(cbBand4.SelectedItem) <> String.Empty Then
                             d.bw(index) = cbBand4.SelectedItem.ToString
                             d.bv(index) = True
                         Else
@@ -364,7 +374,7 @@ gp:
                             d.dl(index) = CLng(cbType.Text)
                             d.dk(index) = 0
                             d.di(index) = 0
-                            If cbBand4.SelectedItem.ToString <> String.Empty Then
+                            If CStr(cbBand4.SelectedItem) <> String.Empty Then
                                 d.bw(index) = cbBand4.SelectedItem.ToString
                                 d.bv(index) = True
                             Else
@@ -379,9 +389,9 @@ gp:
 
                     Loop While index <= 3000
                 End If
-                ' This shares the memberCount >= 3 guard with the third member, so it also runs
-                ' for a three-member band, matching against cbBand4.Text.
-                If memberCount >= 3 Then
+                ' The fourth slot's row is only updated for four-member bands, matching against
+                ' cbBand4.Text.
+                If memberCount >= 4 Then
                     index = 0
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand4.Text Then
@@ -394,7 +404,7 @@ gp:
                             d.dl(index) = CLng(cbType.Text)
                             d.dk(index) = 0
                             d.di(index) = 0
-                            If cbBand4.SelectedItem.ToString <> String.Empty Then
+                            If CStr(cbBand4.SelectedItem) <> String.Empty Then
                                 d.bw(index) = cbBand4.SelectedItem.ToString
                                 d.bv(index) = True
                             Else
@@ -421,6 +431,15 @@ gp:
 
         End Try
     End Sub
+
+    Private Function slotOk(ByVal key As String, ByVal role As String) As Boolean
+        Dim i As Integer = 0
+        Do
+            If (d.bk(i) & g.rp(956530918) & d.bl(i)) = key AndAlso d.bu(i) = role Then Return True
+            i += 1
+        Loop While i <= 3000
+        Return False
+    End Function
 
 End Class
 End Namespace
