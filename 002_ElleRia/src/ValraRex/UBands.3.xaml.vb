@@ -326,7 +326,7 @@ Partial Public NotInheritable Class UBands
                 CboBandCountry.Visibility = Windows.Visibility.Visible
                 LblGender.Content = String.Empty
                 LblGender.Visibility = Windows.Visibility.Hidden
-                CboBandCategory.Visibility = Windows.Visibility.Hidden
+                CboBandCategory.Visibility = Windows.Visibility.Visible
                 CboBandCategory.Text = String.Empty
                 CboGender.Visibility = Windows.Visibility.Hidden
                 LblBandCountry.Content = String.Empty
