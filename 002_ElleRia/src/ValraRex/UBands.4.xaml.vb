@@ -219,8 +219,11 @@ Partial Public NotInheritable Class UBands
                         d.fn(r) = Nothing
 
                         ' The list removal and the field reset run before the band loops below.
-                        ' Those loops read the slot text boxes after this reset, so moving the
-                        ' reset changes which band names they compare.
+                        ' Those loops compare the slot texts saved here, before this reset.
+                        Dim s0 As String = txtbandinput0.Text
+                        Dim s1 As String = txtbandinput1.Text
+                        Dim s2 As String = txtbandinput2.Text
+                        Dim s3 As String = txtbandinput3.Text
                         cbobandproducer.Items.Remove(cbobandproducer.Items(cbobandproducer.SelectedIndex))
                         cbobandproducer.Text = String.Empty
                         cbobandproducer.SelectedIndex = 0
@@ -256,7 +259,7 @@ Partial Public NotInheritable Class UBands
                         ' keep their data.
                         Dim tt As Int32 = 0
                         While tt <= 3000
-                            If d.bk(tt) & " - " & d.bl(tt) = txtbandinput0.Text Then
+                            If d.bk(tt) & " - " & d.bl(tt) = s0 Then
                                 d.bs(tt) = False
                                 d.bt(tt) = String.Empty
                                 d.df(tt) = 0
@@ -276,7 +279,7 @@ Partial Public NotInheritable Class UBands
                         End While
                         Dim q As Int32 = 0
                         While q <= 3000
-                            If d.bk(q) & " - " & d.bl(q) = txtbandinput1.Text Then
+                            If d.bk(q) & " - " & d.bl(q) = s1 Then
                                 d.bs(q) = False
                                 d.bt(q) = String.Empty
                                 d.df(q) = 0
@@ -300,7 +303,7 @@ Partial Public NotInheritable Class UBands
                         If d.fl(r) >= 3 Then
                             Dim w As Int32 = 0
                             While w <= 3000
-                                If d.bk(w) & " - " & d.bl(w) = txtbandinput2.Text Then
+                                If d.bk(w) & " - " & d.bl(w) = s2 Then
                                     d.bs(w) = False
                                     d.bt(w) = String.Empty
                                     d.df(w) = 0
@@ -322,7 +325,7 @@ Partial Public NotInheritable Class UBands
                         If d.fl(r) >= 3 Then
                             Dim e1 As Int32 = 0
                             While e1 <= 3000
-                                If d.bk(e1) & " - " & d.bl(e1) = txtbandinput0.Text Then
+                                If d.bk(e1) & " - " & d.bl(e1) = s3 Then
                                     d.bs(e1) = False
                                     d.bt(e1) = String.Empty
                                     d.df(e1) = 0
@@ -342,8 +345,7 @@ Partial Public NotInheritable Class UBands
                             End While
                         End If
 
-                        ' The slot boxes are emptied only after the loops, because the loops read
-                        ' their text.
+                        ' The slot boxes are emptied after the loops.
                         txtbandinput0.Text = Nothing
                         txtbandinput1.Text = Nothing
                         txtbandinput2.Text = Nothing
