@@ -10,12 +10,13 @@ Partial Public NotInheritable Class UBands
         Dim addbstn As Boolean = False
         Dim hrn As Integer = 0
         Dim medleftname As Boolean = False
+        Dim foundlines As Integer = 0
         Try
             Dim i As Integer
             ' Slots 0 to 500 hold the recorded deals. If the chosen entry's text is already in fj,
             ' alredyadd handles it and nothing is written.
             For i = 0 To 500
-                If d.fj(i) = ComboBox1stocklist.Text Then
+                If ComboBox1stocklist.Text <> String.Empty AndAlso d.fj(i) = ComboBox1stocklist.Text Then
                     alredyadd(i)
                     Exit Sub
                 End If
@@ -31,7 +32,7 @@ Partial Public NotInheritable Class UBands
                         ' match the combo text "A*12". The line must also have the role named in
                         ' bu and must not already be taken in bs.
                         If d.bk(i) & "*" & d.bl(i) = ComboBox3band.Text AndAlso (d.bu(i) = "Глубокий вход" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -43,7 +44,7 @@ Partial Public NotInheritable Class UBands
                 If ComboBox4calib.Text <> String.Empty Then
                     For i = 0 To 3000
                         If d.bk(i) & "*" & d.bl(i) = ComboBox4calib.Text AndAlso (d.bu(i) = "Тейк-Профит" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -56,7 +57,7 @@ Partial Public NotInheritable Class UBands
                 If ComboBox2zoneortg.Text <> String.Empty Then
                     For i = 0 To 3000
                         If d.bk(i) & "*" & d.bl(i) = ComboBox2zoneortg.Text AndAlso (d.bu(i) = "Цена Исходная" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -67,7 +68,7 @@ Partial Public NotInheritable Class UBands
                 If ComboBox5shop.Text <> String.Empty Then
                     For i = 0 To 3000
                         If d.bk(i) & "*" & d.bl(i) = ComboBox5shop.Text AndAlso (d.bu(i) = "Цена Доп" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -79,8 +80,8 @@ Partial Public NotInheritable Class UBands
                 hrn = 3
                 If ComboBox3band.Text <> String.Empty Then
                     For i = 0 To 3000
-                        If d.bk(i) & "*" & d.bl(i) = ComboBox3band.Text AndAlso d.bu(i) = "Глубокий вход" Then
-                            addbstn = True
+                        If d.bk(i) & "*" & d.bl(i) = ComboBox3band.Text AndAlso (d.bu(i) = "Глубокий вход" And d.bs(i) = False) Then
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -90,8 +91,8 @@ Partial Public NotInheritable Class UBands
                 End If
                 If ComboBox4calib.Text <> String.Empty Then
                     For i = 0 To 3000
-                        If d.bk(i) & "*" & d.bl(i) = ComboBox4calib.Text AndAlso d.bu(i) = "Тейк-Профит" Then
-                            addbstn = True
+                        If d.bk(i) & "*" & d.bl(i) = ComboBox4calib.Text AndAlso (d.bu(i) = "Тейк-Профит" And d.bs(i) = False) Then
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -101,8 +102,8 @@ Partial Public NotInheritable Class UBands
                 End If
                 If ComboBox2zoneortg.Text <> String.Empty Then
                     For i = 0 To 3000
-                        If d.bk(i) & "*" & d.bl(i) = ComboBox2zoneortg.Text AndAlso d.bu(i) = "Цена Доп" Then
-                            addbstn = True
+                        If d.bk(i) & "*" & d.bl(i) = ComboBox2zoneortg.Text AndAlso (d.bu(i) = "Цена Доп" And d.bs(i) = False) Then
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -115,7 +116,7 @@ Partial Public NotInheritable Class UBands
                 If ComboBox3band.Text <> String.Empty Then
                     For i = 0 To 3000
                         If d.bk(i) & "*" & d.bl(i) = ComboBox3band.Text AndAlso (d.bu(i) = "Середина" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -126,7 +127,7 @@ Partial Public NotInheritable Class UBands
                 If ComboBox4calib.Text <> String.Empty Then
                     For i = 0 To 3000
                         If d.bk(i) & "*" & d.bl(i) = ComboBox4calib.Text AndAlso (d.bu(i) = "Середина" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -139,7 +140,7 @@ Partial Public NotInheritable Class UBands
                 If ComboBox3band.Text <> String.Empty Then
                     For i = 0 To 3000
                         If d.bk(i) & "*" & d.bl(i) = ComboBox3band.Text AndAlso (d.bu(i) = "Верх зоны" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -150,7 +151,7 @@ Partial Public NotInheritable Class UBands
                 If ComboBox4calib.Text <> String.Empty Then
                     For i = 0 To 3000
                         If d.bk(i) & "*" & d.bl(i) = ComboBox4calib.Text AndAlso (d.bu(i) = "Глубокий вход" And d.bs(i) = False) Then
-                            addbstn = True
+                            foundlines += 1
                             Exit For
                         End If
                     Next
@@ -164,6 +165,7 @@ Partial Public NotInheritable Class UBands
                     Exit Sub
                 End If
             End If
+            addbstn = (hrn > 0 AndAlso foundlines = hrn)
             ' With no selection, SelectedItem is Nothing and ToString throws. The Catch at the end
             ' then logs it and nothing is recorded.
             If ComboBox1stocklist.SelectedItem.ToString = String.Empty Then
