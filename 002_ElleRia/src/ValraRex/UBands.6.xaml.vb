@@ -361,12 +361,14 @@ Partial Public NotInheritable Class UBands
     End Sub
 #Disable Warning IDE1006 ' Benennungsstile
     ''' <summary>
-    ''' Only the primary colour selection is cleared. StandardBrushName and cStandardBrushCheck keep
-    ''' the values set when the box was checked.
+    ''' Clears the primary colour selection, the standard brush name and the flag that marks a
+    ''' standard brush as chosen.
     ''' </summary>
     Private Sub cBrushSelect_Unchecked(e As Object, [as] As RoutedEventArgs)
 #Enable Warning IDE1006 ' Benennungsstile
         cPrimColor.SelectedItem = String.Empty
+        StandardBrushName = String.Empty
+        cStandardBrushCheck = False
     End Sub
 End Class
 End Namespace
