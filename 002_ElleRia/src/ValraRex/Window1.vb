@@ -22,7 +22,11 @@ Partial Public Class Window1
 
                 Case MsgBoxResult.Yes
                     DBSettings.DBLocation = txtDBLocation.Text
-                    DBSettings.DBName = txtDBname.Text + cn.bcx(11498)
+                    If txtDBname.Text.EndsWith(cn.bcx(11498), StringComparison.OrdinalIgnoreCase) Then
+                        DBSettings.DBName = txtDBname.Text
+                    Else
+                        DBSettings.DBName = txtDBname.Text + cn.bcx(11498)
+                    End If
                     ' The save runs here on the UI thread, before the worker starts.
                     DBSettings.SaveDB()
 
