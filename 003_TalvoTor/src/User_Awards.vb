@@ -6,6 +6,9 @@ Imports System.Windows.Controls
 Partial Public NotInheritable Class User_Awards
     Inherits UserControl
 
+    ' The award row the form shows, as loaded or last written by SaveAwards; -1 for none.
+    Private shownAward As Integer = -1
+
 #Region "Commit Changes to nodes"
     ''' <summary>
     ''' Click handler that saves the award being edited. It checks the slots, the name and the
@@ -73,7 +76,7 @@ Partial Public NotInheritable Class User_Awards
                         If (itemsChoice(count2).SelectedIndex > -1 And count <> count2) = True Then
                             If CStr(itemsChoice(count).SelectedItem) = CStr(itemsChoice(count2).SelectedItem) Then
                                 If (CStr(itemsChoice(count).SelectedItem).Contains("Empty") = False) Then
-                                    result = False
+                                    result = True
                                     Exit Do
                                 End If
                             End If
@@ -157,9 +160,9 @@ Partial Public NotInheritable Class User_Awards
                     count3 += 1
                 End If
 
-                ' A count of zero sets check to False, so the write step below is skipped. A
-                ' single counted slot is enough to pass this test.
-                If CBool(count3 = 0) Then
+                ' A count below three sets check to False, so the write step below is skipped. At
+                ' least three counted slots are needed to pass this test.
+                If CBool(count3 < 3) Then
 
                     check = False
                     MsgBox("You must add 3 or more results in system.", MsgBoxStyle.OkOnly)
@@ -545,32 +548,39 @@ Partial Public NotInheritable Class User_Awards
                         MsgBox("Game may or may not work properly is needed globals are not spawned/added.", MsgBoxStyle.OkOnly)
                     End If
 
-                    ' If a table row's name equals the selected entry's text, that row is reloaded
-                    ' into the form through UI_Populate_award and the method returns right away.
-                    ' The award tables are then left as they were. A row is only written when no
-                    ' stored name equals the selected text.
+                    ' If a table row's name equals the selected entry's text and the form does not
+                    ' show that row yet, it is loaded into the form through UI_Populate_award and
+                    ' the method returns; once shown, a save overwrites it with the form's values.
+                    ' When no stored name equals the selected text, the first empty row is written.
                     If (CStr(txt_awrdsvrlname1.SelectedItem) <> String.Empty) Then
                         count = 0
 
                         Do While CBool(count <= 20)
                             If CStr(AppState.slctn_name_award(count)) = CStr(txt_awrdsvrlname1.SelectedItem) Then
-                                UI_Populate_award(count)
+                                If CBool(count <> shownAward) Then
+                                    shownAward = count
+                                    UI_Populate_award(count)
 
-                                Exit Sub
+                                    Exit Sub
+                                End If
+                                Exit Do
                             End If
                             count = count + 1
                         Loop
 
-                        count = 0
+                        If CBool(count > 20) Then
+                            count = 0
+                        End If
 
-                        ' Rows 0 to 20 are scanned, and the first row with an empty name receives
-                        ' the award; the Exit Do at the end of the block stops after that one row.
-                        ' If all 21 rows are named, nothing is stored. The combo box update after
-                        ' the loop still runs.
+                        ' The scan starts at the matched row, or at row 0 when no row matched, and
+                        ' the first row that is empty or holds the selected name receives the
+                        ' award; the Exit Do at the end of the block stops after that one row.
+                        ' If all 21 rows are named and none matches, nothing is stored. The combo
+                        ' box update after the loop still runs.
                         Do While CBool(count <= 20)
-                            If CStr(AppState.slctn_name_award(count)) = String.Empty Then
+                            If CStr(AppState.slctn_name_award(count)) = String.Empty Or CStr(AppState.slctn_name_award(count)) = CStr(txt_awrdsvrlname1.SelectedItem) Then
                                 AppState.slctn_name_award(count) = tempstr3
-                                AppState.slctn_date_award(count) = CDate(txt_awrdsvrlname1.Text)
+                                shownAward = count
                                 AppState.slctn_month_award(count) = CStr(txt_awrdsvrlrank1.SelectedItem)
                                 ' The section label follows the name box's SelectedIndex 0 to 5.
                                 ' Any higher index leaves this row's cell with whatever it held
