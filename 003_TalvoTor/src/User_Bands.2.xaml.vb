@@ -31,11 +31,11 @@ Partial Public NotInheritable Class User_Bands
         Try
             ' Each failed check shows its own message, so several boxes can appear in a row. syn
             ' gathers the results, and nothing is stored unless all four checks pass. These three
-            ' lines call ToString on SelectedItem. With no selection that throws, and the error
-            ' goes to the Catch instead of showing the message.
-            If DataFileSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an SA data file to add this line onto the end of", , ) : syn = False
-            If ItemListBox.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an IP to add this line onto the end of", , ) : syn = False
-            If ThirdSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select a power table for this line", , ) : syn = False
+            ' lines test SelectedItem for Nothing before calling ToString, so an empty selection
+            ' shows the message.
+            If DataFileSelector.SelectedItem Is Nothing OrElse DataFileSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an SA data file to add this line onto the end of", , ) : syn = False
+            If ItemListBox.SelectedItem Is Nothing OrElse ItemListBox.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an IP to add this line onto the end of", , ) : syn = False
+            If ThirdSelector.SelectedItem Is Nothing OrElse ThirdSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select a power table for this line", , ) : syn = False
             ' CStr of Nothing gives a null string, and in Visual Basic that compares equal to
             ' String.Empty. So an empty antenna selection shows the message instead of throwing.
             If CStr(AntennaSelector.SelectedItem) = String.Empty Then Call MsgBox("You need to select a antenna for this line", , ) : syn = False
@@ -787,7 +787,7 @@ Partial Public NotInheritable Class User_Bands
                                         End If
                                         AppState.RecordValueA(z) = CInt(TenthIntegerInput.Text)
                                         AppState.RecordValueB(z) = CInt(EleventhIntegerInput.Text)
-                                        AppState.RecordLongA(z) = CLng(EleventhIntegerInput.Text)
+                                        AppState.RecordLongA(z) = CLng(FirstLongInput.Text)
                                         AppState.RecordValueC(z) = CInt(TwelfthIntegerInput.Text)
                                         ' RecordDue is set only when the check box is cleared.
                                         ' When it is ticked, a newly linked record keeps its
@@ -869,7 +869,7 @@ Partial Public NotInheritable Class User_Bands
                                         End If
                                         AppState.RecordValueA(z) = CInt(TenthIntegerInput.Text)
                                         AppState.RecordValueB(z) = CInt(EleventhIntegerInput.Text)
-                                        AppState.RecordLongA(z) = CLng(EleventhIntegerInput.Text)
+                                        AppState.RecordLongA(z) = CLng(FirstLongInput.Text)
                                         AppState.RecordValueC(z) = CInt(TwelfthIntegerInput.Text)
                                         AppState.RecordDue(z) = CLng(SecondLongInput.Text)
 
