@@ -355,11 +355,11 @@ Partial Public NotInheritable Class User_Bands
                                 If AppState.TypeNames(itemIndex) <> String.Empty Then
                                     ' Both sides are upper-cased and then proper-cased, so the
                                     ' match ignores letter case: "SPOT" and "spot" both become
-                                    ' "Spot". A Nothing in BandItemTypes makes ToUpper throw
-                                    ' NullReferenceException, which is caught below. Empty
+                                    ' "Spot". A Nothing in BandItemTypes matches the first
+                                    ' non-empty type and collapses SetPicture43. Empty
                                     ' TypeNames slots are skipped. If no type matches, this loop
                                     ' leaves SetPicture43 as it was.
-                                    If StrConv(AppState.TypeNames(itemIndex).ToUpper, VbStrConv.ProperCase) =
+                                    If AppState.BandItemTypes(bandIndex) Is Nothing OrElse StrConv(AppState.TypeNames(itemIndex).ToUpper, VbStrConv.ProperCase) =
                                         StrConv(AppState.BandItemTypes(bandIndex).ToUpper, VbStrConv.ProperCase) Then
                                         If AppState.BandItemTypes(bandIndex) = Nothing Then
                                             SetPicture43.Source = Nothing
@@ -400,7 +400,8 @@ Partial Public NotInheritable Class User_Bands
 #Region "Submaster"
                             ItemListBox.Items.Clear()
                             ' _isLoading stays True while the selectors and checkboxes below are
-                            ' assigned. It returns to False just before Exit Do. The Finally block
+                            ' assigned. It returns to False just before Exit Do, or in the Catch
+                            ' block when the load fails. The Finally block
                             ' does not touch it.
                             _isLoading = True
                             ' Only slots 0 to 5 are blanked here. Slots 6 to 9 change only when
@@ -688,6 +689,7 @@ Partial Public NotInheritable Class User_Bands
         Catch ex As Exception
             ' The message joins the short text and the full exception text, including the stack
             ' trace. Fields loaded before the failure keep their new values.
+            _isLoading = False
             RecordBuffers.ShowError(StringTable.GetString(2107601035) & ex.Message & StringTable.GetString(2107601122) & ex.ToString)
         Finally
             bandIndex = 0
