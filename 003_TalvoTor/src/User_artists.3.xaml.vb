@@ -367,6 +367,9 @@ Partial Public NotInheritable Class User_artists
                         ' The logo list has 301 entries (0..300). Names are upper-cased and then
                         ' proper-cased before comparing, so "rock band" and "ROCK BAND" both
                         ' become "Rock Band" and match. Empty logo names never match.
+                        Me.LogoImage.Source = Nothing
+                        Me.LogoImage.ToolTip = Nothing
+                        Me.LogoImage.Visibility = System.Windows.Visibility.Collapsed
                         For j = 0 To 300
                             If AppState.LogoNames(j) <> String.Empty AndAlso StrConv(AppState.LogoNames(j).ToUpper, VbStrConv.ProperCase, 0) = StrConv(AppState.BrandNames(i).ToUpper, VbStrConv.ProperCase, 0) Then
                                 ' In Visual Basic, "= Nothing" on a String is also true for an
