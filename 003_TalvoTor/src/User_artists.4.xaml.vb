@@ -37,10 +37,11 @@ Partial Public NotInheritable Class User_artists
                         If StateComboBox.SelectedIndex > -1 And TypeComboBox.SelectedIndex > -1 Then
                             If CheckBox02.IsChecked = True And ExtraComboBox.SelectedIndex > -1 Then
                                 ' When extension is on, both the start and the end time must be
-                                ' something other than "00:00". If either is still "00:00", only
-                                ' the message is shown and new_out_flag stays as initialised.
+                                ' something other than "00:00". If either is still "00:00", the
+                                ' message is shown and new_out_flag is cleared.
                                 If IntegerUpDown02.Text = "00:00" Or IntegerUpDown03.Text = "00:00" Then
                                     MsgBox("拡張を行う場合、開始時間と終了時間を入力して下さい。", MsgBoxStyle.OkOnly)
+                                    new_out_flag = False
                                 ElseIf CStr(NameComboBox.SelectedItem) = "--Empty--" Then
                                     new_flag = False
                                     r = 0
@@ -84,18 +85,23 @@ Partial Public NotInheritable Class User_artists
                                 ' This branch is reached only when the extension box is checked
                                 ' but no extension type is selected.
                                 MsgBox("拡張の種類を選択する場合、「拡張を行う」にチェックを入れて下さい。", MsgBoxStyle.OkOnly)
+                                new_out_flag = False
                             End If
                         Else
                             MsgBox("「予定」または「放送」の状態を選択して下さい。", MsgBoxStyle.OkOnly)
+                            new_out_flag = False
                         End If
                     Else
                         MsgBox("「種類」「期間」「分類」の中で未選択の項目があります。", MsgBoxStyle.OkOnly)
+                        new_out_flag = False
                     End If
                 Else
                     MsgBox("「種類」が\select\の場合、「人物」または「作品」の名前を入力して下さい。", MsgBoxStyle.OkOnly)
+                    new_out_flag = False
                 End If
             ElseIf SlotComboBox.SelectedIndex > -1 And StatusDatePicker.SelectedDate Is Nothing Then
                 MsgBox("エラー：「期間」項目に不正な値があります。期間を選び直して下さい。", MsgBoxStyle.OkOnly)
+                new_out_flag = False
             End If
 under:
             ' These two checks run on every path, including after an earlier warning. Each one
@@ -109,8 +115,8 @@ under:
                 MsgBox("ファイル優先度が未選択です。優先度を選択して下さい。", MsgBoxStyle.OkOnly)
                 new_out_flag = False
             End If
-            ' new_out_flag starts as True and is cleared by a duplicate hit or a missing file
-            ' group or priority. When it is True, the entry is stored either by overwriting or in
+            ' new_out_flag starts as True and is cleared by any failed check above. When it is
+            ' True, the entry is stored either by overwriting or in
             ' a new slot.
             If new_out_flag = True Then
                 new_flag = False
@@ -128,17 +134,6 @@ under:
                         If AppState.Prefixes(i) <> String.Empty AndAlso AppState.Prefixes(i) & " -- " & AppState.Suffixes(i) = NameComboBox.Text & " -- " & KindComboBox.Text Then
                             new_flag = True
                             ii = i
-                            r = 0
-                            Do
-                                ' The log line goes into the first empty sz entry among indexes 0
-                                ' to 1000. When all of them are full, the line is dropped silently
-                                ' and the save continues.
-                                If AppState.sz(r) = String.Empty Then
-                                    AppState.sz(r) = AppState.Prefixes(i) & " -- " & AppState.Suffixes(i) & " をコマンド用にチャットに追加する"
-                                    Exit Do
-                                End If
-                                r += 1
-                            Loop Until r > 1000
                             Exit Do
                         End If
                         i += 1
@@ -155,6 +150,16 @@ under:
                     ' save. The overwrite itself is done by SaveArtist with the matched index.
                     If mbr = MsgBoxResult.Yes Then
                         SaveArtist(ii)
+                        r = 0
+                        Do
+                            ' The log line goes into the first empty sz entry among indexes 0
+                            ' to 1000. When all of them are full, the line is dropped silently.
+                            If AppState.sz(r) = String.Empty Then
+                                AppState.sz(r) = AppState.Prefixes(ii) & " -- " & AppState.Suffixes(ii) & " をコマンド用にチャットに追加する"
+                                Exit Do
+                            End If
+                            r += 1
+                        Loop Until r > 1000
                     End If
                 ElseIf new_flag = False Then
                     i = 0
@@ -331,10 +336,10 @@ under:
                             AppState.SecondGrid(i, 33) = CInt(SetCountInput5.Text)
                             AppState.SecondGrid(i, 34) = CInt(SetCountInput6.Text)
                             num = 0
-                            For r = 0 To 35
+                            For r = 0 To 34
                                 num = num + AppState.SecondGrid(i, r)
                             Next
-                            AppState.wx(i) = CInt(num / 36)
+                            AppState.wx(i) = CInt(num / 35)
                             AppState.ThirdGrid(i, 0) = CInt(SetCountInput10.Text)
                             AppState.ThirdGrid(i, 1) = CInt(SetCountInput11.Text)
                             AppState.ThirdGrid(i, 2) = CInt(SetCountInput12.Text)
@@ -426,10 +431,10 @@ under:
                             AppState.SixthGrid(i, 7) = CInt(SetSpinner59.Text)
                             AppState.SixthGrid(i, 8) = CInt(SetSpinner61.Text)
                             num = 0
-                            For r = 0 To 9
+                            For r = 0 To 8
                                 num = num + AppState.SixthGrid(i, r)
                             Next
-                            AppState.xb(i) = CInt(num / 10)
+                            AppState.xb(i) = CInt(num / 9)
                             ' All twelve entries in each of the six per-index rows start out equal
                             ' to that grid's rounded average. A new entry therefore begins with a
                             ' flat row.
@@ -577,7 +582,7 @@ under:
                             If AppState.yr(i) = True Then
                                 If ExtraComboBox.SelectedIndex <> -1 Then
                                     AppState.uw(i) = True
-                                    AppState.ux(i) = CStr(ComboBox00.SelectedItem)
+                                    AppState.ux(i) = CStr(ExtraComboBox.SelectedItem)
                                 Else
                                     AppState.uw(i) = False
                                     AppState.ux(i) = String.Empty
@@ -624,20 +629,8 @@ under:
                                 AppState.abx(i) = String.Empty
                                 AppState.aby(i) = String.Empty
                             End If
-                            AppState.abl(i) = False
-                            AppState.abm(i) = False
-                            AppState.abn(i) = 0L
-                            AppState.abo(i) = Date.MinValue
-                            AppState.abp(i) = Date.MinValue
-                            AppState.abq(i) = False
-                            AppState.abr(i) = String.Empty
-                            AppState.abs(i) = 0
-                            AppState.abt(i) = 0
-                            AppState.abu(i) = 0L
                             AppState.abv(i) = False
                             AppState.abw(i) = False
-                            AppState.abx(i) = String.Empty
-                            AppState.aby(i) = String.Empty
                             AppState.wt(i, 0) = String.Empty
                             AppState.wt(i, 1) = String.Empty
                             AppState.wt(i, 2) = String.Empty
