@@ -337,8 +337,9 @@ Partial Class User_artists
                         ' This sets a default date 20 years before now. CStr formats it with the
                         ' culture set at the top of this handler.
                         DatePicker10.Text = CStr(Now.AddYears(-20))
-                        ' Setting SelectedIndex here changes which item the later removal reads
-                        ' through SelectedIndex.
+                        ' The selected item is kept before SelectedIndex is reset here, so the
+                        ' later removal takes that item.
+                        Dim mSelectedArtist As Object = ArtistsComboBox.SelectedItem
                         ArtistsComboBox.SelectedIndex = 0
                         ComboBox11.SelectedIndex = 0
                         ComboBox12.SelectedIndex = 0
@@ -454,7 +455,7 @@ Partial Class User_artists
                         ' Date.MinValue is the lowest value a Date can hold.
                         DatePicker12.SelectedDate = Date.MinValue
 
-                        ArtistsComboBox.Items.Remove(ArtistsComboBox.Items(ArtistsComboBox.SelectedIndex))
+                        ArtistsComboBox.Items.Remove(mSelectedArtist)
                         TextBox11.Focus()
                         ' Exactly one slot is cleared per confirmed delete, even if another slot
                         ' builds the same text.
