@@ -9,7 +9,7 @@ Partial Public Class User_artists
     ''' field of the panel. Each assignment repeats the lookup with the same pair of keys.
     ''' </summary>
     Private Sub RefreshInputTexts(sender As Object, e As RoutedEventArgs) Handles ArtistLabel03.ValueChanged, ArtistLabel04.ValueChanged
-        ' Any exception ends the refresh silently. Fields set before the failing line keep their
+        ' Any exception ends the refresh and its message is shown. Fields set before the failing line keep their
         ' new text and the rest keep their old text, so the order of the lines below decides which
         ' fields get updated.
         Try
@@ -62,7 +62,7 @@ Partial Public Class User_artists
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
