@@ -1125,8 +1125,8 @@ Public NotInheritable Class Control_Edit_Celebs
     End Sub
 
     ''' <summary>
-    ''' Removes the placeholder from the list, or clears the slot whose name is in the name box
-    ''' along with the form and the list entry.
+    ''' Removes the placeholder from the list, or clears the slot of the selected list entry along
+    ''' with the form and the list entry.
     ''' </summary>
     Private Sub DeleteSelectedCeleb(ByVal e As Object, ByVal w As RoutedEventArgs) Handles DeleteCelebrityButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
@@ -1139,9 +1139,9 @@ Public NotInheritable Class Control_Edit_Celebs
                 CelebListBox.Items.Remove(CelebListBox.Items(CelebListBox.SelectedIndex))
             Else
                 For i = 0 To 250
-                    ' The lookup uses the name box, not the list selection. A name edited and not
-                    ' yet saved matches no slot, and nothing is deleted.
-                    If Not CelebNameTextBox.Text = String.Empty AndAlso AppState.CelebNames(i) = CelebNameTextBox.Text Then
+                    ' The lookup uses the list selection, not the name box. With no selection
+                    ' nothing matches, and nothing is deleted.
+                    If Not CStr(CelebListBox.SelectedItem) = String.Empty AndAlso AppState.CelebNames(i) = CStr(CelebListBox.SelectedItem) Then
                         ' Setting the name to Nothing is what frees the slot for the add path and
                         ' hides it from the list rebuild.
                         AppState.CelebNames(i) = Nothing
@@ -1183,8 +1183,7 @@ Public NotInheritable Class Control_Edit_Celebs
                         PreviousHostCheckBox.IsChecked = False
                         XFactorContinentComboBox.SelectedIndex = -1
                         XFactorCountryComboBox.SelectedIndex = -1
-                        ' This removes the selected list entry, which is assumed to be the one
-                        ' whose name was in the box.
+                        ' This removes the selected list entry, the one whose slot was cleared.
                         CelebListBox.Items.Remove(CelebListBox.Items(CelebListBox.SelectedIndex))
                         Exit For
                     End If
