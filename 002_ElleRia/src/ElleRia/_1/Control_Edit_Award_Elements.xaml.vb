@@ -320,7 +320,7 @@ Public NotInheritable Class Control_Edit_Award_Elements
                 ' Only the first slot with the selected name is cleared. Any later duplicates stay
                 ' in the arrays.
                 For j = 0 To 100
-                    If AppState.TextList163(j) = CStr(ElementsList.SelectedItem) Then
+                    If Not CStr(ElementsList.SelectedItem) = String.Empty AndAlso AppState.TextList163(j) = CStr(ElementsList.SelectedItem) Then
                         AppState.TextList163(j) = Nothing
                         AppState.IntList333(j) = 0
                         AppState.TextList164(j) = Nothing

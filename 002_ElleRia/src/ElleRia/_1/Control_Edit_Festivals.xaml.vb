@@ -236,7 +236,7 @@ Public NotInheritable Class Control_Edit_Festivals
                 For i = 0 To 20
 
                     ' The slot is found by the selected row text, and only the first match is cleared.
-                    If AppState.TextList168(i) = CStr(FestivalList.SelectedItem) Then
+                    If Not CStr(FestivalList.SelectedItem) = String.Empty AndAlso AppState.TextList168(i) = CStr(FestivalList.SelectedItem) Then
                         AppState.TextList168(i) = Nothing
                         AppState.StampList38(i) = Nothing
                         AppState.IntList335(i) = Nothing

@@ -761,7 +761,7 @@ Public NotInheritable Class Control_Edit_NewBands
          Else
 
             For i = 0 To 500
-               If AppState.TextList28(i) = CStr(LBands.SelectedItem) Then
+               If CStr(LBands.SelectedItem) <> String.Empty AndAlso AppState.TextList28(i) = CStr(LBands.SelectedItem) Then
                   For ii = 0 To 3000
                      If AppState.TextList8(ii) <> String.Empty AndAlso AppState.TextList15(ii) = AppState.TextList28(i) Then
                         AppState.TextList15(ii) = String.Empty
