@@ -409,9 +409,8 @@ Public NotInheritable Class Control_Edit_Festivals
                     ' after.
                     Reload_traderarray(String.Empty)
                     LoadImage_festivals()
-                    ' Selects the last row. In slot order, that is the newest festival only if it
-                    ' went into the highest filled slot.
-                    FestivalList.SelectedIndex = FestivalList.Items.Count - 1
+                    ' Selects the row of the festival just stored, wherever its slot puts it.
+                    FestivalList.SelectedIndex = FestivalList.Items.IndexOf(FestivalNameBox.Text)
 
                 End If
 
