@@ -367,6 +367,12 @@ Public NotInheritable Class Control_Edit_Festivals
                         End If
 
                     Next i
+                    For i = 0 To 20
+                        If AppState.TextList168(i) = FestivalNameBox.Text Then
+                            MsgBox("A festival with this name already exists.")
+                            Exit Sub
+                        End If
+                    Next i
 
                     ' Otherwise the first empty slot takes the new festival. If all 21 slots are
                     ' filled, nothing is stored.
