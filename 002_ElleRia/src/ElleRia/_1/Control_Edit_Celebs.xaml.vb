@@ -992,7 +992,7 @@ Public NotInheritable Class Control_Edit_Celebs
                 If bCanCalebHaveChild = True Then
 
                     ' The first free slot takes the new entry. If all 251 are in use, the loop
-                    ' ends without saving and no message is shown.
+                    ' ends without saving and the message below is shown.
                     For y = 0 To 250
 
                         If AppState.CelebNames(y) = String.Empty Then
@@ -1063,6 +1063,9 @@ Public NotInheritable Class Control_Edit_Celebs
                             Exit For
                         End If
                     Next
+                    If y > 250 Then
+                        MsgBox("you have reached Maximum allowed celebs")
+                    End If
                 Else
                     MsgBox("Please Chose Who you want to edit")
                 End If
