@@ -342,8 +342,8 @@ Public NotInheritable Class Control_Edit_Festivals
                                CInt(DaysUpDown.Text) > 0 And CInt(QualityUpDown.Text) > 0 And
                                CInt(HeadlinersUpDown.Text) > 0 And CInt(PerformersUpDown.Text) > 0 Then
 
-                If Not (FestivalList.SelectedItem.ToString = String.Empty) Then
-                    If Not (ContinentBox.SelectedItem.ToString = String.Empty) Then
+                If Not (System.Convert.ToString(FestivalList.SelectedItem) = String.Empty) Then
+                    If Not (System.Convert.ToString(ContinentBox.SelectedItem) = String.Empty) Then
                         _addItemtoarray = True
                     Else
                         MsgBox("No genre selected.")

@@ -76,8 +76,8 @@ Public NotInheritable Class Control_Edit_NewBands
    End Sub
    ''' <summary>
    ''' Writes the form over the existing band record at index mBand. All four checks run, and each
-   ''' shows its own message before the save is refused. A combo with no selection has SelectedItem
-   ''' Nothing, so ToString raises and the Catch below reports it instead of the message.
+   ''' shows its own message before the save is refused. A combo with no selection counts as empty
+   ''' and shows its message.
    ''' </summary>
    Private Sub mNewBand(mBand As Int32)
       Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringTable.GetText(1090254260), True)
@@ -91,15 +91,15 @@ Public NotInheritable Class Control_Edit_NewBands
 
       Try
 
-         If cboContinent.SelectedItem.ToString = String.Empty Then
+         If System.Convert.ToString(cboContinent.SelectedItem) = String.Empty Then
             MsgBox(StringTable.GetText(1090252570))
             mok = False
          End If
-         If cboCountry.SelectedItem.ToString = String.Empty Then
+         If System.Convert.ToString(cboCountry.SelectedItem) = String.Empty Then
             MsgBox(StringTable.GetText(1090252621))
             mok = False
          End If
-         If cboBandType.SelectedItem.ToString = String.Empty Then
+         If System.Convert.ToString(cboBandType.SelectedItem) = String.Empty Then
             MsgBox(StringTable.GetText(1090252478))
             mok = False
          End If
@@ -1029,15 +1029,15 @@ Public NotInheritable Class Control_Edit_NewBands
                Exit Sub
             End If
          Next
-         If cboContinent.SelectedItem.ToString = String.Empty Then
+         If System.Convert.ToString(cboContinent.SelectedItem) = String.Empty Then
             MsgBox(StringTable.GetText(1090252570))
             mok = False
          End If
-         If cboCountry.SelectedItem.ToString = String.Empty Then
+         If System.Convert.ToString(cboCountry.SelectedItem) = String.Empty Then
             MsgBox(StringTable.GetText(1090252621))
             mok = False
          End If
-         If cboBandType.SelectedItem.ToString = String.Empty Then
+         If System.Convert.ToString(cboBandType.SelectedItem) = String.Empty Then
             MsgBox(StringTable.GetText(1090252478))
             mok = False
          End If
