@@ -328,6 +328,7 @@ Public NotInheritable Class Control_Edit_Award_Elements
                         AppState.IntList334(j) = 0
                         AppState.TextList166(j) = Nothing
                         ElementsList.Items.Remove(ElementsList.Items(ElementsList.SelectedIndex))
+                        awarddetails()
                         ElementNameTextBox.Text = String.Empty
                         ContinentComboBox.SelectedIndex = 0
                         TypeComboBox.SelectedIndex = 0
