@@ -996,7 +996,6 @@ Public NotInheritable Class Control_Edit_Celebs
                     For y = 0 To 250
 
                         If AppState.CelebNames(y) = String.Empty Then
-                            AppState.CelebNames(y) = CelebNameTextBox.Text
                             AppState.StampList39(y) = CDate(CelebDatePicker.Text)
                             Select Case GenderComboBox.SelectedIndex
                                 Case 0
@@ -1011,6 +1010,9 @@ Public NotInheritable Class Control_Edit_Celebs
                             AppState.IntList343(y) = CInt(VisualUpDown.Text)
                             AppState.IntList344(y) = CInt(CharismaUpDown.Text)
                             AppState.IntList345(y) = CInt(AttitudeUpDown.Text)
+                            ' The name, which takes the slot, is written only after the conversions
+                            ' above, so text that does not convert leaves the slot free.
+                            AppState.CelebNames(y) = CelebNameTextBox.Text
                             If Role1CheckBox.IsChecked = True Then
                                 AppState.TextGrid35(y, 0) = "Y"
                             End If

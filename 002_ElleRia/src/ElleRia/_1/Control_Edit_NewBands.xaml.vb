@@ -1051,7 +1051,6 @@ Public NotInheritable Class Control_Edit_NewBands
             ' without saving and no message is shown.
             For i = 0 To 500
                If AppState.TextList28(i) = String.Empty Then
-                  AppState.TextList28(i) = txtBandName.Text
                   Select Case cboContinent.SelectedIndex
                      Case 0
                         AppState.TextList31(i) = StringTable.GetText(1090255248)
@@ -1097,6 +1096,9 @@ Public NotInheritable Class Control_Edit_NewBands
 
                   AppState.IntList99(i) = iCurrentRating.Text
                   AppState.IntList100(i) = iPotentialRating.Text
+                  ' The name, which takes the slot, is written only after the conversions above, so
+                  ' text that does not convert leaves the slot unused.
+                  AppState.TextList28(i) = txtBandName.Text
 
                   If chkSuperstar.IsChecked = True Then
                      AppState.FlagList31(i) = True
