@@ -631,7 +631,7 @@ Public NotInheritable Class Control_Edit_Producers
 
                     ' An existing slot is found by the selected list text, not by the text box. A
                     ' renamed entry therefore overwrites its own slot.
-                    If AppState.TextList70(CX) = LProducers.SelectedItem Then
+                    If AppState.TextList70(CX) <> String.Empty AndAlso AppState.TextList70(CX) = LProducers.SelectedItem Then
 
                         ' Speichern
                         ProducersSaveArticle(CX)
@@ -676,7 +676,7 @@ Public NotInheritable Class Control_Edit_Producers
                         AppState.StampList25(CX) = newDate
                         AppState.TextList72(CX) = CStr(CboGender.SelectedItem)
 
-                        LProducers.Items(LProducers.SelectedIndex) = TxtProducername.Text
+                        If LProducers.SelectedIndex >= 0 Then LProducers.Items(LProducers.SelectedIndex) = TxtProducername.Text
 
                         ' Update List
                         OpenArticlesByName(String.Empty)
