@@ -437,7 +437,7 @@ Partial Public Class Control_Edit_Promotions
                 Do While i <= 500
                     ' An existing slot with the selected name is updated in place. Exit Try skips
                     ' the add loop below, and Finally still runs.
-                    If AppState.TextList81(i) = PromotionList.SelectedItem Then
+                    If AppState.TextList81(i) <> String.Empty AndAlso AppState.TextList81(i) = PromotionList.SelectedItem Then
                         ChangePromoCode(i)
                         Exit Try
                     End If
@@ -495,7 +495,7 @@ Partial Public Class Control_Edit_Promotions
 
                         ' The rename only lasts until Order_Artists rebuilds the list from the
                         ' slots; then the entry with the saved name is selected.
-                        PromotionList.Items(PromotionList.SelectedIndex) = PromotionNameBox.Text
+                        If PromotionList.SelectedIndex >= 0 Then PromotionList.Items(PromotionList.SelectedIndex) = PromotionNameBox.Text
                         If AlphaTextBlock.Text = " Clear" Then
                             Order_Artists(" A-Z")
                         Else
