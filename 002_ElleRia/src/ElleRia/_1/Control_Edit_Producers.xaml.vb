@@ -679,10 +679,14 @@ Public NotInheritable Class Control_Edit_Producers
                         If LProducers.SelectedIndex >= 0 Then LProducers.Items(LProducers.SelectedIndex) = TxtProducername.Text
 
                         ' Update List
-                        OpenArticlesByName(String.Empty)
+                        If TxtAlpha.Text = "by ID" Then
+                            OpenArticlesByName("Sorted")
+                        Else
+                            OpenArticlesByName(String.Empty)
+                        End If
 
-                        ' Search New Highest Index
-                        LProducers.SelectedIndex = (LProducers.Items.Count - 1)
+                        ' Select the saved entry
+                        LProducers.SelectedItem = AppState.TextList70(CX)
 
                         Exit For
 
