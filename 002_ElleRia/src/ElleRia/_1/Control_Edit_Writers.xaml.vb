@@ -275,19 +275,25 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
 
       Try
 
+         ' Option Strict is off. Empty or non-numeric text throws here, before any field of the
+         ' slot is written.
+         Dim commercial As Integer = Me.iCommercial.Text
+         Dim marketing As Integer = Me.iMarketing.Text
+         Dim quality As Integer = Me.iQuality.Text
+         Dim fee As Long = Me.iFee.Text
+         Dim royalty As Integer = Me.iRoyalty.Text
+         Dim writerDate As Date = Me.dWriterDate.Text
          AppState.TextList92(i) = Me.txtWritername.Text
-         ' Option Strict is off. Empty or non-numeric text throws here, and the catch below leaves
-         ' the slot partly written.
-         AppState.IntList206(i) = Me.iCommercial.Text
-         AppState.IntList207(i) = Me.iMarketing.Text
-         AppState.IntList208(i) = Me.iQuality.Text
+         AppState.IntList206(i) = commercial
+         AppState.IntList207(i) = marketing
+         AppState.IntList208(i) = quality
          AppState.TextList93(i) = Me.cboGenre.SelectedItem
-         AppState.LongList130(i) = Me.iFee.Text
-         AppState.IntList209(i) = Me.iRoyalty.Text
+         AppState.LongList130(i) = fee
+         AppState.IntList209(i) = royalty
          AppState.LongList131(i) = 0
          AppState.TextList95(i) = Me.cboContinent.SelectedItem
          AppState.TextList96(i) = Me.cboCountry.SelectedItem
-         AppState.StampList27(i) = Me.dWriterDate.Text
+         AppState.StampList27(i) = writerDate
          AppState.TextList94(i) = Me.cboGender.SelectedItem
 
          Me.lWriters.Items.Item(Me.lWriters.SelectedIndex) = AppState.TextList92(i)
