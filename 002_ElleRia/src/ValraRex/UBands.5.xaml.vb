@@ -291,8 +291,8 @@ Partial Public NotInheritable Class UBands
                                 Exit For
                             End If
                         Next
-                        ' The third and fourth lines are marked only for setup types with three or
-                        ' more lines, that is, "Паттерн" and "Группа".
+                        ' The third line is marked only for setup types with three or more lines,
+                        ' that is, "Паттерн" and "Группа"; the fourth only for "Группа".
                         If hrn >= 3 Then
                             For counterstr = 0 To 3000
                                 If d.bk(counterstr) & "*" & d.bl(counterstr) = ComboBox2zoneortg.Text Then
@@ -316,7 +316,7 @@ Partial Public NotInheritable Class UBands
                                 End If
                             Next
                         End If
-                        If hrn >= 3 Then
+                        If hrn >= 4 Then
                             For counterstr = 0 To 3000
                                 If d.bk(counterstr) & "*" & d.bl(counterstr) = ComboBox5shop.Text Then
                                     d.bs(counterstr) = True
