@@ -179,10 +179,10 @@ Partial Public NotInheritable Class User_artists
             AppState.SecondGrid(E, 33) = SetCountInput5.Text
             AppState.SecondGrid(E, 34) = SetCountInput6.Text
             total = 0
-            For i = 0 To 35
+            For i = 0 To 34
                 total += AppState.SecondGrid(E, i)
             Next
-            AppState.wx(E) = CInt(total / 36)
+            AppState.wx(E) = CInt(total / 35)
             AppState.ThirdGrid(E, 0) = SetCountInput10.Text
             AppState.ThirdGrid(E, 1) = SetCountInput11.Text
             AppState.ThirdGrid(E, 2) = SetCountInput12.Text
@@ -279,10 +279,10 @@ Partial Public NotInheritable Class User_artists
             AppState.SixthGrid(E, 7) = SetSpinner59.Text
             AppState.SixthGrid(E, 8) = SetSpinner61.Text
             total = 0
-            For i = 0 To 9
+            For i = 0 To 8
                 total += AppState.SixthGrid(E, i)
             Next
-            AppState.xb(E) = CInt(total / 10)
+            AppState.xb(E) = CInt(total / 9)
             ' Each group average is copied into all twelve monthly slots (0 to 11). Any per-month
             ' values stored earlier are overwritten on every save.
             AppState.xi(E, 0) = AppState.ww(E)
