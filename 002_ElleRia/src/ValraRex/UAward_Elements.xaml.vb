@@ -264,11 +264,10 @@ Partial Public NotInheritable Class UAward_Elements
         vCheckElementName = txtElementName.Text
 
         Try
-            ' And evaluates every operand, so a Nothing SelectedItem in any of these throws and is
-            ' reported by the Catch below.
-            If (Not txtElementName.Text = String.Empty And Not lElements.SelectedItem.ToString = String.Empty And
-                Not cboGender.SelectedItem.ToString = String.Empty And Not cboGenre.SelectedItem.ToString = String.Empty And
-                Not cboElementAorS.SelectedItem.ToString = String.Empty And Not cboContinent.SelectedItem.ToString = String.Empty) Then
+            ' A Nothing SelectedItem in any of these counts as empty, so the message below is shown.
+            If (Not txtElementName.Text = String.Empty And Not System.Convert.ToString(lElements.SelectedItem) = String.Empty And
+                Not System.Convert.ToString(cboGender.SelectedItem) = String.Empty And Not System.Convert.ToString(cboGenre.SelectedItem) = String.Empty And
+                Not System.Convert.ToString(cboElementAorS.SelectedItem) = String.Empty And Not System.Convert.ToString(cboContinent.SelectedItem) = String.Empty) Then
                 vNew = True
             End If
             If vNew = True Then
