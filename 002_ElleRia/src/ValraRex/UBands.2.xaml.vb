@@ -15,6 +15,7 @@ Partial Public NotInheritable Class UBands
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(g.rp(956531681), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(g.rp(956531681), True)
         Dim found As Boolean = False
+        Dim hits As Integer = 0
         Dim memberCount As Integer = 0
         Dim pos As Integer
         Dim index As Integer = 0
@@ -37,7 +38,7 @@ Partial Public NotInheritable Class UBands
                         ' matches.
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
                             If d.bu(index) = g.rp(956530835) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -56,7 +57,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
                             If d.bu(index) = g.rp(956530780) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -74,7 +75,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand3.Text Then
                             If d.bu(index) = g.rp(956530786) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -92,7 +93,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand4.Text Then
                             If d.bu(index) = g.rp(956530830) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -114,7 +115,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
                             If d.bu(index) = g.rp(956530835) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -132,7 +133,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
                             If d.bu(index) = g.rp(956530780) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -150,7 +151,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand3.Text Then
                             If d.bu(index) = g.rp(956530786) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -172,7 +173,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
                             If d.bu(index) = g.rp(956530808) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -190,7 +191,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
                             If d.bu(index) = g.rp(956530808) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -212,7 +213,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand1.Text Then
                             If d.bu(index) = g.rp(956530795) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -230,7 +231,7 @@ Partial Public NotInheritable Class UBands
                     Do
                         If (d.bk(index) & g.rp(956530918) & d.bl(index)) = cbBand2.Text Then
                             If d.bu(index) = g.rp(956530835) Then
-                                found = True
+                                hits += 1
                                 Exit Do
                             End If
 
@@ -252,19 +253,10 @@ Partial Public NotInheritable Class UBands
                 Exit Sub
             End If
 gp:
-            ' found is recomputed here so that every slot of the chosen size must name a member
-            ' with its role to reach the write below. A size index other than 0 to 3 leaves
-            ' it False, and nothing is stored.
-            Select Case cbBand3.SelectedIndex
-                Case 0
-                    found = slotOk(cbBand1.Text, g.rp(956530835)) AndAlso slotOk(cbBand2.Text, g.rp(956530780)) AndAlso slotOk(cbBand3.Text, g.rp(956530786)) AndAlso slotOk(cbBand4.Text, g.rp(956530830))
-                Case 1
-                    found = slotOk(cbBand1.Text, g.rp(956530835)) AndAlso slotOk(cbBand2.Text, g.rp(956530780)) AndAlso slotOk(cbBand3.Text, g.rp(956530786))
-                Case 2
-                    found = slotOk(cbBand1.Text, g.rp(956530808)) AndAlso slotOk(cbBand2.Text, g.rp(956530808))
-                Case 3
-                    found = slotOk(cbBand1.Text, g.rp(956530795)) AndAlso slotOk(cbBand2.Text, g.rp(956530835))
-            End Select
+            ' Each slot whose member has its role counted one hit, so every slot of the chosen size
+            ' must do so to reach the write below. A size index other than 0 to 3 leaves found
+            ' False, and nothing is stored.
+            found = (memberCount > 0 AndAlso hits = memberCount)
             If found = True Then
                 d.fj(e) = txtName.Text
                 d.fo(e) = CStr(txtName.SelectedItem)
@@ -431,15 +423,6 @@ gp:
 
         End Try
     End Sub
-
-    Private Function slotOk(ByVal key As String, ByVal role As String) As Boolean
-        Dim i As Integer = 0
-        Do
-            If (d.bk(i) & g.rp(956530918) & d.bl(i)) = key AndAlso d.bu(i) = role Then Return True
-            i += 1
-        Loop While i <= 3000
-        Return False
-    End Function
 
 End Class
 End Namespace
