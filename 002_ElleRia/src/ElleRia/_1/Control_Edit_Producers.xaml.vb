@@ -470,7 +470,7 @@ Public NotInheritable Class Control_Edit_Producers
                     ' The slot is found by the selected list name, and only the first slot with
                     ' that name is cleared. Setting the name to Nothing makes the slot count as
                     ' free for SaveArticle.
-                    If AppState.TextList70(BombArticleNumber) = CType(LProducers.SelectedItem, String) Then
+                    If Not CStr(LProducers.SelectedItem) = String.Empty AndAlso AppState.TextList70(BombArticleNumber) = CType(LProducers.SelectedItem, String) Then
 
                         AppState.IntList182(BombArticleNumber) = 0
                         AppState.LongList122(BombArticleNumber) = 0

@@ -300,7 +300,7 @@ Partial Public Class Control_Edit_Promotions
                 Do While j <= 500
                     ' The slot is found by the list selection, not by the name box text. The first
                     ' slot with that name is cleared; if none matches, nothing is removed.
-                    If AppState.TextList81(j) = CStr(PromotionList.SelectedItem) Then
+                    If Not CStr(PromotionList.SelectedItem) = String.Empty AndAlso AppState.TextList81(j) = CStr(PromotionList.SelectedItem) Then
                         AppState.IntList198(j) = 0
                         AppState.TextList83(j) = Nothing
                         AppState.TextList84(j) = Nothing

@@ -391,7 +391,7 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
          For j = 0 To 500
             ' The match is on the list selection, not on the name in the text box. With duplicate
             ' names, only the lowest slot is cleared.
-            If AppState.TextList92(j) = CStr(Me.lWriters.SelectedItem) Then
+            If Not CStr(Me.lWriters.SelectedItem) = String.Empty AndAlso AppState.TextList92(j) = CStr(Me.lWriters.SelectedItem) Then
 
                ' Setting every parallel array to Nothing frees the slot for reuse by bSave_Click.
                AppState.IntList205(j) = Nothing
