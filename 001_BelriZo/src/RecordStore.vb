@@ -216,12 +216,12 @@ Module RecordStore
     Public afw(2000) As Long
     Public afx(2000) As Boolean
     Public afy(2000) As Integer
-    Public afz(2000) As Integer
-    Public aga(2000) As Integer
-    Public agb(2000) As Integer
-    Public agc(2000) As Integer
-    Public agd(2000) As Integer
-    Public age(2000) As Integer
+    Public Chart2BestPlacing(2000) As Integer
+    Public Chart2Placing(2000) As Integer
+    Public Chart2PreviousPlacing(2000) As Integer
+    Public Chart2Weeks(2000) As Integer
+    Public Chart1BestPlacing(2000) As Integer
+    Public Chart1Placing(2000) As Integer
     Public AgencyBudgetBase(2000) As Long
     Public AgencyBudgetExtra(2000) As Long
     Public AgencyInitial(2000) As String
@@ -236,16 +236,16 @@ Module RecordStore
     Public AgencyTimeExtra(2000) As Long
     Public AgentNames(2000) As String
     Public AgentNotes(2000) As String
-    Public agf(2000) As Integer
-    Public agg(2000) As Integer
-    Public agh(2000) As Integer
-    Public agi(2000) As Integer
-    Public agj(2000) As Integer
-    Public agk(2000) As Integer
-    Public agl(2000) As Integer
-    Public agm(2000) As Integer
-    Public agn(2000) As Integer
-    Public ago(2000) As Integer
+    Public Chart1PreviousPlacing(2000) As Integer
+    Public Chart1Weeks(2000) As Integer
+    Public Chart3BestPlacing(2000) As Integer
+    Public Chart3Placing(2000) As Integer
+    Public Chart3PreviousPlacing(2000) As Integer
+    Public Chart3Weeks(2000) As Integer
+    Public Chart4BestPlacing(2000) As Integer
+    Public Chart4Placing(2000) As Integer
+    Public Chart4PreviousPlacing(2000) As Integer
+    Public Chart4Weeks(2000) As Integer
     Public agp(2000) As Long
     Public agq(2000) As Long
     Public agr(2000) As Long
@@ -1560,7 +1560,7 @@ Module RecordStore
     Public LastUsersScore_User(1000) As Double
     Public LastUsersUsernames(1000) As String
     Public LastUsersUsersurnames(1000) As String
-    Public LastWeekPositions As Integer() = agb
+    Public LastWeekPositions As Integer() = Chart2PreviousPlacing
     Public LeagueYear As Integer
     Public Level(2000) As Long
     Public Levels(2000) As Integer
@@ -2237,7 +2237,7 @@ Module RecordStore
     Public ReleaseContractEndDates(2000) As Date
     Public ReleaseCount(2000) As Double
     Public ReleaseCreatedDates(2000) As Date
-    Public ReleaseDates As Integer() = age
+    Public ReleaseDates As Integer() = Chart1Placing
     Public ReleaseDeadlineDates(2000) As Date
     Public ReleaseDigitalDates(2000) As Date
     Public ReleaseDisciplineCosts(2000) As Long

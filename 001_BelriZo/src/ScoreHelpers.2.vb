@@ -1531,22 +1531,22 @@ Partial Module ScoreHelpers
                 RecordStore.afw(c) = 0L
                 RecordStore.afx(c) = False
                 RecordStore.afy(c) = 0
-                RecordStore.afz(c) = 0
-                RecordStore.aga(c) = 0
-                RecordStore.agb(c) = 0
-                RecordStore.agc(c) = 0
-                RecordStore.agd(c) = 0
-                RecordStore.age(c) = 0
-                RecordStore.agf(c) = 0
-                RecordStore.agg(c) = 0
-                RecordStore.agh(c) = 0
-                RecordStore.agi(c) = 0
-                RecordStore.agj(c) = 0
-                RecordStore.agk(c) = 0
-                RecordStore.agl(c) = 0
-                RecordStore.agm(c) = 0
-                RecordStore.agn(c) = 0
-                RecordStore.ago(c) = 0
+                RecordStore.Chart2BestPlacing(c) = 0
+                RecordStore.Chart2Placing(c) = 0
+                RecordStore.Chart2PreviousPlacing(c) = 0
+                RecordStore.Chart2Weeks(c) = 0
+                RecordStore.Chart1BestPlacing(c) = 0
+                RecordStore.Chart1Placing(c) = 0
+                RecordStore.Chart1PreviousPlacing(c) = 0
+                RecordStore.Chart1Weeks(c) = 0
+                RecordStore.Chart3BestPlacing(c) = 0
+                RecordStore.Chart3Placing(c) = 0
+                RecordStore.Chart3PreviousPlacing(c) = 0
+                RecordStore.Chart3Weeks(c) = 0
+                RecordStore.Chart4BestPlacing(c) = 0
+                RecordStore.Chart4Placing(c) = 0
+                RecordStore.Chart4PreviousPlacing(c) = 0
+                RecordStore.Chart4Weeks(c) = 0
                 RecordStore.agp(c) = 0L
                 RecordStore.agq(c) = 0L
                 RecordStore.agr(c) = 0L
@@ -3129,8 +3129,8 @@ Partial Module ScoreHelpers
     End Function
     ''' <summary>
     ''' Moves the score that AdjustScore keeps for the owner of row vx_Row, once for each of four
-    ''' ratings of that row. Mode 1 reads the owner from adl(vx_Row) and the ratings agd, afz, agh
-    ''' and agl. Mode 2 reads the owner from aib(vx_Row) and the ratings akm, aki, akq and aku.
+    ''' ratings of that row. Mode 1 reads the owner from adl(vx_Row) and the ratings Chart1BestPlacing, Chart2BestPlacing, Chart3BestPlacing
+    ''' and Chart4BestPlacing. Mode 2 reads the owner from aib(vx_Row) and the ratings akm, aki, akq and aku.
     ''' vx_Row is a Long, but every use converts it with CInt, so it must fit in Integer.
     ''' </summary>
     Sub ApplyScoreTotals(ByVal vx_Row As Long, ByVal vx_Mode As Integer)
@@ -3172,88 +3172,88 @@ Partial Module ScoreHelpers
                 ' 70..89 gives 3..5, 50..69 gives 1..3, 30..49 gives 1..2, 20..29 gives 2..5,
                 ' 11..19 gives 3..6, and 10 or below gives 4..8. The branches from 30 up set
                 ' vx_Decrease; the lower ones only choose the points.
-                If RecordStore.agd(CInt(vx_Row)) <= 100 And RecordStore.agd(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart1BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart1BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 8))
                     vx_Decrease = True
-                ElseIf RecordStore.agd(CInt(vx_Row)) <= 89 And RecordStore.agd(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart1BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart1BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 5))
                     vx_Decrease = True
-                ElseIf RecordStore.agd(CInt(vx_Row)) <= 79 And RecordStore.agd(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart1BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart1BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.agd(CInt(vx_Row)) <= 49 And RecordStore.agd(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart1BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart1BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 2))
                     vx_Decrease = True
-                ElseIf RecordStore.agd(CInt(vx_Row)) <= 29 And RecordStore.agd(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart1BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart1BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(2, 5))
-                ElseIf RecordStore.agd(CInt(vx_Row)) <= 19 And RecordStore.agd(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart1BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart1BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.agd(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart1BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 8))
                 End If
                 ' Each of the four ratings goes to AdjustScore separately, so the owner's score
                 ' can move up to four times per call.
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
                 vx_Decrease = False
-                If RecordStore.afz(CInt(vx_Row)) <= 100 And RecordStore.afz(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart2BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart2BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 8))
                     vx_Decrease = True
-                ElseIf RecordStore.afz(CInt(vx_Row)) <= 89 And RecordStore.afz(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart2BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart2BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 5))
                     vx_Decrease = True
-                ElseIf RecordStore.afz(CInt(vx_Row)) <= 79 And RecordStore.afz(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart2BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart2BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.afz(CInt(vx_Row)) <= 49 And RecordStore.afz(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart2BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart2BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 2))
                     vx_Decrease = True
-                ElseIf RecordStore.afz(CInt(vx_Row)) <= 29 And RecordStore.afz(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart2BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart2BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(2, 5))
-                ElseIf RecordStore.afz(CInt(vx_Row)) <= 19 And RecordStore.afz(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart2BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart2BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.afz(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart2BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 8))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
                 vx_Decrease = False
-                If RecordStore.agh(CInt(vx_Row)) <= 100 And RecordStore.agh(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart3BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart3BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 8))
                     vx_Decrease = True
-                ElseIf RecordStore.agh(CInt(vx_Row)) <= 89 And RecordStore.agh(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart3BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart3BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 5))
                     vx_Decrease = True
-                ElseIf RecordStore.agh(CInt(vx_Row)) <= 79 And RecordStore.agh(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart3BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart3BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.agh(CInt(vx_Row)) <= 49 And RecordStore.agh(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart3BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart3BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 2))
                     vx_Decrease = True
-                ElseIf RecordStore.agh(CInt(vx_Row)) <= 29 And RecordStore.agh(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart3BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart3BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(2, 5))
-                ElseIf RecordStore.agh(CInt(vx_Row)) <= 19 And RecordStore.agh(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart3BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart3BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.agh(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart3BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 8))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
                 vx_Decrease = False
-                If RecordStore.agl(CInt(vx_Row)) <= 100 And RecordStore.agl(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart4BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart4BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 8))
                     vx_Decrease = True
-                ElseIf RecordStore.agl(CInt(vx_Row)) <= 89 And RecordStore.agl(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart4BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart4BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 5))
                     vx_Decrease = True
-                ElseIf RecordStore.agl(CInt(vx_Row)) <= 79 And RecordStore.agl(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart4BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart4BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.agl(CInt(vx_Row)) <= 49 And RecordStore.agl(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart4BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart4BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 2))
                     vx_Decrease = True
-                ElseIf RecordStore.agl(CInt(vx_Row)) <= 29 And RecordStore.agl(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart4BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart4BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(2, 5))
-                ElseIf RecordStore.agl(CInt(vx_Row)) <= 19 And RecordStore.agl(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart4BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart4BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.agl(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart4BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 8))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)

@@ -58,7 +58,7 @@ Partial Module TurnProcessor
                                 kolAvto = tbSellerId
                                 ' The holding is already zero when the bonus runs, and the bonus
                                 ' gets the amount actually taken.
-                                ApplyBonusPayout(i, RecordStore.agg(i), tbSellerId, StringDecoder.GetString(1203340776))
+                                ApplyBonusPayout(i, RecordStore.Chart1Weeks(i), tbSellerId, StringDecoder.GetString(1203340776))
                                 Return kolAvto
                             End If
                         End If
@@ -80,7 +80,7 @@ Partial Module TurnProcessor
                                 RecordStore.aey(i) = 0
                                 DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340676))
                                 kolAvto = tbSellerId
-                                ApplyBonusPayout(i, RecordStore.agc(i), tbKolRealProd, StringDecoder.GetString(1203340676))
+                                ApplyBonusPayout(i, RecordStore.Chart2Weeks(i), tbKolRealProd, StringDecoder.GetString(1203340676))
                                 Return kolAvto
                             End If
                         End If
@@ -102,7 +102,7 @@ Partial Module TurnProcessor
                                 RecordStore.aez(i) = 0
                                 DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340685))
                                 kolAvto = tbSellerId
-                                ApplyBonusPayout(i, RecordStore.agk(i), tbKolRealProd, StringDecoder.GetString(1203340685))
+                                ApplyBonusPayout(i, RecordStore.Chart3Weeks(i), tbKolRealProd, StringDecoder.GetString(1203340685))
                                 Return kolAvto
                             End If
                         End If
@@ -124,7 +124,7 @@ Partial Module TurnProcessor
                                 RecordStore.afa(i) = 0
                                 DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340690))
                                 kolAvto = tbSellerId
-                                ApplyBonusPayout(i, RecordStore.ago(i), tbKolRealProd, StringDecoder.GetString(1203340690))
+                                ApplyBonusPayout(i, RecordStore.Chart4Weeks(i), tbKolRealProd, StringDecoder.GetString(1203340690))
                                 Return kolAvto
                             End If
                         End If

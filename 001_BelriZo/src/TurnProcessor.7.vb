@@ -179,12 +179,12 @@ Partial Module TurnProcessor
                         For recordIndex = 0 To 2000
                             If RecordStore.afh(recordIndex) = afhValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afhKeys(rankIndex) Then
                                 ' First place. The fe, az and ShowItemNotice calls run only for a
-                                ' record owned by AccountCodes(0), and only when afz is not
+                                ' record owned by AccountCodes(0), and only when Chart2BestPlacing is not
                                 ' already 1, so holding first place again does not repeat them.
                                 ' The AddStat below runs on every first place, for any owner found
                                 ' in AccountCodes.
                                 If rankIndex = 0 Then
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.afz(recordIndex) <> 1 Then
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart2BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274645), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.afh(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203274788), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203274793) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203341001), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
@@ -199,20 +199,20 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                    ' afz holds the best placing ever reached; first place sets it
+                                    ' Chart2BestPlacing holds the best placing ever reached; first place sets it
                                     ' straight to 1.
-                                    RecordStore.afz(recordIndex) = 1
-                                ElseIf RecordStore.afz(recordIndex) = 0 Then
-                                    RecordStore.afz(recordIndex) = position + 1
-                                ElseIf RecordStore.aga(recordIndex) < RecordStore.afz(recordIndex) Then
-                                    RecordStore.afz(recordIndex) = RecordStore.aga(recordIndex)
+                                    RecordStore.Chart2BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart2BestPlacing(recordIndex) = 0 Then
+                                    RecordStore.Chart2BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart2Placing(recordIndex) < RecordStore.Chart2BestPlacing(recordIndex) Then
+                                    RecordStore.Chart2BestPlacing(recordIndex) = RecordStore.Chart2Placing(recordIndex)
                                 End If
                                 ' These two assignments must stay after the best-placing update
-                                ' and in this order. agb first takes the old aga as the placing
-                                ' before last, then aga takes this run's placing. Swapping them
+                                ' and in this order. Chart2PreviousPlacing first takes the old Chart2Placing as the placing
+                                ' before last, then Chart2Placing takes this run's placing. Swapping them
                                 ' would copy the current placing into both.
-                                RecordStore.agb(recordIndex) = RecordStore.aga(recordIndex)
-                                RecordStore.aga(recordIndex) = position + 1
+                                RecordStore.Chart2PreviousPlacing(recordIndex) = RecordStore.Chart2Placing(recordIndex)
+                                RecordStore.Chart2Placing(recordIndex) = position + 1
                                 ' Milestone step 600000 on afp + aft. The / is floating-point
                                 ' division, floored before conversion. Example: 1350000 gives
                                 ' 2.25, level 2. A sum under 600000 gives level 0, and neither
@@ -420,7 +420,7 @@ Partial Module TurnProcessor
                     End If
                 Next
                 ' ajq ranking, keyed on ahn & aib. aki, akj and akk hold the best, current and
-                ' previous placing by the same rules as afz, aga and agb.
+                ' previous placing by the same rules as Chart2BestPlacing, Chart2Placing and Chart2PreviousPlacing.
                 For rankIndex = 0 To ajqCount - 1
                     position = rankIndex
                     If ajqValues(rankIndex) > 0 Then
@@ -458,12 +458,12 @@ Partial Module TurnProcessor
                                     ' sees the value from before this run.
                                     RecordStore.aki(recordIndex) = 1
                                 ElseIf RecordStore.aki(recordIndex) = 0 Then
-                                    ' Same first-placing rule as afz.
+                                    ' Same first-placing rule as Chart2BestPlacing.
                                     RecordStore.aki(recordIndex) = position + 1
                                 ElseIf RecordStore.akj(recordIndex) < RecordStore.aki(recordIndex) Then
                                     RecordStore.aki(recordIndex) = RecordStore.akj(recordIndex)
                                 End If
-                                ' Same order rule as agb and aga: the old akj is saved before it
+                                ' Same order rule as Chart2PreviousPlacing and Chart2Placing: the old akj is saved before it
                                 ' is overwritten.
                                 RecordStore.akk(recordIndex) = RecordStore.akj(recordIndex)
                                 RecordStore.akj(recordIndex) = position + 1
@@ -632,16 +632,16 @@ Partial Module TurnProcessor
             ' aib. Each reads only its own snapshot, so their order relative to the first block
             ' does not matter; with forceAll both blocks run in one call.
             If dayText = StringDecoder.GetString(1203354764) Or forceAll Then
-                ' afi ranking; agd, age and agf hold the best, current and previous placing.
+                ' afi ranking; Chart1BestPlacing, Chart1Placing and Chart1PreviousPlacing hold the best, current and previous placing.
                 For rankIndex = 0 To afiCount - 1
                     position = rankIndex
                     If afiValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
                             If RecordStore.afi(recordIndex) = afiValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afiKeys(rankIndex) Then
-                                ' First-place notices are guarded by agd <> 1 so they are not
+                                ' First-place notices are guarded by Chart1BestPlacing <> 1 so they are not
                                 ' repeated.
                                 If rankIndex = 0 Then
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.agd(recordIndex) <> 1 Then
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart1BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276647), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.afi(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203276844), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203276849) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340545), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
@@ -655,15 +655,15 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                    RecordStore.agd(recordIndex) = 1
-                                ElseIf RecordStore.agd(recordIndex) = 0 Then
-                                    RecordStore.agd(recordIndex) = position + 1
-                                ElseIf RecordStore.age(recordIndex) < RecordStore.agd(recordIndex) Then
-                                    RecordStore.agd(recordIndex) = RecordStore.age(recordIndex)
+                                    RecordStore.Chart1BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart1BestPlacing(recordIndex) = 0 Then
+                                    RecordStore.Chart1BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart1Placing(recordIndex) < RecordStore.Chart1BestPlacing(recordIndex) Then
+                                    RecordStore.Chart1BestPlacing(recordIndex) = RecordStore.Chart1Placing(recordIndex)
                                 End If
-                                ' age must be copied into agf before it takes the current placing.
-                                RecordStore.agf(recordIndex) = RecordStore.age(recordIndex)
-                                RecordStore.age(recordIndex) = position + 1
+                                ' Chart1Placing must be copied into Chart1PreviousPlacing before it takes the current placing.
+                                RecordStore.Chart1PreviousPlacing(recordIndex) = RecordStore.Chart1Placing(recordIndex)
+                                RecordStore.Chart1Placing(recordIndex) = position + 1
                                 ' Step 1000000 on afq + afu, and ags starts at 1. Example: 2500000
                                 ' gives 2.5, level 2, stored as 1 now.
                                 level = CInt(Math.Floor((RecordStore.afq(recordIndex) + RecordStore.afu(recordIndex)) / 1000000))
@@ -843,7 +843,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' afj ranking; agh, agi and agj hold the best, current and previous placing. The
+                ' afj ranking; Chart3BestPlacing, Chart3Placing and Chart3PreviousPlacing hold the best, current and previous placing. The
                 ' milestone steps are 500000 (agw) and 100000 (agx) on afr + afv.
                 For rankIndex = 0 To afjCount - 1
                     position = rankIndex
@@ -851,9 +851,9 @@ Partial Module TurnProcessor
                         For recordIndex = 0 To 2000
                             If RecordStore.afj(recordIndex) = afjValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afjKeys(rankIndex) Then
                                 If rankIndex = 0 Then
-                                    ' Guarded by agh <> 1 so a repeated first place is not
+                                    ' Guarded by Chart3BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.agh(recordIndex) <> 1 Then
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart3BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203277624), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.afj(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203278330), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203278219) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340575), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
@@ -865,15 +865,15 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                    RecordStore.agh(recordIndex) = 1
-                                ElseIf RecordStore.agh(recordIndex) = 0 Then
-                                    RecordStore.agh(recordIndex) = position + 1
-                                ElseIf RecordStore.agi(recordIndex) < RecordStore.agh(recordIndex) Then
-                                    RecordStore.agh(recordIndex) = RecordStore.agi(recordIndex)
+                                    RecordStore.Chart3BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart3BestPlacing(recordIndex) = 0 Then
+                                    RecordStore.Chart3BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart3Placing(recordIndex) < RecordStore.Chart3BestPlacing(recordIndex) Then
+                                    RecordStore.Chart3BestPlacing(recordIndex) = RecordStore.Chart3Placing(recordIndex)
                                 End If
-                                ' agi must be saved into agj before it takes the current placing.
-                                RecordStore.agj(recordIndex) = RecordStore.agi(recordIndex)
-                                RecordStore.agi(recordIndex) = position + 1
+                                ' Chart3Placing must be saved into Chart3PreviousPlacing before it takes the current placing.
+                                RecordStore.Chart3PreviousPlacing(recordIndex) = RecordStore.Chart3Placing(recordIndex)
+                                RecordStore.Chart3Placing(recordIndex) = position + 1
                                 ' Example: 1200000 gives 2.4, level 2, and agw is stored as 1 on
                                 ' first crossing.
                                 level = CInt(Math.Floor((RecordStore.afr(recordIndex) + RecordStore.afv(recordIndex)) / 500000))
@@ -1048,7 +1048,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' afk ranking; agl, agm and agn hold the best, current and previous placing. The
+                ' afk ranking; Chart4BestPlacing, Chart4Placing and Chart4PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 250000 (agy) and 100000 (agz) on afs + afw.
                 For rankIndex = 0 To afkCount - 1
                     position = rankIndex
@@ -1056,9 +1056,9 @@ Partial Module TurnProcessor
                         For recordIndex = 0 To 2000
                             If RecordStore.afk(recordIndex) = afkValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afkKeys(rankIndex) Then
                                 If rankIndex = 0 Then
-                                    ' Guarded by agl <> 1 so a repeated first place is not
+                                    ' Guarded by Chart4BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.agl(recordIndex) <> 1 Then
+                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart4BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279094), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.afk(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203279285), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203279172) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340593), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
@@ -1070,15 +1070,15 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                    RecordStore.agl(recordIndex) = 1
-                                ElseIf RecordStore.agl(recordIndex) = 0 Then
-                                    RecordStore.agl(recordIndex) = position + 1
-                                ElseIf RecordStore.agm(recordIndex) < RecordStore.agl(recordIndex) Then
-                                    RecordStore.agl(recordIndex) = RecordStore.agm(recordIndex)
+                                    RecordStore.Chart4BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart4BestPlacing(recordIndex) = 0 Then
+                                    RecordStore.Chart4BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart4Placing(recordIndex) < RecordStore.Chart4BestPlacing(recordIndex) Then
+                                    RecordStore.Chart4BestPlacing(recordIndex) = RecordStore.Chart4Placing(recordIndex)
                                 End If
-                                ' agm must be saved into agn before it takes the current placing.
-                                RecordStore.agn(recordIndex) = RecordStore.agm(recordIndex)
-                                RecordStore.agm(recordIndex) = position + 1
+                                ' Chart4Placing must be saved into Chart4PreviousPlacing before it takes the current placing.
+                                RecordStore.Chart4PreviousPlacing(recordIndex) = RecordStore.Chart4Placing(recordIndex)
+                                RecordStore.Chart4Placing(recordIndex) = position + 1
                                 ' Example: 600000 gives 2.4, level 2, and agy is stored as 1 on
                                 ' first crossing.
                                 level = CInt(Math.Floor((RecordStore.afs(recordIndex) + RecordStore.afw(recordIndex)) / 250000))

@@ -50,7 +50,7 @@ Partial Public Class User_Charts
 
         Dim songLabels(83000) As String
         Dim songGenres(83000) As String
-        ' songStat1 to songStat4 take agg, agc, agk and ago, the columns charts 1 to 4 show as
+        ' songStat1 to songStat4 take Chart1Weeks, Chart2Weeks, Chart3Weeks and Chart4Weeks, the columns charts 1 to 4 show as
         ' weeks, in that order.
         Dim songStat1(83000) As Integer
         Dim songStat2(83000) As Integer
@@ -175,10 +175,10 @@ Partial Public Class User_Charts
                             songSales(slotIndex) = RecordStore.agr(itemIndex)
                             songLabels(slotIndex) = RecordStore.adh(itemIndex)
                             songGenres(slotIndex) = RecordStore.adj(itemIndex)
-                            songStat1(slotIndex) = RecordStore.agg(itemIndex)
-                            songStat2(slotIndex) = RecordStore.agc(itemIndex)
-                            songStat3(slotIndex) = RecordStore.agk(itemIndex)
-                            songStat4(slotIndex) = RecordStore.ago(itemIndex)
+                            songStat1(slotIndex) = RecordStore.Chart1Weeks(itemIndex)
+                            songStat2(slotIndex) = RecordStore.Chart2Weeks(itemIndex)
+                            songStat3(slotIndex) = RecordStore.Chart3Weeks(itemIndex)
+                            songStat4(slotIndex) = RecordStore.Chart4Weeks(itemIndex)
                             Exit For
                         End If
                     Next
@@ -190,8 +190,8 @@ Partial Public Class User_Charts
             Select Case _chartIndex
 
                 ' Chart 1 ranks on afi, matched against Rankings and RankLabels. Each row shows
-                ' age and agf in its first two columns, the range from afp to aft in its tooltips,
-                ' and agg as weeks.
+                ' Chart1Placing and Chart1PreviousPlacing in its first two columns, the range from afp to aft in its tooltips,
+                ' and Chart1Weeks as weeks.
                 Case 1
                     ClearChartRows()
 
@@ -268,13 +268,13 @@ Partial Public Class User_Charts
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             ' GetStatusLabel13 to 22 hold the first column of rows 1 to 10, and
                             ' GetStatusLabel23 to 32 the second.
-                            GetStatusLabel13.Content = RecordStore.age(row)
+                            GetStatusLabel13.Content = RecordStore.Chart1Placing(row)
 
-                            ' A zero in agf is shown as a fixed text instead of the digit 0.
-                            If RecordStore.agf(row) = 0 Then
+                            ' A zero in Chart1PreviousPlacing is shown as a fixed text instead of the digit 0.
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.agf(row)
+                                GetStatusLabel23.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             ' Artist and title texts longer than 42 characters are cut to their
@@ -295,8 +295,8 @@ Partial Public Class User_Charts
                             ' adh is the label column. It is shown whole, with no length cap.
                             Labels1Label.Content = RecordStore.adh(row)
                             Genre1Label.Content = RecordStore.adj(row)
-                            ' agg is the same column that is copied into songStat1 above.
-                            Weeks1Label.Content = RecordStore.agg(row)
+                            ' Chart1Weeks is the same column that is copied into songStat1 above.
+                            Weeks1Label.Content = RecordStore.Chart1Weeks(row)
                             ' The marker border shows only when the row's label equals
                             ' AccountCodes(0). The Else branch is needed, because otherwise the
                             ' border would keep the visibility it had on the previous page.
@@ -326,12 +326,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel14.Content = RecordStore.age(row)
+                            GetStatusLabel14.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.agf(row)
+                                GetStatusLabel24.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -346,7 +346,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.adj(row)
-                            Weeks2Label.Content = RecordStore.agg(row)
+                            Weeks2Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -364,12 +364,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel15.Content = RecordStore.age(row)
+                            GetStatusLabel15.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.agf(row)
+                                GetStatusLabel25.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -384,7 +384,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.adj(row)
-                            Weeks3Label.Content = RecordStore.agg(row)
+                            Weeks3Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -402,12 +402,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel16.Content = RecordStore.age(row)
+                            GetStatusLabel16.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.agf(row)
+                                GetStatusLabel26.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -422,7 +422,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.adj(row)
-                            Weeks4Label.Content = RecordStore.agg(row)
+                            Weeks4Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -440,12 +440,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel17.Content = RecordStore.age(row)
+                            GetStatusLabel17.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.agf(row)
+                                GetStatusLabel27.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -460,7 +460,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.adj(row)
-                            Weeks5Label.Content = RecordStore.agg(row)
+                            Weeks5Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -478,12 +478,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel18.Content = RecordStore.age(row)
+                            GetStatusLabel18.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.agf(row)
+                                GetStatusLabel28.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -498,7 +498,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.adj(row)
-                            Weeks6Label.Content = RecordStore.agg(row)
+                            Weeks6Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -516,12 +516,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel19.Content = RecordStore.age(row)
+                            GetStatusLabel19.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.agf(row)
+                                GetStatusLabel29.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -536,7 +536,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.adj(row)
-                            Weeks7Label.Content = RecordStore.agg(row)
+                            Weeks7Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -554,12 +554,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel20.Content = RecordStore.age(row)
+                            GetStatusLabel20.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.agf(row)
+                                GetStatusLabel30.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -574,7 +574,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.adj(row)
-                            Weeks8Label.Content = RecordStore.agg(row)
+                            Weeks8Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -592,12 +592,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel21.Content = RecordStore.age(row)
+                            GetStatusLabel21.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.agf(row)
+                                GetStatusLabel31.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -612,7 +612,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.adj(row)
-                            Weeks9Label.Content = RecordStore.agg(row)
+                            Weeks9Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -634,12 +634,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel22.Content = RecordStore.age(row)
+                            GetStatusLabel22.Content = RecordStore.Chart1Placing(row)
 
-                            If RecordStore.agf(row) = 0 Then
+                            If RecordStore.Chart1PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.agf(row)
+                                GetStatusLabel32.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -656,7 +656,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.adj(row)
-                            Weeks10Label.Content = RecordStore.agg(row)
+                            Weeks10Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
@@ -667,8 +667,8 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 2 ranks on afh, matched against _sortKeys and _sortLabels. It shows aga
-                ' and agb in the first two columns and agc as weeks, the column copied into
+                ' Chart 2 ranks on afh, matched against _sortKeys and _sortLabels. It shows Chart2Placing
+                ' and Chart2PreviousPlacing in the first two columns and Chart2Weeks as weeks, the column copied into
                 ' songStat2. Its range tooltip reads afp and aft, the same columns chart 1 reads.
                 Case 2
                     ClearChartRows()
@@ -730,13 +730,13 @@ Partial Public Class User_Charts
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel13.Content = RecordStore.aga(row)
+                            GetStatusLabel13.Content = RecordStore.Chart2Placing(row)
 
-                            ' A zero in agb is shown as the fixed text, as agf is for chart 1.
-                            If RecordStore.agb(row) = 0 Then
+                            ' A zero in Chart2PreviousPlacing is shown as the fixed text, as Chart1PreviousPlacing is for chart 1.
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.agb(row)
+                                GetStatusLabel23.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -751,8 +751,8 @@ Partial Public Class User_Charts
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
                             Genre1Label.Content = RecordStore.adj(row)
-                            ' agc is the column copied into songStat2 above.
-                            Weeks1Label.Content = RecordStore.agc(row)
+                            ' Chart2Weeks is the column copied into songStat2 above.
+                            Weeks1Label.Content = RecordStore.Chart2Weeks(row)
                             ' The marker test and its Else branch work as for chart 1, so a
                             ' previous page's marker does not linger.
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
@@ -772,12 +772,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel14.Content = RecordStore.aga(row)
+                            GetStatusLabel14.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.agb(row)
+                                GetStatusLabel24.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -792,7 +792,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.adj(row)
-                            Weeks2Label.Content = RecordStore.agc(row)
+                            Weeks2Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -810,12 +810,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel15.Content = RecordStore.aga(row)
+                            GetStatusLabel15.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.agb(row)
+                                GetStatusLabel25.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -830,7 +830,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.adj(row)
-                            Weeks3Label.Content = RecordStore.agc(row)
+                            Weeks3Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -848,12 +848,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel16.Content = RecordStore.aga(row)
+                            GetStatusLabel16.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.agb(row)
+                                GetStatusLabel26.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -868,7 +868,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.adj(row)
-                            Weeks4Label.Content = RecordStore.agc(row)
+                            Weeks4Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -886,12 +886,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel17.Content = RecordStore.aga(row)
+                            GetStatusLabel17.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.agb(row)
+                                GetStatusLabel27.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -906,7 +906,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.adj(row)
-                            Weeks5Label.Content = RecordStore.agc(row)
+                            Weeks5Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -924,12 +924,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel18.Content = RecordStore.aga(row)
+                            GetStatusLabel18.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.agb(row)
+                                GetStatusLabel28.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -944,7 +944,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.adj(row)
-                            Weeks6Label.Content = RecordStore.agc(row)
+                            Weeks6Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -962,12 +962,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel19.Content = RecordStore.aga(row)
+                            GetStatusLabel19.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.agb(row)
+                                GetStatusLabel29.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -982,7 +982,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.adj(row)
-                            Weeks7Label.Content = RecordStore.agc(row)
+                            Weeks7Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -1000,12 +1000,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel20.Content = RecordStore.aga(row)
+                            GetStatusLabel20.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.agb(row)
+                                GetStatusLabel30.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1020,7 +1020,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.adj(row)
-                            Weeks8Label.Content = RecordStore.agc(row)
+                            Weeks8Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -1038,12 +1038,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel21.Content = RecordStore.aga(row)
+                            GetStatusLabel21.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.agb(row)
+                                GetStatusLabel31.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1058,7 +1058,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.adj(row)
-                            Weeks9Label.Content = RecordStore.agc(row)
+                            Weeks9Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -1078,12 +1078,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
-                            GetStatusLabel22.Content = RecordStore.aga(row)
+                            GetStatusLabel22.Content = RecordStore.Chart2Placing(row)
 
-                            If RecordStore.agb(row) = 0 Then
+                            If RecordStore.Chart2PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.agb(row)
+                                GetStatusLabel32.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1098,7 +1098,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.adj(row)
-                            Weeks10Label.Content = RecordStore.agc(row)
+                            Weeks10Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
@@ -1110,8 +1110,8 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 3 ranks on afj, matched against _fifthValues and _fifthKeys. Its range
-                ' tooltip reads afr and afv, its first two columns show agi and agj, and it shows
-                ' agk as weeks, the column copied into songStat3.
+                ' tooltip reads afr and afv, its first two columns show Chart3Placing and Chart3PreviousPlacing, and it shows
+                ' Chart3Weeks as weeks, the column copied into songStat3.
                 Case 3
                     ClearChartRows()
 
@@ -1171,13 +1171,13 @@ Partial Public Class User_Charts
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel13.Content = RecordStore.agi(row)
+                            GetStatusLabel13.Content = RecordStore.Chart3Placing(row)
 
-                            ' A zero in agj is shown as the fixed text.
-                            If RecordStore.agj(row) = 0 Then
+                            ' A zero in Chart3PreviousPlacing is shown as the fixed text.
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.agj(row)
+                                GetStatusLabel23.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1192,8 +1192,8 @@ Partial Public Class User_Charts
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
                             Genre1Label.Content = RecordStore.adj(row)
-                            ' agk is the column copied into songStat3 above.
-                            Weeks1Label.Content = RecordStore.agk(row)
+                            ' Chart3Weeks is the column copied into songStat3 above.
+                            Weeks1Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
@@ -1211,12 +1211,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel14.Content = RecordStore.agi(row)
+                            GetStatusLabel14.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.agj(row)
+                                GetStatusLabel24.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1231,7 +1231,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.adj(row)
-                            Weeks2Label.Content = RecordStore.agk(row)
+                            Weeks2Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -1249,12 +1249,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel15.Content = RecordStore.agi(row)
+                            GetStatusLabel15.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.agj(row)
+                                GetStatusLabel25.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1269,7 +1269,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.adj(row)
-                            Weeks3Label.Content = RecordStore.agk(row)
+                            Weeks3Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -1287,12 +1287,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel16.Content = RecordStore.agi(row)
+                            GetStatusLabel16.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.agj(row)
+                                GetStatusLabel26.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1307,7 +1307,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.adj(row)
-                            Weeks4Label.Content = RecordStore.agk(row)
+                            Weeks4Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -1325,12 +1325,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel17.Content = RecordStore.agi(row)
+                            GetStatusLabel17.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.agj(row)
+                                GetStatusLabel27.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1345,7 +1345,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.adj(row)
-                            Weeks5Label.Content = RecordStore.agk(row)
+                            Weeks5Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -1363,12 +1363,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel18.Content = RecordStore.agi(row)
+                            GetStatusLabel18.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.agj(row)
+                                GetStatusLabel28.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1383,7 +1383,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.adj(row)
-                            Weeks6Label.Content = RecordStore.agk(row)
+                            Weeks6Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -1401,12 +1401,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel19.Content = RecordStore.agi(row)
+                            GetStatusLabel19.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.agj(row)
+                                GetStatusLabel29.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1421,7 +1421,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.adj(row)
-                            Weeks7Label.Content = RecordStore.agk(row)
+                            Weeks7Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -1439,12 +1439,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel20.Content = RecordStore.agi(row)
+                            GetStatusLabel20.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.agj(row)
+                                GetStatusLabel30.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1459,7 +1459,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.adj(row)
-                            Weeks8Label.Content = RecordStore.agk(row)
+                            Weeks8Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -1477,12 +1477,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel21.Content = RecordStore.agi(row)
+                            GetStatusLabel21.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.agj(row)
+                                GetStatusLabel31.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1497,7 +1497,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.adj(row)
-                            Weeks9Label.Content = RecordStore.agk(row)
+                            Weeks9Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -1517,12 +1517,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
-                            GetStatusLabel22.Content = RecordStore.agi(row)
+                            GetStatusLabel22.Content = RecordStore.Chart3Placing(row)
 
-                            If RecordStore.agj(row) = 0 Then
+                            If RecordStore.Chart3PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.agj(row)
+                                GetStatusLabel32.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1537,7 +1537,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.adj(row)
-                            Weeks10Label.Content = RecordStore.agk(row)
+                            Weeks10Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
@@ -1549,8 +1549,8 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 4 ranks on afk, matched against _seventhValues and _seventhKeys. Its range
-                ' tooltip reads afs and afw, its first two columns show agm and agn, and it shows
-                ' ago as weeks, the column copied into songStat4.
+                ' tooltip reads afs and afw, its first two columns show Chart4Placing and Chart4PreviousPlacing, and it shows
+                ' Chart4Weeks as weeks, the column copied into songStat4.
                 Case 4
                     ClearChartRows()
 
@@ -1610,13 +1610,13 @@ Partial Public Class User_Charts
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel13.Content = RecordStore.agm(row)
+                            GetStatusLabel13.Content = RecordStore.Chart4Placing(row)
 
-                            ' A zero in agn is shown as the fixed text.
-                            If RecordStore.agn(row) = 0 Then
+                            ' A zero in Chart4PreviousPlacing is shown as the fixed text.
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.agn(row)
+                                GetStatusLabel23.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1631,8 +1631,8 @@ Partial Public Class User_Charts
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
                             Genre1Label.Content = RecordStore.adj(row)
-                            ' ago is the column copied into songStat4 above.
-                            Weeks1Label.Content = RecordStore.ago(row)
+                            ' Chart4Weeks is the column copied into songStat4 above.
+                            Weeks1Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
@@ -1650,12 +1650,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel14.Content = RecordStore.agm(row)
+                            GetStatusLabel14.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.agn(row)
+                                GetStatusLabel24.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1670,7 +1670,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.adj(row)
-                            Weeks2Label.Content = RecordStore.ago(row)
+                            Weeks2Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -1688,12 +1688,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel15.Content = RecordStore.agm(row)
+                            GetStatusLabel15.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.agn(row)
+                                GetStatusLabel25.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1708,7 +1708,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.adj(row)
-                            Weeks3Label.Content = RecordStore.ago(row)
+                            Weeks3Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -1726,12 +1726,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel16.Content = RecordStore.agm(row)
+                            GetStatusLabel16.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.agn(row)
+                                GetStatusLabel26.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1746,7 +1746,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.adj(row)
-                            Weeks4Label.Content = RecordStore.ago(row)
+                            Weeks4Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -1764,12 +1764,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel17.Content = RecordStore.agm(row)
+                            GetStatusLabel17.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.agn(row)
+                                GetStatusLabel27.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1784,7 +1784,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.adj(row)
-                            Weeks5Label.Content = RecordStore.ago(row)
+                            Weeks5Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -1802,12 +1802,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel18.Content = RecordStore.agm(row)
+                            GetStatusLabel18.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.agn(row)
+                                GetStatusLabel28.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1822,7 +1822,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.adj(row)
-                            Weeks6Label.Content = RecordStore.ago(row)
+                            Weeks6Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -1840,12 +1840,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel19.Content = RecordStore.agm(row)
+                            GetStatusLabel19.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.agn(row)
+                                GetStatusLabel29.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1860,7 +1860,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.adj(row)
-                            Weeks7Label.Content = RecordStore.ago(row)
+                            Weeks7Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -1878,12 +1878,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel20.Content = RecordStore.agm(row)
+                            GetStatusLabel20.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.agn(row)
+                                GetStatusLabel30.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1898,7 +1898,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.adj(row)
-                            Weeks8Label.Content = RecordStore.ago(row)
+                            Weeks8Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -1916,12 +1916,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel21.Content = RecordStore.agm(row)
+                            GetStatusLabel21.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.agn(row)
+                                GetStatusLabel31.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1936,7 +1936,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.adj(row)
-                            Weeks9Label.Content = RecordStore.ago(row)
+                            Weeks9Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -1956,12 +1956,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
-                            GetStatusLabel22.Content = RecordStore.agm(row)
+                            GetStatusLabel22.Content = RecordStore.Chart4Placing(row)
 
-                            If RecordStore.agn(row) = 0 Then
+                            If RecordStore.Chart4PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.agn(row)
+                                GetStatusLabel32.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
                             If RecordStore.adg(row).Length > 42 Then
@@ -1976,7 +1976,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.adj(row)
-                            Weeks10Label.Content = RecordStore.ago(row)
+                            Weeks10Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else

@@ -68,7 +68,7 @@ Partial Public NotInheritable Class User_Charts
             Me.Sales9Label.Content = ScoreHelpers.FormatPlainNumber(_fifthValues(8))
             Me.Sales10Label.Content = ScoreHelpers.FormatPlainNumber(_fifthValues(9))
 
-            ' The ten blocks below share one shape. Row n writes agi to GetStatusLabel(12+n), agj
+            ' The ten blocks below share one shape. Row n writes Chart3Placing to GetStatusLabel(12+n), Chart3PreviousPlacing
             ' to GetStatusLabel(22+n), the title to GetStatusLabel(32+n) and the artist to
             ' GetStatusLabel(42+n), so row 1 uses 13, 23, 33 and 43. Each block starts its search
             ' at index 0 and stops at 2000. In Visual Basic a Nothing string compares equal to
@@ -92,12 +92,12 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i))
                         Me.Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i))
                         Me.Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i))
-                        Me.GetStatusLabel13.Content = RecordStore.agi(i)
-                        ' A zero agj shows the decoded placeholder text in place of the number 0.
-                        If RecordStore.agj(i) = 0 Then
+                        Me.GetStatusLabel13.Content = RecordStore.Chart3Placing(i)
+                        ' A zero Chart3PreviousPlacing shows the decoded placeholder text in place of the number 0.
+                        If RecordStore.Chart3PreviousPlacing(i) = 0 Then
                             Me.GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel23.Content = RecordStore.agj(i)
+                            Me.GetStatusLabel23.Content = RecordStore.Chart3PreviousPlacing(i)
                         End If
                         ' Title and artist are each cut to their first 42 characters. A
                         ' 50-character title shows characters 0 to 41, and one of exactly 42 is
@@ -114,7 +114,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels1Label.Content = RecordStore.adh(i)
                         Me.Genre1Label.Content = RecordStore.adj(i)
-                        Me.Weeks1Label.Content = RecordStore.agk(i)
+                        Me.Weeks1Label.Content = RecordStore.Chart3Weeks(i)
                         ' Only an exact equality with the first account code shows the badge. Both
                         ' branches set Visibility, so a row that showed a badge on an earlier call
                         ' loses it when its new record does not qualify. Collapsed, unlike Hidden,
@@ -146,11 +146,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i2)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i2))
                         Me.Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i2)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i2))
                         Me.Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i2)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i2))
-                        Me.GetStatusLabel14.Content = RecordStore.agi(i2)
-                        If RecordStore.agj(i2) = 0 Then
+                        Me.GetStatusLabel14.Content = RecordStore.Chart3Placing(i2)
+                        If RecordStore.Chart3PreviousPlacing(i2) = 0 Then
                             Me.GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel24.Content = RecordStore.agj(i2)
+                            Me.GetStatusLabel24.Content = RecordStore.Chart3PreviousPlacing(i2)
                         End If
                         If (RecordStore.adg(i2)).Length > 42 Then
                             Me.GetStatusLabel34.Content = (RecordStore.adg(i2)).Substring(0, 42)
@@ -164,7 +164,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels2Label.Content = RecordStore.adh(i2)
                         Me.Genre2Label.Content = RecordStore.adj(i2)
-                        Me.Weeks2Label.Content = RecordStore.agk(i2)
+                        Me.Weeks2Label.Content = RecordStore.Chart3Weeks(i2)
                         If RecordStore.adh(i2) = BatchProcessor.AccountCodes(0) Then
                             Me.Border2.Visibility = Visibility.Visible
                         Else
@@ -185,11 +185,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i3)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i3))
                         Me.Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i3)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i3))
                         Me.Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i3)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i3))
-                        Me.GetStatusLabel15.Content = RecordStore.agi(i3)
-                        If RecordStore.agj(i3) = 0 Then
+                        Me.GetStatusLabel15.Content = RecordStore.Chart3Placing(i3)
+                        If RecordStore.Chart3PreviousPlacing(i3) = 0 Then
                             Me.GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel25.Content = RecordStore.agj(i3)
+                            Me.GetStatusLabel25.Content = RecordStore.Chart3PreviousPlacing(i3)
                         End If
                         If (RecordStore.adg(i3)).Length > 42 Then
                             Me.GetStatusLabel35.Content = (RecordStore.adg(i3)).Substring(0, 42)
@@ -203,7 +203,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels3Label.Content = RecordStore.adh(i3)
                         Me.Genre3Label.Content = RecordStore.adj(i3)
-                        Me.Weeks3Label.Content = RecordStore.agk(i3)
+                        Me.Weeks3Label.Content = RecordStore.Chart3Weeks(i3)
                         If RecordStore.adh(i3) = BatchProcessor.AccountCodes(0) Then
                             Me.Border3.Visibility = Visibility.Visible
                         Else
@@ -224,11 +224,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i4)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i4))
                         Me.Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i4)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i4))
                         Me.Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i4)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i4))
-                        Me.GetStatusLabel16.Content = RecordStore.agi(i4)
-                        If RecordStore.agj(i4) = 0 Then
+                        Me.GetStatusLabel16.Content = RecordStore.Chart3Placing(i4)
+                        If RecordStore.Chart3PreviousPlacing(i4) = 0 Then
                             Me.GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel26.Content = RecordStore.agj(i4)
+                            Me.GetStatusLabel26.Content = RecordStore.Chart3PreviousPlacing(i4)
                         End If
                         If (RecordStore.adg(i4)).Length > 42 Then
                             Me.GetStatusLabel36.Content = (RecordStore.adg(i4)).Substring(0, 42)
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels4Label.Content = RecordStore.adh(i4)
                         Me.Genre4Label.Content = RecordStore.adj(i4)
-                        Me.Weeks4Label.Content = RecordStore.agk(i4)
+                        Me.Weeks4Label.Content = RecordStore.Chart3Weeks(i4)
                         If RecordStore.adh(i4) = BatchProcessor.AccountCodes(0) Then
                             Me.Border4.Visibility = Visibility.Visible
                         Else
@@ -263,11 +263,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i5)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i5))
                         Me.Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i5)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i5))
                         Me.Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i5)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i5))
-                        Me.GetStatusLabel17.Content = RecordStore.agi(i5)
-                        If RecordStore.agj(i5) = 0 Then
+                        Me.GetStatusLabel17.Content = RecordStore.Chart3Placing(i5)
+                        If RecordStore.Chart3PreviousPlacing(i5) = 0 Then
                             Me.GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel27.Content = RecordStore.agj(i5)
+                            Me.GetStatusLabel27.Content = RecordStore.Chart3PreviousPlacing(i5)
                         End If
                         If (RecordStore.adg(i5)).Length > 42 Then
                             Me.GetStatusLabel37.Content = (RecordStore.adg(i5)).Substring(0, 42)
@@ -281,7 +281,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels5Label.Content = RecordStore.adh(i5)
                         Me.Genre5Label.Content = RecordStore.adj(i5)
-                        Me.Weeks5Label.Content = RecordStore.agk(i5)
+                        Me.Weeks5Label.Content = RecordStore.Chart3Weeks(i5)
                         If RecordStore.adh(i5) = BatchProcessor.AccountCodes(0) Then
                             Me.Border5.Visibility = Visibility.Visible
                         Else
@@ -302,11 +302,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i6)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i6))
                         Me.Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i6)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i6))
                         Me.Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i6)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i6))
-                        Me.GetStatusLabel18.Content = RecordStore.agi(i6)
-                        If RecordStore.agj(i6) = 0 Then
+                        Me.GetStatusLabel18.Content = RecordStore.Chart3Placing(i6)
+                        If RecordStore.Chart3PreviousPlacing(i6) = 0 Then
                             Me.GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel28.Content = RecordStore.agj(i6)
+                            Me.GetStatusLabel28.Content = RecordStore.Chart3PreviousPlacing(i6)
                         End If
                         If (RecordStore.adg(i6)).Length > 42 Then
                             Me.GetStatusLabel38.Content = (RecordStore.adg(i6)).Substring(0, 42)
@@ -320,7 +320,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels6Label.Content = RecordStore.adh(i6)
                         Me.Genre6Label.Content = RecordStore.adj(i6)
-                        Me.Weeks6Label.Content = RecordStore.agk(i6)
+                        Me.Weeks6Label.Content = RecordStore.Chart3Weeks(i6)
                         If RecordStore.adh(i6) = BatchProcessor.AccountCodes(0) Then
                             Me.Border6.Visibility = Visibility.Visible
                         Else
@@ -341,11 +341,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i7)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i7))
                         Me.Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i7)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i7))
                         Me.Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i7)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i7))
-                        Me.GetStatusLabel19.Content = RecordStore.agi(i7)
-                        If RecordStore.agj(i7) = 0 Then
+                        Me.GetStatusLabel19.Content = RecordStore.Chart3Placing(i7)
+                        If RecordStore.Chart3PreviousPlacing(i7) = 0 Then
                             Me.GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel29.Content = RecordStore.agj(i7)
+                            Me.GetStatusLabel29.Content = RecordStore.Chart3PreviousPlacing(i7)
                         End If
                         If (RecordStore.adg(i7)).Length > 42 Then
                             Me.GetStatusLabel39.Content = (RecordStore.adg(i7)).Substring(0, 42)
@@ -359,7 +359,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels7Label.Content = RecordStore.adh(i7)
                         Me.Genre7Label.Content = RecordStore.adj(i7)
-                        Me.Weeks7Label.Content = RecordStore.agk(i7)
+                        Me.Weeks7Label.Content = RecordStore.Chart3Weeks(i7)
                         If RecordStore.adh(i7) = BatchProcessor.AccountCodes(0) Then
                             Me.Border7.Visibility = Visibility.Visible
                         Else
@@ -380,11 +380,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i8)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i8))
                         Me.Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i8)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i8))
                         Me.Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i8)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i8))
-                        Me.GetStatusLabel20.Content = RecordStore.agi(i8)
-                        If RecordStore.agj(i8) = 0 Then
+                        Me.GetStatusLabel20.Content = RecordStore.Chart3Placing(i8)
+                        If RecordStore.Chart3PreviousPlacing(i8) = 0 Then
                             Me.GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel30.Content = RecordStore.agj(i8)
+                            Me.GetStatusLabel30.Content = RecordStore.Chart3PreviousPlacing(i8)
                         End If
                         If (RecordStore.adg(i8)).Length > 42 Then
                             Me.GetStatusLabel40.Content = (RecordStore.adg(i8)).Substring(0, 42)
@@ -398,7 +398,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels8Label.Content = RecordStore.adh(i8)
                         Me.Genre8Label.Content = RecordStore.adj(i8)
-                        Me.Weeks8Label.Content = RecordStore.agk(i8)
+                        Me.Weeks8Label.Content = RecordStore.Chart3Weeks(i8)
                         If RecordStore.adh(i8) = BatchProcessor.AccountCodes(0) Then
                             Me.Border8.Visibility = Visibility.Visible
                         Else
@@ -419,11 +419,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i9)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i9))
                         Me.Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i9)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i9))
                         Me.Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i9)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i9))
-                        Me.GetStatusLabel21.Content = RecordStore.agi(i9)
-                        If RecordStore.agj(i9) = 0 Then
+                        Me.GetStatusLabel21.Content = RecordStore.Chart3Placing(i9)
+                        If RecordStore.Chart3PreviousPlacing(i9) = 0 Then
                             Me.GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel31.Content = RecordStore.agj(i9)
+                            Me.GetStatusLabel31.Content = RecordStore.Chart3PreviousPlacing(i9)
                         End If
                         If (RecordStore.adg(i9)).Length > 42 Then
                             Me.GetStatusLabel41.Content = (RecordStore.adg(i9)).Substring(0, 42)
@@ -437,7 +437,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels9Label.Content = RecordStore.adh(i9)
                         Me.Genre9Label.Content = RecordStore.adj(i9)
-                        Me.Weeks9Label.Content = RecordStore.agk(i9)
+                        Me.Weeks9Label.Content = RecordStore.Chart3Weeks(i9)
                         If RecordStore.adh(i9) = BatchProcessor.AccountCodes(0) Then
                             Me.Border9.Visibility = Visibility.Visible
                         Else
@@ -463,11 +463,11 @@ Partial Public NotInheritable Class User_Charts
                         Me.Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i10)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i10))
                         Me.Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i10)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i10))
                         Me.Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i10)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i10))
-                        Me.GetStatusLabel22.Content = RecordStore.agi(i10)
-                        If RecordStore.agj(i10) = 0 Then
+                        Me.GetStatusLabel22.Content = RecordStore.Chart3Placing(i10)
+                        If RecordStore.Chart3PreviousPlacing(i10) = 0 Then
                             Me.GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                         Else
-                            Me.GetStatusLabel32.Content = RecordStore.agj(i10)
+                            Me.GetStatusLabel32.Content = RecordStore.Chart3PreviousPlacing(i10)
                         End If
                         If (RecordStore.adg(i10)).Length > 42 Then
                             Me.GetStatusLabel42.Content = (RecordStore.adg(i10)).Substring(0, 42)
@@ -483,7 +483,7 @@ Partial Public NotInheritable Class User_Charts
                         End If
                         Me.Labels10Label.Content = RecordStore.adh(i10)
                         Me.Genre10Label.Content = RecordStore.adj(i10)
-                        Me.Weeks10Label.Content = RecordStore.agk(i10)
+                        Me.Weeks10Label.Content = RecordStore.Chart3Weeks(i10)
                         If RecordStore.adh(i10) = BatchProcessor.AccountCodes(0) Then
                             Me.Border10.Visibility = Visibility.Visible
                         Else
