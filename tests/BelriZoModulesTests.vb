@@ -264,7 +264,7 @@ Public Class BelriZoModulesTests
         ' Seed 1 draws 6 off for 95, 4 on for 5, 2 off for 40 and 9 on for 5: 50 - 6 + 4 - 2 + 9.
         SeedRandom(1)
         RecordStore.zf(3) = "Owner Z" : RecordStore.aib(7) = "Owner Z" : RecordStore.aaa(3) = 50
-        RecordStore.akm(7) = 95 : RecordStore.aki(7) = 5 : RecordStore.akq(7) = 40 : RecordStore.aku(7) = 5
+        RecordStore.Chart5BestPlacing(7) = 95 : RecordStore.Chart6BestPlacing(7) = 5 : RecordStore.Chart7BestPlacing(7) = 40 : RecordStore.Chart8BestPlacing(7) = 5
 
         ScoreHelpers.ApplyScoreTotals(7, 2)
 

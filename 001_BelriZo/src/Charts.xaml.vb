@@ -35,12 +35,12 @@ Partial Public NotInheritable Class User_Charts
     End Property
     Private ReadOnly Property ttl As Integer()
         Get
-            Return RecordStore.akn
+            Return RecordStore.Chart5Placing
         End Get
     End Property
     Private ReadOnly Property drc As Integer()
         Get
-            Return RecordStore.ako
+            Return RecordStore.Chart5PreviousPlacing
         End Get
     End Property
     Private ReadOnly Property fse As String()
@@ -55,7 +55,7 @@ Partial Public NotInheritable Class User_Charts
     End Property
     Private ReadOnly Property pps As Integer()
         Get
-            Return RecordStore.akp
+            Return RecordStore.Chart5Weeks
         End Get
     End Property
 

@@ -342,22 +342,22 @@ Module RecordStore
     Public akf(2000) As Long
     Public akg(2000) As Boolean
     Public akh(2000) As Integer
-    Public aki(2000) As Integer
-    Public akj(2000) As Integer
-    Public akk(2000) As Integer
-    Public akl(2000) As Integer
-    Public akm(2000) As Integer
-    Public akn(2000) As Integer
-    Public ako(2000) As Integer
-    Public akp(2000) As Integer
-    Public akq(2000) As Integer
-    Public akr(2000) As Integer
-    Public aks(2000) As Integer
-    Public akt(2000) As Integer
-    Public aku(2000) As Integer
-    Public akv(2000) As Integer
-    Public akw(2000) As Integer
-    Public akx(2000) As Integer
+    Public Chart6BestPlacing(2000) As Integer
+    Public Chart6Placing(2000) As Integer
+    Public Chart6PreviousPlacing(2000) As Integer
+    Public Chart6Weeks(2000) As Integer
+    Public Chart5BestPlacing(2000) As Integer
+    Public Chart5Placing(2000) As Integer
+    Public Chart5PreviousPlacing(2000) As Integer
+    Public Chart5Weeks(2000) As Integer
+    Public Chart7BestPlacing(2000) As Integer
+    Public Chart7Placing(2000) As Integer
+    Public Chart7PreviousPlacing(2000) As Integer
+    Public Chart7Weeks(2000) As Integer
+    Public Chart8BestPlacing(2000) As Integer
+    Public Chart8Placing(2000) As Integer
+    Public Chart8PreviousPlacing(2000) As Integer
+    Public Chart8Weeks(2000) As Integer
     Public aky(2000) As Long
     Public akz(2000) As Long
     Public ala(2000) As Long
@@ -857,7 +857,7 @@ Module RecordStore
     Public ChargeOwners(250) As String
     Public Charisma(2000) As Integer
     Public ChartSales As Long() = afh
-    Public ChartWeeks As Integer() = akx
+    Public ChartWeeks As Integer() = Chart8Weeks
     Public CheckTab As Boolean
     Public ChildListingBYMO(1000) As String
     Public ChildListingPP(2000) As String
@@ -1794,7 +1794,7 @@ Module RecordStore
     Public PBusinessOwner(1500) As String
     Public PBusinessTakeMats(1500) As Object
     Public PeakPositions(2000) As Integer
-    Public Peaks As Integer() = akv
+    Public Peaks As Integer() = Chart8Placing
     Public PendingAction As String
     Public PendingActionDone As Boolean
     Public PendingFlag As Boolean
@@ -1917,7 +1917,7 @@ Module RecordStore
     Public PresidentReceives(500) As Long
     Public PresidentTax(500) As Double
     Public PreviousLabel(2000) As String
-    Public PreviousPositions As Integer() = akk
+    Public PreviousPositions As Integer() = Chart6PreviousPlacing
     Public PreviousSalary(2000) As Integer
     Public PreviousSales As Long() = afs
     Public Price(2000) As Integer
@@ -2510,12 +2510,12 @@ Module RecordStore
     Public SongProductionLevels(2000) As Double
     Public SongRangeEnd As Long() = ake
     Public SongRangeStart As Long() = aka
-    Public SongRatings As Integer() = akr
+    Public SongRatings As Integer() = Chart7Placing
     Public SongSales As Long() = ajs
     Public SongSecondStats(500) As Long
     Public SongSpeeds(500) As Object
     Public SongTitles(2000) As String
-    Public SongWeeks As Integer() = akt
+    Public SongWeeks As Integer() = Chart7Weeks
     Public Source(2000) As String
     Public SpecialRateA As Double
     Public SpecialRateB As Double
@@ -2900,7 +2900,7 @@ Module RecordStore
     Public Weekly_oProduceAlbum(2000) As String
     Public Weekly_pProduceAlbum(2000) As Boolean
     Public Weekly_sProduceAlbum(2000) As String
-    Public Weeks As Integer() = akl
+    Public Weeks As Integer() = Chart6Weeks
     Public WeeksOnChart(2000) As String
     Public wf(3000) As Date
     Public wg(3000) As Boolean

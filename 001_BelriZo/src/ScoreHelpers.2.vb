@@ -1669,22 +1669,22 @@ Partial Module ScoreHelpers
                 RecordStore.akf(c) = 0L
                 RecordStore.akg(c) = False
                 RecordStore.akh(c) = 0
-                RecordStore.aki(c) = 0
-                RecordStore.akj(c) = 0
-                RecordStore.akk(c) = 0
-                RecordStore.akl(c) = 0
-                RecordStore.akm(c) = 0
-                RecordStore.akn(c) = 0
-                RecordStore.ako(c) = 0
-                RecordStore.akp(c) = 0
-                RecordStore.akq(c) = 0
-                RecordStore.akr(c) = 0
-                RecordStore.aks(c) = 0
-                RecordStore.akt(c) = 0
-                RecordStore.aku(c) = 0
-                RecordStore.akv(c) = 0
-                RecordStore.akw(c) = 0
-                RecordStore.akx(c) = 0
+                RecordStore.Chart6BestPlacing(c) = 0
+                RecordStore.Chart6Placing(c) = 0
+                RecordStore.Chart6PreviousPlacing(c) = 0
+                RecordStore.Chart6Weeks(c) = 0
+                RecordStore.Chart5BestPlacing(c) = 0
+                RecordStore.Chart5Placing(c) = 0
+                RecordStore.Chart5PreviousPlacing(c) = 0
+                RecordStore.Chart5Weeks(c) = 0
+                RecordStore.Chart7BestPlacing(c) = 0
+                RecordStore.Chart7Placing(c) = 0
+                RecordStore.Chart7PreviousPlacing(c) = 0
+                RecordStore.Chart7Weeks(c) = 0
+                RecordStore.Chart8BestPlacing(c) = 0
+                RecordStore.Chart8Placing(c) = 0
+                RecordStore.Chart8PreviousPlacing(c) = 0
+                RecordStore.Chart8Weeks(c) = 0
                 RecordStore.aky(c) = 0L
                 RecordStore.akz(c) = 0L
                 RecordStore.ala(c) = 0L
@@ -3130,7 +3130,7 @@ Partial Module ScoreHelpers
     ''' <summary>
     ''' Moves the score that AdjustScore keeps for the owner of row vx_Row, once for each of four
     ''' ratings of that row. Mode 1 reads the owner from adl(vx_Row) and the ratings Chart1BestPlacing, Chart2BestPlacing, Chart3BestPlacing
-    ''' and Chart4BestPlacing. Mode 2 reads the owner from aib(vx_Row) and the ratings akm, aki, akq and aku.
+    ''' and Chart4BestPlacing. Mode 2 reads the owner from aib(vx_Row) and the ratings Chart5BestPlacing, Chart6BestPlacing, Chart7BestPlacing and Chart8BestPlacing.
     ''' vx_Row is a Long, but every use converts it with CInt, so it must fit in Integer.
     ''' </summary>
     Sub ApplyScoreTotals(ByVal vx_Row As Long, ByVal vx_Mode As Integer)
@@ -3277,86 +3277,86 @@ Partial Module ScoreHelpers
                 ' Mode 2 uses wider point ranges: 90..100 gives 5..10, 70..89 gives 3..6, 50..69
                 ' gives 1..4, 30..49 gives 1..3, 20..29 gives 3..6, 11..19 gives 4..8, and 10 or
                 ' below gives 4..10.
-                If RecordStore.akm(CInt(vx_Row)) <= 100 And RecordStore.akm(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart5BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart5BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 10))
                     vx_Decrease = True
-                ElseIf RecordStore.akm(CInt(vx_Row)) <= 89 And RecordStore.akm(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart5BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart5BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 6))
                     vx_Decrease = True
-                ElseIf RecordStore.akm(CInt(vx_Row)) <= 79 And RecordStore.akm(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart5BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart5BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 4))
                     vx_Decrease = True
-                ElseIf RecordStore.akm(CInt(vx_Row)) <= 49 And RecordStore.akm(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart5BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart5BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.akm(CInt(vx_Row)) <= 29 And RecordStore.akm(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart5BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart5BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.akm(CInt(vx_Row)) <= 19 And RecordStore.akm(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart5BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart5BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(4, 8))
-                ElseIf RecordStore.akm(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart5BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 10))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
                 vx_Decrease = False
-                If RecordStore.aki(CInt(vx_Row)) <= 100 And RecordStore.aki(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart6BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart6BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 10))
                     vx_Decrease = True
-                ElseIf RecordStore.aki(CInt(vx_Row)) <= 89 And RecordStore.aki(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart6BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart6BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 6))
                     vx_Decrease = True
-                ElseIf RecordStore.aki(CInt(vx_Row)) <= 79 And RecordStore.aki(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart6BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart6BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 4))
                     vx_Decrease = True
-                ElseIf RecordStore.aki(CInt(vx_Row)) <= 49 And RecordStore.aki(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart6BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart6BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.aki(CInt(vx_Row)) <= 29 And RecordStore.aki(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart6BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart6BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.aki(CInt(vx_Row)) <= 19 And RecordStore.aki(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart6BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart6BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(4, 8))
-                ElseIf RecordStore.aki(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart6BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 10))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
                 vx_Decrease = False
-                If RecordStore.akq(CInt(vx_Row)) <= 100 And RecordStore.akq(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart7BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart7BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 10))
                     vx_Decrease = True
-                ElseIf RecordStore.akq(CInt(vx_Row)) <= 89 And RecordStore.akq(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart7BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart7BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 6))
                     vx_Decrease = True
-                ElseIf RecordStore.akq(CInt(vx_Row)) <= 79 And RecordStore.akq(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart7BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart7BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 4))
                     vx_Decrease = True
-                ElseIf RecordStore.akq(CInt(vx_Row)) <= 49 And RecordStore.akq(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart7BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart7BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.akq(CInt(vx_Row)) <= 29 And RecordStore.akq(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart7BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart7BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.akq(CInt(vx_Row)) <= 19 And RecordStore.akq(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart7BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart7BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(4, 8))
-                ElseIf RecordStore.akq(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart7BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 10))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)
                 vx_Decrease = False
-                If RecordStore.aku(CInt(vx_Row)) <= 100 And RecordStore.aku(CInt(vx_Row)) >= 90 Then
+                If RecordStore.Chart8BestPlacing(CInt(vx_Row)) <= 100 And RecordStore.Chart8BestPlacing(CInt(vx_Row)) >= 90 Then
                     vx_Points = CInt(RandomBetween(5, 10))
                     vx_Decrease = True
-                ElseIf RecordStore.aku(CInt(vx_Row)) <= 89 And RecordStore.aku(CInt(vx_Row)) >= 70 Then
+                ElseIf RecordStore.Chart8BestPlacing(CInt(vx_Row)) <= 89 And RecordStore.Chart8BestPlacing(CInt(vx_Row)) >= 70 Then
                     vx_Points = CInt(RandomBetween(3, 6))
                     vx_Decrease = True
-                ElseIf RecordStore.aku(CInt(vx_Row)) <= 79 And RecordStore.aku(CInt(vx_Row)) >= 50 Then
+                ElseIf RecordStore.Chart8BestPlacing(CInt(vx_Row)) <= 79 And RecordStore.Chart8BestPlacing(CInt(vx_Row)) >= 50 Then
                     vx_Points = CInt(RandomBetween(1, 4))
                     vx_Decrease = True
-                ElseIf RecordStore.aku(CInt(vx_Row)) <= 49 And RecordStore.aku(CInt(vx_Row)) >= 30 Then
+                ElseIf RecordStore.Chart8BestPlacing(CInt(vx_Row)) <= 49 And RecordStore.Chart8BestPlacing(CInt(vx_Row)) >= 30 Then
                     vx_Points = CInt(RandomBetween(1, 3))
                     vx_Decrease = True
-                ElseIf RecordStore.aku(CInt(vx_Row)) <= 29 And RecordStore.aku(CInt(vx_Row)) >= 20 Then
+                ElseIf RecordStore.Chart8BestPlacing(CInt(vx_Row)) <= 29 And RecordStore.Chart8BestPlacing(CInt(vx_Row)) >= 20 Then
                     vx_Points = CInt(RandomBetween(3, 6))
-                ElseIf RecordStore.aku(CInt(vx_Row)) <= 19 And RecordStore.aku(CInt(vx_Row)) >= 11 Then
+                ElseIf RecordStore.Chart8BestPlacing(CInt(vx_Row)) <= 19 And RecordStore.Chart8BestPlacing(CInt(vx_Row)) >= 11 Then
                     vx_Points = CInt(RandomBetween(4, 8))
-                ElseIf RecordStore.aku(CInt(vx_Row)) <= 10 Then
+                ElseIf RecordStore.Chart8BestPlacing(CInt(vx_Row)) <= 10 Then
                     vx_Points = CInt(RandomBetween(4, 10))
                 End If
                 AdjustScore(vx_Kind, vx_Index, vx_Points, vx_Decrease)

@@ -198,9 +198,9 @@ Partial Module TurnProcessor
                                 kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340776))
                                 kolAvto = tbKolRealProdazh
-                                ' All four kinds in this function pass akp(i) to the bonus,
+                                ' All four kinds in this function pass Chart5Weeks(i) to the bonus,
                                 ' whereas WithdrawFromPool uses a separate field per kind.
-                                ApplySecondaryBonusPayout(i, RecordStore.akp(i), tbKolRealProdazh2, StringDecoder.GetString(1203340776))
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340776))
                                 Return kolAvto
                             End If
                         End If
@@ -224,7 +224,7 @@ Partial Module TurnProcessor
                                 kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340676))
                                 kolAvto = tbKolRealProdazh
-                                ApplySecondaryBonusPayout(i, RecordStore.akp(i), tbKolRealProdazh2, StringDecoder.GetString(1203340676))
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340676))
                                 Return kolAvto
                             End If
                         End If
@@ -247,7 +247,7 @@ Partial Module TurnProcessor
                                 kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340685))
                                 kolAvto = tbKolRealProdazh
-                                ApplySecondaryBonusPayout(i, RecordStore.akp(i), tbKolRealProdazh2, StringDecoder.GetString(1203340685))
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340685))
                                 Return kolAvto
                             End If
                         End If
@@ -270,7 +270,7 @@ Partial Module TurnProcessor
                                 kolAvto3 = tbKolRealProdazh
                                 DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340690))
                                 kolAvto = tbKolRealProdazh
-                                ApplySecondaryBonusPayout(i, RecordStore.akp(i), tbKolRealProdazh2, StringDecoder.GetString(1203340690))
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340690))
                                 Return kolAvto
                             End If
                         End If

@@ -419,7 +419,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' ajq ranking, keyed on ahn & aib. aki, akj and akk hold the best, current and
+                ' ajq ranking, keyed on ahn & aib. Chart6BestPlacing, Chart6Placing and Chart6PreviousPlacing hold the best, current and
                 ' previous placing by the same rules as Chart2BestPlacing, Chart2Placing and Chart2PreviousPlacing.
                 For rankIndex = 0 To ajqCount - 1
                     position = rankIndex
@@ -428,10 +428,10 @@ Partial Module TurnProcessor
                             If RecordStore.ajq(recordIndex) = ajqValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajqKeys(rankIndex) Then
                                 If position = 0 Then
                                     ' The board counters below (wr and wt on ta slots, aby and aca
-                                    ' on tb slots) are raised only when aki is not already 1, so
+                                    ' on tb slots) are raised only when Chart6BestPlacing is not already 1, so
                                     ' holding first place again is counted once.
-                                    If RecordStore.aki(recordIndex) = 0 Or RecordStore.aki(recordIndex) > 1 Then
-                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.aki(recordIndex) <> 1 Then
+                                    If RecordStore.Chart6BestPlacing(recordIndex) = 0 Or RecordStore.Chart6BestPlacing(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart6BestPlacing(recordIndex) <> 1 Then
                                             SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276400), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.ajq(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203276315), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203276341) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203340972), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
@@ -454,19 +454,19 @@ Partial Module TurnProcessor
                                             End If
                                         Next
                                     End If
-                                    ' aki is set to 1 only after the counters, so the check above
+                                    ' Chart6BestPlacing is set to 1 only after the counters, so the check above
                                     ' sees the value from before this run.
-                                    RecordStore.aki(recordIndex) = 1
-                                ElseIf RecordStore.aki(recordIndex) = 0 Then
+                                    RecordStore.Chart6BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart6BestPlacing(recordIndex) = 0 Then
                                     ' Same first-placing rule as Chart2BestPlacing.
-                                    RecordStore.aki(recordIndex) = position + 1
-                                ElseIf RecordStore.akj(recordIndex) < RecordStore.aki(recordIndex) Then
-                                    RecordStore.aki(recordIndex) = RecordStore.akj(recordIndex)
+                                    RecordStore.Chart6BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart6Placing(recordIndex) < RecordStore.Chart6BestPlacing(recordIndex) Then
+                                    RecordStore.Chart6BestPlacing(recordIndex) = RecordStore.Chart6Placing(recordIndex)
                                 End If
-                                ' Same order rule as Chart2PreviousPlacing and Chart2Placing: the old akj is saved before it
+                                ' Same order rule as Chart2PreviousPlacing and Chart2Placing: the old Chart6Placing is saved before it
                                 ' is overwritten.
-                                RecordStore.akk(recordIndex) = RecordStore.akj(recordIndex)
-                                RecordStore.akj(recordIndex) = position + 1
+                                RecordStore.Chart6PreviousPlacing(recordIndex) = RecordStore.Chart6Placing(recordIndex)
+                                RecordStore.Chart6Placing(recordIndex) = position + 1
                                 ' Step 300000 on ajy + akc, and ald starts at 1 on first crossing.
                                 ' Example: 700000 gives 2.33, level 2, stored as 1 this run and
                                 ' raised to 2 on a later run.
@@ -1253,7 +1253,7 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' ajr ranking; akm, akn and ako hold the best, current and previous placing. The
+                ' ajr ranking; Chart5BestPlacing, Chart5Placing and Chart5PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 1000000 (alb) and 500000 (alc) on ajz + akd, and both flags start at
                 ' 1.
                 For rankIndex = 0 To ajrCount - 1
@@ -1262,9 +1262,9 @@ Partial Module TurnProcessor
                         For recordIndex = 0 To 2000
                             If RecordStore.ajr(recordIndex) = ajrValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajrKeys(rankIndex) Then
                                 If position = 0 Then
-                                    ' Board counters are raised only when akm is not already 1.
-                                    If RecordStore.akm(recordIndex) = 0 Or RecordStore.akm(recordIndex) > 1 Then
-                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.akm(recordIndex) <> 1 Then
+                                    ' Board counters are raised only when Chart5BestPlacing is not already 1.
+                                    If RecordStore.Chart5BestPlacing(recordIndex) = 0 Or RecordStore.Chart5BestPlacing(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart5BestPlacing(recordIndex) <> 1 Then
                                             SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280003), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.ajr(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203280054), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203279936) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203341031), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
@@ -1287,17 +1287,17 @@ Partial Module TurnProcessor
                                             End If
                                         Next
                                     End If
-                                    ' akm is set after the counters so the guard above sees the
+                                    ' Chart5BestPlacing is set after the counters so the guard above sees the
                                     ' value from before this run.
-                                    RecordStore.akm(recordIndex) = 1
-                                ElseIf RecordStore.akm(recordIndex) = 0 Then
-                                    RecordStore.akm(recordIndex) = position + 1
-                                ElseIf RecordStore.akn(recordIndex) < RecordStore.akm(recordIndex) Then
-                                    RecordStore.akm(recordIndex) = RecordStore.akn(recordIndex)
+                                    RecordStore.Chart5BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart5BestPlacing(recordIndex) = 0 Then
+                                    RecordStore.Chart5BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart5Placing(recordIndex) < RecordStore.Chart5BestPlacing(recordIndex) Then
+                                    RecordStore.Chart5BestPlacing(recordIndex) = RecordStore.Chart5Placing(recordIndex)
                                 End If
-                                ' akn must be saved into ako before it takes the current placing.
-                                RecordStore.ako(recordIndex) = RecordStore.akn(recordIndex)
-                                RecordStore.akn(recordIndex) = position + 1
+                                ' Chart5Placing must be saved into Chart5PreviousPlacing before it takes the current placing.
+                                RecordStore.Chart5PreviousPlacing(recordIndex) = RecordStore.Chart5Placing(recordIndex)
+                                RecordStore.Chart5Placing(recordIndex) = position + 1
                                 ' Example: 2300000 gives 2.3, level 2, stored as 1 on first
                                 ' crossing.
                                 level = CInt(Math.Floor((RecordStore.ajz(recordIndex) + RecordStore.akd(recordIndex)) / 1000000))
@@ -1453,7 +1453,7 @@ Partial Module TurnProcessor
                 Array.Clear(afiKeys, afiKeys.GetLowerBound(0), afiKeys.Length)
                 Array.Clear(ajrValues, ajrValues.GetLowerBound(0), ajrValues.Length)
                 Array.Clear(ajrKeys, ajrKeys.GetLowerBound(0), ajrKeys.Length)
-                ' ajs ranking; akq, akr and aks hold the best, current and previous placing. The
+                ' ajs ranking; Chart7BestPlacing, Chart7Placing and Chart7PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 500000 (alf) and 100000 (alg) on aka + ake, and both flags start at 1.
                 For rankIndex = 0 To ajsCount - 1
                     position = rankIndex
@@ -1461,9 +1461,9 @@ Partial Module TurnProcessor
                         For recordIndex = 0 To 2000
                             If RecordStore.ajs(recordIndex) = ajsValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajsKeys(rankIndex) Then
                                 If position = 0 Then
-                                    ' Board counters are raised only when akq is not already 1.
-                                    If RecordStore.akq(recordIndex) = 0 Or RecordStore.akq(recordIndex) > 1 Then
-                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.akq(recordIndex) <> 1 Then
+                                    ' Board counters are raised only when Chart7BestPlacing is not already 1.
+                                    If RecordStore.Chart7BestPlacing(recordIndex) = 0 Or RecordStore.Chart7BestPlacing(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart7BestPlacing(recordIndex) <> 1 Then
                                             SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280292), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.ajs(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203280203), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203280225) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203341052), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
@@ -1486,15 +1486,15 @@ Partial Module TurnProcessor
                                             End If
                                         Next
                                     End If
-                                    RecordStore.akq(recordIndex) = 1
-                                ElseIf RecordStore.akq(recordIndex) = 0 Then
-                                    RecordStore.akq(recordIndex) = position + 1
-                                ElseIf RecordStore.akr(recordIndex) < RecordStore.akq(recordIndex) Then
-                                    RecordStore.akq(recordIndex) = RecordStore.akr(recordIndex)
+                                    RecordStore.Chart7BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart7BestPlacing(recordIndex) = 0 Then
+                                    RecordStore.Chart7BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart7Placing(recordIndex) < RecordStore.Chart7BestPlacing(recordIndex) Then
+                                    RecordStore.Chart7BestPlacing(recordIndex) = RecordStore.Chart7Placing(recordIndex)
                                 End If
-                                ' akr must be saved into aks before it takes the current placing.
-                                RecordStore.aks(recordIndex) = RecordStore.akr(recordIndex)
-                                RecordStore.akr(recordIndex) = position + 1
+                                ' Chart7Placing must be saved into Chart7PreviousPlacing before it takes the current placing.
+                                RecordStore.Chart7PreviousPlacing(recordIndex) = RecordStore.Chart7Placing(recordIndex)
+                                RecordStore.Chart7Placing(recordIndex) = position + 1
                                 ' Example: 1100000 gives 2.2, level 2, stored as 1 on first
                                 ' crossing.
                                 level = CInt(Math.Floor((RecordStore.aka(recordIndex) + RecordStore.ake(recordIndex)) / 500000))
@@ -1645,7 +1645,7 @@ Partial Module TurnProcessor
                 Array.Clear(afjKeys, afjKeys.GetLowerBound(0), afjKeys.Length)
                 Array.Clear(ajsValues, ajsValues.GetLowerBound(0), ajsValues.Length)
                 Array.Clear(ajsKeys, ajsKeys.GetLowerBound(0), ajsKeys.Length)
-                ' ajt ranking; aku, akv and akw hold the best, current and previous placing. The
+                ' ajt ranking; Chart8BestPlacing, Chart8Placing and Chart8PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 500000 (alh) and 100000 (ali) on akb + akf, and both flags start at 1.
                 For rankIndex = 0 To ajtCount - 1
                     position = rankIndex
@@ -1653,9 +1653,9 @@ Partial Module TurnProcessor
                         For recordIndex = 0 To 2000
                             If RecordStore.ajt(recordIndex) = ajtValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajtKeys(rankIndex) Then
                                 If position = 0 Then
-                                    ' Board counters are raised only when aku is not already 1.
-                                    If RecordStore.aku(recordIndex) = 0 Or RecordStore.aku(recordIndex) > 1 Then
-                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.aku(recordIndex) <> 1 Then
+                                    ' Board counters are raised only when Chart8BestPlacing is not already 1.
+                                    If RecordStore.Chart8BestPlacing(recordIndex) = 0 Or RecordStore.Chart8BestPlacing(recordIndex) > 1 Then
+                                        If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart8BestPlacing(recordIndex) <> 1 Then
                                             SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280629), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.ajt(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203280539), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203280567) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203340949), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
@@ -1678,15 +1678,15 @@ Partial Module TurnProcessor
                                             End If
                                         Next
                                     End If
-                                    RecordStore.aku(recordIndex) = 1
-                                ElseIf RecordStore.aku(recordIndex) = 0 Then
-                                    RecordStore.aku(recordIndex) = position + 1
-                                ElseIf RecordStore.akv(recordIndex) < RecordStore.aku(recordIndex) Then
-                                    RecordStore.aku(recordIndex) = RecordStore.akv(recordIndex)
+                                    RecordStore.Chart8BestPlacing(recordIndex) = 1
+                                ElseIf RecordStore.Chart8BestPlacing(recordIndex) = 0 Then
+                                    RecordStore.Chart8BestPlacing(recordIndex) = position + 1
+                                ElseIf RecordStore.Chart8Placing(recordIndex) < RecordStore.Chart8BestPlacing(recordIndex) Then
+                                    RecordStore.Chart8BestPlacing(recordIndex) = RecordStore.Chart8Placing(recordIndex)
                                 End If
-                                ' akv must be saved into akw before it takes the current placing.
-                                RecordStore.akw(recordIndex) = RecordStore.akv(recordIndex)
-                                RecordStore.akv(recordIndex) = position + 1
+                                ' Chart8Placing must be saved into Chart8PreviousPlacing before it takes the current placing.
+                                RecordStore.Chart8PreviousPlacing(recordIndex) = RecordStore.Chart8Placing(recordIndex)
+                                RecordStore.Chart8Placing(recordIndex) = position + 1
                                 ' Example: 750000 gives 1.5, level 1, stored as 1.
                                 level = CInt(Math.Floor((RecordStore.akb(recordIndex) + RecordStore.akf(recordIndex)) / 500000))
                                 If level > 0 And RecordStore.alh(recordIndex) = 0 Then

@@ -35,7 +35,7 @@ Partial Public Class User_Charts
         Dim albumGenres(62000) As String
 
         ' The four album stat arrays take the same columns that charts 5 to 8 show as weeks, in
-        ' order: akp, akl, akt and akx.
+        ' order: Chart5Weeks, Chart6Weeks, Chart7Weeks and Chart8Weeks.
         Dim albumStat1(62000) As Integer
         Dim albumStat2(62000) As Integer
         Dim albumStat3(62000) As Integer
@@ -122,10 +122,10 @@ Partial Public Class User_Charts
                             albumSales(slotIndex) = RecordStore.ala(itemIndex)
                             albumLabels(slotIndex) = RecordStore.aho(itemIndex)
                             albumGenres(slotIndex) = RecordStore.ahz(itemIndex)
-                            albumStat1(slotIndex) = RecordStore.akp(itemIndex)
-                            albumStat2(slotIndex) = RecordStore.akl(itemIndex)
-                            albumStat3(slotIndex) = RecordStore.akt(itemIndex)
-                            albumStat4(slotIndex) = RecordStore.akx(itemIndex)
+                            albumStat1(slotIndex) = RecordStore.Chart5Weeks(itemIndex)
+                            albumStat2(slotIndex) = RecordStore.Chart6Weeks(itemIndex)
+                            albumStat3(slotIndex) = RecordStore.Chart7Weeks(itemIndex)
+                            albumStat4(slotIndex) = RecordStore.Chart8Weeks(itemIndex)
                             Exit For
                         End If
                     Next
@@ -1989,8 +1989,8 @@ Partial Public Class User_Charts
 
                 ' Chart 5 reads the columns the album arrays are filled from. It ranks on ajr,
                 ' matched against _secondValues and _secondKeys, with ahn joined to aib as the
-                ' key. It shows ajz to akd as the range, akn and ako in the first two columns, aho
-                ' as label, ahz as genre, and akp as weeks, the column copied into albumStat1.
+                ' key. It shows ajz to akd as the range, Chart5Placing and Chart5PreviousPlacing in the first two columns, aho
+                ' as label, ahz as genre, and Chart5Weeks as weeks, the column copied into albumStat1.
                 Case 5
                     ClearChartRows()
 
@@ -2034,13 +2034,13 @@ Partial Public Class User_Charts
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel13.Content = RecordStore.akn(row)
+                            GetStatusLabel13.Content = RecordStore.Chart5Placing(row)
 
-                            ' A zero in ako is shown as the fixed text.
-                            If RecordStore.ako(row) = 0 Then
+                            ' A zero in Chart5PreviousPlacing is shown as the fixed text.
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.ako(row)
+                                GetStatusLabel23.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             ' Artist and title come from ahn and aib here, with the same
@@ -2058,8 +2058,8 @@ Partial Public Class User_Charts
                             ' aho is the album label column and is shown whole.
                             Labels1Label.Content = RecordStore.aho(row)
                             Genre1Label.Content = RecordStore.ahz(row)
-                            ' akp is the column copied into albumStat1 above.
-                            Weeks1Label.Content = RecordStore.akp(row)
+                            ' Chart5Weeks is the column copied into albumStat1 above.
+                            Weeks1Label.Content = RecordStore.Chart5Weeks(row)
                             ' The marker compares aho with AccountCodes(0). The Else branch clears
                             ' a marker left from the previous page.
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
@@ -2079,12 +2079,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel14.Content = RecordStore.akn(row)
+                            GetStatusLabel14.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.ako(row)
+                                GetStatusLabel24.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2099,7 +2099,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.aho(row)
                             Genre2Label.Content = RecordStore.ahz(row)
-                            Weeks2Label.Content = RecordStore.akp(row)
+                            Weeks2Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -2117,12 +2117,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel15.Content = RecordStore.akn(row)
+                            GetStatusLabel15.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.ako(row)
+                                GetStatusLabel25.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2137,7 +2137,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.aho(row)
                             Genre3Label.Content = RecordStore.ahz(row)
-                            Weeks3Label.Content = RecordStore.akp(row)
+                            Weeks3Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -2155,12 +2155,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel16.Content = RecordStore.akn(row)
+                            GetStatusLabel16.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.ako(row)
+                                GetStatusLabel26.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2175,7 +2175,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.aho(row)
                             Genre4Label.Content = RecordStore.ahz(row)
-                            Weeks4Label.Content = RecordStore.akp(row)
+                            Weeks4Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -2193,12 +2193,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel17.Content = RecordStore.akn(row)
+                            GetStatusLabel17.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.ako(row)
+                                GetStatusLabel27.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2213,7 +2213,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.aho(row)
                             Genre5Label.Content = RecordStore.ahz(row)
-                            Weeks5Label.Content = RecordStore.akp(row)
+                            Weeks5Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -2231,12 +2231,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel18.Content = RecordStore.akn(row)
+                            GetStatusLabel18.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.ako(row)
+                                GetStatusLabel28.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2251,7 +2251,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.aho(row)
                             Genre6Label.Content = RecordStore.ahz(row)
-                            Weeks6Label.Content = RecordStore.akp(row)
+                            Weeks6Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -2269,12 +2269,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel19.Content = RecordStore.akn(row)
+                            GetStatusLabel19.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.ako(row)
+                                GetStatusLabel29.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2289,7 +2289,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.aho(row)
                             Genre7Label.Content = RecordStore.ahz(row)
-                            Weeks7Label.Content = RecordStore.akp(row)
+                            Weeks7Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -2307,12 +2307,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel20.Content = RecordStore.akn(row)
+                            GetStatusLabel20.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.ako(row)
+                                GetStatusLabel30.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2327,7 +2327,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.aho(row)
                             Genre8Label.Content = RecordStore.ahz(row)
-                            Weeks8Label.Content = RecordStore.akp(row)
+                            Weeks8Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -2345,12 +2345,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel21.Content = RecordStore.akn(row)
+                            GetStatusLabel21.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.ako(row)
+                                GetStatusLabel31.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2365,7 +2365,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.aho(row)
                             Genre9Label.Content = RecordStore.ahz(row)
-                            Weeks9Label.Content = RecordStore.akp(row)
+                            Weeks9Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -2385,12 +2385,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            GetStatusLabel22.Content = RecordStore.akn(row)
+                            GetStatusLabel22.Content = RecordStore.Chart5Placing(row)
 
-                            If RecordStore.ako(row) = 0 Then
+                            If RecordStore.Chart5PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.ako(row)
+                                GetStatusLabel32.Content = RecordStore.Chart5PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2405,7 +2405,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.aho(row)
                             Genre10Label.Content = RecordStore.ahz(row)
-                            Weeks10Label.Content = RecordStore.akp(row)
+                            Weeks10Label.Content = RecordStore.Chart5Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
@@ -2417,8 +2417,8 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 6 ranks on ajq, matched against _fourthValues and _fourthKeys, using the
-                ' album-side columns. It shows ajy to akc as the range, akj and akk in the first
-                ' two columns, and akl as weeks, the column copied into albumStat2.
+                ' album-side columns. It shows ajy to akc as the range, Chart6Placing and Chart6PreviousPlacing in the first
+                ' two columns, and Chart6Weeks as weeks, the column copied into albumStat2.
                 Case 6
                     ClearChartRows()
 
@@ -2460,13 +2460,13 @@ Partial Public Class User_Charts
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel13.Content = RecordStore.akj(row)
+                            GetStatusLabel13.Content = RecordStore.Chart6Placing(row)
 
-                            ' A zero in akk is shown as the fixed text.
-                            If RecordStore.akk(row) = 0 Then
+                            ' A zero in Chart6PreviousPlacing is shown as the fixed text.
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.akk(row)
+                                GetStatusLabel23.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2481,8 +2481,8 @@ Partial Public Class User_Charts
                             End If
                             Labels1Label.Content = RecordStore.aho(row)
                             Genre1Label.Content = RecordStore.ahz(row)
-                            ' akl is the column copied into albumStat2 above.
-                            Weeks1Label.Content = RecordStore.akl(row)
+                            ' Chart6Weeks is the column copied into albumStat2 above.
+                            Weeks1Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
@@ -2500,12 +2500,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel14.Content = RecordStore.akj(row)
+                            GetStatusLabel14.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.akk(row)
+                                GetStatusLabel24.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2520,7 +2520,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.aho(row)
                             Genre2Label.Content = RecordStore.ahz(row)
-                            Weeks2Label.Content = RecordStore.akl(row)
+                            Weeks2Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -2538,12 +2538,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel15.Content = RecordStore.akj(row)
+                            GetStatusLabel15.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.akk(row)
+                                GetStatusLabel25.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2558,7 +2558,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.aho(row)
                             Genre3Label.Content = RecordStore.ahz(row)
-                            Weeks3Label.Content = RecordStore.akl(row)
+                            Weeks3Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -2576,12 +2576,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel16.Content = RecordStore.akj(row)
+                            GetStatusLabel16.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.akk(row)
+                                GetStatusLabel26.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2596,7 +2596,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.aho(row)
                             Genre4Label.Content = RecordStore.ahz(row)
-                            Weeks4Label.Content = RecordStore.akl(row)
+                            Weeks4Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -2614,12 +2614,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel17.Content = RecordStore.akj(row)
+                            GetStatusLabel17.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.akk(row)
+                                GetStatusLabel27.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2634,7 +2634,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.aho(row)
                             Genre5Label.Content = RecordStore.ahz(row)
-                            Weeks5Label.Content = RecordStore.akl(row)
+                            Weeks5Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -2652,12 +2652,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel18.Content = RecordStore.akj(row)
+                            GetStatusLabel18.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.akk(row)
+                                GetStatusLabel28.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2672,7 +2672,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.aho(row)
                             Genre6Label.Content = RecordStore.ahz(row)
-                            Weeks6Label.Content = RecordStore.akl(row)
+                            Weeks6Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -2690,12 +2690,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel19.Content = RecordStore.akj(row)
+                            GetStatusLabel19.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.akk(row)
+                                GetStatusLabel29.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2710,7 +2710,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.aho(row)
                             Genre7Label.Content = RecordStore.ahz(row)
-                            Weeks7Label.Content = RecordStore.akl(row)
+                            Weeks7Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -2728,12 +2728,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel20.Content = RecordStore.akj(row)
+                            GetStatusLabel20.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.akk(row)
+                                GetStatusLabel30.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2748,7 +2748,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.aho(row)
                             Genre8Label.Content = RecordStore.ahz(row)
-                            Weeks8Label.Content = RecordStore.akl(row)
+                            Weeks8Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -2766,12 +2766,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel21.Content = RecordStore.akj(row)
+                            GetStatusLabel21.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.akk(row)
+                                GetStatusLabel31.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2786,7 +2786,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.aho(row)
                             Genre9Label.Content = RecordStore.ahz(row)
-                            Weeks9Label.Content = RecordStore.akl(row)
+                            Weeks9Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -2806,12 +2806,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            GetStatusLabel22.Content = RecordStore.akj(row)
+                            GetStatusLabel22.Content = RecordStore.Chart6Placing(row)
 
-                            If RecordStore.akk(row) = 0 Then
+                            If RecordStore.Chart6PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.akk(row)
+                                GetStatusLabel32.Content = RecordStore.Chart6PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2826,7 +2826,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.aho(row)
                             Genre10Label.Content = RecordStore.ahz(row)
-                            Weeks10Label.Content = RecordStore.akl(row)
+                            Weeks10Label.Content = RecordStore.Chart6Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
@@ -2838,8 +2838,8 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 7 ranks on ajs, matched against _sixthValues and _sixthKeys, using the
-                ' album-side columns. It shows aka to ake as the range, akr and aks in the first
-                ' two columns, and akt as weeks, the column copied into albumStat3.
+                ' album-side columns. It shows aka to ake as the range, Chart7Placing and Chart7PreviousPlacing in the first
+                ' two columns, and Chart7Weeks as weeks, the column copied into albumStat3.
                 Case 7
                     ClearChartRows()
 
@@ -2881,13 +2881,13 @@ Partial Public Class User_Charts
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel13.Content = RecordStore.akr(row)
+                            GetStatusLabel13.Content = RecordStore.Chart7Placing(row)
 
-                            ' A zero in aks is shown as the fixed text.
-                            If RecordStore.aks(row) = 0 Then
+                            ' A zero in Chart7PreviousPlacing is shown as the fixed text.
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.aks(row)
+                                GetStatusLabel23.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2902,8 +2902,8 @@ Partial Public Class User_Charts
                             End If
                             Labels1Label.Content = RecordStore.aho(row)
                             Genre1Label.Content = RecordStore.ahz(row)
-                            ' akt is the column copied into albumStat3 above.
-                            Weeks1Label.Content = RecordStore.akt(row)
+                            ' Chart7Weeks is the column copied into albumStat3 above.
+                            Weeks1Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
@@ -2921,12 +2921,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel14.Content = RecordStore.akr(row)
+                            GetStatusLabel14.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.aks(row)
+                                GetStatusLabel24.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2941,7 +2941,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.aho(row)
                             Genre2Label.Content = RecordStore.ahz(row)
-                            Weeks2Label.Content = RecordStore.akt(row)
+                            Weeks2Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -2959,12 +2959,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel15.Content = RecordStore.akr(row)
+                            GetStatusLabel15.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.aks(row)
+                                GetStatusLabel25.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -2979,7 +2979,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.aho(row)
                             Genre3Label.Content = RecordStore.ahz(row)
-                            Weeks3Label.Content = RecordStore.akt(row)
+                            Weeks3Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -2997,12 +2997,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel16.Content = RecordStore.akr(row)
+                            GetStatusLabel16.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.aks(row)
+                                GetStatusLabel26.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3017,7 +3017,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.aho(row)
                             Genre4Label.Content = RecordStore.ahz(row)
-                            Weeks4Label.Content = RecordStore.akt(row)
+                            Weeks4Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -3035,12 +3035,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel17.Content = RecordStore.akr(row)
+                            GetStatusLabel17.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.aks(row)
+                                GetStatusLabel27.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3055,7 +3055,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.aho(row)
                             Genre5Label.Content = RecordStore.ahz(row)
-                            Weeks5Label.Content = RecordStore.akt(row)
+                            Weeks5Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -3073,12 +3073,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel18.Content = RecordStore.akr(row)
+                            GetStatusLabel18.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.aks(row)
+                                GetStatusLabel28.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3093,7 +3093,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.aho(row)
                             Genre6Label.Content = RecordStore.ahz(row)
-                            Weeks6Label.Content = RecordStore.akt(row)
+                            Weeks6Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -3111,12 +3111,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel19.Content = RecordStore.akr(row)
+                            GetStatusLabel19.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.aks(row)
+                                GetStatusLabel29.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3131,7 +3131,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.aho(row)
                             Genre7Label.Content = RecordStore.ahz(row)
-                            Weeks7Label.Content = RecordStore.akt(row)
+                            Weeks7Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -3149,12 +3149,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel20.Content = RecordStore.akr(row)
+                            GetStatusLabel20.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.aks(row)
+                                GetStatusLabel30.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3169,7 +3169,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.aho(row)
                             Genre8Label.Content = RecordStore.ahz(row)
-                            Weeks8Label.Content = RecordStore.akt(row)
+                            Weeks8Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -3187,12 +3187,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel21.Content = RecordStore.akr(row)
+                            GetStatusLabel21.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.aks(row)
+                                GetStatusLabel31.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3207,7 +3207,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.aho(row)
                             Genre9Label.Content = RecordStore.ahz(row)
-                            Weeks9Label.Content = RecordStore.akt(row)
+                            Weeks9Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -3227,12 +3227,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            GetStatusLabel22.Content = RecordStore.akr(row)
+                            GetStatusLabel22.Content = RecordStore.Chart7Placing(row)
 
-                            If RecordStore.aks(row) = 0 Then
+                            If RecordStore.Chart7PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.aks(row)
+                                GetStatusLabel32.Content = RecordStore.Chart7PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3247,7 +3247,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.aho(row)
                             Genre10Label.Content = RecordStore.ahz(row)
-                            Weeks10Label.Content = RecordStore.akt(row)
+                            Weeks10Label.Content = RecordStore.Chart7Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
@@ -3259,8 +3259,8 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 8 ranks on ajt, matched against _eighthValues and _eighthKeys, using the
-                ' album-side columns. It shows akb to akf as the range, akv and akw in the first
-                ' two columns, and akx as weeks, the column copied into albumStat4.
+                ' album-side columns. It shows akb to akf as the range, Chart8Placing and Chart8PreviousPlacing in the first
+                ' two columns, and Chart8Weeks as weeks, the column copied into albumStat4.
                 Case 8
                     ClearChartRows()
 
@@ -3302,13 +3302,13 @@ Partial Public Class User_Charts
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel13.Content = RecordStore.akv(row)
+                            GetStatusLabel13.Content = RecordStore.Chart8Placing(row)
 
-                            ' A zero in akw is shown as the fixed text.
-                            If RecordStore.akw(row) = 0 Then
+                            ' A zero in Chart8PreviousPlacing is shown as the fixed text.
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel23.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel23.Content = RecordStore.akw(row)
+                                GetStatusLabel23.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3323,8 +3323,8 @@ Partial Public Class User_Charts
                             End If
                             Labels1Label.Content = RecordStore.aho(row)
                             Genre1Label.Content = RecordStore.ahz(row)
-                            ' akx is the column copied into albumStat4 above.
-                            Weeks1Label.Content = RecordStore.akx(row)
+                            ' Chart8Weeks is the column copied into albumStat4 above.
+                            Weeks1Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
@@ -3342,12 +3342,12 @@ Partial Public Class User_Charts
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel14.Content = RecordStore.akv(row)
+                            GetStatusLabel14.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel24.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel24.Content = RecordStore.akw(row)
+                                GetStatusLabel24.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3362,7 +3362,7 @@ Partial Public Class User_Charts
                             End If
                             Labels2Label.Content = RecordStore.aho(row)
                             Genre2Label.Content = RecordStore.ahz(row)
-                            Weeks2Label.Content = RecordStore.akx(row)
+                            Weeks2Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
@@ -3380,12 +3380,12 @@ Partial Public Class User_Charts
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel15.Content = RecordStore.akv(row)
+                            GetStatusLabel15.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel25.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel25.Content = RecordStore.akw(row)
+                                GetStatusLabel25.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3400,7 +3400,7 @@ Partial Public Class User_Charts
                             End If
                             Labels3Label.Content = RecordStore.aho(row)
                             Genre3Label.Content = RecordStore.ahz(row)
-                            Weeks3Label.Content = RecordStore.akx(row)
+                            Weeks3Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
@@ -3418,12 +3418,12 @@ Partial Public Class User_Charts
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel16.Content = RecordStore.akv(row)
+                            GetStatusLabel16.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel26.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel26.Content = RecordStore.akw(row)
+                                GetStatusLabel26.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3438,7 +3438,7 @@ Partial Public Class User_Charts
                             End If
                             Labels4Label.Content = RecordStore.aho(row)
                             Genre4Label.Content = RecordStore.ahz(row)
-                            Weeks4Label.Content = RecordStore.akx(row)
+                            Weeks4Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
@@ -3456,12 +3456,12 @@ Partial Public Class User_Charts
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel17.Content = RecordStore.akv(row)
+                            GetStatusLabel17.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel27.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel27.Content = RecordStore.akw(row)
+                                GetStatusLabel27.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3476,7 +3476,7 @@ Partial Public Class User_Charts
                             End If
                             Labels5Label.Content = RecordStore.aho(row)
                             Genre5Label.Content = RecordStore.ahz(row)
-                            Weeks5Label.Content = RecordStore.akx(row)
+                            Weeks5Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
@@ -3494,12 +3494,12 @@ Partial Public Class User_Charts
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel18.Content = RecordStore.akv(row)
+                            GetStatusLabel18.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel28.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel28.Content = RecordStore.akw(row)
+                                GetStatusLabel28.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3514,7 +3514,7 @@ Partial Public Class User_Charts
                             End If
                             Labels6Label.Content = RecordStore.aho(row)
                             Genre6Label.Content = RecordStore.ahz(row)
-                            Weeks6Label.Content = RecordStore.akx(row)
+                            Weeks6Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
@@ -3532,12 +3532,12 @@ Partial Public Class User_Charts
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel19.Content = RecordStore.akv(row)
+                            GetStatusLabel19.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel29.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel29.Content = RecordStore.akw(row)
+                                GetStatusLabel29.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3552,7 +3552,7 @@ Partial Public Class User_Charts
                             End If
                             Labels7Label.Content = RecordStore.aho(row)
                             Genre7Label.Content = RecordStore.ahz(row)
-                            Weeks7Label.Content = RecordStore.akx(row)
+                            Weeks7Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
@@ -3570,12 +3570,12 @@ Partial Public Class User_Charts
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel20.Content = RecordStore.akv(row)
+                            GetStatusLabel20.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel30.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel30.Content = RecordStore.akw(row)
+                                GetStatusLabel30.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3590,7 +3590,7 @@ Partial Public Class User_Charts
                             End If
                             Labels8Label.Content = RecordStore.aho(row)
                             Genre8Label.Content = RecordStore.ahz(row)
-                            Weeks8Label.Content = RecordStore.akx(row)
+                            Weeks8Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
@@ -3608,12 +3608,12 @@ Partial Public Class User_Charts
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel21.Content = RecordStore.akv(row)
+                            GetStatusLabel21.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel31.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel31.Content = RecordStore.akw(row)
+                                GetStatusLabel31.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3628,7 +3628,7 @@ Partial Public Class User_Charts
                             End If
                             Labels9Label.Content = RecordStore.aho(row)
                             Genre9Label.Content = RecordStore.ahz(row)
-                            Weeks9Label.Content = RecordStore.akx(row)
+                            Weeks9Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
@@ -3648,12 +3648,12 @@ Partial Public Class User_Charts
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            GetStatusLabel22.Content = RecordStore.akv(row)
+                            GetStatusLabel22.Content = RecordStore.Chart8Placing(row)
 
-                            If RecordStore.akw(row) = 0 Then
+                            If RecordStore.Chart8PreviousPlacing(row) = 0 Then
                                 GetStatusLabel32.Content = StringDecoder.GetString(1203329813)
                             Else
-                                GetStatusLabel32.Content = RecordStore.akw(row)
+                                GetStatusLabel32.Content = RecordStore.Chart8PreviousPlacing(row)
                             End If
 
                             If RecordStore.ahn(row).Length > 42 Then
@@ -3668,7 +3668,7 @@ Partial Public Class User_Charts
                             End If
                             Labels10Label.Content = RecordStore.aho(row)
                             Genre10Label.Content = RecordStore.ahz(row)
-                            Weeks10Label.Content = RecordStore.akx(row)
+                            Weeks10Label.Content = RecordStore.Chart8Weeks(row)
                             If RecordStore.aho(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
