@@ -149,7 +149,7 @@ Public Class BelriZoModulesTests
         BatchProcessor.AccountCodes(0) = "P0"
         Const r As Integer = 1990
         RecordStore.adg(r) = "Rain Song" : RecordStore.adl(r) = "The Testers" : RecordStore.adh(r) = "P0"
-        RecordStore.afh(r) = 5000 : RecordStore.Chart2BestPlacing(r) = 1
+        RecordStore.Chart2Figure(r) = 5000 : RecordStore.Chart2BestPlacing(r) = 1
         RecordStore.afp(r) = 1350000 : RecordStore.aft(r) = 0
         RecordStore.agu(r) = 2 : RecordStore.agv(r) = 3
         Array.Clear(SessionTables.SessionNotes, 0, 1001)
@@ -164,7 +164,7 @@ Public Class BelriZoModulesTests
         TurnProcessor.RunEvaluation(True)
         Assert.Equal(4, RecordStore.agv(r))
         Assert.Equal(1, notices())
-        RecordStore.afh(r) = 0
+        RecordStore.Chart2Figure(r) = 0
     End Sub
 
     <Fact>

@@ -20,7 +20,7 @@ Partial Public NotInheritable Class User_Charts
     End Property
     Private ReadOnly Property dvs As Long()
         Get
-            Return RecordStore.ajr
+            Return RecordStore.Chart5Figure
         End Get
     End Property
     Private ReadOnly Property det As Long()

@@ -198,10 +198,10 @@ Module RecordStore
     Public affSex(1500) As String
     Public affSpy(1500) As Integer
     Public afg(2000) As Date
-    Public afh(2000) As Long
-    Public afi(2000) As Long
-    Public afj(2000) As Long
-    Public afk(2000) As Long
+    Public Chart2Figure(2000) As Long
+    Public Chart1Figure(2000) As Long
+    Public Chart3Figure(2000) As Long
+    Public Chart4Figure(2000) As Long
     Public afl(2000) As Long
     Public afm(2000) As Long
     Public afn(2000) As Long
@@ -324,10 +324,10 @@ Module RecordStore
     Public ajn(2000) As Date
     Public ajo(2000) As Date
     Public ajp(2000) As Date
-    Public ajq(2000) As Long
-    Public ajr(2000) As Long
-    Public ajs(2000) As Long
-    Public ajt(2000) As Long
+    Public Chart6Figure(2000) As Long
+    Public Chart5Figure(2000) As Long
+    Public Chart7Figure(2000) As Long
+    Public Chart8Figure(2000) As Long
     Public aju(2000) As Long
     Public ajv(2000) As Long
     Public ajw(2000) As Long
@@ -856,7 +856,7 @@ Module RecordStore
     Public ChargeAmounts(250) As Long
     Public ChargeOwners(250) As String
     Public Charisma(2000) As Integer
-    Public ChartSales As Long() = afh
+    Public ChartSales As Long() = Chart2Figure
     Public ChartWeeks As Integer() = Chart8Weeks
     Public CheckTab As Boolean
     Public ChildListingBYMO(1000) As String
@@ -2355,7 +2355,7 @@ Module RecordStore
     Public Salaries(2000) As Long
     Public Salary(2000) As Long
     Public Sales(2000) As Long
-    Public SalesCounts As Long() = afi
+    Public SalesCounts As Long() = Chart1Figure
     Public SalesReleaseLevel(2000) As Integer
     Public SalesReleaseLevel2(2000) As Integer
     Public saveNotifySwitch As Boolean
@@ -2511,7 +2511,7 @@ Module RecordStore
     Public SongRangeEnd As Long() = ake
     Public SongRangeStart As Long() = aka
     Public SongRatings As Integer() = Chart7Placing
-    Public SongSales As Long() = ajs
+    Public SongSales As Long() = Chart7Figure
     Public SongSecondStats(500) As Long
     Public SongSpeeds(500) As Object
     Public SongTitles(2000) As String

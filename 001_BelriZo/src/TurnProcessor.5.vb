@@ -744,7 +744,7 @@ Partial Module TurnProcessor
                         ' 1263 (313 experience + 845 performance + 50 budget + 55 category). Bands
                         ' above that are only reached through LookupScore and LookupTableValue. A
                         ' score below 0 or above 2100 matches no band: netAmount and cutAmount
-                        ' stay 0, the running totals add nothing, and ajr is set to 0.
+                        ' stay 0, the running totals add nothing, and Chart5Figure is set to 0.
                         sharePercent = ScoreHelpers.RandomBetween(35, 45)
                         ' Worked example for a score of 0 to 50 in stock: a roll of 2000 with
                         ' CalculateBonus returning 0 and a share of 40 gives a cut of 800. With
@@ -1047,10 +1047,10 @@ Partial Module TurnProcessor
                     ' given the final cut for this status.
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_in_stock)
                     ' In-stock running totals for the entry: akd adds up cuts and ajz adds up net
-                    ' amounts. ajr holds only this call's sum and is replaced on every call.
+                    ' amounts. Chart5Figure holds only this call's sum and is replaced on every call.
                     RecordStore.akd(entryIndex) = RecordStore.akd(entryIndex) + cutAmount
                     RecordStore.ajz(entryIndex) = RecordStore.ajz(entryIndex) + netAmount
-                    RecordStore.ajr(entryIndex) = netAmount + cutAmount
+                    RecordStore.Chart5Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))
                     ' tierKind 0 means no list matched, so no employee total is updated, but the
@@ -1078,7 +1078,7 @@ Partial Module TurnProcessor
                     BatchProcessor.UnitMagic(branchIndex) = BatchProcessor.UnitMagic(branchIndex) + total
                 ' Cancelled uses the same score and split steps as in stock but a much lower
                 ' amount table: 200 to 500 for a score of 0 to 50, against 1000 to 3000. It books
-                ' into its own totals: akc, ajy, ajq and UnitSpeed.
+                ' into its own totals: akc, ajy, Chart6Figure and UnitSpeed.
                 Case APIS.Product_Cancelled
                     For i = 0 To RecordStore.ta
                         If RecordStore.aib(entryIndex) = RecordStore.ud(i) + " " + RecordStore.ue(i) Then
@@ -1414,11 +1414,11 @@ Partial Module TurnProcessor
                         HostNameTables.dr(tierKind, 2, employeeIndex, tableName, 24, ratePercent, APIS.Product_Cancelled)
                     End If
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_Cancelled)
-                    ' Same bookkeeping as the in-stock case, into akc, ajy and ajq. ajq is
+                    ' Same bookkeeping as the in-stock case, into akc, ajy and Chart6Figure. Chart6Figure is
                     ' replaced, not added to.
                     RecordStore.akc(entryIndex) = RecordStore.akc(entryIndex) + cutAmount
                     RecordStore.ajy(entryIndex) = RecordStore.ajy(entryIndex) + netAmount
-                    RecordStore.ajq(entryIndex) = netAmount + cutAmount
+                    RecordStore.Chart6Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))
                     If tierKind = 1 Then
@@ -1441,7 +1441,7 @@ Partial Module TurnProcessor
                     'Money Freez
                     BatchProcessor.UnitSpeed(branchIndex) = BatchProcessor.UnitSpeed(branchIndex) + total
                 ' Refund shares the cancelled amounts up to a score of 1300 and differs above
-                ' that, e.g. 15500 to 24000 for 1301 to 1400. It books into ake, aka, ajs and
+                ' that, e.g. 15500 to 24000 for 1301 to 1400. It books into ake, aka, Chart7Figure and
                 ' UnitGold.
                 Case APIS.Product_Refund
                     For i = 0 To RecordStore.ta
@@ -1776,10 +1776,10 @@ Partial Module TurnProcessor
                         HostNameTables.dr(tierKind, 2, employeeIndex, tableName, 24, ratePercent, APIS.Product_Refund)
                     End If
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_Refund)
-                    ' ake and aka accumulate; ajs holds only this call's sum.
+                    ' ake and aka accumulate; Chart7Figure holds only this call's sum.
                     RecordStore.ake(entryIndex) = RecordStore.ake(entryIndex) + cutAmount
                     RecordStore.aka(entryIndex) = RecordStore.aka(entryIndex) + netAmount
-                    RecordStore.ajs(entryIndex) = netAmount + cutAmount
+                    RecordStore.Chart7Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))
                     If tierKind = 1 Then
@@ -1802,7 +1802,7 @@ Partial Module TurnProcessor
                     BatchProcessor.UnitGold(branchIndex) = BatchProcessor.UnitGold(branchIndex) + total
                 ' Return refund matches the cancelled and refund amounts up to a score of 800,
                 ' then has its own ranges, e.g. 9000 to 10500 for 801 to 900 and 12000 to 12500
-                ' for 1001 to 1100. It books into akf, akb, ajt and UnitLuck.
+                ' for 1001 to 1100. It books into akf, akb, Chart8Figure and UnitLuck.
                 Case APIS.Product_Return_Refund
                     For i = 0 To RecordStore.ta
                         If RecordStore.aib(entryIndex) = RecordStore.ud(i) + " " + RecordStore.ue(i) Then
@@ -2136,10 +2136,10 @@ Partial Module TurnProcessor
                         HostNameTables.dr(tierKind, 2, employeeIndex, tableName, 24, ratePercent, APIS.Product_Return_Refund)
                     End If
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_Return_Refund)
-                    ' akf and akb accumulate; ajt holds only this call's sum.
+                    ' akf and akb accumulate; Chart8Figure holds only this call's sum.
                     RecordStore.akf(entryIndex) = RecordStore.akf(entryIndex) + cutAmount
                     RecordStore.akb(entryIndex) = RecordStore.akb(entryIndex) + netAmount
-                    RecordStore.ajt(entryIndex) = netAmount + cutAmount
+                    RecordStore.Chart8Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))
                     If tierKind = 1 Then

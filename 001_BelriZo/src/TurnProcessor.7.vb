@@ -2,8 +2,8 @@ Partial Module TurnProcessor
     ''' <summary>
     ''' Ranks eight per-record figures from RecordStore and writes each record's current, previous
     ''' and best placing for every figure. It also grants milestone rewards when a turnover sum
-    ''' crosses a fixed step. afh, afi, afj and afk are keyed on adg &amp; adl; ajq, ajr, ajs and
-    ''' ajt are keyed on ahn &amp; aib. The afh and ajq rankings run when dayText equals the first
+    ''' crosses a fixed step. Chart2Figure, Chart1Figure, Chart3Figure and Chart4Figure are keyed on adg &amp; adl; Chart6Figure, Chart5Figure, Chart7Figure and
+    ''' Chart8Figure are keyed on ahn &amp; aib. The Chart2Figure and Chart6Figure rankings run when dayText equals the first
     ''' tested string, and the other six when it equals the second; forceAll runs all eight in one
     ''' call. All writes go straight into the shared RecordStore and BatchProcessor arrays.
     ''' </summary>
@@ -94,57 +94,57 @@ Partial Module TurnProcessor
             ' ranking loop reads, so zero and negative values are never ranked.
             For rankIndex = 0 To 2000
                 afhKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
-                afhValues(rankIndex) = RecordStore.afh(rankIndex)
+                afhValues(rankIndex) = RecordStore.Chart2Figure(rankIndex)
                 If afhValues(rankIndex) > 0 Then
                     afhCount += 1
                 End If
             Next
-            ' Same snapshot for ajq, keyed on ahn & aib instead of adg & adl.
+            ' Same snapshot for Chart6Figure, keyed on ahn & aib instead of adg & adl.
             For rankIndex = 0 To 2000
                 ajqKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
-                ajqValues(rankIndex) = RecordStore.ajq(rankIndex)
+                ajqValues(rankIndex) = RecordStore.Chart6Figure(rankIndex)
                 If ajqValues(rankIndex) > 0 Then
                     ajqCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
                 afiKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
-                afiValues(rankIndex) = RecordStore.afi(rankIndex)
+                afiValues(rankIndex) = RecordStore.Chart1Figure(rankIndex)
                 If afiValues(rankIndex) > 0 Then
                     afiCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
                 afjKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
-                afjValues(rankIndex) = RecordStore.afj(rankIndex)
+                afjValues(rankIndex) = RecordStore.Chart3Figure(rankIndex)
                 If afjValues(rankIndex) > 0 Then
                     afjCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
                 afkKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
-                afkValues(rankIndex) = RecordStore.afk(rankIndex)
+                afkValues(rankIndex) = RecordStore.Chart4Figure(rankIndex)
                 If afkValues(rankIndex) > 0 Then
                     afkCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
                 ajrKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
-                ajrValues(rankIndex) = RecordStore.ajr(rankIndex)
+                ajrValues(rankIndex) = RecordStore.Chart5Figure(rankIndex)
                 If ajrValues(rankIndex) > 0 Then
                     ajrCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
                 ajsKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
-                ajsValues(rankIndex) = RecordStore.ajs(rankIndex)
+                ajsValues(rankIndex) = RecordStore.Chart7Figure(rankIndex)
                 If ajsValues(rankIndex) > 0 Then
                     ajsCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
                 ajtKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
-                ajtValues(rankIndex) = RecordStore.ajt(rankIndex)
+                ajtValues(rankIndex) = RecordStore.Chart8Figure(rankIndex)
                 If ajtValues(rankIndex) > 0 Then
                     ajtCount += 1
                 End If
@@ -177,7 +177,7 @@ Partial Module TurnProcessor
                         ' resolve to the lower index, which is then applied once per entry while
                         ' the other record is never reached.
                         For recordIndex = 0 To 2000
-                            If RecordStore.afh(recordIndex) = afhValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afhKeys(rankIndex) Then
+                            If RecordStore.Chart2Figure(recordIndex) = afhValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afhKeys(rankIndex) Then
                                 ' First place. The fe, az and ShowItemNotice calls run only for a
                                 ' record owned by AccountCodes(0), and only when Chart2BestPlacing is not
                                 ' already 1, so holding first place again does not repeat them.
@@ -185,7 +185,7 @@ Partial Module TurnProcessor
                                 ' in AccountCodes.
                                 If rankIndex = 0 Then
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart2BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274645), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.afh(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274645), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart2Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203274788), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203274793) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203341001), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332133), RecordStore.adh(recordIndex))
@@ -419,20 +419,20 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' ajq ranking, keyed on ahn & aib. Chart6BestPlacing, Chart6Placing and Chart6PreviousPlacing hold the best, current and
+                ' Chart6Figure ranking, keyed on ahn & aib. Chart6BestPlacing, Chart6Placing and Chart6PreviousPlacing hold the best, current and
                 ' previous placing by the same rules as Chart2BestPlacing, Chart2Placing and Chart2PreviousPlacing.
                 For rankIndex = 0 To ajqCount - 1
                     position = rankIndex
                     If ajqValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.ajq(recordIndex) = ajqValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajqKeys(rankIndex) Then
+                            If RecordStore.Chart6Figure(recordIndex) = ajqValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajqKeys(rankIndex) Then
                                 If position = 0 Then
                                     ' The board counters below (wr and wt on ta slots, aby and aca
                                     ' on tb slots) are raised only when Chart6BestPlacing is not already 1, so
                                     ' holding first place again is counted once.
                                     If RecordStore.Chart6BestPlacing(recordIndex) = 0 Or RecordStore.Chart6BestPlacing(recordIndex) > 1 Then
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart6BestPlacing(recordIndex) <> 1 Then
-                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276400), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.ajq(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276400), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203276315), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203276341) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203340972), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
                                             ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332374), RecordStore.aho(recordIndex))
@@ -628,21 +628,21 @@ Partial Module TurnProcessor
                 Array.Clear(ajqValues, ajqValues.GetLowerBound(0), ajqValues.Length)
                 Array.Clear(ajqKeys, ajqKeys.GetLowerBound(0), ajqKeys.Length)
             End If
-            ' The other six rankings: afi, afj and afk on adg & adl, and ajr, ajs and ajt on ahn &
+            ' The other six rankings: Chart1Figure, Chart3Figure and Chart4Figure on adg & adl, and Chart5Figure, Chart7Figure and Chart8Figure on ahn &
             ' aib. Each reads only its own snapshot, so their order relative to the first block
             ' does not matter; with forceAll both blocks run in one call.
             If dayText = StringDecoder.GetString(1203354764) Or forceAll Then
-                ' afi ranking; Chart1BestPlacing, Chart1Placing and Chart1PreviousPlacing hold the best, current and previous placing.
+                ' Chart1Figure ranking; Chart1BestPlacing, Chart1Placing and Chart1PreviousPlacing hold the best, current and previous placing.
                 For rankIndex = 0 To afiCount - 1
                     position = rankIndex
                     If afiValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.afi(recordIndex) = afiValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afiKeys(rankIndex) Then
+                            If RecordStore.Chart1Figure(recordIndex) = afiValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afiKeys(rankIndex) Then
                                 ' First-place notices are guarded by Chart1BestPlacing <> 1 so they are not
                                 ' repeated.
                                 If rankIndex = 0 Then
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart1BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276647), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.afi(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276647), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart1Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203276844), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203276849) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340545), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332187), RecordStore.adh(recordIndex))
@@ -843,18 +843,18 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' afj ranking; Chart3BestPlacing, Chart3Placing and Chart3PreviousPlacing hold the best, current and previous placing. The
+                ' Chart3Figure ranking; Chart3BestPlacing, Chart3Placing and Chart3PreviousPlacing hold the best, current and previous placing. The
                 ' milestone steps are 500000 (agw) and 100000 (agx) on afr + afv.
                 For rankIndex = 0 To afjCount - 1
                     position = rankIndex
                     If afjValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.afj(recordIndex) = afjValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afjKeys(rankIndex) Then
+                            If RecordStore.Chart3Figure(recordIndex) = afjValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afjKeys(rankIndex) Then
                                 If rankIndex = 0 Then
                                     ' Guarded by Chart3BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart3BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203277624), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.afj(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203277624), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart3Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203278330), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203278219) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340575), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332572), RecordStore.adh(recordIndex))
@@ -1048,18 +1048,18 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' afk ranking; Chart4BestPlacing, Chart4Placing and Chart4PreviousPlacing hold the best, current and previous placing. The
+                ' Chart4Figure ranking; Chart4BestPlacing, Chart4Placing and Chart4PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 250000 (agy) and 100000 (agz) on afs + afw.
                 For rankIndex = 0 To afkCount - 1
                     position = rankIndex
                     If afkValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.afk(recordIndex) = afkValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afkKeys(rankIndex) Then
+                            If RecordStore.Chart4Figure(recordIndex) = afkValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afkKeys(rankIndex) Then
                                 If rankIndex = 0 Then
                                     ' Guarded by Chart4BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart4BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279094), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.afk(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279094), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart4Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         EventLogger.az(StringDecoder.GetString(1203279285), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203279172) & RecordStore.adg(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340593), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332499), RecordStore.adh(recordIndex))
@@ -1253,19 +1253,19 @@ Partial Module TurnProcessor
                         Next
                     End If
                 Next
-                ' ajr ranking; Chart5BestPlacing, Chart5Placing and Chart5PreviousPlacing hold the best, current and previous placing. The
+                ' Chart5Figure ranking; Chart5BestPlacing, Chart5Placing and Chart5PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 1000000 (alb) and 500000 (alc) on ajz + akd, and both flags start at
                 ' 1.
                 For rankIndex = 0 To ajrCount - 1
                     position = rankIndex
                     If ajrValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.ajr(recordIndex) = ajrValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajrKeys(rankIndex) Then
+                            If RecordStore.Chart5Figure(recordIndex) = ajrValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajrKeys(rankIndex) Then
                                 If position = 0 Then
                                     ' Board counters are raised only when Chart5BestPlacing is not already 1.
                                     If RecordStore.Chart5BestPlacing(recordIndex) = 0 Or RecordStore.Chart5BestPlacing(recordIndex) > 1 Then
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart5BestPlacing(recordIndex) <> 1 Then
-                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280003), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.ajr(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280003), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203280054), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203279936) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203341031), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
                                             ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332438), RecordStore.aho(recordIndex))
@@ -1453,18 +1453,18 @@ Partial Module TurnProcessor
                 Array.Clear(afiKeys, afiKeys.GetLowerBound(0), afiKeys.Length)
                 Array.Clear(ajrValues, ajrValues.GetLowerBound(0), ajrValues.Length)
                 Array.Clear(ajrKeys, ajrKeys.GetLowerBound(0), ajrKeys.Length)
-                ' ajs ranking; Chart7BestPlacing, Chart7Placing and Chart7PreviousPlacing hold the best, current and previous placing. The
+                ' Chart7Figure ranking; Chart7BestPlacing, Chart7Placing and Chart7PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 500000 (alf) and 100000 (alg) on aka + ake, and both flags start at 1.
                 For rankIndex = 0 To ajsCount - 1
                     position = rankIndex
                     If ajsValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.ajs(recordIndex) = ajsValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajsKeys(rankIndex) Then
+                            If RecordStore.Chart7Figure(recordIndex) = ajsValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajsKeys(rankIndex) Then
                                 If position = 0 Then
                                     ' Board counters are raised only when Chart7BestPlacing is not already 1.
                                     If RecordStore.Chart7BestPlacing(recordIndex) = 0 Or RecordStore.Chart7BestPlacing(recordIndex) > 1 Then
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart7BestPlacing(recordIndex) <> 1 Then
-                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280292), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.ajs(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280292), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203280203), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203280225) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203341052), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
                                             ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332803), RecordStore.aho(recordIndex))
@@ -1645,18 +1645,18 @@ Partial Module TurnProcessor
                 Array.Clear(afjKeys, afjKeys.GetLowerBound(0), afjKeys.Length)
                 Array.Clear(ajsValues, ajsValues.GetLowerBound(0), ajsValues.Length)
                 Array.Clear(ajsKeys, ajsKeys.GetLowerBound(0), ajsKeys.Length)
-                ' ajt ranking; Chart8BestPlacing, Chart8Placing and Chart8PreviousPlacing hold the best, current and previous placing. The
+                ' Chart8Figure ranking; Chart8BestPlacing, Chart8Placing and Chart8PreviousPlacing hold the best, current and previous placing. The
                 ' steps are 500000 (alh) and 100000 (ali) on akb + akf, and both flags start at 1.
                 For rankIndex = 0 To ajtCount - 1
                     position = rankIndex
                     If ajtValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.ajt(recordIndex) = ajtValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajtKeys(rankIndex) Then
+                            If RecordStore.Chart8Figure(recordIndex) = ajtValues(rankIndex) And RecordStore.ahn(recordIndex) & RecordStore.aib(recordIndex) = ajtKeys(rankIndex) Then
                                 If position = 0 Then
                                     ' Board counters are raised only when Chart8BestPlacing is not already 1.
                                     If RecordStore.Chart8BestPlacing(recordIndex) = 0 Or RecordStore.Chart8BestPlacing(recordIndex) > 1 Then
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart8BestPlacing(recordIndex) <> 1 Then
-                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280629), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.ajt(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(1, 1, RecordStore.aib(recordIndex) & StringDecoder.GetString(1203280629), StringDecoder.GetString(1203274681) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                             EventLogger.az(StringDecoder.GetString(1203280539), RecordStore.aid(recordIndex), RecordStore.aib(recordIndex), StringDecoder.GetString(1203280567) & RecordStore.ahn(recordIndex))
                                             EventLogger.az(StringDecoder.GetString(1203340949), RecordStore.aid(recordIndex), RecordStore.aic(recordIndex))
                                             ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332736), RecordStore.aho(recordIndex))

@@ -189,7 +189,7 @@ Partial Public Class User_Charts
             ' though the arrays above are still built.
             Select Case _chartIndex
 
-                ' Chart 1 ranks on afi, matched against Rankings and RankLabels. Each row shows
+                ' Chart 1 ranks on Chart1Figure, matched against Rankings and RankLabels. Each row shows
                 ' Chart1Placing and Chart1PreviousPlacing in its first two columns, the range from afp to aft in its tooltips,
                 ' and Chart1Weeks as weeks.
                 Case 1
@@ -250,13 +250,13 @@ Partial Public Class User_Charts
                     ' The test sits at the bottom, so rows 0 to 2000 are all checked, 2001 rows in
                     ' total. The RecordStore columns read here must have at least 2001 entries.
                     Do
-                        ' A row matches only when its afi equals the ranked value and its artist
+                        ' A row matches only when its Chart1Figure equals the ranked value and its artist
                         ' joined to its title equals the stored label. Entries with equal values
                         ' are told apart by that second test. The join has no separator, so
                         ' RankLabels must be built by the same plain concatenation. A Nothing
                         ' artist or title joins as "". And evaluates both sides on every row. The
                         ' first matching row wins.
-                        If RecordStore.afi(row) = Rankings(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex) Then
                             ' The artist tooltip holds the full name, which the cell below may cut
                             ' to 42 characters.
                             GetStatusLabel33.ToolTip = RecordStore.adg(row)
@@ -321,7 +321,7 @@ Partial Public Class User_Charts
                     ' the Sales, Labels, Genre and Weeks labels and the Border numbered k.
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 1) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.adg(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -359,7 +359,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 2) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.adg(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -397,7 +397,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 3) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.adg(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -435,7 +435,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 4) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.adg(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -473,7 +473,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 5) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.adg(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -511,7 +511,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 6) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.adg(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -549,7 +549,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 7) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.adg(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -587,7 +587,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 8) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.adg(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -627,7 +627,7 @@ Partial Public Class User_Charts
                     ' reads.
                     row = 0
                     Do
-                        If RecordStore.afi(row) = Rankings(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 9) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.adg(row)
                             ' In row 10 the title cell is Artist10Label. It takes the range
                             ' tooltip here and the title text below.
@@ -667,7 +667,7 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 2 ranks on afh, matched against _sortKeys and _sortLabels. It shows Chart2Placing
+                ' Chart 2 ranks on Chart2Figure, matched against _sortKeys and _sortLabels. It shows Chart2Placing
                 ' and Chart2PreviousPlacing in the first two columns and Chart2Weeks as weeks, the column copied into
                 ' songStat2. Its range tooltip reads afp and aft, the same columns chart 1 reads.
                 Case 2
@@ -722,10 +722,10 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        ' The match rule is the same as for chart 1. afh must equal the ranked
+                        ' The match rule is the same as for chart 1. Chart2Figure must equal the ranked
                         ' value, and artist joined to title with no separator must equal
                         ' _sortLabels at the same position.
-                        If RecordStore.afh(row) = _sortKeys(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.adg(row)
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -767,7 +767,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 1) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.adg(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -805,7 +805,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 2) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.adg(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -843,7 +843,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 3) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.adg(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -881,7 +881,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 4) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.adg(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -919,7 +919,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 5) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.adg(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -957,7 +957,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 6) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.adg(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -995,7 +995,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 7) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.adg(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -1033,7 +1033,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 8) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.adg(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -1073,7 +1073,7 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.afh(row) = _sortKeys(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 9) Then
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.adg(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -1109,7 +1109,7 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 3 ranks on afj, matched against _fifthValues and _fifthKeys. Its range
+                ' Chart 3 ranks on Chart3Figure, matched against _fifthValues and _fifthKeys. Its range
                 ' tooltip reads afr and afv, its first two columns show Chart3Placing and Chart3PreviousPlacing, and it shows
                 ' Chart3Weeks as weeks, the column copied into songStat3.
                 Case 3
@@ -1163,9 +1163,9 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        ' Match on afj and on artist joined to title against _fifthKeys. The first
+                        ' Match on Chart3Figure and on artist joined to title against _fifthKeys. The first
                         ' match in rows 0 to 2000 wins.
-                        If RecordStore.afj(row) = _fifthValues(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.adg(row)
                             ' The range for chart 3 comes from afr and afv instead of afp and aft.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1206,7 +1206,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 1) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.adg(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1244,7 +1244,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 2) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.adg(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1282,7 +1282,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 3) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.adg(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1320,7 +1320,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 4) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.adg(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1358,7 +1358,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 5) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.adg(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1396,7 +1396,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 6) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.adg(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1434,7 +1434,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 7) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.adg(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1472,7 +1472,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 8) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.adg(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1512,7 +1512,7 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.afj(row) = _fifthValues(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 9) Then
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.adg(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1548,7 +1548,7 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 4 ranks on afk, matched against _seventhValues and _seventhKeys. Its range
+                ' Chart 4 ranks on Chart4Figure, matched against _seventhValues and _seventhKeys. Its range
                 ' tooltip reads afs and afw, its first two columns show Chart4Placing and Chart4PreviousPlacing, and it shows
                 ' Chart4Weeks as weeks, the column copied into songStat4.
                 Case 4
@@ -1602,9 +1602,9 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        ' Match on afk and on artist joined to title against _seventhKeys. The
+                        ' Match on Chart4Figure and on artist joined to title against _seventhKeys. The
                         ' first match in rows 0 to 2000 wins.
-                        If RecordStore.afk(row) = _seventhValues(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.adg(row)
                             ' The range for chart 4 comes from afs and afw.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1645,7 +1645,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 1) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.adg(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1683,7 +1683,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 2) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.adg(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1721,7 +1721,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 3) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.adg(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1759,7 +1759,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 4) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.adg(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1797,7 +1797,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 5) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.adg(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1835,7 +1835,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 6) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.adg(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1873,7 +1873,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 7) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.adg(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1911,7 +1911,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 8) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.adg(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1951,7 +1951,7 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.afk(row) = _seventhValues(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 9) Then
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.adg(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1987,7 +1987,7 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 5 reads the columns the album arrays are filled from. It ranks on ajr,
+                ' Chart 5 reads the columns the album arrays are filled from. It ranks on Chart5Figure,
                 ' matched against _secondValues and _secondKeys, with ahn joined to aib as the
                 ' key. It shows ajz to akd as the range, Chart5Placing and Chart5PreviousPlacing in the first two columns, aho
                 ' as label, ahz as genre, and Chart5Weeks as weeks, the column copied into albumStat1.
@@ -2025,10 +2025,10 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        ' A row matches when ajr equals the ranked value and ahn joined to aib,
+                        ' A row matches when Chart5Figure equals the ranked value and ahn joined to aib,
                         ' with no separator, equals _secondKeys at that position. Rows 0 to 2000
                         ' are checked, and the first match wins.
-                        If RecordStore.ajr(row) = _secondValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 5 comes from ajz and akd.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2074,7 +2074,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 1) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2112,7 +2112,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 2) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2150,7 +2150,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 3) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2188,7 +2188,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 4) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2226,7 +2226,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 5) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2264,7 +2264,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 6) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2302,7 +2302,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 7) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2340,7 +2340,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 8) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2380,7 +2380,7 @@ Partial Public Class User_Charts
                     ' goes into Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.ajr(row) = _secondValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 9) Then
+                        If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
@@ -2416,7 +2416,7 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 6 ranks on ajq, matched against _fourthValues and _fourthKeys, using the
+                ' Chart 6 ranks on Chart6Figure, matched against _fourthValues and _fourthKeys, using the
                 ' album-side columns. It shows ajy to akc as the range, Chart6Placing and Chart6PreviousPlacing in the first
                 ' two columns, and Chart6Weeks as weeks, the column copied into albumStat2.
                 Case 6
@@ -2452,9 +2452,9 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        ' Match on ajq and on ahn joined to aib against _fourthKeys. The first
+                        ' Match on Chart6Figure and on ahn joined to aib against _fourthKeys. The first
                         ' match in rows 0 to 2000 wins.
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 6 comes from ajy and akc.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2495,7 +2495,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 1) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2533,7 +2533,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 2) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2571,7 +2571,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 3) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2609,7 +2609,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 4) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2647,7 +2647,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 5) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2685,7 +2685,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 6) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2723,7 +2723,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 7) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2761,7 +2761,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 8) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2801,7 +2801,7 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.ajq(row) = _fourthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 9) Then
+                        If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
@@ -2837,7 +2837,7 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 7 ranks on ajs, matched against _sixthValues and _sixthKeys, using the
+                ' Chart 7 ranks on Chart7Figure, matched against _sixthValues and _sixthKeys, using the
                 ' album-side columns. It shows aka to ake as the range, Chart7Placing and Chart7PreviousPlacing in the first
                 ' two columns, and Chart7Weeks as weeks, the column copied into albumStat3.
                 Case 7
@@ -2873,9 +2873,9 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        ' Match on ajs and on ahn joined to aib against _sixthKeys. The first
+                        ' Match on Chart7Figure and on ahn joined to aib against _sixthKeys. The first
                         ' match in rows 0 to 2000 wins.
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 7 comes from aka and ake.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -2916,7 +2916,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 1) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -2954,7 +2954,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 2) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -2992,7 +2992,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 3) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3030,7 +3030,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 4) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3068,7 +3068,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 5) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3106,7 +3106,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 6) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3144,7 +3144,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 7) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3182,7 +3182,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 8) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3222,7 +3222,7 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.ajs(row) = _sixthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 9) Then
+                        If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
@@ -3258,7 +3258,7 @@ Partial Public Class User_Charts
                         row += 1
                     Loop While row <= 2000
 
-                ' Chart 8 ranks on ajt, matched against _eighthValues and _eighthKeys, using the
+                ' Chart 8 ranks on Chart8Figure, matched against _eighthValues and _eighthKeys, using the
                 ' album-side columns. It shows akb to akf as the range, Chart8Placing and Chart8PreviousPlacing in the first
                 ' two columns, and Chart8Weeks as weeks, the column copied into albumStat4.
                 Case 8
@@ -3294,9 +3294,9 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        ' Match on ajt and on ahn joined to aib against _eighthKeys. The first
+                        ' Match on Chart8Figure and on ahn joined to aib against _eighthKeys. The first
                         ' match in rows 0 to 2000 wins.
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
                             ' The range for chart 8 comes from akb and akf.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3337,7 +3337,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 1) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3375,7 +3375,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 2) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3413,7 +3413,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 3) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3451,7 +3451,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 4) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3489,7 +3489,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 5) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3527,7 +3527,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 6) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3565,7 +3565,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 7) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3603,7 +3603,7 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 8) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
@@ -3643,7 +3643,7 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.ajt(row) = _eighthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 9) Then
+                        If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))

@@ -44,7 +44,7 @@ Partial Public NotInheritable Class User_Charts
             ' copied and ranked here, but the row loops below only match records with a non-empty
             ' title.
             Do : _fifthKeys(cx) = RecordStore.adg(cx) & RecordStore.adl(cx)
-                _fifthValues(cx) = RecordStore.afj(cx)
+                _fifthValues(cx) = RecordStore.Chart3Figure(cx)
                 cx += 1
             Loop While cx <= 2000
             ' Array.Sort with two arrays reorders _fifthKeys in step with _fifthValues, so index n
@@ -83,7 +83,7 @@ Partial Public NotInheritable Class User_Charts
                     ' because sales alone can tie. The first record in store order that meets both
                     ' wins, and Exit Do stops the scan. If no record matches, every control in
                     ' this row except the sales figure stays blank.
-                    If RecordStore.afj(i) = _fifthValues(0) And (RecordStore.adg(i) & RecordStore.adl(i)) = _fifthKeys(0) Then
+                    If RecordStore.Chart3Figure(i) = _fifthValues(0) And (RecordStore.adg(i) & RecordStore.adl(i)) = _fifthKeys(0) Then
                         ' The title cell's tooltip holds the full joined key without truncation,
                         ' so a title cut at 42 characters below can still be read in full.
                         Me.GetStatusLabel33.ToolTip = _fifthKeys(0)
@@ -139,7 +139,7 @@ Partial Public NotInheritable Class User_Charts
             Do : If RecordStore.adg(i2) <> String.Empty Then
                     ' Same match as row 1, against rank index 1, and the same rules apply to rows
                     ' 3 to 10 below.
-                    If RecordStore.afj(i2) = _fifthValues(1) And (RecordStore.adg(i2) & RecordStore.adl(i2)) = _fifthKeys(1) Then
+                    If RecordStore.Chart3Figure(i2) = _fifthValues(1) And (RecordStore.adg(i2) & RecordStore.adl(i2)) = _fifthKeys(1) Then
                         ' Row 2 uses GetStatusLabel14, 24, 34 and 44, following the 12+n, 22+n,
                         ' 32+n and 42+n pattern.
                         Me.GetStatusLabel34.ToolTip = _fifthKeys(1)
@@ -180,7 +180,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 3
             Do : If RecordStore.adg(i3) <> String.Empty Then
-                    If RecordStore.afj(i3) = _fifthValues(2) And (RecordStore.adg(i3) & RecordStore.adl(i3)) = _fifthKeys(2) Then
+                    If RecordStore.Chart3Figure(i3) = _fifthValues(2) And (RecordStore.adg(i3) & RecordStore.adl(i3)) = _fifthKeys(2) Then
                         Me.GetStatusLabel35.ToolTip = _fifthKeys(2)
                         Me.GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i3)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i3))
                         Me.Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i3)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i3))
@@ -219,7 +219,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 4
             Do : If RecordStore.adg(i4) <> String.Empty Then
-                    If RecordStore.afj(i4) = _fifthValues(3) And (RecordStore.adg(i4) & RecordStore.adl(i4)) = _fifthKeys(3) Then
+                    If RecordStore.Chart3Figure(i4) = _fifthValues(3) And (RecordStore.adg(i4) & RecordStore.adl(i4)) = _fifthKeys(3) Then
                         Me.GetStatusLabel36.ToolTip = _fifthKeys(3)
                         Me.GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i4)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i4))
                         Me.Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i4)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i4))
@@ -258,7 +258,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 5
             Do : If RecordStore.adg(i5) <> String.Empty Then
-                    If RecordStore.afj(i5) = _fifthValues(4) And (RecordStore.adg(i5) & RecordStore.adl(i5)) = _fifthKeys(4) Then
+                    If RecordStore.Chart3Figure(i5) = _fifthValues(4) And (RecordStore.adg(i5) & RecordStore.adl(i5)) = _fifthKeys(4) Then
                         Me.GetStatusLabel37.ToolTip = _fifthKeys(4)
                         Me.GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i5)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i5))
                         Me.Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i5)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i5))
@@ -297,7 +297,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 6
             Do : If RecordStore.adg(i6) <> String.Empty Then
-                    If RecordStore.afj(i6) = _fifthValues(5) And (RecordStore.adg(i6) & RecordStore.adl(i6)) = _fifthKeys(5) Then
+                    If RecordStore.Chart3Figure(i6) = _fifthValues(5) And (RecordStore.adg(i6) & RecordStore.adl(i6)) = _fifthKeys(5) Then
                         Me.GetStatusLabel38.ToolTip = _fifthKeys(5)
                         Me.GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i6)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i6))
                         Me.Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i6)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i6))
@@ -336,7 +336,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 7
             Do : If RecordStore.adg(i7) <> String.Empty Then
-                    If RecordStore.afj(i7) = _fifthValues(6) And (RecordStore.adg(i7) & RecordStore.adl(i7)) = _fifthKeys(6) Then
+                    If RecordStore.Chart3Figure(i7) = _fifthValues(6) And (RecordStore.adg(i7) & RecordStore.adl(i7)) = _fifthKeys(6) Then
                         Me.GetStatusLabel39.ToolTip = _fifthKeys(6)
                         Me.GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i7)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i7))
                         Me.Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i7)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i7))
@@ -375,7 +375,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 8
             Do : If RecordStore.adg(i8) <> String.Empty Then
-                    If RecordStore.afj(i8) = _fifthValues(7) And (RecordStore.adg(i8) & RecordStore.adl(i8)) = _fifthKeys(7) Then
+                    If RecordStore.Chart3Figure(i8) = _fifthValues(7) And (RecordStore.adg(i8) & RecordStore.adl(i8)) = _fifthKeys(7) Then
                         Me.GetStatusLabel40.ToolTip = _fifthKeys(7)
                         Me.GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i8)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i8))
                         Me.Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i8)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i8))
@@ -414,7 +414,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 9
             Do : If RecordStore.adg(i9) <> String.Empty Then
-                    If RecordStore.afj(i9) = _fifthValues(8) And (RecordStore.adg(i9) & RecordStore.adl(i9)) = _fifthKeys(8) Then
+                    If RecordStore.Chart3Figure(i9) = _fifthValues(8) And (RecordStore.adg(i9) & RecordStore.adl(i9)) = _fifthKeys(8) Then
                         Me.GetStatusLabel41.ToolTip = _fifthKeys(8)
                         Me.GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i9)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i9))
                         Me.Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i9)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i9))
@@ -454,7 +454,7 @@ Partial Public NotInheritable Class User_Charts
 
             ' 10
             Do : If RecordStore.adg(i10) <> String.Empty Then
-                    If RecordStore.afj(i10) = _fifthValues(9) And (RecordStore.adg(i10) & RecordStore.adl(i10)) = _fifthKeys(9) Then
+                    If RecordStore.Chart3Figure(i10) = _fifthValues(9) And (RecordStore.adg(i10) & RecordStore.adl(i10)) = _fifthKeys(9) Then
                         ' Row 10 follows the pattern for its first three cells (22, 32, 42), but
                         ' its artist goes to Artist10Label.
                         Me.GetStatusLabel42.ToolTip = _fifthKeys(9)
