@@ -151,18 +151,18 @@ Public Class BelriZoModulesTests
         RecordStore.adg(r) = "Rain Song" : RecordStore.adl(r) = "The Testers" : RecordStore.adh(r) = "P0"
         RecordStore.Chart2Figure(r) = 5000 : RecordStore.Chart2BestPlacing(r) = 1
         RecordStore.afp(r) = 1350000 : RecordStore.aft(r) = 0
-        RecordStore.agu(r) = 2 : RecordStore.agv(r) = 3
+        RecordStore.Chart2MajorMilestone(r) = 2 : RecordStore.Chart2MinorMilestone(r) = 3
         Array.Clear(SessionTables.SessionNotes, 0, 1001)
         Dim notices = Function() SessionTables.SessionNotes.Count(Function(n) n IsNot Nothing AndAlso n.StartsWith("The Testers"))
 
         TurnProcessor.RunEvaluation(True)
-        Assert.Equal(3, RecordStore.agv(r))
+        Assert.Equal(3, RecordStore.Chart2MinorMilestone(r))
         Assert.Equal(0, notices())
 
         ' 1,600,000 is level 4: the notice goes out once.
         RecordStore.afp(r) = 1600000
         TurnProcessor.RunEvaluation(True)
-        Assert.Equal(4, RecordStore.agv(r))
+        Assert.Equal(4, RecordStore.Chart2MinorMilestone(r))
         Assert.Equal(1, notices())
         RecordStore.Chart2Figure(r) = 0
     End Sub

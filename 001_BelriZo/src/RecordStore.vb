@@ -249,14 +249,14 @@ Module RecordStore
     Public agp(2000) As Long
     Public agq(2000) As Long
     Public agr(2000) As Long
-    Public ags(2000) As Integer
-    Public agt(2000) As Integer
-    Public agu(2000) As Integer
-    Public agv(2000) As Integer
-    Public agw(2000) As Integer
-    Public agx(2000) As Integer
-    Public agy(2000) As Integer
-    Public agz(2000) As Integer
+    Public Chart1MajorMilestone(2000) As Integer
+    Public Chart1MinorMilestone(2000) As Integer
+    Public Chart2MajorMilestone(2000) As Integer
+    Public Chart2MinorMilestone(2000) As Integer
+    Public Chart3MajorMilestone(2000) As Integer
+    Public Chart3MinorMilestone(2000) As Integer
+    Public Chart4MajorMilestone(2000) As Integer
+    Public Chart4MinorMilestone(2000) As Integer
     Public aha(2000) As Boolean
     Public ahb(2000) As Object
     Public ahc(2000) As Object
@@ -361,7 +361,7 @@ Module RecordStore
     Public aky(2000) As Long
     Public akz(2000) As Long
     Public ala(2000) As Long
-    Public alb(2000) As Integer
+    Public Chart5MajorMilestone(2000) As Integer
     Public AlbumCost(2000) As Double
     Public AlbumCrafter(200) As Integer
     Public AlbumCraftsman(200) As Integer
@@ -386,16 +386,16 @@ Module RecordStore
     Public AlbumSubGenre(200) As String
     Public AlbumTitle(200) As String
     Public AlbumTrackCount(200) As Integer
-    Public alc(2000) As Integer
-    Public ald(2000) As Integer
-    Public ale(2000) As Integer
+    Public Chart5MinorMilestone(2000) As Integer
+    Public Chart6MajorMilestone(2000) As Integer
+    Public Chart6MinorMilestone(2000) As Integer
     Public AlertIds(2000) As String
     Public AlertMaxIndex As Integer = 2000
     Public AlertOwners(2000) As String
-    Public alf(2000) As Integer
-    Public alg(2000) As Integer
-    Public alh(2000) As Integer
-    Public ali(2000) As Integer
+    Public Chart7MajorMilestone(2000) As Integer
+    Public Chart7MinorMilestone(2000) As Integer
+    Public Chart8MajorMilestone(2000) As Integer
+    Public Chart8MinorMilestone(2000) As Integer
     Public alj(2000) As Boolean
     Public alk(2000) As Object
     Public all(2000) As String

@@ -218,12 +218,12 @@ Partial Module TurnProcessor
                                 ' 2.25, level 2. A sum under 600000 gives level 0, and neither
                                 ' branch below runs.
                                 level = CInt(Math.Floor((RecordStore.afp(recordIndex) + RecordStore.aft(recordIndex)) / 600000))
-                                ' The first crossing stores agu = 1 whatever the level is, and any
+                                ' The first crossing stores Chart2MajorMilestone = 1 whatever the level is, and any
                                 ' higher level is picked up by the ElseIf on a later run. Example:
                                 ' a first crossing at 1900000 (level 3) stores 1 now, and the next
                                 ' run raises it to 3 and sends the level notice.
-                                If level > 0 And RecordStore.agu(recordIndex) = 0 Then
-                                    RecordStore.agu(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart2MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart2MajorMilestone(recordIndex) = 1
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
                                     End If
@@ -319,20 +319,20 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agu(recordIndex) > 0 Then
-                                    If level > RecordStore.agu(recordIndex) Then
-                                        RecordStore.agu(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart2MajorMilestone(recordIndex) > 0 Then
+                                    If level > RecordStore.Chart2MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart2MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agu(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agu(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
-                                ' Second step, 400000 on the same afp + aft sum. Unlike agu, agv
+                                ' Second step, 400000 on the same afp + aft sum. Unlike Chart2MajorMilestone, Chart2MinorMilestone
                                 ' stores the actual level on first crossing. Example: 1350000 /
-                                ' 400000 = 3.375, so agv becomes 3.
+                                ' 400000 = 3.375, so Chart2MinorMilestone becomes 3.
                                 level = CInt(Math.Floor((RecordStore.afp(recordIndex) + RecordStore.aft(recordIndex)) / 400000))
-                                If level > 0 And RecordStore.agv(recordIndex) = 0 Then
-                                    RecordStore.agv(recordIndex) = level
+                                If level > 0 And RecordStore.Chart2MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart2MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
                                     End If
@@ -406,10 +406,10 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agv(recordIndex) > 0 And level > RecordStore.agv(recordIndex) Then
-                                    RecordStore.agv(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart2MinorMilestone(recordIndex) > 0 And level > RecordStore.Chart2MinorMilestone(recordIndex) Then
+                                    RecordStore.Chart2MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agv(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agv(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 ' Ends the record scan at the first match, so one ranked entry is
@@ -467,12 +467,12 @@ Partial Module TurnProcessor
                                 ' is overwritten.
                                 RecordStore.Chart6PreviousPlacing(recordIndex) = RecordStore.Chart6Placing(recordIndex)
                                 RecordStore.Chart6Placing(recordIndex) = position + 1
-                                ' Step 300000 on ajy + akc, and ald starts at 1 on first crossing.
+                                ' Step 300000 on ajy + akc, and Chart6MajorMilestone starts at 1 on first crossing.
                                 ' Example: 700000 gives 2.33, level 2, stored as 1 this run and
                                 ' raised to 2 on a later run.
                                 level = CInt(Math.Floor((RecordStore.ajy(recordIndex) + RecordStore.akc(recordIndex)) / 300000))
-                                If level > 0 And RecordStore.ald(recordIndex) = 0 Then
-                                    RecordStore.ald(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart6MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart6MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
                                     End If
@@ -544,22 +544,22 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.ald(recordIndex) > 0 Then
-                                    ' ald only rises. The notice goes only to a record owned by
+                                ElseIf level > 0 And RecordStore.Chart6MajorMilestone(recordIndex) > 0 Then
+                                    ' Chart6MajorMilestone only rises. The notice goes only to a record owned by
                                     ' AccountCodes(0) and uses aid and aic.
-                                    If level > RecordStore.ald(recordIndex) Then
-                                        RecordStore.ald(recordIndex) = level
+                                    If level > RecordStore.Chart6MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart6MajorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ald(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ald(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart6MajorMilestone(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart6MajorMilestone(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
-                                ' Step 100000 on the same ajy + akc sum, and ale also starts at 1.
+                                ' Step 100000 on the same ajy + akc sum, and Chart6MinorMilestone also starts at 1.
                                 ' Example: 250000 gives level 2, stored as 1 now and raised to 2
                                 ' on a later run.
                                 level = CInt(Math.Floor((RecordStore.ajy(recordIndex) + RecordStore.akc(recordIndex)) / 100000))
-                                If level > 0 And RecordStore.ale(recordIndex) = 0 Then
-                                    RecordStore.ale(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart6MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart6MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
                                     End If
@@ -610,11 +610,11 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.ale(recordIndex) > 0 Then
-                                    If level > RecordStore.ale(recordIndex) Then
-                                        RecordStore.ale(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart6MinorMilestone(recordIndex) > 0 Then
+                                    If level > RecordStore.Chart6MinorMilestone(recordIndex) Then
+                                        RecordStore.Chart6MinorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ale(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ale(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart6MinorMilestone(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart6MinorMilestone(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -664,11 +664,11 @@ Partial Module TurnProcessor
                                 ' Chart1Placing must be copied into Chart1PreviousPlacing before it takes the current placing.
                                 RecordStore.Chart1PreviousPlacing(recordIndex) = RecordStore.Chart1Placing(recordIndex)
                                 RecordStore.Chart1Placing(recordIndex) = position + 1
-                                ' Step 1000000 on afq + afu, and ags starts at 1. Example: 2500000
+                                ' Step 1000000 on afq + afu, and Chart1MajorMilestone starts at 1. Example: 2500000
                                 ' gives 2.5, level 2, stored as 1 now.
                                 level = CInt(Math.Floor((RecordStore.afq(recordIndex) + RecordStore.afu(recordIndex)) / 1000000))
-                                If level > 0 And RecordStore.ags(recordIndex) = 0 Then
-                                    RecordStore.ags(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart1MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart1MajorMilestone(recordIndex) = 1
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
                                     End If
@@ -745,21 +745,21 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.ags(recordIndex) > 0 Then
-                                    ' ags only rises; the notice goes only to a record owned by
+                                ElseIf level > 0 And RecordStore.Chart1MajorMilestone(recordIndex) > 0 Then
+                                    ' Chart1MajorMilestone only rises; the notice goes only to a record owned by
                                     ' AccountCodes(0).
-                                    If level > RecordStore.ags(recordIndex) Then
-                                        RecordStore.ags(recordIndex) = level
+                                    If level > RecordStore.Chart1MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart1MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ags(recordIndex) & StringDecoder.GetString(1203277452), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ags(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277452), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
-                                ' Step 500000 on the same afq + afu sum; agt stores the actual
+                                ' Step 500000 on the same afq + afu sum; Chart1MinorMilestone stores the actual
                                 ' level. Example: 2500000 gives 5.
                                 level = CInt(Math.Floor((RecordStore.afq(recordIndex) + RecordStore.afu(recordIndex)) / 500000))
-                                If level > 0 And RecordStore.agt(recordIndex) = 0 Then
-                                    RecordStore.agt(recordIndex) = level
+                                If level > 0 And RecordStore.Chart1MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart1MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
                                     End If
@@ -832,10 +832,10 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.ags(recordIndex) > 0 And level > RecordStore.agt(recordIndex) Then
-                                    RecordStore.agt(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart1MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart1MinorMilestone(recordIndex) Then
+                                    RecordStore.Chart1MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agt(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agt(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For
@@ -844,7 +844,7 @@ Partial Module TurnProcessor
                     End If
                 Next
                 ' Chart3Figure ranking; Chart3BestPlacing, Chart3Placing and Chart3PreviousPlacing hold the best, current and previous placing. The
-                ' milestone steps are 500000 (agw) and 100000 (agx) on afr + afv.
+                ' milestone steps are 500000 (Chart3MajorMilestone) and 100000 (Chart3MinorMilestone) on afr + afv.
                 For rankIndex = 0 To afjCount - 1
                     position = rankIndex
                     If afjValues(rankIndex) > 0 Then
@@ -874,11 +874,11 @@ Partial Module TurnProcessor
                                 ' Chart3Placing must be saved into Chart3PreviousPlacing before it takes the current placing.
                                 RecordStore.Chart3PreviousPlacing(recordIndex) = RecordStore.Chart3Placing(recordIndex)
                                 RecordStore.Chart3Placing(recordIndex) = position + 1
-                                ' Example: 1200000 gives 2.4, level 2, and agw is stored as 1 on
+                                ' Example: 1200000 gives 2.4, level 2, and Chart3MajorMilestone is stored as 1 on
                                 ' first crossing.
                                 level = CInt(Math.Floor((RecordStore.afr(recordIndex) + RecordStore.afv(recordIndex)) / 500000))
-                                If level > 0 And RecordStore.agw(recordIndex) = 0 Then
-                                    RecordStore.agw(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart3MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart3MajorMilestone(recordIndex) = 1
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
                                     End If
@@ -950,21 +950,21 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agw(recordIndex) > 0 Then
-                                    ' agw only rises; the notice goes only to a record owned by
+                                ElseIf level > 0 And RecordStore.Chart3MajorMilestone(recordIndex) > 0 Then
+                                    ' Chart3MajorMilestone only rises; the notice goes only to a record owned by
                                     ' AccountCodes(0).
-                                    If level > RecordStore.agw(recordIndex) Then
-                                        RecordStore.agw(recordIndex) = level
+                                    If level > RecordStore.Chart3MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart3MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agw(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agw(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
-                                ' Example: 1200000 / 100000 = 12, and agx stores 12 on first
+                                ' Example: 1200000 / 100000 = 12, and Chart3MinorMilestone stores 12 on first
                                 ' crossing.
                                 level = CInt(Math.Floor((RecordStore.afr(recordIndex) + RecordStore.afv(recordIndex)) / 100000))
-                                If level > 0 And RecordStore.agx(recordIndex) = 0 Then
-                                    RecordStore.agx(recordIndex) = level
+                                If level > 0 And RecordStore.Chart3MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart3MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
                                     End If
@@ -1037,10 +1037,10 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agw(recordIndex) > 0 And level > RecordStore.agx(recordIndex) Then
-                                    RecordStore.agx(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart3MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart3MinorMilestone(recordIndex) Then
+                                    RecordStore.Chart3MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agx(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agx(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For
@@ -1049,7 +1049,7 @@ Partial Module TurnProcessor
                     End If
                 Next
                 ' Chart4Figure ranking; Chart4BestPlacing, Chart4Placing and Chart4PreviousPlacing hold the best, current and previous placing. The
-                ' steps are 250000 (agy) and 100000 (agz) on afs + afw.
+                ' steps are 250000 (Chart4MajorMilestone) and 100000 (Chart4MinorMilestone) on afs + afw.
                 For rankIndex = 0 To afkCount - 1
                     position = rankIndex
                     If afkValues(rankIndex) > 0 Then
@@ -1079,11 +1079,11 @@ Partial Module TurnProcessor
                                 ' Chart4Placing must be saved into Chart4PreviousPlacing before it takes the current placing.
                                 RecordStore.Chart4PreviousPlacing(recordIndex) = RecordStore.Chart4Placing(recordIndex)
                                 RecordStore.Chart4Placing(recordIndex) = position + 1
-                                ' Example: 600000 gives 2.4, level 2, and agy is stored as 1 on
+                                ' Example: 600000 gives 2.4, level 2, and Chart4MajorMilestone is stored as 1 on
                                 ' first crossing.
                                 level = CInt(Math.Floor((RecordStore.afs(recordIndex) + RecordStore.afw(recordIndex)) / 250000))
-                                If level > 0 And RecordStore.agy(recordIndex) = 0 Then
-                                    RecordStore.agy(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart4MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart4MajorMilestone(recordIndex) = 1
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
                                     End If
@@ -1155,21 +1155,21 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agy(recordIndex) > 0 Then
-                                    ' agy only rises; the notice goes only to a record owned by
+                                ElseIf level > 0 And RecordStore.Chart4MajorMilestone(recordIndex) > 0 Then
+                                    ' Chart4MajorMilestone only rises; the notice goes only to a record owned by
                                     ' AccountCodes(0).
-                                    If level > RecordStore.agy(recordIndex) Then
-                                        RecordStore.agy(recordIndex) = level
+                                    If level > RecordStore.Chart4MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart4MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agy(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agy(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
-                                ' Example: 600000 / 100000 = 6, and agz stores 6 on first
+                                ' Example: 600000 / 100000 = 6, and Chart4MinorMilestone stores 6 on first
                                 ' crossing.
                                 level = CInt(Math.Floor((RecordStore.afs(recordIndex) + RecordStore.afw(recordIndex)) / 100000))
-                                If level > 0 And RecordStore.agz(recordIndex) = 0 Then
-                                    RecordStore.agz(recordIndex) = level
+                                If level > 0 And RecordStore.Chart4MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart4MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
                                     End If
@@ -1242,10 +1242,10 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.agy(recordIndex) > 0 And level > RecordStore.agz(recordIndex) Then
-                                    RecordStore.agz(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart4MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart4MinorMilestone(recordIndex) Then
+                                    RecordStore.Chart4MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.agz(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.agz(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For
@@ -1254,7 +1254,7 @@ Partial Module TurnProcessor
                     End If
                 Next
                 ' Chart5Figure ranking; Chart5BestPlacing, Chart5Placing and Chart5PreviousPlacing hold the best, current and previous placing. The
-                ' steps are 1000000 (alb) and 500000 (alc) on ajz + akd, and both flags start at
+                ' steps are 1000000 (Chart5MajorMilestone) and 500000 (Chart5MinorMilestone) on ajz + akd, and both flags start at
                 ' 1.
                 For rankIndex = 0 To ajrCount - 1
                     position = rankIndex
@@ -1301,8 +1301,8 @@ Partial Module TurnProcessor
                                 ' Example: 2300000 gives 2.3, level 2, stored as 1 on first
                                 ' crossing.
                                 level = CInt(Math.Floor((RecordStore.ajz(recordIndex) + RecordStore.akd(recordIndex)) / 1000000))
-                                If level > 0 And RecordStore.alb(recordIndex) = 0 Then
-                                    RecordStore.alb(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart5MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart5MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
                                     End If
@@ -1369,21 +1369,21 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.alb(recordIndex) > 0 Then
-                                    ' alb only rises; the notice uses aid and aic and goes only to
+                                ElseIf level > 0 And RecordStore.Chart5MajorMilestone(recordIndex) > 0 Then
+                                    ' Chart5MajorMilestone only rises; the notice uses aid and aic and goes only to
                                     ' a record owned by AccountCodes(0).
-                                    If level > RecordStore.alb(recordIndex) Then
-                                        RecordStore.alb(recordIndex) = level
+                                    If level > RecordStore.Chart5MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart5MajorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alb(recordIndex) & StringDecoder.GetString(1203280327), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alb(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart5MajorMilestone(recordIndex) & StringDecoder.GetString(1203280327), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart5MajorMilestone(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
-                                ' Example: 1200000 / 500000 = 2.4, level 2, and alc is stored as 1
+                                ' Example: 1200000 / 500000 = 2.4, level 2, and Chart5MinorMilestone is stored as 1
                                 ' on first crossing.
                                 level = CInt(Math.Floor((RecordStore.ajz(recordIndex) + RecordStore.akd(recordIndex)) / 500000))
-                                If level > 0 And RecordStore.alc(recordIndex) = 0 Then
-                                    RecordStore.alc(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart5MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart5MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
                                     End If
@@ -1434,13 +1434,13 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.alc(recordIndex) > 0 Then
-                                    ' alc only rises; the notice goes only to a record owned by
+                                ElseIf level > 0 And RecordStore.Chart5MinorMilestone(recordIndex) > 0 Then
+                                    ' Chart5MinorMilestone only rises; the notice goes only to a record owned by
                                     ' AccountCodes(0).
-                                    If level > RecordStore.alc(recordIndex) Then
-                                        RecordStore.alc(recordIndex) = level
+                                    If level > RecordStore.Chart5MinorMilestone(recordIndex) Then
+                                        RecordStore.Chart5MinorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alc(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alc(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart5MinorMilestone(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart5MinorMilestone(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -1454,7 +1454,7 @@ Partial Module TurnProcessor
                 Array.Clear(ajrValues, ajrValues.GetLowerBound(0), ajrValues.Length)
                 Array.Clear(ajrKeys, ajrKeys.GetLowerBound(0), ajrKeys.Length)
                 ' Chart7Figure ranking; Chart7BestPlacing, Chart7Placing and Chart7PreviousPlacing hold the best, current and previous placing. The
-                ' steps are 500000 (alf) and 100000 (alg) on aka + ake, and both flags start at 1.
+                ' steps are 500000 (Chart7MajorMilestone) and 100000 (Chart7MinorMilestone) on aka + ake, and both flags start at 1.
                 For rankIndex = 0 To ajsCount - 1
                     position = rankIndex
                     If ajsValues(rankIndex) > 0 Then
@@ -1498,8 +1498,8 @@ Partial Module TurnProcessor
                                 ' Example: 1100000 gives 2.2, level 2, stored as 1 on first
                                 ' crossing.
                                 level = CInt(Math.Floor((RecordStore.aka(recordIndex) + RecordStore.ake(recordIndex)) / 500000))
-                                If level > 0 And RecordStore.alf(recordIndex) = 0 Then
-                                    RecordStore.alf(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart7MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart7MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
                                     End If
@@ -1565,19 +1565,19 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.alf(recordIndex) > 0 Then
-                                    If level > RecordStore.alf(recordIndex) Then
-                                        RecordStore.alf(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart7MajorMilestone(recordIndex) > 0 Then
+                                    If level > RecordStore.Chart7MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart7MajorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alf(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alf(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart7MajorMilestone(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart7MajorMilestone(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
                                 ' Example: 1100000 gives 11, stored as 1 on first crossing and
                                 ' raised to 11 on a later run.
                                 level = CInt(Math.Floor((RecordStore.aka(recordIndex) + RecordStore.ake(recordIndex)) / 100000))
-                                If level > 0 And RecordStore.alg(recordIndex) = 0 Then
-                                    RecordStore.alg(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart7MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart7MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
                                     End If
@@ -1628,11 +1628,11 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.alg(recordIndex) > 0 Then
-                                    If level > RecordStore.alg(recordIndex) Then
-                                        RecordStore.alg(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart7MinorMilestone(recordIndex) > 0 Then
+                                    If level > RecordStore.Chart7MinorMilestone(recordIndex) Then
+                                        RecordStore.Chart7MinorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alg(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alg(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart7MinorMilestone(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart7MinorMilestone(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -1646,7 +1646,7 @@ Partial Module TurnProcessor
                 Array.Clear(ajsValues, ajsValues.GetLowerBound(0), ajsValues.Length)
                 Array.Clear(ajsKeys, ajsKeys.GetLowerBound(0), ajsKeys.Length)
                 ' Chart8Figure ranking; Chart8BestPlacing, Chart8Placing and Chart8PreviousPlacing hold the best, current and previous placing. The
-                ' steps are 500000 (alh) and 100000 (ali) on akb + akf, and both flags start at 1.
+                ' steps are 500000 (Chart8MajorMilestone) and 100000 (Chart8MinorMilestone) on akb + akf, and both flags start at 1.
                 For rankIndex = 0 To ajtCount - 1
                     position = rankIndex
                     If ajtValues(rankIndex) > 0 Then
@@ -1689,8 +1689,8 @@ Partial Module TurnProcessor
                                 RecordStore.Chart8Placing(recordIndex) = position + 1
                                 ' Example: 750000 gives 1.5, level 1, stored as 1.
                                 level = CInt(Math.Floor((RecordStore.akb(recordIndex) + RecordStore.akf(recordIndex)) / 500000))
-                                If level > 0 And RecordStore.alh(recordIndex) = 0 Then
-                                    RecordStore.alh(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart8MajorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart8MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332721), RecordStore.aho(recordIndex))
                                     End If
@@ -1756,19 +1756,19 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.alh(recordIndex) > 0 Then
-                                    If level > RecordStore.alh(recordIndex) Then
-                                        RecordStore.alh(recordIndex) = level
+                                ElseIf level > 0 And RecordStore.Chart8MajorMilestone(recordIndex) > 0 Then
+                                    If level > RecordStore.Chart8MajorMilestone(recordIndex) Then
+                                        RecordStore.Chart8MajorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.alh(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.alh(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart8MajorMilestone(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart8MajorMilestone(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
                                 ' Example: 750000 gives 7, stored as 1 on first crossing and
                                 ' raised to 7 on a later run.
                                 level = CInt(Math.Floor((RecordStore.akb(recordIndex) + RecordStore.akf(recordIndex)) / 100000))
-                                If level > 0 And RecordStore.ali(recordIndex) = 0 Then
-                                    RecordStore.ali(recordIndex) = 1
+                                If level > 0 And RecordStore.Chart8MinorMilestone(recordIndex) = 0 Then
+                                    RecordStore.Chart8MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203333087), RecordStore.aho(recordIndex))
                                     End If
@@ -1818,13 +1818,13 @@ Partial Module TurnProcessor
                                             Exit For
                                         End If
                                     Next
-                                ElseIf level > 0 And RecordStore.ali(recordIndex) > 0 Then
-                                    ' ali only rises; the notice goes only to a record owned by
+                                ElseIf level > 0 And RecordStore.Chart8MinorMilestone(recordIndex) > 0 Then
+                                    ' Chart8MinorMilestone only rises; the notice goes only to a record owned by
                                     ' AccountCodes(0).
-                                    If level > RecordStore.ali(recordIndex) Then
-                                        RecordStore.ali(recordIndex) = level
+                                    If level > RecordStore.Chart8MinorMilestone(recordIndex) Then
+                                        RecordStore.Chart8MinorMilestone(recordIndex) = level
                                         If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.ali(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.ali(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.aid(recordIndex), RecordStore.aic(recordIndex), RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart8MinorMilestone(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.aib(recordIndex) & StringDecoder.GetString(1203276702) & RecordStore.ahn(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart8MinorMilestone(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
