@@ -1106,7 +1106,7 @@ Partial Module DataFileImporter
                         RecordStore.aok(slot) = CLng(fields(8))
                         RecordStore.aol(slot) = CLng(fields(10))
                         RecordStore.aom(slot) = CInt(fields(12))
-                        RecordStore.aon(slot) = CInt(fields(14))
+                        RecordStore.HotelDepositPercents(slot) = CInt(fields(14))
                         Exit For
                     End If
                 Next
@@ -1677,7 +1677,7 @@ Partial Module DataFileImporter
                         RecordStore.aoo(slot) = CInt(fields(0))
                         RecordStore.aop(slot) = fields(2)
                         RecordStore.aoq(slot) = CLng(fields(4))
-                        RecordStore.aor(slot) = CInt(fields(6))
+                        RecordStore.TourCommissionPercents(slot) = CInt(fields(6))
                         RecordStore.aos(slot) = CLng(fields(8))
                         RecordStore.aot(slot) = fields(10)
                         RecordStore.aou(slot) = fields(12)

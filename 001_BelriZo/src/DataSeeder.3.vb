@@ -1351,11 +1351,11 @@ Partial Module DataSeeder
                         For i = 0 To 1500
                             If RecordStore.apm(i) = RecordStore.ye(e) Then
                                 ' Commission comes from the first apm row equal to ye(e) and is
-                                ' wc(e) times apt over 100. For example, 50,000 at an apt of 10
-                                ' gives 5,000, which is credited to apu and taken off the amount
+                                ' wc(e) times CommissionPercents over 100. For example, 50,000 at an CommissionPercents of 10
+                                ' gives 5,000, which is credited to CommissionEarned and taken off the amount
                                 ' posted to the player. With no match, the full wc(e) is posted.
-                                commission = CLng(RecordStore.wc(e) * RecordStore.apt(i) / 100)
-                                RecordStore.apu(i) += commission
+                                commission = CLng(RecordStore.wc(e) * RecordStore.CommissionPercents(i) / 100)
+                                RecordStore.CommissionEarned(i) += commission
                                 Exit For
                             End If
                         Next

@@ -154,7 +154,7 @@ Module RecordStore
     Public adv(2000, 2) As Integer
     Public adw(2000) As Integer
     Public adx(2000) As Date
-    Public ady(2000) As String
+    Public EventVenueNames(2000) As String
     Public adz(2000, 3) As String
     Public aea(2000, 10) As String
     Public aeb(2000, 10) As String
@@ -248,7 +248,7 @@ Module RecordStore
     Public Chart4Weeks(2000) As Integer
     Public agp(2000) As Long
     Public agq(2000) As Long
-    Public agr(2000) As Long
+    Public SongSalesTotal(2000) As Long
     Public Chart1MajorMilestone(2000) As Integer
     Public Chart1MinorMilestone(2000) As Integer
     Public Chart2MajorMilestone(2000) As Integer
@@ -263,9 +263,9 @@ Module RecordStore
     Public ahd(2000, 2) As Object
     Public ahe(2000) As Object
     Public ahf(2000) As String
-    Public ahg(2000, 3) As String
+    Public EventSponsorNames(2000, 3) As String
     Public ahh(2000) As Long
-    Public ahi(2000) As Long
+    Public EventSponsorTotals(2000) As Long
     Public ahj(2000) As Boolean
     Public ahk(2000) As String
     Public ahl(2000) As Integer
@@ -358,9 +358,9 @@ Module RecordStore
     Public Chart8Placing(2000) As Integer
     Public Chart8PreviousPlacing(2000) As Integer
     Public Chart8Weeks(2000) As Integer
-    Public aky(2000) As Long
+    Public AlbumDaySales(2000) As Long
     Public akz(2000) As Long
-    Public ala(2000) As Long
+    Public AlbumSalesTotal(2000) As Long
     Public Chart5MajorMilestone(2000) As Integer
     Public AlbumCost(2000) As Double
     Public AlbumCrafter(200) As Integer
@@ -510,11 +510,11 @@ Module RecordStore
     Public aok(2000) As Double
     Public aol(2000) As Long
     Public aom(2000) As Integer
-    Public aon(2000) As Integer
+    Public HotelDepositPercents(2000) As Integer
     Public aoo(25) As Integer
     Public aop(25) As String
     Public aoq(2000) As Long
-    Public aor(2000) As Long
+    Public TourCommissionPercents(2000) As Long
     Public aos(25) As Long
     Public aot(2000) As String
     Public aou(2000) As String
@@ -544,8 +544,8 @@ Module RecordStore
     Public apq(1500) As Integer
     Public apr(1500) As Integer
     Public aps(1500) As Integer
-    Public apt(1500) As Long
-    Public apu(1500) As Long
+    Public CommissionPercents(1500) As Long
+    Public CommissionEarned(1500) As Long
     Public apv(1500, 4) As String
     Public apw(10) As String
     Public apx(10) As Integer

@@ -1467,7 +1467,7 @@ Partial Module ScoreHelpers
                 RecordStore.adv(c, 2) = 0
                 RecordStore.adw(c) = 0
                 RecordStore.adx(c) = Nothing
-                RecordStore.ady(c) = Nothing
+                RecordStore.EventVenueNames(c) = Nothing
                 RecordStore.adz(c, 0) = Nothing
                 RecordStore.adz(c, 1) = Nothing
                 RecordStore.adz(c, 2) = Nothing
@@ -1549,7 +1549,7 @@ Partial Module ScoreHelpers
                 RecordStore.Chart4Weeks(c) = 0
                 RecordStore.agp(c) = 0L
                 RecordStore.agq(c) = 0L
-                RecordStore.agr(c) = 0L
+                RecordStore.SongSalesTotal(c) = 0L
                 RecordStore.Chart1MajorMilestone(c) = 0
                 RecordStore.Chart1MinorMilestone(c) = 0
                 RecordStore.Chart2MajorMilestone(c) = 0
@@ -1566,12 +1566,12 @@ Partial Module ScoreHelpers
                 RecordStore.ahd(c, 2) = Nothing
                 RecordStore.ahe(c) = Nothing
                 RecordStore.ahf(c) = Nothing
-                RecordStore.ahg(c, 0) = Nothing
-                RecordStore.ahg(c, 1) = Nothing
-                RecordStore.ahg(c, 2) = Nothing
-                RecordStore.ahg(c, 3) = Nothing
+                RecordStore.EventSponsorNames(c, 0) = Nothing
+                RecordStore.EventSponsorNames(c, 1) = Nothing
+                RecordStore.EventSponsorNames(c, 2) = Nothing
+                RecordStore.EventSponsorNames(c, 3) = Nothing
                 RecordStore.ahh(c) = 0L
-                RecordStore.ahi(c) = 0L
+                RecordStore.EventSponsorTotals(c) = 0L
                 RecordStore.ahj(c) = False
                 RecordStore.ahk(c) = Nothing
                 RecordStore.ahl(c) = 0
@@ -1685,9 +1685,9 @@ Partial Module ScoreHelpers
                 RecordStore.Chart8Placing(c) = 0
                 RecordStore.Chart8PreviousPlacing(c) = 0
                 RecordStore.Chart8Weeks(c) = 0
-                RecordStore.aky(c) = 0L
+                RecordStore.AlbumDaySales(c) = 0L
                 RecordStore.akz(c) = 0L
-                RecordStore.ala(c) = 0L
+                RecordStore.AlbumSalesTotal(c) = 0L
                 RecordStore.Chart5MajorMilestone(c) = 0
                 RecordStore.Chart5MinorMilestone(c) = 0
                 RecordStore.Chart6MajorMilestone(c) = 0
@@ -1797,13 +1797,13 @@ Partial Module ScoreHelpers
                 RecordStore.aok(c) = 0L
                 RecordStore.aol(c) = 0L
                 RecordStore.aom(c) = 0
-                RecordStore.aon(c) = 0
+                RecordStore.HotelDepositPercents(c) = 0
             Next
             For c = 0 To 25
                 RecordStore.aoo(c) = 0
                 RecordStore.aop(c) = Nothing
                 RecordStore.aoq(c) = 0L
-                RecordStore.aor(c) = 0
+                RecordStore.TourCommissionPercents(c) = 0
                 RecordStore.aos(c) = 0L
                 RecordStore.aot(c) = Nothing
                 RecordStore.aou(c) = Nothing
@@ -1838,8 +1838,8 @@ Partial Module ScoreHelpers
                 RecordStore.apq(c) = 0
                 RecordStore.apr(c) = 0
                 RecordStore.aps(c) = 0
-                RecordStore.apt(c) = 0
-                RecordStore.apu(c) = 0L
+                RecordStore.CommissionPercents(c) = 0
+                RecordStore.CommissionEarned(c) = 0L
                 RecordStore.apv(c, 0) = Nothing
                 RecordStore.apv(c, 1) = Nothing
                 RecordStore.apv(c, 2) = Nothing

@@ -807,7 +807,7 @@ Partial Module TurnProcessor
 
                             RecordStore.ads(i) = True : RecordStore.adt(i) = False : RecordStore.adw(i) = 1 : RecordStore.adx(i) = startDate
 
-                            RecordStore.ady(i) = venueName
+                            RecordStore.EventVenueNames(i) = venueName
                             RecordStore.adz(i, 0) = pickedName1 : RecordStore.adz(i, 1) = pickedName2 : RecordStore.adz(i, 2) = pickedName3 : RecordStore.adz(i, 3) = pickedName4
 
                             RecordStore.aem(i) = ratingA : RecordStore.aen(i) = ratingC : RecordStore.aeo(i) = ratingB
@@ -852,9 +852,9 @@ Partial Module TurnProcessor
                             RecordStore.aec(i) = BatchProcessor.GetRate(2, e) : RecordStore.aep(i) = 0 : RecordStore.aeq(i) = bonusAmount : RecordStore.aer(i) = bonusAwarded : RecordStore.aes(i) = rewardGranted
                             RecordStore.aet(i) = rewardBoosted : RecordStore.aeu(i) = rewardAmount : RecordStore.aev(i) = rewardLabel : RecordStore.aex(i) = budget1 : RecordStore.aey(i) = budget2 : RecordStore.aez(i) = budget3
                             RecordStore.afa(i) = budget4 : RecordStore.afd(i) = endDate : RecordStore.afe(i) = eventDate : RecordStore.aff(i) = eventDate : RecordStore.afg(i) = eventDate : RecordStore.aew(i) = False
-                            RecordStore.ahh(i) = extraCost1 + extraCost2 + extraCost3 + extraCost4 : RecordStore.ahi(i) = sponsorAmounts(0) + sponsorAmounts(1) + sponsorAmounts(2) + sponsorAmounts(3)
+                            RecordStore.ahh(i) = extraCost1 + extraCost2 + extraCost3 + extraCost4 : RecordStore.EventSponsorTotals(i) = sponsorAmounts(0) + sponsorAmounts(1) + sponsorAmounts(2) + sponsorAmounts(3)
 
-                            RecordStore.ahg(i, 0) = sponsorNames(0) : RecordStore.ahg(i, 1) = sponsorNames(1) : RecordStore.ahg(i, 2) = sponsorNames(2) : RecordStore.ahg(i, 3) = sponsorNames(3)
+                            RecordStore.EventSponsorNames(i, 0) = sponsorNames(0) : RecordStore.EventSponsorNames(i, 1) = sponsorNames(1) : RecordStore.EventSponsorNames(i, 2) = sponsorNames(2) : RecordStore.EventSponsorNames(i, 3) = sponsorNames(3)
 
                             RecordStore.ahf(i) = StringDecoder.GetString(1203353356)
 

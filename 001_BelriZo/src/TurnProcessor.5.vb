@@ -646,7 +646,7 @@ Partial Module TurnProcessor
                 ScoreHelpers.ApplyScoreTotals(entryIndex, 2)
                 HostNameTables.dr(RecordStore.aid(entryIndex), RecordStore.aib(entryIndex))
                 ' With akg False the entry is closed. alj is set True, ajf and akh are cleared, ds
-                ' is called, and Exit Sub leaves before any payout. No amount is booked and aky
+                ' is called, and Exit Sub leaves before any payout. No amount is booked and AlbumDaySales
                 ' keeps the previous call's value. The Finally block still runs.
                 If RecordStore.akg(entryIndex) = False Then
                     ratePercent = 100
@@ -674,7 +674,7 @@ Partial Module TurnProcessor
                 End If
             End If
             ' productStatus must equal one of the four APIS constants. Any other value books
-            ' nothing: total stays 0, so aky is set to 0 and ala is unchanged.
+            ' nothing: total stays 0, so AlbumDaySales is set to 0 and AlbumSalesTotal is unchanged.
             Select Case productStatus
                 Case APIS.Product_in_stock
                     '<- daily wage in ONLINE
@@ -2162,10 +2162,10 @@ Partial Module TurnProcessor
                     BatchProcessor.UnitLuck(branchIndex) = BatchProcessor.UnitLuck(branchIndex) + total
             End Select
             RecordStore.akz(entryIndex) = RecordStore.akz(entryIndex)
-            ' aky holds only this call's total, while ala keeps adding. The day-28 close with Exit
-            ' Sub skips both lines, so aky then still shows the previous call's figure.
-            RecordStore.aky(entryIndex) = total
-            RecordStore.ala(entryIndex) = RecordStore.ala(entryIndex) + total
+            ' AlbumDaySales holds only this call's total, while AlbumSalesTotal keeps adding. The day-28 close with Exit
+            ' Sub skips both lines, so AlbumDaySales then still shows the previous call's figure.
+            RecordStore.AlbumDaySales(entryIndex) = total
+            RecordStore.AlbumSalesTotal(entryIndex) = RecordStore.AlbumSalesTotal(entryIndex) + total
         Catch ex As Exception
             ' Logs the message and the full exception text, then returns normally without
             ' rethrowing. The caller cannot tell a failed payout from a paid one.

@@ -139,7 +139,7 @@ Partial Public Class User_BookTour
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim MatchedShare As Long = 0
         Dim RemainingShare As Long = 0
-        Dim CommissionRate As Long = RecordStore.aor(TourIndex)
+        Dim CommissionRate As Long = RecordStore.TourCommissionPercents(TourIndex)
         ' Deposit as a percent of total income, rounded up: a deposit of 300 against 200
         ' commission plus 800 sales gives 30. CommissionTotal + PriceTotal must be above zero;
         ' with both at 0 the result is not a number and the conversion to Long throws. This method
@@ -152,14 +152,14 @@ Partial Public Class User_BookTour
         If DataFileImporter.IntValueThree = 1 Then
             For Index = 0 To 1500 Step 1
                 If RecordStore.apm(Index) = RecordStore.ye(DataFileImporter.IntValueTwo) Then
-                    MatchedShare = RecordStore.apt(Index)
+                    MatchedShare = RecordStore.CommissionPercents(Index)
                     Exit For
                 End If
             Next
         ElseIf DataFileImporter.IntValueThree = 2 Then
             For Index = 0 To 1500 Step 1
                 If RecordStore.apm(Index) = RecordStore.acr(DataFileImporter.IntValueTwo) Then
-                    MatchedShare = RecordStore.apt(Index)
+                    MatchedShare = RecordStore.CommissionPercents(Index)
                     Exit For
                 End If
             Next
@@ -644,19 +644,19 @@ Partial Public Class User_BookTour
                             ProfitShare = ProfitShare * 5
                             CommissionTotal = CommissionTotal + ProfitShare
                             ' Example: a price of 1200 times a quantity of 50 gives 60000 of
-                            ' sales; an aon of 20 then puts 12000 into DepositTotal.
+                            ' sales; an HotelDepositPercents of 20 then puts 12000 into DepositTotal.
                             SoldPrice = RecordStore.aok(FoundHotel) * DefaultQuantity
                             PriceTotal = PriceTotal + SoldPrice
-                            ProfitShare = SoldPrice * RecordStore.aon(FoundHotel) / 100
+                            ProfitShare = SoldPrice * RecordStore.HotelDepositPercents(FoundHotel) / 100
                             DepositTotal = DepositTotal + ProfitShare
                             Exit For
                         End If
                     Next
                 End If
             Next
-            ' Example: 5000 of commission at an aor of 10 gives 500, and aoq is then added as a
+            ' Example: 5000 of commission at an TourCommissionPercents of 10 gives 500, and aoq is then added as a
             ' flat amount.
-            NetProfit = NetProfit + CommissionTotal * RecordStore.aor(TourIndex) / 100
+            NetProfit = NetProfit + CommissionTotal * RecordStore.TourCommissionPercents(TourIndex) / 100
             NetProfit = NetProfit + RecordStore.aoq(TourIndex)
             IncSalesLabel.Content = ScoreHelpers.FormatNumber(PriceTotal)
             IncMerchandiseLabel.Content = ScoreHelpers.FormatNumber(CommissionTotal)

@@ -118,8 +118,8 @@ Partial Public Class User_Charts
                         If albumArtists(slotIndex) = Nothing Then
                             albumArtists(slotIndex) = RecordStore.ahn(itemIndex)
                             albumTitles(slotIndex) = RecordStore.aib(itemIndex)
-                            ' ala is copied as the album sales figure of the slot.
-                            albumSales(slotIndex) = RecordStore.ala(itemIndex)
+                            ' AlbumSalesTotal is copied as the album sales figure of the slot.
+                            albumSales(slotIndex) = RecordStore.AlbumSalesTotal(itemIndex)
                             albumLabels(slotIndex) = RecordStore.aho(itemIndex)
                             albumGenres(slotIndex) = RecordStore.ahz(itemIndex)
                             albumStat1(slotIndex) = RecordStore.Chart5Weeks(itemIndex)
@@ -171,8 +171,8 @@ Partial Public Class User_Charts
                         If songArtists(slotIndex) = Nothing Then
                             songArtists(slotIndex) = RecordStore.adg(itemIndex)
                             songTitles(slotIndex) = RecordStore.adl(itemIndex)
-                            ' agr is copied as the song sales figure of the slot.
-                            songSales(slotIndex) = RecordStore.agr(itemIndex)
+                            ' SongSalesTotal is copied as the song sales figure of the slot.
+                            songSales(slotIndex) = RecordStore.SongSalesTotal(itemIndex)
                             songLabels(slotIndex) = RecordStore.adh(itemIndex)
                             songGenres(slotIndex) = RecordStore.adj(itemIndex)
                             songStat1(slotIndex) = RecordStore.Chart1Weeks(itemIndex)
