@@ -25,12 +25,12 @@ Partial Public NotInheritable Class User_Charts
     End Property
     Private ReadOnly Property det As Long()
         Get
-            Return RecordStore.ajz
+            Return RecordStore.Chart5NetTotal
         End Get
     End Property
     Private ReadOnly Property dct As Long()
         Get
-            Return RecordStore.akd
+            Return RecordStore.Chart5CutTotal
         End Get
     End Property
     Private ReadOnly Property ttl As Integer()

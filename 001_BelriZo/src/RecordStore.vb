@@ -332,14 +332,14 @@ Module RecordStore
     Public ajv(2000) As Long
     Public ajw(2000) As Long
     Public ajx(2000) As Long
-    Public ajy(2000) As Long
-    Public ajz(2000) As Long
-    Public aka(2000) As Long
-    Public akb(2000) As Long
-    Public akc(2000) As Long
-    Public akd(2000) As Long
-    Public ake(2000) As Long
-    Public akf(2000) As Long
+    Public Chart6NetTotal(2000) As Long
+    Public Chart5NetTotal(2000) As Long
+    Public Chart7NetTotal(2000) As Long
+    Public Chart8NetTotal(2000) As Long
+    Public Chart6CutTotal(2000) As Long
+    Public Chart5CutTotal(2000) As Long
+    Public Chart7CutTotal(2000) As Long
+    Public Chart8CutTotal(2000) As Long
     Public akg(2000) As Boolean
     Public akh(2000) As Integer
     Public Chart6BestPlacing(2000) As Integer
@@ -1094,7 +1094,7 @@ Module RecordStore
     Public EmployeeRetail(300) As Integer
     Public EmployeeSphere(300) As String
     Public EmployeeStartDate(300) As Date
-    Public EndTimes As Long() = akf
+    Public EndTimes As Long() = Chart8CutTotal
     Public Enjoyment(2000) As String
     Public EntryAccounts(2000) As Object
     Public EntryActive(2000) As Boolean
@@ -2508,8 +2508,8 @@ Module RecordStore
     Public SongPerformerLevels(2000) As Double
     Public SongPlacements(2000) As Long
     Public SongProductionLevels(2000) As Double
-    Public SongRangeEnd As Long() = ake
-    Public SongRangeStart As Long() = aka
+    Public SongRangeEnd As Long() = Chart7CutTotal
+    Public SongRangeStart As Long() = Chart7NetTotal
     Public SongRatings As Integer() = Chart7Placing
     Public SongSales As Long() = Chart7Figure
     Public SongSecondStats(500) As Long
@@ -2549,7 +2549,7 @@ Module RecordStore
     Public StaffValues(300) As Object
     Public Stages(2000) As Integer
     Public StageStarted(200) As Boolean
-    Public StartTimes As Long() = akb
+    Public StartTimes As Long() = Chart8NetTotal
     Public Stat1(2000) As Integer
     Public Stat2(2000) As Integer
     Public Stat3(2000) As Integer

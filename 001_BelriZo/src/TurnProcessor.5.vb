@@ -1046,10 +1046,10 @@ Partial Module TurnProcessor
                     ' SettleRewards must stay after the last change to cutAmount, because it is
                     ' given the final cut for this status.
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_in_stock)
-                    ' In-stock running totals for the entry: akd adds up cuts and ajz adds up net
+                    ' In-stock running totals for the entry: Chart5CutTotal adds up cuts and Chart5NetTotal adds up net
                     ' amounts. Chart5Figure holds only this call's sum and is replaced on every call.
-                    RecordStore.akd(entryIndex) = RecordStore.akd(entryIndex) + cutAmount
-                    RecordStore.ajz(entryIndex) = RecordStore.ajz(entryIndex) + netAmount
+                    RecordStore.Chart5CutTotal(entryIndex) = RecordStore.Chart5CutTotal(entryIndex) + cutAmount
+                    RecordStore.Chart5NetTotal(entryIndex) = RecordStore.Chart5NetTotal(entryIndex) + netAmount
                     RecordStore.Chart5Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))
@@ -1078,7 +1078,7 @@ Partial Module TurnProcessor
                     BatchProcessor.UnitMagic(branchIndex) = BatchProcessor.UnitMagic(branchIndex) + total
                 ' Cancelled uses the same score and split steps as in stock but a much lower
                 ' amount table: 200 to 500 for a score of 0 to 50, against 1000 to 3000. It books
-                ' into its own totals: akc, ajy, Chart6Figure and UnitSpeed.
+                ' into its own totals: Chart6CutTotal, Chart6NetTotal, Chart6Figure and UnitSpeed.
                 Case APIS.Product_Cancelled
                     For i = 0 To RecordStore.ta
                         If RecordStore.aib(entryIndex) = RecordStore.ud(i) + " " + RecordStore.ue(i) Then
@@ -1414,10 +1414,10 @@ Partial Module TurnProcessor
                         HostNameTables.dr(tierKind, 2, employeeIndex, tableName, 24, ratePercent, APIS.Product_Cancelled)
                     End If
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_Cancelled)
-                    ' Same bookkeeping as the in-stock case, into akc, ajy and Chart6Figure. Chart6Figure is
+                    ' Same bookkeeping as the in-stock case, into Chart6CutTotal, Chart6NetTotal and Chart6Figure. Chart6Figure is
                     ' replaced, not added to.
-                    RecordStore.akc(entryIndex) = RecordStore.akc(entryIndex) + cutAmount
-                    RecordStore.ajy(entryIndex) = RecordStore.ajy(entryIndex) + netAmount
+                    RecordStore.Chart6CutTotal(entryIndex) = RecordStore.Chart6CutTotal(entryIndex) + cutAmount
+                    RecordStore.Chart6NetTotal(entryIndex) = RecordStore.Chart6NetTotal(entryIndex) + netAmount
                     RecordStore.Chart6Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))
@@ -1441,7 +1441,7 @@ Partial Module TurnProcessor
                     'Money Freez
                     BatchProcessor.UnitSpeed(branchIndex) = BatchProcessor.UnitSpeed(branchIndex) + total
                 ' Refund shares the cancelled amounts up to a score of 1300 and differs above
-                ' that, e.g. 15500 to 24000 for 1301 to 1400. It books into ake, aka, Chart7Figure and
+                ' that, e.g. 15500 to 24000 for 1301 to 1400. It books into Chart7CutTotal, Chart7NetTotal, Chart7Figure and
                 ' UnitGold.
                 Case APIS.Product_Refund
                     For i = 0 To RecordStore.ta
@@ -1776,9 +1776,9 @@ Partial Module TurnProcessor
                         HostNameTables.dr(tierKind, 2, employeeIndex, tableName, 24, ratePercent, APIS.Product_Refund)
                     End If
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_Refund)
-                    ' ake and aka accumulate; Chart7Figure holds only this call's sum.
-                    RecordStore.ake(entryIndex) = RecordStore.ake(entryIndex) + cutAmount
-                    RecordStore.aka(entryIndex) = RecordStore.aka(entryIndex) + netAmount
+                    ' Chart7CutTotal and Chart7NetTotal accumulate; Chart7Figure holds only this call's sum.
+                    RecordStore.Chart7CutTotal(entryIndex) = RecordStore.Chart7CutTotal(entryIndex) + cutAmount
+                    RecordStore.Chart7NetTotal(entryIndex) = RecordStore.Chart7NetTotal(entryIndex) + netAmount
                     RecordStore.Chart7Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))
@@ -1802,7 +1802,7 @@ Partial Module TurnProcessor
                     BatchProcessor.UnitGold(branchIndex) = BatchProcessor.UnitGold(branchIndex) + total
                 ' Return refund matches the cancelled and refund amounts up to a score of 800,
                 ' then has its own ranges, e.g. 9000 to 10500 for 801 to 900 and 12000 to 12500
-                ' for 1001 to 1100. It books into akf, akb, Chart8Figure and UnitLuck.
+                ' for 1001 to 1100. It books into Chart8CutTotal, Chart8NetTotal, Chart8Figure and UnitLuck.
                 Case APIS.Product_Return_Refund
                     For i = 0 To RecordStore.ta
                         If RecordStore.aib(entryIndex) = RecordStore.ud(i) + " " + RecordStore.ue(i) Then
@@ -2136,9 +2136,9 @@ Partial Module TurnProcessor
                         HostNameTables.dr(tierKind, 2, employeeIndex, tableName, 24, ratePercent, APIS.Product_Return_Refund)
                     End If
                     SettleRewards(2, entryIndex, cutAmount, APIS.Product_Return_Refund)
-                    ' akf and akb accumulate; Chart8Figure holds only this call's sum.
-                    RecordStore.akf(entryIndex) = RecordStore.akf(entryIndex) + cutAmount
-                    RecordStore.akb(entryIndex) = RecordStore.akb(entryIndex) + netAmount
+                    ' Chart8CutTotal and Chart8NetTotal accumulate; Chart8Figure holds only this call's sum.
+                    RecordStore.Chart8CutTotal(entryIndex) = RecordStore.Chart8CutTotal(entryIndex) + cutAmount
+                    RecordStore.Chart8NetTotal(entryIndex) = RecordStore.Chart8NetTotal(entryIndex) + netAmount
                     RecordStore.Chart8Figure(entryIndex) = netAmount + cutAmount
                     total = cutAmount + netAmount
                     BatchProcessor.TrackPeakValues(2, entryIndex, branchIndex, RecordStore.aid(entryIndex))

@@ -467,10 +467,10 @@ Partial Module TurnProcessor
                                 ' is overwritten.
                                 RecordStore.Chart6PreviousPlacing(recordIndex) = RecordStore.Chart6Placing(recordIndex)
                                 RecordStore.Chart6Placing(recordIndex) = position + 1
-                                ' Step 300000 on ajy + akc, and Chart6MajorMilestone starts at 1 on first crossing.
+                                ' Step 300000 on Chart6NetTotal + Chart6CutTotal, and Chart6MajorMilestone starts at 1 on first crossing.
                                 ' Example: 700000 gives 2.33, level 2, stored as 1 this run and
                                 ' raised to 2 on a later run.
-                                level = CInt(Math.Floor((RecordStore.ajy(recordIndex) + RecordStore.akc(recordIndex)) / 300000))
+                                level = CInt(Math.Floor((RecordStore.Chart6NetTotal(recordIndex) + RecordStore.Chart6CutTotal(recordIndex)) / 300000))
                                 If level > 0 And RecordStore.Chart6MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart6MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -554,10 +554,10 @@ Partial Module TurnProcessor
                                         End If
                                     End If
                                 End If
-                                ' Step 100000 on the same ajy + akc sum, and Chart6MinorMilestone also starts at 1.
+                                ' Step 100000 on the same Chart6NetTotal + Chart6CutTotal sum, and Chart6MinorMilestone also starts at 1.
                                 ' Example: 250000 gives level 2, stored as 1 now and raised to 2
                                 ' on a later run.
-                                level = CInt(Math.Floor((RecordStore.ajy(recordIndex) + RecordStore.akc(recordIndex)) / 100000))
+                                level = CInt(Math.Floor((RecordStore.Chart6NetTotal(recordIndex) + RecordStore.Chart6CutTotal(recordIndex)) / 100000))
                                 If level > 0 And RecordStore.Chart6MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart6MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -1254,7 +1254,7 @@ Partial Module TurnProcessor
                     End If
                 Next
                 ' Chart5Figure ranking; Chart5BestPlacing, Chart5Placing and Chart5PreviousPlacing hold the best, current and previous placing. The
-                ' steps are 1000000 (Chart5MajorMilestone) and 500000 (Chart5MinorMilestone) on ajz + akd, and both flags start at
+                ' steps are 1000000 (Chart5MajorMilestone) and 500000 (Chart5MinorMilestone) on Chart5NetTotal + Chart5CutTotal, and both flags start at
                 ' 1.
                 For rankIndex = 0 To ajrCount - 1
                     position = rankIndex
@@ -1300,7 +1300,7 @@ Partial Module TurnProcessor
                                 RecordStore.Chart5Placing(recordIndex) = position + 1
                                 ' Example: 2300000 gives 2.3, level 2, stored as 1 on first
                                 ' crossing.
-                                level = CInt(Math.Floor((RecordStore.ajz(recordIndex) + RecordStore.akd(recordIndex)) / 1000000))
+                                level = CInt(Math.Floor((RecordStore.Chart5NetTotal(recordIndex) + RecordStore.Chart5CutTotal(recordIndex)) / 1000000))
                                 If level > 0 And RecordStore.Chart5MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart5MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -1381,7 +1381,7 @@ Partial Module TurnProcessor
                                 End If
                                 ' Example: 1200000 / 500000 = 2.4, level 2, and Chart5MinorMilestone is stored as 1
                                 ' on first crossing.
-                                level = CInt(Math.Floor((RecordStore.ajz(recordIndex) + RecordStore.akd(recordIndex)) / 500000))
+                                level = CInt(Math.Floor((RecordStore.Chart5NetTotal(recordIndex) + RecordStore.Chart5CutTotal(recordIndex)) / 500000))
                                 If level > 0 And RecordStore.Chart5MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart5MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -1454,7 +1454,7 @@ Partial Module TurnProcessor
                 Array.Clear(ajrValues, ajrValues.GetLowerBound(0), ajrValues.Length)
                 Array.Clear(ajrKeys, ajrKeys.GetLowerBound(0), ajrKeys.Length)
                 ' Chart7Figure ranking; Chart7BestPlacing, Chart7Placing and Chart7PreviousPlacing hold the best, current and previous placing. The
-                ' steps are 500000 (Chart7MajorMilestone) and 100000 (Chart7MinorMilestone) on aka + ake, and both flags start at 1.
+                ' steps are 500000 (Chart7MajorMilestone) and 100000 (Chart7MinorMilestone) on Chart7NetTotal + Chart7CutTotal, and both flags start at 1.
                 For rankIndex = 0 To ajsCount - 1
                     position = rankIndex
                     If ajsValues(rankIndex) > 0 Then
@@ -1497,7 +1497,7 @@ Partial Module TurnProcessor
                                 RecordStore.Chart7Placing(recordIndex) = position + 1
                                 ' Example: 1100000 gives 2.2, level 2, stored as 1 on first
                                 ' crossing.
-                                level = CInt(Math.Floor((RecordStore.aka(recordIndex) + RecordStore.ake(recordIndex)) / 500000))
+                                level = CInt(Math.Floor((RecordStore.Chart7NetTotal(recordIndex) + RecordStore.Chart7CutTotal(recordIndex)) / 500000))
                                 If level > 0 And RecordStore.Chart7MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart7MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -1575,7 +1575,7 @@ Partial Module TurnProcessor
                                 End If
                                 ' Example: 1100000 gives 11, stored as 1 on first crossing and
                                 ' raised to 11 on a later run.
-                                level = CInt(Math.Floor((RecordStore.aka(recordIndex) + RecordStore.ake(recordIndex)) / 100000))
+                                level = CInt(Math.Floor((RecordStore.Chart7NetTotal(recordIndex) + RecordStore.Chart7CutTotal(recordIndex)) / 100000))
                                 If level > 0 And RecordStore.Chart7MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart7MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -1646,7 +1646,7 @@ Partial Module TurnProcessor
                 Array.Clear(ajsValues, ajsValues.GetLowerBound(0), ajsValues.Length)
                 Array.Clear(ajsKeys, ajsKeys.GetLowerBound(0), ajsKeys.Length)
                 ' Chart8Figure ranking; Chart8BestPlacing, Chart8Placing and Chart8PreviousPlacing hold the best, current and previous placing. The
-                ' steps are 500000 (Chart8MajorMilestone) and 100000 (Chart8MinorMilestone) on akb + akf, and both flags start at 1.
+                ' steps are 500000 (Chart8MajorMilestone) and 100000 (Chart8MinorMilestone) on Chart8NetTotal + Chart8CutTotal, and both flags start at 1.
                 For rankIndex = 0 To ajtCount - 1
                     position = rankIndex
                     If ajtValues(rankIndex) > 0 Then
@@ -1688,7 +1688,7 @@ Partial Module TurnProcessor
                                 RecordStore.Chart8PreviousPlacing(recordIndex) = RecordStore.Chart8Placing(recordIndex)
                                 RecordStore.Chart8Placing(recordIndex) = position + 1
                                 ' Example: 750000 gives 1.5, level 1, stored as 1.
-                                level = CInt(Math.Floor((RecordStore.akb(recordIndex) + RecordStore.akf(recordIndex)) / 500000))
+                                level = CInt(Math.Floor((RecordStore.Chart8NetTotal(recordIndex) + RecordStore.Chart8CutTotal(recordIndex)) / 500000))
                                 If level > 0 And RecordStore.Chart8MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart8MajorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -1766,7 +1766,7 @@ Partial Module TurnProcessor
                                 End If
                                 ' Example: 750000 gives 7, stored as 1 on first crossing and
                                 ' raised to 7 on a later run.
-                                level = CInt(Math.Floor((RecordStore.akb(recordIndex) + RecordStore.akf(recordIndex)) / 100000))
+                                level = CInt(Math.Floor((RecordStore.Chart8NetTotal(recordIndex) + RecordStore.Chart8CutTotal(recordIndex)) / 100000))
                                 If level > 0 And RecordStore.Chart8MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart8MinorMilestone(recordIndex) = 1
                                     If RecordStore.aho(recordIndex) = BatchProcessor.AccountCodes(0) Then

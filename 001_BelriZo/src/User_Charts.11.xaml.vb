@@ -1989,7 +1989,7 @@ Partial Public Class User_Charts
 
                 ' Chart 5 reads the columns the album arrays are filled from. It ranks on Chart5Figure,
                 ' matched against _secondValues and _secondKeys, with ahn joined to aib as the
-                ' key. It shows ajz to akd as the range, Chart5Placing and Chart5PreviousPlacing in the first two columns, aho
+                ' key. It shows Chart5NetTotal to Chart5CutTotal as the range, Chart5Placing and Chart5PreviousPlacing in the first two columns, aho
                 ' as label, ahz as genre, and Chart5Weeks as weeks, the column copied into albumStat1.
                 Case 5
                     ClearChartRows()
@@ -2030,10 +2030,10 @@ Partial Public Class User_Charts
                         ' are checked, and the first match wins.
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
-                            ' The range for chart 5 comes from ajz and akd.
-                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            ' The range for chart 5 comes from Chart5NetTotal and Chart5CutTotal.
+                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel13.Content = RecordStore.Chart5Placing(row)
 
                             ' A zero in Chart5PreviousPlacing is shown as the fixed text.
@@ -2076,9 +2076,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel14.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2114,9 +2114,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel15.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2152,9 +2152,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel16.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2190,9 +2190,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel17.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2228,9 +2228,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel18.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2266,9 +2266,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel19.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2304,9 +2304,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel20.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2342,9 +2342,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel21.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2382,9 +2382,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart5Figure(row) = _secondValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _secondKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
-                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
-                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajz(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akd(row))
+                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
+                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart5CutTotal(row))
                             GetStatusLabel22.Content = RecordStore.Chart5Placing(row)
 
                             If RecordStore.Chart5PreviousPlacing(row) = 0 Then
@@ -2417,7 +2417,7 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 6 ranks on Chart6Figure, matched against _fourthValues and _fourthKeys, using the
-                ' album-side columns. It shows ajy to akc as the range, Chart6Placing and Chart6PreviousPlacing in the first
+                ' album-side columns. It shows Chart6NetTotal to Chart6CutTotal as the range, Chart6Placing and Chart6PreviousPlacing in the first
                 ' two columns, and Chart6Weeks as weeks, the column copied into albumStat2.
                 Case 6
                     ClearChartRows()
@@ -2456,10 +2456,10 @@ Partial Public Class User_Charts
                         ' match in rows 0 to 2000 wins.
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
-                            ' The range for chart 6 comes from ajy and akc.
-                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            ' The range for chart 6 comes from Chart6NetTotal and Chart6CutTotal.
+                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel13.Content = RecordStore.Chart6Placing(row)
 
                             ' A zero in Chart6PreviousPlacing is shown as the fixed text.
@@ -2497,9 +2497,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel14.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2535,9 +2535,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel15.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2573,9 +2573,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel16.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2611,9 +2611,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel17.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2649,9 +2649,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel18.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2687,9 +2687,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel19.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2725,9 +2725,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel20.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2763,9 +2763,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel21.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2803,9 +2803,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart6Figure(row) = _fourthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _fourthKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
-                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
-                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.ajy(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akc(row))
+                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
+                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart6CutTotal(row))
                             GetStatusLabel22.Content = RecordStore.Chart6Placing(row)
 
                             If RecordStore.Chart6PreviousPlacing(row) = 0 Then
@@ -2838,7 +2838,7 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 7 ranks on Chart7Figure, matched against _sixthValues and _sixthKeys, using the
-                ' album-side columns. It shows aka to ake as the range, Chart7Placing and Chart7PreviousPlacing in the first
+                ' album-side columns. It shows Chart7NetTotal to Chart7CutTotal as the range, Chart7Placing and Chart7PreviousPlacing in the first
                 ' two columns, and Chart7Weeks as weeks, the column copied into albumStat3.
                 Case 7
                     ClearChartRows()
@@ -2877,10 +2877,10 @@ Partial Public Class User_Charts
                         ' match in rows 0 to 2000 wins.
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
-                            ' The range for chart 7 comes from aka and ake.
-                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            ' The range for chart 7 comes from Chart7NetTotal and Chart7CutTotal.
+                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel13.Content = RecordStore.Chart7Placing(row)
 
                             ' A zero in Chart7PreviousPlacing is shown as the fixed text.
@@ -2918,9 +2918,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel14.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -2956,9 +2956,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel15.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -2994,9 +2994,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel16.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -3032,9 +3032,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel17.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -3070,9 +3070,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel18.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -3108,9 +3108,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel19.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -3146,9 +3146,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel20.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -3184,9 +3184,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel21.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -3224,9 +3224,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart7Figure(row) = _sixthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _sixthKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
-                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
-                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.aka(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.ake(row))
+                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
+                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart7CutTotal(row))
                             GetStatusLabel22.Content = RecordStore.Chart7Placing(row)
 
                             If RecordStore.Chart7PreviousPlacing(row) = 0 Then
@@ -3259,7 +3259,7 @@ Partial Public Class User_Charts
                     Loop While row <= 2000
 
                 ' Chart 8 ranks on Chart8Figure, matched against _eighthValues and _eighthKeys, using the
-                ' album-side columns. It shows akb to akf as the range, Chart8Placing and Chart8PreviousPlacing in the first
+                ' album-side columns. It shows Chart8NetTotal to Chart8CutTotal as the range, Chart8Placing and Chart8PreviousPlacing in the first
                 ' two columns, and Chart8Weeks as weeks, the column copied into albumStat4.
                 Case 8
                     ClearChartRows()
@@ -3298,10 +3298,10 @@ Partial Public Class User_Charts
                         ' match in rows 0 to 2000 wins.
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex) Then
                             GetStatusLabel33.ToolTip = RecordStore.ahn(row)
-                            ' The range for chart 8 comes from akb and akf.
-                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            ' The range for chart 8 comes from Chart8NetTotal and Chart8CutTotal.
+                            GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel13.Content = RecordStore.Chart8Placing(row)
 
                             ' A zero in Chart8PreviousPlacing is shown as the fixed text.
@@ -3339,9 +3339,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 1) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 1) Then
                             GetStatusLabel34.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel14.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3377,9 +3377,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 2) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 2) Then
                             GetStatusLabel35.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel15.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3415,9 +3415,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 3) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 3) Then
                             GetStatusLabel36.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel16.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3453,9 +3453,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 4) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 4) Then
                             GetStatusLabel37.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel17.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3491,9 +3491,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 5) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 5) Then
                             GetStatusLabel38.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel18.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3529,9 +3529,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 6) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 6) Then
                             GetStatusLabel39.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel19.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3567,9 +3567,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 7) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 7) Then
                             GetStatusLabel40.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel20.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3605,9 +3605,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 8) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 8) Then
                             GetStatusLabel41.ToolTip = RecordStore.ahn(row)
-                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel21.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
@@ -3645,9 +3645,9 @@ Partial Public Class User_Charts
                     Do
                         If RecordStore.Chart8Figure(row) = _eighthValues(firstIndex + 9) And (RecordStore.ahn(row) & RecordStore.aib(row)) = _eighthKeys(firstIndex + 9) Then
                             GetStatusLabel42.ToolTip = RecordStore.ahn(row)
-                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
-                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.akb(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.akf(row))
+                            Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
+                            Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8NetTotal(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart8CutTotal(row))
                             GetStatusLabel22.Content = RecordStore.Chart8Placing(row)
 
                             If RecordStore.Chart8PreviousPlacing(row) = 0 Then
