@@ -1,4 +1,4 @@
-' The module of the program the payout code of TurnProcessor.5 comes from; only the prefix it
+' The module of the program the payout code of TurnProcessor.DailyIncome comes from; only the prefix it
 ' puts before its error log entries is used here.
 Module AR_Module
     Public iI As String = String.Empty
