@@ -51,7 +51,7 @@ Partial Module BatchProcessor
         Return CalculateCategoryScore(index, category)
     End Function
 
-    Public Function ov(ByVal index As Integer, ByVal category As String) As Integer
+    Public Function GetLevelValue(ByVal index As Integer, ByVal category As String) As Integer
         Return CalculateCategoryScore(index, category)
     End Function
 

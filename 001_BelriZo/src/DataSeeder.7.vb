@@ -706,10 +706,10 @@ Partial Module DataSeeder
                                         pick = CInt(ScoreHelpers.RandomBetween(1, RecordStore.MaxIndex))
                                     End If
 
-                                    ' A candidate counts only when QueueTables.dj returns True for
+                                    ' A candidate counts only when QueueTables.TitleMatchesItem returns True for
                                     ' that unit's title and this record's item in uk. uk must
                                     ' therefore be set by the item loop above before this point.
-                                    matched = QueueTables.dj(BatchProcessor.UnitTitles(pick), RecordStore.uk(index))
+                                    matched = QueueTables.TitleMatchesItem(BatchProcessor.UnitTitles(pick), RecordStore.uk(index))
 
                                     If matched = True Then
 

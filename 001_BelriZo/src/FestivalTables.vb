@@ -59,7 +59,7 @@ Module FestivalTables
     ''' <summary>
     ''' A day of the month as an ordinal ("14th"), through ScoreHelpers.FormatOrdinal.
     ''' </summary>
-    Public Function get_number_last_day(ByVal day As Integer) As String
+    Public Function FormatDayOrdinal(ByVal day As Integer) As String
         Return ScoreHelpers.FormatOrdinal(day)
     End Function
 End Module

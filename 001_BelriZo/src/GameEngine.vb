@@ -5,8 +5,8 @@ Module GameEngine
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-GB", True)
         Dim i As Integer = 0
-        Dim MoveonYesNo As Integer = CInt(ScoreHelpers.RandomBetween(1, 5))
-        Dim MoveonDirection As Integer = CInt(ScoreHelpers.RandomBetween(1, 2))
+        Dim EventRoll As Integer = CInt(ScoreHelpers.RandomBetween(1, 5))
+        Dim Direction As Integer = CInt(ScoreHelpers.RandomBetween(1, 2))
         Dim StartPer As Integer = CInt(ScoreHelpers.RandomBetween(10, 25))
 
         Dim RndValue As Long = 0
@@ -15,9 +15,9 @@ Module GameEngine
         Try
 
             ' movon 1 population, 2 RecruitPool
-            If MoveonYesNo = 3 Then
+            If EventRoll = 3 Then
                 'DirectionA 
-                If MoveonDirection = 1 Then
+                If Direction = 1 Then
                     RndValue = CLng(RecordStore.datacountry_Population) * StartPer
                     RealValue = CInt(RndValue / 100)
                     RecordStore.datacountry_Population = RecordStore.datacountry_Population + RealValue
@@ -31,7 +31,7 @@ Module GameEngine
                     RecordStore.datacountry_RecruitPool = RecordStore.datacountry_RecruitPool + RealValue
                     SessionTables.Sub_AddEventReport(1, 1, Language.Textenglish(2740), Language.TextEnglish(2841) & ScoreHelpers.FormatNumber(RealValue) & Language.TextEnglish(2741), Language.Textenglish(2739), BatchProcessor.AccountCodes(0), Language.textEnglish(2742), False, String.Empty, String.Empty)
 
-                ElseIf MoveonDirection = 2 Then
+                ElseIf Direction = 2 Then
 
                     'DirectionB
                     RndValue = CLng(RecordStore.datacountry_Population) * StartPer
@@ -57,8 +57,8 @@ Module GameEngine
             ScoreHelpers.WriteErrorLog(Language.Textenglish(2743) & ex.Message & vbCrLf & ex.ToString)
         Finally
             i = 0
-            MoveonYesNo = 0
-            MoveonDirection = 0
+            EventRoll = 0
+            Direction = 0
             StartPer = 0
             RndValue = 0
             RealValue = 0

@@ -2,7 +2,7 @@
 ''' HostNames: the word list that DataSeeder.LoadLines reads (rows 0 to 9988), from which names are
 ''' drawn. The payout steps of the turn also note each booked share here (AddEntry and dr with
 ''' seven values: kind, list, position, name, band, percent, status) and each closed record
-''' (AddEntry or ds with its index, dr with kind and name). No file reads these notes back; the
+''' (AddEntry or AddClosing with its index, dr with kind and name). No file reads these notes back; the
 ''' monthly steps clear them (CleanSourceFolders the list-1 notes, CleanTargetFolders the others,
 ''' DeleteExpiredMembers the closings). The other turn steps of this module change nothing: no
 ''' file shows a state they would change.
@@ -25,7 +25,7 @@ Module HostNameTables
         Closings.Add(New Object() {index})
     End Sub
 
-    Public Sub ds(ByVal index As Integer)
+    Public Sub AddClosing(ByVal index As Integer)
         Closings.Add(New Object() {index})
     End Sub
 

@@ -15,7 +15,7 @@ Module QueueTables
     ''' <summary>
     ''' True when the unit title and the item name are the same text.
     ''' </summary>
-    Public Function dj(ByVal title As String, ByVal item As String) As Boolean
+    Public Function TitleMatchesItem(ByVal title As String, ByVal item As String) As Boolean
         Return IsMatch(title, item)
     End Function
 

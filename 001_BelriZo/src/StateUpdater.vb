@@ -4,7 +4,7 @@ Module StateUpdater
     'This Subroutine saves an auto-booking either regarding the client, the therapist or the group class. Also "empties" it.
     '============================================================================================================================
     'This subroutine saves an auto booking
-    Public Sub ApplyRecordChange(ByVal ind As Integer, ByVal p As Integer, ByVal cen As Integer)
+    Public Sub ApplyRecordChange(ByVal bookingKind As Integer, ByVal p As Integer, ByVal cen As Integer)
         'alter the culture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         ' The UI culture is set to the same culture as CurrentCulture, so formatting and resource
@@ -16,16 +16,16 @@ Module StateUpdater
         Dim k As Integer = 0
         Dim obs As String() = Nothing
         Dim parts As String()
-        ' Only ind = 1 (client) is handled here; any other value does nothing.
+        ' Only bookingKind = 1 (client) is handled here; any other value does nothing.
         Try
             'if SAVING CLIENT's Autobooking
-            If ind = 1 Then
+            If bookingKind = 1 Then
                 'search the list of auto bookings for a free record
                 l = 0
                 ' The scan covers indices 0 to 1000 inclusive, so 1001 auto-booking records are
                 ' checked.
                 Do While l <= 1000
-                    If o_IsEmpty(RecordStore.ard(l)) Then 'in this case we have found a free record
+                    If IsEmptyField(RecordStore.ard(l)) Then 'in this case we have found a free record
                     End If
                     l += 1
                 Loop
@@ -40,7 +40,7 @@ Module StateUpdater
     Public Sub ProcessAllRecords()
         Dim i As Integer = 0
         For i = 0 To 1000
-            If Not o_IsEmpty(RecordStore.ard(i)) Then
+            If Not IsEmptyField(RecordStore.ard(i)) Then
                 ApplyRecordChange(1, i, 0)
             End If
         Next
@@ -49,7 +49,7 @@ Module StateUpdater
     ''' <summary>
     ''' True for a record field that holds nothing: Nothing or an empty text.
     ''' </summary>
-    Private Function o_IsEmpty(ByVal value As String) As Boolean
+    Private Function IsEmptyField(ByVal value As String) As Boolean
         Return String.IsNullOrEmpty(value)
     End Function
 

@@ -48,7 +48,7 @@ Partial Module TurnProcessor
                 If BatchProcessor.AccountCodes(i) = RecordStore.aho(entryIndex) Then
                     branchIndex = i
                     ' levelValue is only read by the CalculateBonus calls in the amount bands.
-                    levelValue = BatchProcessor.ov(i, "lp")
+                    levelValue = BatchProcessor.GetLevelValue(i, "lp")
                     Exit For
                 End If
             Next
@@ -645,7 +645,7 @@ Partial Module TurnProcessor
                 ' akg is checked, whatever the outcome below.
                 ScoreHelpers.ApplyScoreTotals(entryIndex, 2)
                 HostNameTables.dr(RecordStore.aid(entryIndex), RecordStore.aib(entryIndex))
-                ' With akg False the entry is closed. alj is set True, ajf and akh are cleared, ds
+                ' With akg False the entry is closed. alj is set True, ajf and akh are cleared, AddClosing
                 ' is called, and Exit Sub leaves before any payout. No amount is booked and AlbumDaySales
                 ' keeps the previous call's value. The Finally block still runs.
                 If RecordStore.akg(entryIndex) = False Then
@@ -654,7 +654,7 @@ Partial Module TurnProcessor
                     RecordStore.akh(entryIndex) = 0
                     RecordStore.alj(entryIndex) = True
                     RecordStore.ajf(entryIndex) = False
-                    HostNameTables.ds(entryIndex)
+                    HostNameTables.AddClosing(entryIndex)
                     Exit Sub
                 Else
                     ' With akg True, akh counts down by one per call. Once it is 0 or less the
@@ -665,7 +665,7 @@ Partial Module TurnProcessor
                         RecordStore.akh(entryIndex) = 0
                         RecordStore.ajf(entryIndex) = False
                         RecordStore.alj(entryIndex) = True
-                        HostNameTables.ds(entryIndex)
+                        HostNameTables.AddClosing(entryIndex)
                     ElseIf RecordStore.akh(entryIndex) > 0 Then
                         ' While akh is still positive, the payout goes ahead with ratePercent 0,
                         ' so cutAmount is not reduced by it.
@@ -2169,7 +2169,7 @@ Partial Module TurnProcessor
         Catch ex As Exception
             ' Logs the message and the full exception text, then returns normally without
             ' rethrowing. The caller cannot tell a failed payout from a paid one.
-            ScoreHelpers.WriteErrorLog(AR_Module.iI + ex.Message + " " + ex.ToString)
+            ScoreHelpers.WriteErrorLog(AR_Module.ErrorPrefix + ex.Message + " " + ex.ToString)
         Finally
             markerIndex = 0
             i = 0

@@ -179,8 +179,8 @@ Partial Public Class User_AwardsFestivals
                         lblAward_TY_Rating.Content = A_Count(X) & " years broadcasted" 'Award number of occurences
                         ' Only the day and month of A_Day are used, and the year shown is always
                         ' ThisYear's. With A_Day on the 14th of March, the text is
-                        ' get_number_last_day(14), then " March ", then ThisYear's year.
-                        lblAward_TY_date.Content = get_number_last_day(CInt(A_Day(X).ToString("dd"))) & " " & A_Day(X).ToString("MMMM") & " " & ThisYear.ToString("yyyy") 'Current year Award Date
+                        ' FormatDayOrdinal(14), then " March ", then ThisYear's year.
+                        lblAward_TY_date.Content = FormatDayOrdinal(CInt(A_Day(X).ToString("dd"))) & " " & A_Day(X).ToString("MMMM") & " " & ThisYear.ToString("yyyy") 'Current year Award Date
                         lblAward_TY_AP_Title.Content = String.Empty
                         lblAward_TY_AP_Nominee1.Content = String.Empty 'Current year nominees
                         lblAward_TY_AP_Nominee2.Content = String.Empty 'Current year nominees
@@ -548,7 +548,7 @@ Partial Public Class User_AwardsFestivals
                         lblAward_LY_Rating.Content = A_Count(X) & " years broadcasted" 'Award number of occurences
                         ' Same day and month as this year's award date; only the year is ThisYear
                         ' minus one.
-                        lblAward_LY_date.Content = get_number_last_day(CInt(A_Day(X).ToString("dd"))) & " " & A_Day(X).ToString("MMMM") & " " & ThisYear.AddYears(-1).ToString("yyyy") 'Last year Award Date
+                        lblAward_LY_date.Content = FormatDayOrdinal(CInt(A_Day(X).ToString("dd"))) & " " & A_Day(X).ToString("MMMM") & " " & ThisYear.AddYears(-1).ToString("yyyy") 'Last year Award Date
                         lAward_LY_Title.Content = String.Empty
                         lAward_LY_NomList1.Content = String.Empty 'Last year nominees
                         lAward_LY_NomList2.Content = String.Empty 'Last year nominees
@@ -654,7 +654,7 @@ Partial Public Class User_AwardsFestivals
                     lblFestival_TY_name.Content = F_name(X) 'Festival Name
                     lblFestival_TY_rating.Content = F_rating(X) 'Festival Rating
                     ' Festival dates show only the day and month.
-                    lblFestival_TY_date.Content = get_number_last_day(CInt(F_day(X).ToString("dd"))) & " " & F_day(X).ToString("MMMM") 'Festival Date
+                    lblFestival_TY_date.Content = FormatDayOrdinal(CInt(F_day(X).ToString("dd"))) & " " & F_day(X).ToString("MMMM") 'Festival Date
                     lblFestival_TY_days.Content = F_days(X) 'Festival Duration in days
                     lblFestival_TY_genre.Content = F_genre(X) 'Festival Genre
                     lblFestival_TY_Continent.Content = F_Continent(X) 'Festival Continent
@@ -801,7 +801,7 @@ Partial Public Class User_AwardsFestivals
                 If lFestivals_Lastyear.SelectedItem Is F_name(X) Then
                     lblFestival_LY_name.Content = F_name(X)
                     lblFestival_LY_rating.Content = F_rating(X)
-                    lblFestival_LY_date.Content = get_number_last_day(CInt(F_day(X).ToString("dd"))) & " " & F_day(X).ToString("MMMM") ' Festival_LY_Date
+                    lblFestival_LY_date.Content = FormatDayOrdinal(CInt(F_day(X).ToString("dd"))) & " " & F_day(X).ToString("MMMM") ' Festival_LY_Date
                     lblFestival_LY_days.Content = F_days(X)
                     lblFestival_LY_genre.Content = F_genre(X)
                     lblFestival_LY_continent.Content = F_Continent(X)
