@@ -28,7 +28,7 @@ Partial Module BatchProcessor
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
         '//  Variabel Utk Pengecekkan Kecakapan Hidup
-        Dim radar, stateastinct As Integer
+        Dim radar, averageScore As Integer
         Dim stateconfidence, statesituation As Double
 
         ' This stays 0 and is returned as 0 when yt matches none of the categories.
@@ -51,32 +51,32 @@ Partial Module BatchProcessor
         Dim helicopter2 = New String(0 To 5) {}                 'array =>  []    data max+1
         Dim rambo = New Long(0 To 5) {}                         'array =>  []    data max+1
         Dim rambo2 = New Integer(0 To 5) {}                     'array =>  []    data max+1
-        Dim revolution, Modgel As Integer
-        revolution = 0
-        Modgel = 0
-        stateastinct = 0
+        Dim recordIndex, matchedIndex As Integer
+        recordIndex = 0
+        matchedIndex = 0
+        averageScore = 0
         radar = 0
         stateconfidence = 0.0#
         statesituation = 0.0#
 
         '//  Berkenalan dengan Peminat PTN  //
         Try
-            ' The first record whose code equals pl wins. If none matches, Modgel keeps 0 and the
+            ' The first record whose code equals pl wins. If none matches, matchedIndex keeps 0 and the
             ' lookups below read record 0.
-            For revolution = 0 To RecordStore.MaxIndex
-                If AccountCodes(revolution) = pl Then
-                    Modgel = revolution
+            For recordIndex = 0 To RecordStore.MaxIndex
+                If AccountCodes(recordIndex) = pl Then
+                    matchedIndex = recordIndex
                     Exit For
                 End If
             Next
             '//  Kembang Kempis  //
-            Dim antar As Integer = GetRecordValue(Modgel, StringDecoder.GetString(1203324663))
-            Dim jarak As Integer = GetRecordValue(Modgel, StringDecoder.GetString(1203356319))
+            Dim antar As Integer = GetRecordValue(matchedIndex, StringDecoder.GetString(1203324663))
+            Dim jarak As Integer = GetRecordValue(matchedIndex, StringDecoder.GetString(1203356319))
 
             '//  Counting
             '=====================================                            Variabel Utk Pengecekkan KB dan Aspirasi   
             If ike = 1 Then
-                stateastinct = ((RecordStore.Kb1Scores(idx) + RecordStore.Kb2Scores(idx) + RecordStore.Kb3Scores(idx) + RecordStore.Kb4Scores(idx)) / 4)
+                averageScore = ((RecordStore.Kb1Scores(idx) + RecordStore.Kb2Scores(idx) + RecordStore.Kb3Scores(idx) + RecordStore.Kb4Scores(idx)) / 4)
 
                 ' Bracket weights for each score are 0-20 → 5, 21-40 → 10, 41-60 → 25, 61-70 → 50,
                 ' 71-80 → 65, 81-90 → 85, and 91 and up → 100. A negative score matches no bracket
@@ -148,7 +148,7 @@ Partial Module BatchProcessor
 
             ElseIf ike = 2 Then
                 ' This applies the same brackets and weights to the Alt score set.
-                stateastinct = ((RecordStore.AltKb1Scores(idx) + RecordStore.AltKb2Scores(idx) + RecordStore.AltKb3Scores(idx) + RecordStore.AltKb4Scores(idx)) / 4)
+                averageScore = ((RecordStore.AltKb1Scores(idx) + RecordStore.AltKb2Scores(idx) + RecordStore.AltKb3Scores(idx) + RecordStore.AltKb4Scores(idx)) / 4)
 
                 If RecordStore.AltKb1Scores(idx) >= 0 And RecordStore.AltKb1Scores(idx) <= 20 Then
                     rambo2(0) = 5
@@ -797,7 +797,7 @@ Partial Module BatchProcessor
         Finally
             TotalOreng = 0
             n = 0
-            revolution = 0
+            recordIndex = 0
             helicopter = Nothing
             helicopter2 = Nothing
             rambo = Nothing
@@ -805,8 +805,8 @@ Partial Module BatchProcessor
             Nine = 0
             Ghazal1jc = 0
             Sterling1 = 0
-            Modgel = 0
-            stateastinct = 0
+            matchedIndex = 0
+            averageScore = 0
             radar = 0
             stateconfidence = 0
         End Try

@@ -21,12 +21,12 @@ Partial Module BatchProcessor
         Dim k, x, h As Integer
 
         'Variablen innerhalb der Schleifen
-        Dim nnc As Integer = 0  'Anzahl Spione pro Planet
-        Dim pnp As Integer = 0  'Anzahl Spione pro Planet nach %-Satz
-        Dim anp As Integer = 0  'Anzahl Spione pro Planet als counter 
+        Dim availableCount As Integer = 0  'Anzahl Spione pro Planet
+        Dim targetCount As Integer = 0  'Anzahl Spione pro Planet nach %-Satz
+        Dim pickedCount As Integer = 0  'Anzahl Spione pro Planet als counter 
         Dim txt As String = String.Empty    'ergebnis
 
-        Dim koord() As String = Nothing
+        Dim pickParts() As String = Nothing
 
         Try
             ' These four module-level strings collect the picks of slots 0 to 3. They are emptied
@@ -51,9 +51,9 @@ Partial Module BatchProcessor
 
                         ' Counters are reset per slot so totals from the previous slot do not add
                         ' up here.
-                        nnc = 0
-                        pnp = 0
-                        anp = 0
+                        availableCount = 0
+                        targetCount = 0
+                        pickedCount = 0
 
                         'Festlegen wieviele Planeten und Spione
                         For x = 0 To RecordStore.PlanetMax
@@ -66,9 +66,9 @@ Partial Module BatchProcessor
                                 ' takes every matching planet, or a key that must equal the
                                 ' planet's PlanetTargetKeys entry.
                                 If ChoiceLabel4(k) = StringDecoder.GetString(1203340774) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 ElseIf RecordStore.PlanetTargetKeys(x) = ChoiceLabel4(k) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 End If
                             End If
                         Next x
@@ -78,9 +78,9 @@ Partial Module BatchProcessor
                         For x = 0 To RecordStore.SpyMax
                             If RecordStore.SpyCoords(x) <> String.Empty And Not RecordStore.SpySelected(x) And ChoiceLabel3(k) = RecordStore.SpyGroupNames(x) Then
                                 If ChoiceLabel4(k) = StringDecoder.GetString(1203340774) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 ElseIf RecordStore.SpyTargetKeys(x) = ChoiceLabel4(k) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 End If
                             End If
                         Next x
@@ -89,22 +89,22 @@ Partial Module BatchProcessor
                         ' at ChoiceWeight2 = 30 gives 2.1, so 3. Any non-zero share of a non-empty
                         ' set picks at least one item, while 0 picks none but still uses up a
                         ' round below.
-                        pnp = CInt(Ceiling((nnc * ChoiceWeight2(k) / 100)))
+                        targetCount = CInt(Ceiling((availableCount * ChoiceWeight2(k) / 100)))
                         ' This cap matters when ChoiceWeight2 is above 100. For example, 5 items
                         ' at 150 would give 8, and the loop below could never reach that count and
                         ' would not end.
-                        If pnp >= nnc Then pnp = nnc
+                        If targetCount >= availableCount Then targetCount = availableCount
 
                         ' With no free matching planet or spy, the slot is closed at once,
                         ' whatever rounds remain in ChoiceWeight1.
-                        If nnc > 0 Then
+                        If availableCount > 0 Then
 
                             ' The loop ends only because each pass picks at least one item while
-                            ' any counted item is left, and pnp never exceeds nnc. This holds only
+                            ' any counted item is left, and targetCount never exceeds availableCount. This holds only
                             ' while the spy and planet selection tests below match the counting
                             ' tests above exactly. If they drift apart, a pass can pick nothing
                             ' and this loop never ends.
-                            While pnp > anp
+                            While targetCount > pickedCount
                                 'einzelspionierung
                                 For x = 0 To RecordStore.SpyMax
                                     If RecordStore.SpyCoords(x) <> String.Empty And Not RecordStore.SpySelected(x) And ChoiceLabel3(k) = RecordStore.SpyGroupNames(x) Then
@@ -114,7 +114,7 @@ Partial Module BatchProcessor
                                             ' every later slot, from picking it again. It is also
                                             ' what lets the While loop make progress.
                                             RecordStore.SpySelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'Texte bauen für messageforwarder
                                             Select Case k
@@ -159,7 +159,7 @@ Partial Module BatchProcessor
                                         ElseIf RecordStore.SpyTargetKeys(x) = ChoiceLabel4(k) Then
                                             'spionierung eines bestimmten Planeten
                                             RecordStore.SpySelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'Texte bauen für messageforwarder
                                             Select Case k
@@ -197,14 +197,14 @@ Partial Module BatchProcessor
                                 'Jeden Planeten als Eintrag (+Spionierungen) durchlaufen
                                 For x = 0 To RecordStore.PlanetMax
                                     ' This planet pass runs even when the spy pass just reached
-                                    ' pnp, so one pass can add two to anp and it may finish one
-                                    ' above pnp. With pnp = 3 and both kinds still free, the
-                                    ' passes give anp = 2, then 4.
+                                    ' targetCount, so one pass can add two to pickedCount and it may finish one
+                                    ' above targetCount. With targetCount = 3 and both kinds still free, the
+                                    ' passes give pickedCount = 2, then 4.
                                     If ScoreHelpers.IsSpecialCode(RecordStore.PlanetCodes(x)) And RecordStore.PlanetCoords(x) <> String.Empty And Not RecordStore.PlanetHidden(x) And Not RecordStore.PlanetSelected(x) And ChoiceLabel3(k) = RecordStore.PlanetGroupNames(x) Then
                                         If ChoiceLabel4(k) = StringDecoder.GetString(1203340774) Then
 
                                             RecordStore.PlanetSelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'generate Text jede Message
                                             Select Case k
@@ -241,7 +241,7 @@ Partial Module BatchProcessor
                                         ElseIf RecordStore.PlanetTargetKeys(x) = ChoiceLabel4(k) Then
                                             'spionierung eines bestimmten Planeten
                                             RecordStore.PlanetSelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'generate Text jede Message
                                             Select Case k
@@ -285,7 +285,7 @@ Partial Module BatchProcessor
                             ' ChoiceWeight3 counts the rounds this slot has run, and ChoiceWeight1
                             ' is how many it gets. With ChoiceWeight1 = 3, the slot stays queued
                             ' for three calls and is cleared on the third. A ChoiceWeight1 of 0 or
-                            ' 1 closes it after the first call, and a round counts even when pnp
+                            ' 1 closes it after the first call, and a round counts even when targetCount
                             ' was 0.
                             If ChoiceWeight3(k) >= ChoiceWeight1(k) Then
 
@@ -320,7 +320,7 @@ Partial Module BatchProcessor
 
                             End If
 
-                        Else        'nnc=0
+                        Else        'availableCount=0
 
                             ChoiceWeight3(k) = ChoiceWeight1(k)
 
@@ -355,9 +355,9 @@ Partial Module BatchProcessor
                     ElseIf ChoiceLabel2(k) = StringDecoder.GetString(1203327097) Then
                         ' This branch repeats the steps of the branch above, but ChoiceLabel3 is
                         ' matched against the user-name arrays instead of the group-name arrays.
-                        nnc = 0
-                        pnp = 0
-                        anp = 0
+                        availableCount = 0
+                        targetCount = 0
+                        pickedCount = 0
 
                         'festlegen wieviele Planeten und Spione
                         For x = 0 To RecordStore.PlanetMax
@@ -365,9 +365,9 @@ Partial Module BatchProcessor
                             ' down, or the While loop below may never end.
                             If ScoreHelpers.IsSpecialCode(RecordStore.PlanetCodes(x)) And RecordStore.PlanetCoords(x) <> String.Empty And Not RecordStore.PlanetHidden(x) And Not RecordStore.PlanetSelected(x) And ChoiceLabel3(k) = RecordStore.PlanetUserNames(x) Then
                                 If ChoiceLabel4(k) = StringDecoder.GetString(1203340774) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 ElseIf RecordStore.PlanetTargetKeys(x) = ChoiceLabel4(k) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 End If
                             End If
                         Next x
@@ -375,29 +375,29 @@ Partial Module BatchProcessor
                         For x = 0 To RecordStore.SpyMax
                             If RecordStore.SpyCoords(x) <> String.Empty And Not RecordStore.SpySelected(x) And ChoiceLabel3(k) = RecordStore.SpyUserNames(x) Then
                                 If ChoiceLabel4(k) = StringDecoder.GetString(1203340774) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 ElseIf RecordStore.SpyTargetKeys(x) = ChoiceLabel4(k) Then
-                                    nnc = nnc + 1
+                                    availableCount = availableCount + 1
                                 End If
                             End If
                         Next x
 
                         ' Rounding works as in the first branch: 4 items at 50 gives 2, and 4
                         ' items at 10 gives 1.
-                        pnp = CInt(Ceiling((nnc * ChoiceWeight2(k) / 100)))
-                        If pnp >= nnc Then pnp = nnc
+                        targetCount = CInt(Ceiling((availableCount * ChoiceWeight2(k) / 100)))
+                        If targetCount >= availableCount Then targetCount = availableCount
 
-                        If nnc > 0 Then
+                        If availableCount > 0 Then
                             ' As above, this ends only while the spy and planet selection tests
                             ' match the counting tests for this branch.
-                            While pnp > anp
+                            While targetCount > pickedCount
                                 'einzelspionierung
                                 For x = 0 To RecordStore.SpyMax
                                     If RecordStore.SpyCoords(x) <> String.Empty And Not RecordStore.SpySelected(x) And ChoiceLabel3(k) = RecordStore.SpyUserNames(x) Then
                                         If ChoiceLabel4(k) = StringDecoder.GetString(1203340774) Then
 
                                             RecordStore.SpySelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'Texte bauen für messageforwarder
                                             Select Case k
@@ -431,7 +431,7 @@ Partial Module BatchProcessor
                                         ElseIf RecordStore.SpyTargetKeys(x) = ChoiceLabel4(k) Then
                                             'spionierung eines bestimmten Planeten
                                             RecordStore.SpySelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'Texte bauen für messageforwarder
                                             Select Case k
@@ -474,7 +474,7 @@ Partial Module BatchProcessor
                                         If ChoiceLabel4(k) = StringDecoder.GetString(1203340774) Then
 
                                             RecordStore.PlanetSelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'generate Text jede Message
                                             'Texte bauen für messageforwarder
@@ -509,7 +509,7 @@ Partial Module BatchProcessor
                                         ElseIf RecordStore.PlanetTargetKeys(x) = ChoiceLabel4(k) Then
                                             'spionierung eines einzelnen ziel-planeten
                                             RecordStore.PlanetSelected(x) = True
-                                            anp = anp + 1
+                                            pickedCount = pickedCount + 1
 
                                             'generate Text jede Message
                                             'Texte bauen für messageforwarder
@@ -577,7 +577,7 @@ Partial Module BatchProcessor
 
                             End If
 
-                        Else        'nnc = 0
+                        Else        'availableCount = 0
 
                             'leere Einträge zählen
                             h = 0
@@ -622,7 +622,7 @@ Partial Module BatchProcessor
                     ' These are reset per slot so text and pieces from the previous slot do not
                     ' carry over.
                     txt = String.Empty
-                    koord = Nothing
+                    pickParts = Nothing
                     'für alle
                     If ChoiceLabel2(k) = StringDecoder.GetString(1203326968) Then
 
@@ -636,10 +636,10 @@ Partial Module BatchProcessor
                                     ' separator strings and the stored coordinates and names place
                                     ' between entries, and changing either separator changes which
                                     ' pieces appear.
-                                    koord = PlayerName.Split({"^"c})
+                                    pickParts = PlayerName.Split({"^"c})
 
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327711) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -658,9 +658,9 @@ Partial Module BatchProcessor
                             Case 1
                                 If SaveDirectory <> String.Empty Then
                                     txt = StringDecoder.GetString(1203327471) & ChoiceLabel3(k) & StringDecoder.GetString(1203342781)
-                                    koord = SaveDirectory.Split({"^"c})
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    pickParts = SaveDirectory.Split({"^"c})
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327711) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -675,9 +675,9 @@ Partial Module BatchProcessor
                             Case 2
                                 If SaveFileName <> String.Empty Then
                                     txt = StringDecoder.GetString(1203327471) & ChoiceLabel3(k) & StringDecoder.GetString(1203342781)
-                                    koord = SaveFileName.Split({"^"c})
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    pickParts = SaveFileName.Split({"^"c})
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327711) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -692,9 +692,9 @@ Partial Module BatchProcessor
                             Case 3
                                 If LastMessage <> String.Empty Then
                                     txt = StringDecoder.GetString(1203327471) & ChoiceLabel3(k) & StringDecoder.GetString(1203342781)
-                                    koord = LastMessage.Split({"^"c})
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    pickParts = LastMessage.Split({"^"c})
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327711) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -717,10 +717,10 @@ Partial Module BatchProcessor
                                 If PlayerName <> String.Empty Then
                                     txt = StringDecoder.GetString(1203327656) & ChoiceLabel3(k) & StringDecoder.GetString(1203342781)
 
-                                    koord = PlayerName.Split({"^"c})
+                                    pickParts = PlayerName.Split({"^"c})
 
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327898) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -736,10 +736,10 @@ Partial Module BatchProcessor
                                 If SaveDirectory <> String.Empty Then
                                     txt = StringDecoder.GetString(1203327656) & ChoiceLabel3(k) & StringDecoder.GetString(1203342781)
 
-                                    koord = SaveDirectory.Split({"^"c})
+                                    pickParts = SaveDirectory.Split({"^"c})
 
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327898) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -754,10 +754,10 @@ Partial Module BatchProcessor
                             Case 2
                                 If SaveFileName <> String.Empty Then
                                     txt = StringDecoder.GetString(1203327656) & ChoiceLabel3(k) & StringDecoder.GetString(1203342781)
-                                    koord = SaveFileName.Split({"^"c})
+                                    pickParts = SaveFileName.Split({"^"c})
 
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327898) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -772,10 +772,10 @@ Partial Module BatchProcessor
                             Case 3
                                 If LastMessage <> String.Empty Then
                                     txt = StringDecoder.GetString(1203327656) & ChoiceLabel3(k) & StringDecoder.GetString(1203342781)
-                                    koord = LastMessage.Split({"^"c})
+                                    pickParts = LastMessage.Split({"^"c})
 
-                                    For x = 0 To koord.Length - 1 Step 2
-                                        txt = txt & koord(x) & StringDecoder.GetString(1203360914)
+                                    For x = 0 To pickParts.Length - 1 Step 2
+                                        txt = txt & pickParts(x) & StringDecoder.GetString(1203360914)
                                     Next x
 
                                     SessionTables.Message_Send(1, 1, StringDecoder.GetString(1203327898) & ChoiceLabel3(k), txt, StringDecoder.GetString(1203327138), AccountCodes(0), StringDecoder.GetString(1203327166), False, String.Empty, String.Empty)
@@ -806,7 +806,7 @@ Partial Module BatchProcessor
             'Variablen zurücksetzten
             k = 0
             x = 0
-            koord = Nothing
+            pickParts = Nothing
             txt = Nothing
 
         End Try

@@ -189,7 +189,7 @@ Partial Module BatchProcessor
         Dim k As Integer = 0
         Dim p As Integer = 0 'random number
         Dim l As Integer = 0
-        Dim charlisttwo(250) As String
+        Dim candidateNames(250) As String
         Try
             For i = 1 To RecordStore.MaxIndex
                 If PrimaryNames(i) = String.Empty Then
@@ -199,7 +199,7 @@ Partial Module BatchProcessor
                     ' The candidate list is rebuilt for every player, so a name claimed for an
                     ' earlier player in this same pass is no longer offered.
                     For l = 0 To 250
-                        charlisttwo(l) = String.Empty
+                        candidateNames(l) = String.Empty
                     Next
                     ' A name is a candidate only if its slot is filled and its Claims entry is
                     ' empty. Slot 0 of GeneratedNames and Claims is never read.
@@ -209,8 +209,8 @@ Partial Module BatchProcessor
                             For l = 0 To 250
                                 ' Candidates are packed from index 0 upward in the order they are
                                 ' found, and k counts them.
-                                If charlisttwo(l) = String.Empty Then
-                                    charlisttwo(l) = GeneratedNames(j)
+                                If candidateNames(l) = String.Empty Then
+                                    candidateNames(l) = GeneratedNames(j)
                                     Exit For
                                 End If
                             Next
@@ -219,14 +219,14 @@ Partial Module BatchProcessor
                     ' With no unclaimed names left, k stays 0 and the player keeps an empty name.
                     If k > 0 Then
                         p = ScoreHelpers.RandomBetween(1, k) - 1
-                        PrimaryNames(i) = charlisttwo(p)
+                        PrimaryNames(i) = candidateNames(p)
                         ' The current name starts out the same as the primary name.
                         CurrentNames(i) = PrimaryNames(i)
                         For j = 1 To 250
                             ' The claim goes on the first slot whose text equals the chosen name,
                             ' and it stores the player's account code. From then on that slot is
                             ' skipped as a candidate.
-                            If GeneratedNames(j) = charlisttwo(p) Then
+                            If GeneratedNames(j) = candidateNames(p) Then
                                 Claims(j) = AccountCodes(i)
                                 Exit For
                             End If
@@ -241,7 +241,7 @@ Partial Module BatchProcessor
             j = 0
             l = 0
             k = 0
-            charlisttwo = Nothing
+            candidateNames = Nothing
         End Try
     End Sub
 

@@ -57,12 +57,12 @@ Partial Module TurnProcessor
         Dim slot As Integer = 0
         fallbackPos = 0
 
-        Dim vp_ka_fus As Long
+        Dim partnerCut As Long
         Dim grossAmount As Long = 0
         Dim baseAmount As Long = grossAmount
         share = 0
-        vp_ka_fus = 0
-        Dim nl_ka_fus As Long = 0
+        partnerCut = 0
+        Dim indexCuts As Long = 0
         taxAmount = 0
         taskShare = 0
 
@@ -97,9 +97,9 @@ Partial Module TurnProcessor
                                 ' Each deduction works on what the previous one left. For example
                                 ' a share of 500 with a 10 percent partner cut sends 50 to NV_pays
                                 ' and leaves 450.
-                                vp_ka_fus = share * NV_alocprop(slot) / 100
-                                share = share - vp_ka_fus
-                                NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                partnerCut = share * NV_alocprop(slot) / 100
+                                share = share - partnerCut
+                                NV_pays(slot) = NV_pays(slot) + partnerCut
                                 Exit For
                             End If
                         Next
@@ -115,16 +115,16 @@ Partial Module TurnProcessor
                                         ' share and not from a shrinking remainder. For example,
                                         ' two 10 percent cuts from 450 give 45 + 45 = 90, which
                                         ' leaves 360 and not 364.
-                                        nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                         LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                         Exit For
                                     End If
                                 Next
                             End If
                         Next
-                        ' nl_ka_fus is set to zero again before the sector pass below, so that
+                        ' indexCuts is set to zero again before the sector pass below, so that
                         ' pass does not start from whatever the task pass added.
-                        share = share - nl_ka_fus
+                        share = share - indexCuts
                         ' The tax rate comes from the first GOV_INCM_ID entry equal to the task's
                         ' ST_GOV. With no match, no tax is taken. For example, 5 percent of 360 is
                         ' 18, which leaves 342.
@@ -171,9 +171,9 @@ Partial Module TurnProcessor
                                 BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281373))
                                 For slot = 0 To 500
                                     If NV_aloc_ID(slot) = ND_empid(recordIndex) Then
-                                        vp_ka_fus = share * NV_alocprop(slot) / 100
-                                        share = share - vp_ka_fus
-                                        NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                        partnerCut = share * NV_alocprop(slot) / 100
+                                        share = share - partnerCut
+                                        NV_pays(slot) = NV_pays(slot) + partnerCut
                                         Exit For
                                     End If
                                 Next
@@ -182,7 +182,7 @@ Partial Module TurnProcessor
                                         For entry As Integer = 0 To 500
 
                                             If BUD_alochd_num(entry) = ND_bud_CRRINDEX(recordIndex, slot) Then
-                                                nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                                 LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                                 Exit For
                                             End If
@@ -191,7 +191,7 @@ Partial Module TurnProcessor
                                     End If
                                 Next
 
-                                share = share - nl_ka_fus
+                                share = share - indexCuts
 
                                 For slot = 0 To 1500
 
@@ -222,7 +222,7 @@ Partial Module TurnProcessor
 
                 Next
 
-                nl_ka_fus = 0
+                indexCuts = 0
                 ' sectors is the last valid index. The ElseIf fallback runs only on the final
                 ' pass, after a failed direct match.
                 For pos = 0 To sectors
@@ -234,9 +234,9 @@ Partial Module TurnProcessor
                         BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281373))
                         For slot = 0 To 500
                             If NV_aloc_ID(slot) = ND_empid(recordIndex) Then
-                                vp_ka_fus = share * NV_alocprop(slot) / 100
-                                share = share - vp_ka_fus
-                                NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                partnerCut = share * NV_alocprop(slot) / 100
+                                share = share - partnerCut
+                                NV_pays(slot) = NV_pays(slot) + partnerCut
                                 Exit For
                             End If
                         Next
@@ -244,14 +244,14 @@ Partial Module TurnProcessor
                             If ND_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                 For entry As Integer = 0 To 500
                                     If BUD_alochd_num(entry) = ND_bud_CRRINDEX(recordIndex, slot) Then
-                                        nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                         LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                         Exit For
                                     End If
                                 Next
                             End If
                         Next
-                        share = share - nl_ka_fus
+                        share = share - indexCuts
                         For slot = 0 To 1500
                             If GOV_INCM_ID(slot) = SECT_GOV(Emp_vesyas(recordIndex)) Then
                                 taxAmount = share * GOV_INCM_PER(slot) / 100
@@ -331,9 +331,9 @@ Partial Module TurnProcessor
                                 BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281373))
                                 For slot = 0 To 500
                                     If NV_aloc_ID(slot) = ND_empid(recordIndex) Then
-                                        vp_ka_fus = share * NV_alocprop(slot) / 100
-                                        share = share - vp_ka_fus
-                                        NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                        partnerCut = share * NV_alocprop(slot) / 100
+                                        share = share - partnerCut
+                                        NV_pays(slot) = NV_pays(slot) + partnerCut
                                         Exit For
                                     End If
 
@@ -342,14 +342,14 @@ Partial Module TurnProcessor
                                     If ND_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                         For entry As Integer = 0 To 500
                                             If BUD_alochd_num(entry) = ND_bud_CRRINDEX(recordIndex, slot) Then
-                                                nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                                 LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                                 Exit For
                                             End If
                                         Next
                                     End If
                                 Next
-                                share = share - nl_ka_fus
+                                share = share - indexCuts
                                 For slot = 0 To 1500
                                     If GOV_INCM_ID(slot) = SECT_GOV_cont(Emp_vesyas(recordIndex)) Then
                                         taxAmount = share * GOV_INCM_PER(slot) / 100
@@ -407,9 +407,9 @@ Partial Module TurnProcessor
                         BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                         For slot = 0 To 500
                             If NV_aloc_ID(slot) = Vend_id(recordIndex) Then
-                                vp_ka_fus = share * NV_alocprop(slot) / 100
-                                share = share - vp_ka_fus
-                                NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                partnerCut = share * NV_alocprop(slot) / 100
+                                share = share - partnerCut
+                                NV_pays(slot) = NV_pays(slot) + partnerCut
                                 Exit For
                             End If
                         Next
@@ -417,14 +417,14 @@ Partial Module TurnProcessor
                             If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                 For entry As Integer = 0 To 500
                                     If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                        nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                         LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                         Exit For
                                     End If
                                 Next
                             End If
                         Next
-                        share = share - nl_ka_fus
+                        share = share - indexCuts
                         For slot = 0 To 1500
                             If GOV_INCM_ID(slot) = ST_GOV(Vend_vesyas(recordIndex)) Then
                                 taxAmount = share * GOV_INCM_PER(slot) / 100
@@ -455,9 +455,9 @@ Partial Module TurnProcessor
                                 BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                                 For slot = 0 To 500
                                     If NV_aloc_ID(slot) = Vend_id(recordIndex) Then
-                                        vp_ka_fus = share * NV_alocprop(slot) / 100
-                                        share = share - vp_ka_fus
-                                        NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                        partnerCut = share * NV_alocprop(slot) / 100
+                                        share = share - partnerCut
+                                        NV_pays(slot) = NV_pays(slot) + partnerCut
                                         Exit For
                                     End If
                                 Next
@@ -465,7 +465,7 @@ Partial Module TurnProcessor
                                     If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                         For entry As Integer = 0 To 500
                                             If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                                nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                                 LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                                 Exit For
                                             End If
@@ -473,7 +473,7 @@ Partial Module TurnProcessor
                                     End If
                                 Next
 
-                                share = share - nl_ka_fus
+                                share = share - indexCuts
 
                                 For slot = 0 To 1500
                                     If GOV_INCM_ID(slot) = ST_GOV_cont(Vend_vesyas(recordIndex)) Then
@@ -495,7 +495,7 @@ Partial Module TurnProcessor
                     End If
                 Next
 
-                nl_ka_fus = 0
+                indexCuts = 0
                 ' The sector pass runs after the task pass on every vendor call, whether or not a
                 ' task matched.
                 For pos = 0 To sectors
@@ -507,9 +507,9 @@ Partial Module TurnProcessor
                         BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                         For slot = 0 To 500
                             If NV_aloc_ID(slot) = Vend_id(recordIndex) Then
-                                vp_ka_fus = share * NV_alocprop(slot) / 100
-                                share = share - vp_ka_fus
-                                NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                partnerCut = share * NV_alocprop(slot) / 100
+                                share = share - partnerCut
+                                NV_pays(slot) = NV_pays(slot) + partnerCut
                                 Exit For
                             End If
                         Next
@@ -517,14 +517,14 @@ Partial Module TurnProcessor
                             If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                 For entry As Integer = 0 To 500
                                     If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                        nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                         LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                         Exit For
                                     End If
                                 Next
                             End If
                         Next
-                        share = share - nl_ka_fus
+                        share = share - indexCuts
                         For slot = 0 To 1500
                             If GOV_INCM_ID(slot) = SECT_GOV(Vend_vesyas(recordIndex)) Then
                                 taxAmount = share * GOV_INCM_PER(slot) / 100
@@ -588,9 +588,9 @@ Partial Module TurnProcessor
                                 BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                                 For slot = 0 To 500
                                     If NV_aloc_ID(slot) = Vend_id(recordIndex) Then
-                                        vp_ka_fus = share * NV_alocprop(slot) / 100
-                                        share = share - vp_ka_fus
-                                        NV_pays(slot) = NV_pays(slot) + vp_ka_fus
+                                        partnerCut = share * NV_alocprop(slot) / 100
+                                        share = share - partnerCut
+                                        NV_pays(slot) = NV_pays(slot) + partnerCut
                                         Exit For
                                     End If
                                 Next
@@ -598,14 +598,14 @@ Partial Module TurnProcessor
                                     If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                         For entry As Integer = 0 To 500
                                             If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                                nl_ka_fus = nl_ka_fus + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
                                                 LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
                                                 Exit For
                                             End If
                                         Next
                                     End If
                                 Next
-                                share = share - nl_ka_fus
+                                share = share - indexCuts
                                 For slot = 0 To 1500
                                     ' In the vendor fallback, the tax rate is looked up through
                                     ' SECT_GOV_cont.

@@ -30,7 +30,7 @@ Partial Module TurnProcessor
         Dim total As Integer = 0
         j = 0
         yr = 0
-        Dim cltr As Long = 0
+        Dim turnPayout As Long = 0
         stream = String.Empty
         pos = 0
         nc = 0
@@ -816,7 +816,7 @@ Partial Module TurnProcessor
                 ' WithdrawFromPool and AddEntry. Levels up to 2 leave it at 0, so nothing is
                 ' deducted.
                 Dim st As Integer = 0
-                Dim aza As Boolean = False
+                Dim topRated As Boolean = False
                 ' Each level range draws st from its own rising range. For example, level 5 draws
                 ' between 16 and 25, and level 15 between 85 and 95.
                 If level > 2 And level <= 3 Then
@@ -840,13 +840,13 @@ Partial Module TurnProcessor
                 ElseIf level > 16 Then
                     ' The share test compares loz, the category rating chosen above, against 90.
                     If loz >= 90 Then
-                        aza = True
+                        topRated = True
                     Else
-                        aza = False
+                        topRated = False
                     End If
                     ' On this path for levels above 16, ScoreHelpers.ApplyScoreTotals is applied
                     ' to the record before any payout is worked out.
-                    If aza = False Then
+                    If topRated = False Then
                         ScoreHelpers.ApplyScoreTotals(i, 1)
                         ' An inactive record is closed out here: its terms drop to 0, its
                         ' guarantee is cleared, it is marked as lost work and an entry is logged.
@@ -876,7 +876,7 @@ Partial Module TurnProcessor
                                 RecordStore.RemainingTerms(i) = RecordStore.RemainingTerms(i) - 1
                             End If
                         End If
-                    ElseIf aza = True Then
+                    ElseIf topRated = True Then
                         If level > 16 And level <= 20 Then
                             st = CInt(ScoreHelpers.RandomBetween(90, 98))
                         End If
@@ -885,7 +885,7 @@ Partial Module TurnProcessor
 
                 ' Each category block finds the record's source, adds source and account scores to
                 ' total, turns total into a payout and credits it. An unknown category pays
-                ' nothing. The period totals at the end still run, with cltr at 0, so PeriodTotal
+                ' nothing. The period totals at the end still run, with turnPayout at 0, so PeriodTotal
                 ' becomes 0.
                 Select Case category
                     Case StringDecoder.GetString(1203340776)
@@ -1555,9 +1555,9 @@ Partial Module TurnProcessor
                         ' RatingTotal is overwritten with this turn's sum, not added to. It holds
                         ' only the latest payout.
                         RecordStore.RatingTotal(i) = t1 + bxt
-                        ' cltr carries this turn's payout to the unit stat here and to the period
+                        ' turnPayout carries this turn's payout to the unit stat here and to the period
                         ' totals after the Select.
-                        cltr = bxt + t1
+                        turnPayout = bxt + t1
                         ' The peak tracking is called after the record's totals are updated, so it
                         ' sees this turn's amounts.
                         BatchProcessor.TrackPeakValues(1, i, nc, RecordStore.Commitment(i))
@@ -1585,7 +1585,7 @@ Partial Module TurnProcessor
                         ' The rating category feeds UnitMaxHealth. Service feeds UnitHealth, time
                         ' feeds UnitDefense and budget feeds UnitAttack, all at the unit index nc
                         ' found at the start.
-                        BatchProcessor.UnitMaxHealth(nc) = BatchProcessor.UnitMaxHealth(nc) + cltr
+                        BatchProcessor.UnitMaxHealth(nc) = BatchProcessor.UnitMaxHealth(nc) + turnPayout
                     ' Service works like the rating block, but it scores the account's credit
                     ' rating. Its payout bands are 100 points wide from 101 up to 1700 and 50
                     ' points wide above that.
@@ -2044,7 +2044,7 @@ Partial Module TurnProcessor
                         RecordStore.ServiceCurrent(i) = RecordStore.ServiceCurrent(i) + bxt
                         RecordStore.ServiceLast(i) = RecordStore.ServiceLast(i) + t1
                         RecordStore.ServiceTotal(i) = t1 + bxt
-                        cltr = t1 + bxt
+                        turnPayout = t1 + bxt
                         BatchProcessor.TrackPeakValues(1, i, nc, RecordStore.Commitment(i))
                         If cta = 1 Then
                             If stream = StringDecoder.GetString(1203345976) Then
@@ -2064,7 +2064,7 @@ Partial Module TurnProcessor
                             End If
                         End If
                         ' The service payout feeds UnitHealth for the unit at index nc.
-                        BatchProcessor.UnitHealth(nc) = BatchProcessor.UnitHealth(nc) + cltr
+                        BatchProcessor.UnitHealth(nc) = BatchProcessor.UnitHealth(nc) + turnPayout
                     ' Time scores the account's agility and uses the same band widths as service.
                     ' Some bands use wider payout ranges.
                     Case StringDecoder.GetString(1203340685)
@@ -2501,7 +2501,7 @@ Partial Module TurnProcessor
                         RecordStore.TimeCurrent(i) = RecordStore.TimeCurrent(i) + bxt
                         RecordStore.TimeLast(i) = RecordStore.TimeLast(i) + t1
                         RecordStore.TimeTotal(i) = t1 + bxt
-                        cltr = t1 + bxt
+                        turnPayout = t1 + bxt
                         BatchProcessor.TrackPeakValues(1, i, nc, RecordStore.Commitment(i))
                         If cta = 1 Then
                             If stream = StringDecoder.GetString(1203345976) Then
@@ -2521,7 +2521,7 @@ Partial Module TurnProcessor
                             End If
                         End If
                         ' The time payout feeds UnitDefense for the unit at index nc.
-                        BatchProcessor.UnitDefense(nc) = BatchProcessor.UnitDefense(nc) + cltr
+                        BatchProcessor.UnitDefense(nc) = BatchProcessor.UnitDefense(nc) + turnPayout
                     ' Budget scores the account's expense rating and has an extra department bonus
                     ' before the period bonus.
                     Case StringDecoder.GetString(1203340690)
@@ -2970,7 +2970,7 @@ Partial Module TurnProcessor
                         RecordStore.BudgetCurrent(i) = RecordStore.BudgetCurrent(i) + bxt
                         RecordStore.BudgetLast(i) = RecordStore.BudgetLast(i) + t1
                         RecordStore.BudgetTotal(i) = t1 + bxt
-                        cltr = t1 + bxt
+                        turnPayout = t1 + bxt
                         BatchProcessor.TrackPeakValues(1, i, nc, RecordStore.Commitment(i))
                         If cta = 1 Then
                             If stream = StringDecoder.GetString(1203345976) Then
@@ -2990,18 +2990,18 @@ Partial Module TurnProcessor
                             End If
                         End If
                         ' The budget payout feeds UnitAttack for the unit at index nc.
-                        BatchProcessor.UnitAttack(nc) = BatchProcessor.UnitAttack(nc) + cltr
+                        BatchProcessor.UnitAttack(nc) = BatchProcessor.UnitAttack(nc) + turnPayout
                 End Select
 
                 ' The old PeriodTotal must be saved into LastPeriodTotal before it is overwritten.
                 ' Reversing these two lines would make both hold this turn's amount.
                 RecordStore.LastPeriodTotal(i) = RecordStore.PeriodTotal(i)
-                ' PeriodTotal always gets this turn's cltr. That is 0 when the category or score
+                ' PeriodTotal always gets this turn's turnPayout. That is 0 when the category or score
                 ' band matched nothing.
-                RecordStore.PeriodTotal(i) = cltr
+                RecordStore.PeriodTotal(i) = turnPayout
                 ' RunningTotal is the only record total here that adds up across all turns,
                 ' whatever the category.
-                RecordStore.RunningTotal(i) = RecordStore.RunningTotal(i) + cltr
+                RecordStore.RunningTotal(i) = RecordStore.RunningTotal(i) + turnPayout
             End If
         Catch ex As Exception
             ' The failure is only logged. Changes already made to the record, agencies, outlets or
@@ -3013,7 +3013,7 @@ Partial Module TurnProcessor
             total = 0
             j = 0
             yr = 0
-            cltr = 0
+            turnPayout = 0
             stream = Nothing
             pos = 0
             nc = 0
