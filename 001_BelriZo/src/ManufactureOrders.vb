@@ -4,21 +4,21 @@
 ' (BatchProcessor.PostTransaction) on the player's account (BatchProcessor.AccountCodes(0)).
 
 ' The release the window is opened for: cont 1 is an album (m_ tables), 2 a single (v_ tables).
-Module clcrt
+Module ManufactureRelease
     Public cont As Integer
     Public club As String
     Public product As String
 End Module
 
 ' Set when the window closes (confirmed or cancelled); info is cleared when it unloads.
-Module o3
+Module ManufactureWindow
     Public vender_end As Boolean
     Public info As String
 End Module
 
 Module pers
     ' The accounts costs are booked on; entry 0 is the player's.
-    Public ReadOnly Property msidhc As String()
+    Public ReadOnly Property AccountCodeList As String()
         Get
             Return BatchProcessor.AccountCodes
         End Get
@@ -57,8 +57,8 @@ Module ManufactureOrders
 
     ' The order queue: stamp (Nothing = free slot), owner, product, units, material row, region
     ' (0 USA, 1 Europe, 2 UK, 3 Asia) and kind (cont).
-    Public c_netice(100) As String
-    Public c_tage(100) As String
+    Public c_stamp(100) As String
+    Public c_owner(100) As String
     Public c_prod(100) As String
     Public c_stueck(100) As Long
     Public c_res(100) As Integer
@@ -66,7 +66,7 @@ Module ManufactureOrders
     Public c_kind(100) As Integer
 
     ' The game date orders are stamped with.
-    Public ReadOnly Property lm As Date
+    Public ReadOnly Property GameDate As Date
         Get
             Return RecordStore.Now2
         End Get

@@ -2286,7 +2286,7 @@ Partial Module ScoreHelpers
                 SlotScheduler.SlotEndDates(c) = Nothing
                 For b = 0 To 19
                     SlotScheduler.SlotSchedule(c, b) = Nothing
-                    SlotScheduler.bar(c, b) = Nothing
+                    SlotScheduler.SlotTiers(c, b) = Nothing
                     SlotScheduler.SlotGroups(c, b) = Nothing
                     SlotScheduler.SlotProductCodes(c, b) = Nothing
                     SlotScheduler.SlotScoreTexts(c, b) = Nothing

@@ -8,7 +8,7 @@
 Module SlotScheduler
     Public SlotNames(1000) As String, SlotStatuses(1000) As String, SlotLevels(1000) As Integer
     Public SlotDueDates(1000) As Date, SlotEndDates(1000) As Date
-    Public SlotSchedule(1000, 19) As Date, bar(1000, 19) As String, SlotGroups(1000, 19) As String
+    Public SlotSchedule(1000, 19) As Date, SlotTiers(1000, 19) As String, SlotGroups(1000, 19) As String
     Public SlotProductCodes(1000, 19) As String, SlotScoreTexts(1000, 19) As String
     Public SlotPayouts(1000, 19) As Long, SlotBonuses(1000, 19) As Long
     Public SlotPeakTotals(1000) As Long, SlotPeakLimits(1000) As Long, SlotRunningTotals(1000) As Long
@@ -117,7 +117,7 @@ Module SlotScheduler
                         HistoryLevels(h) = SlotLevels(slot)
                         For d As Integer = 0 To 19
                             HistorySchedule(h, d) = SlotSchedule(slot, d)
-                            HistoryTiers(h, d) = bar(slot, d)
+                            HistoryTiers(h, d) = SlotTiers(slot, d)
                             HistoryGroups(h, d) = SlotGroups(slot, d)
                             HistoryProductCodes(h, d) = SlotProductCodes(slot, d)
                             HistoryScoreTexts(h, d) = SlotScoreTexts(slot, d)
@@ -217,7 +217,7 @@ Module SlotScheduler
         SlotEndDates(target) = SlotEndDates(source)
         For d As Integer = 0 To 19
             SlotSchedule(target, d) = SlotSchedule(source, d)
-            bar(target, d) = bar(source, d)
+            SlotTiers(target, d) = SlotTiers(source, d)
             SlotGroups(target, d) = SlotGroups(source, d)
             SlotProductCodes(target, d) = SlotProductCodes(source, d)
             SlotScoreTexts(target, d) = SlotScoreTexts(source, d)
@@ -260,7 +260,7 @@ Module SlotScheduler
         SlotEndDates(slot) = Nothing
         For d As Integer = 0 To 19
             SlotSchedule(slot, d) = Nothing
-            bar(slot, d) = Nothing
+            SlotTiers(slot, d) = Nothing
             SlotGroups(slot, d) = Nothing
             SlotProductCodes(slot, d) = Nothing
             SlotScoreTexts(slot, d) = Nothing

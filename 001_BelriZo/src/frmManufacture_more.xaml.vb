@@ -38,12 +38,12 @@ Public Partial Class frmManufacture_more
 
             ' cont picks the data set: 1 reads the m_ tables, 2 the v_ tables. With any other
             ' value gres stays unset. The same value is queued later as c_kind.
-            If clcrt.cont = 1 Then
+            If ManufactureRelease.cont = 1 Then
                 y = 0
                 Do
                     ' Scans indexes 0 to 2000 inclusive, so these tables need at least 2001
                     ' entries. With no match, gres keeps its earlier values.
-                    If m_rt(y) = clcrt.club And m_gname(y) = clcrt.product Then
+                    If m_rt(y) = ManufactureRelease.club And m_gname(y) = ManufactureRelease.product Then
                         gvquality = y
                         gres(0) = m_resA(y, 0)
                         gres(1) = m_resA(y, 1)
@@ -54,11 +54,11 @@ Public Partial Class frmManufacture_more
                         y = y + 1
                     End If
                 Loop Until y > 2000
-            ElseIf clcrt.cont = 2 Then
+            ElseIf ManufactureRelease.cont = 2 Then
                 y = 0
                 Do
                     ' Same search over the v_ tables, indexes 0 to 2000.
-                    If v_rtL(y) = clcrt.club And v_rtP(y) = clcrt.product Then
+                    If v_rtL(y) = ManufactureRelease.club And v_rtP(y) = ManufactureRelease.product Then
                         gquality = y
                         gres(0) = v_resA(y, 0)
                         gres(1) = v_resA(y, 1)
@@ -107,7 +107,7 @@ Public Partial Class frmManufacture_more
 
     Private Sub closeyes(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles bClose.Click
         ' Cancel sets vender_end just like confirming, but books no costs and queues no orders.
-        o3.vender_end = True
+        ManufactureWindow.vender_end = True
 
         Owner.Focus()
         Me.Close()
@@ -120,12 +120,12 @@ Public Partial Class frmManufacture_more
 
 
             ' Finance costs are booked only for materials whose gwas flag is False. Each booking
-            ' calls ccreate_finance_cost twice, once for pers.msidhc(0) and once for the
+            ' calls ccreate_finance_cost twice, once for pers.AccountCodeList(0) and once for the
             ' material's location.
             If gwas(0) Then
             Else
                 If Not gwas(0) Then
-                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendUSA, pers.msidhc(0), txtManufactBoost)
+                    ccreate_finance_cost(pers.AccountCodeList(0), txtManufactBoost_1, artnospendUSA, pers.AccountCodeList(0), txtManufactBoost)
                     ccreate_finance_cost(gvres(0), txtManufactBoost_1, artnospendUSA, gvres(0), txtManufactBoost)
                 End If
 
@@ -134,7 +134,7 @@ Public Partial Class frmManufacture_more
             If gwas(1) Then
             Else
                 If Not gwas(1) Then
-                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendEu, pers.msidhc(0), txtManufactBoost)
+                    ccreate_finance_cost(pers.AccountCodeList(0), txtManufactBoost_1, artnospendEu, pers.AccountCodeList(0), txtManufactBoost)
                     ccreate_finance_cost(gvres(1), txtManufactBoost_1, artnospendEu, gvres(1), txtManufactBoost)
                 End If
 
@@ -143,7 +143,7 @@ Public Partial Class frmManufacture_more
             If gwas(2) Then
             Else
                 If Not gwas(2) Then
-                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendUK, pers.msidhc(0), txtManufactBoost)
+                    ccreate_finance_cost(pers.AccountCodeList(0), txtManufactBoost_1, artnospendUK, pers.AccountCodeList(0), txtManufactBoost)
                     ccreate_finance_cost(gvres(2), txtManufactBoost_1, artnospendUK, gvres(2), txtManufactBoost)
                 End If
 
@@ -152,27 +152,27 @@ Public Partial Class frmManufacture_more
             If gwas(3) Then
             Else
                 If Not gwas(3) Then
-                    ccreate_finance_cost(pers.msidhc(0), txtManufactBoost_1, artnospendAsia, pers.msidhc(0), txtManufactBoost)
+                    ccreate_finance_cost(pers.AccountCodeList(0), txtManufactBoost_1, artnospendAsia, pers.AccountCodeList(0), txtManufactBoost)
                     ccreate_finance_cost(gvres(3), txtManufactBoost_1, artnospendAsia, gvres(3), txtManufactBoost)
                 End If
 
             End If
 
 
-            ' Each region with a positive quantity takes the first c_netice slot that is Nothing
+            ' Each region with a positive quantity takes the first c_stamp slot that is Nothing
             ' among indexes 0 to 100. If all 101 slots are taken, that region's order is not
             ' queued and no message appears.
-            If clcrt.cont = 1 Then
+            If ManufactureRelease.cont = 1 Then
                 If Not txtDisUSA.Text = String.Empty Then
                     ' The text is converted to a number for this comparison, so "0" skips the
                     ' region.
                     If txtDisUSA.Text > 0 Then
                         Dim i As Integer = 0
                         Do
-                            If c_netice(i) = Nothing Then
-                                c_netice(i) = lm.ToString(txtT.tProd)
-                                c_tage(i) = clcrt.club
-                                c_prod(i) = clcrt.product
+                            If c_stamp(i) = Nothing Then
+                                c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                c_owner(i) = ManufactureRelease.club
+                                c_prod(i) = ManufactureRelease.product
                                 c_stueck(i) = txtDisUSA.Text
                                 ' c_res takes the a_ row found at load. c_spots is the region
                                 ' code: 0 USA, 1 Europe, 2 UK, 3 Asia.
@@ -190,10 +190,10 @@ Public Partial Class frmManufacture_more
                     If txtDisEuro.Text > 0 Then
                         Dim i As Integer = 0
                         Do
-                            If c_netice(i) = Nothing Then
-                                c_netice(i) = lm.ToString(txtT.tProd)
-                                c_tage(i) = clcrt.club
-                                c_prod(i) = clcrt.product
+                            If c_stamp(i) = Nothing Then
+                                c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                c_owner(i) = ManufactureRelease.club
+                                c_prod(i) = ManufactureRelease.product
                                 c_stueck(i) = txtDisEuro.Text
                                 c_res(i) = treffer(1)
                                 c_spots(i) = 1
@@ -209,10 +209,10 @@ Public Partial Class frmManufacture_more
                     If txtDisUK.Text > 0 Then
                         Dim i As Integer = 0
                         Do
-                            If c_netice(i) = Nothing Then
-                                c_netice(i) = lm.ToString(txtT.tProd)
-                                c_tage(i) = clcrt.club
-                                c_prod(i) = clcrt.product
+                            If c_stamp(i) = Nothing Then
+                                c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                c_owner(i) = ManufactureRelease.club
+                                c_prod(i) = ManufactureRelease.product
                                 c_stueck(i) = txtDisUK.Text
                                 c_res(i) = treffer(2)
                                 c_spots(i) = 2
@@ -228,10 +228,10 @@ Public Partial Class frmManufacture_more
                         If txtDisAsia.Text > 0 Then
                             Dim i As Integer = 0
                             Do
-                                If c_netice(i) = Nothing Then
-                                    c_netice(i) = lm.ToString(txtT.tProd)
-                                    c_tage(i) = clcrt.club
-                                    c_prod(i) = clcrt.product
+                                If c_stamp(i) = Nothing Then
+                                    c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                    c_owner(i) = ManufactureRelease.club
+                                    c_prod(i) = ManufactureRelease.product
                                     c_stueck(i) = txtDisAsia.Text
                                     c_res(i) = treffer(3)
                                     c_spots(i) = 3
@@ -244,17 +244,17 @@ Public Partial Class frmManufacture_more
                         End If
                 End If
 
-            ElseIf clcrt.cont = 2 Then
+            ElseIf ManufactureRelease.cont = 2 Then
                 ' For strings, > String.Empty holds for any non-empty text, so this is the same
                 ' test as in the cont = 1 branch.
                 If (txtDisUSA.Text > String.Empty) Then
                     If txtDisUSA.Text > 0 Then
                         Dim i As Integer = 0
                         Do
-                            If c_netice(i) = Nothing Then
-                                c_netice(i) = lm.ToString(txtT.tProd)
-                                c_tage(i) = clcrt.club
-                                c_prod(i) = clcrt.product
+                            If c_stamp(i) = Nothing Then
+                                c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                c_owner(i) = ManufactureRelease.club
+                                c_prod(i) = ManufactureRelease.product
                                 c_stueck(i) = txtDisUSA.Text
                                 c_res(i) = treffer(0)
                                 c_spots(i) = 0
@@ -271,10 +271,10 @@ Public Partial Class frmManufacture_more
                     If txtDisEuro.Text > 0 Then
                         Dim i As Integer = 0
                         Do
-                            If c_netice(i) = Nothing Then
-                                c_netice(i) = lm.ToString(txtT.tProd)
-                                c_tage(i) = clcrt.club
-                                c_prod(i) = clcrt.product
+                            If c_stamp(i) = Nothing Then
+                                c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                c_owner(i) = ManufactureRelease.club
+                                c_prod(i) = ManufactureRelease.product
                                 c_stueck(i) = txtDisEuro.Text
                                 c_res(i) = treffer(1)
                                 c_spots(i) = 1
@@ -291,10 +291,10 @@ Public Partial Class frmManufacture_more
                     If txtDisUK.Text > 0 Then
                         Dim i As Integer = 0
                         Do
-                            If c_netice(i) = Nothing Then
-                                c_netice(i) = lm.ToString(txtT.tProd)
-                                c_tage(i) = clcrt.club
-                                c_prod(i) = clcrt.product
+                            If c_stamp(i) = Nothing Then
+                                c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                c_owner(i) = ManufactureRelease.club
+                                c_prod(i) = ManufactureRelease.product
                                 c_stueck(i) = txtDisUK.Text
                                 c_res(i) = treffer(2)
                                 c_spots(i) = 2
@@ -311,10 +311,10 @@ Public Partial Class frmManufacture_more
                     If txtDisAsia.Text > 0 Then
                         Dim i As Integer = 0
                         Do
-                            If c_netice(i) = Nothing Then
-                                c_netice(i) = lm.ToString(txtT.tProd)
-                                c_tage(i) = clcrt.club
-                                c_prod(i) = clcrt.product
+                            If c_stamp(i) = Nothing Then
+                                c_stamp(i) = GameDate.ToString(txtT.tProd)
+                                c_owner(i) = ManufactureRelease.club
+                                c_prod(i) = ManufactureRelease.product
                                 c_stueck(i) = txtDisAsia.Text
                                 c_res(i) = treffer(3)
                                 c_spots(i) = 3
@@ -331,7 +331,7 @@ Public Partial Class frmManufacture_more
 
             ' Booking and queuing both finish before this point. An exception above shows the
             ' error and leaves the window open, and any bookings already made stay in place.
-            o3.vender_end = True
+            ManufactureWindow.vender_end = True
 
             Owner.Focus()
             Me.Close()
@@ -345,7 +345,7 @@ Public Partial Class frmManufacture_more
         Owner.IsEnabled = True
         Owner.Focus()
         ' Runs on every unload, whether the window was confirmed or cancelled.
-        o3.info = String.Empty
+        ManufactureWindow.info = String.Empty
     End Sub
     Private Sub chgDisUSA(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles txtDisUSA.ValueChanged
         Dim nr As Long = 0
