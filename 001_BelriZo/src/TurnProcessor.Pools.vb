@@ -13,24 +13,24 @@ Partial Module TurnProcessor
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim tbId As Integer = 0
         Dim tbId2 As Integer = 0
-        Dim kolAvto As Int64 = 0
-        Dim kolAvto2 As Int64 = 0
+        Dim amountTaken As Int64 = 0
+        Dim remaining As Int64 = 0
         Dim tbType As String = String.Empty
         Dim tbSum As Int64 = 0
-        Dim tbSellerId As Int64 = 0
-        Dim tbSellerId2 As Int64 = 0
-        Dim tbKolRealProd As Int64 = 0
+        Dim oldHolding As Int64 = 0
+        Dim feeAmount As Int64 = 0
+        Dim netAmount As Int64 = 0
         ' If m is above 100 the net is negative. Subtracting it then raises the holding, and the
         ' caller gets a negative amount back.
         Try
             If m = 0 Then
-                tbKolRealProd = v
+                netAmount = v
             Else
                 ' m is a percentage fee rounded with banker's rounding. For v=250, m=2 the fee is
                 ' 500/100=5, leaving 245. For v=50, m=5 it is 2.5, which rounds to 2, leaving 48.
                 tbSum = v * m
-                tbSellerId2 = Round(tbSum / 100)
-                tbKolRealProd = v - tbSellerId2
+                feeAmount = Round(tbSum / 100)
+                netAmount = v - feeAmount
             End If
             Select Case t
                 Case StringDecoder.GetString(1203340776)
@@ -38,28 +38,28 @@ Partial Module TurnProcessor
                     If RecordStore.aex(i) > 0 Then
                         ' A holding exactly equal to the net amount takes the emptying branch
                         ' below, so it triggers the bonus payout.
-                        If RecordStore.aex(i) > tbKolRealProd Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.aex(i) - tbKolRealProd
+                        If RecordStore.aex(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.aex(i) - netAmount
                             ' The holding is written before DistributeSettlement. If that call
-                            ' throws, the reduction stays, and the Catch returns 0 because kolAvto
+                            ' throws, the reduction stays, and the Catch returns 0 because amountTaken
                             ' is not yet set.
-                            RecordStore.aex(i) = kolAvto2
-                            DistributeSettlement(1, i, tbKolRealProd, StringDecoder.GetString(1203340776))
-                            kolAvto = tbKolRealProd
-                            Return kolAvto
+                            RecordStore.aex(i) = remaining
+                            DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340776))
+                            amountTaken = netAmount
+                            Return amountTaken
                         Else
-                            If RecordStore.aex(i) <= tbKolRealProd Then
-                                tbSellerId = RecordStore.aex(i)
+                            If RecordStore.aex(i) <= netAmount Then
+                                oldHolding = RecordStore.aex(i)
                                 RecordStore.aex(i) = 0
                                 ' The holding was just set to 0, so settlement receives the old
                                 ' holding, which is also what the caller is told.
-                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340776))
-                                kolAvto = tbSellerId
+                                DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340776))
+                                amountTaken = oldHolding
                                 ' The holding is already zero when the bonus runs, and the bonus
                                 ' gets the amount actually taken.
-                                ApplyBonusPayout(i, RecordStore.Chart1Weeks(i), tbSellerId, StringDecoder.GetString(1203340776))
-                                Return kolAvto
+                                ApplyBonusPayout(i, RecordStore.Chart1Weeks(i), oldHolding, StringDecoder.GetString(1203340776))
+                                Return amountTaken
                             End If
                         End If
                     Else
@@ -67,21 +67,21 @@ Partial Module TurnProcessor
                     End If
                 Case StringDecoder.GetString(1203340676)
                     If RecordStore.aey(i) > 0 Then
-                        If RecordStore.aey(i) > tbKolRealProd Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.aey(i) - tbKolRealProd
-                            RecordStore.aey(i) = kolAvto2
-                            DistributeSettlement(1, i, tbKolRealProd, StringDecoder.GetString(1203340676))
-                            kolAvto = tbKolRealProd
-                            Return kolAvto
+                        If RecordStore.aey(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.aey(i) - netAmount
+                            RecordStore.aey(i) = remaining
+                            DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340676))
+                            amountTaken = netAmount
+                            Return amountTaken
                         Else
-                            If RecordStore.aey(i) <= tbKolRealProd Then
-                                tbSellerId = RecordStore.aey(i)
+                            If RecordStore.aey(i) <= netAmount Then
+                                oldHolding = RecordStore.aey(i)
                                 RecordStore.aey(i) = 0
-                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340676))
-                                kolAvto = tbSellerId
-                                ApplyBonusPayout(i, RecordStore.Chart2Weeks(i), tbKolRealProd, StringDecoder.GetString(1203340676))
-                                Return kolAvto
+                                DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340676))
+                                amountTaken = oldHolding
+                                ApplyBonusPayout(i, RecordStore.Chart2Weeks(i), netAmount, StringDecoder.GetString(1203340676))
+                                Return amountTaken
                             End If
                         End If
                     Else
@@ -89,21 +89,21 @@ Partial Module TurnProcessor
                     End If
                 Case StringDecoder.GetString(1203340685)
                     If RecordStore.aez(i) > 0 Then
-                        If RecordStore.aez(i) > tbKolRealProd Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.aez(i) - tbKolRealProd
-                            RecordStore.aez(i) = kolAvto2
-                            DistributeSettlement(1, i, tbKolRealProd, StringDecoder.GetString(1203340685))
-                            kolAvto = tbKolRealProd
-                            Return kolAvto
+                        If RecordStore.aez(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.aez(i) - netAmount
+                            RecordStore.aez(i) = remaining
+                            DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340685))
+                            amountTaken = netAmount
+                            Return amountTaken
                         Else
-                            If RecordStore.aez(i) <= tbKolRealProd Then
-                                tbSellerId = RecordStore.aez(i)
+                            If RecordStore.aez(i) <= netAmount Then
+                                oldHolding = RecordStore.aez(i)
                                 RecordStore.aez(i) = 0
-                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340685))
-                                kolAvto = tbSellerId
-                                ApplyBonusPayout(i, RecordStore.Chart3Weeks(i), tbKolRealProd, StringDecoder.GetString(1203340685))
-                                Return kolAvto
+                                DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340685))
+                                amountTaken = oldHolding
+                                ApplyBonusPayout(i, RecordStore.Chart3Weeks(i), netAmount, StringDecoder.GetString(1203340685))
+                                Return amountTaken
                             End If
                         End If
                     Else
@@ -111,47 +111,47 @@ Partial Module TurnProcessor
                     End If
                 Case StringDecoder.GetString(1203340690)
                     If RecordStore.afa(i) > 0 Then
-                        If RecordStore.afa(i) > tbKolRealProd Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.afa(i) - tbKolRealProd
-                            RecordStore.afa(i) = kolAvto2
-                            DistributeSettlement(1, i, tbKolRealProd, StringDecoder.GetString(1203340690))
-                            kolAvto = tbKolRealProd
-                            Return kolAvto
+                        If RecordStore.afa(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.afa(i) - netAmount
+                            RecordStore.afa(i) = remaining
+                            DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340690))
+                            amountTaken = netAmount
+                            Return amountTaken
                         Else
-                            If RecordStore.afa(i) <= tbKolRealProd Then
-                                tbSellerId = RecordStore.afa(i)
+                            If RecordStore.afa(i) <= netAmount Then
+                                oldHolding = RecordStore.afa(i)
                                 RecordStore.afa(i) = 0
-                                DistributeSettlement(1, i, tbSellerId, StringDecoder.GetString(1203340690))
-                                kolAvto = tbSellerId
-                                ApplyBonusPayout(i, RecordStore.Chart4Weeks(i), tbKolRealProd, StringDecoder.GetString(1203340690))
-                                Return kolAvto
+                                DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340690))
+                                amountTaken = oldHolding
+                                ApplyBonusPayout(i, RecordStore.Chart4Weeks(i), netAmount, StringDecoder.GetString(1203340690))
+                                Return amountTaken
                             End If
                         End If
                     Else
                         Return 0
                     End If
             End Select
-            ' Reached with kolAvto still 0 when t matches none of the four keys, so an unknown
+            ' Reached with amountTaken still 0 when t matches none of the four keys, so an unknown
             ' kind moves nothing.
-            Return kolAvto
+            Return amountTaken
         Catch er As Exception
             ' An Int64 overflow in v * m throws and ends up here. That gives a logged error and a
             ' return of 0, with no holding changed.
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203339042) & er.Message & StringDecoder.GetString(1203339491) & er.ToString)
-            Return kolAvto
+            Return amountTaken
         Finally
             tbId = Nothing
             tbId2 = Nothing
             ' A Return value is fixed before Finally runs, so clearing these locals here does not
             ' change what the caller receives.
-            kolAvto = Nothing
-            kolAvto2 = Nothing
+            amountTaken = Nothing
+            remaining = Nothing
             tbType = Nothing
-            tbSellerId = Nothing
-            tbSellerId2 = Nothing
+            oldHolding = Nothing
+            feeAmount = Nothing
             tbSum = Nothing
-            tbKolRealProd = Nothing
+            netAmount = Nothing
         End Try
     End Function
     ''' <summary>
@@ -163,45 +163,45 @@ Partial Module TurnProcessor
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim tbId As Integer = 0
         Dim tbId2 As Integer = 0
-        Dim kolAvto As Int64 = 0
-        Dim kolAvto2 As Int64
-        Dim kolAvto3 As Int64 = 0
+        Dim amountTaken As Int64 = 0
+        Dim remaining As Int64
+        Dim settledHolding As Int64 = 0
         Dim tbSum As Int64
-        Dim tbSellerId As Int64
-        Dim tbKolRealProdazh As Int64
-        Dim tbKolRealProdazh2 As Int64
-        kolAvto2 = 0
-        tbKolRealProdazh = 0
+        Dim feeAmount As Int64
+        Dim oldHolding As Int64
+        Dim netAmount As Int64
+        remaining = 0
+        oldHolding = 0
         tbSum = 0
-        tbSellerId = 0
-        tbKolRealProdazh2 = 0
+        feeAmount = 0
+        netAmount = 0
         Try
             tbSum = v * m
-            tbSellerId = Round(tbSum / 100)
-            tbKolRealProdazh2 = v - tbSellerId
+            feeAmount = Round(tbSum / 100)
+            netAmount = v - feeAmount
             Select Case t
                 Case StringDecoder.GetString(1203340776)
                     If RecordStore.aji(i) > 0 Then
-                        If RecordStore.aji(i) > tbKolRealProdazh2 Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.aji(i) - tbKolRealProdazh2
-                            RecordStore.aji(i) = kolAvto2
+                        If RecordStore.aji(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.aji(i) - netAmount
+                            RecordStore.aji(i) = remaining
                             ' Withdrawals pass 1 and returns pass 2 as the first settlement
                             ' argument, so the two functions' calls must not be swapped.
-                            DistributeSettlement(2, i, tbKolRealProdazh2, StringDecoder.GetString(1203340776))
-                            kolAvto = tbKolRealProdazh2
-                            Return kolAvto
+                            DistributeSettlement(2, i, netAmount, StringDecoder.GetString(1203340776))
+                            amountTaken = netAmount
+                            Return amountTaken
                         Else
-                            If RecordStore.aji(i) <= tbKolRealProdazh2 Then
-                                tbKolRealProdazh = RecordStore.aji(i)
+                            If RecordStore.aji(i) <= netAmount Then
+                                oldHolding = RecordStore.aji(i)
                                 RecordStore.aji(i) = 0
-                                kolAvto3 = tbKolRealProdazh
-                                DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340776))
-                                kolAvto = tbKolRealProdazh
+                                settledHolding = oldHolding
+                                DistributeSettlement(2, i, settledHolding, StringDecoder.GetString(1203340776))
+                                amountTaken = oldHolding
                                 ' All four kinds in this function pass Chart5Weeks(i) to the bonus,
                                 ' whereas WithdrawFromPool uses a separate field per kind.
-                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340776))
-                                Return kolAvto
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), netAmount, StringDecoder.GetString(1203340776))
+                                Return amountTaken
                             End If
                         End If
                     Else
@@ -209,23 +209,23 @@ Partial Module TurnProcessor
                     End If
                 Case StringDecoder.GetString(1203340676)
                     If RecordStore.ajj(i) > 0 Then
-                        If RecordStore.ajj(i) > tbKolRealProdazh2 Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.ajj(i) - tbKolRealProdazh2
-                            RecordStore.ajj(i) = kolAvto2
-                            DistributeSettlement(2, i, tbKolRealProdazh2, StringDecoder.GetString(1203340676))
-                            ' This branch has no Return and reaches the final Return kolAvto,
+                        If RecordStore.ajj(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.ajj(i) - netAmount
+                            RecordStore.ajj(i) = remaining
+                            DistributeSettlement(2, i, netAmount, StringDecoder.GetString(1203340676))
+                            ' This branch has no Return and reaches the final Return amountTaken,
                             ' which yields the same net amount.
-                            kolAvto = tbKolRealProdazh2
+                            amountTaken = netAmount
                         Else
-                            If RecordStore.ajj(i) <= tbKolRealProdazh2 Then
-                                tbKolRealProdazh = RecordStore.ajj(i)
+                            If RecordStore.ajj(i) <= netAmount Then
+                                oldHolding = RecordStore.ajj(i)
                                 RecordStore.ajj(i) = 0
-                                kolAvto3 = tbKolRealProdazh
-                                DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340676))
-                                kolAvto = tbKolRealProdazh
-                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340676))
-                                Return kolAvto
+                                settledHolding = oldHolding
+                                DistributeSettlement(2, i, settledHolding, StringDecoder.GetString(1203340676))
+                                amountTaken = oldHolding
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), netAmount, StringDecoder.GetString(1203340676))
+                                Return amountTaken
                             End If
                         End If
                     Else
@@ -233,22 +233,22 @@ Partial Module TurnProcessor
                     End If
                 Case StringDecoder.GetString(1203340685)
                     If RecordStore.ajk(i) > 0 Then
-                        If RecordStore.ajk(i) > tbKolRealProdazh2 Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.ajk(i) - tbKolRealProdazh2
-                            RecordStore.ajk(i) = kolAvto2
-                            DistributeSettlement(2, i, tbKolRealProdazh2, StringDecoder.GetString(1203340685))
-                            kolAvto = tbKolRealProdazh2
-                            Return kolAvto
+                        If RecordStore.ajk(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.ajk(i) - netAmount
+                            RecordStore.ajk(i) = remaining
+                            DistributeSettlement(2, i, netAmount, StringDecoder.GetString(1203340685))
+                            amountTaken = netAmount
+                            Return amountTaken
                         Else
-                            If RecordStore.ajk(i) <= tbKolRealProdazh2 Then
-                                tbKolRealProdazh = RecordStore.ajk(i)
+                            If RecordStore.ajk(i) <= netAmount Then
+                                oldHolding = RecordStore.ajk(i)
                                 RecordStore.ajk(i) = 0
-                                kolAvto3 = tbKolRealProdazh
-                                DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340685))
-                                kolAvto = tbKolRealProdazh
-                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340685))
-                                Return kolAvto
+                                settledHolding = oldHolding
+                                DistributeSettlement(2, i, settledHolding, StringDecoder.GetString(1203340685))
+                                amountTaken = oldHolding
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), netAmount, StringDecoder.GetString(1203340685))
+                                Return amountTaken
                             End If
                         End If
                     Else
@@ -256,42 +256,42 @@ Partial Module TurnProcessor
                     End If
                 Case StringDecoder.GetString(1203340690)
                     If RecordStore.ajl(i) > 0 Then
-                        If RecordStore.ajl(i) > tbKolRealProdazh2 Then
-                            kolAvto2 = 0
-                            kolAvto2 = RecordStore.ajl(i) - tbKolRealProdazh2
-                            RecordStore.ajl(i) = kolAvto2
-                            DistributeSettlement(2, i, tbKolRealProdazh2, StringDecoder.GetString(1203340690))
-                            kolAvto = tbKolRealProdazh2
-                            Return kolAvto
+                        If RecordStore.ajl(i) > netAmount Then
+                            remaining = 0
+                            remaining = RecordStore.ajl(i) - netAmount
+                            RecordStore.ajl(i) = remaining
+                            DistributeSettlement(2, i, netAmount, StringDecoder.GetString(1203340690))
+                            amountTaken = netAmount
+                            Return amountTaken
                         Else
-                            If RecordStore.ajl(i) <= tbKolRealProdazh2 Then
-                                tbKolRealProdazh = RecordStore.ajl(i)
+                            If RecordStore.ajl(i) <= netAmount Then
+                                oldHolding = RecordStore.ajl(i)
                                 RecordStore.ajl(i) = 0
-                                kolAvto3 = tbKolRealProdazh
-                                DistributeSettlement(2, i, kolAvto3, StringDecoder.GetString(1203340690))
-                                kolAvto = tbKolRealProdazh
-                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), tbKolRealProdazh2, StringDecoder.GetString(1203340690))
-                                Return kolAvto
+                                settledHolding = oldHolding
+                                DistributeSettlement(2, i, settledHolding, StringDecoder.GetString(1203340690))
+                                amountTaken = oldHolding
+                                ApplySecondaryBonusPayout(i, RecordStore.Chart5Weeks(i), netAmount, StringDecoder.GetString(1203340690))
+                                Return amountTaken
                             End If
                         End If
                     Else
                         Return 0
                     End If
             End Select
-            ' kolAvto is 0 here unless a kind's branch fell through after setting it.
-            Return kolAvto
+            ' amountTaken is 0 here unless a kind's branch fell through after setting it.
+            Return amountTaken
         Catch er As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203339042) & er.Message & StringDecoder.GetString(1203339491) & er.ToString)
-            Return kolAvto
+            Return amountTaken
         Finally
             tbId = Nothing
             tbId2 = Nothing
-            kolAvto = Nothing
-            kolAvto3 = Nothing
-            kolAvto2 = Nothing
-            tbKolRealProdazh = Nothing
+            amountTaken = Nothing
+            settledHolding = Nothing
+            remaining = Nothing
+            oldHolding = Nothing
             tbSum = Nothing
-            tbKolRealProdazh2 = Nothing
+            netAmount = Nothing
         End Try
     End Function
 End Module
