@@ -143,27 +143,27 @@ Partial Module TurnProcessor
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim z2 As Long = 0
+        Dim ownerEarnings As Long = 0
         Dim x1 As Integer = 0
         Dim x2 As Integer = 0
         Dim x3 As Integer = 0
-        Dim b1 As Long = 0
-        Dim b2 As Long = 0
-        Dim b3 As Long = 0
-        Dim b5 As Long = 0
-        Dim b6 As Long = 0
-        Dim b7 As Long = 0
-        Dim b8 As Long = 0
+        Dim localCost As Long = 0
+        Dim taxAmount As Long = 0
+        Dim ingredientCost As Long = 0
+        Dim presidentShare As Long = 0
+        Dim resourceShares As Long = 0
+        Dim coreShare As Long = 0
+        Dim centreShare As Long = 0
 
         Try
 
             If i = 1 Then
 
-                ' z2 is the gross earnings. Every later deduction is taken from it or from a share
+                ' ownerEarnings is the gross earnings. Every later deduction is taken from it or from a share
                 ' derived from it.
-                z2 = Yield * RecordStore.cPlantationYield(iCrop)
-                b3 = 0
-                b1 = 0
+                ownerEarnings = Yield * RecordStore.cPlantationYield(iCrop)
+                ingredientCost = 0
+                localCost = 0
 
                 For x1 = 0 To 10
 
@@ -175,12 +175,12 @@ Partial Module TurnProcessor
                             ' matching ingredient adds no local cost.
                             If RecordStore.cPlantationCrop(iCrop, x1) = RecordStore.IngredientName(x2) Then
 
-                                b3 = 0
-                                ' Worked example: Yield 200 and Ingredient_Local 50 give b3 = 100.
-                                ' With cPlantationTwo 30, b1 grows by 30.
-                                b3 = Yield * RecordStore.Ingredient_Local(x2) / 100
+                                ingredientCost = 0
+                                ' Worked example: Yield 200 and Ingredient_Local 50 give ingredientCost = 100.
+                                ' With cPlantationTwo 30, localCost grows by 30.
+                                ingredientCost = Yield * RecordStore.Ingredient_Local(x2) / 100
 
-                                b1 += (b3 * RecordStore.cPlantationTwo(iCrop, x1) / 100)
+                                localCost += (ingredientCost * RecordStore.cPlantationTwo(iCrop, x1) / 100)
                                 Exit For
 
                             End If
@@ -191,26 +191,26 @@ Partial Module TurnProcessor
 
                 Next
 
-                ' The summed local cost is scaled by the same yield factor as z2. A factor of 4
+                ' The summed local cost is scaled by the same yield factor as ownerEarnings. A factor of 4
                 ' turns 30 into 120.
-                b1 = b1 * RecordStore.cPlantationYield(iCrop)
+                localCost = localCost * RecordStore.cPlantationYield(iCrop)
 
-                BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203325372), b1, String.Empty, StringDecoder.GetString(1203280829))
+                BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203325372), localCost, String.Empty, StringDecoder.GetString(1203280829))
                 ' Taxes below are computed on earnings after local costs, not on the gross amount.
-                z2 -= b1
+                ownerEarnings -= localCost
 
                 ' cPlant 1 taxes by province rate and 2 by property rate. Any other value posts
                 ' only the local cost, with no tax and no payout.
                 If RecordStore.cPlant(iCrop) = 1 Then
 
-                    b2 = z2 * RecordStore.Province_Tax_Income(RecordStore.cPlantationProvince(iCrop)) / 100
-                    BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203325372), b2, String.Empty, StringDecoder.GetString(1203280732))
+                    taxAmount = ownerEarnings * RecordStore.Province_Tax_Income(RecordStore.cPlantationProvince(iCrop)) / 100
+                    BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203325372), taxAmount, String.Empty, StringDecoder.GetString(1203280732))
 
                     For x2 = 0 To 500
                         If RecordStore.PresidentName(x2) = RecordStore.cPlantationTownCountry(iCrop) Then
-                            ' Only the first matching president takes a share. Worked example: b2
+                            ' Only the first matching president takes a share. Worked example: taxAmount
                             ' = 100 and PresidentTax 20 give 20 to the president and leave 80.
-                            b5 = b2 * RecordStore.PresidentTax(x2) / 100 : b2 -= b5 : RecordStore.PresidentReceives(x2) += b5 : Exit For
+                            presidentShare = taxAmount * RecordStore.PresidentTax(x2) / 100 : taxAmount -= presidentShare : RecordStore.PresidentReceives(x2) += presidentShare : Exit For
                         End If
                     Next
 
@@ -218,8 +218,8 @@ Partial Module TurnProcessor
                         If RecordStore.cPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.cPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
-                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    resourceShares += (taxAmount * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (taxAmount * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -227,40 +227,40 @@ Partial Module TurnProcessor
                         End If
                     Next
 
-                    ' b2 is not reduced inside the loop above, so every resource share is computed
-                    ' on the same b2. Their sum is then removed here in one step.
-                    b2 -= b6
+                    ' taxAmount is not reduced inside the loop above, so every resource share is computed
+                    ' on the same taxAmount. Their sum is then removed here in one step.
+                    taxAmount -= resourceShares
 
                     For x2 = 0 To 1500
                         If RecordStore.CoreName(x2) = RecordStore.Province_Country(RecordStore.cPlantationProvince(iCrop)) Then
                             ' The first matching core takes CorePercentage of what is left. For
                             ' example, 25% of 60 moves 15 to CoreFunds and leaves 45.
-                            b7 = b2 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b2 -= b7 : Exit For
+                            coreShare = taxAmount * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += coreShare : taxAmount -= coreShare : Exit For
                         End If
                     Next
 
                     ' Whatever remains of the tax after the president, resource and core shares
                     ' goes to the province, as returned by ApplyUsage.
-                    RecordStore.Province_Funds(RecordStore.cPlantationProvince(iCrop)) += BatchProcessor.ApplyUsage(1, RecordStore.cPlantationProvince(iCrop), b2)
+                    RecordStore.Province_Funds(RecordStore.cPlantationProvince(iCrop)) += BatchProcessor.ApplyUsage(1, RecordStore.cPlantationProvince(iCrop), taxAmount)
 
-                    ' The tax was posted as its own transaction, so z2 still holds the full
+                    ' The tax was posted as its own transaction, so ownerEarnings still holds the full
                     ' after-cost earnings here. If the province takes sales from everyone but its
-                    ' sale holder, the whole z2 goes to province funds and the owner gets no
+                    ' sale holder, the whole ownerEarnings goes to province funds and the owner gets no
                     ' payout.
                     If RecordStore.Province_Sale_AnyTax(RecordStore.cPlantationProvince(iCrop)) And RecordStore.Province_Sale_AnyType(RecordStore.cPlantationProvince(iCrop)) <> RecordStore.cPlantationOwner(iCrop) Then
-                        RecordStore.Province_Funds(RecordStore.cPlantationProvince(iCrop)) += z2
+                        RecordStore.Province_Funds(RecordStore.cPlantationProvince(iCrop)) += ownerEarnings
                     Else
-                        BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203324958), z2, Sold, StringDecoder.GetString(1203280643))
+                        BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203324958), ownerEarnings, Sold, StringDecoder.GetString(1203280643))
                     End If
 
                 ElseIf RecordStore.cPlant(iCrop) = 2 Then
 
-                    b2 = z2 * RecordStore.Property_Tax_Income(RecordStore.cPlantationProvince(iCrop)) / 100
-                    BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203325372), b2, String.Empty, StringDecoder.GetString(1203280684))
+                    taxAmount = ownerEarnings * RecordStore.Property_Tax_Income(RecordStore.cPlantationProvince(iCrop)) / 100
+                    BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203325372), taxAmount, String.Empty, StringDecoder.GetString(1203280684))
 
                     For x2 = 0 To 500
                         If RecordStore.PresidentName(x2) = RecordStore.cPlantationTownCountry(iCrop) Then
-                            b5 = b2 * RecordStore.PresidentTax(x2) / 100 : b2 -= b5 : RecordStore.PresidentReceives(x2) += b5 : Exit For
+                            presidentShare = taxAmount * RecordStore.PresidentTax(x2) / 100 : taxAmount -= presidentShare : RecordStore.PresidentReceives(x2) += presidentShare : Exit For
                         End If
                     Next
 
@@ -268,8 +268,8 @@ Partial Module TurnProcessor
                         If RecordStore.cPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.cPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
-                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    resourceShares += (taxAmount * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (taxAmount * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -277,56 +277,56 @@ Partial Module TurnProcessor
                         End If
                     Next
 
-                    b2 -= b6
+                    taxAmount -= resourceShares
 
                     For x2 = 0 To 1500
                         If RecordStore.CoreName(x2) = RecordStore.Property_Country(RecordStore.cPlantationProvince(iCrop)) Then
-                            b7 = b2 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b2 -= b7 : Exit For
+                            coreShare = taxAmount * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += coreShare : taxAmount -= coreShare : Exit For
                         End If
                     Next
 
-                    ' Here the usage-adjusted remainder replaces b2. That new value is what
+                    ' Here the usage-adjusted remainder replaces taxAmount. That new value is what
                     ' PlantationCoreTotal records and what trade centres share.
-                    b2 = BatchProcessor.ApplyUsage(2, RecordStore.cPlantationProvince(iCrop), b2)
-                    RecordStore.PlantationCoreTotal(RecordStore.cPlantationProvince(iCrop)) += b2
+                    taxAmount = BatchProcessor.ApplyUsage(2, RecordStore.cPlantationProvince(iCrop), taxAmount)
+                    RecordStore.PlantationCoreTotal(RecordStore.cPlantationProvince(iCrop)) += taxAmount
 
-                    ' Each matching trade centre takes its own percentage of the same b2. Nothing
-                    ' is deducted between centres, so their shares can add up to more than b2.
+                    ' Each matching trade centre takes its own percentage of the same taxAmount. Nothing
+                    ' is deducted between centres, so their shares can add up to more than taxAmount.
                     ' Zero or negative remainders are not shared.
-                    If b2 > 0 Then
+                    If taxAmount > 0 Then
                         For x2 = 0 To RecordStore.ModTradeCenter
                             If RecordStore.CenterSides(x2) And RecordStore.CenterCountry(x2) = RecordStore.Resource_Location_Name(RecordStore.cPlantationProvince(iCrop)) Then
-                                b8 = b2 * RecordStore.Province_Tax_Income(x2) / 100
+                                centreShare = taxAmount * RecordStore.Province_Tax_Income(x2) / 100
                                 For x3 = 0 To 1500
                                     If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                        b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
+                                        coreShare = centreShare * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += coreShare : centreShare -= coreShare : Exit For
                                     End If
                                 Next
-                                RecordStore.Province_Funds(x2) += b8
+                                RecordStore.Province_Funds(x2) += centreShare
                             End If
                         Next
                     End If
 
                     ' When the province business takes materials and is not owned by the
-                    ' plantation owner, z2 counts toward PlantationCoreTotal and is split among
+                    ' plantation owner, ownerEarnings counts toward PlantationCoreTotal and is split among
                     ' trade centres instead of being paid to the owner.
                     If RecordStore.PBusinessTakeMats(RecordStore.cPlantationProvince(iCrop)) And RecordStore.PBusinessOwner(RecordStore.cPlantationProvince(iCrop)) <> RecordStore.cPlantationOwner(iCrop) Then
-                        RecordStore.PlantationCoreTotal(RecordStore.cPlantationProvince(iCrop)) += z2
-                        If z2 > 0 Then
+                        RecordStore.PlantationCoreTotal(RecordStore.cPlantationProvince(iCrop)) += ownerEarnings
+                        If ownerEarnings > 0 Then
                             For x2 = 0 To RecordStore.ModTradeCenter
                                 If RecordStore.CenterSides(x2) And RecordStore.CenterCountry(x2) = RecordStore.Resource_Location_Name(RecordStore.cPlantationProvince(iCrop)) Then
-                                    b8 = z2 * RecordStore.Province_Tax_Income(x2) / 100
+                                    centreShare = ownerEarnings * RecordStore.Province_Tax_Income(x2) / 100
                                     For x3 = 0 To 1500
                                         If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                            b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
+                                            coreShare = centreShare * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += coreShare : centreShare -= coreShare : Exit For
                                         End If
                                     Next
-                                    RecordStore.Province_Funds(x2) += b8
+                                    RecordStore.Province_Funds(x2) += centreShare
                                 End If
                             Next
                         End If
                     Else
-                        BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203324958), z2, Sold, StringDecoder.GetString(1203280643))
+                        BatchProcessor.PostTransaction(RecordStore.cPlantationOwner(iCrop), StringDecoder.GetString(1203324958), ownerEarnings, Sold, StringDecoder.GetString(1203280643))
                     End If
 
                 End If
@@ -335,9 +335,9 @@ Partial Module TurnProcessor
 
                 ' This follows the same steps as the i = 1 branch, but owner, province, crop and
                 ' tax data come from the p arrays.
-                z2 = Yield * RecordStore.pPlantationYield(iCrop)
-                b3 = 0
-                b1 = 0
+                ownerEarnings = Yield * RecordStore.pPlantationYield(iCrop)
+                ingredientCost = 0
+                localCost = 0
 
                 For x1 = 0 To 10
 
@@ -347,10 +347,10 @@ Partial Module TurnProcessor
 
                             If RecordStore.pPlantationCrop(iCrop, x1) = RecordStore.IngredientName(x2) Then
 
-                                b3 = 0
-                                b3 = Yield * RecordStore.Ingredient_Local(x2) / 100
+                                ingredientCost = 0
+                                ingredientCost = Yield * RecordStore.Ingredient_Local(x2) / 100
 
-                                b1 += (b3 * RecordStore.cPlantationTwo(iCrop, x1) / 100)
+                                localCost += (ingredientCost * RecordStore.cPlantationTwo(iCrop, x1) / 100)
                                 Exit For
 
                             End If
@@ -361,19 +361,19 @@ Partial Module TurnProcessor
 
                 Next
 
-                b1 = b1 * RecordStore.cPlantationYield(iCrop)
+                localCost = localCost * RecordStore.cPlantationYield(iCrop)
 
-                BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203325372), b1, String.Empty, StringDecoder.GetString(1203281104))
-                z2 -= b1
+                BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203325372), localCost, String.Empty, StringDecoder.GetString(1203281104))
+                ownerEarnings -= localCost
 
                 If RecordStore.pPlant(iCrop) = 1 Then
 
-                    b2 = z2 * RecordStore.Province_Tax_Income(RecordStore.pPlantationProvince(iCrop)) / 100
-                    BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203325372), b2, String.Empty, StringDecoder.GetString(1203281151))
+                    taxAmount = ownerEarnings * RecordStore.Province_Tax_Income(RecordStore.pPlantationProvince(iCrop)) / 100
+                    BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203325372), taxAmount, String.Empty, StringDecoder.GetString(1203281151))
 
                     For x2 = 0 To 500
                         If RecordStore.PresidentName(x2) = RecordStore.pPlantationTownCountry(iCrop) Then
-                            b5 = b2 * RecordStore.PresidentTax(x2) / 100 : b2 -= b5 : RecordStore.PresidentReceives(x2) += b5 : Exit For
+                            presidentShare = taxAmount * RecordStore.PresidentTax(x2) / 100 : taxAmount -= presidentShare : RecordStore.PresidentReceives(x2) += presidentShare : Exit For
                         End If
                     Next
 
@@ -381,8 +381,8 @@ Partial Module TurnProcessor
                         If RecordStore.pPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.pPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
-                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    resourceShares += (taxAmount * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (taxAmount * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -390,30 +390,30 @@ Partial Module TurnProcessor
                         End If
                     Next
 
-                    b2 -= b6
+                    taxAmount -= resourceShares
 
                     For x2 = 0 To 1500
                         If RecordStore.CoreName(x2) = RecordStore.Province_Country(RecordStore.pPlantationProvince(iCrop)) Then
-                            b7 = b2 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b2 -= b7 : Exit For
+                            coreShare = taxAmount * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += coreShare : taxAmount -= coreShare : Exit For
                         End If
                     Next
 
-                    RecordStore.Province_Funds(RecordStore.pPlantationProvince(iCrop)) += BatchProcessor.ApplyUsage(1, RecordStore.pPlantationProvince(iCrop), b2)
+                    RecordStore.Province_Funds(RecordStore.pPlantationProvince(iCrop)) += BatchProcessor.ApplyUsage(1, RecordStore.pPlantationProvince(iCrop), taxAmount)
 
                     If RecordStore.Province_Sale_AnyTax(RecordStore.pPlantationProvince(iCrop)) And RecordStore.Province_Sale_AnyType(RecordStore.pPlantationProvince(iCrop)) <> RecordStore.pPlantationOwner(iCrop) Then
-                        RecordStore.Province_Funds(RecordStore.pPlantationProvince(iCrop)) += z2
+                        RecordStore.Province_Funds(RecordStore.pPlantationProvince(iCrop)) += ownerEarnings
                     Else
-                        BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203324970), z2, Sold, StringDecoder.GetString(1203281061))
+                        BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203324970), ownerEarnings, Sold, StringDecoder.GetString(1203281061))
                     End If
 
                 ElseIf RecordStore.pPlant(iCrop) = 2 Then
 
-                    b2 = z2 * RecordStore.Property_Tax_Income(RecordStore.pPlantationProvince(iCrop)) / 100
-                    BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203325372), b2, String.Empty, StringDecoder.GetString(1203280965))
+                    taxAmount = ownerEarnings * RecordStore.Property_Tax_Income(RecordStore.pPlantationProvince(iCrop)) / 100
+                    BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203325372), taxAmount, String.Empty, StringDecoder.GetString(1203280965))
 
                     For x2 = 0 To 500
                         If RecordStore.PresidentName(x2) = RecordStore.pPlantationTownCountry(iCrop) Then
-                            b5 = b2 * RecordStore.PresidentTax(x2) / 100 : b2 -= b5 : RecordStore.PresidentReceives(x2) += b5 : Exit For
+                            presidentShare = taxAmount * RecordStore.PresidentTax(x2) / 100 : taxAmount -= presidentShare : RecordStore.PresidentReceives(x2) += presidentShare : Exit For
                         End If
                     Next
 
@@ -421,8 +421,8 @@ Partial Module TurnProcessor
                         If RecordStore.pPlantationResourceQuestProduct(iCrop, x2) <> String.Empty Then
                             For x3 = 0 To 500
                                 If RecordStore.EconomyResourceIngredient(x3) = RecordStore.pPlantationResourceQuestProduct(iCrop, x2) Then
-                                    b6 += (b2 * RecordStore.PresidentTax(x3) / 100)
-                                    RecordStore.PresidentIncome(x3) += (b2 * RecordStore.PresidentTax(x3) / 100)
+                                    resourceShares += (taxAmount * RecordStore.PresidentTax(x3) / 100)
+                                    RecordStore.PresidentIncome(x3) += (taxAmount * RecordStore.PresidentTax(x3) / 100)
                                     Exit For
                                 End If
                             Next
@@ -430,48 +430,48 @@ Partial Module TurnProcessor
                         End If
                     Next
 
-                    b2 -= b6
+                    taxAmount -= resourceShares
 
                     For x2 = 0 To 1500
                         If RecordStore.CoreName(x2) = RecordStore.Property_Country(RecordStore.pPlantationProvince(iCrop)) Then
-                            b7 = b2 * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += b7 : b2 -= b7 : Exit For
+                            coreShare = taxAmount * RecordStore.CorePercentage(x2) / 100 : RecordStore.CoreFunds(x2) += coreShare : taxAmount -= coreShare : Exit For
                         End If
                     Next
 
-                    b2 = BatchProcessor.ApplyUsage(2, RecordStore.pPlantationProvince(iCrop), b2)
-                    RecordStore.PlantationCoreTotal(RecordStore.pPlantationProvince(iCrop)) += b2
+                    taxAmount = BatchProcessor.ApplyUsage(2, RecordStore.pPlantationProvince(iCrop), taxAmount)
+                    RecordStore.PlantationCoreTotal(RecordStore.pPlantationProvince(iCrop)) += taxAmount
 
-                    If b2 > 0 Then
+                    If taxAmount > 0 Then
                         For x2 = 0 To RecordStore.ModTradeCenter
                             If RecordStore.CenterSides(x2) And RecordStore.CenterCountry(x2) = RecordStore.Resource_Location_Name(RecordStore.pPlantationProvince(iCrop)) Then
-                                b8 = b2 * RecordStore.Province_Tax_Income(x2) / 100
+                                centreShare = taxAmount * RecordStore.Province_Tax_Income(x2) / 100
                                 For x3 = 0 To 1500
                                     If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                        b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
+                                        coreShare = centreShare * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += coreShare : centreShare -= coreShare : Exit For
                                     End If
                                 Next
-                                RecordStore.Province_Funds(x2) += b8
+                                RecordStore.Province_Funds(x2) += centreShare
                             End If
                         Next
                     End If
 
                     If RecordStore.PBusinessTakeMats(RecordStore.pPlantationProvince(iCrop)) And RecordStore.PBusinessOwner(RecordStore.pPlantationProvince(iCrop)) <> RecordStore.pPlantationOwner(iCrop) Then
-                        RecordStore.PlantationCoreTotal(RecordStore.pPlantationProvince(iCrop)) += z2
-                        If z2 > 0 Then
+                        RecordStore.PlantationCoreTotal(RecordStore.pPlantationProvince(iCrop)) += ownerEarnings
+                        If ownerEarnings > 0 Then
                             For x2 = 0 To RecordStore.ModTradeCenter
                                 If RecordStore.CenterSides(x2) And RecordStore.CenterCountry(x2) = RecordStore.Resource_Location_Name(RecordStore.pPlantationProvince(iCrop)) Then
-                                    b8 = z2 * RecordStore.Province_Tax_Income(x2) / 100
+                                    centreShare = ownerEarnings * RecordStore.Province_Tax_Income(x2) / 100
                                     For x3 = 0 To 1500
                                         If RecordStore.CoreName(x3) = RecordStore.Province_Country(x2) Then
-                                            b7 = b8 * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += b7 : b8 -= b7 : Exit For
+                                            coreShare = centreShare * RecordStore.CorePercentage(x3) / 100 : RecordStore.CoreFunds(x3) += coreShare : centreShare -= coreShare : Exit For
                                         End If
                                     Next
-                                    RecordStore.Province_Funds(x2) += b8
+                                    RecordStore.Province_Funds(x2) += centreShare
                                 End If
                             Next
                         End If
                     Else
-                        BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203324970), z2, Sold, StringDecoder.GetString(1203281061))
+                        BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203324970), ownerEarnings, Sold, StringDecoder.GetString(1203281061))
                     End If
 
                 End If
@@ -483,7 +483,7 @@ Partial Module TurnProcessor
             ' the error is logged and not rethrown, so a harvest can end up partly settled.
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203281004) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            x1 = 0 : x2 = 0 : x3 = 0 : b1 = 0 : z2 = 0 : b3 = 0 : b2 = 0 : b7 = 0 : b8 = 0 : b5 = 0 : b6 = 0
+            x1 = 0 : x2 = 0 : x3 = 0 : localCost = 0 : ownerEarnings = 0 : ingredientCost = 0 : taxAmount = 0 : coreShare = 0 : centreShare = 0 : presidentShare = 0 : resourceShares = 0
         End Try
 
     End Sub
