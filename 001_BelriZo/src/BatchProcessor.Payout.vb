@@ -790,9 +790,7 @@ Partial Module BatchProcessor
 
             ' The return value is fixed here before the Finally block runs, so none of the resets
             ' below can change what the caller receives.
-            Dim hoser As Long = TotalOreng
-
-            Return hoser
+            Return TotalOreng
 
         Finally
             TotalOreng = 0
