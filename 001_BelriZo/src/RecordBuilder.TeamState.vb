@@ -19,30 +19,30 @@ Partial Module RecordBuilder
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487))
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487))
 
-        Dim cc, dd, ee, ff As Integer
+        Dim cc, addedCount, ee, ff As Integer
         cc = 0
-        dd = 0
+        addedCount = 0
         ee = 0
         ff = 0
-        Dim leaderarr(10) As String
-        Dim pltx As Integer = 0
-        Dim cxzv As Integer = 60
+        Dim leaderNames(10) As String
+        Dim extraPasses As Integer = 0
+        Dim lowerCeiling As Integer = 60
         Dim teamsize As Integer = 10
-        Dim tmparr(), tmta() As String
-        Dim newpl As Integer
-        newpl = 0
-        tmparr = Nothing
-        tmta = Nothing
-        Dim leadersskilled As Integer = 0
-        Dim leaderskills(2) As String
-        Dim tae As Boolean = False
-        Dim npl, ircnt, ircur As Integer
-        npl = 0
-        ircnt = 0
-        ircur = 0
-        Dim ccx As Boolean = False
+        Dim entryFields(), optionFields() As String
+        Dim neededCount As Integer
+        neededCount = 0
+        entryFields = Nothing
+        optionFields = Nothing
+        Dim leaderCount As Integer = 0
+        Dim leaderKeys(2) As String
+        Dim isLocalCharacter As Boolean = False
+        Dim importedCount, unitsBefore, unitsAfter As Integer
+        importedCount = 0
+        unitsBefore = 0
+        unitsAfter = 0
+        Dim keyMatched As Boolean = False
 
-        Dim excl As Integer = 70
+        Dim skillCeiling As Integer = 70
         Try
             Try
 
@@ -50,7 +50,7 @@ Partial Module RecordBuilder
                 ' store array below.
                 For cc = 0 To RecordStore.LastUnitIndex
                     If RecordStore.UnitNames(cc) <> String.Empty Then
-                        ircnt += 1
+                        unitsBefore += 1
                     End If
                 Next
                 cc = 0
@@ -60,27 +60,27 @@ Partial Module RecordBuilder
                     ' "^" and needs at least five fields: field 0 is the key and field 4 is a
                     ' count. A non-numeric count throws, and the error is logged.
                     If LocalEntries(cc) <> String.Empty Then 'if not blank
-                        tmparr = LocalEntries(cc).Split("^")
-                        ' newpl is the total of field 4 across the entries. For example, counts of
+                        entryFields = LocalEntries(cc).Split("^")
+                        ' neededCount is the total of field 4 across the entries. For example, counts of
                         ' 3 and 2 give 5.
-                        newpl += CInt(tmparr(4))
-                        leaderskills(cc) = tmparr(0)
+                        neededCount += CInt(entryFields(4))
+                        leaderKeys(cc) = entryFields(0)
                         ' Repeats until three leaders are found or a pass at ceiling 100 ends. Each
                         ' pass scans characters from the highest index down. A character qualifies
                         ' when its name is set, its status is not AccountCodes(0), all four skill
-                        ' levels are at or below excl and it is not already in leaderarr.
-                        Do Until leadersskilled > 2
+                        ' levels are at or below skillCeiling and it is not already in leaderNames.
+                        Do Until leaderCount > 2
 
                             For ff = RecordStore.LastCharacterIndex To 0 Step -1
                                 If (RecordStore.CharacterNames(ff) <> String.Empty) And (RecordStore.CharacterStatus(ff) <> BatchProcessor.AccountCodes(0)) Then
-                                    If (RecordStore.SkillLevelsB(ff) <= excl) And (RecordStore.SkillLevelsA(ff) <= excl) And (RecordStore.SkillLevelsD(ff) <= excl) And (RecordStore.SkillLevelsC(ff) <= excl) And (Array.IndexOf(leaderarr, RecordStore.CharacterNames(ff)) < 0) Then
+                                    If (RecordStore.SkillLevelsB(ff) <= skillCeiling) And (RecordStore.SkillLevelsA(ff) <= skillCeiling) And (RecordStore.SkillLevelsD(ff) <= skillCeiling) And (RecordStore.SkillLevelsC(ff) <= skillCeiling) And (Array.IndexOf(leaderNames, RecordStore.CharacterNames(ff)) < 0) Then
 
-                                        ' leaderarr has 11 slots (0 to 10). When all are taken,
+                                        ' leaderNames has 11 slots (0 to 10). When all are taken,
                                         ' the name is not stored and the count does not grow.
                                         For ee = 0 To 10
-                                            If leaderarr(ee) = String.Empty Then
-                                                leaderarr(ee) = RecordStore.CharacterNames(ff)
-                                                leadersskilled += 1
+                                            If leaderNames(ee) = String.Empty Then
+                                                leaderNames(ee) = RecordStore.CharacterNames(ff)
+                                                leaderCount += 1
                                                 Exit For
                                             End If
                                         Next
@@ -90,35 +90,35 @@ Partial Module RecordBuilder
 
                             ' The ceiling rises when a pass ends with fewer than three leaders. It
                             ' goes 70, 80, 90, then 100, and the search stops after a pass at 100.
-                            If leadersskilled <= 2 Then
+                            If leaderCount <= 2 Then
                                 'didn't find enough
-                                If excl >= 100 Then Exit Do
-                                excl += 10
-                                If excl > 100 Then excl = 100
+                                If skillCeiling >= 100 Then Exit Do
+                                skillCeiling += 10
+                                If skillCeiling > 100 Then skillCeiling = 100
                             End If
                         Loop
                     End If
                     cc += 1
                 Loop
-                If leadersskilled < 3 Then
-                    If leadersskilled <= 2 Then
-                        Do Until leadersskilled >= 3
-                            If pltx = teamsize Then
+                If leaderCount < 3 Then
+                    If leaderCount <= 2 Then
+                        Do Until leaderCount >= 3
+                            If extraPasses = teamsize Then
                                 'didn't find enough
                                 Exit Do
                             Else
                                 ' Second search with a falling ceiling: 55, 50, and so on down to
                                 ' 0, where it stays.
-                                cxzv -= 5
-                                If cxzv < 0 Then cxzv = 0
-                                pltx += 1
+                                lowerCeiling -= 5
+                                If lowerCeiling < 0 Then lowerCeiling = 0
+                                extraPasses += 1
                                 For ff = RecordStore.LastCharacterIndex To 0 Step -1
                                     If (RecordStore.CharacterNames(ff) <> String.Empty) And (RecordStore.CharacterStatus(ff) <> BatchProcessor.AccountCodes(0)) Then
-                                        If (RecordStore.SkillLevelsB(ff) <= cxzv) And (RecordStore.SkillLevelsA(ff) <= cxzv) And (RecordStore.SkillLevelsD(ff) <= cxzv) And (RecordStore.SkillLevelsC(ff) <= cxzv) Then
+                                        If (RecordStore.SkillLevelsB(ff) <= lowerCeiling) And (RecordStore.SkillLevelsA(ff) <= lowerCeiling) And (RecordStore.SkillLevelsD(ff) <= lowerCeiling) And (RecordStore.SkillLevelsC(ff) <= lowerCeiling) Then
                                             For ee = 0 To 10
-                                                If leaderarr(ee) = String.Empty Then
-                                                    leaderarr(ee) = RecordStore.CharacterNames(ff)
-                                                    leadersskilled += 1
+                                                If leaderNames(ee) = String.Empty Then
+                                                    leaderNames(ee) = RecordStore.CharacterNames(ff)
+                                                    leaderCount += 1
                                                     Exit For
                                                 End If
                                             Next
@@ -129,25 +129,25 @@ Partial Module RecordBuilder
                         Loop
                     End If
                 End If
-                If leadersskilled >= 3 Then
+                If leaderCount >= 3 Then
                     ' Only leader slots 0 to 3 are applied, even though up to 11 may be filled.
                     For ee = 0 To 3
 
-                        If leaderarr(ee) <> String.Empty Then
+                        If leaderNames(ee) <> String.Empty Then
 
                             For cc = 0 To RecordStore.LastUnitIndex
                                 If RecordStore.UnitNames(cc) <> String.Empty Then
                                     ' Every unit owned by a leader is added with change type 1 and
-                                    ' counted in dd. The leader itself is added below with type 2.
-                                    If RecordStore.UnitOwners(cc) = leaderarr(ee) Then
+                                    ' counted in addedCount. The leader itself is added below with type 2.
+                                    If RecordStore.UnitOwners(cc) = leaderNames(ee) Then
                                         StateUpdater.ApplyRecordChange(1, cc, 0)
-                                        dd += 1
+                                        addedCount += 1
                                     End If
                                 End If
                             Next
                             For ff = 0 To RecordStore.LastCharacterIndex
                                 If RecordStore.CharacterNames(ff) <> String.Empty Then
-                                    If RecordStore.CharacterNames(ff) = leaderarr(ee) Then
+                                    If RecordStore.CharacterNames(ff) = leaderNames(ee) Then
                                         StateUpdater.ApplyRecordChange(2, ff, 0)
                                     End If
                                 End If
@@ -155,13 +155,13 @@ Partial Module RecordBuilder
                         End If
                     Next
 
-                    ' Tops the count up with random picks until it reaches newpl. For example,
-                    ' with newpl 5 and 4 leader units, one PickRandomSlot call is made.
-                    If dd < newpl Then
-                        If newpl > dd Then
-                            Do Until dd = newpl
+                    ' Tops the count up with random picks until it reaches neededCount. For example,
+                    ' with neededCount 5 and 4 leader units, one PickRandomSlot call is made.
+                    If addedCount < neededCount Then
+                        If neededCount > addedCount Then
+                            Do Until addedCount = neededCount
                                 PickRandomSlot()
-                                dd += 1
+                                addedCount += 1
                             Loop
                         End If
                     End If
@@ -171,15 +171,15 @@ Partial Module RecordBuilder
                         End If
                     Next
                     For ff = 0 To 2
-                        If leaderskills(ff) <> String.Empty Then
+                        If leaderKeys(ff) <> String.Empty Then
                             ' Options has 33 slots (0 to 32). Each non-empty one needs at least 19
                             ' fields. Field 18 holds the key of the leader it belongs to.
                             For cc = 0 To 32
                                 If Options(cc) <> String.Empty Then
-                                    tmta = Nothing
-                                    tmta = Options(cc).Split("^")
-                                    If tmta(18) = leaderskills(ff) Then
-                                        ImportRecord(Options(cc), True, leaderskills(ff))
+                                    optionFields = Nothing
+                                    optionFields = Options(cc).Split("^")
+                                    If optionFields(18) = leaderKeys(ff) Then
+                                        ImportRecord(Options(cc), True, leaderKeys(ff))
                                     End If
                                 End If
                             Next
@@ -189,25 +189,25 @@ Partial Module RecordBuilder
                     'leader has been chosen already
                     For cc = 0 To 2
                         If LocalEntries(cc) <> String.Empty Then
-                            tmparr = Nothing
-                            tmparr = LocalEntries(cc).Split("^")
-                            ' tae records whether the current character is one of the local
+                            entryFields = Nothing
+                            entryFields = LocalEntries(cc).Split("^")
+                            ' isLocalCharacter records whether the current character is one of the local
                             ' entries. It decides which of the two loops below runs.
-                            If tmparr(0) = CurrentCharacterKey Then
+                            If entryFields(0) = CurrentCharacterKey Then
 
-                                tae = True
+                                isLocalCharacter = True
 
                                 ParseRecord(LocalEntries(cc))
 
                                 For ff = 0 To 32
                                     If Options(ff) <> String.Empty Then
 
-                                        tmta = Nothing
-                                        tmta = Options(ff).Split("^")
-                                        If tmta(18) = leaderskills(ff) Then
+                                        optionFields = Nothing
+                                        optionFields = Options(ff).Split("^")
+                                        If optionFields(18) = leaderKeys(ff) Then
 
-                                            ImportRecord(Options(ff), True, tmparr(0))
-                                            npl += 1
+                                            ImportRecord(Options(ff), True, entryFields(0))
+                                            importedCount += 1
                                         End If
                                     End If
 
@@ -216,17 +216,17 @@ Partial Module RecordBuilder
                         End If
                     Next
 
-                    If tae Then
-                        If npl = leadersskilled Then
+                    If isLocalCharacter Then
+                        If importedCount = leaderCount Then
                         Else
 
-                            Do Until npl = leadersskilled
+                            Do Until importedCount = leaderCount
                                 For ff = 0 To 2
                                     If LocalEntries(ff) <> String.Empty Then
-                                        tmparr = Nothing
-                                        tmparr = LocalEntries(ff).Split("^")
+                                        entryFields = Nothing
+                                        entryFields = LocalEntries(ff).Split("^")
 
-                                        If tmparr(0) = leaderskills(ff) Then
+                                        If entryFields(0) = leaderKeys(ff) Then
                                             'leader so process something else
                                             Continue For
                                         End If
@@ -234,12 +234,12 @@ Partial Module RecordBuilder
                                         For ee = 0 To 32
                                             If Options(ee) <> String.Empty Then
 
-                                                tmta = Nothing
-                                                tmta = Options(ee).Split("^")
-                                                If tmta(18) = leaderskills(ee) Then
+                                                optionFields = Nothing
+                                                optionFields = Options(ee).Split("^")
+                                                If optionFields(18) = leaderKeys(ee) Then
 
-                                                    ImportRecord(Options(ee), True, tmparr(0))
-                                                    npl += 1
+                                                    ImportRecord(Options(ee), True, entryFields(0))
+                                                    importedCount += 1
                                                 End If
                                             End If
                                         Next
@@ -248,15 +248,15 @@ Partial Module RecordBuilder
                             Loop
                         End If
                     Else
-                        If tae = False Then
+                        If isLocalCharacter = False Then
 
-                            Do Until npl = leadersskilled
+                            Do Until importedCount = leaderCount
                                 For ff = 0 To 2
                                     If LocalEntries(ff) <> String.Empty Then
-                                        tmparr = Nothing
-                                        tmparr = LocalEntries(ff).Split("^")
+                                        entryFields = Nothing
+                                        entryFields = LocalEntries(ff).Split("^")
 
-                                        If tmparr(0) = leaderskills(ff) Then
+                                        If entryFields(0) = leaderKeys(ff) Then
                                             'leader so process something else
                                             Continue For
                                         End If
@@ -264,12 +264,12 @@ Partial Module RecordBuilder
                                         For ee = 0 To 32
                                             If Options(ee) <> String.Empty Then
 
-                                                tmta = Nothing
-                                                tmta = Options(ee).Split("^")
-                                                If tmta(18) = leaderskills(ee) Then
+                                                optionFields = Nothing
+                                                optionFields = Options(ee).Split("^")
+                                                If optionFields(18) = leaderKeys(ee) Then
 
-                                                    ImportRecord(Options(ee), True, tmparr(0))
-                                                    npl += 1
+                                                    ImportRecord(Options(ee), True, entryFields(0))
+                                                    importedCount += 1
                                                 End If
                                             End If
                                         Next
@@ -285,9 +285,9 @@ Partial Module RecordBuilder
                 ' unlinked. A value CBool cannot convert throws, and the error is logged.
                 For cc = 0 To 32
                     If Options(cc) <> String.Empty Then
-                        tmta = Nothing
-                        tmta = Options(cc).Split("^")
-                        If Not CBool(tmta(16)) Then
+                        optionFields = Nothing
+                        optionFields = Options(cc).Split("^")
+                        If Not CBool(optionFields(16)) Then
                             PickRandomSlot()
                             ImportRecord(Options(cc), False, String.Empty)
                         End If
@@ -306,14 +306,14 @@ Partial Module RecordBuilder
                 ' units.
                 Do Until ff > 3
                     If ActiveKeys(ff) <> String.Empty Then
-                        ccx = False
+                        keyMatched = False
                         ' The loop does not stop at a match, so every roster row with this name is
                         ' counted down.
                         For cc = 0 To 250
                             If RecordStore.RosterNames(cc) <> String.Empty Then ' if the character is there
                                 If RecordStore.RosterNames(cc) = ActiveKeys(ff) Then 'name matched
                                     RecordStore.RosterCountdowns(cc) -= 1
-                                    ccx = True
+                                    keyMatched = True
                                     ' Only a countdown that lands exactly on 0 triggers. One
                                     ' already at 0 goes negative and never triggers again.
                                     If RecordStore.RosterCountdowns(cc) = 0 Then
@@ -338,7 +338,7 @@ Partial Module RecordBuilder
                                 End If
                             End If
                         Next
-                        If ccx = False Then
+                        If keyMatched = False Then
                             For cc = 0 To RecordStore.LastUnitIndex
                                 If (RecordStore.UnitNames(cc) <> String.Empty) And RecordStore.UnitActive(cc) Then
                                     ' Unit keys are the name, a separator and the title, so
@@ -357,7 +357,7 @@ Partial Module RecordBuilder
                                                 LastUpdated = RecordStore.Now2.AddDays(7 * CInt(ScoreHelpers.RandomBetween(5, 8)))
                                             End If
                                         End If
-                                        ccx = True
+                                        keyMatched = True
                                         ' Unlike the roster search, this one stops at the first
                                         ' matching unit.
                                         Exit For
@@ -368,10 +368,10 @@ Partial Module RecordBuilder
                     End If
                     ff += 1
                 Loop
-                ircur = 0
+                unitsAfter = 0
                 For cc = 0 To RecordStore.LastUnitIndex
                     If RecordStore.UnitNames(cc) <> String.Empty Then
-                        ircur += 1
+                        unitsAfter += 1
                     End If
                 Next
                 ' Exit Sub inside the Try still runs the Finally block.
@@ -388,22 +388,22 @@ Partial Module RecordBuilder
             cc = 0
             ff = 0
             ee = 0
-            Erase leaderarr
-            pltx = 0
-            cxzv = 0
+            Erase leaderNames
+            extraPasses = 0
+            lowerCeiling = 0
             teamsize = 0
-            Erase tmparr
-            Erase tmta
-            newpl = 0
-            dd = 0
-            leadersskilled = 0
-            Erase leaderskills
-            tae = Nothing
-            npl = 0
-            ircnt = 0
-            ircur = 0
-            ccx = Nothing
-            excl = 0
+            Erase entryFields
+            Erase optionFields
+            neededCount = 0
+            addedCount = 0
+            leaderCount = 0
+            Erase leaderKeys
+            isLocalCharacter = Nothing
+            importedCount = 0
+            unitsBefore = 0
+            unitsAfter = 0
+            keyMatched = Nothing
+            skillCeiling = 0
         End Try
     End Sub
 End Module
