@@ -10,13 +10,13 @@ Module DataSeeder
         CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim orrg As String
+        Dim configFile As String
         Try
-            orrg = AppDomain.CurrentDomain.BaseDirectory & StringDecoder.GetString(1203298428)
-            If System.IO.File.Exists(orrg) Then
+            configFile = AppDomain.CurrentDomain.BaseDirectory & StringDecoder.GetString(1203298428)
+            If System.IO.File.Exists(configFile) Then
                 Dim lines As List(Of String) = New List(Of String)()
 
-                Using reader As New System.IO.StreamReader(orrg)
+                Using reader As New System.IO.StreamReader(configFile)
                     Dim line As String = reader.ReadLine()
 
                     While line IsNot Nothing
@@ -29,21 +29,21 @@ Module DataSeeder
                 For i = 0 To lines.Count - 1
                     ' Blank lines are skipped, so they use no slot.
                     If lines(i).ToString <> String.Empty Then
-                        Dim nexx As String()
+                        Dim lineParts As String()
                         Dim loaded As String = lines(i)
                         Dim separator As Char() = New [Char]() {"#"c}
 
                         ' The name is field 0 and the value is field 2; field 1 is ignored. A line
                         ' with fewer than three fields throws, which logs the error and stops
                         ' loading any later lines.
-                        nexx = loaded.Split(separator)
+                        lineParts = loaded.Split(separator)
 
                         ' Each pair takes the first empty slot. Only 201 pairs are kept and later
                         ' ones are dropped. Duplicate names are stored again, not merged.
                         For j As Int32 = 0 To 200
                             If RecordStore.configNames(j) = String.Empty Then
-                                RecordStore.configNames(j) = nexx(0)
-                                RecordStore.configValues(j) = nexx(2)
+                                RecordStore.configNames(j) = lineParts(0)
+                                RecordStore.configValues(j) = lineParts(2)
                                 Exit For
                             End If
                         Next
@@ -53,7 +53,7 @@ Module DataSeeder
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString())
         Finally
-            orrg = Nothing
+            configFile = Nothing
         End Try
     End Sub
 
@@ -70,14 +70,14 @@ Module DataSeeder
         ' This targets 30% of assets plus deposits: total/5 plus total*10/100. Example: 60 assets
         ' and 40 deposits give 20 + 10 = 30, and the loop from 0 to 30 creates 31 associates. CInt
         ' rounds halves to even, so a total of 15 gives 4.5, which becomes 4.
-        Dim listahead As Int32 = CInt((RecordStore.nROK + RecordStore.nDeep) / 5 + (RecordStore.nROK + RecordStore.nDeep) * 10 / 100)
+        Dim lastAssociate As Int32 = CInt((RecordStore.nROK + RecordStore.nDeep) / 5 + (RecordStore.nROK + RecordStore.nDeep) * 10 / 100)
 
         s = 0
         t = 0
         d = 0
 
         Try
-            For a As Int32 = 0 To listahead
+            For a As Int32 = 0 To lastAssociate
                 d = 0
                 d = ScoreHelpers.RandomBetween(1, 2)
 
@@ -193,7 +193,7 @@ Module DataSeeder
             resourceIndex = 0
             assetIndex = 0
             variableA = 0
-            listahead = 0
+            lastAssociate = 0
             s = 0
             t = 0
             d = 0

@@ -46,16 +46,16 @@ End Module
 
 ''' <summary>
 ''' Loads the chosen save: the game goes on with that database file, as frmLoadNewgame sets it for
-''' a new game. ProgressNoobs reaches 100 when the load is done; the load screen waits for it.
+''' a new game. LoadProgress reaches 100 when the load is done; the load screen waits for it.
 ''' </summary>
 Module Loadclass
     Public FileNameSavegamPath As String
-    Public ProgressNoobs As Integer
+    Public LoadProgress As Integer
 
     Public Sub LoadGame()
-        ProgressNoobs = 0
+        LoadProgress = 0
         RecordStore.DBfilename = System.IO.Path.GetFileName(FileNameSavegamPath)
         RecordStore.DBloadedFullPath = True
-        ProgressNoobs = 100
+        LoadProgress = 100
     End Sub
 End Module

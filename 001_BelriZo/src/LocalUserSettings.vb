@@ -4,7 +4,7 @@
 ''' </summary>
 Module LocalUserSettings
     Public SettingUserImage As String = "Default"
-    Public LocalUserAutoSavee As Boolean
+    Public LocalUserAutoSave As Boolean
     Public LocalUserAutoSaveFrequency As String
     Public LocalUserAutoSaveName As String
     Public LocalUserShowNotifications As Boolean

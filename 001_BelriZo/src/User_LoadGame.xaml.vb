@@ -192,19 +192,19 @@ Public NotInheritable Class User_LoadGame
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-US", True)
 
-        ' Polls every 100 ms until Loadclass.ProgressNoobs is exactly 100. LoadGame must end by
+        ' Polls every 100 ms until Loadclass.LoadProgress is exactly 100. LoadGame must end by
         ' setting that value, or this loop never exits.
-        While Loadclass.ProgressNoobs <> 100
+        While Loadclass.LoadProgress <> 100
             System.Threading.Thread.Sleep(100)
             ' ReportProgress raises ProgressChanged on the thread that called RunWorkerAsync, so
             ' OnProgressChanged can update the progress bar.
-            bgrCopyFiles.ReportProgress(Loadclass.ProgressNoobs)
+            bgrCopyFiles.ReportProgress(Loadclass.LoadProgress)
         End While
 
         ' Always true once the loop ends. If 100 arrived during the sleep, OnProgressChanged sees
         ' 100 twice.
-        If Loadclass.ProgressNoobs = 100 Then
-            bgrCopyFiles.ReportProgress(Loadclass.ProgressNoobs)
+        If Loadclass.LoadProgress = 100 Then
+            bgrCopyFiles.ReportProgress(Loadclass.LoadProgress)
             ' This message box blocks the worker thread. The two values below are set only after
             ' the user closes it.
             MsgBox(MsgLoadSavegame, MsgBoxStyle.OkOnly)
@@ -412,7 +412,7 @@ Public NotInheritable Class User_LoadGame
                     Loadclass.FileNameSavegamPath = String.Concat(System.AppDomain.CurrentDomain.BaseDirectory, ProjectDirectory & currentlySelected)
                     ' Resets progress before the workers start. A value of 100 left from an
                     ' earlier load would end the polling loop at once.
-                    Loadclass.ProgressNoobs = 0
+                    Loadclass.LoadProgress = 0
                     IsCopyFileFinished = False
                     MainLoadFilename = lLoad.SelectedItem.ToString
 

@@ -529,9 +529,9 @@ Public NotInheritable Class User_YourProfile
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-us", True)
 
         Try
-            If LocalUserAutoSavee Then  'If enabled
+            If LocalUserAutoSave Then  'If enabled
                 chkAutoSave.IsChecked = True    'tick
-            ElseIf LocalUserAutoSavee = False Then  'if disabled
+            ElseIf LocalUserAutoSave = False Then  'if disabled
                 chkAutoSave.IsChecked = False   'Untick
             Else    'if neither
                 chkAutoSave.IsChecked = False   'Untick
@@ -576,8 +576,8 @@ Public NotInheritable Class User_YourProfile
         Try
             'These only change the variables which are used by other codes.
             If chkAutoSave.IsChecked = True Then
-                LocalUserAutoSavee = True
-            Else : LocalUserAutoSavee = False
+                LocalUserAutoSave = True
+            Else : LocalUserAutoSave = False
             End If
 
             ' With no item selected, SelectedIndex is -1. That matches no case, so the previous

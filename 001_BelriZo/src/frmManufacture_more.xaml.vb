@@ -89,7 +89,7 @@ Public Partial Class frmManufacture_more
             Loop Until x > 3
 
         Catch Ex As Exception
-            exact.show(txtSYS.loldederror & Ex.Message & txtSYS.loldederrorB & Ex.ToString)
+            exact.show(txtSYS.ErrorPrefix & Ex.Message & txtSYS.DetailsPrefix & Ex.ToString)
         Finally
             y = 0
             x = 0
@@ -336,7 +336,7 @@ Public Partial Class frmManufacture_more
             Owner.Focus()
             Me.Close()
         Catch Ex As Exception
-            exact.show(txtSYS.loldederror & Ex.Message & txtSYS.loldederrorB & Ex.ToString)
+            exact.show(txtSYS.ErrorPrefix & Ex.Message & txtSYS.DetailsPrefix & Ex.ToString)
         Finally
             y = 0
         End Try

@@ -9,6 +9,6 @@ Module txtSYS
     Public Const man_distribution As String = "Manufacturing distribution"
     Public Const Ok As String = "OK"
     Public Const Cancel As String = "Cancel"
-    Public Const loldederror As String = "Error: "
-    Public Const loldederrorB As String = " Details: "
+    Public Const ErrorPrefix As String = "Error: "
+    Public Const DetailsPrefix As String = " Details: "
 End Module
