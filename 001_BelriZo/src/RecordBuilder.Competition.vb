@@ -24,7 +24,7 @@ Partial Module RecordBuilder
         Dim k As Integer = 0
 
         Dim ManagerName(11) As String
-        Dim PM(11) As Integer
+        Dim periodTotals(11) As Integer
 
         Dim q As Integer = 0
         Dim r As Integer = 0
@@ -33,9 +33,9 @@ Partial Module RecordBuilder
 
         Dim Counter As Integer = 0
 
-        Dim Perc As Double()
-        ReDim Perc(11)
-        Dim OnThe As Integer = 0
+        Dim rankPercents As Double()
+        ReDim rankPercents(11)
+        Dim roll As Integer = 0
 
         Dim FinalScore As Double = 0.0
 
@@ -82,17 +82,17 @@ Partial Module RecordBuilder
         ReDim CompetitionIndex(3)
 
         Dim SumWork As Integer = 0
-        Dim WhoWorks As Integer = 0
+        Dim roleDraw As Integer = 0
 
-        ' winX counts categories credited to ManagerAsBest, winY those credited to ManagerAsWorst.
-        Dim winX As Integer = 0
-        Dim winY As Integer = 0
+        ' bestWins counts categories credited to ManagerAsBest, worstWins those credited to ManagerAsWorst.
+        Dim bestWins As Integer = 0
+        Dim worstWins As Integer = 0
 
         Dim TempManager As String = String.Empty
 
 
-        Dim WhatCompany As String = String.Empty
-        Dim WhyCompany As String = String.Empty
+        Dim bestCompany As String = String.Empty
+        Dim worstCompany As String = String.Empty
 
 
 #Region "DebugProjects"
@@ -467,7 +467,7 @@ Partial Module RecordBuilder
 
 #Region "Competitive"
         ' This bonus is applied after QuarterRanks and QuarterDetails were drawn, so it raises
-        ' QuarterCounts and the later PM total without changing the rank or messages. Each period
+        ' QuarterCounts and the later periodTotals total without changing the rank or messages. Each period
         ' is capped at 100, e.g. 97 + 5 gives 100.
         For j = 0 To 3
             If PageNameList(j) <> String.Empty Then
@@ -480,8 +480,8 @@ Partial Module RecordBuilder
                                 Works(k) = CInt(TempWorks(28))
 
                                 If Works(k) >= 85 And Works(k) <= 1000 Then
-                                    OnThe = ScoreHelpers.RandomBetween(1, 3)
-                                    If OnThe = 2 Then
+                                    roll = ScoreHelpers.RandomBetween(1, 3)
+                                    If roll = 2 Then
                                         ApplyCulture(StringDecoder.GetString(1203480119) & Works(k))
                                         QuarterCounts(j, 0) = QuarterCounts(j, 0) + 5
                                         QuarterCounts(j, 1) = QuarterCounts(j, 1) + 5
@@ -514,8 +514,8 @@ Partial Module RecordBuilder
                                 Works(k) = CInt(TempWorks(24))
 
                                 If Works(k) >= 85 And Works(k) <= 1000 Then
-                                    OnThe = ScoreHelpers.RandomBetween(1, 3)
-                                    If OnThe = 2 Then
+                                    roll = ScoreHelpers.RandomBetween(1, 3)
+                                    If roll = 2 Then
                                         ApplyCulture(StringDecoder.GetString(1203480119) & Works(k))
                                         QuarterCounts(j, 0) = QuarterCounts(j, 0) + 5
                                         QuarterCounts(j, 1) = QuarterCounts(j, 1) + 5
@@ -554,23 +554,23 @@ Partial Module RecordBuilder
 #End Region
 
 #Region "FindMaxCount"
-        ' Only Perc(0) and Perc(1) enter the formula below; slots 2 and 3 share the remainder
+        ' Only rankPercents(0) and rankPercents(1) enter the formula below; slots 2 and 3 share the remainder
         ' instead.
-        Perc(0) = 30
-        Perc(1) = 30
-        Perc(2) = 20
-        Perc(3) = 20
+        rankPercents(0) = 30
+        rankPercents(1) = 30
+        rankPercents(2) = 20
+        rankPercents(3) = 20
 
-        ' PM is the two-period total less 100, e.g. 80 + 70 - 100 = 50. Flagged teams are
+        ' periodTotals is the two-period total less 100, e.g. 80 + 70 - 100 = 50. Flagged teams are
         ' included, since only PageNameList is checked.
         For j = 0 To 3
             If PageNameList(j) <> String.Empty Then
                 For rank As Integer = 0 To 3
                     If ManagerName(rank) = String.Empty Then
                         ManagerName(rank) = PageNameList(j)
-                        PM(rank) = QuarterCounts(j, 0)
-                        PM(rank) = PM(rank) + QuarterCounts(j, 1)
-                        PM(rank) = PM(rank) - 100
+                        periodTotals(rank) = QuarterCounts(j, 0)
+                        periodTotals(rank) = periodTotals(rank) + QuarterCounts(j, 1)
+                        periodTotals(rank) = periodTotals(rank) - 100
                         Counter = Counter + 1
                         Exit For
                     End If
@@ -579,11 +579,11 @@ Partial Module RecordBuilder
             End If
         Next
 
-        ' Array.Sort orders the PM keys with the comparer and moves ManagerName in step. Only the
+        ' Array.Sort orders the periodTotals keys with the comparer and moves ManagerName in step. Only the
         ' Counter filled slots take part, so unused ones with key 0 and name Nothing stay after
         ' them; the loops below skip empty names. The order of equal keys is
         ' not guaranteed.
-        System.Array.Sort(PM, ManagerName, 0, Counter, comparer)
+        System.Array.Sort(periodTotals, ManagerName, 0, Counter, comparer)
 
 #End Region
 
@@ -594,9 +594,9 @@ Partial Module RecordBuilder
             If ManagerName(j) <> String.Empty Then
                 For k = 0 To 3
                     If PageNameList(k) = ManagerName(j) Then
-                        ' Slots 0 and 1 after the sort get Perc(j) * PM / 100 + 10, e.g. 30 * 50 /
-                        ' 100 + 10 = 25. A negative PM gives a weight below 10.
-                        QuarterWeights(k) = Perc(j) * PM(j) / 100
+                        ' Slots 0 and 1 after the sort get rankPercents(j) * periodTotals / 100 + 10, e.g. 30 * 50 /
+                        ' 100 + 10 = 25. A negative periodTotals gives a weight below 10.
+                        QuarterWeights(k) = rankPercents(j) * periodTotals(j) / 100
                         QuarterWeights(k) = QuarterWeights(k) + 10
                         FinalScore = FinalScore + QuarterWeights(k)
                         Exit For
@@ -631,7 +631,7 @@ Partial Module RecordBuilder
 #Region "OrderManagers"
 
         ' The final weights are sorted with the same comparer, moving SortedManagers in step; as
-        ' with PM, only the Counter filled slots take part.
+        ' with periodTotals, only the Counter filled slots take part.
         For k = 0 To 3
             If PageNameList(k) <> String.Empty Then
                 For j = 0 To 3
@@ -669,11 +669,11 @@ Partial Module RecordBuilder
 
         ' This draw decides which of the two plays ManagerAsBest; any other return leaves both
         ' roles empty.
-        WhoWorks = ScoreHelpers.RandomBetween(1, 2)
-        If WhoWorks = 1 Then
+        roleDraw = ScoreHelpers.RandomBetween(1, 2)
+        If roleDraw = 1 Then
             ManagerAsBest = BestManager
             ManagerAsWorst = WorstManager
-        ElseIf WhoWorks = 2 Then
+        ElseIf roleDraw = 2 Then
             ManagerAsBest = WorstManager
             ManagerAsWorst = BestManager
         End If
@@ -721,7 +721,7 @@ Partial Module RecordBuilder
         ApplyCulture(ManagerAsWorst + StringDecoder.GetString(1203480419) + ManagersCount(Competition))
 
 #Region "GiftFinder"
-        ' r is ManagerAsBest's score against the category of its drawn entry, and WhatCompany its
+        ' r is ManagerAsBest's score against the category of its drawn entry, and bestCompany its
         ' company. Unlike FindWorks, the first matching record wins. Without any match r keeps its
         ' last value.
         WasWork = False
@@ -733,7 +733,7 @@ Partial Module RecordBuilder
                 If TempWorks(0) & StringDecoder.GetString(1203339491) & TempWorks(2) = ManagerAsBest Then
                     r = CalculateRiskScore(MaxCountCounter(ProjectsOnTime), CInt(TempWorks(26)), CInt(TempWorks(30)), CInt(TempWorks(38)), CInt(TempWorks(34)), CDate(TempWorks(4)), StringDecoder.GetString(1203341508))
                     WasWork = True
-                    WhatCompany = TempWorks(308)
+                    bestCompany = TempWorks(308)
                     Exit For
                 End If
             End If
@@ -749,14 +749,14 @@ Partial Module RecordBuilder
                         WasWork = True
                         ' Teams found only in LocalEntries get a fixed company string instead of
                         ' field 308.
-                        WhatCompany = StringDecoder.GetString(1203265878)
+                        bestCompany = StringDecoder.GetString(1203265878)
                         Exit For
                     End If
                 End If
             Next
         End If
 
-        ' The same lookup for ManagerAsWorst fills q and WhyCompany.
+        ' The same lookup for ManagerAsWorst fills q and worstCompany.
         WasWork = False
 
         For k = 0 To 32
@@ -766,7 +766,7 @@ Partial Module RecordBuilder
                 If TempWorks(0) & StringDecoder.GetString(1203339491) & TempWorks(2) = ManagerAsWorst Then
                     q = CalculateRiskScore(MaxCountCounter(Competition), CInt(TempWorks(26)), CInt(TempWorks(30)), CInt(TempWorks(38)), CInt(TempWorks(34)), CDate(TempWorks(4)), StringDecoder.GetString(1203341508))
                     WasWork = True
-                    WhyCompany = TempWorks(308)
+                    worstCompany = TempWorks(308)
                     Exit For
                 End If
             End If
@@ -780,7 +780,7 @@ Partial Module RecordBuilder
                         q = CalculateRiskScore(MaxCountCounter(Competition), CInt(TempWorks(22)), CInt(TempWorks(26)), CInt(TempWorks(34)), CInt(TempWorks(30)), Date.MinValue, StringDecoder.GetString(1203341519))
 
                         WasWork = True
-                        WhyCompany = StringDecoder.GetString(1203265878)
+                        worstCompany = StringDecoder.GetString(1203265878)
                         Exit For
                     End If
                 End If
@@ -820,10 +820,10 @@ Partial Module RecordBuilder
                 For k = 0 To 3
                     Select Case PageNameList(k)
                         Case ManagerAsBest
-                            If Selections(j) = WhatCompany Then
+                            If Selections(j) = bestCompany Then
                                 QuarterGrid(k, j) = 1
                                 CompetitionIndex(j) = 1
-                                winX = winX + 1
+                                bestWins = bestWins + 1
                             Else
 
                                 ' A team whose company matches the category's selection takes it
@@ -832,100 +832,100 @@ Partial Module RecordBuilder
                                 ' higher wins; equal scores go to a second draw. The
                                 ' ManagerAsWorst branch uses the same mapping, so which team is
                                 ' found first matters only through the company match.
-                                OnThe = ScoreHelpers.RandomBetween(1, 5)
-                                If OnThe = 2 Then
+                                roll = ScoreHelpers.RandomBetween(1, 5)
+                                If roll = 2 Then
 
                                     If r > q Then
                                         QuarterGrid(k, j) = 2
                                         CompetitionIndex(j) = 2
-                                        winY = winY + 1
+                                        worstWins = worstWins + 1
                                     ElseIf q > r Then
                                         QuarterGrid(k, j) = 1
                                         CompetitionIndex(j) = 1
-                                        winX = winX + 1
+                                        bestWins = bestWins + 1
                                     Else
-                                        OnThe = ScoreHelpers.RandomBetween(1, 2)
-                                        If OnThe = 1 Then
+                                        roll = ScoreHelpers.RandomBetween(1, 2)
+                                        If roll = 1 Then
                                             QuarterGrid(k, j) = 1
                                             CompetitionIndex(j) = 1
-                                            winX = winX + 1
-                                        ElseIf OnThe = 2 Then
+                                            bestWins = bestWins + 1
+                                        ElseIf roll = 2 Then
                                             QuarterGrid(k, j) = 2
                                             CompetitionIndex(j) = 2
-                                            winY = winY + 1
+                                            worstWins = worstWins + 1
                                         End If
                                     End If
                                 Else
                                     If r > q Then
                                         QuarterGrid(k, j) = 1
                                         CompetitionIndex(j) = 1
-                                        winX = winX + 1
+                                        bestWins = bestWins + 1
                                     ElseIf q > r Then
                                         QuarterGrid(k, j) = 2
                                         CompetitionIndex(j) = 2
-                                        winY = winY + 1
+                                        worstWins = worstWins + 1
                                     ElseIf r = q Then
-                                        OnThe = ScoreHelpers.RandomBetween(1, 2)
-                                        If OnThe = 1 Then
+                                        roll = ScoreHelpers.RandomBetween(1, 2)
+                                        If roll = 1 Then
                                             QuarterGrid(k, j) = 1
                                             CompetitionIndex(j) = 1
-                                            winX = winX + 1
-                                        ElseIf OnThe = 2 Then
+                                            bestWins = bestWins + 1
+                                        ElseIf roll = 2 Then
                                             QuarterGrid(k, j) = 2
                                             CompetitionIndex(j) = 2
-                                            winY = winY + 1
+                                            worstWins = worstWins + 1
                                         End If
                                     End If
                                 End If
                             End If
                             Exit For
                         Case ManagerAsWorst
-                            If Selections(j) = WhyCompany Then
+                            If Selections(j) = worstCompany Then
                                 QuarterGrid(k, j) = 2
                                 CompetitionIndex(j) = 2
-                                winY = winY + 1
+                                worstWins = worstWins + 1
                             Else
-                                OnThe = ScoreHelpers.RandomBetween(1, 5)
-                                If OnThe = 2 Then
+                                roll = ScoreHelpers.RandomBetween(1, 5)
+                                If roll = 2 Then
                                     If r > q Then
                                         QuarterGrid(k, j) = 2
                                         CompetitionIndex(j) = 2
-                                        winY = winY + 1
+                                        worstWins = worstWins + 1
                                     ElseIf q > r Then
                                         QuarterGrid(k, j) = 1
                                         CompetitionIndex(j) = 1
-                                        winX = winX + 1
+                                        bestWins = bestWins + 1
                                     Else
-                                        OnThe = ScoreHelpers.RandomBetween(1, 2)
-                                        If OnThe = 1 Then
+                                        roll = ScoreHelpers.RandomBetween(1, 2)
+                                        If roll = 1 Then
                                             QuarterGrid(k, j) = 1
                                             CompetitionIndex(j) = 1
-                                            winX = winX + 1
-                                        ElseIf OnThe = 2 Then
+                                            bestWins = bestWins + 1
+                                        ElseIf roll = 2 Then
                                             QuarterGrid(k, j) = 2
                                             CompetitionIndex(j) = 2
-                                            winY = winY + 1
+                                            worstWins = worstWins + 1
                                         End If
                                     End If
                                 Else
                                     If r > q Then
                                         QuarterGrid(k, j) = 1
                                         CompetitionIndex(j) = 1
-                                        winX = winX + 1
+                                        bestWins = bestWins + 1
                                     ElseIf q > r Then
                                         QuarterGrid(k, j) = 2
                                         CompetitionIndex(j) = 2
-                                        winY = winY + 1
+                                        worstWins = worstWins + 1
                                     ElseIf r = q Then
-                                        OnThe = ScoreHelpers.RandomBetween(1, 2)
-                                        If OnThe = 1 Then
+                                        roll = ScoreHelpers.RandomBetween(1, 2)
+                                        If roll = 1 Then
                                             QuarterGrid(k, j) = 1
                                             CompetitionIndex(j) = 1
-                                            winX = winX + 1
-                                        ElseIf OnThe = 2 Then
+                                            bestWins = bestWins + 1
+                                        ElseIf roll = 2 Then
                                             QuarterGrid(k, j) = 2
                                             CompetitionIndex(j) = 2
-                                            winY = winY + 1
+                                            worstWins = worstWins + 1
                                         End If
 
                                     End If
@@ -972,16 +972,16 @@ Partial Module RecordBuilder
         ' The team credited with fewer categories becomes TempName and is flagged in PageFlagsB
         ' below, which keeps it out of later scoring and out of DraftNames. On a tie the flagged
         ' team is TempManager, the name at the highest sorted index, whatever roles the swap gave.
-        If winX > winY Then
+        If bestWins > worstWins Then
 
             TempName = ManagerAsWorst
             ApplyCulture(StringDecoder.GetString(1203480805) & ManagerAsBest & StringDecoder.GetString(1203480939))
 
-        ElseIf winY > winX Then
+        ElseIf worstWins > bestWins Then
             TempName = ManagerAsBest
             ApplyCulture(StringDecoder.GetString(1203480805) & ManagerAsWorst & StringDecoder.GetString(1203480939))
 
-        ElseIf winX = winY Then
+        ElseIf bestWins = worstWins Then
 
             ApplyCulture(StringDecoder.GetString(1203480706))
             ApplyCulture(StringDecoder.GetString(1203480832))
@@ -1035,12 +1035,12 @@ Partial Module RecordBuilder
         TempWorks = Nothing
         WasWork = False
         Works = Nothing
-        OnThe = 0
+        roll = 0
         comparer = Nothing
         ManagerName = Nothing
-        PM = Nothing
+        periodTotals = Nothing
         Counter = 0
-        Perc = Nothing
+        rankPercents = Nothing
         SumWork = 0
         FinalScore = 0.0
         TotalPercent = 0.0
@@ -1048,8 +1048,8 @@ Partial Module RecordBuilder
         SortedWorks = Nothing
         ManagerAsBest = Nothing
         ManagerAsWorst = Nothing
-        WhatCompany = Nothing
-        WhyCompany = Nothing
+        bestCompany = Nothing
+        worstCompany = Nothing
         MaxCountCounter = Nothing
         ManagersCount = Nothing
         Managers = Nothing
