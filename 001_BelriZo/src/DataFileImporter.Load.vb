@@ -121,9 +121,9 @@ Partial Module DataFileImporter
                 threshold = 90
             End If
 
-            TextValueEight = StringDecoder.GetString(1203308804) & appVersion.Major & StringDecoder.GetString(1203347105) & appVersion.Minor & StringDecoder.GetString(1203347105) & appVersion.Build & StringDecoder.GetString(1203347105) & appVersion.MinorRevision
-            IntValueNine = 0
-            IntValueTen = 0
+            VersionText = StringDecoder.GetString(1203308804) & appVersion.Major & StringDecoder.GetString(1203347105) & appVersion.Minor & StringDecoder.GetString(1203347105) & appVersion.Build & StringDecoder.GetString(1203347105) & appVersion.MinorRevision
+            ImportedTeacherCount = 0
+            ImportedStudentCount = 0
 
             ' The whole file is read into memory first because all section bounds must be known
             ' before any section is parsed. Sections are then parsed in the fixed order of this
@@ -506,7 +506,7 @@ Partial Module DataFileImporter
 
             System.Array.Clear(fields, fields.GetLowerBound(0), fields.Length)
 
-            ' IntValueNine counts only teacher rows that were actually placed. A row dropped
+            ' ImportedTeacherCount counts only teacher rows that were actually placed. A row dropped
             ' because every slot up to teacherUpperBound is taken is not counted.
             For row As Integer = teachersStart + 1 To teachersEnd - 1
                 For slot As Integer = 0 To teacherUpperBound
@@ -515,7 +515,7 @@ Partial Module DataFileImporter
                     If RecordStore.ud(slot) = Nothing Then
                         Dim decoded As String = StringCipher.Decrypt(lines(row))
                         fields = decoded.Split("#")
-                        IntValueNine = IntValueNine + 1
+                        ImportedTeacherCount = ImportedTeacherCount + 1
                         ' yf starts from the saved value. The four score checks below can only
                         ' raise it to True and never clear it.
                         RecordStore.yf(slot) = CBool(fields(294))
@@ -781,14 +781,14 @@ Partial Module DataFileImporter
             Next
             System.Array.Clear(fields, fields.GetLowerBound(0), fields.Length)
 
-            ' Students follow the same first-free-slot rule as teachers, keyed on zf. IntValueTen
+            ' Students follow the same first-free-slot rule as teachers, keyed on zf. ImportedStudentCount
             ' counts only rows actually placed.
             For row As Integer = studentsStart + 1 To studentsEnd - 1
                 For slot As Integer = 0 To studentUpperBound
                     If RecordStore.zf(slot) = Nothing Then
                         Dim decoded As String = StringCipher.Decrypt(lines(row))
                         fields = decoded.Split("#")
-                        IntValueTen = IntValueTen + 1
+                        ImportedStudentCount = ImportedStudentCount + 1
                         ' acs starts from the saved value and can only be raised to True by the
                         ' threshold checks below.
                         RecordStore.acs(slot) = CBool(fields(274))

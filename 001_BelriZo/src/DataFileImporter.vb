@@ -21,8 +21,8 @@ Partial Module DataFileImporter
     Public TextValueSeven As String
     Public IntValueEight As Integer
     Public BoolFlagThree As Boolean
-    Public IntValueNine As Integer
-    Public IntValueTen As Integer
+    Public ImportedTeacherCount As Integer
+    Public ImportedStudentCount As Integer
     Public DateValueTwo As Date
-    Public TextValueEight As String
+    Public VersionText As String
 End Module

@@ -130,30 +130,30 @@ Partial Public Class frmLoadNewgame
             ' With fewer imported teams than the preset needs, C is one past the imported count
             ' and D is the preset size. For example, 500 imported with Small (1199) gives C = 501
             ' and D = 1199. With none imported, C = 0.
-            If DataFileImporter.IntValueNine >= RecordStore.NumTeams Then
+            If DataFileImporter.ImportedTeacherCount >= RecordStore.NumTeams Then
                 ScoreHelpers.RecordCountC = RecordStore.NumTeams
                 ScoreHelpers.RecordCountD = RecordStore.NumTeams
-            ElseIf DataFileImporter.IntValueNine < RecordStore.NumTeams Then
-                If DataFileImporter.IntValueNine = 0 Then
+            ElseIf DataFileImporter.ImportedTeacherCount < RecordStore.NumTeams Then
+                If DataFileImporter.ImportedTeacherCount = 0 Then
                     ScoreHelpers.RecordCountC = 0
                     ScoreHelpers.RecordCountD = RecordStore.NumTeams
                 Else
-                    ScoreHelpers.RecordCountC = DataFileImporter.IntValueNine + 1
+                    ScoreHelpers.RecordCountC = DataFileImporter.ImportedTeacherCount + 1
                     ScoreHelpers.RecordCountD = RecordStore.NumTeams
                 End If
             End If
 
             ' Staff follow the same rule as teams. For example, 20 imported with Small (49) gives
             ' E = 21 and F = 49.
-            If DataFileImporter.IntValueTen >= RecordStore.NumTeamsStaff Then
+            If DataFileImporter.ImportedStudentCount >= RecordStore.NumTeamsStaff Then
                 ScoreHelpers.RecordCountE = RecordStore.NumTeamsStaff
                 ScoreHelpers.RecordCountF = RecordStore.NumTeamsStaff
-            ElseIf DataFileImporter.IntValueTen < RecordStore.NumTeamsStaff Then
-                If DataFileImporter.IntValueTen = 0 Then
+            ElseIf DataFileImporter.ImportedStudentCount < RecordStore.NumTeamsStaff Then
+                If DataFileImporter.ImportedStudentCount = 0 Then
                     ScoreHelpers.RecordCountE = 0
                     ScoreHelpers.RecordCountF = RecordStore.NumTeamsStaff
                 Else
-                    ScoreHelpers.RecordCountE = DataFileImporter.IntValueTen + 1
+                    ScoreHelpers.RecordCountE = DataFileImporter.ImportedStudentCount + 1
                     ScoreHelpers.RecordCountF = RecordStore.NumTeamsStaff
                 End If
             End If
