@@ -654,20 +654,20 @@ Partial Module DataSeeder
     Public Sub ResetCounters()
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Dim AmoutActionArray As Integer = 0
+        Dim slot As Integer = 0
         Try
             ' Очищаем
-            For AmoutActionArray = 0 To RecordStore.MaxMemberIndex
-                RecordStore.MemberCounter1(AmoutActionArray) = 0
-                RecordStore.MemberCounter2(AmoutActionArray) = 0
+            For slot = 0 To RecordStore.MaxMemberIndex
+                RecordStore.MemberCounter1(slot) = 0
+                RecordStore.MemberCounter2(slot) = 0
             Next
-            For AmoutActionArray = 0 To RecordStore.MaxGroupIndex
-                RecordStore.GroupCounter(AmoutActionArray) = 0
+            For slot = 0 To RecordStore.MaxGroupIndex
+                RecordStore.GroupCounter(slot) = 0
             Next
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            AmoutActionArray = 0
+            slot = 0
         End Try
     End Sub
 

@@ -21,10 +21,10 @@ Partial Module RecordBuilder
         Dim checkeditem(9) As Boolean
         Dim checkprice(9) As String
         Dim maxprice As String = String.Empty
-        Dim MaxItem As String = String.Empty
+        Dim entryCategory As String = String.Empty
         Dim use_goodluck As Boolean = False
-        Dim co As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-        Dim PossibleToTrade As String = String.Empty
+        Dim levelComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim tradeCategory As String = String.Empty
         Dim final_sell_price As Integer = 0
         Dim int_item As Integer = 0
         Dim itemisnotfiltered(3000) As Boolean
@@ -45,7 +45,7 @@ Partial Module RecordBuilder
             If do_save > 0 Then
                 ' "Item Name" is mapped to "ItemName" so that it compares equal to the category
                 ' text checked below.
-                If RecordStore.TradeMode = "Item Name" Then PossibleToTrade = "ItemName" Else PossibleToTrade = RecordStore.TradeMode
+                If RecordStore.TradeMode = "Item Name" Then tradeCategory = "ItemName" Else tradeCategory = RecordStore.TradeMode
                 ' MarketCount is treated as the last valid index, not as a count, so the loop
                 ' includes it.
                 For by = 0 To RecordStore.MarketCount
@@ -59,13 +59,13 @@ Partial Module RecordBuilder
                             ' and use MarketLevelB. All other ItemName entries use MarketLevelD.
                             If RecordStore.MarketTypes(by) = "Holy Incense" Or RecordStore.MarketTypes(by) = "Holy Pendant" Or RecordStore.MarketTypes(by) = "Holy Symbol" Or RecordStore.MarketTypes(by) = "Persephone's Fruit" Then
                                 maxprice = "Treasure"
-                                MaxItem = "ItemName"
+                                entryCategory = "ItemName"
                             Else
                                 maxprice = RecordStore.MarketTypes(by)
-                                MaxItem = RecordStore.MarketCategories(by)
+                                entryCategory = RecordStore.MarketCategories(by)
                             End If
-                            If MaxItem = PossibleToTrade Then
-                                Select Case PossibleToTrade
+                            If entryCategory = tradeCategory Then
+                                Select Case tradeCategory
                                     Case "ItemName"
                                         If maxprice = "Treasure" Then
                                             If RecordStore.MarketLevelB(by) >= minLevel Then
@@ -199,7 +199,7 @@ Partial Module RecordBuilder
                     End If
                 Next
                 'Sort function
-                Array.Sort(temprice, tempitemname, co)
+                Array.Sort(temprice, tempitemname, levelComparer)
 
                 If found_count >= 1 Then
                     ' o indexes the sorted arrays. Each unused slot keeps a level of 0 and an
@@ -219,7 +219,7 @@ Partial Module RecordBuilder
                                 RecordStore.WishStatus(by) = StringDecoder.GetString(1203299253)
                                 RecordStore.WishDates(by) = RecordStore.Now2
                                 RecordStore.WishRounds(by) = CurrentPageRetries
-                                RecordStore.WishModes(by) = PossibleToTrade
+                                RecordStore.WishModes(by) = tradeCategory
                                 RecordStore.WishDescriptions(by) = BatchProcessor.ItemDescriptions(0)
                                 RecordStore.WishPrices(by) = CurrentPageTicks
                                 RecordStore.WishActive(by) = True
@@ -265,10 +265,10 @@ Partial Module RecordBuilder
             checkeditem = Nothing
             checkprice = Nothing
             maxprice = Nothing
-            MaxItem = Nothing
+            entryCategory = Nothing
             use_goodluck = Nothing
-            co = Nothing
-            PossibleToTrade = Nothing
+            levelComparer = Nothing
+            tradeCategory = Nothing
             final_sell_price = 0
             use_filter = Nothing
             questisincaravan = Nothing
@@ -663,7 +663,7 @@ Partial Module RecordBuilder
         Dim by As Integer = 0
         Dim do_save As Integer = 0
         Dim FreeSpace_Buy As Integer = 0
-        Dim varToMuch As Boolean = False
+        Dim matchesMarket As Boolean = False
         Dim o As Integer = 0
         Try
             'How many slot do we got where we can keep the things?
@@ -676,16 +676,16 @@ Partial Module RecordBuilder
             ' rest, and that count bounds the random pick below.
             For entry As Integer = 0 To 9
                 If Not EvictedKeys(entry) = String.Empty Then
-                    varToMuch = False
+                    matchesMarket = False
                     For market As Integer = 0 To RecordStore.MarketCount
                         If RecordStore.MarketNames(market) & ", " & RecordStore.MarketSuffixes(market) = EvictedKeys(entry) Then
-                            varToMuch = True
+                            matchesMarket = True
                             Exit For
                         End If
                     Next
-                    If Not varToMuch Then
+                    If Not matchesMarket Then
                         do_save = do_save + 1
-                    ElseIf varToMuch Then
+                    ElseIf matchesMarket Then
                         EvictedKeys(entry) = Nothing
                         EvictedTicks(entry) = Nothing
                         EvictedLevels(entry) = Nothing
@@ -750,7 +750,7 @@ Partial Module RecordBuilder
             by = Nothing
             FreeSpace_Buy = Nothing
             do_save = Nothing
-            varToMuch = Nothing
+            matchesMarket = Nothing
         End Try
     End Sub
     Private Function HasUsableEvicted(ByVal lastIndex As Integer) As Boolean

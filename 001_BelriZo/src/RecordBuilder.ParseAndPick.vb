@@ -267,11 +267,11 @@ Partial Module RecordBuilder
         Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Dim i As Integer = Nothing
-        Dim shl As Integer = Nothing
-        Dim rnd As Integer = Nothing
+        Dim pick As Integer = Nothing
+        Dim candidateCount As Integer = Nothing
 
-        Dim uncinema(2000) As String
-        Dim mobile As Boolean = Nothing
+        Dim candidateKeys(2000) As String
+        Dim changeApplied As Boolean = Nothing
 
         Dim pos As Integer = Nothing
 
@@ -280,32 +280,32 @@ Partial Module RecordBuilder
                 If RecordStore.ud(i) <> String.Empty And RecordStore.ul(i) = False And RecordStore.up(i) = String.Empty Then
                     pos = Nothing
                     ' Only 2001 candidates fit. Later eligible entries are neither stored nor
-                    ' counted in rnd.
+                    ' counted in candidateCount.
                     For pos = 0 To 2000
-                        If uncinema(pos) = String.Empty Then
-                            uncinema(pos) = RecordStore.ud(i) & StringDecoder.GetString(1203339491) & RecordStore.ue(i)
-                            rnd += 1
+                        If candidateKeys(pos) = String.Empty Then
+                            candidateKeys(pos) = RecordStore.ud(i) & StringDecoder.GetString(1203339491) & RecordStore.ue(i)
+                            candidateCount += 1
                             Exit For
                         End If
                     Next pos
                 End If
             Next i
 
-            ' rnd counts the stored candidates, so zero means nothing was eligible and the draw is
+            ' candidateCount counts the stored candidates, so zero means nothing was eligible and the draw is
             ' skipped.
-            If rnd > 0 Then
-                Do Until mobile
-                    ' Slots 0 to rnd - 1 hold the collected keys. Every key built here starts with
+            If candidateCount > 0 Then
+                Do Until changeApplied
+                    ' Slots 0 to candidateCount - 1 hold the collected keys. Every key built here starts with
                     ' a non-empty ud value, so a draw that lands on an unfilled slot matches
                     ' nothing and the loop draws again.
-                    shl = CInt(ScoreHelpers.RandomBetween(0, rnd))
+                    pick = CInt(ScoreHelpers.RandomBetween(0, candidateCount))
                     For i = 0 To RecordStore.ta
                         If RecordStore.ud(i) <> String.Empty And RecordStore.ul(i) = False And RecordStore.up(i) = String.Empty Then
                             ' With duplicate keys, the lowest eligible index carrying that key
                             ' gets the change.
-                            If RecordStore.ud(i) & StringDecoder.GetString(1203339491) & RecordStore.ue(i) = uncinema(shl) Then
+                            If RecordStore.ud(i) & StringDecoder.GetString(1203339491) & RecordStore.ue(i) = candidateKeys(pick) Then
                                 StateUpdater.ApplyRecordChange(1, i, 0)
-                                mobile = True
+                                changeApplied = True
                                 Exit For
                             End If
                         End If
@@ -318,10 +318,10 @@ Partial Module RecordBuilder
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
             i = Nothing
-            shl = Nothing
-            rnd = Nothing
-            Erase uncinema
-            mobile = Nothing
+            pick = Nothing
+            candidateCount = Nothing
+            Erase candidateKeys
+            changeApplied = Nothing
             pos = Nothing
         End Try
     End Sub

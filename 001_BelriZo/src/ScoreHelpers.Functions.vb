@@ -566,37 +566,37 @@ Partial Module ScoreHelpers
     End Function
     ''' <summary>
     ''' Returns one of four fixed codes. The code tells which date field of which table equals
-    ''' t_Start for the owner chosen by t_NotFrom and t_NotTo. An empty string means no match.
-    ''' t_NotFrom 1 builds the owner from ud/ue at row t_NotTo; 2 takes zf(t_NotTo); any other value
+    ''' t_Start for the owner chosen by t_OwnerKind and t_OwnerRow. An empty string means no match.
+    ''' t_OwnerKind 1 builds the owner from ud/ue at row t_OwnerRow; 2 takes zf(t_OwnerRow); any other value
     ''' skips both searches and returns an empty string.
     ''' </summary>
-    Function BuildPeriodLabel(ByVal t_Start As Date, ByVal t_NotFrom As Integer, ByVal t_NotTo As Integer) As String
+    Function BuildPeriodLabel(ByVal t_Start As Date, ByVal t_OwnerKind As Integer, ByVal t_OwnerRow As Integer) As String
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim PlayerBuddie, dangercode As String
+        Dim PlayerBuddie, periodCode As String
         Dim a, b As Integer
         Dim vx_Parts As String()
         Dim c As Integer = 0
         b = 0
         a = 0
         vx_Parts = Nothing
-        dangercode = String.Empty
+        periodCode = String.Empty
 
         Try
-            If t_NotFrom = 1 Then
+            If t_OwnerKind = 1 Then
                 For a = 0 To 2000
                     ' Dates are compared as text in one fixed format. Two values match when they
                     ' agree in every part that format shows, and any part it leaves out is
                     ' ignored. For each row, afe is checked before afd.
-                    If RecordStore.adl(a) = RecordStore.ud(t_NotTo) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_NotTo) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324389)
-                        PlayerBuddie = dangercode
+                    If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324389)
+                        PlayerBuddie = periodCode
                         Return PlayerBuddie
                     End If
-                    If RecordStore.adl(a) = RecordStore.ud(t_NotTo) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_NotTo) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324288)
-                        PlayerBuddie = dangercode
+                    If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324288)
+                        PlayerBuddie = periodCode
                         Return PlayerBuddie
                     End If
                 Next
@@ -604,54 +604,54 @@ Partial Module ScoreHelpers
                 ' before ajm for each row. The first hit in this overall order decides which code
                 ' is returned.
                 For a = 0 To 2000
-                    If RecordStore.aib(a) = RecordStore.ud(t_NotTo) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_NotTo) And RecordStore.ajn(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324312)
-                        PlayerBuddie = dangercode
+                    If RecordStore.aib(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.ajn(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324312)
+                        PlayerBuddie = periodCode
                         Return PlayerBuddie
                     End If
-                    If RecordStore.aib(a) = RecordStore.ud(t_NotTo) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_NotTo) And RecordStore.ajm(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324346)
-                        PlayerBuddie = dangercode
-                        Return PlayerBuddie
-                    End If
-                Next
-            ElseIf t_NotFrom = 2 Then
-                ' Same search as in the branch above, with zf(t_NotTo) as the owner.
-                For a = 0 To 2000
-                    If RecordStore.adl(a) = RecordStore.zf(t_NotTo) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324389)
-                        PlayerBuddie = dangercode
-                        Return PlayerBuddie
-                    End If
-                    If RecordStore.adl(a) = RecordStore.zf(t_NotTo) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324288)
-                        PlayerBuddie = dangercode
+                    If RecordStore.aib(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.ajm(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324346)
+                        PlayerBuddie = periodCode
                         Return PlayerBuddie
                     End If
                 Next
+            ElseIf t_OwnerKind = 2 Then
+                ' Same search as in the branch above, with zf(t_OwnerRow) as the owner.
                 For a = 0 To 2000
-                    If RecordStore.aib(a) = RecordStore.zf(t_NotTo) And RecordStore.ajn(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324312)
-                        PlayerBuddie = dangercode
+                    If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324389)
+                        PlayerBuddie = periodCode
                         Return PlayerBuddie
                     End If
-                    If RecordStore.aib(a) = RecordStore.zf(t_NotTo) And RecordStore.ajm(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
-                        dangercode = StringDecoder.GetString(1203324346)
-                        PlayerBuddie = dangercode
+                    If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324288)
+                        PlayerBuddie = periodCode
+                        Return PlayerBuddie
+                    End If
+                Next
+                For a = 0 To 2000
+                    If RecordStore.aib(a) = RecordStore.zf(t_OwnerRow) And RecordStore.ajn(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324312)
+                        PlayerBuddie = periodCode
+                        Return PlayerBuddie
+                    End If
+                    If RecordStore.aib(a) = RecordStore.zf(t_OwnerRow) And RecordStore.ajm(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                        periodCode = StringDecoder.GetString(1203324346)
+                        PlayerBuddie = periodCode
                         Return PlayerBuddie
                     End If
                 Next
             End If
-            ' dangercode still holds the empty string set before the Try, which is the no-match
+            ' periodCode still holds the empty string set before the Try, which is the no-match
             ' result.
-            PlayerBuddie = dangercode
+            PlayerBuddie = periodCode
             Return PlayerBuddie
         Finally
             c = 0
             b = 0
             a = 0
             vx_Parts = Nothing
-            dangercode = Nothing
+            periodCode = Nothing
         End Try
     End Function
     ''' <summary>
