@@ -231,7 +231,7 @@ Partial Module DataSeeder
     ''' duration returns 0.
     ''' </summary>
     Public Function ComputeTierValue(ByVal mode As Integer, ByVal index As Integer, ByVal loan_duration As String, _
-                       ByVal e_nig_saves As Integer, ByVal e_ks As Integer, ByVal it_quiz_scores As Integer, ByVal ums As Integer) As Long
+                       ByVal ratingA As Integer, ByVal ratingB As Integer, ByVal ratingC As Integer, ByVal ratingD As Integer) As Long
         'changing to en-US culture, so everything will work fine regardless of the client's current culture
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
@@ -276,7 +276,7 @@ Partial Module DataSeeder
                     tier = 9
                 End If
             ElseIf mode = 2 Then
-                stat_sum = e_nig_saves + e_ks + it_quiz_scores + ums
+                stat_sum = ratingA + ratingB + ratingC + ratingD
                 stat_rating = CInt(stat_sum / 4)
 
                 If stat_rating >= 0 And stat_rating <= 10 Then

@@ -218,45 +218,45 @@ Module ItemCatalog2
     '''<summary>
     ''' Однократный показ уведомления для кода, если отправитель совпадает с первым элементом AccountCodes
     '''</summary>
-    '''<param name="FeedbackString8">
+    '''<param name="eventCode">
     ''' Кодовая строка
     '''</param>
     '''<param name="sender">
     ''' Кодовое название отправителя
     '''</param>
-    Public Sub ShowItemNotice(FeedbackString8 As String, sender As String)
+    Public Sub ShowItemNotice(eventCode As String, sender As String)
 
         ' Same thread culture setup as LoadItemTables, and it also persists after return.
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-        Dim UserTakenTest As Boolean = False
-        Dim TakenTestCount As Int32 = 0
+        Dim isPlayer As Boolean = False
+        Dim accountIndex As Int32 = 0
 
         Try
-            TakenTestCount = 0
+            accountIndex = 0
             ' Scans AccountCodes indices 0 to 40 and skips empty entries. Only a match at index 0
             ' enables the notice. A sender equal to a later entry leaves the flag False, and the
             ' scan runs on to the end. With fewer than 41 elements, a sender that is not at index
             ' 0 ends in an index error that the catch logs.
             Do
-                If BatchProcessor.AccountCodes(TakenTestCount) <> String.Empty Then
-                    If sender = BatchProcessor.AccountCodes(TakenTestCount) Then
-                        If TakenTestCount = 0 Then
-                            UserTakenTest = True
+                If BatchProcessor.AccountCodes(accountIndex) <> String.Empty Then
+                    If sender = BatchProcessor.AccountCodes(accountIndex) Then
+                        If accountIndex = 0 Then
+                            isPlayer = True
                             Exit Do
                         End If
                     End If
                 End If
-                TakenTestCount += 1
-            Loop While TakenTestCount <= 40
+                accountIndex += 1
+            Loop While accountIndex <= 40
 
-            If UserTakenTest = True Then
+            If isPlayer = True Then
                 ' Each code has its own NoticeShownNN flag and message. The flag is set together
                 ' with the message and is never cleared in this module, so a code queues its
                 ' notice at most once. NoticeMessage holds a single text, so a second code that
                 ' arrives while a notice is pending replaces the first text. Codes with no Case do
                 ' nothing.
-                Select Case FeedbackString8
+                Select Case eventCode
                     Case StringDecoder.GetString(1203332187)
                         If NoticeShown01 = False Then
                             NoticeShown01 = True
@@ -465,8 +465,8 @@ Module ItemCatalog2
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            UserTakenTest = False
-            TakenTestCount = Nothing
+            isPlayer = False
+            accountIndex = Nothing
         End Try
     End Sub
 
@@ -476,10 +476,10 @@ Module ItemCatalog2
     '''<param name="sender">
     ''' Кодовое название отправителя
     '''</param>
-    '''<param name="FeedbackString8">
+    '''<param name="eventCode">
     ''' Кодовая строка
     '''</param>
-    Public Sub AddItemScore(sender As String, FeedbackString8 As String)
+    Public Sub AddItemScore(sender As String, eventCode As String)
 
         ' Same thread culture setup as LoadItemTables, and it also persists after return.
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -494,7 +494,7 @@ Module ItemCatalog2
                 ' Tallies are counted only in the user branch. This list and the points list below
                 ' carry the same codes, so a code added to one list needs a Case in the other as
                 ' well.
-                Select Case FeedbackString8
+                Select Case eventCode
                     Case StringDecoder.GetString(1203333832)
                         ItemTally01 = ItemTally01 + 1
 
@@ -575,7 +575,7 @@ Module ItemCatalog2
                 ' ItemCharges(0) is the user's total. The user gets more points per code than a
                 ' named record: 75 against 25 for the first code, and 5000 against 500 for the
                 ' last. Codes that are not listed add nothing.
-                Select Case FeedbackString8
+                Select Case eventCode
                     Case StringDecoder.GetString(1203333832)
                         BatchProcessor.ItemCharges(0) = BatchProcessor.ItemCharges(0) + 75
 
@@ -670,7 +670,7 @@ Module ItemCatalog2
                     If BatchProcessor.GeneratedNames(TakenTest) = sender Then
                         ' Points only; named records have no tally. For example, the third code
                         ' adds 50 here, where the user branch adds 150.
-                        Select Case FeedbackString8
+                        Select Case eventCode
                             Case StringDecoder.GetString(1203333832)
                                 BatchProcessor.ItemCharges(TakenTest) = BatchProcessor.ItemCharges(TakenTest) + 25
 
