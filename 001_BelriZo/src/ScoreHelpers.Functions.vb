@@ -574,7 +574,7 @@ Partial Module ScoreHelpers
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim PlayerBuddie, periodCode As String
+        Dim periodCode As String
         Dim a, b As Integer
         Dim vx_Parts As String()
         Dim c As Integer = 0
@@ -591,13 +591,11 @@ Partial Module ScoreHelpers
                     ' ignored. For each row, afe is checked before afd.
                     If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324389)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                     If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324288)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                 Next
                 ' The aib table is searched only after the whole adl table, with ajn checked
@@ -606,13 +604,11 @@ Partial Module ScoreHelpers
                 For a = 0 To 2000
                     If RecordStore.aib(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.ajn(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324312)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                     If RecordStore.aib(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.ajm(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324346)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                 Next
             ElseIf t_OwnerKind = 2 Then
@@ -620,32 +616,27 @@ Partial Module ScoreHelpers
                 For a = 0 To 2000
                     If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324389)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                     If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324288)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                 Next
                 For a = 0 To 2000
                     If RecordStore.aib(a) = RecordStore.zf(t_OwnerRow) And RecordStore.ajn(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324312)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                     If RecordStore.aib(a) = RecordStore.zf(t_OwnerRow) And RecordStore.ajm(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324346)
-                        PlayerBuddie = periodCode
-                        Return PlayerBuddie
+                        Return periodCode
                     End If
                 Next
             End If
             ' periodCode still holds the empty string set before the Try, which is the no-match
             ' result.
-            PlayerBuddie = periodCode
-            Return PlayerBuddie
+            Return periodCode
         Finally
             c = 0
             b = 0
