@@ -18,7 +18,6 @@ Module StringCipher
         Try
             Dim cs As Security.Cryptography.CryptoStream
             Dim Des As Security.Cryptography.DESCryptoServiceProvider
-            Dim WEnc As Text.Encoding
             Dim buffer(Value.Length) As Byte
             byteKey = Text.Encoding.UTF8.GetBytes(Left(Encoding_Key(), 8))
             Des = New Security.Cryptography.DESCryptoServiceProvider()
@@ -29,9 +28,7 @@ Module StringCipher
             cs.Write(buffer, 0, buffer.Length)
             cs.FlushFinalBlock()
 
-            WEnc = Text.Encoding.UTF8
-
-            Return WEnc.GetString(ms.ToArray)
+            Return Text.Encoding.UTF8.GetString(ms.ToArray)
 
         Catch ex As Exception
             Return String.Empty
