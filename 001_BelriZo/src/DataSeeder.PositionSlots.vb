@@ -35,7 +35,7 @@ Partial Module DataSeeder
         Dim playerIndex As Integer = 0
         Dim otherIndex As Integer = 0
         Dim existingCount As Integer = 0
-        Dim outsquads As Integer = 3000
+        Dim remainingPlayers As Integer = 3000
 
         ' VB bounds are upper indices, so max(3) holds 4 sums, gk and gktot hold 8 positions, def
         ' and deftot 4, mid and midtot 30, and fow and fowtot 29. Each cap array pairs with the
@@ -253,7 +253,7 @@ Partial Module DataSeeder
                 End If
             Next
             'decremento i fuori rosa
-            outsquads = outsquads - existingCount
+            remainingPlayers = remainingPlayers - existingCount
             ' A position already at its cap is redrawn without advancing created, so this loop
             ' reaches max(0) only while the open room left across the eight positions still covers
             ' what remains to create. Goalkeepers counted above use up that room. If more than 4 of
@@ -768,7 +768,7 @@ Partial Module DataSeeder
             playerIndex = 0
             otherIndex = 0
             existingCount = 0
-            outsquads = 0
+            remainingPlayers = 0
             max = Nothing
             gk = Nothing
             gktot = Nothing

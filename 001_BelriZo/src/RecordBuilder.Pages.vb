@@ -7,7 +7,7 @@ Partial Module RecordBuilder
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Dim by As Integer = 0 'for loop
-        Dim do_save As Integer = 0
+        Dim searchGate As Integer = 0
         Dim donesearching As Boolean = False
         Dim itemsfound(3000) As String
         Dim pricefound(3000) As String
@@ -38,11 +38,11 @@ Partial Module RecordBuilder
         Dim questalreadydone As Boolean = False
 
         Try
-            ' The search runs only while no page is current. do_save serves only as that gate.
+            ' The search runs only while no page is current. searchGate serves only as that gate.
             If CurrentPageId = String.Empty Then
-                do_save = do_save + 1
+                searchGate = searchGate + 1
             End If
-            If do_save > 0 Then
+            If searchGate > 0 Then
                 ' "Item Name" is mapped to "ItemName" so that it compares equal to the category
                 ' text checked below.
                 If RecordStore.TradeMode = "Item Name" Then tradeCategory = "ItemName" Else tradeCategory = RecordStore.TradeMode
@@ -253,7 +253,7 @@ Partial Module RecordBuilder
             by = 0
             int_item = 0
             aa = 0
-            do_save = 0
+            searchGate = 0
             itemsfound = Nothing
             Levelfound = Nothing
             pricefound = Nothing
@@ -352,16 +352,16 @@ Partial Module RecordBuilder
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim do_save As Integer = 0
+        Dim marketIndex As Integer = 0
         Dim price_calc As Long = 0
         Dim Filters_Lvl As Integer = 0
         Try
-            For do_save = 0 To RecordStore.MarketCount
+            For marketIndex = 0 To RecordStore.MarketCount
                 ' The key must be the composite "Name, Suffix" form. When no market entry matches,
                 ' the price is 0.
-                If RecordStore.MarketNames(do_save) & ", " & RecordStore.MarketSuffixes(do_save) = key Then
+                If RecordStore.MarketNames(marketIndex) & ", " & RecordStore.MarketSuffixes(marketIndex) = key Then
                     ' Averages all four market levels.
-                    Filters_Lvl = RecordStore.MarketLevelA(do_save) + RecordStore.MarketLevelB(do_save) + RecordStore.MarketLevelD(do_save) + RecordStore.MarketLevelC(do_save)
+                    Filters_Lvl = RecordStore.MarketLevelA(marketIndex) + RecordStore.MarketLevelB(marketIndex) + RecordStore.MarketLevelD(marketIndex) + RecordStore.MarketLevelC(marketIndex)
                     ' Same half-to-even rounding as the page price. For example, levels 60, 62, 64
                     ' and 66 sum to 252, giving 63, so the base price is 250000. A MarketSubLevels
                     ' value of 85 adds 25000, for 275000 in total.
@@ -390,15 +390,15 @@ Partial Module RecordBuilder
                         price_calc = price_calc + 750000
                     End If
                     'Add sub filter
-                    If RecordStore.MarketSubLevels(do_save) >= 81 And RecordStore.MarketSubLevels(do_save) <= 90 Then
+                    If RecordStore.MarketSubLevels(marketIndex) >= 81 And RecordStore.MarketSubLevels(marketIndex) <= 90 Then
                         price_calc = price_calc + 25000
-                    ElseIf RecordStore.MarketSubLevels(do_save) >= 91 Then
+                    ElseIf RecordStore.MarketSubLevels(marketIndex) >= 91 Then
                         price_calc = price_calc + 50000
                     End If
                     'Add minor filter
-                    If RecordStore.MarketMinorLevels(do_save) >= 81 And RecordStore.MarketMinorLevels(do_save) <= 90 Then
+                    If RecordStore.MarketMinorLevels(marketIndex) >= 81 And RecordStore.MarketMinorLevels(marketIndex) <= 90 Then
                         price_calc = price_calc + 50000
-                    ElseIf RecordStore.MarketMinorLevels(do_save) >= 91 Then
+                    ElseIf RecordStore.MarketMinorLevels(marketIndex) >= 91 Then
                         price_calc = price_calc + 75000
                     End If
                     Exit For
@@ -409,7 +409,7 @@ Partial Module RecordBuilder
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & ", " & ex.ToString)
             Return price_calc
         Finally
-            do_save = 0
+            marketIndex = 0
             price_calc = Nothing
             Filters_Lvl = Nothing
         End Try
@@ -661,18 +661,18 @@ Partial Module RecordBuilder
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Dim by As Integer = 0
-        Dim do_save As Integer = 0
-        Dim FreeSpace_Buy As Integer = 0
+        Dim drawableCount As Integer = 0
+        Dim freeSlots As Integer = 0
         Dim matchesMarket As Boolean = False
         Dim o As Integer = 0
         Try
             'How many slot do we got where we can keep the things?
             For slot As Integer = 0 To 3
                 If ActiveKeys(slot) = String.Empty Then
-                    FreeSpace_Buy = FreeSpace_Buy + 1
+                    freeSlots = freeSlots + 1
                 End If
             Next
-            ' Evicted entries that still match a market entry are cleared. do_save counts the
+            ' Evicted entries that still match a market entry are cleared. drawableCount counts the
             ' rest, and that count bounds the random pick below.
             For entry As Integer = 0 To 9
                 If Not EvictedKeys(entry) = String.Empty Then
@@ -684,7 +684,7 @@ Partial Module RecordBuilder
                         End If
                     Next
                     If Not matchesMarket Then
-                        do_save = do_save + 1
+                        drawableCount = drawableCount + 1
                     ElseIf matchesMarket Then
                         EvictedKeys(entry) = Nothing
                         EvictedTicks(entry) = Nothing
@@ -696,10 +696,10 @@ Partial Module RecordBuilder
             ' The loop ends when o equals the number of free slots counted above, or when no
             ' drawable entry is left. Each pass places at most one entry, and a pass places
             ' nothing when the drawn entry is empty or has another reason.
-            Do While o <> FreeSpace_Buy And HasUsableEvicted(do_save - 1)
+            Do While o <> freeSlots And HasUsableEvicted(drawableCount - 1)
                 ' The drawn index reads EvictedKeys directly, so cleared entries inside the range
                 ' produce empty draws that place nothing.
-                by = CInt(ScoreHelpers.RandomBetween(0, (do_save - 1)))
+                by = CInt(ScoreHelpers.RandomBetween(0, (drawableCount - 1)))
                 If Not EvictedKeys(by) = String.Empty Then
                     If EvictedReasons(by) = "M" Then
                         For ss = 0 To 3
@@ -748,8 +748,8 @@ Partial Module RecordBuilder
         Finally
             o = Nothing
             by = Nothing
-            FreeSpace_Buy = Nothing
-            do_save = Nothing
+            freeSlots = Nothing
+            drawableCount = Nothing
             matchesMarket = Nothing
         End Try
     End Sub

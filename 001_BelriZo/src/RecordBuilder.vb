@@ -413,11 +413,11 @@ Partial Module RecordBuilder
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim MonthJumper, YearJumper As String
+        Dim targetMonth, targetYear As String
         Dim i As Integer = 0
         Dim j As Integer = 0
-        MonthJumper = String.Empty
-        YearJumper = String.Empty
+        targetMonth = String.Empty
+        targetYear = String.Empty
 
         Try
 
@@ -443,14 +443,14 @@ Partial Module RecordBuilder
                     ' This choice does not depend on i, so every row is tested against the same
                     ' month and year.
                     If BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348678) Or BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348696) Or BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348692) Or BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348719) Then
-                        MonthJumper = StringDecoder.GetString(1203315552)
-                        YearJumper = StringDecoder.GetString(1203340685)
+                        targetMonth = StringDecoder.GetString(1203315552)
+                        targetYear = StringDecoder.GetString(1203340685)
                     Else
-                        MonthJumper = BatchProcessor.ItemDescriptions(0)
-                        YearJumper = RecordStore.CurrentYear
+                        targetMonth = BatchProcessor.ItemDescriptions(0)
+                        targetYear = RecordStore.CurrentYear
                     End If
 
-                    If RecordStore.EntryKinds(i) = StringDecoder.GetString(1203299256) And RecordStore.EntryYears(i) = YearJumper And RecordStore.EntryMonths(i) = MonthJumper Then
+                    If RecordStore.EntryKinds(i) = StringDecoder.GetString(1203299256) And RecordStore.EntryYears(i) = targetYear And RecordStore.EntryMonths(i) = targetMonth Then
                         ' Entries fill the four active slots first and items fill whatever is
                         ' left, so entries win when more than four rows match. Matches beyond four
                         ' are dropped.
@@ -481,14 +481,14 @@ Partial Module RecordBuilder
             For i = 0 To 250
                 If RecordStore.ItemNames(i) <> String.Empty Then
                     If BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348678) Or BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348696) Or BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348692) Or BatchProcessor.ItemDescriptions(0) = StringDecoder.GetString(1203348719) Then
-                        MonthJumper = StringDecoder.GetString(1203315552)
-                        YearJumper = StringDecoder.GetString(1203340685)
+                        targetMonth = StringDecoder.GetString(1203315552)
+                        targetYear = StringDecoder.GetString(1203340685)
                     Else
-                        MonthJumper = BatchProcessor.ItemDescriptions(0)
-                        YearJumper = RecordStore.CurrentYear
+                        targetMonth = BatchProcessor.ItemDescriptions(0)
+                        targetYear = RecordStore.CurrentYear
                     End If
 
-                    If RecordStore.ItemKinds(i) = StringDecoder.GetString(1203299256) And RecordStore.ItemYears(i) = YearJumper And RecordStore.ItemMonths(i) = MonthJumper Then
+                    If RecordStore.ItemKinds(i) = StringDecoder.GetString(1203299256) And RecordStore.ItemYears(i) = targetYear And RecordStore.ItemMonths(i) = targetMonth Then
                         For j = 0 To 3
                             If ActiveKeys(j) = String.Empty Then
                                 ActiveKeys(j) = RecordStore.ItemNames(i)
@@ -499,7 +499,7 @@ Partial Module RecordBuilder
                             End If
                         Next
                     Else
-                        If RecordStore.ItemKinds(i) = StringDecoder.GetString(1203299253) And RecordStore.ItemYears(i) = YearJumper And RecordStore.ItemMonths(i) = MonthJumper Then
+                        If RecordStore.ItemKinds(i) = StringDecoder.GetString(1203299253) And RecordStore.ItemYears(i) = targetYear And RecordStore.ItemMonths(i) = targetMonth Then
                             CurrentPageId = RecordStore.ItemNames(i)
                             CurrentPageTicks = RecordStore.ItemAmounts(i)
                             ' Retries and rank are both taken from the item's level.
@@ -546,8 +546,8 @@ Partial Module RecordBuilder
         Finally
             i = Nothing
             j = Nothing
-            MonthJumper = Nothing
-            YearJumper = Nothing
+            targetMonth = Nothing
+            targetYear = Nothing
         End Try
     End Sub
 
