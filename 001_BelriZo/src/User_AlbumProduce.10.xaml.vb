@@ -1,7 +1,0 @@
-Imports System.Windows.Controls
-
-Partial Public NotInheritable Class User_AlbumProduce
-    Inherits UserControl
-
-
-End Class

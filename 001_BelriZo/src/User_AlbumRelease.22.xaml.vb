@@ -1,9 +1,0 @@
-Imports System.Windows.Controls
-
-Partial Public NotInheritable Class User_AlbumRelease
-    Inherits UserControl
-#Region "Variables"
-#End Region
-
-
-End Class

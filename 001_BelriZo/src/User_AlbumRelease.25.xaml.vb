@@ -1,7 +1,0 @@
-Imports System.Windows.Controls
-
-Partial Public NotInheritable Class User_AlbumRelease
-    Inherits System.Windows.Controls.UserControl
-
-
-End Class
