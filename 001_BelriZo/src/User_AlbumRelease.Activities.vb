@@ -342,7 +342,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' activity back to the list. With no selection nothing happens.
     ''' </summary>
     Private Sub OnAssignToFirstSlotClicked(ByVal e As Object, ByVal [as] As System.Windows.RoutedEventArgs) Handles AssignToFirstSlotButton.Click
-        Dim sAttivitaDaSpostare As String = String.Empty
+        Dim activityToMove As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
             Else
@@ -355,18 +355,18 @@ Partial Public NotInheritable Class User_AlbumRelease
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
                 Else
                     ' The old occupant is read before it is overwritten on the next line.
-                    sAttivitaDaSpostare = CStr(GetInfoLabel3.Content)
+                    activityToMove = CStr(GetInfoLabel3.Content)
                     GetInfoLabel3.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
                     ' The swapped-out activity goes to the end of the list, not back to the
                     ' removed item's position.
-                    ActivityListBox.Items.Add(sAttivitaDaSpostare)
+                    ActivityListBox.Items.Add(activityToMove)
                 End If
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            sAttivitaDaSpostare = Nothing
+            activityToMove = Nothing
         End Try
     End Sub
     ''' <summary>
@@ -374,7 +374,7 @@ Partial Public NotInheritable Class User_AlbumRelease
     ''' before Remove.
     ''' </summary>
     Private Sub OnAssignToSecondSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToSecondSlotButton.Click
-        Dim sAttivitaDaSpostare As String = String.Empty
+        Dim activityToMove As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
             Else
@@ -382,23 +382,23 @@ Partial Public NotInheritable Class User_AlbumRelease
                     GetInfoLabel5.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
                 Else
-                    sAttivitaDaSpostare = CStr(GetInfoLabel5.Content)
+                    activityToMove = CStr(GetInfoLabel5.Content)
                     GetInfoLabel5.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
-                    ActivityListBox.Items.Add(sAttivitaDaSpostare)
+                    ActivityListBox.Items.Add(activityToMove)
                 End If
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            sAttivitaDaSpostare = Nothing
+            activityToMove = Nothing
         End Try
     End Sub
     ''' <summary>
     ''' Same logic as OnAssignToFirstSlotClicked, for GetInfoLabel7.
     ''' </summary>
     Private Sub OnAssignToThirdSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToThirdSlotButton.Click
-        Dim sAttivitaDaSpostare As String = String.Empty
+        Dim activityToMove As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
             Else
@@ -406,23 +406,23 @@ Partial Public NotInheritable Class User_AlbumRelease
                     GetInfoLabel7.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
                 Else
-                    sAttivitaDaSpostare = CStr(GetInfoLabel7.Content)
+                    activityToMove = CStr(GetInfoLabel7.Content)
                     GetInfoLabel7.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
-                    ActivityListBox.Items.Add(sAttivitaDaSpostare)
+                    ActivityListBox.Items.Add(activityToMove)
                 End If
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            sAttivitaDaSpostare = Nothing
+            activityToMove = Nothing
         End Try
     End Sub
     ''' <summary>
     ''' Same logic as OnAssignToFirstSlotClicked, for GetInfoLabel9.
     ''' </summary>
     Private Sub OnAssignToFourthSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToFourthSlotButton.Click
-        Dim sAttivitaDaSpostare As String = String.Empty
+        Dim activityToMove As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
             Else
@@ -430,23 +430,23 @@ Partial Public NotInheritable Class User_AlbumRelease
                     GetInfoLabel9.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
                 Else
-                    sAttivitaDaSpostare = CStr(GetInfoLabel9.Content)
+                    activityToMove = CStr(GetInfoLabel9.Content)
                     GetInfoLabel9.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
-                    ActivityListBox.Items.Add(sAttivitaDaSpostare)
+                    ActivityListBox.Items.Add(activityToMove)
                 End If
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            sAttivitaDaSpostare = Nothing
+            activityToMove = Nothing
         End Try
     End Sub
     ''' <summary>
     ''' Same logic as OnAssignToFirstSlotClicked, for GetInfoLabel11.
     ''' </summary>
     Private Sub OnAssignToFifthSlotClicked(ByVal e As Object, ByVal [as] As Windows.RoutedEventArgs) Handles AssignToFifthSlotButton.Click
-        Dim sAttivitaDaSpostare As String = String.Empty
+        Dim activityToMove As String = String.Empty
         Try
             If ActivityListBox.SelectedIndex = -1 Then
             Else
@@ -454,16 +454,16 @@ Partial Public NotInheritable Class User_AlbumRelease
                     GetInfoLabel11.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
                 Else
-                    sAttivitaDaSpostare = CStr(GetInfoLabel11.Content)
+                    activityToMove = CStr(GetInfoLabel11.Content)
                     GetInfoLabel11.Content = CStr(ActivityListBox.SelectedItem)
                     ActivityListBox.Items.Remove(ActivityListBox.SelectedItem)
-                    ActivityListBox.Items.Add(sAttivitaDaSpostare)
+                    ActivityListBox.Items.Add(activityToMove)
                 End If
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            sAttivitaDaSpostare = Nothing
+            activityToMove = Nothing
         End Try
     End Sub
 #End Region

@@ -95,12 +95,12 @@ Partial Public NotInheritable Class User_AlbumRelease
     System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
     System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-    Dim inprogdta(10) As String
-    Dim tinprogdta(10) As DateTime
-    Dim slct As Integer = 0
-    Dim coin As Integer = 0
-    Dim asin As Integer = 0
-    Dim tmpstg As String = String.Empty
+    Dim inProgressData(10) As String
+    Dim inProgressDates(10) As DateTime
+    Dim slotIndex As Integer = 0
+    Dim messageIndex As Integer = 0
+    Dim matchFound As Integer = 0
+    Dim ownerKey As String = String.Empty
     Try
 
       ' Set first so the labels show this text when no record matches or an exception stops the
@@ -112,54 +112,54 @@ Partial Public NotInheritable Class User_AlbumRelease
 
       ' For any other value the key stays empty and matches records whose field 138 is empty.
       If DataFileImporter.IntValueThree = 1 Then
-        tmpstg = RecordStore.user(_selectedIndex) & StringDecoder.GetString(1203339491) & RecordStore.usertoken(_selectedIndex)
+        ownerKey = RecordStore.user(_selectedIndex) & StringDecoder.GetString(1203339491) & RecordStore.usertoken(_selectedIndex)
       ElseIf DataFileImporter.IntValueThree = 2 Then
-        tmpstg = RecordStore.email(_selectedIndex)
+        ownerKey = RecordStore.email(_selectedIndex)
       End If
 
       ' Expects appndmessage to hold at least 35001 entries; a shorter array throws and ends the
       ' whole load.
-      For coin = 0 To 35000 Step 1
-        If RecordStore.appndmessage(coin) <> String.Empty Then
-          Dim cbsz() As String = Nothing
-          cbsz = RecordStore.appndmessage(coin).Split("#"c)
+      For messageIndex = 0 To 35000 Step 1
+        If RecordStore.appndmessage(messageIndex) <> String.Empty Then
+          Dim recordFields() As String = Nothing
+          recordFields = RecordStore.appndmessage(messageIndex).Split("#"c)
           ' A record with fewer than 255 fields throws here or below and aborts the scan, not just
           ' that record.
-          If cbsz(138) = tmpstg Then
+          If recordFields(138) = ownerKey Then
             ' Only 11 matches are kept; later ones find no empty slot and are dropped.
-            For slct = 0 To 10 Step 1
-              If inprogdta(slct) = String.Empty Then
-                inprogdta(slct) = cbsz(2) & StringDecoder.GetString(1203355583) & cbsz(250) & StringDecoder.GetString(1203355583) & cbsz(248) & StringDecoder.GetString(1203355583) & cbsz(252) & StringDecoder.GetString(1203355583) & cbsz(254)
-                tinprogdta(slct) = CDate(cbsz(226))
-                asin = 1
+            For slotIndex = 0 To 10 Step 1
+              If inProgressData(slotIndex) = String.Empty Then
+                inProgressData(slotIndex) = recordFields(2) & StringDecoder.GetString(1203355583) & recordFields(250) & StringDecoder.GetString(1203355583) & recordFields(248) & StringDecoder.GetString(1203355583) & recordFields(252) & StringDecoder.GetString(1203355583) & recordFields(254)
+                inProgressDates(slotIndex) = CDate(recordFields(226))
+                matchFound = 1
                 Exit For
               End If
             Next
           End If
         End If
       Next
-      If asin = 1 Then
-        Dim mssrt As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+      If matchFound = 1 Then
+        Dim reverseComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
         ' The dates are the sort keys and each text entry moves with its date, so index 0 of both
         ' arrays stays paired.
-        Array.Sort(tinprogdta, inprogdta, mssrt)
+        Array.Sort(inProgressDates, inProgressData, reverseComparer)
         ' Unused slots hold the default DateTime, which equals Nothing, so this skips showing an
         ' empty entry.
-        If tinprogdta(0) <> Nothing Then
-          Dim cbsz() As String = Nothing
-          cbsz = inprogdta(0).Split("^"c)
-          ReleaseLabel14.Content = ScoreHelpers.FormatPlainNumber(CLng(cbsz(2)))
-          ReleaseLabel17.Content = ScoreHelpers.FormatPlainNumber(CLng(cbsz(4)))
-          ReleaseLabel19.Content = ScoreHelpers.FormatPlainNumber(CLng(cbsz(6)))
-          ReleaseLabel21.Content = ScoreHelpers.FormatPlainNumber(CLng(cbsz(8)))
+        If inProgressDates(0) <> Nothing Then
+          Dim recordFields() As String = Nothing
+          recordFields = inProgressData(0).Split("^"c)
+          ReleaseLabel14.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(2)))
+          ReleaseLabel17.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(4)))
+          ReleaseLabel19.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(6)))
+          ReleaseLabel21.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(8)))
         End If
       End If
 
     Catch ex As Exception
       ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
     Finally
-      coin = 0 : slct = 0 : asin = 0
-      inprogdta = Nothing : tinprogdta = Nothing : tmpstg = Nothing
+      messageIndex = 0 : slotIndex = 0 : matchFound = 0
+      inProgressData = Nothing : inProgressDates = Nothing : ownerKey = Nothing
     End Try
   End Sub
 End Class

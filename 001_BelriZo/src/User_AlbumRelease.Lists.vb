@@ -58,10 +58,10 @@ Partial Public NotInheritable Class User_AlbumRelease
     Dim sLabels(170) As String
     Dim sCountry(170) As String
     Dim sLabelPackPrice(170) As Long
-    Dim ListOfGradeText_Penerbit(10) As String
-    Dim ListOfGradePrice_Penerbit(10) As Long
-    Dim ListOfGradeMinPrice_Penerbit(10) As Long
-    Dim ListOfGradeMaxPrice_Penerbit(10) As Long
+    Dim ListOfPublisherGradeText(10) As String
+    Dim ListOfPublisherGradePrice(10) As Long
+    Dim ListOfPublisherGradeMinPrice(10) As Long
+    Dim ListOfPublisherGradeMaxPrice(10) As Long
     Dim PercentageGrade(0, 0) As Integer
     Dim SessionIdentity As Integer
 #End Region

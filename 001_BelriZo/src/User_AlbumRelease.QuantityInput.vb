@@ -471,8 +471,8 @@ Partial Public NotInheritable Class User_AlbumRelease
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim Open_FileDialog As OpenFileDialog = New OpenFileDialog
-        Dim X86_ProgramFiles As String
-        X86_ProgramFiles = AppDomain.CurrentDomain.BaseDirectory & StringDecoder.GetString(1203241119)
+        Dim startFolder As String
+        startFolder = AppDomain.CurrentDomain.BaseDirectory & StringDecoder.GetString(1203241119)
         Open_FileDialog.Title = StringDecoder.GetString(1203241142)
         Open_FileDialog.Filter = StringDecoder.GetString(1203241042)
         ' The start folder is relative to the application's base directory, not the current

@@ -12,7 +12,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim fL As Integer = 0
-        Dim sungguh As Long = 0
+        Dim extraSubtotals As Long = 0
         Try
             ' Slider ValueChanged can fire while the XAML sets initial values, before the control
             ' is loaded. This check skips the work until then.
@@ -39,13 +39,13 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
-                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
+                extraSubtotals = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
+                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + extraSubtotals)
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(vbCrLf & "Data ERROR" & vbCrLf & ex.Message & vbCrLf & ex.ToString())
         Finally
-            sungguh = 0
+            extraSubtotals = 0
             fL = 0
         End Try
     End Sub
@@ -57,7 +57,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim fL As Integer = 0
-        Dim sungguh As Long = 0
+        Dim extraSubtotals As Long = 0
         Try
             If IsLoaded Then
                 _option2Amount = Math.Ceiling(Slider2.Value)
@@ -75,13 +75,13 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
-                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
+                extraSubtotals = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
+                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + extraSubtotals)
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(vbCrLf & "Data ERROR" & vbCrLf & ex.Message & vbCrLf & ex.ToString())
         Finally
-            sungguh = 0
+            extraSubtotals = 0
             fL = 0
         End Try
     End Sub
@@ -93,7 +93,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim fL As Integer = 0
-        Dim sungguh As Long = 0
+        Dim extraSubtotals As Long = 0
         Try
             If IsLoaded Then
                 _option3Amount = Math.Ceiling(Slider3.Value)
@@ -111,13 +111,13 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
-                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
+                extraSubtotals = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
+                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + extraSubtotals)
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(vbCrLf & "Data ERROR" & vbCrLf & ex.Message & vbCrLf & ex.ToString())
         Finally
-            sungguh = 0
+            extraSubtotals = 0
             fL = 0
         End Try
     End Sub
@@ -129,7 +129,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim fL As Integer = 0
-        Dim sungguh As Long = 0
+        Dim extraSubtotals As Long = 0
         Try
             If IsLoaded Then
                 _downloadTotal = Math.Ceiling(Slider4.Value)
@@ -147,13 +147,13 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Loop While fL <= 150
                 End If
 
-                sungguh = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
-                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + sungguh)
+                extraSubtotals = Subtotal5 + Subtotal6 + Subtotal7 + Subtotal8 + Subtotal9
+                Label35.Content = ScoreHelpers.FormatNumber(Subtotal1 + Subtotal2 + Subtotal3 + Subtotal4 + extraSubtotals)
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(vbCrLf & "Data ERROR" & vbCrLf & ex.Message & vbCrLf & ex.ToString())
         Finally
-            sungguh = 0
+            extraSubtotals = 0
             fL = 0
         End Try
     End Sub
@@ -185,7 +185,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         Dim i As Integer = 0
         Dim Ending_Grade As Integer = 0 'nilai apply
         Dim Ending_Value As Double = 0
-        Dim GabunganDiffData As Integer = 0
+        Dim PriceRange As Integer = 0
         Dim DiffPriceCalculate As Double = 0
         Dim FinalCalculate As Double = 0
 
@@ -203,15 +203,15 @@ Partial Public NotInheritable Class User_AlbumRelease
                     ' Only entries 0 to 10 are scanned. With no match, the quote stays 0 and "0
                     ' Credit(s)" is shown.
                     For i = 0 To 10
-                        If SetSelectionListBox02.SelectedItem Is ListOfGradeText_Penerbit(i) Then
-                            SetCaptionLabel10.Content = ListOfGradePrice_Penerbit(i) & " Credit(s)"
-                            GabunganDiffData = ListOfGradeMaxPrice_Penerbit(i) - ListOfGradeMinPrice_Penerbit(i)
+                        If SetSelectionListBox02.SelectedItem Is ListOfPublisherGradeText(i) Then
+                            SetCaptionLabel10.Content = ListOfPublisherGradePrice(i) & " Credit(s)"
+                            PriceRange = ListOfPublisherGradeMaxPrice(i) - ListOfPublisherGradeMinPrice(i)
                             Ending_Value = Ending_Grade / 100
                             ' The price slides from the maximum toward the minimum as the grade
                             ' rises, then 25 percent is added and rounded up. With max 1000, min
                             ' 600 and grade 75, 1000 - 0.75 * 400 = 700, and 700 + 175 = 875
                             ' credits.
-                            DiffPriceCalculate = ListOfGradeMaxPrice_Penerbit(i) - (Ending_Value * GabunganDiffData)
+                            DiffPriceCalculate = ListOfPublisherGradeMaxPrice(i) - (Ending_Value * PriceRange)
                             FinalCalculate = Math.Ceiling(DiffPriceCalculate + ((DiffPriceCalculate * 25) / 100))
                             Exit For
                         End If
@@ -237,7 +237,7 @@ Partial Public NotInheritable Class User_AlbumRelease
             i = 0
             Ending_Grade = 0
             Ending_Value = 0
-            GabunganDiffData = 0
+            PriceRange = 0
             DiffPriceCalculate = 0
             FinalCalculate = 0
         End Try
@@ -255,7 +255,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         Dim GradeHave As Integer = 0
         Dim CounterCombo As Integer = 0
         Dim GetQty As Integer = 0
-        Dim endingAJA As Integer = 0
+        Dim discountedQuote As Integer = 0
         Dim Condition As Boolean = False
 
         Try
@@ -264,12 +264,12 @@ Partial Public NotInheritable Class User_AlbumRelease
 
             If SetSelectionListBox02.SelectedIndex <> -1 Then
                 For CounterCombo = 0 To 10
-                    If SetSelectionListBox02.SelectedItem Is ListOfGradeText_Penerbit(CounterCombo) Then
+                    If SetSelectionListBox02.SelectedItem Is ListOfPublisherGradeText(CounterCombo) Then
                         ' The offered amount must lie between 2 and 70 and reach the item's
                         ' minimum price. The reset value of 1 always fails here, so an item cannot
                         ' be assigned until the amount is set again.
                         If (_pendingLevel > 1) And (_pendingLevel <= 70) Then
-                            If _pendingLevel >= ListOfGradeMinPrice_Penerbit(CounterCombo) Then
+                            If _pendingLevel >= ListOfPublisherGradeMinPrice(CounterCombo) Then
                                 ' Each grade band lowers the required amount by a share of the
                                 ' quote: 0, 2, 5, 8, 15 or 20 percent. With a quote of 60 and
                                 ' GradeHave 65, 60 - 4.8 = 55.2 is stored as 55, so an offer of 55
@@ -283,40 +283,40 @@ Partial Public NotInheritable Class User_AlbumRelease
                                     End If
 
                                 ElseIf (GradeHave >= 26) And (GradeHave <= 40) Then
-                                    endingAJA = _playlistIndex - ((_playlistIndex * 2) / 100)
-                                    If _pendingLevel >= endingAJA Then
+                                    discountedQuote = _playlistIndex - ((_playlistIndex * 2) / 100)
+                                    If _pendingLevel >= discountedQuote Then
                                         Condition = True
                                     Else
                                         Condition = False
                                     End If
 
                                 ElseIf (GradeHave >= 41) And (GradeHave <= 60) Then
-                                    endingAJA = _playlistIndex - ((_playlistIndex * 5) / 100)
-                                    If _pendingLevel >= endingAJA Then
+                                    discountedQuote = _playlistIndex - ((_playlistIndex * 5) / 100)
+                                    If _pendingLevel >= discountedQuote Then
                                         Condition = True
                                     Else
                                         Condition = False
                                     End If
 
                                 ElseIf (GradeHave >= 61) And (GradeHave <= 70) Then
-                                    endingAJA = _playlistIndex - ((_playlistIndex * 8) / 100)
-                                    If _pendingLevel >= endingAJA Then
+                                    discountedQuote = _playlistIndex - ((_playlistIndex * 8) / 100)
+                                    If _pendingLevel >= discountedQuote Then
                                         Condition = True
                                     Else
                                         Condition = False
                                     End If
 
                                 ElseIf (GradeHave >= 71) And (GradeHave <= 90) Then
-                                    endingAJA = _playlistIndex - ((_playlistIndex * 15) / 100)
-                                    If _pendingLevel >= endingAJA Then
+                                    discountedQuote = _playlistIndex - ((_playlistIndex * 15) / 100)
+                                    If _pendingLevel >= discountedQuote Then
                                         Condition = True
                                     Else
                                         Condition = False
                                     End If
 
                                 ElseIf (GradeHave >= 91) Then
-                                    endingAJA = _playlistIndex - ((_playlistIndex * 20) / 100)
-                                    If _pendingLevel >= endingAJA Then
+                                    discountedQuote = _playlistIndex - ((_playlistIndex * 20) / 100)
+                                    If _pendingLevel >= discountedQuote Then
                                         Condition = True
                                     Else
                                         Condition = False
@@ -331,7 +331,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                             SetCaptionLabel07.Content = "Berhasil"
                             ' The new entry is taken from the price table, not from SelectedItem,
                             ' so it does not depend on the selection that the next line removes.
-                            SetSelectionListBox01.Items.Add(ListOfGradeText_Penerbit(CounterCombo))
+                            SetSelectionListBox01.Items.Add(ListOfPublisherGradeText(CounterCombo))
                             SetSelectionListBox02.Items.Remove(SetSelectionListBox02.SelectedItem)
                             _assignedTotal = Convert.ToInt32(_assignedTotal + Math.Ceiling(_pendingLevel))
 
@@ -340,7 +340,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                             ' moved and counted, but no name or amount is recorded.
                             For GetQty = 0 To 10
                                 If _assignedNames(GetQty) = String.Empty Then
-                                    _assignedNames(GetQty) = ListOfGradeText_Penerbit(CounterCombo)
+                                    _assignedNames(GetQty) = ListOfPublisherGradeText(CounterCombo)
                                     _assignedAmounts(GetQty) = Convert.ToInt32(Math.Ceiling(_pendingLevel))
                                     Exit For
                                 End If
@@ -366,7 +366,7 @@ Partial Public NotInheritable Class User_AlbumRelease
             GetQty = 0
             GradeHave = 0
             Condition = False
-            endingAJA = 0
+            discountedQuote = 0
         End Try
     End Sub
 
