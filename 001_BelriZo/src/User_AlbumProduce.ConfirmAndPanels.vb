@@ -304,7 +304,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringResources.GetString(1203339487), True)
 
         Dim r As Integer = 0
-        Dim boll As Boolean = True
+        Dim noneFlagged As Boolean = True
 
         Try
 
@@ -317,12 +317,12 @@ Partial Public NotInheritable Class User_AlbumProduce
                 End If
             Next
 
-            ' Opens the question panels for the first flagged slot only. boll stays True when no
+            ' Opens the question panels for the first flagged slot only. noneFlagged stays True when no
             ' slot is flagged, which leads to the confirmation summary.
             For r = 0 To Me._itemCount - 1
                 If Not _itemNames(r) = String.Empty And Flags(r) = True Then
                     _currentIndex = r
-                    boll = False
+                    noneFlagged = False
                     Me.GetLabel38.Content = _itemNames(r)
                     Me.GetLabel36.Content = [Step]
                     SetC1stCanvas.Visibility = Visibility.Collapsed
@@ -343,7 +343,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 
             Next
 
-            If boll = True Then
+            If noneFlagged = True Then
                 ' This writes the Integer field declared above, not the mouse cursor; the same
                 ' number is shown in ConfirmTimeLabel.
                 Me.Cursor = 7

@@ -465,10 +465,10 @@ Partial Public NotInheritable Class User_AlbumProduce
 		Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Dim nj As Integer = 0
-		Dim sor As String()
+		Dim movedNames As String()
 		Dim bDup As Boolean
 		' Records names moved in this call only; 21 entries cover the 16-track cap.
-		sor = New String(20) {}
+		movedNames = New String(20) {}
 
 		bDup = False
 
@@ -483,8 +483,8 @@ Partial Public NotInheritable Class User_AlbumProduce
 					For nk = 0 To 20
 						' New String array elements are Nothing, and VB's = treats Nothing as
 						' equal to String.Empty, so unused entries match here.
-						If sor(nk) = String.Empty Then
-							sor(nk) = CStr(ItemListBox1.Items.Item(nj))
+						If movedNames(nk) = String.Empty Then
+							movedNames(nk) = CStr(ItemListBox1.Items.Item(nj))
 							Exit For
 						End If
 					Next
@@ -503,7 +503,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 				If PendingNames(i) <> String.Empty Then
 					bDup = False
 					For j = 0 To 20
-						If sor(j) = PendingNames(i) Then
+						If movedNames(j) = PendingNames(i) Then
 							bDup = True
 							Exit For
 						End If
@@ -520,7 +520,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 			ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
 		Finally
 			nj = 0
-			sor = Nothing
+			movedNames = Nothing
 			bDup = False
 		End Try
 	End Sub

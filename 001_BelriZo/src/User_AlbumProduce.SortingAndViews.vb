@@ -126,7 +126,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             Dim I As Integer
-            Dim But_Pos As Integer
+            Dim ItemPos As Integer
             Dim Sort_Array As New List(Of String)
 
             'PROGRESS BAR UPDATE
@@ -136,9 +136,9 @@ Partial Public NotInheritable Class User_AlbumProduce
             SAVE_MEMBER_PROGRESS.Value = 0
             SAVE_MEMBER_PROGRESS_LABEL.Content = StringDecoder.GetString(1203303276)
             UploadSizeLabel.Content = String.Empty
-            For But_Pos = 0 To AutoSaveStackPanelAlbum.Items.Count - 1
+            For ItemPos = 0 To AutoSaveStackPanelAlbum.Items.Count - 1
                 For I = 0 To RecordStore.TotalAlbums
-                    If (RecordStore.AlbumNames(I) <> String.Empty) And (AutoSaveStackPanelAlbum.Items.Item(But_Pos).ToString = RecordStore.AlbumNames(I) + StringDecoder.GetString(1203339491) + RecordStore.AlbumIncharge(I)) Then
+                    If (RecordStore.AlbumNames(I) <> String.Empty) And (AutoSaveStackPanelAlbum.Items.Item(ItemPos).ToString = RecordStore.AlbumNames(I) + StringDecoder.GetString(1203339491) + RecordStore.AlbumIncharge(I)) Then
 
                         Sort_Array.Add(RecordStore.AlbumNames(I) + StringDecoder.GetString(1203339491) + RecordStore.AlbumIncharge(I))
                         Exit For
@@ -162,7 +162,7 @@ Partial Public NotInheritable Class User_AlbumProduce
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
             Dim I As Integer
-            Dim MemberSorting(3000) As String, But_Pos As Integer
+            Dim MemberSorting(3000) As String, ItemPos As Integer
             Dim Sort_Array As New List(Of String)
             Dim K As Integer
 
@@ -173,9 +173,9 @@ Partial Public NotInheritable Class User_AlbumProduce
             SAVE_MEMBER_PROGRESS.Value = 0
             SAVE_MEMBER_PROGRESS_LABEL.Content = StringDecoder.GetString(1203303276)
             UploadSizeLabel.Content = String.Empty
-            For But_Pos = 0 To AutoSaveStackPanelAlbum.Items.Count - 1
+            For ItemPos = 0 To AutoSaveStackPanelAlbum.Items.Count - 1
                 For I = 0 To RecordStore.TotalAlbums
-                    If (RecordStore.AlbumNames(I) <> String.Empty) And (AutoSaveStackPanelAlbum.Items.Item(But_Pos).ToString = RecordStore.AlbumNames(I) + StringDecoder.GetString(1203339491) + RecordStore.AlbumIncharge(I)) Then
+                    If (RecordStore.AlbumNames(I) <> String.Empty) And (AutoSaveStackPanelAlbum.Items.Item(ItemPos).ToString = RecordStore.AlbumNames(I) + StringDecoder.GetString(1203339491) + RecordStore.AlbumIncharge(I)) Then
                         K = 0
                         Do
                             If MemberSorting(K) = String.Empty Then
