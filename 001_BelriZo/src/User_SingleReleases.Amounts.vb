@@ -350,10 +350,10 @@ Partial Public NotInheritable Class User_SingleReleases
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringResources.GetString(1203339487), True)
 
 
-        Dim pfad As String
+        Dim startFolder As String
         Dim dialog = New OpenFileDialog()
 
-        pfad = AppDomain.CurrentDomain.BaseDirectory & StringResources.GetString(1203241119)
+        startFolder = AppDomain.CurrentDomain.BaseDirectory & StringResources.GetString(1203241119)
 
         dialog.Title = "Protokolldatei auswählen"
         ' One filter entry covers both .prot and .pdf files.

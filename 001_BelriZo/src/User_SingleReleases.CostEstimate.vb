@@ -19,10 +19,10 @@ Partial Public NotInheritable Class User_SingleReleases
 
         Dim xout As Integer = 0
         Dim yout As Integer = 0
-        Dim general As Long = 0
-        Dim restructured As Long = 0
-        Dim reconstructed As Long = 0
-        Dim agile As Long = 0
+        Dim firstCost As Long = 0
+        Dim secondCost As Long = 0
+        Dim thirdCost As Long = 0
+        Dim fourthCost As Long = 0
 
         Dim fn As Integer = 0
         Dim sc As Integer = 0
@@ -31,7 +31,7 @@ Partial Public NotInheritable Class User_SingleReleases
         Dim it As Integer = 0
         Dim sr As Integer = 0
         Dim iv As Integer = 0
-        Dim distinct As Integer = 0
+        Dim cutPercent As Integer = 0
 
         Dim fn1 As String = Nothing
         Dim sc1 As String = Nothing
@@ -73,94 +73,94 @@ Partial Public NotInheritable Class User_SingleReleases
                 ' matches no Case and leaves that cost at 0.
                 Select Case fn
                     Case 0 To 10
-                        general = general + 50000
+                        firstCost = firstCost + 50000
                     Case 11 To 20
-                        general = general + 80000
+                        firstCost = firstCost + 80000
                     Case 21 To 30
-                        general = general + 120000
+                        firstCost = firstCost + 120000
                     Case 31 To 40
-                        general = general + 170000
+                        firstCost = firstCost + 170000
                     Case 41 To 50
-                        general = general + 300000
+                        firstCost = firstCost + 300000
                     Case 51 To 60
-                        general = general + 380000
+                        firstCost = firstCost + 380000
                     Case 61 To 70
-                        general = general + 500000
+                        firstCost = firstCost + 500000
                     Case 71 To 80
-                        general = general + 700000
+                        firstCost = firstCost + 700000
                     Case 81 To 90
-                        general = general + 900000
+                        firstCost = firstCost + 900000
                     Case 91 To 1000
-                        general = general + 1700000
+                        firstCost = firstCost + 1700000
                 End Select
 
                 Select Case sc
                     Case 0 To 10
-                        restructured = restructured + 40000
+                        secondCost = secondCost + 40000
                     Case 11 To 20
-                        restructured = restructured + 75000
+                        secondCost = secondCost + 75000
                     Case 21 To 30
-                        restructured = restructured + 120000
+                        secondCost = secondCost + 120000
                     Case 31 To 40
-                        restructured = restructured + 150000
+                        secondCost = secondCost + 150000
                     Case 41 To 50
-                        restructured = restructured + 200000
+                        secondCost = secondCost + 200000
                     Case 51 To 60
-                        restructured = restructured + 270000
+                        secondCost = secondCost + 270000
                     Case 61 To 70
-                        restructured = restructured + 320000
+                        secondCost = secondCost + 320000
                     Case 71 To 80
-                        restructured = restructured + 400000
+                        secondCost = secondCost + 400000
                     Case 81 To 90
-                        restructured = restructured + 600000
+                        secondCost = secondCost + 600000
                     Case 91 To 1000
-                        restructured = restructured + 800000
+                        secondCost = secondCost + 800000
                 End Select
 
                 Select Case bs
                     Case 0 To 10
-                        reconstructed = reconstructed + 45000
+                        thirdCost = thirdCost + 45000
                     Case 11 To 20
-                        reconstructed = reconstructed + 80000
+                        thirdCost = thirdCost + 80000
                     Case 21 To 30
-                        reconstructed = reconstructed + 120000
+                        thirdCost = thirdCost + 120000
                     Case 31 To 40
-                        reconstructed = reconstructed + 150000
+                        thirdCost = thirdCost + 150000
                     Case 41 To 50
-                        reconstructed = reconstructed + 210000
+                        thirdCost = thirdCost + 210000
                     Case 51 To 60
-                        reconstructed = reconstructed + 250000
+                        thirdCost = thirdCost + 250000
                     Case 61 To 70
-                        reconstructed = reconstructed + 300000
+                        thirdCost = thirdCost + 300000
                     Case 71 To 80
-                        reconstructed = reconstructed + 450000
+                        thirdCost = thirdCost + 450000
                     Case 81 To 90
-                        reconstructed = reconstructed + 600000
+                        thirdCost = thirdCost + 600000
                     Case 91 To 1000
-                        reconstructed = reconstructed + 800000
+                        thirdCost = thirdCost + 800000
                 End Select
 
                 Select Case pi
                     Case 0 To 10
-                        agile = agile + 35000
+                        fourthCost = fourthCost + 35000
                     Case 11 To 20
-                        agile = agile + 55000
+                        fourthCost = fourthCost + 55000
                     Case 21 To 30
-                        agile = agile + 80000
+                        fourthCost = fourthCost + 80000
                     Case 31 To 40
-                        agile = agile + 100000
+                        fourthCost = fourthCost + 100000
                     Case 41 To 50
-                        agile = agile + 150000
+                        fourthCost = fourthCost + 150000
                     Case 51 To 60
-                        agile = agile + 250000
+                        fourthCost = fourthCost + 250000
                     Case 61 To 70
-                        agile = agile + 300000
+                        fourthCost = fourthCost + 300000
                     Case 71 To 80
-                        agile = agile + 380000
+                        fourthCost = fourthCost + 380000
                     Case 81 To 90
-                        agile = agile + 600000
+                        fourthCost = fourthCost + 600000
                     Case 91 To 1000
-                        agile = agile + 700000
+                        fourthCost = fourthCost + 700000
                 End Select
 
                 ' The / operator on two Integers gives a Double, so averages like 10.5 are
@@ -169,92 +169,92 @@ Partial Public NotInheritable Class User_SingleReleases
                 ' or in the two blocks below, so the cut stays 0.
                 Select Case Math.Floor(it / t)
                     Case 0 To 10
-                        distinct = 22
+                        cutPercent = 22
                     Case 11 To 20
-                        distinct = 19
+                        cutPercent = 19
                     Case 21 To 30
-                        distinct = 16
+                        cutPercent = 16
                     Case 31 To 40
-                        distinct = 12
+                        cutPercent = 12
                     Case 41 To 50
-                        distinct = 8
+                        cutPercent = 8
                     Case 51 To 60
-                        distinct = 5
+                        cutPercent = 5
                     Case 61 To 70
-                        distinct = 4
+                        cutPercent = 4
                     Case 71 To 80
-                        distinct = 2
+                        cutPercent = 2
                     Case 81 To 90
-                        distinct = 0
+                        cutPercent = 0
                     Case 91 To 1000
-                        distinct = 0
+                        cutPercent = 0
                 End Select
 
                 ' This adds to the percentage started above. The cut is largest when all three
                 ' averages are 10 or lower: 22 + 25 + 10 = 57 percent.
                 Select Case Math.Floor(sr / t)
                     Case 0 To 10
-                        distinct = distinct + 25
+                        cutPercent = cutPercent + 25
                     Case 11 To 20
-                        distinct = distinct + 22
+                        cutPercent = cutPercent + 22
                     Case 21 To 30
-                        distinct = distinct + 20
+                        cutPercent = cutPercent + 20
                     Case 31 To 40
-                        distinct = distinct + 16
+                        cutPercent = cutPercent + 16
                     Case 41 To 50
-                        distinct = distinct + 12
+                        cutPercent = cutPercent + 12
                     Case 51 To 60
-                        distinct = distinct + 9
+                        cutPercent = cutPercent + 9
                     Case 61 To 70
-                        distinct = distinct + 5
+                        cutPercent = cutPercent + 5
                     Case 71 To 80
-                        distinct = distinct + 2
+                        cutPercent = cutPercent + 2
                     Case 81 To 90
-                        distinct = distinct + 0
+                        cutPercent = cutPercent + 0
                     Case 91 To 1000
-                        distinct = distinct + 0
+                        cutPercent = cutPercent + 0
                 End Select
 
                 Select Case Math.Floor(iv / t)
                     Case 0 To 10
-                        distinct = distinct + 10
+                        cutPercent = cutPercent + 10
                     Case 11 To 20
-                        distinct = distinct + 8
+                        cutPercent = cutPercent + 8
                     Case 21 To 30
-                        distinct = distinct + 7
+                        cutPercent = cutPercent + 7
                     Case 31 To 40
-                        distinct = distinct + 5
+                        cutPercent = cutPercent + 5
                     Case 41 To 50
-                        distinct = distinct + 3
+                        cutPercent = cutPercent + 3
                     Case 51 To 60
-                        distinct = distinct + 2
+                        cutPercent = cutPercent + 2
                     Case 61 To 70
-                        distinct = distinct + 1
+                        cutPercent = cutPercent + 1
                     Case 71 To 80
-                        distinct = distinct + 0
+                        cutPercent = cutPercent + 0
                     Case 81 To 90
-                        distinct = distinct + 0
+                        cutPercent = cutPercent + 0
                     Case 91 To 1000
-                        distinct = distinct + 0
+                        cutPercent = cutPercent + 0
                 End Select
 
                 ' The same percentage cuts all four costs. For example, a stat of 45 gives 300000;
-                ' with distinct at 30 the cut is 90000, leaving 210000. CLng rounds halves to the
+                ' with cutPercent at 30 the cut is 90000, leaving 210000. CLng rounds halves to the
                 ' nearest even number, so odd half-amounts may round either way.
-                general = general - CLng(general * distinct / 100)
-                restructured = restructured - CLng(restructured * distinct / 100)
-                reconstructed = reconstructed - CLng(reconstructed * distinct / 100)
-                agile = agile - CLng(agile * distinct / 100)
+                firstCost = firstCost - CLng(firstCost * cutPercent / 100)
+                secondCost = secondCost - CLng(secondCost * cutPercent / 100)
+                thirdCost = thirdCost - CLng(thirdCost * cutPercent / 100)
+                fourthCost = fourthCost - CLng(fourthCost * cutPercent / 100)
 
                 ' Each box gets the same amount twice, as display text and as its numeric Value.
-                RawStakeOneUpDown.Text = CStr(general)
-                RawStakeOneUpDown.Value = general
-                RawStakeTwoUpDown.Text = CStr(restructured)
-                RawStakeTwoUpDown.Value = restructured
-                RawStakeThreeUpDown.Text = CStr(reconstructed)
-                RawStakeThreeUpDown.Value = reconstructed
-                RawStakeFourUpDown.Text = CStr(agile)
-                RawStakeFourUpDown.Value = agile
+                RawStakeOneUpDown.Text = CStr(firstCost)
+                RawStakeOneUpDown.Value = firstCost
+                RawStakeTwoUpDown.Text = CStr(secondCost)
+                RawStakeTwoUpDown.Value = secondCost
+                RawStakeThreeUpDown.Text = CStr(thirdCost)
+                RawStakeThreeUpDown.Value = thirdCost
+                RawStakeFourUpDown.Text = CStr(fourthCost)
+                RawStakeFourUpDown.Value = fourthCost
             End If
         Catch ex As Exception
             ' The log line holds the short message first, then the full exception text with its
@@ -264,10 +264,10 @@ Partial Public NotInheritable Class User_SingleReleases
         Finally
             xout = 0
             yout = 0
-            general = 0
-            restructured = 0
-            reconstructed = 0
-            agile = 0
+            firstCost = 0
+            secondCost = 0
+            thirdCost = 0
+            fourthCost = 0
 
             fn = 0
             sc = 0
@@ -276,7 +276,7 @@ Partial Public NotInheritable Class User_SingleReleases
             it = 0
             sr = 0
             iv = 0
-            distinct = 0
+            cutPercent = 0
         End Try
 
     End Sub

@@ -408,7 +408,7 @@ Partial Public NotInheritable Class User_SingleReleases
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Starts True, so any path below that does not assign it counts as passing.
-        Dim Verific As Boolean = True
+        Dim isValid As Boolean = True
         Try
             ' AndAlso matters here: with SelectedIndex at -1, SelectedItem is Nothing, and the
             ' short-circuit keeps ToString from being called on it.
@@ -416,22 +416,22 @@ Partial Public NotInheritable Class User_SingleReleases
                 If DurationCheckBox.IsChecked = True Then
                     If (CoverImage14.SelectedIndex <> -1) And (ItemList1.SelectedIndex <> -1) Then
                         ' Only reached when both indices are set. If either item's text is empty,
-                        ' Verific keeps its initial True, so empty text here does not block
+                        ' isValid keeps its initial True, so empty text here does not block
                         ' confirmation.
                         If (CoverImage14.SelectedItem.ToString <> String.Empty) And (ItemList1.SelectedItem.ToString <> String.Empty) Then
-                            Verific = True
+                            isValid = True
                         End If
                     Else
-                        Verific = False
+                        isValid = False
                     End If
                 Else
                     ' With ItemList1 unchecked, the plan selection alone decides the outcome.
-                    Verific = True
+                    isValid = True
                 End If
             Else
-                Verific = False
+                isValid = False
             End If
-            If Verific Then
+            If isValid Then
                 ' Note is cleared only when the plan text is empty. Otherwise it keeps whatever
                 ' value it already had.
                 If CoverImage14.Text = String.Empty Then : Note = Nothing : End If
@@ -455,7 +455,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ' hidden. Nothing is restored.
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)
         Finally
-            Verific = False
+            isValid = False
         End Try
     End Sub
 #End Region

@@ -9,7 +9,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
     ''' <summary>
     ''' Handles the calculate click. It maps four stats of the current record to percentages, cuts
-    ''' them by the level in he, applies them to quarters of a 250,000 budget and shows the fee and
+    ''' them by the level in playerLevel, applies them to quarters of a 250,000 budget and shows the fee and
     ''' the grand total. Only modes 1 and 2 of DataFileImporter.IntValueThree do anything; any other
     ''' value leaves both displays as they were.
     ''' </summary>
@@ -24,7 +24,7 @@ Partial Public NotInheritable Class User_SingleReleases
         Dim kv As Integer
         ' Read once before the mode branch and shared by both modes. The cut it selects is applied
         ' to all four percentages alike.
-        Dim he As Integer = BatchProcessor.GetStatValue(0, StringDecoder.GetString(1203324663))
+        Dim playerLevel As Integer = BatchProcessor.GetStatValue(0, StringDecoder.GetString(1203324663))
         Dim q(3) As Long
         Dim uu As Long = 0
         kv = 0
@@ -108,51 +108,51 @@ Partial Public NotInheritable Class User_SingleReleases
 
 
                 ' Each branch removes a fixed share of every percentage and rounds up, so any
-                ' nonzero entry stays at least 1. For example, he = 5 with per = 5 gives 5 - 4.75
-                ' = 0.25, which rounds up to 1; with per = 100 it gives 5. he = 85 with per = 85
-                ' gives 85 - 8.5 = 76.5, which rounds up to 77. An he of 91 or more keeps the
+                ' nonzero entry stays at least 1. For example, playerLevel = 5 with per = 5 gives 5 - 4.75
+                ' = 0.25, which rounds up to 1; with per = 100 it gives 5. playerLevel = 85 with per = 85
+                ' gives 85 - 8.5 = 76.5, which rounds up to 77. An playerLevel of 91 or more keeps the
                 ' percentages unchanged.
-                If he >= 0 And he <= 20 Then
+                If playerLevel >= 0 And playerLevel <= 20 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 95) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 95) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 95) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 95) / 100))
-                ElseIf he >= 21 And he <= 30 Then
+                ElseIf playerLevel >= 21 And playerLevel <= 30 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 90) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 90) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 90) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 90) / 100))
-                ElseIf he >= 31 And he <= 40 Then
+                ElseIf playerLevel >= 31 And playerLevel <= 40 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 75) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 75) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 75) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 75) / 100))
-                ElseIf he >= 41 And he <= 50 Then
+                ElseIf playerLevel >= 41 And playerLevel <= 50 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 65) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 65) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 65) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 65) / 100))
-                ElseIf he >= 51 And he <= 60 Then
+                ElseIf playerLevel >= 51 And playerLevel <= 60 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 55) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 55) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 55) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 55) / 100))
-                ElseIf he >= 61 And he <= 70 Then
+                ElseIf playerLevel >= 61 And playerLevel <= 70 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 40) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 40) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 40) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 40) / 100))
-                ElseIf he >= 71 And he <= 80 Then
+                ElseIf playerLevel >= 71 And playerLevel <= 80 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 25) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 25) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 25) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 25) / 100))
-                ElseIf he >= 81 And he <= 90 Then
+                ElseIf playerLevel >= 81 And playerLevel <= 90 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 10) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 10) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 10) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 10) / 100))
-                ElseIf he >= 91 Then
+                ElseIf playerLevel >= 91 Then
 
                 End If
 
@@ -257,47 +257,47 @@ Partial Public NotInheritable Class User_SingleReleases
 
 
                 ' Same cut table as in mode 1, with the same rounding up.
-                If he >= 0 And he <= 20 Then
+                If playerLevel >= 0 And playerLevel <= 20 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 95) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 95) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 95) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 95) / 100))
-                ElseIf he >= 21 And he <= 30 Then
+                ElseIf playerLevel >= 21 And playerLevel <= 30 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 90) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 90) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 90) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 90) / 100))
-                ElseIf he >= 31 And he <= 40 Then
+                ElseIf playerLevel >= 31 And playerLevel <= 40 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 75) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 75) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 75) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 75) / 100))
-                ElseIf he >= 41 And he <= 50 Then
+                ElseIf playerLevel >= 41 And playerLevel <= 50 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 65) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 65) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 65) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 65) / 100))
-                ElseIf he >= 51 And he <= 60 Then
+                ElseIf playerLevel >= 51 And playerLevel <= 60 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 55) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 55) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 55) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 55) / 100))
-                ElseIf he >= 61 And he <= 70 Then
+                ElseIf playerLevel >= 61 And playerLevel <= 70 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 40) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 40) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 40) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 40) / 100))
-                ElseIf he >= 71 And he <= 80 Then
+                ElseIf playerLevel >= 71 And playerLevel <= 80 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 25) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 25) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 25) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 25) / 100))
-                ElseIf he >= 81 And he <= 90 Then
+                ElseIf playerLevel >= 81 And playerLevel <= 90 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 10) / 100))
                     per(1) = Math.Ceiling(per(1) - ((per(1) * 10) / 100))
                     per(2) = Math.Ceiling(per(2) - ((per(2) * 10) / 100))
                     per(3) = Math.Ceiling(per(3) - ((per(3) * 10) / 100))
-                ElseIf he >= 91 Then
+                ElseIf playerLevel >= 91 Then
 
                 End If
 
@@ -332,7 +332,7 @@ Partial Public NotInheritable Class User_SingleReleases
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
 
-            he = Nothing
+            playerLevel = Nothing
             uu = Nothing
             add = Nothing
             kv = Nothing

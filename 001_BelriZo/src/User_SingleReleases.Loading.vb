@@ -99,15 +99,15 @@ Partial Public NotInheritable Class User_SingleReleases
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim storecurrent As String
-        Dim storedone As Boolean
+        Dim ownerName As String
+        Dim releaseFound As Boolean
         Dim i As Integer
         Dim g As Integer = 0
         i = 0
         Dim array_sort(10) As String
         Dim computertime(10) As DateTime
-        storecurrent = String.Empty
-        Dim datatextagendaraw As String()
+        ownerName = String.Empty
+        Dim recordFields As String()
 
         Try
 
@@ -118,15 +118,15 @@ Partial Public NotInheritable Class User_SingleReleases
             LabelAgenda3.Content = StringDecoder.GetString(1203257638)
             LabelAgenda4.Content = StringDecoder.GetString(1203257638)
 
-            ' With any value other than 1 or 2, storecurrent stays empty. Then only releases whose
+            ' With any value other than 1 or 2, ownerName stays empty. Then only releases whose
             ' owner field is empty will match.
             If (DataFileImporter.IntValueThree = 1) Then
 
-                storecurrent = RecordStore.PersonFirstNames(DataFileImporter.IntValueTwo) + StringDecoder.GetString(1203339491) + RecordStore.PersonLastNames(DataFileImporter.IntValueTwo)
+                ownerName = RecordStore.PersonFirstNames(DataFileImporter.IntValueTwo) + StringDecoder.GetString(1203339491) + RecordStore.PersonLastNames(DataFileImporter.IntValueTwo)
 
             ElseIf (DataFileImporter.IntValueThree = 2) Then
 
-                storecurrent = RecordStore.GroupNames(DataFileImporter.IntValueTwo)
+                ownerName = RecordStore.GroupNames(DataFileImporter.IntValueTwo)
 
             End If
 
@@ -134,10 +134,10 @@ Partial Public NotInheritable Class User_SingleReleases
 
                 If (RecordStore.ReleaseRecords(i) <> String.Empty) Then
 
-                    datatextagendaraw = Nothing
-                    datatextagendaraw = RecordStore.ReleaseRecords(i).Split("#"c)
+                    recordFields = Nothing
+                    recordFields = RecordStore.ReleaseRecords(i).Split("#"c)
 
-                    If (datatextagendaraw(12) = storecurrent) Then
+                    If (recordFields(12) = ownerName) Then
 
                         For g = 0 To 10 Step 1
 
@@ -147,11 +147,11 @@ Partial Public NotInheritable Class User_SingleReleases
                                 ' later matching release replaces the oldest one if it is
                                 ' newer. Unset slots are Nothing, which compares equal to
                                 ' String.Empty in Visual Basic, so they count as free.
-                                array_sort(g) = (datatextagendaraw(2) + StringDecoder.GetString(1203355583) + datatextagendaraw(134) + StringDecoder.GetString(1203355583) + datatextagendaraw(132) + StringDecoder.GetString(1203355583) + datatextagendaraw(136) + StringDecoder.GetString(1203355583) + datatextagendaraw(138))
+                                array_sort(g) = (recordFields(2) + StringDecoder.GetString(1203355583) + recordFields(134) + StringDecoder.GetString(1203355583) + recordFields(132) + StringDecoder.GetString(1203355583) + recordFields(136) + StringDecoder.GetString(1203355583) + recordFields(138))
                                 ' this time we're taking the date from the start here
-                                computertime(g) = CDate(datatextagendaraw(110))
+                                computertime(g) = CDate(recordFields(110))
 
-                                storedone = True
+                                releaseFound = True
 
                                 Exit For
 
@@ -169,9 +169,9 @@ Partial Public NotInheritable Class User_SingleReleases
                                 End If
                             Next
 
-                            If (CDate(datatextagendaraw(110)) > computertime(oldest)) Then
-                                array_sort(oldest) = (datatextagendaraw(2) + StringDecoder.GetString(1203355583) + datatextagendaraw(134) + StringDecoder.GetString(1203355583) + datatextagendaraw(132) + StringDecoder.GetString(1203355583) + datatextagendaraw(136) + StringDecoder.GetString(1203355583) + datatextagendaraw(138))
-                                computertime(oldest) = CDate(datatextagendaraw(110))
+                            If (CDate(recordFields(110)) > computertime(oldest)) Then
+                                array_sort(oldest) = (recordFields(2) + StringDecoder.GetString(1203355583) + recordFields(134) + StringDecoder.GetString(1203355583) + recordFields(132) + StringDecoder.GetString(1203355583) + recordFields(136) + StringDecoder.GetString(1203355583) + recordFields(138))
+                                computertime(oldest) = CDate(recordFields(110))
                             End If
 
                         End If
@@ -182,7 +182,7 @@ Partial Public NotInheritable Class User_SingleReleases
 
             Next
 
-            If (storedone) Then
+            If (releaseFound) Then
                 'load sort
                 Dim Sorted As New LegacyRecordTables.ReverseCaseInsensitiveComparer
                 ' Both arrays are sorted together by date so each joined entry stays paired with
@@ -194,14 +194,14 @@ Partial Public NotInheritable Class User_SingleReleases
                 ' still unfilled.
                 If (computertime(0) <> Nothing) Then
 
-                    datatextagendaraw = Nothing
+                    recordFields = Nothing
                     ' Indices 2, 4, 6 and 8 depend on the separator used when the entry was
                     ' joined. Change one and you must change the other.
-                    datatextagendaraw = array_sort(0).Split("^"c)
-                    LabelAgenda1.Content = ScoreHelpers.FormatPlainNumber(CLng(datatextagendaraw(2)))
-                    LabelAgenda2.Content = ScoreHelpers.FormatPlainNumber(CLng(datatextagendaraw(4)))
-                    LabelAgenda3.Content = ScoreHelpers.FormatPlainNumber(CLng(datatextagendaraw(6)))
-                    LabelAgenda4.Content = ScoreHelpers.FormatPlainNumber(CLng(datatextagendaraw(8)))
+                    recordFields = array_sort(0).Split("^"c)
+                    LabelAgenda1.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(2)))
+                    LabelAgenda2.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(4)))
+                    LabelAgenda3.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(6)))
+                    LabelAgenda4.Content = ScoreHelpers.FormatPlainNumber(CLng(recordFields(8)))
 
                 End If
 
@@ -215,11 +215,11 @@ Partial Public NotInheritable Class User_SingleReleases
 
             g = 0
             i = 0
-            storedone = False
+            releaseFound = False
             array_sort = Nothing
             computertime = Nothing
-            datatextagendaraw = Nothing
-            storecurrent = Nothing
+            recordFields = Nothing
+            ownerName = Nothing
 
         End Try
 
