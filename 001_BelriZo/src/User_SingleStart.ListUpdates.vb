@@ -216,12 +216,12 @@ Partial Public NotInheritable Class User_SingleStart
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim tld As Long
+        Dim availableMoney As Long
         Dim t1 As Integer = 0
         Dim t2 As Integer = 0
 
         'Sort Data
-        Dim aw1 As LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim reverseComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim IntBase() As Integer
         Dim StrBase() As String
         Dim SelectedNumber As Integer
@@ -234,18 +234,18 @@ Partial Public NotInheritable Class User_SingleStart
         Dim DataInNumberAll As Integer = 0
 
         SelectedNumber = 0
-        tld = 0
+        availableMoney = 0
 
         ReDim IntBase(3)
         ReDim StrBase(3)
-        aw1 = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
+        reverseComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
         Try
 
-            ' If IntValueThree is neither 1 nor 2, tld stays 0 and IntBase stays all zeros. Then
+            ' If IntValueThree is neither 1 nor 2, availableMoney stays 0 and IntBase stays all zeros. Then
             ' only studios priced at 0 or less can be offered.
             If DataFileImporter.IntValueThree = 1 Then
-                tld = RecordStore.CompanyMoney(DataFileImporter.IntValueTwo)
+                availableMoney = RecordStore.CompanyMoney(DataFileImporter.IntValueTwo)
                 IntBase(0) = RecordStore.CompanyNaLevels(DataFileImporter.IntValueTwo)
                 IntBase(1) = RecordStore.CompanyUkLevels(DataFileImporter.IntValueTwo)
                 IntBase(2) = RecordStore.CompanyEuropeLevels(DataFileImporter.IntValueTwo)
@@ -254,13 +254,13 @@ Partial Public NotInheritable Class User_SingleStart
                 StrBase(1) = StringDecoder.GetString(1203340676)
                 StrBase(2) = StringDecoder.GetString(1203340685)
                 StrBase(3) = StringDecoder.GetString(1203340690)
-                ' Sorts the four levels with aw1 and moves each region name along with its level,
+                ' Sorts the four levels with reverseComparer and moves each region name along with its level,
                 ' so StrBase(i) stays paired with IntBase(i). Only IntBase(0), whichever level the
                 ' comparer puts first, is used below.
-                Array.Sort(IntBase, StrBase, aw1)
+                Array.Sort(IntBase, StrBase, reverseComparer)
 
             ElseIf DataFileImporter.IntValueThree = 2 Then
-                tld = RecordStore.CustomCompanyMoney(DataFileImporter.IntValueTwo)
+                availableMoney = RecordStore.CustomCompanyMoney(DataFileImporter.IntValueTwo)
                 IntBase(0) = RecordStore.CustomNaLevels(DataFileImporter.IntValueTwo)
                 IntBase(1) = RecordStore.CustomUkLevels(DataFileImporter.IntValueTwo)
                 IntBase(2) = RecordStore.CustomEuropeLevels(DataFileImporter.IntValueTwo)
@@ -269,13 +269,13 @@ Partial Public NotInheritable Class User_SingleStart
                 StrBase(1) = StringDecoder.GetString(1203340676)
                 StrBase(2) = StringDecoder.GetString(1203340685)
                 StrBase(3) = StringDecoder.GetString(1203340690)
-                Array.Sort(IntBase, StrBase, aw1)
+                Array.Sort(IntBase, StrBase, reverseComparer)
             End If
 
             For t1 = 0 To 270
                 ' Only studios that are open and whose price fits within the company's money are
                 ' offered.
-                If RecordStore.StudioNames(t1) <> String.Empty And tld >= RecordStore.StudioPrices(t1) And RecordStore.StudioClosed(t1) = False Then
+                If RecordStore.StudioNames(t1) <> String.Empty And availableMoney >= RecordStore.StudioPrices(t1) And RecordStore.StudioClosed(t1) = False Then
                     ' A studio passes if any of its three levels is at least 5 above IntBase(0).
                     ' Example: with IntBase(0) = 40, a level of 45 passes and 44 does not.
                     If RecordStore.StudioFirstLevels(t1) - 5 >= IntBase(0) Or RecordStore.StudioSecondLevels(t1) - 5 >= IntBase(0) Or RecordStore.StudioThirdLevels(t1) - 5 >= IntBase(0) Then
@@ -338,7 +338,7 @@ Partial Public NotInheritable Class User_SingleStart
             DataInValues = Nothing
             DataInNumber = 0
             DataInNumberAll = 0
-            tld = 0
+            availableMoney = 0
             SelectedNumber = 0
         End Try
     End Sub
@@ -350,7 +350,7 @@ Partial Public NotInheritable Class User_SingleStart
         Dim t3 As Integer = 0
 
         'Sort Data
-        Dim aw1 As LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim reverseComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim DataInNumber As Integer
         Dim IntBase() As Integer
         Dim StrBase() As String
@@ -367,7 +367,7 @@ Partial Public NotInheritable Class User_SingleStart
 
         ReDim IntBase(3)
         ReDim StrBase(3)
-        aw1 = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
+        reverseComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
         Try
             ' Labels are blanked first, so an exception further down leaves them empty rather than
@@ -392,7 +392,7 @@ Partial Public NotInheritable Class User_SingleStart
                 StrBase(1) = StringDecoder.GetString(1203340676)
                 StrBase(2) = StringDecoder.GetString(1203340685)
                 StrBase(3) = StringDecoder.GetString(1203340690)
-                Array.Sort(IntBase, StrBase, aw1)
+                Array.Sort(IntBase, StrBase, reverseComparer)
 
             ElseIf DataFileImporter.IntValueThree = 2 Then
                 t1 = RecordStore.CustomCompanyMoney(DataFileImporter.IntValueTwo)
@@ -404,7 +404,7 @@ Partial Public NotInheritable Class User_SingleStart
                 StrBase(1) = StringDecoder.GetString(1203340676)
                 StrBase(2) = StringDecoder.GetString(1203340685)
                 StrBase(3) = StringDecoder.GetString(1203340690)
-                Array.Sort(IntBase, StrBase, aw1)
+                Array.Sort(IntBase, StrBase, reverseComparer)
             End If
 
             For t3 = 0 To 500
@@ -486,10 +486,10 @@ Partial Public NotInheritable Class User_SingleStart
             SearchText = Nothing
             IntBase = Nothing
             StrBase = Nothing
-            aw1 = Nothing
+            reverseComparer = Nothing
             IntBase = Nothing
             StrBase = Nothing
-            aw1 = Nothing
+            reverseComparer = Nothing
         End Try
     End Sub
     Private Sub ListCandidates()
@@ -497,7 +497,7 @@ Partial Public NotInheritable Class User_SingleStart
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Dim LifeSkillLV As Integer
-        Dim WelcomeChar As String
+        Dim companyName As String
         Dim sc1 As Integer
         Dim t3 As Integer = 0
         Dim sc2 As Integer = 0
@@ -505,15 +505,15 @@ Partial Public NotInheritable Class User_SingleStart
         LifeSkillLV = 0
         sc1 = 0
 
-        Dim aw1 As LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim reverseComparer As LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim b1 As LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim LS() As String
         Dim LifeSkill(3) As Integer
         ReDim LS(3)
-        aw1 = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
+        reverseComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
         b1 = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
-        WelcomeChar = String.Empty
+        companyName = String.Empty
 
         Try
             ListBoxSlot12.Items.Clear()
@@ -521,7 +521,7 @@ Partial Public NotInheritable Class User_SingleStart
             ' In mode 1 the player's name is built from the company tables. In mode 2 it comes
             ' from the custom tables without a suffix.
             If DataFileImporter.IntValueThree = 1 Then
-                WelcomeChar = RecordStore.CompanyNames(DataFileImporter.IntValueTwo) & StringDecoder.GetString(1203339491) & RecordStore.CompanySuffixes(DataFileImporter.IntValueTwo)
+                companyName = RecordStore.CompanyNames(DataFileImporter.IntValueTwo) & StringDecoder.GetString(1203339491) & RecordStore.CompanySuffixes(DataFileImporter.IntValueTwo)
                 LifeSkill(0) = RecordStore.CompanyNaLevels(DataFileImporter.IntValueTwo)
                 LifeSkill(1) = RecordStore.CompanyUkLevels(DataFileImporter.IntValueTwo)
                 LifeSkill(2) = RecordStore.CompanyEuropeLevels(DataFileImporter.IntValueTwo)
@@ -530,13 +530,13 @@ Partial Public NotInheritable Class User_SingleStart
                 LS(1) = StringDecoder.GetString(1203340676)
                 LS(2) = StringDecoder.GetString(1203340685)
                 LS(3) = StringDecoder.GetString(1203340690)
-                Array.Sort(LifeSkill, LS, aw1)
+                Array.Sort(LifeSkill, LS, reverseComparer)
                 ' The player's own first sorted level is the reference that each rival is compared
                 ' against.
                 LifeSkillLV = LifeSkill(0)
 
             ElseIf DataFileImporter.IntValueThree = 2 Then
-                WelcomeChar = RecordStore.CustomCompanyNames(DataFileImporter.IntValueTwo)
+                companyName = RecordStore.CustomCompanyNames(DataFileImporter.IntValueTwo)
                 LifeSkill(0) = RecordStore.CustomNaLevels(DataFileImporter.IntValueTwo)
                 LifeSkill(1) = RecordStore.CustomUkLevels(DataFileImporter.IntValueTwo)
                 LifeSkill(2) = RecordStore.CustomEuropeLevels(DataFileImporter.IntValueTwo)
@@ -545,7 +545,7 @@ Partial Public NotInheritable Class User_SingleStart
                 LS(1) = StringDecoder.GetString(1203340676)
                 LS(2) = StringDecoder.GetString(1203340685)
                 LS(3) = StringDecoder.GetString(1203340690)
-                Array.Sort(LifeSkill, LS, aw1)
+                Array.Sort(LifeSkill, LS, reverseComparer)
                 LifeSkillLV = LifeSkill(0)
             End If
 
@@ -565,7 +565,7 @@ Partial Public NotInheritable Class User_SingleStart
                         LS(1) = StringDecoder.GetString(1203340676)
                         LS(2) = StringDecoder.GetString(1203340685)
                         LS(3) = StringDecoder.GetString(1203340690)
-                        ' Uses the same ordering as aw1, so the rival's first level is picked the
+                        ' Uses the same ordering as reverseComparer, so the rival's first level is picked the
                         ' same way as the player's.
                         Array.Sort(LifeSkill, LS, b1)
                         ' A rival is listed if its first sorted level is at least 10 above
@@ -593,7 +593,7 @@ Partial Public NotInheritable Class User_SingleStart
             LifeSkill = Nothing
             LS = Nothing
 
-            aw1 = Nothing
+            reverseComparer = Nothing
             b1 = Nothing
 
         End Try

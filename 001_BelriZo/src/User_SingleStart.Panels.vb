@@ -612,10 +612,10 @@ Partial Public NotInheritable Class User_SingleStart
         Dim td As Integer = Nothing
 
         ' Bounds of 3 give four elements, one per rating.
-        Dim iti(3) As Integer
-        Dim itu(3) As String
+        Dim ratingValues(3) As Integer
+        Dim ratingNames(3) As String
 
-        Dim itw As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim reverseComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
 
         Try
 
@@ -669,36 +669,36 @@ Partial Public NotInheritable Class User_SingleStart
 
                     LabelSlot39.Content = o.uk(td)
 
-                    iti(0) = o.vi(td)
+                    ratingValues(0) = o.vi(td)
 
-                    iti(1) = o.vj(td)
+                    ratingValues(1) = o.vj(td)
 
-                    iti(2) = o.vl(td)
+                    ratingValues(2) = o.vl(td)
 
-                    iti(3) = o.vk(td)
+                    ratingValues(3) = o.vk(td)
 
-                    itu(0) = StringDecoder.GetString(1203340776)
+                    ratingNames(0) = StringDecoder.GetString(1203340776)
 
-                    itu(1) = StringDecoder.GetString(1203340676)
+                    ratingNames(1) = StringDecoder.GetString(1203340676)
 
-                    itu(2) = StringDecoder.GetString(1203340685)
+                    ratingNames(2) = StringDecoder.GetString(1203340685)
 
-                    itu(3) = StringDecoder.GetString(1203340690)
+                    ratingNames(3) = StringDecoder.GetString(1203340690)
 
-                    ' Sorts the four ratings and moves their labels with them, so itu(i) still
-                    ' names the rating in iti(i). The comparer decides which rating lands in slot
+                    ' Sorts the four ratings and moves their labels with them, so ratingNames(i) still
+                    ' names the rating in ratingValues(i). The comparer decides which rating lands in slot
                     ' 0. With {70, 85, 60, 90}, if 90 is ordered first, the fourth label moves to
                     ' slot 0 with it.
-                    Array.Sort(iti, itu, CType(itw, IComparer))
+                    Array.Sort(ratingValues, ratingNames, CType(reverseComparer, IComparer))
 
                     ' Only the rating in slot 0 after the sort feeds the price, so changing the
                     ' comparer changes every price.
-                    PrimaryAmountLabel.Content = ScoreHelpers.FormatNumber(ScoreHelpers.ComputePremium(td, iti(0)))
+                    PrimaryAmountLabel.Content = ScoreHelpers.FormatNumber(ScoreHelpers.ComputePremium(td, ratingValues(0)))
 
                     ' PrimaryAmount and PrimaryKey are written only on a match. If nothing
                     ' matches, they keep the previous selection's values while the labels above
                     ' are cleared.
-                    PrimaryAmount = ScoreHelpers.ComputePremium(td, iti(0))
+                    PrimaryAmount = ScoreHelpers.ComputePremium(td, ratingValues(0))
 
                     PrimaryKey = o.ud(td) & StringDecoder.GetString(1203339491) & o.ue(td)
 

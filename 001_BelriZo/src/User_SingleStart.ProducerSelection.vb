@@ -140,15 +140,15 @@ Suiv1:
         Dim PriS As Integer = 0
         Dim PriA() As Integer = New Integer(3) {}
         Dim PriAN() As String = New String(3) {}
-        Dim Cle1 As New LegacyRecordTables.ReverseCaseInsensitiveComparer            '--> Comparer
-        Dim Cle2 As New LegacyRecordTables.ReverseCaseInsensitiveComparer            '--> Comparer
-        Dim CleS As String = String.Empty       '--> Clé unique
+        Dim firstComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer            '--> Comparer
+        Dim rowComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer            '--> Comparer
+        Dim referenceKey As String = String.Empty       '--> Clé unique
         Try                                     '--> Essayer
             SearchComboBox.Items.Clear()
             ' IntValueThree picks the source of the reference row at index IntValueTwo: 1 reads
             ' the account columns, 2 the Bdg columns. Any other value leaves Pri0 at 0.
             If DataFileImporter.IntValueThree = 1 Then               '--> Si ..
-                CleS = RecordStore.AccName(DataFileImporter.IntValueTwo) & StringDecoder.GetString(1203339491) & RecordStore.AccRef(DataFileImporter.IntValueTwo)
+                referenceKey = RecordStore.AccName(DataFileImporter.IntValueTwo) & StringDecoder.GetString(1203339491) & RecordStore.AccRef(DataFileImporter.IntValueTwo)
                 PriA(0) = RecordStore.AccPrio(DataFileImporter.IntValueTwo)
                 PriA(1) = RecordStore.AccPrioN(DataFileImporter.IntValueTwo)
                 PriA(2) = RecordStore.AccPG150(DataFileImporter.IntValueTwo)
@@ -160,10 +160,10 @@ Suiv1:
                 ' Passing PriAN as the items array reorders the four names along with their
                 ' values, so each name stays with its number. Pri0 is whichever value the comparer
                 ' puts first.
-                Array.Sort(PriA, PriAN, Cle1)
+                Array.Sort(PriA, PriAN, firstComparer)
                 Pri0 = PriA(0)
             ElseIf DataFileImporter.IntValueThree = 2 Then              '--> Si ..
-                CleS = RecordStore.BdgRef(DataFileImporter.IntValueTwo)
+                referenceKey = RecordStore.BdgRef(DataFileImporter.IntValueTwo)
                 PriA(0) = RecordStore.BdgPrio(DataFileImporter.IntValueTwo)
                 PriA(1) = RecordStore.BdgPrioN(DataFileImporter.IntValueTwo)
                 PriA(2) = RecordStore.BdgPG150(DataFileImporter.IntValueTwo)
@@ -172,7 +172,7 @@ Suiv1:
                 PriAN(1) = StringDecoder.GetString(1203340676)
                 PriAN(2) = StringDecoder.GetString(1203340685)
                 PriAN(3) = StringDecoder.GetString(1203340690)
-                Array.Sort(PriA, PriAN, Cle1)
+                Array.Sort(PriA, PriAN, firstComparer)
                 Pri0 = PriA(0)
             End If
             For i = 0 To RecordStore.RowCount          '--> Pour ..
@@ -189,7 +189,7 @@ Suiv1:
                     PriAN(1) = StringDecoder.GetString(1203340676)
                     PriAN(2) = StringDecoder.GetString(1203340685)
                     PriAN(3) = StringDecoder.GetString(1203340690)
-                    Array.Sort(PriA, PriAN, Cle2)
+                    Array.Sort(PriA, PriAN, rowComparer)
                     ' A row is kept when its first sorted value is at least 10 above Pri0 or below
                     ' Pri0. It is left out when it lies from Pri0 up to 9 above. Example with Pri0
                     ' = 50: 60 and 40 are kept, 50 and 59 are not.
@@ -217,8 +217,8 @@ Suiv1:
             PriS = 0
             PriA = Nothing
             PriAN = Nothing
-            Cle1 = Nothing                      '--> Comparer
-            Cle2 = Nothing                      '--> Comparer
+            firstComparer = Nothing                      '--> Comparer
+            rowComparer = Nothing                      '--> Comparer
         End Try
     End Sub
     Private Sub FilterItemsByCode(e As Object, as1 As RoutedEventArgs) Handles FilterItemsByCodeButton.Click
@@ -300,16 +300,16 @@ Suiv1:
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)            '--> Culture locale
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim Ctrl As String = String.Empty       '--> Stock
-        Dim Reponse As MsgBoxResult             '--> Réponse
+        Dim userAnswer As MsgBoxResult             '--> Réponse
         Dim Confirm As MsgBoxStyle              '--> Confirmation
         Dim Ctrl2 As String = String.Empty      '--> Stock
         Confirm = Nothing                       '--> Confirmation
-        Reponse = Nothing                       '--> Réponse
+        userAnswer = Nothing                       '--> Réponse
         Try
             ' DefaultButton2 makes No the default answer, so pressing Enter declines.
             Confirm = MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2 '--> Afficher un message d'alerte et d'information avec des boutons OUI ou NON et une réponse par défaut sur la deuxième réponse
-            Reponse = MsgBox(StringDecoder.GetString(1203304157) & ReadyStatus & StringDecoder.GetString(1203303952), Confirm, StringDecoder.GetString(1203309703))   '--> Afficher le message d'avertissement, enregistrer la réponse
-            If Reponse = vbYes Then             '--> Si ..
+            userAnswer = MsgBox(StringDecoder.GetString(1203304157) & ReadyStatus & StringDecoder.GetString(1203303952), Confirm, StringDecoder.GetString(1203309703))   '--> Afficher le message d'avertissement, enregistrer la réponse
+            If userAnswer = vbYes Then             '--> Si ..
                 ' Choosing the ready status takes _fourthLongState, the fee held for a producer
                 ' choice, back out of BaseAmount and clears it.
                 Category = ReadyStatus
@@ -337,7 +337,7 @@ Suiv1:
                 StepCanvas5.Visibility = Visibility.Hidden      '--> Visibilité
                 PickProducerCanvas.Visibility = Visibility.Hidden      '--> Visibilité
                 StepCanvas8.Visibility = Visibility.Hidden      '--> Visibilité
-            ElseIf Reponse = vbNo Then          '--> Sinon, si ..
+            ElseIf userAnswer = vbNo Then          '--> Sinon, si ..
 
             End If
         Catch ex As Exception
@@ -346,7 +346,7 @@ Suiv1:
             Ctrl = Nothing                      '--> Stock
             Ctrl2 = Nothing                     '--> Stock
             Confirm = Nothing                   '--> Confirmation
-            Reponse = Nothing                   '--> Réponse
+            userAnswer = Nothing                   '--> Réponse
         End Try
     End Sub
     Private Sub ValidateAndApplyAmount(e As Object, as1 As RoutedEventArgs) Handles ValidateAndApplyAmountButton.Click
@@ -355,11 +355,11 @@ Suiv1:
         Dim i As Integer = 0                    '--> Compteur
         Dim Ctrl As String = String.Empty       '--> Stock
         Dim Ctrl2 As Long                       '--> Stock
-        Dim Reponse As MsgBoxResult             '--> Réponse
+        Dim userAnswer As MsgBoxResult             '--> Réponse
         Dim Confirm As MsgBoxStyle              '--> Confirmation
         Dim Ctrl3 As String = String.Empty      '--> Stock
         Confirm = Nothing                       '--> Confirmation
-        Reponse = Nothing                       '--> Réponse
+        userAnswer = Nothing                       '--> Réponse
         Ctrl2 = 0                               '--> Stock
         Try                                     '--> Essayer
             ' An empty producer name label means no producer has been picked, and a message is
@@ -377,8 +377,8 @@ Suiv1:
                 ' it replaces, must not exceed BalanceTotals(0).
                 If (Ctrl2 - _fourthLongState + BaseAmount) <= BatchProcessor.BalanceTotals(0) Then    '--> Si ..
                     Confirm = MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2 '--> Afficher un message d'alerte et d'information avec des boutons OUI ou NON et une réponse par défaut sur la deuxième réponse
-                    Reponse = MsgBox(StringDecoder.GetString(1203304157) & CStr(ProducerNameLabel.Content) & StringDecoder.GetString(1203303952), Confirm, StringDecoder.GetString(1203309703))   '--> Afficher le message d'avertissement, enregistrer la réponse
-                    If Reponse = vbYes Then             '--> Si ..
+                    userAnswer = MsgBox(StringDecoder.GetString(1203304157) & CStr(ProducerNameLabel.Content) & StringDecoder.GetString(1203303952), Confirm, StringDecoder.GetString(1203309703))   '--> Afficher le message d'avertissement, enregistrer la réponse
+                    If userAnswer = vbYes Then             '--> Si ..
                         Category = CStr(ProducerNameLabel.Content)
                         ' _fourthLongState holds the producer fee already counted in BaseAmount,
                         ' so a new choice replaces it instead of adding to it. Example: BaseAmount
@@ -410,7 +410,7 @@ Suiv1:
                         StepCanvas5.Visibility = Visibility.Hidden      '--> Visibilité
                         PickProducerCanvas.Visibility = Visibility.Hidden      '--> Visibilité
                         StepCanvas8.Visibility = Visibility.Hidden      '--> Visibilité
-                    ElseIf Reponse = vbNo Then          '--> Sinon, si ..
+                    ElseIf userAnswer = vbNo Then          '--> Sinon, si ..
                         ' Exit Sub still runs the Finally block below.
                         Exit Sub                       '--> Quitter la subroutine
                     End If
@@ -428,7 +428,7 @@ Suiv1:
             Ctrl = Nothing                      '--> Stock
             Ctrl3 = Nothing                     '--> Stock
             Confirm = Nothing                   '--> Confirmation
-            Reponse = Nothing                   '--> Réponse
+            userAnswer = Nothing                   '--> Réponse
             i = 0                               '--> Compteur
             Ctrl2 = 0                           '--> Stock
         End Try

@@ -335,12 +335,12 @@ Partial Public NotInheritable Class User_SingleStart
         Dim as2 As New LegacyRecordTables.ReverseCaseInsensitiveComparer
 
         Dim items(3000) As String
-        Dim jAddOn(3000) As Integer
-        Dim jBuyin(3000) As Integer
-        Dim jKnockout(3000) As Integer
-        Dim jKickAss(3000) As Integer
-        Dim jRebuy(3000) As Integer
-        Dim jCoins(3000) As Long
+        Dim joinOptions(3000) As Integer
+        Dim joinEntries(3000) As Integer
+        Dim joinTeams(3000) As Integer
+        Dim joinKnockouts(3000) As Integer
+        Dim joinAddOns(3000) As Integer
+        Dim premiumValues(3000) As Long
         Try
             ' The detail controls are reset before sorting starts, even if the sort later fails.
             KR_EVENT_LIST.Content = String.Empty
@@ -365,11 +365,11 @@ Partial Public NotInheritable Class User_SingleStart
                             If items(n) = String.Empty Then
 
                                 items(n) = RecordStore.TokensCodeArray(i) & StringDecoder.GetString(1203339491) & RecordStore.TokensNameArray(i)
-                                jAddOn(n) = RecordStore.Join_Option(i)
-                                jBuyin(n) = RecordStore.Join_Option_entry(i)
-                                jKnockout(n) = RecordStore.Join_Option_team(i)
-                                jKickAss(n) = RecordStore.Join_Option_knockout(i)
-                                jRebuy(n) = RecordStore.Join_Option_add_on(i)
+                                joinOptions(n) = RecordStore.Join_Option(i)
+                                joinEntries(n) = RecordStore.Join_Option_entry(i)
+                                joinTeams(n) = RecordStore.Join_Option_team(i)
+                                joinKnockouts(n) = RecordStore.Join_Option_knockout(i)
+                                joinAddOns(n) = RecordStore.Join_Option_add_on(i)
 
                                 a(0) = RecordStore.Join_Option(i)
                                 a(1) = RecordStore.Join_Option_entry(i)
@@ -386,7 +386,7 @@ Partial Public NotInheritable Class User_SingleStart
                                 ' the final order.
                                 Array.Sort(a, b, as1)
 
-                                jCoins(n) = ScoreHelpers.ComputePremium(i, a(0))
+                                premiumValues(n) = ScoreHelpers.ComputePremium(i, a(0))
 
                                 Exit For
                             End If
@@ -397,17 +397,17 @@ Partial Public NotInheritable Class User_SingleStart
                 Next
             Next
 
-            ' Array.Sort moves each items entry together with its jCoins key, and unused slots
+            ' Array.Sort moves each items entry together with its premiumValues key, and unused slots
             ' take part with key 0. The sort is not stable, so entries with equal premiums may
             ' come out in any order.
-            Array.Sort(jCoins, items, as2)
+            Array.Sort(premiumValues, items, as2)
 
 
             ListBoxSlot12.Items.Clear()
             ' Walking from 3000 down lists the entries in the reverse of as2's order. Slots with a
             ' zero or negative premium or with no text are left out.
             For i = 3000 To 0 Step -1
-                If jCoins(i) > 0 And Not items(i) = String.Empty Then
+                If premiumValues(i) > 0 And Not items(i) = String.Empty Then
                     ListBoxSlot12.Items.Add(items(i))
                 End If
             Next
@@ -428,12 +428,12 @@ Partial Public NotInheritable Class User_SingleStart
             as1 = Nothing
             as2 = Nothing
             items = Nothing
-            jAddOn = Nothing
-            jBuyin = Nothing
-            jKnockout = Nothing
-            jKickAss = Nothing
-            jRebuy = Nothing
-            jCoins = Nothing
+            joinOptions = Nothing
+            joinEntries = Nothing
+            joinTeams = Nothing
+            joinKnockouts = Nothing
+            joinAddOns = Nothing
+            premiumValues = Nothing
         End Try
     End Sub
 
