@@ -110,7 +110,7 @@ Partial Public NotInheritable Class User_SingleReleases
                 ' Each branch removes a fixed share of every percentage and rounds up, so any
                 ' nonzero entry stays at least 1. For example, playerLevel = 5 with per = 5 gives 5 - 4.75
                 ' = 0.25, which rounds up to 1; with per = 100 it gives 5. playerLevel = 85 with per = 85
-                ' gives 85 - 8.5 = 76.5, which rounds up to 77. An playerLevel of 91 or more keeps the
+                ' gives 85 - 8.5 = 76.5, which rounds up to 77. A playerLevel of 91 or more keeps the
                 ' percentages unchanged.
                 If playerLevel >= 0 And playerLevel <= 20 Then
                     per(0) = Math.Ceiling(per(0) - ((per(0) * 95) / 100))
