@@ -140,7 +140,7 @@ Partial Public Class User_AlbumRelease
                     _pendingLevel = _pendingLevel + 1
                 End If
             End If
-            txtbox_totaldays.Text = CLng(_pendingLevel)
+            txtbox_totaldays.Text = _pendingLevel
         Catch ex As Exception
             ErrorLogger.WriteErrorLog(StringResources.GetString(1203305792) & ex.Message & StringResources.GetString(1203339491) & ex.ToString())
         Finally
@@ -161,7 +161,7 @@ Partial Public Class User_AlbumRelease
                     _pendingLevel = _pendingLevel - 1
                 End If
             End If
-            txtbox_totaldays.Text = CLng(_pendingLevel)
+            txtbox_totaldays.Text = _pendingLevel
         Catch ex As Exception
             ErrorLogger.WriteErrorLog(StringResources.GetString(1203305834) & ex.Message & StringResources.GetString(1203339491) & ex.ToString())
         Finally
