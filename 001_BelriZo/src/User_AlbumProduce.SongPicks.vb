@@ -33,8 +33,8 @@ Partial Public NotInheritable Class User_AlbumProduce
         Dim chosenPlacement As Long = 0
         Dim placementLimit As Long = 0
         Dim unavailable As Boolean = False
-        Dim anno() As Integer = New Integer(3) {}
-        Dim lettore() As String = New String(3) {}
+        Dim levelValues() As Integer = New Integer(3) {}
+        Dim levelLabels() As String = New String(3) {}
         Dim myComparer As New ReverseCaseInsensitiveComparer
         ' All five detail labels are cleared first, so a lookup that finds nothing or fails never
         ' leaves a previous slot's details on screen.
@@ -50,18 +50,18 @@ Partial Public NotInheritable Class User_AlbumProduce
             Select Case DataFileImporter.IntValueThree ' controlla che lista aprire ITALIANA EUROPEA
                 Case 1 ' LISTA ITALIANA
                     placementLimit = CLng(RecordStore.ItalianPlacementLimits(DataFileImporter.IntValueTwo)) ' trasformazione collocazione minima in clong
-                    anno(0) = CInt(RecordStore.ItalianLevelA(DataFileImporter.IntValueTwo))
-                    anno(1) = CInt(RecordStore.ItalianLevelB(DataFileImporter.IntValueTwo))
-                    anno(2) = CInt(RecordStore.ItalianLevelD(DataFileImporter.IntValueTwo))
-                    anno(3) = CInt(RecordStore.ItalianLevelC(DataFileImporter.IntValueTwo))
-                    lettore(0) = "UE"
-                    lettore(1) = "TP"
-                    lettore(2) = "PORCODIO"
-                    lettore(3) = "PORCODDIOPORCODIO"
-                    ' Sorting the levels reorders lettore in step, so each label stays with its
-                    ' level. Only anno(0), the level the comparer puts first, is used by the level
+                    levelValues(0) = CInt(RecordStore.ItalianLevelA(DataFileImporter.IntValueTwo))
+                    levelValues(1) = CInt(RecordStore.ItalianLevelB(DataFileImporter.IntValueTwo))
+                    levelValues(2) = CInt(RecordStore.ItalianLevelD(DataFileImporter.IntValueTwo))
+                    levelValues(3) = CInt(RecordStore.ItalianLevelC(DataFileImporter.IntValueTwo))
+                    levelLabels(0) = "UE"
+                    levelLabels(1) = "TP"
+                    levelLabels(2) = "PORCODIO"
+                    levelLabels(3) = "PORCODDIOPORCODIO"
+                    ' Sorting the levels reorders levelLabels in step, so each label stays with its
+                    ' level. Only levelValues(0), the level the comparer puts first, is used by the level
                     ' test below.
-                    Array.Sort(anno, lettore, myComparer)
+                    Array.Sort(levelValues, levelLabels, myComparer)
                     ' Picking headroom is the limit plus the bonus minus what the album already
                     ' uses. For example, limit 300, bonus 50 and TotalScore 200 give 150. The
                     ' insertion check further down uses the limit alone, so a song that fits only
@@ -70,15 +70,15 @@ Partial Public NotInheritable Class User_AlbumProduce
                     availableSpace = (RecordStore.ItalianPlacementLimits(DataFileImporter.IntValueTwo) + RecordStore.ItalianPlacementBonus(DataFileImporter.IntValueTwo)) - TotalScore
                 Case 2 ' LISTA EUROPEA
                     placementLimit = CLng(RecordStore.EuropeanPlacementLimits(DataFileImporter.IntValueTwo)) ' trasformazione collocazione minima in clong
-                    anno(0) = CInt(RecordStore.EuropeanLevelA(DataFileImporter.IntValueTwo))
-                    anno(1) = CInt(RecordStore.EuropeanLevelB(DataFileImporter.IntValueTwo))
-                    anno(2) = CInt(RecordStore.EuropeanLevelD(DataFileImporter.IntValueTwo))
-                    anno(3) = CInt(RecordStore.EuropeanLevelC(DataFileImporter.IntValueTwo))
-                    lettore(0) = "UE"
-                    lettore(1) = "TP"
-                    lettore(2) = "PORCODIO"
-                    lettore(3) = "PORCODDIOPORCODIO"
-                    Array.Sort(anno, lettore, myComparer)
+                    levelValues(0) = CInt(RecordStore.EuropeanLevelA(DataFileImporter.IntValueTwo))
+                    levelValues(1) = CInt(RecordStore.EuropeanLevelB(DataFileImporter.IntValueTwo))
+                    levelValues(2) = CInt(RecordStore.EuropeanLevelD(DataFileImporter.IntValueTwo))
+                    levelValues(3) = CInt(RecordStore.EuropeanLevelC(DataFileImporter.IntValueTwo))
+                    levelLabels(0) = "UE"
+                    levelLabels(1) = "TP"
+                    levelLabels(2) = "PORCODIO"
+                    levelLabels(3) = "PORCODDIOPORCODIO"
+                    Array.Sort(levelValues, levelLabels, myComparer)
                     availableSpace = (RecordStore.EuropeanPlacementLimits(DataFileImporter.IntValueTwo) + RecordStore.EuropeanPlacementBonus(DataFileImporter.IntValueTwo)) - TotalScore
             End Select
             ' Scans indices 0 to 500 inclusive, so every RecordStore song array must hold at least
@@ -86,14 +86,14 @@ Partial Public NotInheritable Class User_AlbumProduce
             ' already set.
             Do ' ciclo di salvataggio dei brani utili negli array candidateTitles e candidatePlacements
                 ' A song kept by this test must then pass the level test: any one of its author,
-                ' production or performer level plus 5 must reach anno(0). For example, anno(0) 12
+                ' production or performer level plus 5 must reach levelValues(0). For example, levelValues(0) 12
                 ' with levels 6, 7 and 8 passes, because 8 + 5 = 13.
                 If RecordStore.SongTitles(songIndex) <> String.Empty And RecordStore.SongPlacements(songIndex) <= availableSpace And (RecordStore.SongGenres(songIndex) = "" Or
                         (RecordStore.SongGenres(songIndex).ToUpper = genreFilter.ToUpper And RecordStore.SongTitles(songIndex) <> CurrentItem)) Then
                     'controllo sul genere controllo sulla collocazione
                     ' se arriva qui vuol dire che ha trovato un brano idoneo riconosciuto dunque controllo ora il livello
                     ' copio il brano nell'array
-                    If RecordStore.SongAuthorLevels(songIndex) + 5 >= anno(0) Or RecordStore.SongProductionLevels(songIndex) + 5 >= anno(0) Or RecordStore.SongPerformerLevels(songIndex) + 5 >= anno(0) Then
+                    If RecordStore.SongAuthorLevels(songIndex) + 5 >= levelValues(0) Or RecordStore.SongProductionLevels(songIndex) + 5 >= levelValues(0) Or RecordStore.SongPerformerLevels(songIndex) + 5 >= levelValues(0) Then
                         Dim slot As Integer = 0
                         Do
                             ' An unset String element is Nothing, which VB compares equal to
@@ -216,8 +216,8 @@ Partial Public NotInheritable Class User_AlbumProduce
             candidateCount = Nothing
             chosenIndex = Nothing
             genreFilter = Nothing
-            anno = Nothing
-            lettore = Nothing
+            levelValues = Nothing
+            levelLabels = Nothing
             myComparer = Nothing
         End Try
     End Sub
@@ -239,8 +239,8 @@ Partial Public NotInheritable Class User_AlbumProduce
         Dim candidateCount As Integer = 0
         Dim genreFilter As String = String.Empty
         Dim chosenIndex As Integer = 0
-        Dim anno() As Integer = New Integer(3) {}
-        Dim lettore() As String = New String(3) {}
+        Dim levelValues() As Integer = New Integer(3) {}
+        Dim levelLabels() As String = New String(3) {}
         Dim myComparer As New ReverseCaseInsensitiveComparer
         Try
             '*********** pop up info della prima messa in onda sulla voce album *********************
@@ -258,36 +258,36 @@ Partial Public NotInheritable Class User_AlbumProduce
                     ' Here the filter uses the limit alone, with no bonus and no subtraction of
                     ' TotalScore, unlike the slot picker.
                     maxPlacement = RecordStore.ItalianPlacementLimits(DataFileImporter.IntValueTwo)
-                    anno(0) = CInt(RecordStore.ItalianLevelA(DataFileImporter.IntValueTwo))
-                    anno(1) = CInt(RecordStore.ItalianLevelB(DataFileImporter.IntValueTwo))
-                    anno(2) = CInt(RecordStore.ItalianLevelD(DataFileImporter.IntValueTwo))
-                    anno(3) = CInt(RecordStore.ItalianLevelC(DataFileImporter.IntValueTwo))
-                    lettore(0) = "UE"
-                    lettore(1) = "TP"
-                    lettore(2) = "PORCODIO"
-                    lettore(3) = "PORCODDIOPORCODIO"
-                    Array.Sort(anno, lettore, myComparer)
+                    levelValues(0) = CInt(RecordStore.ItalianLevelA(DataFileImporter.IntValueTwo))
+                    levelValues(1) = CInt(RecordStore.ItalianLevelB(DataFileImporter.IntValueTwo))
+                    levelValues(2) = CInt(RecordStore.ItalianLevelD(DataFileImporter.IntValueTwo))
+                    levelValues(3) = CInt(RecordStore.ItalianLevelC(DataFileImporter.IntValueTwo))
+                    levelLabels(0) = "UE"
+                    levelLabels(1) = "TP"
+                    levelLabels(2) = "PORCODIO"
+                    levelLabels(3) = "PORCODDIOPORCODIO"
+                    Array.Sort(levelValues, levelLabels, myComparer)
                 Case 2 ' LISTA EUROPEA
                     maxPlacement = RecordStore.EuropeanPlacementLimits(DataFileImporter.IntValueTwo)
-                    anno(0) = CInt(RecordStore.EuropeanLevelA(DataFileImporter.IntValueTwo))
-                    anno(1) = CInt(RecordStore.EuropeanLevelB(DataFileImporter.IntValueTwo))
-                    anno(2) = CInt(RecordStore.EuropeanLevelD(DataFileImporter.IntValueTwo))
-                    anno(3) = CInt(RecordStore.EuropeanLevelC(DataFileImporter.IntValueTwo))
-                    lettore(0) = "UE"
-                    lettore(1) = "TP"
-                    lettore(2) = "PORCODIO"
-                    lettore(3) = "PORCODDIOPORCODIO"
-                    Array.Sort(anno, lettore, myComparer)
+                    levelValues(0) = CInt(RecordStore.EuropeanLevelA(DataFileImporter.IntValueTwo))
+                    levelValues(1) = CInt(RecordStore.EuropeanLevelB(DataFileImporter.IntValueTwo))
+                    levelValues(2) = CInt(RecordStore.EuropeanLevelD(DataFileImporter.IntValueTwo))
+                    levelValues(3) = CInt(RecordStore.EuropeanLevelC(DataFileImporter.IntValueTwo))
+                    levelLabels(0) = "UE"
+                    levelLabels(1) = "TP"
+                    levelLabels(2) = "PORCODIO"
+                    levelLabels(3) = "PORCODDIOPORCODIO"
+                    Array.Sort(levelValues, levelLabels, myComparer)
             End Select
 
 
             Do ' ciclo di salvataggio dei brani utili nell'array
                 ' Same level test as the slot picker: one of the three levels plus 5 must reach
-                ' anno(0).
+                ' levelValues(0).
                 If RecordStore.SongTitles(songIndex) <> String.Empty And RecordStore.SongPlacements(songIndex) <= maxPlacement And (RecordStore.SongGenres(songIndex) = "" Or
                         (RecordStore.SongGenres(songIndex).ToUpper = genreFilter.ToUpper)) Then
                     ' controllo di livello molto basso per ogni scelta
-                    If RecordStore.SongAuthorLevels(songIndex) + 5 >= anno(0) Or RecordStore.SongProductionLevels(songIndex) + 5 >= anno(0) Or RecordStore.SongPerformerLevels(songIndex) + 5 >= anno(0) Then
+                    If RecordStore.SongAuthorLevels(songIndex) + 5 >= levelValues(0) Or RecordStore.SongProductionLevels(songIndex) + 5 >= levelValues(0) Or RecordStore.SongPerformerLevels(songIndex) + 5 >= levelValues(0) Then
                         Dim slot As Integer = 0
                         Do
                             If candidateTitles(slot) = String.Empty Then
@@ -374,12 +374,12 @@ Partial Public NotInheritable Class User_AlbumProduce
             chosenIndex = Nothing
             genreFilter = Nothing
 
-            anno = Nothing
-            lettore = Nothing
+            levelValues = Nothing
+            levelLabels = Nothing
             myComparer = Nothing
 
-            anno = Nothing
-            lettore = Nothing
+            levelValues = Nothing
+            levelLabels = Nothing
             myComparer = Nothing
         End Try
     End Sub
