@@ -136,64 +136,64 @@ Suiv1:
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)          '--> Culture de l'interface
         Dim i As Integer = 0                    '--> Compteur
         Dim x As Integer = 0                    '--> Compteur
-        Dim Pri0 As Integer = 0
+        Dim referencePriority As Integer = 0
         Dim PriS As Integer = 0
-        Dim PriA() As Integer = New Integer(3) {}
-        Dim PriAN() As String = New String(3) {}
+        Dim priorities() As Integer = New Integer(3) {}
+        Dim priorityNames() As String = New String(3) {}
         Dim firstComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer            '--> Comparer
         Dim rowComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer            '--> Comparer
         Dim referenceKey As String = String.Empty       '--> Clé unique
         Try                                     '--> Essayer
             SearchComboBox.Items.Clear()
             ' IntValueThree picks the source of the reference row at index IntValueTwo: 1 reads
-            ' the account columns, 2 the Bdg columns. Any other value leaves Pri0 at 0.
+            ' the account columns, 2 the Bdg columns. Any other value leaves referencePriority at 0.
             If DataFileImporter.IntValueThree = 1 Then               '--> Si ..
                 referenceKey = RecordStore.AccName(DataFileImporter.IntValueTwo) & StringDecoder.GetString(1203339491) & RecordStore.AccRef(DataFileImporter.IntValueTwo)
-                PriA(0) = RecordStore.AccPrio(DataFileImporter.IntValueTwo)
-                PriA(1) = RecordStore.AccPrioN(DataFileImporter.IntValueTwo)
-                PriA(2) = RecordStore.AccPG150(DataFileImporter.IntValueTwo)
-                PriA(3) = RecordStore.AccPT10(DataFileImporter.IntValueTwo)
-                PriAN(0) = StringDecoder.GetString(1203340776)
-                PriAN(1) = StringDecoder.GetString(1203340676)
-                PriAN(2) = StringDecoder.GetString(1203340685)
-                PriAN(3) = StringDecoder.GetString(1203340690)
-                ' Passing PriAN as the items array reorders the four names along with their
-                ' values, so each name stays with its number. Pri0 is whichever value the comparer
+                priorities(0) = RecordStore.AccPrio(DataFileImporter.IntValueTwo)
+                priorities(1) = RecordStore.AccPrioN(DataFileImporter.IntValueTwo)
+                priorities(2) = RecordStore.AccPG150(DataFileImporter.IntValueTwo)
+                priorities(3) = RecordStore.AccPT10(DataFileImporter.IntValueTwo)
+                priorityNames(0) = StringDecoder.GetString(1203340776)
+                priorityNames(1) = StringDecoder.GetString(1203340676)
+                priorityNames(2) = StringDecoder.GetString(1203340685)
+                priorityNames(3) = StringDecoder.GetString(1203340690)
+                ' Passing priorityNames as the items array reorders the four names along with their
+                ' values, so each name stays with its number. referencePriority is whichever value the comparer
                 ' puts first.
-                Array.Sort(PriA, PriAN, firstComparer)
-                Pri0 = PriA(0)
+                Array.Sort(priorities, priorityNames, firstComparer)
+                referencePriority = priorities(0)
             ElseIf DataFileImporter.IntValueThree = 2 Then              '--> Si ..
                 referenceKey = RecordStore.BdgRef(DataFileImporter.IntValueTwo)
-                PriA(0) = RecordStore.BdgPrio(DataFileImporter.IntValueTwo)
-                PriA(1) = RecordStore.BdgPrioN(DataFileImporter.IntValueTwo)
-                PriA(2) = RecordStore.BdgPG150(DataFileImporter.IntValueTwo)
-                PriA(3) = RecordStore.BdgPT10(DataFileImporter.IntValueTwo)
-                PriAN(0) = StringDecoder.GetString(1203340776)
-                PriAN(1) = StringDecoder.GetString(1203340676)
-                PriAN(2) = StringDecoder.GetString(1203340685)
-                PriAN(3) = StringDecoder.GetString(1203340690)
-                Array.Sort(PriA, PriAN, firstComparer)
-                Pri0 = PriA(0)
+                priorities(0) = RecordStore.BdgPrio(DataFileImporter.IntValueTwo)
+                priorities(1) = RecordStore.BdgPrioN(DataFileImporter.IntValueTwo)
+                priorities(2) = RecordStore.BdgPG150(DataFileImporter.IntValueTwo)
+                priorities(3) = RecordStore.BdgPT10(DataFileImporter.IntValueTwo)
+                priorityNames(0) = StringDecoder.GetString(1203340776)
+                priorityNames(1) = StringDecoder.GetString(1203340676)
+                priorityNames(2) = StringDecoder.GetString(1203340685)
+                priorityNames(3) = StringDecoder.GetString(1203340690)
+                Array.Sort(priorities, priorityNames, firstComparer)
+                referencePriority = priorities(0)
             End If
             For i = 0 To RecordStore.RowCount          '--> Pour ..
                 ' A row qualifies with a non-empty name, a type accepted by IsSpecialCode and
                 ' AccIbis of 10 or less. In LiteMode a row also needs AccPTransfert.
                 If Not RecordStore.AccName(i) = String.Empty And ScoreHelpers.IsSpecialCode(RecordStore.AccType(i)) And RecordStore.AccIbis(i) <= 10 AndAlso (RecordStore.AccPTransfert(i) Or Not RecordStore.LiteMode) Then '--> Si ..
-                    PriA(0) = RecordStore.AccPrio(i)
-                    PriA(1) = RecordStore.AccPrioN(i)
-                    PriA(2) = RecordStore.AccPG150(i)
-                    PriA(3) = RecordStore.AccPT10(i)
+                    priorities(0) = RecordStore.AccPrio(i)
+                    priorities(1) = RecordStore.AccPrioN(i)
+                    priorities(2) = RecordStore.AccPG150(i)
+                    priorities(3) = RecordStore.AccPT10(i)
                     ' The names are reassigned for each row because the previous Array.Sort moved
                     ' them.
-                    PriAN(0) = StringDecoder.GetString(1203340776)
-                    PriAN(1) = StringDecoder.GetString(1203340676)
-                    PriAN(2) = StringDecoder.GetString(1203340685)
-                    PriAN(3) = StringDecoder.GetString(1203340690)
-                    Array.Sort(PriA, PriAN, rowComparer)
-                    ' A row is kept when its first sorted value is at least 10 above Pri0 or below
-                    ' Pri0. It is left out when it lies from Pri0 up to 9 above. Example with Pri0
+                    priorityNames(0) = StringDecoder.GetString(1203340776)
+                    priorityNames(1) = StringDecoder.GetString(1203340676)
+                    priorityNames(2) = StringDecoder.GetString(1203340685)
+                    priorityNames(3) = StringDecoder.GetString(1203340690)
+                    Array.Sort(priorities, priorityNames, rowComparer)
+                    ' A row is kept when its first sorted value is at least 10 above referencePriority or below
+                    ' referencePriority. It is left out when it lies from referencePriority up to 9 above. Example with referencePriority
                     ' = 50: 60 and 40 are kept, 50 and 59 are not.
-                    If (PriA(0) - 10) >= Pri0 Then '--> Si ..
+                    If (priorities(0) - 10) >= referencePriority Then '--> Si ..
                         ' The combo box was cleared first and is refilled only with rows whose
                         ' name, separator and reference equal the typed text, compared in upper
                         ' case under the culture set above. Several rows with the same text add
@@ -201,7 +201,7 @@ Suiv1:
                         If SearchComboBox.Text.ToUpper = (RecordStore.AccName(i).ToUpper & StringDecoder.GetString(1203339491) & RecordStore.AccRef(i).ToUpper) Then '--> Si ..
                             SearchComboBox.Items.Add(RecordStore.AccName(i) & StringDecoder.GetString(1203339491) & RecordStore.AccRef(i))
                         End If
-                    ElseIf Pri0 > PriA(0) Then      '--> Sinon, si ..
+                    ElseIf referencePriority > priorities(0) Then      '--> Sinon, si ..
                         If SearchComboBox.Text.ToUpper = (RecordStore.AccName(i).ToUpper & StringDecoder.GetString(1203339491) & RecordStore.AccRef(i).ToUpper) Then '--> Si ..
                             SearchComboBox.Items.Add(RecordStore.AccName(i) & StringDecoder.GetString(1203339491) & RecordStore.AccRef(i))
                         End If
@@ -213,10 +213,10 @@ Suiv1:
         Finally
             i = 0                               '--> Compteur
             x = 0                               '--> Compteur
-            Pri0 = 0
+            referencePriority = 0
             PriS = 0
-            PriA = Nothing
-            PriAN = Nothing
+            priorities = Nothing
+            priorityNames = Nothing
             firstComparer = Nothing                      '--> Comparer
             rowComparer = Nothing                      '--> Comparer
         End Try
