@@ -32,11 +32,11 @@ Partial Public Class User_SingleStart
         Dim Comparer1 As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
         Dim Comparer2 As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
-        Dim ElementoSort As Integer()
-        ElementoSort = New Integer(3) {}
+        Dim SortValues As Integer()
+        SortValues = New Integer(3) {}
 
-        Dim ElementoSortTopic As String()
-        ElementoSortTopic = New String(3) {}
+        Dim SortLabels As String()
+        SortLabels = New String(3) {}
 
         Dim ArrayTopicSubject As String()
         ArrayTopicSubject = New String(3000) {}
@@ -101,23 +101,23 @@ Partial Public Class User_SingleStart
                                 ArrayTopicHomeWork(Q) = RecordStore.VCDARegister(k)
                                 ArrayTopicSubjectOrdered(Q) = RecordStore.VNOrderSubject(k)
 
-                                ElementoSort(0) = RecordStore.VCTopicColocation(k)
-                                ElementoSort(1) = RecordStore.VCMinute(k)
-                                ElementoSort(2) = RecordStore.VCServeOS(k)
-                                ElementoSort(3) = RecordStore.VCDARegister(k)
+                                SortValues(0) = RecordStore.VCTopicColocation(k)
+                                SortValues(1) = RecordStore.VCMinute(k)
+                                SortValues(2) = RecordStore.VCServeOS(k)
+                                SortValues(3) = RecordStore.VCDARegister(k)
 
-                                ElementoSortTopic(0) = StringDecoder.GetString(1203340776)
-                                ElementoSortTopic(1) = StringDecoder.GetString(1203340676)
-                                ElementoSortTopic(2) = StringDecoder.GetString(1203340685)
-                                ElementoSortTopic(3) = StringDecoder.GetString(1203340690)
+                                SortLabels(0) = StringDecoder.GetString(1203340776)
+                                SortLabels(1) = StringDecoder.GetString(1203340676)
+                                SortLabels(2) = StringDecoder.GetString(1203340685)
+                                SortLabels(3) = StringDecoder.GetString(1203340690)
 
-                                ' This Array.Sort call reorders ElementoSortTopic in step with
-                                ' ElementoSort. Afterwards ElementoSort(0) holds whichever of the
+                                ' This Array.Sort call reorders SortLabels in step with
+                                ' SortValues. Afterwards SortValues(0) holds whichever of the
                                 ' four values Comparer1 places first, and that value is passed to
                                 ' ComputePremium.
-                                Array.Sort(ElementoSort, ElementoSortTopic, Comparer1)
+                                Array.Sort(SortValues, SortLabels, Comparer1)
 
-                                ArrayTopicTime(Q) = ScoreHelpers.ComputePremium(k, ElementoSort(0))
+                                ArrayTopicTime(Q) = ScoreHelpers.ComputePremium(k, SortValues(0))
 
                                 Exit Do
 
@@ -169,9 +169,9 @@ Partial Public Class User_SingleStart
 
             Q = 0
 
-            ElementoSort = Nothing
+            SortValues = Nothing
 
-            ElementoSortTopic = Nothing
+            SortLabels = Nothing
 
             Comparer1 = Nothing
 
@@ -215,11 +215,11 @@ Partial Public Class User_SingleStart
         Dim Comparer1 As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
         Dim Comparer2 As LegacyRecordTables.ReverseCaseInsensitiveComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
-        Dim ElementoSort As Integer()
-        ElementoSort = New Integer(3) {}
+        Dim SortValues As Integer()
+        SortValues = New Integer(3) {}
 
-        Dim ElementoSortTopic As String()
-        ElementoSortTopic = New String(3) {}
+        Dim SortLabels As String()
+        SortLabels = New String(3) {}
 
         Dim ArrayTopicSubject As String()
         ArrayTopicSubject = New String(3000) {}
@@ -274,19 +274,19 @@ Partial Public Class User_SingleStart
                                 ArrayTopicHomeWork(Q) = RecordStore.VCDARegister(k)
                                 ArrayTopicSubjectOrdered(Q) = RecordStore.VNOrderSubject(k)
 
-                                ElementoSort(0) = RecordStore.VCTopicColocation(k)
-                                ElementoSort(1) = RecordStore.VCMinute(k)
-                                ElementoSort(2) = RecordStore.VCServeOS(k)
-                                ElementoSort(3) = RecordStore.VCDARegister(k)
+                                SortValues(0) = RecordStore.VCTopicColocation(k)
+                                SortValues(1) = RecordStore.VCMinute(k)
+                                SortValues(2) = RecordStore.VCServeOS(k)
+                                SortValues(3) = RecordStore.VCDARegister(k)
 
-                                ElementoSortTopic(0) = StringDecoder.GetString(1203340776)
-                                ElementoSortTopic(1) = StringDecoder.GetString(1203340676)
-                                ElementoSortTopic(2) = StringDecoder.GetString(1203340685)
-                                ElementoSortTopic(3) = StringDecoder.GetString(1203340690)
+                                SortLabels(0) = StringDecoder.GetString(1203340776)
+                                SortLabels(1) = StringDecoder.GetString(1203340676)
+                                SortLabels(2) = StringDecoder.GetString(1203340685)
+                                SortLabels(3) = StringDecoder.GetString(1203340690)
 
-                                Array.Sort(ElementoSort, ElementoSortTopic, Comparer1)
+                                Array.Sort(SortValues, SortLabels, Comparer1)
 
-                                ArrayTopicTime(Q) = ScoreHelpers.ComputePremium(k, ElementoSort(0))
+                                ArrayTopicTime(Q) = ScoreHelpers.ComputePremium(k, SortValues(0))
 
                                 Exit Do
 
@@ -334,9 +334,9 @@ Partial Public Class User_SingleStart
 
             Q = 0
 
-            ElementoSort = Nothing
+            SortValues = Nothing
 
-            ElementoSortTopic = Nothing
+            SortLabels = Nothing
 
             Comparer1 = Nothing
 
