@@ -13,11 +13,11 @@ Partial Public NotInheritable Class User_Eurovision
     ''' leaves whatever was filled so far on screen.
     ''' </summary>
     Private Sub OnCountrySelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ComboBoxControl41.SelectionChanged
-        Dim docount = 0
-        Dim dormo = 0
-        Dim maT As Boolean     '<-- If first match in primary EC results.
+        Dim entryIndex = 0
+        Dim countryIndex = 0
+        Dim matchFound As Boolean     '<-- If first match in primary EC results.
         Dim sub_stringA As String() = Nothing
-        Dim movG As Integer '<-- 0 = Was not matched, 1 = primary was matched, 2 = secondary was matched.
+        Dim matchSource As Integer '<-- 0 = Was not matched, 1 = primary was matched, 2 = secondary was matched.
         Dim current_code As String = String.Empty
         Try
             If IsLoaded Then
@@ -158,20 +158,20 @@ Partial Public NotInheritable Class User_Eurovision
                 SongMarketingLabel.Content = ItemCatalog.Priorities(ComboBoxControl41.SelectedIndex)
                 SongProducerLabel.Content = ItemCatalog.SlotFooters(ComboBoxControl41.SelectedIndex)
                 SongWritersLabel.Text = ItemCatalog.SlotHeaders(ComboBoxControl41.SelectedIndex)
-                maT = False
-                movG = 0
-                docount = 0
+                matchFound = False
+                matchSource = 0
+                entryIndex = 0
 ' Entries 0 through 46 are scanned. Empty entries are skipped, and each other entry is split on
 ' "^". The first entry whose field 8 equals the code wins, and the jump keeps its fields in
 ' sub_stringA. An entry with fewer than 9 fields throws here.
 asd:
-                If Not ItemCatalog.SlotNames(docount) = String.Empty Then
-                    Dim input = ItemCatalog.SlotNames(docount) '<-- Primary started.
+                If Not ItemCatalog.SlotNames(entryIndex) = String.Empty Then
+                    Dim input = ItemCatalog.SlotNames(entryIndex) '<-- Primary started.
                     Dim token As Char() = {"^"}
                     sub_stringA = input.Split(token)
                     If sub_stringA(8) = current_code Then
-                        maT = True
-                        movG = 1
+                        matchFound = True
+                        matchSource = 1
                         GoTo eom1
                     Else
 ' Cleared so that a scan ending without a match leaves no fields from the last entry.
@@ -179,16 +179,16 @@ t8:                     sub_stringA = Nothing
                     End If
                 End If
 eom:
-                docount = docount + 1
-                If docount <= 46 Then GoTo asd
+                entryIndex = entryIndex + 1
+                If entryIndex <= 46 Then GoTo asd
 eom1:
                 ' The secondary list is consulted only when the primary found no match, so a code
                 ' found in both shows the primary layout.
-                If maT = False Then
-                    docount = 0
+                If matchFound = False Then
+                    entryIndex = 0
 zxc:
-                    If Not ItemCatalog.Descriptions(docount) = String.Empty Then
-                        Dim input = ItemCatalog.Descriptions(docount)
+                    If Not ItemCatalog.Descriptions(entryIndex) = String.Empty Then
+                        Dim input = ItemCatalog.Descriptions(entryIndex)
                         Dim token As Char() = {"^"}
                         sub_stringA = input.Split(token)
                         ' In VB, comparing a string to Nothing is the same as comparing it to an
@@ -198,22 +198,22 @@ zxc:
                             GoTo eom2
                         End If
                         If sub_stringA(12) = current_code Then
-                            maT = True
-                            movG = 2
+                            matchFound = True
+                            matchSource = 2
                             GoTo eom3
                         Else
 t9:                         sub_stringA = Nothing
                         End If
                     End If
 eom2:
-                    docount = docount + 1
-                    If docount <= 46 Then GoTo zxc
+                    entryIndex = entryIndex + 1
+                    If entryIndex <= 46 Then GoTo zxc
                 End If
 eom3:
-                ' movG selects the field layout. The primary layout uses field 8 for the country
+                ' matchSource selects the field layout. The primary layout uses field 8 for the country
                 ' and fields 26 to 42 for skills. The secondary layout uses field 12 and fields 22
-                ' to 34. With movG 0 the details stay cleared.
-                If movG = 1 Then
+                ' to 34. With matchSource 0 the details stay cleared.
+                If matchSource = 1 Then
                     ArtistNameLabel.Content = sub_stringA(0) & " lost against " & sub_stringA(2)
                     ArtistResultLabel.Content = sub_stringA(10)
                     ArtistGenderImage.Source = Nothing
@@ -272,9 +272,9 @@ eom3:
                     ' The flag lookup compares both names in proper case, so case differences are
                     ' ignored. When no name matches, indices 0 to 200 are read, so CountryNames
                     ' needs at least 201 entries.
-                    dormo = 0
+                    countryIndex = 0
 doo2:
-                    If StrConv(RecordStore.CountryNames(dormo), VbStrConv.ProperCase) = StrConv(sub_stringA(8), VbStrConv.ProperCase) Then
+                    If StrConv(RecordStore.CountryNames(countryIndex), VbStrConv.ProperCase) = StrConv(sub_stringA(8), VbStrConv.ProperCase) Then
                         ' An empty country field shows no flag, even if an empty name in
                         ' CountryNames matches it.
                         If sub_stringA(8) = Nothing Then
@@ -284,7 +284,7 @@ doo2:
                         zz.BeginInit()
                         ' CountryFlagFiles is read at the index where the name matched, so it must
                         ' stay parallel to CountryNames.
-                        zz.UriSource = New Uri(AppDomain.CurrentDomain.BaseDirectory & "countriesSFX\" & RecordStore.CountryFlagFiles(dormo), UriKind.Absolute)
+                        zz.UriSource = New Uri(AppDomain.CurrentDomain.BaseDirectory & "countriesSFX\" & RecordStore.CountryFlagFiles(countryIndex), UriKind.Absolute)
                         zz.EndInit()
                         ArtistNationalityImage.Stretch = Stretch.Fill
                         ArtistNationalityImage.Source = zz
@@ -293,10 +293,10 @@ doo2:
                         GoTo ssw
                     End If
 oom:
-                    dormo = dormo + 1
-                    If dormo <= 200 Then GoTo doo2
+                    countryIndex = countryIndex + 1
+                    If countryIndex <= 200 Then GoTo doo2
 ssw:
-                ElseIf movG = 2 Then
+                ElseIf matchSource = 2 Then
                     ArtistNameLabel.Content = sub_stringA(0)
                     ArtistResultLabel.Content = String.Empty
                     ArtistGenderImage.Source = Nothing
@@ -321,15 +321,15 @@ ssw:
                     ArtistAttitudeLabel.Content = CInt(sub_stringA(28)) & " Points"
                     ArtistRecordingLabel.Content = CInt(sub_stringA(32)) & " Points"
                     ArtistGenderImage.Source = Nothing
-                    dormo = 0
+                    countryIndex = 0
 doo3:
-                    If StrConv(RecordStore.CountryNames(dormo), VbStrConv.ProperCase) = StrConv(sub_stringA(12), VbStrConv.ProperCase) Then
+                    If StrConv(RecordStore.CountryNames(countryIndex), VbStrConv.ProperCase) = StrConv(sub_stringA(12), VbStrConv.ProperCase) Then
                         If sub_stringA(12) = Nothing Then
                             GoTo ooas
                         End If
                         Dim zz As New BitmapImage
                         zz.BeginInit()
-                        zz.UriSource = New Uri(AppDomain.CurrentDomain.BaseDirectory & "countriesSFX\" & RecordStore.CountryFlagFiles(dormo), UriKind.Absolute)
+                        zz.UriSource = New Uri(AppDomain.CurrentDomain.BaseDirectory & "countriesSFX\" & RecordStore.CountryFlagFiles(countryIndex), UriKind.Absolute)
                         zz.EndInit()
                         ArtistNationalityImage.Stretch = Stretch.Fill
                         ArtistNationalityImage.Source = zz
@@ -338,8 +338,8 @@ doo3:
                         GoTo ooas
                     End If
 oom2:
-                    dormo = dormo + 1
-                    If dormo <= 200 Then GoTo doo3
+                    countryIndex = countryIndex + 1
+                    If countryIndex <= 200 Then GoTo doo3
 ooas:
                 End If
             End If
@@ -348,8 +348,8 @@ ooas:
             ' completes.
             ScoreHelpers.WriteErrorLog("NullExcpetion: " & ex.Message & " lost against " & ex.ToString)
         Finally
-            docount = Nothing
-            dormo = Nothing
+            entryIndex = Nothing
+            countryIndex = Nothing
             sub_stringA = Nothing
         End Try
     End Sub

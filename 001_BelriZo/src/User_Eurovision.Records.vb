@@ -455,31 +455,31 @@ Partial Public NotInheritable Class User_Eurovision
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim asd(2000) As String
-        Dim asr(2000) As Integer
-        Dim gnt(46) As String
-        Dim gntV(46) As Integer
+        Dim candidateNames(2000) As String
+        Dim candidateScores(2000) As Integer
+        Dim nationNames(46) As String
+        Dim nationScores(46) As Integer
         Dim scoreComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim nameComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
 
         Dim tmp2 As Integer
-        Dim tmp3 As Integer
+        Dim pickCount As Integer
 
         Dim temArr() As String = Nothing
 
         tmp2 = 0
         ' Number of picks for this call.
-        tmp3 = ScoreHelpers.RandomBetween(3, 5)
+        pickCount = ScoreHelpers.RandomBetween(3, 5)
 
-        ' Copies non-empty names and their scores into gnt and gntV, keeping their order with no
+        ' Copies non-empty names and their scores into nationNames and nationScores, keeping their order with no
         ' gaps. Both sources have 47 entries, so the inner loop always finds a free slot.
         For i = 0 To 46
             If _countryNames(i) <> String.Empty Then
                 tmp2 = 0
                 Do While tmp2 <= 46
-                    If gnt(tmp2) = String.Empty Then
-                        gnt(tmp2) = _countryNames(i)
-                        gntV(tmp2) = _entryScores(i)
+                    If nationNames(tmp2) = String.Empty Then
+                        nationNames(tmp2) = _countryNames(i)
+                        nationScores(tmp2) = _entryScores(i)
                         Exit Do
                     End If
                     tmp2 = tmp2 + 1
@@ -494,9 +494,9 @@ Partial Public NotInheritable Class User_Eurovision
                 ' Stores the "ud - ue" text with ur as its score. Beyond 2001 candidates, the
                 ' extra ones are not recorded.
                 Do While tmp2 <= 2000
-                    If asd(tmp2) = String.Empty Then
-                        asd(tmp2) = RecordStore.ud(n) & " - " & RecordStore.ue(n)
-                        asr(tmp2) = RecordStore.ur(n)
+                    If candidateNames(tmp2) = String.Empty Then
+                        candidateNames(tmp2) = RecordStore.ud(n) & " - " & RecordStore.ue(n)
+                        candidateScores(tmp2) = RecordStore.ur(n)
                         Exit Do
                     End If
                     tmp2 = tmp2 + 1
@@ -508,13 +508,13 @@ Partial Public NotInheritable Class User_Eurovision
         ' Array.Sort with a keys array and an items array reorders both arrays by the keys, so
         ' every name stays paired with its score. Unused slots keep score 0 and are sorted along
         ' with the others.
-        Array.Sort(asr, asd, scoreComparer)
-        Array.Sort(gntV, gnt, nameComparer)
+        Array.Sort(candidateScores, candidateNames, scoreComparer)
+        Array.Sort(nationScores, nationNames, nameComparer)
 
-        For i = 0 To tmp3 - 1
+        For i = 0 To pickCount - 1
             ' Unused candidate slots can sort into the first positions, so empty names are skipped
             ' here.
-            If (asd(i) <> String.Empty) Then
+            If (candidateNames(i) <> String.Empty) Then
                 tmp2 = 0
                 Do While tmp2 <= 46
                     If ItemCatalog.SlotNames(tmp2) <> String.Empty Then
@@ -522,11 +522,11 @@ Partial Public NotInheritable Class User_Eurovision
 
                         ' The first catalog slot whose field 8 equals the nation is used. Any
                         ' later slot with the same nation is never considered.
-                        If temArr(8) <> String.Empty And temArr(8) = gnt(i) Then
+                        If temArr(8) <> String.Empty And temArr(8) = nationNames(i) Then
                             For n = 0 To RecordStore.ta
                                 ' Finds the record again by rebuilding the "ud - ue" text. If two
                                 ' records share the same text, the lower index wins.
-                                If RecordStore.ud(n) <> String.Empty And (RecordStore.ud(n) & " - " & RecordStore.ue(n)) = asd(i) Then
+                                If RecordStore.ud(n) <> String.Empty And (RecordStore.ud(n) & " - " & RecordStore.ue(n)) = candidateNames(i) Then
                                     ' Passes the whole catalog row and its slot position along
                                     ' with the record index.
                                     RegisterEntry(n, ItemCatalog.SlotNames(tmp2), tmp2)

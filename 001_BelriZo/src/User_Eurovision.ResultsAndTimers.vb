@@ -280,7 +280,7 @@ Partial Public NotInheritable Class User_Eurovision
 
                         SlotImage68.Source = eurovisionCountry
 
-                        SlotImage68.ToolTip = _artistNames(7)
+                        SlotImage68.ToolTip = _votedCountries(7)
 
                         eurovisionCountry = Nothing
 
@@ -303,7 +303,7 @@ Partial Public NotInheritable Class User_Eurovision
                 FlagImage.Stretch = Stretch.Fill
                 FlagImage.Source = eurovisionMachineImage
 
-                FlagImage.ToolTip = _artistNames(7)
+                FlagImage.ToolTip = _votedCountries(7)
 
                 eurovisionMachineImage = Nothing
 
@@ -490,7 +490,7 @@ Partial Public NotInheritable Class User_Eurovision
     End Sub
     ''' <summary>
     ''' The votes of the country of this round (ItemCatalog.ItemNames(round)): the ten entries it
-    ''' ranks highest, best first, go into _artistNames for 12, 10, 8, 7 ... 1 points. An entry is
+    ''' ranks highest, best first, go into _votedCountries for 12, 10, 8, 7 ... 1 points. An entry is
     ''' ranked by its song quality and marketing plus a random share, and no country votes for
     ''' itself. The first round also sets up the board: every country at 0 points.
     ''' </summary>
@@ -518,9 +518,9 @@ Partial Public NotInheritable Class User_Eurovision
             Array.Reverse(names)
             For i = 0 To 9
                 If ranks(i) >= 0 Then
-                    _artistNames(i) = names(i)
+                    _votedCountries(i) = names(i)
                 Else
-                    _artistNames(i) = String.Empty
+                    _votedCountries(i) = String.Empty
                 End If
             Next i
         Catch ex As Exception
@@ -608,7 +608,7 @@ Partial Public NotInheritable Class User_Eurovision
             ' with no timer involved.
             While mainStart <= 45
 
-                ' DisplayVotes runs before _artistNames is read for the round, and the board is
+                ' DisplayVotes runs before _votedCountries is read for the round, and the board is
                 ' re-sorted before the points are added.
                 DisplayVotes(mainStart)
 
@@ -650,7 +650,7 @@ Partial Public NotInheritable Class User_Eurovision
                     ' Indexes up to 46 are read, so _countryNames needs at least 47 entries.
                     While PointUp <= 46
 
-                        If _countryNames(PointUp) = _artistNames(giveExtraPoint) Then
+                        If _countryNames(PointUp) = _votedCountries(giveExtraPoint) Then
 
                             ' Names are looked up rather than taken by position because each
                             ' round's sort moves entries. Only the first matching name gets the

@@ -18,7 +18,7 @@ Partial Public NotInheritable Class User_Eurovision
     ''' </summary>
     Dim _countryNames(46) As String
     Dim _entryScores(46) As Integer
-    Dim _artistNames(9) As String
+    Dim _votedCountries(9) As String
     Dim _scoreOrder(9) As Integer
     Private WithEvents _countdownTimer As New DispatcherTimer
     Private WithEvents _hintTimer As New DispatcherTimer

@@ -100,7 +100,7 @@ ErrorExit:
         Dim splitter() As String = Nothing
         Dim HubArray(46) As Integer
         Dim HubCountryArray(46) As String
-        Dim stringstuff As String
+        Dim entryText As String
         Try
             lblFaves_Country1.Content = String.Empty
             FavesCountry2Label.Content = String.Empty
@@ -135,8 +135,8 @@ ErrorExit:
                             ' Unused slots are Nothing, and VB's = treats Nothing as equal to
                             ' String.Empty. This finds the first free slot in HubCountryArray.
                             If HubCountryArray(scoreint) = String.Empty Then
-                                stringstuff = ItemCatalog.SlotNames(finder)
-                                splitter = stringstuff.Split("^")
+                                entryText = ItemCatalog.SlotNames(finder)
+                                splitter = entryText.Split("^")
                                 HubCountryArray(scoreint) = splitter(8)
                                 ' The score is the floored average of three catalog values. For
                                 ' example, 70 + 80 + 62 = 212, and 212 / 3 = 70.67, floored to 70.
@@ -151,8 +151,8 @@ ErrorExit:
                     If ItemCatalog.Descriptions(finder) <> String.Empty Then
                         For scoreint = 0 To 46
                             If HubCountryArray(scoreint) = String.Empty Then
-                                stringstuff = ItemCatalog.Descriptions(finder)
-                                splitter = stringstuff.Split("^")
+                                entryText = ItemCatalog.Descriptions(finder)
+                                splitter = entryText.Split("^")
                                 HubCountryArray(scoreint) = splitter(12)
                                 HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(finder) + ItemCatalog.Lengths(finder) + ItemCatalog.Priorities(finder)) / 3)
                                 splitter = Nothing
@@ -357,9 +357,9 @@ ErrorExit:
         Dim splitter() As String = Nothing
         Dim HubArray(46) As Integer
         Dim HubCountryArray(46) As String
-        Dim stringstuff As String
+        Dim entryText As String
         Dim DesignatedArray(4) As String
-        Dim Stupidity As Decimal = Nothing
+        Dim payoutMultiplier As Decimal = Nothing
         Dim Potential As Decimal = Nothing
         Try
             If Me.IsLoaded Then
@@ -371,8 +371,8 @@ ErrorExit:
                     If ItemCatalog.SlotNames(i) <> String.Empty Then
                         For scoreint = 0 To 46
                             If HubCountryArray(scoreint) = String.Empty Then
-                                stringstuff = ItemCatalog.SlotNames(i)
-                                splitter = stringstuff.Split("^")
+                                entryText = ItemCatalog.SlotNames(i)
+                                splitter = entryText.Split("^")
                                 HubCountryArray(scoreint) = splitter(8)
                                 HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
@@ -385,8 +385,8 @@ ErrorExit:
                     If ItemCatalog.Descriptions(i) <> String.Empty Then
                         For scoreint = 0 To 46
                             If HubCountryArray(scoreint) = String.Empty Then
-                                stringstuff = ItemCatalog.Descriptions(i)
-                                splitter = stringstuff.Split("^")
+                                entryText = ItemCatalog.Descriptions(i)
+                                splitter = entryText.Split("^")
                                 HubCountryArray(scoreint) = splitter(12)
                                 HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
@@ -411,42 +411,42 @@ ErrorExit:
                         ' 0, so the potential shows 0.
                         Select Case DesignatedArray(i)
                             Case "4/6"
-                                Stupidity = 0.5D
+                                payoutMultiplier = 0.5D
                             Case "1/3"
-                                Stupidity = 0.545454545454545D
+                                payoutMultiplier = 0.545454545454545D
                             Case "15/1"
-                                Stupidity = 1.5D
+                                payoutMultiplier = 1.5D
                             Case "10/1"
-                                Stupidity = 1.5D
+                                payoutMultiplier = 1.5D
                             Case "3/1"
-                                Stupidity = 1.2D
+                                payoutMultiplier = 1.2D
                             Case "22/1"
-                                Stupidity = 1.25D
+                                payoutMultiplier = 1.25D
                             Case "29/1"
-                                Stupidity = 2D
+                                payoutMultiplier = 2D
                             Case "33/1"
-                                Stupidity = 2D
+                                payoutMultiplier = 2D
                             Case "40/1"
-                                Stupidity = 2.4D
+                                payoutMultiplier = 2.4D
                             Case "150/1"
-                                Stupidity = 4D
+                                payoutMultiplier = 4D
                             Case "200/1"
-                                Stupidity = 4D
+                                payoutMultiplier = 4D
                             Case "500/1"
-                                Stupidity = 3.33333333333333D
+                                payoutMultiplier = 3.33333333333333D
                             Case "1000/1"
-                                Stupidity = 10D
+                                payoutMultiplier = 10D
                             Case "2000/1"
-                                Stupidity = 11D
+                                payoutMultiplier = 11D
                             Case "5000/1"
-                                Stupidity = 8.33333333333334D
+                                payoutMultiplier = 8.33333333333334D
                         End Select
                         ' The stake times the multiplier gives the potential. For example, 100 at
                         ' "3/1" gives 100 × 1.2 = 120. Convert.ToInt64 rounds halves to even, so
                         ' 25 at "4/6" gives 12.5 and shows 12, while 15 gives 7.5 and shows 8.
                         ' Text that is not a number throws here, and the Catch logs it, leaving
                         ' the previous potential on screen.
-                        Potential = CType(iBetAmount.Text, Decimal) * Stupidity
+                        Potential = CType(iBetAmount.Text, Decimal) * payoutMultiplier
                         PotentialWinLabel.Content = ScoreHelpers.FormatNumber(Convert.ToInt64(Potential))
                         Exit For
                     End If
@@ -456,7 +456,7 @@ ErrorExit:
             ScoreHelpers.WriteErrorLog("User_Shows_Eurovision.vb # ShowYear_changed" & ex.Message & " - Info: " & ex.ToString)
         Finally
             i = 0
-            Stupidity = Nothing
+            payoutMultiplier = Nothing
             Potential = Nothing
             HubCountryArray = Nothing
             HubArray = Nothing
@@ -475,9 +475,9 @@ ErrorExit:
         Dim splitter() As String = Nothing
         Dim HubArray(46) As Integer
         Dim HubCountryArray(46) As String
-        Dim stringstuff As String
+        Dim entryText As String
         Dim DesignatedArray(4) As String
-        Dim Stupidity As Decimal = Nothing
+        Dim payoutMultiplier As Decimal = Nothing
         Dim Potential As Decimal = Nothing
         Try
             If Me.IsLoaded Then
@@ -485,8 +485,8 @@ ErrorExit:
                     If ItemCatalog.SlotNames(i) <> String.Empty Then
                         For scoreint = 0 To 46
                             If HubCountryArray(scoreint) = String.Empty Then
-                                stringstuff = ItemCatalog.SlotNames(i)
-                                splitter = stringstuff.Split("^")
+                                entryText = ItemCatalog.SlotNames(i)
+                                splitter = entryText.Split("^")
                                 HubCountryArray(scoreint) = splitter(8)
                                 HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
@@ -499,8 +499,8 @@ ErrorExit:
                     If ItemCatalog.Descriptions(i) <> String.Empty Then
                         For scoreint = 0 To 46
                             If HubCountryArray(scoreint) = String.Empty Then
-                                stringstuff = ItemCatalog.Descriptions(i)
-                                splitter = stringstuff.Split("^")
+                                entryText = ItemCatalog.Descriptions(i)
+                                splitter = entryText.Split("^")
                                 HubCountryArray(scoreint) = splitter(12)
                                 HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
@@ -520,37 +520,37 @@ ErrorExit:
                         BetOddsLabel.Content = DesignatedArray(i)
                         Select Case DesignatedArray(i)
                             Case "4/6"
-                                Stupidity = 0.5D
+                                payoutMultiplier = 0.5D
                             Case "1/3"
-                                Stupidity = 0.545454545454545D
+                                payoutMultiplier = 0.545454545454545D
                             Case "15/1"
-                                Stupidity = 1.5D
+                                payoutMultiplier = 1.5D
                             Case "10/1"
-                                Stupidity = 1.5D
+                                payoutMultiplier = 1.5D
                             Case "3/1"
-                                Stupidity = 1.2D
+                                payoutMultiplier = 1.2D
                             Case "22/1"
-                                Stupidity = 1.25D
+                                payoutMultiplier = 1.25D
                             Case "29/1"
-                                Stupidity = 2D
+                                payoutMultiplier = 2D
                             Case "33/1"
-                                Stupidity = 2D
+                                payoutMultiplier = 2D
                             Case "40/1"
-                                Stupidity = 2.4D
+                                payoutMultiplier = 2.4D
                             Case "150/1"
-                                Stupidity = 4D
+                                payoutMultiplier = 4D
                             Case "200/1"
-                                Stupidity = 4D
+                                payoutMultiplier = 4D
                             Case "500/1"
-                                Stupidity = 3.33333333333333D
+                                payoutMultiplier = 3.33333333333333D
                             Case "1000/1"
-                                Stupidity = 10D
+                                payoutMultiplier = 10D
                             Case "2000/1"
-                                Stupidity = 11D
+                                payoutMultiplier = 11D
                             Case "5000/1"
-                                Stupidity = 8.33333333333334D
+                                payoutMultiplier = 8.33333333333334D
                         End Select
-                        Potential = CType(iBetAmount.Text, Decimal) * Stupidity
+                        Potential = CType(iBetAmount.Text, Decimal) * payoutMultiplier
                         PotentialWinLabel.Content = ScoreHelpers.FormatNumber(Convert.ToInt64(Potential))
                         Exit For
                     End If
@@ -560,7 +560,7 @@ ErrorExit:
             ScoreHelpers.WriteErrorLog("User_Shows_Eurovision.vb # BetAmount_changed" & ex.Message & " - Info: " & ex.ToString)
         Finally
             i = 0
-            Stupidity = Nothing
+            payoutMultiplier = Nothing
             Potential = Nothing
             HubCountryArray = Nothing
             HubArray = Nothing
