@@ -33,7 +33,7 @@ Partial Public NotInheritable Class User_BookTour
         Dim result As MsgBoxResult = Nothing
         Dim err0r As Boolean = False
         Dim ex1stW3Data As Boolean = False
-        Dim nop As Integer = 0
+        Dim availableIndex As Integer = 0
         Dim count As Integer = 0
         Dim countWeek As Integer = 0
         Try
@@ -59,24 +59,24 @@ Partial Public NotInheritable Class User_BookTour
                             ' June 9.
                             Do While Not ex1stW3Data
                                 dateArrCnt = dateArrCnt.AddDays(countWeek)
-                                nop = 0
+                                availableIndex = 0
                                 ' A candidate is accepted only if none of AvailableDates(0) to
                                 ' AvailableDates(50) matches it. A match exits early, and the
                                 ' outer loop tries the next day. AvailableDates must therefore
                                 ' hold at least 51 entries.
                                 Do
-                                    If Not (AvailableDates(nop) = dateArrCnt) Then
-                                        If nop = 50 Then
+                                    If Not (AvailableDates(availableIndex) = dateArrCnt) Then
+                                        If availableIndex = 50 Then
                                             ex1stW3Data = True
                                         End If
                                     Else
-                                        If (AvailableDates(nop) = dateArrCnt) Then
+                                        If (AvailableDates(availableIndex) = dateArrCnt) Then
                                             countWeek = 1
                                             Exit Do
                                         End If
                                     End If
-                                    nop += 1
-                                Loop While nop <= 50
+                                    availableIndex += 1
+                                Loop While availableIndex <= 50
                             Loop
                             _selectedDates(i) = dateArrCnt
                             ' Later dates are stepped from this one.
@@ -90,20 +90,20 @@ Partial Public NotInheritable Class User_BookTour
                                 ' June 9 gives June 12, then June 15 if both are free. If June 12
                                 ' is taken, June 13 is tried and later steps are one day.
                                 newDate = newDate.AddDays(count)
-                                nop = 0
+                                availableIndex = 0
                                 Do
-                                    If Not (AvailableDates(nop) = newDate) Then
-                                        If nop = 50 Then
+                                    If Not (AvailableDates(availableIndex) = newDate) Then
+                                        If availableIndex = 50 Then
                                             ex1stW3Data = True
                                         End If
                                     Else
-                                        If (AvailableDates(nop) = newDate) Then
+                                        If (AvailableDates(availableIndex) = newDate) Then
                                             count = 1
                                             Exit Do
                                         End If
                                     End If
-                                    nop += 1
-                                Loop While nop <= 50
+                                    availableIndex += 1
+                                Loop While availableIndex <= 50
                             Loop
                             _selectedDates(i) = newDate
                         End If
@@ -224,7 +224,7 @@ Partial Public NotInheritable Class User_BookTour
             result = Nothing
             err0r = Nothing
             ex1stW3Data = Nothing
-            nop = Nothing
+            availableIndex = Nothing
             count = Nothing
             countWeek = Nothing
         End Try

@@ -40,7 +40,7 @@ Partial Public NotInheritable Class User_BookTour
         tempTotal = 0
 
         '-----Sort-----
-        Dim bbb As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim priceComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
         ' This is parsed at the start of the Try, so text that CInt cannot convert raises
         ' InvalidCastException, which reaches the error log. CInt rounds
         ' a value halfway between two whole numbers to the even one, so 2.5 gives 2. Zero or a
@@ -170,8 +170,8 @@ Partial Public NotInheritable Class User_BookTour
                         ' Prices are the sort keys and the names, codes and details move with them,
                         ' so each row stays beside its price. Unused slots, with price 0 and name Nothing, are
                         ' sorted with the rest. Whether they land before or after the filled slots
-                        ' depends on the order bbb defines.
-                        SortProductsByPrice(bbb)
+                        ' depends on the order priceComparer defines.
+                        SortProductsByPrice(priceComparer)
                         ' BookingNames is cleared above. Only indexes 0 to
                         ' jumlahHotel - 1 are filled here, and higher entries stay empty.
                         ' BookingNames must have at least jumlahHotel elements, and
@@ -325,7 +325,7 @@ Partial Public NotInheritable Class User_BookTour
 
                         ' This is the same sort and copy as in the random branch, and the notes
                         ' there apply.
-                        SortProductsByPrice(bbb)
+                        SortProductsByPrice(priceComparer)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
@@ -458,7 +458,7 @@ Partial Public NotInheritable Class User_BookTour
                             End If
                         Next
 
-                        SortProductsByPrice(bbb)
+                        SortProductsByPrice(priceComparer)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
@@ -592,7 +592,7 @@ Partial Public NotInheritable Class User_BookTour
                             End If
                         Next
 
-                        SortProductsByPrice(bbb)
+                        SortProductsByPrice(priceComparer)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
@@ -726,7 +726,7 @@ Partial Public NotInheritable Class User_BookTour
                             End If
                         Next
 
-                        SortProductsByPrice(bbb)
+                        SortProductsByPrice(priceComparer)
                         For i = 0 To jumlahHotel - 1
                             BookingNames(i) = ProductNames(i)
                         Next
@@ -870,7 +870,7 @@ Partial Public NotInheritable Class User_BookTour
             i3 = Nothing
             i4 = Nothing
             tempTotal = Nothing
-            bbb = Nothing
+            priceComparer = Nothing
             jumlahHotel = Nothing
             itemHotel = Nothing
 

@@ -56,7 +56,7 @@ Partial Public NotInheritable Class User_BookTour
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
-        Dim xyz As Integer = 0
+        Dim hotelIndex As Integer = 0
 
         Try
             'Clear data for label when change data in combobox
@@ -68,23 +68,23 @@ Partial Public NotInheritable Class User_BookTour
             lb_Row4Hotel1.Content = String.Empty
 
             'Load thong tin
-            xyz = 0
-            Do While xyz <= 25
+            hotelIndex = 0
+            Do While hotelIndex <= 25
                 ' Is compares references, so the selected item must be the very object held in
                 ' laHotel; an equal string held as a different instance does not match. Only
                 ' indices 0 to 25, that is 26 entries, are searched.
-                If cbx_Hotel1.SelectedItem Is RecordStore.laHotel(xyz) Then
-                    lb_Hotel1.Content = RecordStore.laHotel(xyz)
-                    lb_Row1Hotel1.Content = ScoreHelpers.FormatNumber(RecordStore.laR11(xyz))
-                    lb_Row1Hotel1SoLuong.Content = RecordStore.laR11SL(xyz) & " phòng"
-                    lb_Row2Hotel1.Content = ScoreHelpers.FormatNumber(RecordStore.laR21(xyz))
-                    lb_Row3Hotel1.Content = RecordStore.laR41(xyz)
-                    lb_Row4Hotel1.Content = RecordStore.laR31(xyz)
+                If cbx_Hotel1.SelectedItem Is RecordStore.laHotel(hotelIndex) Then
+                    lb_Hotel1.Content = RecordStore.laHotel(hotelIndex)
+                    lb_Row1Hotel1.Content = ScoreHelpers.FormatNumber(RecordStore.laR11(hotelIndex))
+                    lb_Row1Hotel1SoLuong.Content = RecordStore.laR11SL(hotelIndex) & " phòng"
+                    lb_Row2Hotel1.Content = ScoreHelpers.FormatNumber(RecordStore.laR21(hotelIndex))
+                    lb_Row3Hotel1.Content = RecordStore.laR41(hotelIndex)
+                    lb_Row4Hotel1.Content = RecordStore.laR31(hotelIndex)
                     ' Exit Sub still runs the Finally block. Leaving on the first match means a
                     ' later duplicate entry in laHotel is never shown.
                     Exit Sub
                 Else
-                    xyz = xyz + 1
+                    hotelIndex = hotelIndex + 1
                 End If
             Loop
 
@@ -92,7 +92,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & ", more detail: " & ex.ToString)
         Finally
             'Reset
-            xyz = 0
+            hotelIndex = 0
 
         End Try
 
@@ -290,26 +290,26 @@ Partial Public NotInheritable Class User_BookTour
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
 
-        Dim xyz As Integer = 9999
+        Dim hotelIndex As Integer = 9999
 
         Try
             ' SelectedIndex is -1 when nothing is chosen; that case only shows the message and
             ' leaves the panels as they are.
             If cbx_Hotel1.SelectedIndex <> -1 Then
-                xyz = 0
-                Do While xyz <= 25
+                hotelIndex = 0
+                Do While hotelIndex <= 25
                     ' The same reference rule applies here. The scan stops on the first match, so
-                    ' the earliest duplicate wins. When nothing matches, xyz ends at 26, TourIndex
+                    ' the earliest duplicate wins. When nothing matches, hotelIndex ends at 26, TourIndex
                     ' keeps its earlier value and the panels stay as they are.
-                    If cbx_Hotel1.SelectedItem Is RecordStore.laHotel(xyz) Then
-                        TourIndex = xyz
+                    If cbx_Hotel1.SelectedItem Is RecordStore.laHotel(hotelIndex) Then
+                        TourIndex = hotelIndex
                         Exit Do
                     Else
-                        xyz = xyz + 1
+                        hotelIndex = hotelIndex + 1
                     End If
                 Loop
 
-                If xyz <= 25 Then
+                If hotelIndex <= 25 Then
                     ' Stack Panel Master Size
                     stp_Row1.Visibility = Windows.Visibility.Hidden
                     stp_Row2.Visibility = Windows.Visibility.Hidden
@@ -329,7 +329,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Error: " & ex.Message & ", more detail: " & ex.ToString)
         Finally
             'Reset
-            xyz = 0
+            hotelIndex = 0
         End Try
     End Sub
 
@@ -433,7 +433,7 @@ Partial Public NotInheritable Class User_BookTour
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
         ' There is no Try block here, unlike the other handlers, so an exception raised in this
         ' method reaches the caller instead of the error log.
-        Dim xyz As Boolean = True
+        Dim hotelIndex As Boolean = True
 
         ' Each positive total needs its matching combo box to hold a choice: PenaltyTotal needs a
         ' meal plan, DiscountTotal a destination and DiscountAmount a room class. A total of zero
@@ -442,28 +442,28 @@ Partial Public NotInheritable Class User_BookTour
             If cbx_MealHotel1.SelectedIndex <> -1 Then
                 ' An item whose text is empty counts the same as no selection.
                 If cbx_MealHotel1.SelectedItem.ToString = "" Then
-                    xyz = False
+                    hotelIndex = False
                 End If
             Else
-                xyz = False
+                hotelIndex = False
             End If
         End If
         If DiscountTotal > 0 Then
             If cbx_Hotel1.SelectedIndex <> -1 Then
                 If cbx_Hotel1.SelectedItem.ToString = "" Then
-                    xyz = False
+                    hotelIndex = False
                 End If
             Else
-                xyz = False
+                hotelIndex = False
             End If
         End If
         If DiscountAmount > 0 Then
             If cbx_RoomHotel1.SelectedIndex <> -1 Then
                 If cbx_RoomHotel1.SelectedItem.ToString = "" Then
-                    xyz = False
+                    hotelIndex = False
                 End If
             Else
-                xyz = False
+                hotelIndex = False
             End If
         End If
 
@@ -473,14 +473,14 @@ Partial Public NotInheritable Class User_BookTour
         If AdjustmentTotal > 0 AndAlso cbx_Hotel2.IsChecked = False Then
             If cbx_RoomHotel2.IsChecked = False Then
                 If cbx_MealHotel2.IsChecked = False Then
-                    xyz = False
+                    hotelIndex = False
                 End If
             End If
         End If
 
         ' Any single failed check blocks the whole step: panel 8 stays hidden and the cost fields
         ' keep their old values.
-        If xyz Then
+        If hotelIndex Then
             stp_Row1.Visibility = Windows.Visibility.Hidden
             stp_Row2.Visibility = Windows.Visibility.Hidden
             stp_Row3.Visibility = Windows.Visibility.Hidden

@@ -71,7 +71,7 @@ Partial Public NotInheritable Class User_Charts
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-US", True)
 
         Dim i As Integer = 0
-        Dim han As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim salesComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
 
         Try
             SetScrollBar.Minimum = 1
@@ -92,7 +92,7 @@ Partial Public NotInheritable Class User_Charts
             ' position n of both arrays describes the same release. Slot 0 is used as the chart's
             ' top row, so the comparer has to put the highest sales first. Array.Sort is not
             ' stable, so releases with equal sales may come out in either order.
-            Array.Sort(_secondValues, _secondKeys, han)
+            Array.Sort(_secondValues, _secondKeys, salesComparer)
 
             ' Sales figures come straight from the sorted array, before any lookup. They are set
             ' even when the matching loop below finds nothing for that row.
@@ -499,7 +499,7 @@ Partial Public NotInheritable Class User_Charts
 
         Finally
             i = Nothing
-            han = Nothing
+            salesComparer = Nothing
 
         End Try
 

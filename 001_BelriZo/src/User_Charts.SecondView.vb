@@ -27,11 +27,11 @@ Partial Public NotInheritable Class User_Charts
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Assigning Nothing to an Integer gives 0.
-        Dim visa As Integer = Nothing
+        Dim recordIndex As Integer = Nothing
         Dim si, ti, tu As Integer
         ' The order this comparer puts on the sales keys becomes the chart order, since rows one
         ' to ten read sorted indices 0 to 9.
-        Dim visi As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim salesComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
 
         Try
             ' The range 1 to 10 matches the ten chart rows.
@@ -40,17 +40,17 @@ Partial Public NotInheritable Class User_Charts
 
             ' For bounds in Visual Basic are inclusive, so this copies 2001 records, indices 0 to
             ' 2000.
-            For visa = 0 To 2000 Step 1
+            For recordIndex = 0 To 2000 Step 1
                 ' Title and artist are joined with no separator. The result serves as the title
                 ' tooltip and, together with the sales value, as the key to find the record again
                 ' after sorting.
-                _sortLabels(visa) = RecordStore.Titles(visa) & RecordStore.Artists(visa)
+                _sortLabels(recordIndex) = RecordStore.Titles(recordIndex) & RecordStore.Artists(recordIndex)
                 ' Ranking uses ChartSales only; UnitsSold and Revenue appear just in the tooltips.
-                _sortKeys(visa) = RecordStore.ChartSales(visa)
+                _sortKeys(recordIndex) = RecordStore.ChartSales(recordIndex)
             Next
 
             ' sort arrays
-            Array.Sort(_sortKeys, _sortLabels, visi)
+            Array.Sort(_sortKeys, _sortLabels, salesComparer)
 
             ' From here the arrays are sorted, with indices 0 to 9 as rows one to ten and each
             ' label still paired with its own key. The sales cells are set before any lookup, so
@@ -578,8 +578,8 @@ Partial Public NotInheritable Class User_Charts
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
 
         Finally
-            visa = Nothing
-            visi = Nothing
+            recordIndex = Nothing
+            salesComparer = Nothing
         End Try
     End Sub
 #End Region

@@ -26,7 +26,7 @@ Partial Public NotInheritable Class User_Charts
         ' same culture as formatting.
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim cx As Integer = 0
+        Dim recordIndex As Integer = 0
 
         Dim cl As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
@@ -36,17 +36,17 @@ Partial Public NotInheritable Class User_Charts
             Me.SetScrollBar.Minimum = 1
             Me.SetScrollBar.Maximum = 10
 
-            cx = 0
-            ' This post-test loop runs for cx from 0 to 2000, which is 2001 passes. Both fields
+            recordIndex = 0
+            ' This post-test loop runs for recordIndex from 0 to 2000, which is 2001 passes. Both fields
             ' and every RecordStore array read here need at least 2001 elements, and a shorter one
             ' throws into the Catch. The key is the title followed directly by the artist with no
             ' separator, so "Blue" and "Sky" give "BlueSky". Records with an empty title are still
             ' copied and ranked here, but the row loops below only match records with a non-empty
             ' title.
-            Do : _fifthKeys(cx) = RecordStore.adg(cx) & RecordStore.adl(cx)
-                _fifthValues(cx) = RecordStore.Chart3Figure(cx)
-                cx += 1
-            Loop While cx <= 2000
+            Do : _fifthKeys(recordIndex) = RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex)
+                _fifthValues(recordIndex) = RecordStore.Chart3Figure(recordIndex)
+                recordIndex += 1
+            Loop While recordIndex <= 2000
             ' Array.Sort with two arrays reorders _fifthKeys in step with _fifthValues, so index n
             ' of both arrays still describes the same record after the sort. The order comes from
             ' cl, and rows 1 to 10 read indices 0 to 9. The sort is not stable, so records with
@@ -501,7 +501,7 @@ Partial Public NotInheritable Class User_Charts
             ' chart may be only partly filled.
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            cx = Nothing
+            recordIndex = Nothing
             cl = Nothing
         End Try
     End Sub

@@ -214,7 +214,7 @@ Partial Public NotInheritable Class User_TopLists
         Dim y As Integer = 0
         Dim arrTemp() As String = Nothing
 
-        Dim ot_TLP As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim comparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim intRecorded As Integer = 0
 
         Try
@@ -254,7 +254,7 @@ Partial Public NotInheritable Class User_TopLists
             TopUsersScrollBar.Maximum = Math.Ceiling(intRecorded / 10)
 
             'sort lists
-            Array.Sort(_entryScores, _entryLines, ot_TLP)
+            Array.Sort(_entryScores, _entryLines, comparer)
 
             ' The sort above moved each score together with its text, so index n of both arrays is
             ' still one entry. Index 0 is taken as rank 1 from here on.
@@ -409,7 +409,7 @@ Partial Public NotInheritable Class User_TopLists
             x = 0
             y = 0
             arrTemp = Nothing
-            ot_TLP = Nothing
+            comparer = Nothing
 
             intRecorded = 0
 

@@ -119,12 +119,12 @@ Partial Public Class User_TopLists
                 i = i + 1
             Loop While i <= 250
             'Sort!
-            Dim isc As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-            ' Array.Sort with two arrays orders sortValues using isc and moves each sortKeys entry
+            Dim comparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+            ' Array.Sort with two arrays orders sortValues using comparer and moves each sortKeys entry
             ' along with its value, so a key stays paired with its total. Index 0 after this call
             ' is shown as rank 1, index 14 as rank 15. Only the filled slots at the front are
             ' sorted, so slots that were never filled stay after every real entry.
-            Array.Sort(sortValues, sortKeys, 0, sortKeys.Count(Function(k) k IsNot Nothing), isc)
+            Array.Sort(sortValues, sortKeys, 0, sortKeys.Count(Function(k) k IsNot Nothing), comparer)
             ' A rank is shown only if the sort left a non-empty key in its slot. Otherwise all
             ' four controls of that rank are cleared in the Else branch.
             If Not sortKeys(0) = String.Empty Then

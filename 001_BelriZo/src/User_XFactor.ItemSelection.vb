@@ -22,15 +22,15 @@ Partial Public NotInheritable Class User_XFactor
         Dim i As Integer = 0
         Dim n As Integer = 0
         Dim fields() As String = Nothing
-        Dim actv As String = CStr(ListBox048.SelectedItem)
+        Dim selectedText As String = CStr(ListBox048.SelectedItem)
         Dim key As String = StringDecoder.GetString(1203265947)
         Dim idx As Integer = 0
-        Dim actid As String = String.Empty
+        Dim selectedName As String = String.Empty
 
         Try
             ' This runs before the display is cleared. Any exception here or further down ends the
             ' handler through the empty Catch and leaves whatever has been filled so far.
-            idx = actv.IndexOf(key)
+            idx = selectedText.IndexOf(key)
             ' Everything is cleared first, so a selection that matches no record leaves the panel
             ' blank rather than showing the previous act.
             Label051.Content = String.Empty
@@ -64,7 +64,7 @@ Partial Public NotInheritable Class User_XFactor
             Label084.Content = String.Empty
             Image13.Source = Nothing
             ' An empty selection takes no branch and leaves the cleared display.
-            If actv = String.Empty Then
+            If selectedText = String.Empty Then
             ElseIf idx <= 0 Then
                 i = 0
                 ' This scans slots 0 to 32 inclusive and skips empty ones. The first record whose
@@ -210,15 +210,15 @@ Partial Public NotInheritable Class User_XFactor
             ElseIf idx > -1 Then
                 ' The marker text is stripped so that the remainder can be compared with field 0
                 ' of a local entry.
-                actid = actv.Replace(StringDecoder.GetString(1203265567), String.Empty)
+                selectedName = selectedText.Replace(StringDecoder.GetString(1203265567), String.Empty)
                 i = 0
                 ' There are four local entry slots (0 to 3), and empty ones are skipped.
                 While i <= 3
                     If RecordBuilder.LocalEntries(i) <> String.Empty Then
                         fields = Nothing
                         fields = RecordBuilder.LocalEntries(i).Split("^"c)
-                        If actid = fields(0) Then
-                            Label051.Content = actid
+                        If selectedName = fields(0) Then
+                            Label051.Content = selectedName
                             ' Local entries use a different layout, shifted four positions lower
                             ' for the first seven scores. They have no value for the last bar, so
                             ' it is set to zero.
@@ -295,10 +295,10 @@ Partial Public NotInheritable Class User_XFactor
             i = 0
             n = 0
             fields = Nothing
-            actv = Nothing
+            selectedText = Nothing
             key = Nothing
             idx = 0
-            actid = Nothing
+            selectedName = Nothing
         End Try
 
     End Sub

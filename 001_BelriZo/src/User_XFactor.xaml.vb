@@ -147,8 +147,8 @@ Partial Public NotInheritable Class User_XFactor
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Dim i As Integer = 0
-        Dim mhd() As String = Nothing
-        Dim mhde As Integer = 0
+        Dim entryFields() As String = Nothing
+        Dim monthCount As Integer = 0
 
         Try
             '---Clear 
@@ -161,91 +161,91 @@ Partial Public NotInheritable Class User_XFactor
                 Case String.Empty, StringDecoder.GetString(1203265717)
                     For i = 0 To 3
                         If RecordBuilder.LocalEntries(i) <> String.Empty Then
-                            mhd = Nothing
+                            entryFields = Nothing
                             '---Split
-                            mhd = RecordBuilder.LocalEntries(i).Split("^"c)
+                            entryFields = RecordBuilder.LocalEntries(i).Split("^"c)
                             ' Entries whose first field is empty are skipped even when the raw
                             ' string is not empty.
-                            If mhd(0) <> String.Empty Then
-                                ListBox048.Items.Add(mhd(0) & StringDecoder.GetString(1203265567))
+                            If entryFields(0) <> String.Empty Then
+                                ListBox048.Items.Add(entryFields(0) & StringDecoder.GetString(1203265567))
                             End If
                         End If
                     Next i
                     For i = 0 To 32
                         If RecordBuilder.Options(i) <> String.Empty Then
-                            mhd = Nothing
+                            entryFields = Nothing
                             '---Split
-                            mhd = RecordBuilder.Options(i).Split("^"c)
+                            entryFields = RecordBuilder.Options(i).Split("^"c)
                             ' Every option entry needs at least 17 caret-separated fields, and
                             ' field 16 must convert with CBool. Otherwise the exception is logged
                             ' and the list keeps only the entries added before it.
-                            If mhd(0) <> String.Empty And Not CBool(mhd(16)) Then
-                                ListBox048.Items.Add(mhd(0) & StringDecoder.GetString(1203339491) & mhd(2))
+                            If entryFields(0) <> String.Empty And Not CBool(entryFields(16)) Then
+                                ListBox048.Items.Add(entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2))
                             End If
                         End If
                     Next i
                 Case StringDecoder.GetString(1203265655)
                     For i = 0 To 32
                         If RecordBuilder.Options(i) <> String.Empty Then
-                            mhd = Nothing
+                            entryFields = Nothing
                             '---Split
-                            mhd = RecordBuilder.Options(i).Split("^"c)
+                            entryFields = RecordBuilder.Options(i).Split("^"c)
                             ' Entries with more than 25 months go to this list. Entries with 25 or
                             ' fewer go to the two lists below, which are split by field 10; 25
                             ' counts as the lower group and 26 as this one.
-                            mhde = CInt(ScoreHelpers.MonthsBetween(CDate(mhd(4)), #1/1/1700#))
-                            If mhd(0) <> String.Empty And Not CBool(mhd(16)) And mhde > 25 Then
-                                ListBox048.Items.Add(mhd(0) & StringDecoder.GetString(1203339491) & mhd(2))
+                            monthCount = CInt(ScoreHelpers.MonthsBetween(CDate(entryFields(4)), #1/1/1700#))
+                            If entryFields(0) <> String.Empty And Not CBool(entryFields(16)) And monthCount > 25 Then
+                                ListBox048.Items.Add(entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2))
                             End If
                         End If
                     Next i
                 Case StringDecoder.GetString(1203265622)
                     For i = 0 To 32
                         If RecordBuilder.Options(i) <> String.Empty Then
-                            mhd = Nothing
+                            entryFields = Nothing
                             '---Split
-                            mhd = RecordBuilder.Options(i).Split("^"c)
-                            mhde = CInt(ScoreHelpers.MonthsBetween(CDate(mhd(4)), #1/1/1700#))
+                            entryFields = RecordBuilder.Options(i).Split("^"c)
+                            monthCount = CInt(ScoreHelpers.MonthsBetween(CDate(entryFields(4)), #1/1/1700#))
                             ' Field 10 is compared with a fixed value; the next category uses a
                             ' different one.
-                            If mhd(0) <> String.Empty And Not CBool(mhd(16)) And mhde <= 25 And mhd(10) = StringDecoder.GetString(1203307816) Then
-                                ListBox048.Items.Add(mhd(0) & StringDecoder.GetString(1203339491) & mhd(2))
+                            If entryFields(0) <> String.Empty And Not CBool(entryFields(16)) And monthCount <= 25 And entryFields(10) = StringDecoder.GetString(1203307816) Then
+                                ListBox048.Items.Add(entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2))
                             End If
                         End If
                     Next i
                 Case StringDecoder.GetString(1203265638)
                     For i = 0 To 32
                         If RecordBuilder.Options(i) <> String.Empty Then
-                            mhd = Nothing
+                            entryFields = Nothing
                             '---Split
-                            mhd = RecordBuilder.Options(i).Split("^"c)
-                            mhde = CInt(ScoreHelpers.MonthsBetween(CDate(mhd(4)), #1/1/1700#))
-                            If mhd(0) <> String.Empty And Not CBool(mhd(16)) And mhde <= 25 And mhd(10) = StringDecoder.GetString(1203311156) Then
-                                ListBox048.Items.Add(mhd(0) & StringDecoder.GetString(1203339491) & mhd(2))
+                            entryFields = RecordBuilder.Options(i).Split("^"c)
+                            monthCount = CInt(ScoreHelpers.MonthsBetween(CDate(entryFields(4)), #1/1/1700#))
+                            If entryFields(0) <> String.Empty And Not CBool(entryFields(16)) And monthCount <= 25 And entryFields(10) = StringDecoder.GetString(1203311156) Then
+                                ListBox048.Items.Add(entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2))
                             End If
                         End If
                     Next i
                 Case StringDecoder.GetString(1203265604)
                     For i = 0 To 3
                         If RecordBuilder.LocalEntries(i) <> String.Empty Then
-                            mhd = Nothing
+                            entryFields = Nothing
                             '---Split
-                            mhd = RecordBuilder.LocalEntries(i).Split("^"c)
-                            If mhd(0) <> String.Empty Then
-                                ListBox048.Items.Add(mhd(0) & StringDecoder.GetString(1203265567))
+                            entryFields = RecordBuilder.LocalEntries(i).Split("^"c)
+                            If entryFields(0) <> String.Empty Then
+                                ListBox048.Items.Add(entryFields(0) & StringDecoder.GetString(1203265567))
                             End If
                         End If
                     Next i
                 Case StringDecoder.GetString(1203265548)
                     For i = 0 To 32
                         If RecordBuilder.Options(i) <> String.Empty Then
-                            mhd = Nothing
+                            entryFields = Nothing
                             '---Split
-                            mhd = RecordBuilder.Options(i).Split("^"c)
+                            entryFields = RecordBuilder.Options(i).Split("^"c)
                             ' This category is the only one that keeps options whose field 16 is
                             ' true.
-                            If mhd(0) <> String.Empty And CBool(mhd(16)) Then
-                                ListBox048.Items.Add(mhd(0) & StringDecoder.GetString(1203339491) & mhd(2))
+                            If entryFields(0) <> String.Empty And CBool(entryFields(16)) Then
+                                ListBox048.Items.Add(entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2))
                             End If
                         End If
                     Next i
@@ -256,8 +256,8 @@ Partial Public NotInheritable Class User_XFactor
 
         Finally
             i = 0
-            mhd = Nothing
-            mhde = 0
+            entryFields = Nothing
+            monthCount = 0
         End Try
     End Sub
 
