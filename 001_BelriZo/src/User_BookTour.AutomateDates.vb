@@ -25,14 +25,14 @@ Partial Public NotInheritable Class User_BookTour
         ' Implicit conversion of the up-down text: empty or non-numeric text throws, the error is
         ' logged, and no dates are shown. The value must not exceed the length of _selectedDates.
         Dim datesSet As Integer = IntegerUpDownControl07.Text
-        Dim dateArrCnt As Date = GameState.CurrentDate.AddDays(7)
+        Dim firstDate As Date = GameState.CurrentDate.AddDays(7)
         Dim newDate As Date = GameState.CurrentDate.AddDays(7)
         Dim selectQuery As String = String.Empty
         Dim display As String = String.Empty
         Dim style As MsgBoxStyle = MsgBoxStyle.OkOnly
         Dim result As MsgBoxResult = Nothing
         Dim err0r As Boolean = False
-        Dim ex1stW3Data As Boolean = False
+        Dim dateIsFree As Boolean = False
         Dim availableIndex As Integer = 0
         Dim count As Integer = 0
         Dim countWeek As Integer = 0
@@ -52,25 +52,25 @@ Partial Public NotInheritable Class User_BookTour
                     ' kept, and later dates are stepped from them.
                     If (_selectedDates(i) = #12:00:00 AM#) Then
                         If (i = 0) Then
-                            ex1stW3Data = False
+                            dateIsFree = False
 
                             ' The first date is searched a day at a time, starting one day past
-                            ' dateArrCnt. With a current date of June 1, the first candidate is
+                            ' firstDate. With a current date of June 1, the first candidate is
                             ' June 9.
-                            Do While Not ex1stW3Data
-                                dateArrCnt = dateArrCnt.AddDays(countWeek)
+                            Do While Not dateIsFree
+                                firstDate = firstDate.AddDays(countWeek)
                                 availableIndex = 0
                                 ' A candidate is accepted only if none of AvailableDates(0) to
                                 ' AvailableDates(50) matches it. A match exits early, and the
                                 ' outer loop tries the next day. AvailableDates must therefore
                                 ' hold at least 51 entries.
                                 Do
-                                    If Not (AvailableDates(availableIndex) = dateArrCnt) Then
+                                    If Not (AvailableDates(availableIndex) = firstDate) Then
                                         If availableIndex = 50 Then
-                                            ex1stW3Data = True
+                                            dateIsFree = True
                                         End If
                                     Else
-                                        If (AvailableDates(availableIndex) = dateArrCnt) Then
+                                        If (AvailableDates(availableIndex) = firstDate) Then
                                             countWeek = 1
                                             Exit Do
                                         End If
@@ -78,13 +78,13 @@ Partial Public NotInheritable Class User_BookTour
                                     availableIndex += 1
                                 Loop While availableIndex <= 50
                             Loop
-                            _selectedDates(i) = dateArrCnt
+                            _selectedDates(i) = firstDate
                             ' Later dates are stepped from this one.
-                            newDate = dateArrCnt
+                            newDate = firstDate
                         Else
-                            ex1stW3Data = False
+                            dateIsFree = False
 
-                            Do While Not ex1stW3Data
+                            Do While Not dateIsFree
                                 ' The first step is 3 days. After the first match, count becomes 1
                                 ' and stays 1 for the rest of this run. Example: a first date of
                                 ' June 9 gives June 12, then June 15 if both are free. If June 12
@@ -94,7 +94,7 @@ Partial Public NotInheritable Class User_BookTour
                                 Do
                                     If Not (AvailableDates(availableIndex) = newDate) Then
                                         If availableIndex = 50 Then
-                                            ex1stW3Data = True
+                                            dateIsFree = True
                                         End If
                                     Else
                                         If (AvailableDates(availableIndex) = newDate) Then
@@ -216,14 +216,14 @@ Partial Public NotInheritable Class User_BookTour
             i = Nothing
             OrderArray = Nothing
             datesSet = Nothing
-            dateArrCnt = Nothing
+            firstDate = Nothing
             newDate = Nothing
             selectQuery = Nothing
             display = Nothing
             style = Nothing
             result = Nothing
             err0r = Nothing
-            ex1stW3Data = Nothing
+            dateIsFree = Nothing
             availableIndex = Nothing
             count = Nothing
             countWeek = Nothing

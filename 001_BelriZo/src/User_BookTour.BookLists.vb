@@ -200,7 +200,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub FilterItems(ByVal ttp As String, ByVal ttd As String, ByVal ttm As Long, ByVal ttl As Boolean)
+    Private Sub FilterItems(ByVal productCode As String, ByVal productDetail As String, ByVal minimumPrice As Long, ByVal codeOnly As Boolean)
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -208,33 +208,33 @@ Partial Public NotInheritable Class User_BookTour
         Try
             courseList.Items.Clear()
 
-            ' With ttl True, only the code is matched, and ttd and ttm are ignored.
-            If ttl = True Then
+            ' With codeOnly True, only the code is matched, and productDetail and minimumPrice are ignored.
+            If codeOnly = True Then
                 ' The product arrays are read at indexes 0 to 2000, so each needs at least 2001
                 ' entries.
                 For i = 0 To 2000
                     If ProductNames(i) <> String.Empty Then
-                        If ProductCodes(i) = ttp Then
+                        If ProductCodes(i) = productCode Then
                             courseList.Items.Add(ProductNames(i))
                         End If
                     End If
                 Next i
 
-            ElseIf ttl = False Then
+            ElseIf codeOnly = False Then
 
-                ' When ttp equals this decoded value, the product code is not checked, and only
+                ' When productCode equals this decoded value, the product code is not checked, and only
                 ' category and minimum price filter the list.
-                If ttp = StringDecoder.GetString(1203324620) Then
+                If productCode = StringDecoder.GetString(1203324620) Then
                     For i = 0 To 2000
-                        ' The minimum price is inclusive: with ttm 500, a product priced exactly
+                        ' The minimum price is inclusive: with minimumPrice 500, a product priced exactly
                         ' 500 is listed.
-                        If ProductNames(i) <> String.Empty AndAlso (ProductDetails(i) = ttd And ProductPrices(i) >= ttm) Then
+                        If ProductNames(i) <> String.Empty AndAlso (ProductDetails(i) = productDetail And ProductPrices(i) >= minimumPrice) Then
                             courseList.Items.Add(ProductNames(i))
                         End If
                     Next i
                 Else
                     For i = 0 To 2000
-                        If ProductNames(i) <> String.Empty AndAlso (ProductCodes(i) = ttp And ProductDetails(i) = ttd And ProductPrices(i) >= ttm) Then
+                        If ProductNames(i) <> String.Empty AndAlso (ProductCodes(i) = productCode And ProductDetails(i) = productDetail And ProductPrices(i) >= minimumPrice) Then
                             courseList.Items.Add(ProductNames(i))
                         End If
                     Next i

@@ -411,10 +411,10 @@ Partial Public Class User_Charts
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim iFind As Boolean
+        Dim matchFound As Boolean
         Dim i As Integer
         i = 0
-        iFind = False
+        matchFound = False
         ' الاحلتمالات
         '1- يظهر الوصف المناسب بردقم المشروع مخزن  في مصفوفة المشاريع الخاصة
         '2- يظهر الوصف المناسب لنوع المشروع المخزن في مصفوفة الأنواع
@@ -433,14 +433,14 @@ Partial Public Class User_Charts
                     DataFileImporter.IntValueTwo = i
                     DataFileImporter.IntValueThree = 1
                     DataFileImporter.BoolFlagTwo = True
-                    iFind = True
+                    matchFound = True
                     Exit For
                 End If
             Next
 
             ' Types are searched only when no project matched, so a text that fits both is always
             ' taken as a project.
-            If Not iFind Then
+            If Not matchFound Then
                 For i = 0 To RecordStore.MC_ARR_NUM_TYPE_SIZE
 
                     ' Types match on the number alone, with no name part.
@@ -448,14 +448,14 @@ Partial Public Class User_Charts
                         DataFileImporter.IntValueTwo = i
                         DataFileImporter.IntValueThree = 2
                         DataFileImporter.BoolFlagTwo = True
-                        iFind = True
+                        matchFound = True
                         Exit For
                     End If
                 Next
 
             End If
 
-            If iFind Then
+            If matchFound Then
                 ' BoolFlagTwo is already True at this point, so if this line throws, the flag
                 ' stays set while the RecordStore skip fields keep their old values.
                 RecordStore.MC_SKIP_TEXT_MDLNAME = StringDecoder.GetString(1203309438)
@@ -468,7 +468,7 @@ Partial Public Class User_Charts
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
             i = 0
-            iFind = False
+            matchFound = False
         End Try
 
     End Sub

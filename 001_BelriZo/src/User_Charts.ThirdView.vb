@@ -28,7 +28,7 @@ Partial Public NotInheritable Class User_Charts
 
         Dim recordIndex As Integer = 0
 
-        Dim cl As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
+        Dim salesComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
         Try
 
@@ -49,9 +49,9 @@ Partial Public NotInheritable Class User_Charts
             Loop While recordIndex <= 2000
             ' Array.Sort with two arrays reorders _fifthKeys in step with _fifthValues, so index n
             ' of both arrays still describes the same record after the sort. The order comes from
-            ' cl, and rows 1 to 10 read indices 0 to 9. The sort is not stable, so records with
+            ' salesComparer, and rows 1 to 10 read indices 0 to 9. The sort is not stable, so records with
             ' equal sales may come out in either order from identical data.
-            Array.Sort(_fifthValues, _fifthKeys, cl)
+            Array.Sort(_fifthValues, _fifthKeys, salesComparer)
 
 
             ' Sales figures come straight from the sorted array, apart from the row loops. A row
@@ -502,7 +502,7 @@ Partial Public NotInheritable Class User_Charts
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
             recordIndex = Nothing
-            cl = Nothing
+            salesComparer = Nothing
         End Try
     End Sub
 

@@ -48,21 +48,21 @@ Partial Public Class User_Charts
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB", True)
 
         Dim i As Integer = 0
-        ' OverallSales1(k) and storeSingles(k) form one entry: a name and its four-region total.
-        Dim OverallSales1(2000) As String
-        Dim storeSingles(2000) As Long
+        ' releaseNames(k) and releaseTotals(k) form one entry: a name and its four-region total.
+        Dim releaseNames(2000) As String
+        Dim releaseTotals(2000) As Long
         Dim OverallAlbumSales As Long = 0
         Dim OverallSingleSales As Long = 0
         Dim highestAlbumsales As Long = 0
         Dim highestSinglesales As Long = 0
-        Dim lastgenreName(40) As String
-        Dim lastGenreNumber(40) As Long
-        Dim nextgenreName(40) As String
-        Dim nextGenreNumber(40) As Long
-        Dim compalbumSort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-        Dim compSingleSort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-        Dim compDateCRASort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-        Dim compDateCRASupersort As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim albumGenreNames(40) As String
+        Dim albumGenreSales(40) As Long
+        Dim singleGenreNames(40) As String
+        Dim singleGenreSales(40) As Long
+        Dim albumComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim singleComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim albumGenreComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
+        Dim singleGenreComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
         Try
 
             OverallAlbumSales = 0
@@ -103,9 +103,9 @@ Partial Public Class User_Charts
                     Do
                         ' Entries are filled in order, so the first empty slot is the next free
                         ' one. The search is bounded by the 2001 slots.
-                        If OverallSales1(k) = String.Empty Then
-                            OverallSales1(k) = RecordStore.AlbumNames(i)
-                            storeSingles(k) = RecordStore.AlbumSales1(i) + RecordStore.AlbumSales2(i) + RecordStore.AlbumSales3(i) + RecordStore.AlbumSales4(i)
+                        If releaseNames(k) = String.Empty Then
+                            releaseNames(k) = RecordStore.AlbumNames(i)
+                            releaseTotals(k) = RecordStore.AlbumSales1(i) + RecordStore.AlbumSales2(i) + RecordStore.AlbumSales3(i) + RecordStore.AlbumSales4(i)
                             Exit Do
                         End If
                         k = k + 1
@@ -116,27 +116,27 @@ Partial Public Class User_Charts
             Next
             ' This overload reorders the names together with their totals, so each name stays
             ' paired with its own total.
-            Array.Sort(storeSingles, OverallSales1, compalbumSort)
+            Array.Sort(releaseTotals, releaseNames, albumComparer)
             ' Index 0 is read as the best seller, so this relies on the comparer putting the
             ' largest total first. Unused slots hold 0.
-            highestAlbumsales = storeSingles(0)
+            highestAlbumsales = releaseTotals(0)
             Me._topAlbumsWeekLabel.Content = ScoreHelpers.FormatPlainNumber(highestAlbumsales) + " " + My.Resources.TextUK
 
 
             ' Clearing is needed so the singles pass finds free slots from 0 again. Nothing counts
             ' as empty in the test below.
             For i = 0 To 2000
-                storeSingles(i) = 0
-                OverallSales1(i) = Nothing
+                releaseTotals(i) = 0
+                releaseNames(i) = Nothing
             Next
 
             For i = 0 To 2000
                 If RecordStore.SingleIds(i) <> String.Empty Then
                     Dim k As Integer = 0
                     Do
-                        If OverallSales1(k) = String.Empty Then
-                            OverallSales1(k) = RecordStore.SingleNames(i)
-                            storeSingles(k) = RecordStore.SingleSales1(i) + RecordStore.SingleSales2(i) + RecordStore.SingleSales3(i) + RecordStore.SingleSales4(i)
+                        If releaseNames(k) = String.Empty Then
+                            releaseNames(k) = RecordStore.SingleNames(i)
+                            releaseTotals(k) = RecordStore.SingleSales1(i) + RecordStore.SingleSales2(i) + RecordStore.SingleSales3(i) + RecordStore.SingleSales4(i)
                             Exit Do
                         End If
                         k = k + 1
@@ -144,17 +144,17 @@ Partial Public Class User_Charts
                 End If
 
             Next
-            Array.Sort(storeSingles, OverallSales1, compSingleSort)
-            highestSinglesales = storeSingles(0)
+            Array.Sort(releaseTotals, releaseNames, singleComparer)
+            highestSinglesales = releaseTotals(0)
             Me._topSingleWeekLabel.Content = ScoreHelpers.FormatPlainNumber(highestSinglesales) + " " + My.Resources.TextUK
 
             ' The genre arrays have 41 slots (indices 0 to 40). If MaxIndex is above 40, this
             ' throws and the method ends in the Catch. Slots above MaxIndex stay Nothing.
             For i = 0 To RecordStore.MaxIndex
-                lastgenreName(i) = BatchProcessor.AccountCodes(i)
-                nextgenreName(i) = BatchProcessor.AccountCodes(i)
-                lastGenreNumber(i) = 0
-                nextGenreNumber(i) = 0
+                albumGenreNames(i) = BatchProcessor.AccountCodes(i)
+                singleGenreNames(i) = BatchProcessor.AccountCodes(i)
+                albumGenreSales(i) = 0
+                singleGenreSales(i) = 0
             Next i
             For i = 0 To 2000
                 If RecordStore.AlbumIds(i) <> String.Empty Then
@@ -163,8 +163,8 @@ Partial Public Class User_Charts
                         ' VB string equality treats Nothing as "". An album whose genre is empty
                         ' or Nothing therefore lands in the first slot above MaxIndex, if there is
                         ' one. A genre found in no slot adds nothing to any total.
-                        If RecordStore.AlbumGenres(i) = lastgenreName(k) Then
-                            lastGenreNumber(k) = lastGenreNumber(k) + RecordStore.AlbumSales1(i) + RecordStore.AlbumSales2(i) + RecordStore.AlbumSales3(i) + RecordStore.AlbumSales4(i)
+                        If RecordStore.AlbumGenres(i) = albumGenreNames(k) Then
+                            albumGenreSales(k) = albumGenreSales(k) + RecordStore.AlbumSales1(i) + RecordStore.AlbumSales2(i) + RecordStore.AlbumSales3(i) + RecordStore.AlbumSales4(i)
                             Exit Do
                         End If
                         k = k + 1
@@ -176,8 +176,8 @@ Partial Public Class User_Charts
                 If RecordStore.SingleIds(i) <> String.Empty Then
                     Dim k As Integer = 0
                     Do
-                        If RecordStore.SingleGenres(i) = nextgenreName(k) Then
-                            nextGenreNumber(k) = nextGenreNumber(k) + RecordStore.SingleSales1(i) + RecordStore.SingleSales2(i) + RecordStore.SingleSales3(i) + RecordStore.SingleSales4(i)
+                        If RecordStore.SingleGenres(i) = singleGenreNames(k) Then
+                            singleGenreSales(k) = singleGenreSales(k) + RecordStore.SingleSales1(i) + RecordStore.SingleSales2(i) + RecordStore.SingleSales3(i) + RecordStore.SingleSales4(i)
                             Exit Do
                         End If
                         k = k + 1
@@ -186,8 +186,8 @@ Partial Public Class User_Charts
 
             Next
             ' Both sorts keep each genre name paired with its own total.
-            Array.Sort(lastGenreNumber, lastgenreName, compDateCRASort)
-            Array.Sort(nextGenreNumber, nextgenreName, compDateCRASupersort)
+            Array.Sort(albumGenreSales, albumGenreNames, albumGenreComparer)
+            Array.Sort(singleGenreSales, singleGenreNames, singleGenreComparer)
             _label89.Content = ScoreHelpers.FormatNumber(RecordStore.TotalSales.Sum())
             _label89.ToolTip = My.Resources.mainsales
             _infoLabel10.Content = ScoreHelpers.FormatNumber(CLng(RecordStore.TotalAlbumSales))
@@ -203,16 +203,16 @@ Partial Public Class User_Charts
             highestAlbumsales = 0
             highestSinglesales = 0
             OverallSingleSales = 0
-            OverallSales1 = Nothing
-            storeSingles = Nothing
-            lastgenreName = Nothing
-            nextgenreName = Nothing
-            lastGenreNumber = Nothing
-            nextGenreNumber = Nothing
-            compalbumSort = Nothing
-            compSingleSort = Nothing
-            compDateCRASort = Nothing
-            compDateCRASupersort = Nothing
+            releaseNames = Nothing
+            releaseTotals = Nothing
+            albumGenreNames = Nothing
+            singleGenreNames = Nothing
+            albumGenreSales = Nothing
+            singleGenreSales = Nothing
+            albumComparer = Nothing
+            singleComparer = Nothing
+            albumGenreComparer = Nothing
+            singleGenreComparer = Nothing
         End Try
     End Sub
 

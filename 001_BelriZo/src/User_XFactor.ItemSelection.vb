@@ -163,9 +163,9 @@ Partial Public NotInheritable Class User_XFactor
                             ' selection category is used. At 25 or below the choice depends on
                             ' field 10, and a field 10 that matches neither case leaves Label08
                             ' blank.
-                            Dim corr_i As Integer = CInt(ScoreHelpers.MonthsBetween(CDate(fields(4)), #10/17/1973#))
+                            Dim monthCount As Integer = CInt(ScoreHelpers.MonthsBetween(CDate(fields(4)), #10/17/1973#))
 
-                            If corr_i > 25 Then
+                            If monthCount > 25 Then
                                 n = 0
                                 ' Only four selection slots exist, and the first match wins. If
                                 ' none matches, Label08 stays blank.
