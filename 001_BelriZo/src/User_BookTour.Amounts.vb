@@ -24,7 +24,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Derives the four amounts from the top group score and the points rating. It preselects the
     ''' same index in three lists and sets the three extras from the package level.
     ''' </summary>
-    Private Sub RecalculateAmounts(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bAskMarketing.Click
+    Private Sub RecalculateAmounts(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bAskMarketing.Click
         ' Culture is set first because the Long-to-Text and Text-to-Long conversions in these
         ' handlers follow the thread culture. The setting stays on the UI thread after the handler
         ' returns.
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class User_BookTour
 #End Region 'Recalculating amounts
 
 #Region "keydown/keyup for Hotel/Travel Costs/Foods"
-    Private Sub ResetEmptyFirstAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl62.KeyUp
+    Private Sub ResetEmptyFirstAmount(ByVal sender As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl62.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps DiscountTotal in step with the typed text so the step buttons start from it. An
@@ -250,7 +250,7 @@ Partial Public NotInheritable Class User_BookTour
     End Sub
 
 
-    Private Sub FilterFirstAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl62.PreviewTextInput
+    Private Sub FilterFirstAmountInput(ByVal sender As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl62.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If TextBoxControl62.Text = String.Empty Then
@@ -264,7 +264,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub ResetEmptySecondAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl58.KeyUp
+    Private Sub ResetEmptySecondAmount(ByVal sender As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl58.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps DiscountAmount in step with the typed text. An emptied box is refilled with the
@@ -281,7 +281,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub FilterSecondAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl58.PreviewTextInput
+    Private Sub FilterSecondAmountInput(ByVal sender As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl58.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If TextBoxControl58.Text = String.Empty Then
@@ -293,7 +293,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub ResetEmptyFourthAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles NewsBudgetTextBox.KeyUp
+    Private Sub ResetEmptyFourthAmount(ByVal sender As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles NewsBudgetTextBox.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps PenaltyTotal in step with the typed text. An emptied box is refilled with the
@@ -310,7 +310,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub FilterFourthAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles NewsBudgetTextBox.PreviewTextInput
+    Private Sub FilterFourthAmountInput(ByVal sender As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles NewsBudgetTextBox.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If SetNewsBudgetTextBox.Text = String.Empty Then
@@ -322,7 +322,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub ResetEmptyThirdAmount(ByVal e As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl66.KeyUp
+    Private Sub ResetEmptyThirdAmount(ByVal sender As Object, ByVal args As System.Windows.Input.KeyEventArgs) Handles TextBoxControl66.KeyUp
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         ' Keeps AdjustmentTotal in step with the typed text. An emptied box is refilled with the
@@ -339,7 +339,7 @@ Partial Public NotInheritable Class User_BookTour
         End If
     End Sub
 
-    Private Sub FilterThirdAmountInput(ByVal e As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl66.PreviewTextInput
+    Private Sub FilterThirdAmountInput(ByVal sender As Object, ByVal args As System.Windows.Input.TextCompositionEventArgs) Handles TextBoxControl66.PreviewTextInput
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         If TextBoxControl66.Text = String.Empty Then
@@ -357,7 +357,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Raises the first amount by one tiered step, capped at 1,000,000, then refreshes its box and
     ''' the total label.
     ''' </summary>
-    Private Sub IncreaseFirstAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bRadioBudgetUp.Click
+    Private Sub IncreaseFirstAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bRadioBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -399,7 +399,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Lowers the first amount by the step of the tier it is currently in, then refreshes its box
     ''' and the total label.
     ''' </summary>
-    Private Sub DecreaseFirstAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bRadioBudgetDown.Click
+    Private Sub DecreaseFirstAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bRadioBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -441,7 +441,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Raises the second amount by one tiered step, capped at 250,000. Above 200,000 the step is
     ''' 25,000.
     ''' </summary>
-    Private Sub IncreaseSecondAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bTVBudgetUp.Click
+    Private Sub IncreaseSecondAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bTVBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -473,7 +473,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Lowers the second amount by the step of its current tier. There is no separate tier above
     ''' 200,000, so every value there drops by 25,000.
     ''' </summary>
-    Private Sub DecreaseSecondAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bTVBudgetDown.Click
+    Private Sub DecreaseSecondAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bTVBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -504,7 +504,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Raises the fourth amount with the same tiers and the same 1,000,000 cap as the first.
     ''' </summary>
-    Private Sub IncreaseFourthAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles NewsBudgetUp.Click
+    Private Sub IncreaseFourthAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles NewsBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -540,7 +540,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Lowers the fourth amount with the same tiers as the first.
     ''' </summary>
-    Private Sub DecreaseFourthAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles NewsBudgetDown.Click
+    Private Sub DecreaseFourthAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles NewsBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -579,7 +579,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Raises the third amount by one tiered step, capped at 500,000. Above 200,000 the step is
     ''' 25,000.
     ''' </summary>
-    Private Sub IncreaseThirdAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles WebBudgetUp.Click
+    Private Sub IncreaseThirdAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles WebBudgetUp.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -611,7 +611,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Lowers the third amount by the step of its current tier, with 25,000 for every value above
     ''' 200,000.
     ''' </summary>
-    Private Sub DecreaseThirdAmount(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles WebBudgetDown.Click
+    Private Sub DecreaseThirdAmount(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles WebBudgetDown.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -640,7 +640,7 @@ Partial Public NotInheritable Class User_BookTour
 
     End Sub
 
-    Private Sub ApplySelectedOption(ByVal e As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bFromMarketing.Click
+    Private Sub ApplySelectedOption(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bFromMarketing.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try

@@ -23,7 +23,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Counts the 20 participant labels that hold text. When the count equals Level, it switches
     ''' the panel to the confirm step; otherwise it shows a message.
     ''' </summary>
-    Private Sub CheckAllAnswered(e As Object, [as] As RoutedEventArgs) Handles bNext4.Click
+    Private Sub CheckAllAnswered(sender As Object, e As RoutedEventArgs) Handles bNext4.Click
         ' Both the formatting culture and the UI culture of the current thread are set on every
         ' call. The True argument lets the user's own overrides of that culture apply.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -140,7 +140,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Empties every label that CheckAllAnswered counts, so right after this call the count there
     ''' is zero.
     ''' </summary>
-    Private Sub ClearAllAnswers(e As Object, [as] As RoutedEventArgs) Handles bClearall.Click
+    Private Sub ClearAllAnswers(sender As Object, e As RoutedEventArgs) Handles bClearall.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Try
@@ -182,7 +182,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Fills slot 1 (PriceLabel25, array index 0) from the list selection or, during a restore,
     ''' from the saved name. It then copies that record's group and status.
     ''' </summary>
-    Private Sub ApplyChoiceSlot1(e As Object, [as] As RoutedEventArgs) Handles BSel1.Click
+    Private Sub ApplyChoiceSlot1(sender As Object, e As RoutedEventArgs) Handles BSel1.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -239,7 +239,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 2: PriceLabel26 and array index 1.
     ''' </summary>
-    Private Sub ApplyChoiceSlot2(e As Object, [as] As RoutedEventArgs) Handles BSel2.Click
+    Private Sub ApplyChoiceSlot2(sender As Object, e As RoutedEventArgs) Handles BSel2.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -279,7 +279,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 3: txt_studentname2 and array index 2.
     ''' </summary>
-    Private Sub ApplyChoiceSlot3(e As Object, [as] As RoutedEventArgs) Handles BSel3.Click
+    Private Sub ApplyChoiceSlot3(sender As Object, e As RoutedEventArgs) Handles BSel3.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -319,7 +319,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 4: PriceLabel28 and array index 3.
     ''' </summary>
-    Private Sub ApplyChoiceSlot4(e As Object, [as] As RoutedEventArgs) Handles BSel4.Click
+    Private Sub ApplyChoiceSlot4(sender As Object, e As RoutedEventArgs) Handles BSel4.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -359,7 +359,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 5: TourLabel02 and array index 4.
     ''' </summary>
-    Private Sub ApplyChoiceSlot5(e As Object, [as] As RoutedEventArgs) Handles BSel5.Click
+    Private Sub ApplyChoiceSlot5(sender As Object, e As RoutedEventArgs) Handles BSel5.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -398,7 +398,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 6: TourLabel03 and array index 5.
     ''' </summary>
-    Private Sub ApplyChoiceSlot6(e As Object, [as] As RoutedEventArgs) Handles BSel6.Click
+    Private Sub ApplyChoiceSlot6(sender As Object, e As RoutedEventArgs) Handles BSel6.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -437,7 +437,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 7: TourLabel04 and array index 6.
     ''' </summary>
-    Private Sub ApplyChoiceSlot7(e As Object, [as] As RoutedEventArgs) Handles BSel7.Click
+    Private Sub ApplyChoiceSlot7(sender As Object, e As RoutedEventArgs) Handles BSel7.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -476,7 +476,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 8: TourLabel05 and array index 7.
     ''' </summary>
-    Private Sub ApplyChoiceSlot8(e As Object, [as] As RoutedEventArgs) Handles BSel8.Click
+    Private Sub ApplyChoiceSlot8(sender As Object, e As RoutedEventArgs) Handles BSel8.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
@@ -516,7 +516,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 9: TourLabel06 and array index 8.
     ''' </summary>
-    Private Sub ApplyChoiceSlot9(e As Object, [as] As RoutedEventArgs) Handles BSel9.Click
+    Private Sub ApplyChoiceSlot9(sender As Object, e As RoutedEventArgs) Handles BSel9.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -555,7 +555,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Same steps as ApplyChoiceSlot1 for slot 10: TourLabel07 and array index 9.
     ''' </summary>
-    Private Sub ApplyChoiceSlot10(e As Object, [as] As RoutedEventArgs) Handles BSel10.Click
+    Private Sub ApplyChoiceSlot10(sender As Object, e As RoutedEventArgs) Handles BSel10.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0
@@ -596,7 +596,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Same steps as ApplyChoiceSlot1 for slot 11: TourLabel11 and array index 10. BookingNames,
     ''' BookingGroups and BookingStatuses must therefore hold at least 11 entries.
     ''' </summary>
-    Private Sub ApplyChoiceSlot11(e As Object, [as] As RoutedEventArgs) Handles BSel11.Click
+    Private Sub ApplyChoiceSlot11(sender As Object, e As RoutedEventArgs) Handles BSel11.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim index As Integer = 0

@@ -12,7 +12,7 @@ Partial Public Class User_BookTour
     ''' label means free and the other means booked. If Content is neither label, the dates and the
     ''' count stay unchanged.
     ''' </summary>
-    Private Sub ToggleDay5Booking(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bTourBook6.Click
+    Private Sub ToggleDay5Booking(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook6.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -66,7 +66,7 @@ Partial Public Class User_BookTour
     ''' Same steps as ToggleDay5Booking, for BaseDate plus 6 days, with the state held in
     ''' GetCardBorder5.
     ''' </summary>
-    Private Sub ToggleDay6Booking(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bTourBook7.Click
+    Private Sub ToggleDay6Booking(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook7.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -108,7 +108,7 @@ Partial Public Class User_BookTour
     ''' Same steps as ToggleDay5Booking, for BaseDate plus 7 days, with the state held in
     ''' GetCardBorder6.
     ''' </summary>
-    Private Sub ToggleDay7Booking(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bTourBook8.Click
+    Private Sub ToggleDay7Booking(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook8.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -150,7 +150,7 @@ Partial Public Class User_BookTour
     ''' Same steps as ToggleDay5Booking, for BaseDate plus 8 days, with the state held in
     ''' GetDay8Toggle.
     ''' </summary>
-    Private Sub ToggleDay8Booking(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bTourBook9.Click
+    Private Sub ToggleDay8Booking(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook9.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -192,7 +192,7 @@ Partial Public Class User_BookTour
     ''' Same steps as ToggleDay5Booking, for BaseDate plus 9 days, with the state held in
     ''' GetCanvas04.
     ''' </summary>
-    Private Sub ToggleDay9Booking(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bTourBook10.Click
+    Private Sub ToggleDay9Booking(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBook10.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -234,7 +234,7 @@ Partial Public Class User_BookTour
     ''' Hands the page to go on to to the main window, as the Back and Home buttons do. SubmitTourSelectionRetry
     ''' sets the same two values, and neither handler reads _selectedDates.
     ''' </summary>
-    Private Sub SubmitTourSelection(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bComplete.Click
+    Private Sub SubmitTourSelection(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bComplete.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -251,7 +251,7 @@ Partial Public Class User_BookTour
     ''' Builds the schedule from the first JDate slots. This handler has no Try, so a non-numeric
     ''' GetCardBorder1.Content, or a JDate above 20 that reaches index 20, raises out of the handler.
     ''' </summary>
-    Private Sub ShowBookingSummary(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bNextArrangedates.Click
+    Private Sub ShowBookingSummary(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bNextArrangedates.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -303,7 +303,7 @@ Partial Public Class User_BookTour
         Next
     End Sub
 
-    Private Sub ConfirmCancelBooking(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bClose2.Click
+    Private Sub ConfirmCancelBooking(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bClose2.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -347,7 +347,7 @@ Partial Public Class User_BookTour
     ''' Resets all eight day cards to the same label in bold, then moves BaseDate forward and
     ''' refills the week. _selectedDates and BookingCount are kept across paging.
     ''' </summary>
-    Private Sub ShiftStartDateForward(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bTourForward.Click
+    Private Sub ShiftStartDateForward(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourForward.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -382,7 +382,7 @@ Partial Public Class User_BookTour
     ''' Same reset and refill as ShiftStartDateForward, 8 days back, but only behind the date check
     ''' below.
     ''' </summary>
-    Private Sub ShiftStartDateBack(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bTourBack.Click
+    Private Sub ShiftStartDateBack(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bTourBack.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -419,7 +419,7 @@ Partial Public Class User_BookTour
     ''' <summary>
     ''' Same effect as SubmitTourSelection.
     ''' </summary>
-    Private Sub SubmitTourSelectionRetry(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bMovetoComplete.Click
+    Private Sub SubmitTourSelectionRetry(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bMovetoComplete.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -435,7 +435,7 @@ Partial Public Class User_BookTour
     ''' <summary>
     ''' Switches panels: of this group, only GetCardBorder3 is made visible.
     ''' </summary>
-    Private Sub ShowBookingOptions(ByVal e As System.Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles bNext1.Click
+    Private Sub ShowBookingOptions(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bNext1.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)

@@ -6,7 +6,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' Slots 11 to 15 use TourLabel12 to TourLabel16, slot 16 uses TourLabel11, 17 uses
     ''' TourLabel09, 18 uses TourLabel10 and 19 uses TourLabel08.
     ''' </summary>
-    Private Sub SelectSlot11Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel12.Click
+    Private Sub SelectSlot11Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel12.Click
         ' Every handler sets the thread culture and UI culture to de-DE first. After any click,
         ' formatting and parsing on this thread follow German rules.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
@@ -62,7 +62,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Slot 12, shown on TourLabel13, with the same steps as SelectSlot11Click.
     ''' </summary>
-    Private Sub SelectSlot12Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel13.Click
+    Private Sub SelectSlot12Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel13.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub SelectSlot13Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel14.Click
+    Private Sub SelectSlot13Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel14.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub SelectSlot14Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel15.Click
+    Private Sub SelectSlot14Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel15.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 
@@ -185,7 +185,7 @@ Partial Public NotInheritable Class User_BookTour
         End Try
     End Sub
 
-    Private Sub SelectSlot15Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel16.Click
+    Private Sub SelectSlot15Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel16.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 
@@ -229,7 +229,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Slot 16 is shown on TourLabel11, not TourLabel17.
     ''' </summary>
-    Private Sub SelectSlot16Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel17.Click
+    Private Sub SelectSlot16Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel17.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 
@@ -273,7 +273,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Slot 17 is shown on TourLabel09.
     ''' </summary>
-    Private Sub SelectSlot17Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel18.Click
+    Private Sub SelectSlot17Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel18.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 
@@ -317,7 +317,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Slot 18 is shown on TourLabel10.
     ''' </summary>
-    Private Sub SelectSlot18Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel19.Click
+    Private Sub SelectSlot18Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel19.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 
@@ -361,7 +361,7 @@ Partial Public NotInheritable Class User_BookTour
     ''' <summary>
     ''' Slot 19 is shown on TourLabel08.
     ''' </summary>
-    Private Sub SelectSlot19Click(ByVal e As Object, ByVal as1 As System.Windows.RoutedEventArgs) Handles BSel20.Click
+    Private Sub SelectSlot19Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BSel20.Click
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
 

@@ -77,7 +77,7 @@ Partial Public NotInheritable Class User_XFactor
     Friend WithEvents xingw_Approach As System.Windows.Controls.Label
     Friend WithEvents xingw_Performance As System.Windows.Controls.Label
 
-    Private Sub labelXFactor(ByVal e As Object, ByVal [as] As RoutedEventArgs) Handles PromoteArtistButton.Click
+    Private Sub labelXFactor(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles PromoteArtistButton.Click
         ' The culture is set before any parsing, so the decimal and group separators CLng accepts
         ' in the amount text follow this culture. The second argument keeps the user's own
         ' overrides of that culture.
@@ -121,7 +121,7 @@ Partial Public NotInheritable Class User_XFactor
     ''' Asks the main window for help topic 17, as the key handler does, through the same three
     ''' RecordStore fields. The flag is set last, after the other two values.
     ''' </summary>
-    Private Sub xZoomUser_IQ(ByVal e As Object, ByVal [as] As System.Windows.Input.MouseButtonEventArgs) Handles xZoomUser.MouseLeftButtonDown
+    Private Sub xZoomUser_IQ(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles xZoomUser.MouseLeftButtonDown
         RecordStore.CallHelpWindow = 17
         RecordStore.HelpWindowContents = StringDecoder.GetString(1203310482)
         RecordStore.HelpWindowToggle = True
