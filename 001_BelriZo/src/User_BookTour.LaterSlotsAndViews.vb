@@ -15,24 +15,24 @@ Partial Public NotInheritable Class User_BookTour
         Dim i1 As Integer = 0
 
         ' The list selection is converted to String. With nothing selected it is Nothing.
-        Dim user_book_tour_source_city_5 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
 
             If _isRestoring = True Then
-                user_book_tour_source_city_5 = BookingNames(11)
+                cityName = BookingNames(11)
             End If
 
             ' During a restore the block runs even when the stored name is Nothing. Outside a
             ' restore, an empty selection skips the block and the slot keeps its values.
-            If user_book_tour_source_city_5 Is Nothing = False Or _isRestoring = True Then
-                TourLabel12.Content = user_book_tour_source_city_5
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel12.Content = cityName
                 For i1 = 0 To 2000
                     ' The first matching row wins and later duplicates are ignored. If no row
                     ' matches, the label still shows the new name but the three arrays keep their
                     ' earlier values for this slot. If City_Array has fewer than 2001 entries and
                     ' the name is not found first, indexing throws and the catch logs it.
-                    If RecordStore.City_Array(i1) = user_book_tour_source_city_5 Then
+                    If RecordStore.City_Array(i1) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(11) = RecordStore.Country_ID_Array(i1)
@@ -55,7 +55,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i1 = Nothing
-            user_book_tour_source_city_5 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -68,17 +68,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i2 As Integer = 0
 
-        Dim user_book_tour_source_city_6 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_6 = BookingNames(12)
+                cityName = BookingNames(12)
             End If
 
-            If user_book_tour_source_city_6 Is Nothing = False Or _isRestoring = True Then
-                TourLabel13.Content = user_book_tour_source_city_6
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel13.Content = cityName
                 For i2 = 0 To 2000
-                    If RecordStore.City_Array(i2) = user_book_tour_source_city_6 Then
+                    If RecordStore.City_Array(i2) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(12) = RecordStore.Country_ID_Array(i2)
@@ -99,7 +99,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i2 = Nothing
-            user_book_tour_source_city_6 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -109,17 +109,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i3 As Integer = 0
 
-        Dim user_book_tour_source_city_7 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_7 = BookingNames(13)
+                cityName = BookingNames(13)
             End If
 
-            If user_book_tour_source_city_7 Is Nothing = False Or _isRestoring = True Then
-                TourLabel14.Content = user_book_tour_source_city_7
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel14.Content = cityName
                 For i3 = 0 To 2000
-                    If RecordStore.City_Array(i3) = user_book_tour_source_city_7 Then
+                    If RecordStore.City_Array(i3) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(13) = RecordStore.Country_ID_Array(i3)
@@ -140,7 +140,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i3 = Nothing
-            user_book_tour_source_city_7 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -150,17 +150,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i4 As Integer = 0
 
-        Dim user_book_tour_source_city_8 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_8 = BookingNames(14)
+                cityName = BookingNames(14)
             End If
 
-            If user_book_tour_source_city_8 Is Nothing = False Or _isRestoring = True Then
-                TourLabel15.Content = user_book_tour_source_city_8
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel15.Content = cityName
                 For i4 = 0 To 2000
-                    If RecordStore.City_Array(i4) = user_book_tour_source_city_8 Then
+                    If RecordStore.City_Array(i4) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(14) = RecordStore.Country_ID_Array(i4)
@@ -181,7 +181,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i4 = Nothing
-            user_book_tour_source_city_8 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -191,17 +191,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i5 As Integer = 0
 
-        Dim user_book_tour_source_city_9 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_9 = BookingNames(15)
+                cityName = BookingNames(15)
             End If
 
-            If user_book_tour_source_city_9 Is Nothing = False Or _isRestoring = True Then
-                TourLabel16.Content = user_book_tour_source_city_9
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel16.Content = cityName
                 For i5 = 0 To 2000
-                    If RecordStore.City_Array(i5) = user_book_tour_source_city_9 Then
+                    If RecordStore.City_Array(i5) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(15) = RecordStore.Country_ID_Array(i5)
@@ -222,7 +222,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i5 = Nothing
-            user_book_tour_source_city_9 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -235,17 +235,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i6 As Integer = 0
 
-        Dim user_book_tour_source_city_10 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_10 = BookingNames(16)
+                cityName = BookingNames(16)
             End If
 
-            If user_book_tour_source_city_10 Is Nothing = False Or _isRestoring = True Then
-                TourLabel11.Content = user_book_tour_source_city_10
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel11.Content = cityName
                 For i6 = 0 To 2000
-                    If RecordStore.City_Array(i6) = user_book_tour_source_city_10 Then
+                    If RecordStore.City_Array(i6) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(16) = RecordStore.Country_ID_Array(i6)
@@ -266,7 +266,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i6 = Nothing
-            user_book_tour_source_city_10 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -279,17 +279,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i7 As Integer = 0
 
-        Dim user_book_tour_source_city_1 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_1 = BookingNames(17)
+                cityName = BookingNames(17)
             End If
 
-            If user_book_tour_source_city_1 Is Nothing = False Or _isRestoring = True Then
-                TourLabel09.Content = user_book_tour_source_city_1
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel09.Content = cityName
                 For i7 = 0 To 2000
-                    If RecordStore.City_Array(i7) = user_book_tour_source_city_1 Then
+                    If RecordStore.City_Array(i7) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(17) = RecordStore.Country_ID_Array(i7)
@@ -310,7 +310,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i7 = Nothing
-            user_book_tour_source_city_1 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -323,17 +323,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i8 As Integer = 0
 
-        Dim user_book_tour_source_city_1 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_1 = BookingNames(18)
+                cityName = BookingNames(18)
             End If
 
-            If user_book_tour_source_city_1 Is Nothing = False Or _isRestoring = True Then
-                TourLabel10.Content = user_book_tour_source_city_1
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel10.Content = cityName
                 For i8 = 0 To 2000
-                    If RecordStore.City_Array(i8) = user_book_tour_source_city_1 Then
+                    If RecordStore.City_Array(i8) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(18) = RecordStore.Country_ID_Array(i8)
@@ -354,7 +354,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i8 = Nothing
-            user_book_tour_source_city_1 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 
@@ -367,17 +367,17 @@ Partial Public NotInheritable Class User_BookTour
 
         Dim i9 As Integer = 0
 
-        Dim user_book_tour_source_city_5 As String = CourseList.SelectedItem
+        Dim cityName As String = CourseList.SelectedItem
 
         Try
             If _isRestoring = True Then
-                user_book_tour_source_city_5 = BookingNames(19)
+                cityName = BookingNames(19)
             End If
 
-            If user_book_tour_source_city_5 Is Nothing = False Or _isRestoring = True Then
-                TourLabel08.Content = user_book_tour_source_city_5
+            If cityName Is Nothing = False Or _isRestoring = True Then
+                TourLabel08.Content = cityName
                 For i9 = 0 To 2000
-                    If RecordStore.City_Array(i9) = user_book_tour_source_city_5 Then
+                    If RecordStore.City_Array(i9) = cityName Then
 
                         _matchCount += 1
                         BookingGroups(19) = RecordStore.Country_ID_Array(i9)
@@ -398,7 +398,7 @@ Partial Public NotInheritable Class User_BookTour
             ScoreHelpers.WriteErrorLog("Type Of Error Occured: " + ex.Message + vbNewLine + "More Info: " + ex.ToString)
         Finally
             i9 = Nothing
-            user_book_tour_source_city_5 = Nothing
+            cityName = Nothing
         End Try
     End Sub
 

@@ -89,8 +89,8 @@ Partial Public NotInheritable Class User_Charts
             ' The ArrayList holds its own copy of the sales values, so sorting it leaves
             ' ChartSales in slot order. The row loops below depend on that order to map a sales
             ' figure back to its title, artist, label and genre.
-            Dim itemp As ArrayList = New ArrayList(ChartSales)
-            itemp.Sort()
+            Dim sortedSales As ArrayList = New ArrayList(ChartSales)
+            sortedSales.Sort()
             ' Every row is emptied, and its status and week labels are reset to the same
             ' placeholder before filling. A row left without a match then shows blank cells and
             ' that placeholder instead of text from an earlier load.
@@ -134,8 +134,8 @@ Partial Public NotInheritable Class User_Charts
                 ' If several entries share a sales figure, each row asking for it shows the
                 ' lowest-index match not yet shown, since a shown entry's title is cleared. A row
                 ' whose figure matches no titled entry stays blank with its placeholder.
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(62000)) Then
-                    Sales1Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(62000)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(62000)) Then
+                    Sales1Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(62000)))
                     ' Titles and artists longer than 42 characters are cut to their first 42.
                     ' Shorter ones are shown whole.
                     If ChartTitles(Index).Length > 42 Then
@@ -164,8 +164,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61999)) Then
-                    Sales2Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61999)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61999)) Then
+                    Sales2Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61999)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel34.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -189,8 +189,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61998)) Then
-                    Sales3Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61998)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61998)) Then
+                    Sales3Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61998)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel35.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -214,8 +214,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61997)) Then
-                    Sales4Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61997)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61997)) Then
+                    Sales4Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61997)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel36.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -239,8 +239,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61996)) Then
-                    Sales5Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61996)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61996)) Then
+                    Sales5Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61996)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel37.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -264,8 +264,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61995)) Then
-                    Sales6Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61995)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61995)) Then
+                    Sales6Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61995)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel38.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -289,8 +289,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61994)) Then
-                    Sales7Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61994)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61994)) Then
+                    Sales7Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61994)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel39.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -314,8 +314,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61993)) Then
-                    Sales8Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61993)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61993)) Then
+                    Sales8Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61993)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel40.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -339,8 +339,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61992)) Then
-                    Sales9Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61992)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61992)) Then
+                    Sales9Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61992)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel41.Content = ChartTitles(Index).Substring(0, 42)
                     Else
@@ -364,8 +364,8 @@ Partial Public NotInheritable Class User_Charts
             Next
 
             For Index As Integer = 0 To 62000
-                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(itemp(61991)) Then
-                    Sales10Label.Content = ScoreHelpers.FormatPlainNumber(CLng(itemp(61991)))
+                If ChartTitles(Index) <> String.Empty AndAlso ChartSales(Index) = CLng(sortedSales(61991)) Then
+                    Sales10Label.Content = ScoreHelpers.FormatPlainNumber(CLng(sortedSales(61991)))
                     If ChartTitles(Index).Length > 42 Then
                         GetStatusLabel42.Content = ChartTitles(Index).Substring(0, 42)
                     Else
