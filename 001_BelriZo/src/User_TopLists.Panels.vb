@@ -104,7 +104,7 @@ Partial Public NotInheritable Class User_TopLists
             TopListCanvas.Visibility = Visibility.Hidden
             TopListCanvas012.Visibility = Visibility.Visible
             ExamTypeCanvas.Visibility = Visibility.Hidden
-            ' TopListLabel193 is the marker here. It must be a label that LoadSolvedTasksList sets
+            ' TopListLabel193 is the marker here. It must be a label that FillTopLists sets
             ' to non-empty text, or the list reloads on every visit.
             If CStr(TopListLabel193.Content) = String.Empty Then
                 FillTopLists()
