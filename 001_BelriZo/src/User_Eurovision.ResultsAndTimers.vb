@@ -510,7 +510,7 @@ Partial Public NotInheritable Class User_Eurovision
                 If names(i) = String.Empty Or i = round Then
                     ranks(i) = -1
                 Else
-                    ranks(i) = CLng(Val(ItemCatalog.Offsets(i))) + CLng(Val(ItemCatalog.Priorities(i))) + CLng(ScoreHelpers.RandomBetween(0, 100))
+                    ranks(i) = CLng(Val(ItemCatalog.Offsets(i))) + CLng(Val(ItemCatalog.Priorities(i))) + ScoreHelpers.RandomBetween(0, 100)
                 End If
             Next i
             Array.Sort(ranks, names)
