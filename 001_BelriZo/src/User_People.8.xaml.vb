@@ -1,6 +1,0 @@
-Imports System.Windows.Controls
-
-Partial Public NotInheritable Class User_People
-    Inherits System.Windows.Controls.UserControl
-
-End Class
