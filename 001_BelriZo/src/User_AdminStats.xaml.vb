@@ -786,22 +786,22 @@ Partial Public NotInheritable Class User_AdminStats
         ' A bound of 10000 gives slots 0 to 10000. New names are placed in the first empty slot,
         ' so the list stays packed from index 0.
         Dim tempreleasenames(10000) As String
-        Dim ifg As Boolean
+        Dim alreadyListed As Boolean
 
         '
         ' eliminates duplicate names
         '
         For b = 0 To 10000
             If SlotScheduler.HistoryKeys(b) <> String.Empty Then
-                ifg = False
+                alreadyListed = False
                 ' This scan does not stop on a match. Every non-empty key costs a full pass of
                 ' 10,001 slots, so up to about 10^8 string comparisons per click.
                 For c = 0 To 10000
                     If tempreleasenames(c) = SlotScheduler.HistoryStatuses(b) & StringDecoder.GetString(1203339491) & SlotScheduler.HistoryKeys(b) Then
-                        ifg = True
+                        alreadyListed = True
                     End If
                 Next
-                If ifg = False Then
+                If alreadyListed = False Then
                     For c = 0 To 10000
                         If tempreleasenames(c) = String.Empty Then
                             tempreleasenames(c) = SlotScheduler.HistoryStatuses(b) & StringDecoder.GetString(1203339491) & SlotScheduler.HistoryKeys(b)

@@ -65,7 +65,7 @@ Public NotInheritable Class User_Financies
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
 
-        Dim DgT As Long = 0
+        Dim profitLoss As Long = 0
 
         Try
             lblIncome.Content = "REVENUE CREDITS"
@@ -151,18 +151,18 @@ Public NotInheritable Class User_Financies
 
             ' Net result is total credits minus total debits. For example, 5000 - 7000 = -2000,
             ' which is shown in red.
-            DgT = BatchProcessor.GrandTotals(BandMmbr, 2) -
+            profitLoss = BatchProcessor.GrandTotals(BandMmbr, 2) -
                   BatchProcessor.CostLedger(BandMmbr, 2)
 
             ' Zero counts as profit and turns yellow. Both branches set the brush, so a red colour
             ' left over from a previous account never stays.
-            If DgT >= 0 Then
+            If profitLoss >= 0 Then
                 lblProfitLoss.Foreground = Brushes.Yellow
-            ElseIf DgT < 0 Then
+            ElseIf profitLoss < 0 Then
                 lblProfitLoss.Foreground = Brushes.Red
             End If
 
-            lblProfitLoss.Content = ScoreHelpers.FormatNumber(DgT)
+            lblProfitLoss.Content = ScoreHelpers.FormatNumber(profitLoss)
 
             ' Total tax is the "other" tax plus the four sales-tax parts. For example, other 40
             ' with parts 100, 200, 50 and 25 gives 415, against a sales tax of 375.
@@ -175,7 +175,7 @@ Public NotInheritable Class User_Financies
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("FORM= UF.FNNCS" & vbCrLf & vbCrLf & "PROCEDURE= CloseDgts" & vbCrLf & vbCrLf & "ERROR= " & ex.Message & vbCrLf & vbCrLf & "STACK TRACE ERROR= " & ex.ToString)
         Finally
-            DgT = Nothing
+            profitLoss = Nothing
         End Try
     End Sub
 #End Region
@@ -460,20 +460,20 @@ Public NotInheritable Class User_Financies
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
 
-        Dim NwSrch As Integer = 0
+        Dim accountIndex As Integer = 0
 
         Try
             ' Selection changes raised before the control has loaded are ignored.
             If IsLoaded Then
                 'SELECT LABEL
-                For NwSrch = 0 To RecordStore.MaxIndex
+                For accountIndex = 0 To RecordStore.MaxIndex
                     ' Matches by text, not by combo position, because the combo skips empty codes
                     ' and its positions can differ from the array indices. With duplicate codes
                     ' the lowest index wins because of Exit For. If nothing is selected,
                     ' SelectedItem is Nothing and ToString throws; the error is logged and the
                     ' figures shown stay unchanged.
-                    If BatchProcessor.AccountCodes(NwSrch) = cboOtherlabels.SelectedItem.ToString Then
-                        BandMmbr = NwSrch
+                    If BatchProcessor.AccountCodes(accountIndex) = cboOtherlabels.SelectedItem.ToString Then
+                        BandMmbr = accountIndex
                         ' CloseDgts always reads period column 2, the same column as the yearly
                         ' button, so choosing another account shows yearly figures even after the
                         ' monthly button was pressed.
@@ -486,7 +486,7 @@ Public NotInheritable Class User_Financies
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("FORM= UF.FNNCS" & vbCrLf & vbCrLf & "PROCEDURE= lblOtherLabels_SelectionChanged" & vbCrLf & vbCrLf & "ERROR= " & ex.Message & vbCrLf & vbCrLf & "STACK TRACE ERROR= " & ex.ToString)
         Finally
-            NwSrch = Nothing
+            accountIndex = Nothing
         End Try
     End Sub
 

@@ -69,20 +69,20 @@ Public NotInheritable Class User_LoadGame
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", True)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-US", True)
 
-        Dim FileContent As String = String.Empty
+        Dim saveFileName As String = String.Empty
         Dim myList As New List(Of String)
         Dim name As String = String.Empty
         Dim version As String = String.Empty
         Dim time As String = String.Empty
         Dim txt As String = String.Empty
         Dim pic As String = String.Empty
-        Dim manaTypeWorking As String = String.Empty
+        Dim labelName As String = String.Empty
         Dim manaTypeRealLife As String = String.Empty
         Dim icon As String = String.Empty
         Dim wpfstyle As Boolean
         Dim Mana1 As String = String.Empty
         Dim Mana2 As String = String.Empty
-        Dim Mana3 As String = String.Empty
+        Dim gameDate As String = String.Empty
         Dim Mana4 As String = String.Empty
         Dim Mana5 As String = String.Empty
         Dim Mana6 As String = String.Empty
@@ -96,42 +96,42 @@ Public NotInheritable Class User_LoadGame
 
                 ' Items are FileInfo objects from GetFiles. Their ToString gives the bare file
                 ' name, which is why it is appended to the folder path.
-                FileContent = lLoad.SelectedItem.ToString
-                Using sr As New System.IO.StreamReader(System.AppDomain.CurrentDomain.BaseDirectory & ProjectDirectory & FileContent)
+                saveFileName = lLoad.SelectedItem.ToString
+                Using sr As New System.IO.StreamReader(System.AppDomain.CurrentDomain.BaseDirectory & ProjectDirectory & saveFileName)
 
                     ' The first line of a save file is skipped. Only the second line is decoded
                     ' and shown.
                     Dim line As String = sr.ReadLine()
                     line = sr.ReadLine()
-                    Dim decodeToUP As String = Security.DecodeFrom64(line)
+                    Dim decodedLine As String = Security.DecodeFrom64(line)
 
                     ' The decoded line is split on '#' and only even indexes are read, so at least
                     ' 33 parts are needed. With fewer parts, or if part 16 is not a Boolean for
                     ' CBool, an exception is logged and none of the labels change.
-                    Dim lineParts() As String = decodeToUP.Split(New Char() {"#"c})
+                    Dim lineParts() As String = decodedLine.Split(New Char() {"#"c})
 
                     name = lineParts(0)
                     version = lineParts(2)
                     time = lineParts(4)
                     txt = lineParts(6)
                     pic = lineParts(8)
-                    manaTypeWorking = lineParts(10)
+                    labelName = lineParts(10)
                     manaTypeRealLife = lineParts(12)
                     icon = lineParts(14)
                     wpfstyle = CBool(lineParts(16))
                     Mana1 = lineParts(18)
                     Mana2 = lineParts(20)
-                    Mana3 = lineParts(22)
+                    gameDate = lineParts(22)
                     Mana4 = lineParts(24)
                     Mana5 = lineParts(26)
                     Mana6 = lineParts(28)
                     Mana7 = lineParts(30)
                     Mana8 = lineParts(32)
 
-                    lblGametitle.Content = FileContent
-                    lblGamedate.Content = Mana3
+                    lblGametitle.Content = saveFileName
+                    lblGamedate.Content = gameDate
                     lblGameCharacter.Content = String.Concat(time, "   ", txt)
-                    lblGamelabelname.Content = manaTypeWorking
+                    lblGamelabelname.Content = labelName
                     lblGameVersion.Content = name
 
                     line = sr.ReadLine()
@@ -146,19 +146,19 @@ Public NotInheritable Class User_LoadGame
 
         Finally
 
-            FileContent = Nothing
+            saveFileName = Nothing
 
             version = Nothing
             time = Nothing
             txt = Nothing
             pic = Nothing
-            manaTypeWorking = Nothing
+            labelName = Nothing
             manaTypeRealLife = Nothing
             icon = Nothing
             wpfstyle = Nothing
             Mana1 = Nothing
             Mana2 = Nothing
-            Mana3 = Nothing
+            gameDate = Nothing
             Mana4 = Nothing
             Mana5 = Nothing
             Mana6 = Nothing

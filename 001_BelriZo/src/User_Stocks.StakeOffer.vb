@@ -236,11 +236,11 @@ Partial Public NotInheritable Class User_Stocks
     Private Sub CalculateResults()
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-Pt", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("pt-Pt", True)
-        Dim n As Integer = Nothing, t As Integer = Nothing, TPA As Integer = Nothing, TPB As Integer = Nothing
+        Dim n As Integer = Nothing, t As Integer = Nothing, wonTotal As Integer = Nothing, lostTotal As Integer = Nothing
         n = 0
         t = RandomBetween(1, 5)
-        TPA = 0
-        TPB = 0
+        wonTotal = 0
+        lostTotal = 0
         Try
             ' Every flag is cleared before scoring, so holdings with empty names count as lost.
             ' The array must hold at least 10 entries.
@@ -259,15 +259,15 @@ Partial Public NotInheritable Class User_Stocks
                 Case 5
                     System.Threading.Thread.Sleep(6000)
             End Select
-            ' Only named holdings are scored. The values of won holdings go to TPA and the values
-            ' of lost ones go to TPB.
+            ' Only named holdings are scored. The values of won holdings go to wonTotal and the values
+            ' of lost ones go to lostTotal.
             For n = 0 To 9
                 If UnitTextGrid(_selectedIndex, n) <> String.Empty Then
                     _enabledFlags(n) = IsWithinLimits(UnitTextGrid(_selectedIndex, n), nn.Text, UnitSlot5(_selectedIndex), UnitValueGrid(_selectedIndex, n))
                     If _enabledFlags(n) = True Then
-                        TPA = TPA + UnitValueGrid(_selectedIndex, n)
+                        wonTotal = wonTotal + UnitValueGrid(_selectedIndex, n)
                     ElseIf _enabledFlags(n) = False Then
-                        TPB = TPB + UnitValueGrid(_selectedIndex, n)
+                        lostTotal = lostTotal + UnitValueGrid(_selectedIndex, n)
                     End If
                 End If
             Next
@@ -275,9 +275,9 @@ Partial Public NotInheritable Class User_Stocks
             ' added to one of the two totals.
             _hasBonus = IsEligible(_selectedIndex)
             If _hasBonus = True Then
-                TPA = TPA + UnitSlot3(_selectedIndex)
+                wonTotal = wonTotal + UnitSlot3(_selectedIndex)
             ElseIf _hasBonus = False Then
-                TPB = TPB + UnitSlot3(_selectedIndex)
+                lostTotal = lostTotal + UnitSlot3(_selectedIndex)
             End If
 
             If tel1.Content <> String.Empty Then
@@ -356,11 +356,11 @@ Partial Public NotInheritable Class User_Stocks
                 Next
             End If
 
-            vap.Content = TPA & My.Resources.eurm
-            vatp.Content = TPB & My.Resources.eurm
+            vap.Content = wonTotal & My.Resources.eurm
+            vatp.Content = lostTotal & My.Resources.eurm
 
             ' The btor element only appears when the won total reaches 70.
-            If TPA >= 70 Then
+            If wonTotal >= 70 Then
                 btor.Visibility = Visibility.Visible
             Else
                 btor.Visibility = Visibility.Hidden
@@ -376,8 +376,8 @@ Partial Public NotInheritable Class User_Stocks
         Finally
             n = Nothing
             t = Nothing
-            TPA = Nothing
-            TPB = Nothing
+            wonTotal = Nothing
+            lostTotal = Nothing
         End Try
     End Sub
 

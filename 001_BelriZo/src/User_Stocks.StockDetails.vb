@@ -42,10 +42,10 @@ Partial Public NotInheritable Class User_Stocks
         Dim aa As Integer = 0
         Dim bb As Integer = 0
 
-        Dim ar As Integer() = New Integer(9) {}
-        Dim st As String() = New String(9) {}
+        Dim headlineFigures As Integer() = New Integer(9) {}
+        Dim headlineTexts As String() = New String(9) {}
         Dim comparerr As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-        Dim io As Integer = 0
+        Dim headlineCount As Integer = 0
         Try
 
             HeadlineLabel.Content = String.Empty
@@ -67,31 +67,31 @@ Partial Public NotInheritable Class User_Stocks
                     If BatchProcessor.AccountCodes(aa) = CType(StockSelector, System.Windows.Controls.ComboBox).SelectedItem.ToString Then
 
                         For bb = 0 To 9
-                            st(bb) = BatchProcessor.UnitTextGrid(aa, bb)
-                            ar(bb) = BatchProcessor.UnitValueGrid(aa, bb)
+                            headlineTexts(bb) = BatchProcessor.UnitTextGrid(aa, bb)
+                            headlineFigures(bb) = BatchProcessor.UnitValueGrid(aa, bb)
                         Next
 
                         ' Array.Sort with a keys array and an items array moves each headline in
-                        ' st along with its value in ar, so a headline stays paired with its
+                        ' headlineTexts along with its value in headlineFigures, so a headline stays paired with its
                         ' figure whatever order the comparer gives.
-                        Array.Sort(ar, st, comparerr)
+                        Array.Sort(headlineFigures, headlineTexts, comparerr)
                         ' Only the first four sorted entries are shown. An entry needs both text
                         ' and a positive value; otherwise its labels stay cleared.
-                        If st(0) <> String.Empty And ar(0) > 0 Then
-                            HeadlineLabel.Content = st(0)
-                            CloseLabel.Content = ScoreHelpers.FormatPlainNumber(ar(0))
+                        If headlineTexts(0) <> String.Empty And headlineFigures(0) > 0 Then
+                            HeadlineLabel.Content = headlineTexts(0)
+                            CloseLabel.Content = ScoreHelpers.FormatPlainNumber(headlineFigures(0))
                         End If
-                        If st(1) <> String.Empty And ar(1) > 0 Then
-                            HighLabel.Content = st(1)
-                            VolumeLabel.Content = ScoreHelpers.FormatPlainNumber(ar(1))
+                        If headlineTexts(1) <> String.Empty And headlineFigures(1) > 0 Then
+                            HighLabel.Content = headlineTexts(1)
+                            VolumeLabel.Content = ScoreHelpers.FormatPlainNumber(headlineFigures(1))
                         End If
-                        If st(2) <> String.Empty And ar(2) > 0 Then
-                            LowLabel.Content = st(2)
-                            TurnoverLabel.Content = ScoreHelpers.FormatPlainNumber(ar(2))
+                        If headlineTexts(2) <> String.Empty And headlineFigures(2) > 0 Then
+                            LowLabel.Content = headlineTexts(2)
+                            TurnoverLabel.Content = ScoreHelpers.FormatPlainNumber(headlineFigures(2))
                         End If
-                        If st(3) <> String.Empty And ar(3) > 0 Then
-                            OpenLabel.Content = st(3)
-                            LotLabel.Content = ScoreHelpers.FormatPlainNumber(ar(3))
+                        If headlineTexts(3) <> String.Empty And headlineFigures(3) > 0 Then
+                            OpenLabel.Content = headlineTexts(3)
+                            LotLabel.Content = ScoreHelpers.FormatPlainNumber(headlineFigures(3))
                         End If
                         ' DividendLabel is not in the cleared list above, so it keeps its previous
                         ' text when no stock code matches.
@@ -104,17 +104,17 @@ Partial Public NotInheritable Class User_Stocks
                         EpsLabel.Content = BatchProcessor.UnitSlot3(aa) & " %"
                         SharesLabel.Content = BatchProcessor.UnitSlot4(aa) & " %"
                         IndustryLabel.Content = ScoreHelpers.FormatNumber(BatchProcessor.UnitSlot5(aa))
-                        io = 0
+                        headlineCount = 0
                         For bb = 0 To 9
                             If BatchProcessor.UnitTextGrid(aa, bb) <> String.Empty Then
-                                io = io + 1
+                                headlineCount = headlineCount + 1
                             End If
                         Next
                         NewsSlider.Value = 1
                         ' News pages hold four headlines each: 7 non-empty headlines give
                         ' Ceiling(7 / 4) = 2 pages. With none, Maximum becomes 0, but setting
                         ' Minimum to 1 afterwards makes WPF raise Maximum to 1.
-                        NewsSlider.Maximum = Math.Ceiling(io / 4)
+                        NewsSlider.Maximum = Math.Ceiling(headlineCount / 4)
                         NewsSlider.Minimum = 1
 
                         ' The first matching account code wins, and later duplicates are ignored.
@@ -127,10 +127,10 @@ Partial Public NotInheritable Class User_Stocks
         Finally
             aa = 0
             bb = 0
-            ar(9) = Nothing
-            st(9) = Nothing
+            headlineFigures(9) = Nothing
+            headlineTexts(9) = Nothing
             comparerr = Nothing
-            io = Nothing
+            headlineCount = Nothing
         End Try
     End Sub
 
