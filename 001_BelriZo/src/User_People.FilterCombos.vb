@@ -33,15 +33,15 @@ Partial Public NotInheritable Class User_People
             ' entry in these lists. Items.Clear and Items.Add throw InvalidOperationException
             ' while the control has an ItemsSource set, so these controls must be fed only through
             ' Items. Such a failure would end up in the Catch below.
-            GetListBoxSlot19().Items.Clear()
+            GetCelebrityGenderCombo().Items.Clear()
             GetProgressBarSlot08().Items.Clear()
-            GetCanvasSlot76().Items.Clear()
+            GetProducerGenderCombo().Items.Clear()
 
             ' All Clear calls run before the first Add. A failure partway through filling
             ' therefore leaves each cleared list either empty or holding only new entries, never
             ' old ones mixed with new ones.
             GetCanvasSlot35().Items.Clear()
-            GetJobCombo().Items.Clear()
+            GetWriterGenderCombo().Items.Clear()
 
             GetCanvas01().Items.Clear()
 
@@ -49,22 +49,22 @@ Partial Public NotInheritable Class User_People
             ' entries at indices 1 and 2. The blank gives the user a visible "nothing picked" row.
             ' Code that reads SelectedIndex gets 0 for the blank, 1 for id 1203307816 and 2 for id
             ' 1203311156. For example, SelectedIndex 2 gives the text decoded from 1203311156.
-            GetListBoxSlot19().Items.Add(String.Empty)
-            GetListBoxSlot19().Items.Add(StringDecoder.GetString(1203307816))
-            GetListBoxSlot19().Items.Add(StringDecoder.GetString(1203311156))
+            GetCelebrityGenderCombo().Items.Add(String.Empty)
+            GetCelebrityGenderCombo().Items.Add(StringDecoder.GetString(1203307816))
+            GetCelebrityGenderCombo().Items.Add(StringDecoder.GetString(1203311156))
 
             ' This uses the same ids in the same order as the block above, so a given index names
             ' the same entry in ListBoxSlot19, CanvasSlot76 and JobCombo. Add, remove or reorder
             ' entries in all three blocks together, or values saved by index will point at
             ' different text in each list.
-            GetCanvasSlot76().Items.Add(String.Empty)
-            GetCanvasSlot76().Items.Add(StringDecoder.GetString(1203307816))
-            GetCanvasSlot76().Items.Add(StringDecoder.GetString(1203311156))
+            GetProducerGenderCombo().Items.Add(String.Empty)
+            GetProducerGenderCombo().Items.Add(StringDecoder.GetString(1203307816))
+            GetProducerGenderCombo().Items.Add(StringDecoder.GetString(1203311156))
             ' JobCombo gets the same blank row and the same two entries as the two lists above, at
             ' the same indices.
-            GetJobCombo().Items.Add(String.Empty)
-            GetJobCombo().Items.Add(StringDecoder.GetString(1203307816))
-            GetJobCombo().Items.Add(StringDecoder.GetString(1203311156))
+            GetWriterGenderCombo().Items.Add(String.Empty)
+            GetWriterGenderCombo().Items.Add(StringDecoder.GetString(1203307816))
+            GetWriterGenderCombo().Items.Add(StringDecoder.GetString(1203311156))
 
 
             ' This block adds 200 entries and, unlike the short lists, starts with no blank row.
@@ -696,19 +696,19 @@ Partial Public NotInheritable Class User_People
     ''' The lists that PopulateComboBoxes fills: the gender and nationality filters of the celebrity,
     ''' producer and writer pages.
     ''' </summary>
-    Private Function GetListBoxSlot19() As ComboBox
+    Private Function GetCelebrityGenderCombo() As ComboBox
         Return cboCelebrityGender
     End Function
     Private Function GetProgressBarSlot08() As ComboBox
         Return cboCelebrityNationality
     End Function
-    Private Function GetCanvasSlot76() As ComboBox
+    Private Function GetProducerGenderCombo() As ComboBox
         Return cboProducerGender
     End Function
     Private Function GetCanvasSlot35() As ComboBox
         Return cboProducerNationality
     End Function
-    Private Function GetJobCombo() As ComboBox
+    Private Function GetWriterGenderCombo() As ComboBox
         Return cboWritersGender
     End Function
     Private Function GetCanvas01() As ComboBox

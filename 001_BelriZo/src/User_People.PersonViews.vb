@@ -83,7 +83,7 @@ Partial Public Class User_People
     ''' Each view button refills its own list with empty arguments and shows only that view's
     ''' controls; Grid_change and Grid_extra are hidden in every view.
     ''' </summary>
-    Private Sub ShowPeopleListView(e As Object, _
+    Private Sub ShowCelebritiesView(e As Object, _
                                    [as] As RoutedEventArgs) Handles bCelebrities.Click
         FillFirstList(String.Empty, String.Empty)
         BTN_change_income_show.Visibility = Visibility.Hidden
@@ -95,7 +95,7 @@ Partial Public Class User_People
     End Sub
 
 
-    Private Sub ShowPersonEditView(e As Object, _
+    Private Sub ShowProducersView(e As Object, _
                                    [as] As RoutedEventArgs) Handles bProducers.Click
         FillSecondList(String.Empty, String.Empty)
         BTN_change_income_show.Visibility = Visibility.Hidden
@@ -106,7 +106,7 @@ Partial Public Class User_People
         Grid_extra.Visibility = Visibility.Hidden
     End Sub
 
-    Private Sub ShowNewPersonView(e As Object, _
+    Private Sub ShowWritersView(e As Object, _
                                   [as] As RoutedEventArgs) Handles bWriters.Click
         FillThirdList(String.Empty, String.Empty)
         BTN_change_income_show.Visibility = Visibility.Hidden

@@ -15,10 +15,10 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer = 0
         Dim saatini As String = String.Empty
-        Dim msgsb As MsgBoxStyle
-        Dim msgb As MsgBoxResult
+        Dim promptStyle As MsgBoxStyle
+        Dim reply As MsgBoxResult
         Dim namahapus As String = String.Empty
-        Dim gajibulan As Long = 0
+        Dim payoutAmount As Long = 0
         Try
             ' An empty StaffLabel38 means no employee is shown, so the click does nothing.
             If CStr(StaffLabel38.Content) <> String.Empty Then
@@ -29,13 +29,13 @@ Partial Public NotInheritable Class User_Staff
                     If CStr(StaffLabel38.Content) = RecordStore.StaffNames(i) Then
                         ' The payout is one year's salary. For example, a salary of 5000 gives
                         ' 60000.
-                        gajibulan = RecordStore.StaffSalaries(i) * 12
+                        payoutAmount = RecordStore.StaffSalaries(i) * 12
                         ' DefaultButton2 makes No the default, so pressing Enter does not dismiss
                         ' anyone.
-                        msgsb = MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2
-                        msgb = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.StaffNames(i) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(gajibulan), msgsb, StringDecoder.GetString(1203260864))
-                        If msgb = vbYes Then
-                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), gajibulan, String.Empty, StringDecoder.GetString(1203261442))
+                        promptStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.DefaultButton2
+                        reply = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.StaffNames(i) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(payoutAmount), promptStyle, StringDecoder.GetString(1203260864))
+                        If reply = vbYes Then
+                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), payoutAmount, String.Empty, StringDecoder.GetString(1203261442))
                             ' The monthly cost drops by one twelfth of the salary, rounded by CLng
                             ' to the nearest whole number, with halves going to the even number.
                             ' For example, 5000 / 12 = 416.67 gives 417, and 30 / 12 = 2.5 gives
@@ -76,9 +76,9 @@ Partial Public NotInheritable Class User_Staff
             i = 0
             saatini = Nothing
             namahapus = Nothing
-            msgsb = Nothing
-            msgb = Nothing
-            gajibulan = 0
+            promptStyle = Nothing
+            reply = Nothing
+            payoutAmount = 0
         End Try
     End Sub
 

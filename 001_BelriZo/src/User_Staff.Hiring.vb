@@ -12,10 +12,10 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ind As Int32 = 0
         Dim s1 As String = String.Empty
-        Dim r1 As MsgBoxResult
-        Dim s2 As MsgBoxStyle
+        Dim reply As MsgBoxResult
+        Dim promptStyle As MsgBoxStyle
         Dim s3 As String = String.Empty
-        Dim u1 As Int64 = 0
+        Dim payoutAmount As Int64 = 0
         Try
             ' Visual Basic string comparison treats Nothing as empty, so a slot whose label has no
             ' content does nothing.
@@ -25,13 +25,13 @@ Partial Public NotInheritable Class User_Staff
                         ' The posted and displayed amount is twelve times the cost, while the role
                         ' budget falls by cost / 12. For example, a cost of 1200 posts 14400 and
                         ' lowers the budget by 100.
-                        u1 = RecordStore.ItemCosts(ind) * 12
+                        payoutAmount = RecordStore.ItemCosts(ind) * 12
                         ' DefaultButton2 makes No the default, so pressing Enter does not return
                         ' the staff member.
-                        s2 = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
-                        r1 = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(u1), s2, StringDecoder.GetString(1203260864))
-                        If r1 = MsgBoxResult.Yes Then
-                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), u1, String.Empty, StringDecoder.GetString(1203260959))
+                        promptStyle = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
+                        reply = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(payoutAmount), promptStyle, StringDecoder.GetString(1203260864))
+                        If reply = MsgBoxResult.Yes Then
+                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), payoutAmount, String.Empty, StringDecoder.GetString(1203260959))
                             ' This subtracts the same CLng(cost / 12) that AddSelectedItem added
                             ' for this role, so the budget only returns to its prior value while
                             ' ItemCosts(ind) is unchanged. CLng rounds halves to even: a cost of
@@ -71,9 +71,9 @@ Partial Public NotInheritable Class User_Staff
             ind = Nothing
             s1 = Nothing
             s3 = Nothing
-            s2 = Nothing
-            r1 = Nothing
-            u1 = Nothing
+            promptStyle = Nothing
+            reply = Nothing
+            payoutAmount = Nothing
         End Try
     End Sub
 
@@ -82,19 +82,19 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ind As Int32 = 0
         Dim s1 As String = String.Empty
-        Dim r1 As MsgBoxResult
-        Dim s2 As MsgBoxStyle
+        Dim reply As MsgBoxResult
+        Dim promptStyle As MsgBoxStyle
         Dim s3 As String = String.Empty
-        Dim u1 As Int64 = 0
+        Dim payoutAmount As Int64 = 0
         Try
             If CStr(SetLabel13.Content) <> String.Empty Then
                 For ind = 0 To 300
                     If CStr(SetLabel13.Content) = RecordStore.ItemNames(ind) Then
-                        u1 = RecordStore.ItemCosts(ind) * 12
-                        s2 = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
-                        r1 = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(u1), s2, StringDecoder.GetString(1203260864))
-                        If r1 = MsgBoxResult.Yes Then
-                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), u1, String.Empty, StringDecoder.GetString(1203261377))
+                        payoutAmount = RecordStore.ItemCosts(ind) * 12
+                        promptStyle = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
+                        reply = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(payoutAmount), promptStyle, StringDecoder.GetString(1203260864))
+                        If reply = MsgBoxResult.Yes Then
+                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), payoutAmount, String.Empty, StringDecoder.GetString(1203261377))
                             ' This mirrors the Bonuses increase made in AddSelectedItem for this
                             ' role.
                             BatchProcessor.Bonuses(0) -= CLng(RecordStore.ItemCosts(ind) / 12)
@@ -126,9 +126,9 @@ Partial Public NotInheritable Class User_Staff
             ind = Nothing
             s1 = Nothing
             s3 = Nothing
-            s2 = Nothing
-            r1 = Nothing
-            u1 = Nothing
+            promptStyle = Nothing
+            reply = Nothing
+            payoutAmount = Nothing
         End Try
     End Sub
 
@@ -177,19 +177,19 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ind As Int32 = 0
         Dim s1 As String = String.Empty
-        Dim r1 As MsgBoxResult
-        Dim s2 As MsgBoxStyle
+        Dim reply As MsgBoxResult
+        Dim promptStyle As MsgBoxStyle
         Dim s3 As String = String.Empty
-        Dim u1 As Int64 = 0
+        Dim payoutAmount As Int64 = 0
         Try
             If CStr(SetLabel54.Content) <> String.Empty Then
                 For ind = 0 To 300
                     If CStr(SetLabel54.Content) = RecordStore.ItemNames(ind) Then
-                        u1 = RecordStore.ItemCosts(ind) * 12
-                        s2 = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
-                        r1 = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(u1), s2, StringDecoder.GetString(1203260864))
-                        If r1 = MsgBoxResult.Yes Then
-                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), u1, String.Empty, StringDecoder.GetString(1203261367))
+                        payoutAmount = RecordStore.ItemCosts(ind) * 12
+                        promptStyle = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
+                        reply = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(payoutAmount), promptStyle, StringDecoder.GetString(1203260864))
+                        If reply = MsgBoxResult.Yes Then
+                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), payoutAmount, String.Empty, StringDecoder.GetString(1203261367))
                             ' This mirrors the DemandTotals increase made in AddSelectedItem for
                             ' this role.
                             BatchProcessor.DemandTotals(0) -= CLng(RecordStore.ItemCosts(ind) / 12)
@@ -221,9 +221,9 @@ Partial Public NotInheritable Class User_Staff
             ind = Nothing
             s1 = Nothing
             s3 = Nothing
-            s2 = Nothing
-            r1 = Nothing
-            u1 = Nothing
+            promptStyle = Nothing
+            reply = Nothing
+            payoutAmount = Nothing
         End Try
     End Sub
 
@@ -251,19 +251,19 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim ind As Int32 = 0
         Dim s1 As String = String.Empty
-        Dim r1 As MsgBoxResult
-        Dim s2 As MsgBoxStyle
+        Dim reply As MsgBoxResult
+        Dim promptStyle As MsgBoxStyle
         Dim s3 As String = String.Empty
-        Dim u1 As Int64 = 0
+        Dim payoutAmount As Int64 = 0
         Try
             If CStr(StaffLabel01.Content) <> String.Empty Then
                 For ind = 0 To 300
                     If CStr(StaffLabel01.Content) = RecordStore.ItemNames(ind) Then
-                        u1 = RecordStore.ItemCosts(ind) * 12
-                        s2 = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
-                        r1 = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(u1), s2, StringDecoder.GetString(1203260864))
-                        If r1 = MsgBoxResult.Yes Then
-                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), u1, String.Empty, StringDecoder.GetString(1203261299))
+                        payoutAmount = RecordStore.ItemCosts(ind) * 12
+                        promptStyle = MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2
+                        reply = MsgBox(StringDecoder.GetString(1203260993) + RecordStore.ItemNames(ind) + StringDecoder.GetString(1203261038) + ScoreHelpers.FormatNumber(payoutAmount), promptStyle, StringDecoder.GetString(1203260864))
+                        If reply = MsgBoxResult.Yes Then
+                            BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203325261), payoutAmount, String.Empty, StringDecoder.GetString(1203261299))
                             ' This mirrors the Interests increase made in AddSelectedItem for this
                             ' role.
                             BatchProcessor.Interests(0) -= CLng(RecordStore.ItemCosts(ind) / 12)
@@ -297,9 +297,9 @@ Partial Public NotInheritable Class User_Staff
             ind = Nothing
             s1 = Nothing
             s3 = Nothing
-            s2 = Nothing
-            r1 = Nothing
-            u1 = Nothing
+            promptStyle = Nothing
+            reply = Nothing
+            payoutAmount = Nothing
         End Try
     End Sub
 
