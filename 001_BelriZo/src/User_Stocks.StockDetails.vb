@@ -60,11 +60,11 @@ Partial Public NotInheritable Class User_Stocks
             SharesLabel.Content = String.Empty
             IndustryLabel.Content = String.Empty
 
-            If CType(StockSelector, System.Windows.Controls.ComboBox).SelectedIndex <> -1 Then
+            If StockSelector.SelectedIndex <> -1 Then
                 ' The search starts at 1, so slot 0, the one the buy and sell handlers change, is
                 ' never matched here.
                 For aa = 1 To RecordStore.MaxIndex
-                    If BatchProcessor.AccountCodes(aa) = CType(StockSelector, System.Windows.Controls.ComboBox).SelectedItem.ToString Then
+                    If BatchProcessor.AccountCodes(aa) = StockSelector.SelectedItem.ToString Then
 
                         For bb = 0 To 9
                             headlineTexts(bb) = BatchProcessor.UnitTextGrid(aa, bb)

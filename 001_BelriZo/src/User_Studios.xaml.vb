@@ -370,7 +370,7 @@ Public NotInheritable Class User_Studios
             If CreateStudio = True Then
                 ' The label shows the ceiling of the slider value, but the cost uses CInt, which
                 ' rounds half to even. For example, 10.5 shows 11 but is priced and stored as 10.
-                Me.ratingValueLabel.Content = Math.Ceiling(CType(Me.ratingSlider.Value, Double))
+                Me.ratingValueLabel.Content = Math.Ceiling(Me.ratingSlider.Value)
                 fillListFacility()
             End If
         Catch ex As Exception
@@ -383,7 +383,7 @@ Public NotInheritable Class User_Studios
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US")
         Try
             If CreateStudio = True Then
-                Me.lblQuality.Content = Math.Ceiling(CType(Me.HQuality.Value, Double))
+                Me.lblQuality.Content = Math.Ceiling(Me.HQuality.Value)
                 fillListFacility()
             End If
         Catch ex As Exception
@@ -396,7 +396,7 @@ Public NotInheritable Class User_Studios
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US")
         Try
             If CreateStudio = True Then
-                Me.commercialValueLabel.Content = Math.Ceiling(CType(Me.commercialSlider.Value, Double))
+                Me.commercialValueLabel.Content = Math.Ceiling(Me.commercialSlider.Value)
                 fillListFacility()
             End If
         Catch ex As Exception
@@ -409,7 +409,7 @@ Public NotInheritable Class User_Studios
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US")
         Try
             If CreateStudio = True Then
-                Me.marketingValueLabel.Content = Math.Ceiling(CType(Me.marketingSlider.Value, Double))
+                Me.marketingValueLabel.Content = Math.Ceiling(Me.marketingSlider.Value)
                 fillListFacility()
             End If
         Catch ex As Exception
