@@ -68,7 +68,7 @@ Partial Public NotInheritable Class User_Staff
                     ' Indices 0 to 300 are checked; reading past the end of StaffNames throws, and
                     ' the Catch below logs it.
                     i += 1
-                Loop Until i > 300
+                Loop Until i > RecordStore.StaffMaxIndex
             End If
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) + ex.Message + StringDecoder.GetString(1203339491) + ex.ToString)

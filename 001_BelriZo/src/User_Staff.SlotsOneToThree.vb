@@ -21,7 +21,7 @@ Partial Public NotInheritable Class User_Staff
         Dim _i As Integer = 0
 
         Try
-            For _i = 0 To 300
+            For _i = 0 To RecordStore.StaffMaxIndex
                 ' The test uses And, not AndAlso, so all three comparisons always run. Both names
                 ' must be non-empty so that an empty slot never matches an empty note. Only the
                 ' first matching name among indices 0 to 300 is shown.
@@ -82,7 +82,7 @@ Partial Public NotInheritable Class User_Staff
         Dim _i As Integer = 0
 
         Try
-            For _i = 0 To 300
+            For _i = 0 To RecordStore.StaffMaxIndex
                 If RecordStore.StaffNames(_i) <> String.Empty And BatchProcessor.UnitNotes3(0) <> String.Empty And RecordStore.StaffNames(_i) = BatchProcessor.UnitNotes3(0) Then
                     SetLabel13.Content = RecordStore.StaffNames(_i)
 
@@ -136,7 +136,7 @@ Partial Public NotInheritable Class User_Staff
         Dim _i As Integer = 0
 
         Try
-            For _i = 0 To 300
+            For _i = 0 To RecordStore.StaffMaxIndex
                 If RecordStore.StaffNames(_i) <> String.Empty And BatchProcessor.UnitNotes4(0) <> String.Empty And RecordStore.StaffNames(_i) = BatchProcessor.UnitNotes4(0) Then
                     NameLabel03.Content = RecordStore.StaffNames(_i)
 
