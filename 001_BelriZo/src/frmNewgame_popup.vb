@@ -40,9 +40,7 @@ Partial Public Class frmNewgame_popup
         Me.Close()
     End Sub
     Private Sub OnHelpClicked(e As Object, as1 As RoutedEventArgs) Handles TosButton.Click
-        Dim guideUrl As String = StringDecoder.GetString(1203313659)
-        Process.Start(guideUrl)
-        guideUrl = Nothing
+        Process.Start(StringDecoder.GetString(1203313659))
     End Sub
     Private Sub DisableInputFields(e As Object, as1 As RoutedEventArgs) Handles UseLeaderboardCheck.Unchecked
         txtUser.IsEnabled = False
