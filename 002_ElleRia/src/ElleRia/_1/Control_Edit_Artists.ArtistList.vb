@@ -37,7 +37,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
     End Sub
 
-    Private Sub PopulateEntries(ByVal x2template As String)
+    Private Sub PopulateEntries(ByVal filterText As String)
 
         System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
@@ -52,11 +52,11 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
         Try
 
-            _currentFilter = x2template
+            _currentFilter = filterText
 
             GenreComboBox.Items.Clear()
 
-            If x2template = String.Empty Then
+            If filterText = String.Empty Then
                 ' Scans 3001 source slots, so TextList9 must be at least as long as TextList8.
                 ' Labels are name, separator, detail, in table order.
                 For w2 = 0 To 3000
@@ -70,7 +70,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
                         Next
                     End If
                 Next
-            ElseIf (x2template = StringTable.GetString(1090255187)) Then
+            ElseIf (filterText = StringTable.GetString(1090255187)) Then
                 For w2 = 0 To 3000
                     If (AppState.TextList8(w2) <> String.Empty) Then
                         ' Once all 2001 slots are filled, the inner loop ends without storing, so

@@ -59,7 +59,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     End If
                     ' This gets the stored subscription text itself, not the combo selection, so
                     ' it runs even when that text matched no item above.
-                    PopulateByName(AppState.TextList10(z))
+                    PopulateCountries(AppState.TextList10(z))
 
                     ' If no item equals the stored text, SortComboBox keeps its current selection.
                     For zz = 0 To SortComboBox.Items.Count - 1 Step +1
@@ -301,7 +301,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
                 SortComboBox.SelectedIndex = 0
 
-                PopulateByName("No Subscriptions")
+                PopulateCountries("No Subscriptions")
                 YearUpDown.Text = StringTable.amp(1090255730)
                 DetailUpDown.Text = StringTable.amp(1090255730)
 

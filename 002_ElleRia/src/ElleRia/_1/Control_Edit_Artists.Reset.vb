@@ -360,7 +360,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
                 FilterComboBox.SelectedItem = FilterComboBox.Items.Item(0) ' Select "First" entry
                 SortComboBox.SelectedItem = SortComboBox.Items.Item(0) ' Select "First" entry
 
-                PopulateByName(StringTable.GetString(1090255248))
+                PopulateCountries(StringTable.GetString(1090255248))
 
                 ' UI Update
                 YearUpDown.Text = StringTable.GetString(1090255637)

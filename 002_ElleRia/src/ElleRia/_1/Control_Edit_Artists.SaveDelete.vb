@@ -62,7 +62,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
                         GenreComboBox.SelectedItem = GenreComboBox.Items.Item(0)
                         FilterComboBox.SelectedItem = FilterComboBox.Items.Item(0)
                         SortComboBox.SelectedItem = SortComboBox.Items.Item(0)
-                        PopulateByName("Monatlich")
+                        PopulateCountries("Monatlich")
 
                         YearUpDown.Text = "EE"
                         DetailUpDown.Text = "EE"
@@ -359,13 +359,13 @@ Partial Public NotInheritable Class Control_Edit_Artists
             ' No selection (-1) falls into Case Else and keeps the current list.
             Select Case FilterComboBox.SelectedIndex
                 Case 0
-                    PopulateByName("Monatlich")
+                    PopulateCountries("Monatlich")
                 Case 1
-                    PopulateByName("JedesJahr")
+                    PopulateCountries("JedesJahr")
                 Case 2
-                    PopulateByName("HalbesJahr")
+                    PopulateCountries("HalbesJahr")
                 Case 3
-                    PopulateByName("Quartalsweise")
+                    PopulateCountries("Quartalsweise")
                 Case Else
             End Select
         Catch ex As Exception : CryptoHelper.MsgBox_Error("Fehler:" & ex.Message & "/" & ex.ToString) : End Try

@@ -6,10 +6,10 @@ Partial Public NotInheritable Class Control_Edit_Artists
 	Inherits UserControl
 
 	''' <summary>
-	''' menge holds the last count written by UpdateCount. It is 0 until UpdateCount runs and again
+	''' artistCount holds the last count written by UpdateCount. It is 0 until UpdateCount runs and again
 	''' after a failed read.
 	''' </summary>
-	Dim menge As Integer
+	Dim artistCount As Integer
 
 	''' <summary>
 	''' Rebuilds SetComboBox10 from the position selected in SetComboBox09. Positions 0 to 5 each
@@ -273,7 +273,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
 	End Sub
 
 	''' <summary>
-	''' Copies the item count of ArtistListBox into menge and the anz_artists label. Nothing here
+	''' Copies the item count of ArtistListBox into artistCount and the anz_artists label. Nothing here
 	''' follows later changes to the list, so the label is current only right after this runs.
 	''' </summary>
 	Private Sub UpdateCount()
@@ -284,15 +284,15 @@ Partial Public NotInheritable Class Control_Edit_Artists
 		Dim i As Integer = 0
 
 		Try
-			' menge is reset before the read. If reading Count throws, menge stays 0 while the
+			' artistCount is reset before the read. If reading Count throws, artistCount stays 0 while the
 			' label keeps its previous content.
-			menge = 0
+			artistCount = 0
 
-			menge = Me.ArtistListBox.Items.Count
+			artistCount = Me.ArtistListBox.Items.Count
 
 			' Content receives the boxed Integer and shows it without grouping, for example 1234
 			' rather than 1,234.
-			Me.anz_artists.Content = menge
+			Me.anz_artists.Content = artistCount
 
 		Catch ex As Exception
 			MessageBox.Show(StringTable.GetString(1090255281) + ex.Message + StringTable.GetString(1090255256) + ex.ToString)
@@ -334,7 +334,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
 	''' Fills SortComboBox for the given name. The name is checked against five table strings in
 	''' order and the first match wins. Any other name, Nothing included, leaves the list empty.
 	''' </summary>
-	Private Sub PopulateByName(ByVal pGATTUNG As String)
+	Private Sub PopulateCountries(ByVal continent As String)
 
 		System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringTable.GetString(1090254260), True)
 		System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringTable.GetString(1090254260), True)
@@ -344,7 +344,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
 			' The = operator here uses VB string comparison, so the Option Compare setting decides
 			' whether case matters.
-			If pGATTUNG = StringTable.GetString(1090255248) Then
+			If continent = StringTable.GetString(1090255248) Then
 
 				Me.SortComboBox.Items.Clear()
 
@@ -359,7 +359,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
 				' Text is set to the last item added just above, so it names an existing entry.
 				Me.SortComboBox.Text = StringTable.GetString(1090255356)
 
-			ElseIf pGATTUNG = StringTable.GetString(1090255346) Then
+			ElseIf continent = StringTable.GetString(1090255346) Then
 
 				Me.SortComboBox.Items.Clear()
 
@@ -373,7 +373,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
 			Else
 				' Case expressions that are not constants are evaluated one after another at run
 				' time, so this block acts as a continuation of the If chain above.
-				Select Case pGATTUNG
+				Select Case continent
 					Case StringTable.GetString(1090255152)
 						Me.SortComboBox.Items.Clear()
 
