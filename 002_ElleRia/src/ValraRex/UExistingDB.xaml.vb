@@ -77,11 +77,11 @@ Partial Public Class UExistingDB
     Private Sub bEditDB_Click(sender As Object, e As RoutedEventArgs) Handles bEditDB.Click
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(My.Resources.curculture, True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(My.Resources.curculture, True)
-        Dim Datei As Boolean
-        Datei = IO.File.Exists(DBPath)
+        Dim fileExists As Boolean
+        fileExists = IO.File.Exists(DBPath)
 
         ' Both a chosen path and an existing file are required before the check starts.
-        If Not txtDatabaselocation.Text = String.Empty And Datei = True Then
+        If Not txtDatabaselocation.Text = String.Empty And fileExists = True Then
 
             lblPleasewait.Content = My.Resources.pleasewaitdots1
 

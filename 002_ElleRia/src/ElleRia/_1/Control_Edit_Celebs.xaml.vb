@@ -926,8 +926,8 @@ Public NotInheritable Class Control_Edit_Celebs
     Private Sub SaveCelebInfo(ByVal e As Object, ByVal w As RoutedEventArgs) Handles SaveButton.Click
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US")
-        Dim bCanCalebHaveChild As Boolean = True
-        Dim bCanCalebHaveChild2 As Boolean = False
+        Dim bCanAddNew As Boolean = True
+        Dim bDetailsValid As Boolean = False
         Dim iChildMaleCount As Integer = 0
         Dim iChildFemaleCount As Integer = 0
         Dim y As Integer = 0
@@ -943,13 +943,13 @@ Public NotInheritable Class Control_Edit_Celebs
                                 ' With a contract set, both X factor combos must have a selection.
                                 ' If either is empty, nothing is saved and no message is shown.
                                 If XFactorContinentComboBox.SelectedIndex > -1 And XFactorCountryComboBox.SelectedIndex > -1 Then
-                                    bCanCalebHaveChild2 = True
+                                    bDetailsValid = True
                                 End If
                             Else
                                 MsgBox("Missing Contract Details")
                             End If
                         Else
-                            bCanCalebHaveChild2 = True
+                            bDetailsValid = True
                         End If
                     Else
                         MsgBox("Please select at least one (1) role.")
@@ -962,7 +962,7 @@ Public NotInheritable Class Control_Edit_Celebs
                 MsgBox("Please Enter First and Last Name")
             End If
 
-            If bCanCalebHaveChild2 = True AndAlso Not CelebNameTextBox.Text = String.Empty Then
+            If bDetailsValid = True AndAlso Not CelebNameTextBox.Text = String.Empty Then
 
                 ' The name is the key. An exact match updates that slot in place. A name edited in
                 ' the box matches nothing and is saved below as a new slot rather than renaming
@@ -980,16 +980,16 @@ Public NotInheritable Class Control_Edit_Celebs
                     Select Case CurrentRoleComboBox.SelectedIndex
                         Case 1
                             If iChildMaleCount > 0 Then
-                                bCanCalebHaveChild = False
+                                bCanAddNew = False
                             End If
                         Case 2
                             If iChildFemaleCount > 3 Then
-                                bCanCalebHaveChild = False
+                                bCanAddNew = False
                             End If
                     End Select
                 End If
 
-                If bCanCalebHaveChild = True Then
+                If bCanAddNew = True Then
 
                     ' The first free slot takes the new entry. If all 251 are in use, the loop
                     ' ends without saving and the message below is shown.
@@ -1077,8 +1077,8 @@ Public NotInheritable Class Control_Edit_Celebs
             CryptoHelper.ShowError("Error:" & ex.Message & vbCrLf & ex.ToString())
         Finally
             y = 0
-            bCanCalebHaveChild2 = False
-            bCanCalebHaveChild = False
+            bDetailsValid = False
+            bCanAddNew = False
         End Try
     End Sub
 

@@ -31,10 +31,10 @@ Public NotInheritable Class Control_Edit_Festivals
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-gb", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-gb", True)
         Dim dirinfo As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "\pictures\festivals\")
-        Dim fales As FileInfo() = dirinfo.GetFiles
+        Dim files As FileInfo() = dirinfo.GetFiles
         Dim dirfi As FileInfo
         Try
-            For Each dirfi In fales
+            For Each dirfi In files
                 ' Each FileInfo is stored as an item, and its ToString text is what gets saved and
                 ' matched back in FestivalList_SelectionChanged.
                 ImageBox.Items.Add(dirfi)
@@ -43,7 +43,7 @@ Public NotInheritable Class Control_Edit_Festivals
             CryptoHelper.ReportError("Err:" & ex.Message & vbCrLf & ex.ToString)
         Finally
             dirinfo = Nothing
-            fales = Nothing
+            files = Nothing
             dirfi = Nothing
         End Try
     End Sub

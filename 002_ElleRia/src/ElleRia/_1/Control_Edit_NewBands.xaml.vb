@@ -357,13 +357,13 @@ Public NotInheritable Class Control_Edit_NewBands
    ''' other value leaves the list empty. Stored countries are the item texts, so changing an entry
    ''' here stops old records from matching on reload.
    ''' </summary>
-   Private Sub m2UpdateCombolabels(ByVal cox As String)
+   Private Sub m2UpdateCombolabels(ByVal continentKey As String)
       Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringTable.GetText(1090254260), True)
       Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringTable.GetText(1090254260), True)
 
       Try
          cboCountry.Items.Clear()
-         If cox = StringTable.GetText(1090255248) Then
+         If continentKey = StringTable.GetText(1090255248) Then
             cboCountry.Items.Clear()
             cboCountry.Items.Add(StringTable.GetText(1090255948))
             cboCountry.Items.Add(StringTable.GetText(1090255966))
@@ -375,7 +375,7 @@ Public NotInheritable Class Control_Edit_NewBands
             cboCountry.Items.Add(StringTable.GetText(1090255356))
             cboCountry.Text = StringTable.GetText(1090255356)
             Exit Sub
-         ElseIf cox = StringTable.GetText(1090255346) Then
+         ElseIf continentKey = StringTable.GetText(1090255346) Then
             cboCountry.Items.Clear()
             cboCountry.Items.Add(StringTable.GetText(1090255307))
             cboCountry.Items.Add(StringTable.GetText(1090255325))
@@ -383,7 +383,7 @@ Public NotInheritable Class Control_Edit_NewBands
             cboCountry.Items.Add(StringTable.GetText(1090255136))
             cboCountry.Text = StringTable.GetText(1090255307)
             Exit Sub
-         ElseIf cox = StringTable.GetText(1090255152) Then
+         ElseIf continentKey = StringTable.GetText(1090255152) Then
             cboCountry.Items.Clear()
             cboCountry.Items.Add(StringTable.GetText(1090253660))
             cboCountry.Items.Add(StringTable.GetText(1090253475))
@@ -417,7 +417,7 @@ Public NotInheritable Class Control_Edit_NewBands
             cboCountry.Items.Add(StringTable.GetText(1090256130))
             cboCountry.Text = StringTable.GetText(1090253660)
             Exit Sub
-         ElseIf cox = StringTable.GetText(1090255176) Then
+         ElseIf continentKey = StringTable.GetText(1090255176) Then
             cboCountry.Items.Clear()
             cboCountry.Items.Add(StringTable.GetText(1090255199))
             cboCountry.Items.Add(StringTable.GetText(1090254393))
@@ -1420,19 +1420,19 @@ Public NotInheritable Class Control_Edit_NewBands
 
       Dim i As Int32 = 0
 
-      Dim tmsg As [String] = Nothing
-      Dim dxb As MsgBoxResult
-      Dim dxs As MsgBoxStyle = MsgBoxStyle.OkOnly
+      Dim msgText As [String] = Nothing
+      Dim msgAnswer As MsgBoxResult
+      Dim msgStyle As MsgBoxStyle = MsgBoxStyle.OkOnly
       Dim ctitle As [String] = Nothing
-      dxb = CType(0, MsgBoxResult)
+      msgAnswer = CType(0, MsgBoxResult)
       Try
-         tmsg = StringTable.GetText(1090250941)
+         msgText = StringTable.GetText(1090250941)
          ' DefaultButton2 makes No the default answer, so pressing Enter does not clear
          ' everything.
-         dxs = MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2
+         msgStyle = MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2
          ctitle = StringTable.GetText(1090249862)
-         dxb = MsgBox(tmsg, dxs, ctitle)
-         If dxb = vbYes Then
+         msgAnswer = MsgBox(msgText, msgStyle, ctitle)
+         If msgAnswer = vbYes Then
             'Removing Band from entire package
             For i = 0 To 500
                If AppState.TextList28(i) <> String.Empty Then
@@ -1619,9 +1619,9 @@ Public NotInheritable Class Control_Edit_NewBands
          CryptoHelper.bMsg(StringTable.GetText(1090255281) & ex.Message & StringTable.GetText(1090255256) & ex.ToString)
       Finally
          i = 0
-         dxb = CType(0, MsgBoxResult)
-         dxs = MsgBoxStyle.OkOnly
-         tmsg = Nothing
+         msgAnswer = CType(0, MsgBoxResult)
+         msgStyle = MsgBoxStyle.OkOnly
+         msgText = Nothing
          ctitle = Nothing
       End Try
    End Sub
@@ -1637,24 +1637,24 @@ Public NotInheritable Class Control_Edit_NewBands
 
       Dim i As Int32 = 0
       Dim ii As Int32 = 0
-      Dim tmsg As [String] = Nothing
+      Dim msgText As [String] = Nothing
       Dim mok As Boolean = True
       Dim mDay As Int32 = 0
       Dim mMonth As Int32 = 0
       Dim mRandom As Int32 = 0
       Dim mYear As Int32 = 0
-      Dim dxb As MsgBoxResult
-      Dim dxs As MsgBoxStyle = MsgBoxStyle.OkOnly
+      Dim msgAnswer As MsgBoxResult
+      Dim msgStyle As MsgBoxStyle = MsgBoxStyle.OkOnly
       Dim mDate As DateTime = Nothing
       Dim ctitle As [String] = Nothing
-      dxb = CType(0, MsgBoxResult)
+      msgAnswer = CType(0, MsgBoxResult)
       Try
          Dim mParts() As String
-         tmsg = StringTable.GetText(1090250965)
-         dxs = MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2
+         msgText = StringTable.GetText(1090250965)
+         msgStyle = MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2
          ctitle = StringTable.GetText(1090249862)
-         dxb = MsgBox(tmsg, dxs, ctitle)
-         If dxb = vbYes Then
+         msgAnswer = MsgBox(msgText, msgStyle, ctitle)
+         If msgAnswer = vbYes Then
             If txtRandomArtist.Text <> String.Empty Then
                For i = 0 To 3000
                   If AppState.TextList8(i) <> String.Empty AndAlso AppState.TextList8(i) & StringTable.GetText(1090255256) & AppState.TextList9(i) = txtRandomArtist.Text Then
@@ -1872,10 +1872,10 @@ Public NotInheritable Class Control_Edit_NewBands
          i = 0
          ii = 0
          mok = False
-         tmsg = Nothing
+         msgText = Nothing
          ctitle = Nothing
-         dxs = MsgBoxStyle.OkOnly
-         dxb = CType(0, MsgBoxResult)
+         msgStyle = MsgBoxStyle.OkOnly
+         msgAnswer = CType(0, MsgBoxResult)
          mDay = 0
          mMonth = 0
          mYear = 0

@@ -340,7 +340,7 @@ Partial Public Class Control_Edit_Promotions
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
         Dim i As Integer = 0
-        Dim iAI As Integer = 0
+        Dim imageIndex As Integer = 0
 
         Try
             ' If the stored image is not found among the combo items, the placeholder stays
@@ -395,11 +395,11 @@ Partial Public Class Control_Edit_Promotions
                     BioTextBox.Text = AppState.TextList84(i)
 
                     If Not AppState.TextList85(i) = String.Empty Then
-                        For iAI = 0 To ImageComboBox.Items.Count - 1
+                        For imageIndex = 0 To ImageComboBox.Items.Count - 1
                             ' This matches the ToString text that ChangePromoCode and bSave
                             ' stored, so both must produce the same text for an item.
-                            If ImageComboBox.Items.Item(iAI).ToString = AppState.TextList85(i) Then
-                                ImageComboBox.SelectedIndex = iAI
+                            If ImageComboBox.Items.Item(imageIndex).ToString = AppState.TextList85(i) Then
+                                ImageComboBox.SelectedIndex = imageIndex
                                 Exit For
                             End If
                         Next
@@ -418,7 +418,7 @@ Partial Public Class Control_Edit_Promotions
                         "More details: " & err.ToString)
         Finally
             i = 0
-            iAI = 0
+            imageIndex = 0
         End Try
 
     End Sub
