@@ -6,10 +6,10 @@ Partial Public NotInheritable Class UBands
     Inherits System.Windows.Controls.UserControl
 
     ''' <summary>
-    ''' e indexes the band rows written at the end. Member rows are found separately by their name
+    ''' bandRow indexes the band rows written at the end. Member rows are found separately by their name
     ''' key.
     ''' </summary>
-    Private Sub adn(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bSave.Click
+    Private Sub SaveBand(ByVal sender As Object, ByVal args As System.Windows.RoutedEventArgs) Handles bSave.Click
         ' Both culture properties are set from the same g.rp value before any CInt or CLng below,
         ' so number parsing follows that culture rather than the machine's.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(g.rp(956531681), True)
@@ -20,8 +20,8 @@ Partial Public NotInheritable Class UBands
         Dim pos As Integer
         Dim index As Integer = 0
         ' The band's own row when its name is listed, else the first free one.
-        Dim e As Integer = Array.IndexOf(d.fj, txtName.Text)
-        If e = -1 Then e = Array.FindIndex(d.fj, Function(n) n = String.Empty)
+        Dim bandRow As Integer = Array.IndexOf(d.fj, txtName.Text)
+        If bandRow = -1 Then bandRow = Array.FindIndex(d.fj, Function(n) n = String.Empty)
         pos = 0
         Try
 
@@ -258,44 +258,44 @@ gp:
             ' False, and nothing is stored.
             found = (memberCount > 0 AndAlso hits = memberCount)
             If found = True Then
-                d.fj(e) = txtName.Text
-                d.fo(e) = CStr(txtName.SelectedItem)
-                d.fp(e) = CStr(cbType.SelectedItem)
+                d.fj(bandRow) = txtName.Text
+                d.fo(bandRow) = CStr(txtName.SelectedItem)
+                d.fp(bandRow) = CStr(cbType.SelectedItem)
                 ' From here on, each CInt or CLng throws on non-numeric text. The Catch logs the
-                ' error, and every field already assigned to row e stays written.
-                d.gc(e) = CInt(txtName.Text)
-                d.gd(e) = CInt(cbType.Text)
-                d.fr(e) = CInt(cbBand1.Text)
-                d.fs(e) = CInt(cbBand2.Text)
-                d.ft(e) = CInt(cbBand3.Text)
-                d.fu(e) = CInt(cbBand4.Text)
-                d.fv(e) = CInt(udSetting1.Text)
-                d.fw(e) = CInt(udSetting2.Text)
-                d.fx(e) = CInt(udSetting3.Text)
-                d.fk(e) = CStr(cbBand1.SelectedItem)
-                d.ih(e) = True
-                d.gj(e) = CInt(udSetting4.Text)
-                d.gk(e) = CInt(udSetting5.Text)
-                d.gm(e) = CInt(udSetting6.Text)
-                d.gl(e) = CInt(udSetting7.Text)
-                d.gr(e) = CInt(udSetting8.Text)
-                d.gs(e) = CInt(udSetting9.Text)
-                d.gu(e) = CLng(txtName.Text)
-                d.gt(e) = CLng(udSetting10.Text)
-                d.gx(e) = CInt(udSetting11.Text)
-                d.gw(e) = CLng(cbType.Text)
+                ' error, and every field already assigned to row bandRow stays written.
+                d.gc(bandRow) = CInt(txtName.Text)
+                d.gd(bandRow) = CInt(cbType.Text)
+                d.fr(bandRow) = CInt(cbBand1.Text)
+                d.fs(bandRow) = CInt(cbBand2.Text)
+                d.ft(bandRow) = CInt(cbBand3.Text)
+                d.fu(bandRow) = CInt(cbBand4.Text)
+                d.fv(bandRow) = CInt(udSetting1.Text)
+                d.fw(bandRow) = CInt(udSetting2.Text)
+                d.fx(bandRow) = CInt(udSetting3.Text)
+                d.fk(bandRow) = CStr(cbBand1.SelectedItem)
+                d.ih(bandRow) = True
+                d.gj(bandRow) = CInt(udSetting4.Text)
+                d.gk(bandRow) = CInt(udSetting5.Text)
+                d.gm(bandRow) = CInt(udSetting6.Text)
+                d.gl(bandRow) = CInt(udSetting7.Text)
+                d.gr(bandRow) = CInt(udSetting8.Text)
+                d.gs(bandRow) = CInt(udSetting9.Text)
+                d.gu(bandRow) = CLng(txtName.Text)
+                d.gt(bandRow) = CLng(udSetting10.Text)
+                d.gx(bandRow) = CInt(udSetting11.Text)
+                d.gw(bandRow) = CLng(cbType.Text)
                 ' A SelectedItem of Nothing or an empty string clears the optional value and its
                 ' flag together.
                 If CStr(cbBand4.SelectedItem) <> String.Empty Then
-                    d.fn(e) = cbBand4.SelectedItem.ToString
-                    d.fm(e) = True
+                    d.fn(bandRow) = cbBand4.SelectedItem.ToString
+                    d.fm(bandRow) = True
                 Else
-                    d.fn(e) = String.Empty
-                    d.fm(e) = False
+                    d.fn(bandRow) = String.Empty
+                    d.fm(bandRow) = False
                 End If
-                d.fk(e) = cbBand1.SelectedItem.ToString
+                d.fk(bandRow) = cbBand1.SelectedItem.ToString
                 ' fl stores the size chosen above: 4, 3 or 2.
-                d.fl(e) = memberCount
+                d.fl(bandRow) = memberCount
                 index = 0
                 ' Each member row is tagged with txtName.Text as its band. Only the first row
                 ' whose key matches is updated, so rows with a duplicate key further on are left

@@ -19,13 +19,13 @@ Partial Public NotInheritable Class UNewDatabase
     End Sub
 
     Private Sub bCreatenew_Click(sender As Object, e As RoutedEventArgs) Handles bCreatenew.Click
-        Dim vbOK As Boolean = False
-        Dim lBooldbName As Boolean = False
-        ' vbOK becomes True only when both folder and file name are filled; only the first missing
+        Dim namesValid As Boolean = False
+        Dim buildLists As Boolean = False
+        ' namesValid becomes True only when both folder and file name are filled; only the first missing
         ' one is reported.
         If txtFolderlocation.Text <> String.Empty Then
             If Not txtFilename.Text = String.Empty Then
-                vbOK = True
+                namesValid = True
             Else
                 '//Filename can NOT be empty
                 MsgBox(hqihm)
@@ -36,11 +36,11 @@ Partial Public NotInheritable Class UNewDatabase
         End If
         '//Must select atleast 1 database to build
         If txtOfficialDB.Text <> String.Empty Then
-            ' With an official database but no list ticked, lBooldbName stays False: the paths are
+            ' With an official database but no list ticked, buildLists stays False: the paths are
             ' still set and the screen still changes, but BuildDatabase is not called.
             If chkAwards.IsChecked = True OrElse chkFestivals.IsChecked = True OrElse chkCDPrice.IsChecked = True OrElse chkDistributor.IsChecked = True OrElse _
             chkGenre.IsChecked = True OrElse chkLabel.IsChecked = True OrElse chkPromotion.IsChecked = True OrElse chkVenues.IsChecked = True Then
-                lBooldbName = True
+                buildLists = True
             End If
         Else
             ' Without an official database the lists cannot be built, so ticking any list cancels
@@ -48,25 +48,25 @@ Partial Public NotInheritable Class UNewDatabase
             If chkAwards.IsChecked = True OrElse chkFestivals.IsChecked = True OrElse chkCDPrice.IsChecked = True OrElse chkDistributor.IsChecked = True OrElse _
             chkGenre.IsChecked = True OrElse chkLabel.IsChecked = True OrElse chkPromotion.IsChecked = True OrElse chkVenues.IsChecked = True Then
                 MsgBox(lrxj)
-                vbOK = False
+                namesValid = False
             End If
         End If
 
-        If vbOK = True Then
+        If namesValid = True Then
             '//The new Dabase creation 
             AppGlobals.SetResourceLanguage()  '//SETS THE LANGUAGE FOR THE RESOURCE MANAGER
             AppGlobals.ResetDatabaseStructure()  '//RESET THE DAtabase Structure
             ' This overwrites the folder set when an official database was located.
             AppGlobals.DatabasePath = txtFolderlocation.Text & hmohn
             AppGlobals.DatabaseFileName = txtFilename.Text & hmohi
-            If lBooldbName = True Then
+            If buildLists = True Then
                 MsgBox(hldk)
                 AppGlobals.BuildDatabase(txtOfficialDB.Text, chkAwards.IsChecked, chkFestivals.IsChecked, chkCDPrice.IsChecked, chkDistributor.IsChecked, chkGenre.IsChecked, chkLabel.IsChecked, chkPromotion.IsChecked, chkVenues.IsChecked)
             End If
             AppGlobals.NextScreen = dhqnh '//O41 determines the database to be opened and Language
 
             AppGlobals.ScreenChanged = True '//O41 = ON opens the database in NORMAL mode and caters For the Language in this session
-        End If  '//vbOK = TRUE
+        End If  '//namesValid = TRUE
     End Sub
 
 

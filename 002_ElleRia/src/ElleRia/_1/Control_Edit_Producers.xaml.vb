@@ -4,7 +4,7 @@ Imports System.Windows
 
 Namespace ElleRia._1
 Public NotInheritable Class Control_Edit_Producers
-    Private currentArticleIndex As Integer
+    Private producerCount As Integer
     Dim CDateTag As String
 
 
@@ -22,13 +22,13 @@ Public NotInheritable Class Control_Edit_Producers
 
         Try
 
-            currentArticleIndex = 0
+            producerCount = 0
 
             ' The total is the number of list rows, so unsaved "New" rows are counted too.
             ' CreateNewArticle uses this value as its limit check.
-            currentArticleIndex = LProducers.Items.Count
+            producerCount = LProducers.Items.Count
 
-            lblTotalArtists.Content = currentArticleIndex
+            lblTotalArtists.Content = producerCount
 
         Catch ex As Exception
 
@@ -195,7 +195,7 @@ Public NotInheritable Class Control_Edit_Producers
 
 
     ' Save Routine 
-    Private Sub ProducersSaveArticle(ByVal currentArticleIndex As Integer)
+    Private Sub ProducersSaveArticle(ByVal producerSlot As Integer)
 
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
@@ -211,23 +211,23 @@ Public NotInheritable Class Control_Edit_Producers
             Dim newRating As Integer = CInt(IRating.Text)
             Dim newRoyalty As Integer = CInt(IRoyalty.Text)
             Dim newDate As Date = CDate(DProducerdate.Text)
-            AppState.IntList182(currentArticleIndex) = newCommercial
-            AppState.LongList122(currentArticleIndex) = newFee
+            AppState.IntList182(producerSlot) = newCommercial
+            AppState.LongList122(producerSlot) = newFee
             ' This slot is always reset to zero on save. No control on this screen feeds it.
-            AppState.LongList123(currentArticleIndex) = 0
-            AppState.IntList183(currentArticleIndex) = newMarketing
-            AppState.TextList70(currentArticleIndex) = TxtProducername.Text
-            AppState.IntList184(currentArticleIndex) = newQuality
-            AppState.IntList181(currentArticleIndex) = newRating
-            AppState.IntList185(currentArticleIndex) = newRoyalty
-            AppState.TextList71(currentArticleIndex) = CStr(CboGenre.SelectedItem)
-            AppState.TextList73(currentArticleIndex) = CStr(CboContinent.SelectedItem)
-            AppState.TextList74(currentArticleIndex) = CStr(CboCountry.SelectedItem)
-            AppState.StampList25(currentArticleIndex) = newDate
-            AppState.TextList72(currentArticleIndex) = CStr(CboGender.SelectedItem)
+            AppState.LongList123(producerSlot) = 0
+            AppState.IntList183(producerSlot) = newMarketing
+            AppState.TextList70(producerSlot) = TxtProducername.Text
+            AppState.IntList184(producerSlot) = newQuality
+            AppState.IntList181(producerSlot) = newRating
+            AppState.IntList185(producerSlot) = newRoyalty
+            AppState.TextList71(producerSlot) = CStr(CboGenre.SelectedItem)
+            AppState.TextList73(producerSlot) = CStr(CboContinent.SelectedItem)
+            AppState.TextList74(producerSlot) = CStr(CboCountry.SelectedItem)
+            AppState.StampList25(producerSlot) = newDate
+            AppState.TextList72(producerSlot) = CStr(CboGender.SelectedItem)
 
             ' Renaming the row in place keeps the list in the same order without a reload.
-            LProducers.Items(LProducers.SelectedIndex) = AppState.TextList70(currentArticleIndex)
+            LProducers.Items(LProducers.SelectedIndex) = AppState.TextList70(producerSlot)
             LProducers.Focus()
 
         Catch ex As Exception
@@ -394,12 +394,12 @@ Public NotInheritable Class Control_Edit_Producers
 
         Try
 
-            ' Must run first: it refreshes currentArticleIndex with the current row count used by
+            ' Must run first: it refreshes producerCount with the current row count used by
             ' the limit check below.
             ProducersStatistik()
 
             ' Only 500 rows are allowed, counting rows that are not yet saved.
-            If currentArticleIndex < 500 Then
+            If producerCount < 500 Then
 
                 LProducers.Items.Add("New")
 
@@ -453,7 +453,7 @@ Public NotInheritable Class Control_Edit_Producers
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
 
-        Dim BombArticleNumber As Integer = 0
+        Dim producerSlot As Integer = 0
 
         Try
 
@@ -465,25 +465,25 @@ Public NotInheritable Class Control_Edit_Producers
             Else
 
                 ' Set to Nothing
-                For BombArticleNumber = 0 To 500
+                For producerSlot = 0 To 500
 
                     ' The slot is found by the selected list name, and only the first slot with
                     ' that name is cleared. Setting the name to Nothing makes the slot count as
                     ' free for SaveArticle.
-                    If Not CStr(LProducers.SelectedItem) = String.Empty AndAlso AppState.TextList70(BombArticleNumber) = CType(LProducers.SelectedItem, String) Then
+                    If Not CStr(LProducers.SelectedItem) = String.Empty AndAlso AppState.TextList70(producerSlot) = CType(LProducers.SelectedItem, String) Then
 
-                        AppState.IntList182(BombArticleNumber) = 0
-                        AppState.LongList122(BombArticleNumber) = 0
-                        AppState.LongList123(BombArticleNumber) = 0
-                        AppState.IntList183(BombArticleNumber) = 0
-                        AppState.TextList70(BombArticleNumber) = Nothing
-                        AppState.IntList184(BombArticleNumber) = 0
-                        AppState.IntList181(BombArticleNumber) = 0
-                        AppState.IntList185(BombArticleNumber) = 0
-                        AppState.TextList72(BombArticleNumber) = Nothing
-                        AppState.StampList25(BombArticleNumber) = Nothing
-                        AppState.TextList73(BombArticleNumber) = Nothing
-                        AppState.TextList74(BombArticleNumber) = Nothing
+                        AppState.IntList182(producerSlot) = 0
+                        AppState.LongList122(producerSlot) = 0
+                        AppState.LongList123(producerSlot) = 0
+                        AppState.IntList183(producerSlot) = 0
+                        AppState.TextList70(producerSlot) = Nothing
+                        AppState.IntList184(producerSlot) = 0
+                        AppState.IntList181(producerSlot) = 0
+                        AppState.IntList185(producerSlot) = 0
+                        AppState.TextList72(producerSlot) = Nothing
+                        AppState.StampList25(producerSlot) = Nothing
+                        AppState.TextList73(producerSlot) = Nothing
+                        AppState.TextList74(producerSlot) = Nothing
 
                         'Eingabe entfernen
                         TxtProducername.Text = String.Empty
@@ -512,7 +512,7 @@ Public NotInheritable Class Control_Edit_Producers
 
         Finally
 
-            BombArticleNumber = 0
+            producerSlot = 0
 
         End Try
 
@@ -618,7 +618,7 @@ Public NotInheritable Class Control_Edit_Producers
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
 
-        Dim CX As Integer = 0
+        Dim producerSlot As Integer = 0
         Dim RedirectArticleDetails As Boolean = False
 
         Try
@@ -627,27 +627,27 @@ Public NotInheritable Class Control_Edit_Producers
             If TxtProducername.Text <> (String.Empty) And TxtProducername.Text <> (String.Empty) Then
 
                 ' Search: Article exist
-                For CX = 0 To 500
+                For producerSlot = 0 To 500
 
                     ' An existing slot is found by the selected list text, not by the text box. A
                     ' renamed entry therefore overwrites its own slot.
-                    If AppState.TextList70(CX) <> String.Empty AndAlso AppState.TextList70(CX) = LProducers.SelectedItem Then
+                    If AppState.TextList70(producerSlot) <> String.Empty AndAlso AppState.TextList70(producerSlot) = LProducers.SelectedItem Then
 
                         ' Speichern
-                        ProducersSaveArticle(CX)
+                        ProducersSaveArticle(producerSlot)
 
                         Exit Sub
 
                     End If
 
-                Next 'CX
+                Next 'producerSlot
 
                 ' Save Values : Add New Entry
-                For CX = 0 To 500
+                For producerSlot = 0 To 500
 
                     ' The first free slot takes the new entry. Slots cleared with Nothing also
                     ' count as free.
-                    If AppState.TextList70(CX) = (String.Empty) Then
+                    If AppState.TextList70(producerSlot) = (String.Empty) Then
 
                         Dim newCommercial As Integer = CInt(ICommercial.Text)
                         Dim newFee As Long = CLng(IFee.Text)
@@ -658,23 +658,23 @@ Public NotInheritable Class Control_Edit_Producers
                         Dim newDate As Date = CDate(DProducerdate.Text)
 
                         ' Main Details
-                        AppState.IntList182(CX) = newCommercial
-                        AppState.LongList122(CX) = newFee
-                        AppState.LongList123(CX) = 0
-                        AppState.IntList183(CX) = newMarketing
-                        AppState.TextList70(CX) = TxtProducername.Text
+                        AppState.IntList182(producerSlot) = newCommercial
+                        AppState.LongList122(producerSlot) = newFee
+                        AppState.LongList123(producerSlot) = 0
+                        AppState.IntList183(producerSlot) = newMarketing
+                        AppState.TextList70(producerSlot) = TxtProducername.Text
 
                         ' Statistik
-                        AppState.IntList184(CX) = newQuality
-                        AppState.IntList181(CX) = newRating
-                        AppState.IntList185(CX) = newRoyalty
+                        AppState.IntList184(producerSlot) = newQuality
+                        AppState.IntList181(producerSlot) = newRating
+                        AppState.IntList185(producerSlot) = newRoyalty
 
-                        AppState.TextList71(CX) = CStr(CboGenre.SelectedItem)
-                        AppState.TextList73(CX) = CStr(CboContinent.SelectedItem)
-                        AppState.TextList74(CX) = CStr(CboCountry.SelectedItem)
+                        AppState.TextList71(producerSlot) = CStr(CboGenre.SelectedItem)
+                        AppState.TextList73(producerSlot) = CStr(CboContinent.SelectedItem)
+                        AppState.TextList74(producerSlot) = CStr(CboCountry.SelectedItem)
 
-                        AppState.StampList25(CX) = newDate
-                        AppState.TextList72(CX) = CStr(CboGender.SelectedItem)
+                        AppState.StampList25(producerSlot) = newDate
+                        AppState.TextList72(producerSlot) = CStr(CboGender.SelectedItem)
 
                         If LProducers.SelectedIndex >= 0 Then LProducers.Items(LProducers.SelectedIndex) = TxtProducername.Text
 
@@ -686,12 +686,12 @@ Public NotInheritable Class Control_Edit_Producers
                         End If
 
                         ' Select the saved entry
-                        LProducers.SelectedItem = AppState.TextList70(CX)
+                        LProducers.SelectedItem = AppState.TextList70(producerSlot)
 
                         Exit For
 
                     End If
-                Next 'CX
+                Next 'producerSlot
 
             End If
 
@@ -701,7 +701,7 @@ Public NotInheritable Class Control_Edit_Producers
 
         Finally
 
-            CX = 0
+            producerSlot = 0
             RedirectArticleDetails = False
 
         End Try

@@ -70,8 +70,8 @@ Public NotInheritable Class Control_Main
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.GetString(1090254260), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.GetString(1090254260), True)
 
-        Dim p As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246280))
-        Dim q As String = p.FullName
+        Dim dbFolder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246280))
+        Dim dbFolderPath As String = dbFolder.FullName
         Dim previousFile As String = AppState.TextValue1
 
         Try
@@ -79,7 +79,7 @@ Public NotInheritable Class Control_Main
                 ' The previous data is cleared before the new file loads. The path is stored
                 ' before loading; if the load fails, the previous file is restored below.
                 CryptoHelper.ClearData()
-                AppState.TextValue1 = q & CStr(lDatabases.SelectedItem)
+                AppState.TextValue1 = dbFolderPath & CStr(lDatabases.SelectedItem)
                 CryptoHelper.LoadFile(AppState.TextValue1)
 
                 ' These flags are reached only after LoadFile returns. A throw skips them.
@@ -102,8 +102,8 @@ Public NotInheritable Class Control_Main
             End If
             MsgBox(ex.Message)
         Finally
-            p = Nothing
-            q = Nothing
+            dbFolder = Nothing
+            dbFolderPath = Nothing
             previousFile = Nothing
         End Try
 
@@ -139,12 +139,12 @@ Public NotInheritable Class Control_Main
 
             If myResult = MsgBoxResult.Yes Then
                 If lDatabases.SelectedIndex <> -1 Then
-                    Dim p As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246280))
-                    Dim q As String = p.FullName
+                    Dim dbFolder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246280))
+                    Dim dbFolderPath As String = dbFolder.FullName
                     ' A file already gone is skipped without error, and the list is still
                     ' refreshed.
-                    If File.Exists(q & CStr(lDatabases.SelectedItem)) Then
-                        File.Delete(q & CStr(lDatabases.SelectedItem))
+                    If File.Exists(dbFolderPath & CStr(lDatabases.SelectedItem)) Then
+                        File.Delete(dbFolderPath & CStr(lDatabases.SelectedItem))
                     End If
 
                     lblDbName.Content = String.Empty
@@ -176,11 +176,11 @@ Public NotInheritable Class Control_Main
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.GetString(1090254260), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.GetString(1090254260), True)
 
-        Dim p As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246280))
-        Dim q As String = p.FullName
+        Dim dbFolder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246280))
+        Dim dbFolderPath As String = dbFolder.FullName
 
-        Dim r, t As String
-        Dim v As String = String.Empty
+        Dim sourcePath, t As String
+        Dim copyName As String = String.Empty
         Dim v2 As String = String.Empty
         Dim vbresult As MsgBoxResult
         Dim vbstyle As MsgBoxStyle
@@ -189,12 +189,12 @@ Public NotInheritable Class Control_Main
         vbresult = 0
         Try
             If lDatabases.SelectedIndex <> -1 Then
-                r = q & CStr(lDatabases.SelectedItem)
+                sourcePath = dbFolderPath & CStr(lDatabases.SelectedItem)
 
                 ' The copy's name comes from a late-bound call on the selected name. If a member
                 ' is missing or the arguments don't match, it throws and the error is only logged.
-                v = CStr(CallByName(lDatabases.SelectedItem, StringTable.GetString(1090246238), CallType.Get, StringTable.GetString(1090246224), StringTable.GetString(1090245031)))
-                t = q & v
+                copyName = CStr(CallByName(lDatabases.SelectedItem, StringTable.GetString(1090246238), CallType.Get, StringTable.GetString(1090246224), StringTable.GetString(1090245031)))
+                t = dbFolderPath & copyName
 
                 If File.Exists(t) Then
                     vbstyle = vbQuestion + vbYesNo + vbDefaultButton2
@@ -202,12 +202,12 @@ Public NotInheritable Class Control_Main
                     ' Answering No leaves the existing copy untouched. The list is still refreshed
                     ' below.
                     If (vbresult = MsgBoxResult.Yes) Then
-                        File.Copy(r, t, True)
+                        File.Copy(sourcePath, t, True)
                     End If
                 Else
                     ' There is no overwrite flag here. If a file appears with that name after the
                     ' Exists check, Copy throws and nothing is replaced.
-                    File.Copy(r, t)
+                    File.Copy(sourcePath, t)
                 End If
                 Control_Main_Loaded()
             Else
@@ -216,11 +216,11 @@ Public NotInheritable Class Control_Main
         Catch ex As Exception
             CryptoHelper.LogError(StringTable.GetString(1090255281) & ex.Message & StringTable.GetString(1090255256) & ex.ToString)
         Finally
-            p = Nothing
-            q = Nothing
-            r = Nothing
+            dbFolder = Nothing
+            dbFolderPath = Nothing
+            sourcePath = Nothing
             t = Nothing
-            v = Nothing
+            copyName = Nothing
             v2 = Nothing
             MessageBoxMessage = Nothing
             vbstyle = vbOKOnly
