@@ -259,7 +259,6 @@ Partial Public NotInheritable Class UAward_Elements
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en")
         Dim vLoopCnt As Integer = 0
         Dim vNew As Boolean = False
-        Dim vNameEsxist As Boolean = False
         Dim vCheckElementName As String
         vCheckElementName = txtElementName.Text
 

@@ -515,7 +515,6 @@ Partial Public Class uAwards
         Dim SaveOverride As Boolean = False
         Dim NewArtist As Boolean = False
         Dim ExistingArtist As String = txtAwardname.Text
-        Dim Naam As String = String.Empty
         Dim SiteName As String = String.Empty
         ' Ten entries, 0 to 9, one for each element box in order. No selection is stored as an
         ' empty string so the conflict scan skips it.

@@ -17,7 +17,6 @@ Public NotInheritable Class Control_Edit_Producers
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
 
-        Dim currentArticleCount As Integer = 0
 
 
         Try
@@ -619,7 +618,6 @@ Public NotInheritable Class Control_Edit_Producers
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
 
         Dim producerSlot As Integer = 0
-        Dim RedirectArticleDetails As Boolean = False
 
         Try
 
@@ -702,7 +700,6 @@ Public NotInheritable Class Control_Edit_Producers
         Finally
 
             producerSlot = 0
-            RedirectArticleDetails = False
 
         End Try
 

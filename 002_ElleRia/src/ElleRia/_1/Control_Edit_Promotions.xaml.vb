@@ -46,7 +46,6 @@ Partial Public Class Control_Edit_Promotions
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
-        Dim ecounter As Integer = 0
 
         Try
 
@@ -60,7 +59,6 @@ Partial Public Class Control_Edit_Promotions
                           "More details: " & err.ToString)
 
         Finally
-            ecounter = 0
         End Try
 
 

@@ -12,9 +12,7 @@ Public NotInheritable Class Control_Main
 
         Dim fiArr As FileInfo(), di As DirectoryInfo, aF As FileInfo
         Dim count As Integer = 0
-        Dim I_File As String
         Dim stringlist(100) As String
-        I_File = String.Empty
 
         di = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & StringTable.GetString(1090246482))
         ' This call sits outside the Try, so a missing folder throws to the caller. Loaded logs it
@@ -47,7 +45,6 @@ Public NotInheritable Class Control_Main
         Finally
             stringlist = Nothing
             count = 0
-            I_File = Nothing
             di = Nothing
             fiArr = Nothing
             aF = Nothing
@@ -181,10 +178,8 @@ Public NotInheritable Class Control_Main
 
         Dim sourcePath, t As String
         Dim copyName As String = String.Empty
-        Dim v2 As String = String.Empty
         Dim vbresult As MsgBoxResult
         Dim vbstyle As MsgBoxStyle
-        Dim MessageBoxMessage As String = String.Empty
         vbstyle = vbOKOnly
         vbresult = 0
         Try
@@ -221,8 +216,6 @@ Public NotInheritable Class Control_Main
             sourcePath = Nothing
             t = Nothing
             copyName = Nothing
-            v2 = Nothing
-            MessageBoxMessage = Nothing
             vbstyle = vbOKOnly
             vbresult = 0
         End Try
