@@ -18,7 +18,7 @@ Partial Public NotInheritable Class UBands
             CboBandName.Items.Clear()
             ' There is no Case Else. A key that matches none of the cases leaves the list empty,
             ' because it was cleared just above.
-            Select Case CStr(iarg)
+            Select Case iarg
                 Case StringTable.Lookup(956530886)
                     CboBandName.Items.Clear()
                     CboBandName.Items.Add(StringTable.Lookup(956530886))
@@ -117,7 +117,7 @@ Partial Public NotInheritable Class UBands
             ' Cleared before the Select, so an unknown key leaves the style list empty rather than
             ' keeping the old entries.
             CboBandStyle.Items.Clear()
-            Select Case CStr(iarg)
+            Select Case iarg
                 Case StringTable.Lookup(956532884)
                     CboBandStyle.Items.Add(StringTable.Lookup(956531844))
                     CboBandStyle.Items.Add(StringTable.Lookup(956531824))
@@ -356,7 +356,7 @@ Partial Public NotInheritable Class UBands
             CboBandName.Items.Clear()
             ' With nothing selected (SelectedIndex -1) or an index above 5, no case matches and c
             ' stays empty. Only slots whose cta is empty or Nothing then pass the filter.
-            Select Case CInt(CboStyle.SelectedIndex)
+            Select Case CboStyle.SelectedIndex
                 Case 0
                     c = StringTable.Lookup(956530835)
                 Case 1
