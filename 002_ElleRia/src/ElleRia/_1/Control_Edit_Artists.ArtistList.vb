@@ -16,14 +16,14 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
         SetComboBox04.Items.Clear()
 
-        Dim u2 As Integer = 0
+        Dim labelSlot As Integer = 0
 
         Try
             ' The bounds are inclusive, so this reads 41 slots. A shorter table throws, the error
             ' is shown, and the names added so far stay in the list.
-            For u2 = 0 To 40
-                If AppState.TextList137(u2) <> String.Empty Then
-                    SetComboBox04.Items.Add(AppState.TextList137(u2))
+            For labelSlot = 0 To 40
+                If AppState.TextList137(labelSlot) <> String.Empty Then
+                    SetComboBox04.Items.Add(AppState.TextList137(labelSlot))
                 End If
             Next
         Catch ex As Exception
@@ -32,7 +32,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
             CryptoHelper.MessageBox1(StringTable.GetString(1090255281) & ex.Message & StringTable.GetString(1090255256) & ex.ToString())
         Finally
 
-            u2 = 0
+            labelSlot = 0
         End Try
 
     End Sub
@@ -43,12 +43,12 @@ Partial Public NotInheritable Class Control_Edit_Artists
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
 
 
-        Dim w2 As Integer = 0
-        Dim x2 As Integer = 0
-        Dim templist1 As String()
+        Dim artistSlot As Integer = 0
+        Dim nameSlot As Integer = 0
+        Dim nameList As String()
         ' The upper bound is inclusive, giving 2001 slots that all start as Nothing. VB's =
         ' String.Empty treats Nothing as empty, which is how a free slot is found.
-        templist1 = New String(2000) {}
+        nameList = New String(2000) {}
 
         Try
 
@@ -59,25 +59,25 @@ Partial Public NotInheritable Class Control_Edit_Artists
             If filterText = String.Empty Then
                 ' Scans 3001 source slots, so TextList9 must be at least as long as TextList8.
                 ' Labels are name, separator, detail, in table order.
-                For w2 = 0 To 3000
-                    If (AppState.TextList8(w2) <> String.Empty) Then
-                        GenreComboBox.Items.Add(AppState.TextList8(w2) & StringTable.GetString(1090255256) & AppState.TextList9(w2))
-                        For x2 = 0 To 2000
-                            If (templist1(x2) = String.Empty) Then
-                                templist1(x2) = AppState.TextList8(w2) & StringTable.GetString(1090255256) & AppState.TextList9(w2)
+                For artistSlot = 0 To 3000
+                    If (AppState.TextList8(artistSlot) <> String.Empty) Then
+                        GenreComboBox.Items.Add(AppState.TextList8(artistSlot) & StringTable.GetString(1090255256) & AppState.TextList9(artistSlot))
+                        For nameSlot = 0 To 2000
+                            If (nameList(nameSlot) = String.Empty) Then
+                                nameList(nameSlot) = AppState.TextList8(artistSlot) & StringTable.GetString(1090255256) & AppState.TextList9(artistSlot)
                                 Exit For
                             End If
                         Next
                     End If
                 Next
             ElseIf (filterText = StringTable.GetString(1090255187)) Then
-                For w2 = 0 To 3000
-                    If (AppState.TextList8(w2) <> String.Empty) Then
+                For artistSlot = 0 To 3000
+                    If (AppState.TextList8(artistSlot) <> String.Empty) Then
                         ' Once all 2001 slots are filled, the inner loop ends without storing, so
                         ' any further entries are left out of the sorted list.
-                        For x2 = 0 To 2000
-                            If (templist1(x2) = String.Empty) Then
-                                templist1(x2) = AppState.TextList8(w2) & StringTable.GetString(1090255256) & AppState.TextList9(w2)
+                        For nameSlot = 0 To 2000
+                            If (nameList(nameSlot) = String.Empty) Then
+                                nameList(nameSlot) = AppState.TextList8(artistSlot) & StringTable.GetString(1090255256) & AppState.TextList9(artistSlot)
                                 Exit For
                             End If
                         Next
@@ -85,11 +85,11 @@ Partial Public NotInheritable Class Control_Edit_Artists
                 Next
                 ' String sorting follows the thread culture set above. Nothing sorts ahead of all
                 ' text, and the loop below skips those slots.
-                Array.Sort(templist1)
+                Array.Sort(nameList)
                 GenreComboBox.Items.Clear()
-                For x2 = 0 To 2000
-                    If (templist1(x2) <> String.Empty) Then
-                        GenreComboBox.Items.Add(templist1(x2))
+                For nameSlot = 0 To 2000
+                    If (nameList(nameSlot) <> String.Empty) Then
+                        GenreComboBox.Items.Add(nameList(nameSlot))
                     End If
                 Next
             End If
@@ -139,7 +139,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
         Catch ex As Exception
             CryptoHelper.MessageBox1(StringTable.GetString(1090255281) & ex.Message & StringTable.GetString(1090255256) & ex.ToString())
         Finally
-            w2 = 0
+            artistSlot = 0
         End Try
     End Sub
 

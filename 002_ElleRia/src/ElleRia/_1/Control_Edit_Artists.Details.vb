@@ -17,7 +17,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim z = 0
-        Dim zz = 0
+        Dim itemIndex = 0
         Try
             ' This is cleared before the search so that a status that matches no branch below
             ' leaves the box empty. Without it the box would keep the previous client's value.
@@ -62,9 +62,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     PopulateCountries(AppState.TextList10(z))
 
                     ' If no item equals the stored text, SortComboBox keeps its current selection.
-                    For zz = 0 To SortComboBox.Items.Count - 1 Step +1
-                        If CStr(SortComboBox.Items(zz)) = AppState.TextList11(z) Then
-                            SortComboBox.SelectedItem = SortComboBox.Items(zz).ToString
+                    For itemIndex = 0 To SortComboBox.Items.Count - 1 Step +1
+                        If CStr(SortComboBox.Items(itemIndex)) = AppState.TextList11(z) Then
+                            SortComboBox.SelectedItem = SortComboBox.Items(itemIndex).ToString
                             Exit For
                         End If
 
@@ -82,9 +82,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     SetIntegerUpDown04.Text = AppState.IntList16(z)
                     SetIntegerUpDown05.Text = AppState.IntList17(z)
 
-                    For zz = 0 To SetComboBox02.Items.Count - 1 Step +1
-                        If SetComboBox02.Items(zz).ToString = AppState.TextList14(z) Then
-                            SetComboBox02.SelectedItem = SetComboBox02.Items(zz)
+                    For itemIndex = 0 To SetComboBox02.Items.Count - 1 Step +1
+                        If SetComboBox02.Items(itemIndex).ToString = AppState.TextList14(z) Then
+                            SetComboBox02.SelectedItem = SetComboBox02.Items(itemIndex)
                             Exit For
                         End If
                     Next
@@ -151,18 +151,18 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     End If
                     SetIntegerUpDown15.Text = AppState.IntList33(z)
 
-                    For zz = 0 To SetComboBox05.Items.Count - 1 Step +1
-                        If CStr(SetComboBox05.Items(zz)) = AppState.TextList15(z) Then
-                            SetComboBox05.SelectedItem = SetComboBox05.Items(zz)
+                    For itemIndex = 0 To SetComboBox05.Items.Count - 1 Step +1
+                        If CStr(SetComboBox05.Items(itemIndex)) = AppState.TextList15(z) Then
+                            SetComboBox05.SelectedItem = SetComboBox05.Items(itemIndex)
                             Exit For
                         End If
                     Next
 
                     PopulateNameList()
 
-                    For zz = 0 To SetComboBox04.Items.Count - 1 Step +1
-                        If CStr(SetComboBox04.Items(zz)) = AppState.TextList17(z) Then
-                            SetComboBox04.SelectedItem = SetComboBox04.Items(zz)
+                    For itemIndex = 0 To SetComboBox04.Items.Count - 1 Step +1
+                        If CStr(SetComboBox04.Items(itemIndex)) = AppState.TextList17(z) Then
+                            SetComboBox04.SelectedItem = SetComboBox04.Items(itemIndex)
                             Exit For
                         End If
                     Next
@@ -223,11 +223,11 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     End Select
 
                     If AppState.TextList27(z) <> String.Empty Then
-                        For zz = 0 To SetComboBox10.Items.Count - 1 Step +1
+                        For itemIndex = 0 To SetComboBox10.Items.Count - 1 Step +1
                             ' Each item is compared to the stored text. Only the first equal item
                             ' is selected.
-                            If SetComboBox10.Items(zz) = AppState.TextList27(z) Then
-                                SetComboBox10.SelectedIndex = zz
+                            If SetComboBox10.Items(itemIndex) = AppState.TextList27(z) Then
+                                SetComboBox10.SelectedIndex = itemIndex
                                 Exit For
                             End If
                         Next
