@@ -34,7 +34,7 @@ Partial Public NotInheritable Class User_Awards
         Dim unsorted_array(19) As String
         Dim required As Boolean = False
         ' Read once before any check. The save is allowed only while this value is 5 or less.
-        Dim countNode As Integer = chkstorychoice()
+        Dim countNode As Integer = CountNewEntrySlots()
         Dim count3 As Integer = 0
         ' Index i in this array is slot i + 1, so txt_awrdsvrl1 is index 0 and txt_awrdsvrl20 is
         ' index 19. The scans below rely on that ordering.
@@ -1185,7 +1185,7 @@ Partial Public NotInheritable Class User_Awards
     ''' The number of result slots (txt_awrdsvrl1 to 20) set to "New Entry", each a result that the
     ''' save asks to be spawned anew. SaveAwards allows at most 5.
     ''' </summary>
-    Private Function chkstorychoice() As Integer
+    Private Function CountNewEntrySlots() As Integer
         Dim itemsChoice() As ComboBox = {txt_awrdsvrl1, txt_awrdsvrl2, txt_awrdsvrl3, txt_awrdsvrl4, txt_awrdsvrl5, txt_awrdsvrl6, txt_awrdsvrl7, txt_awrdsvrl8, txt_awrdsvrl9, txt_awrdsvrl10,
             txt_awrdsvrl11, txt_awrdsvrl12, txt_awrdsvrl13, txt_awrdsvrl14, txt_awrdsvrl15, txt_awrdsvrl16, txt_awrdsvrl17, txt_awrdsvrl18, txt_awrdsvrl19, txt_awrdsvrl20}
         Dim count As Integer = 0

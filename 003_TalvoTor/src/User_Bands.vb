@@ -15,7 +15,7 @@ Partial Public NotInheritable Class User_Bands
     ''' controls. It returns without changes when nothing is selected or the item text is empty. Any
     ''' exception ends the load part way through and is reported by the Catch block.
     ''' </summary>
-    Private Sub OnBandSelectionChanged2(sender As Object, e As SelectionChangedEventArgs) Handles BandListBox.SelectionChanged
+    Private Sub LoadBandDetails(sender As Object, e As SelectionChangedEventArgs) Handles BandListBox.SelectionChanged
         ' CStr formats numbers with the current culture, so this culture sets the decimal
         ' separator of every value loaded below. For example, 1.5 shows as "1,5" under a
         ' comma-decimal culture. The thread keeps this culture after the handler returns, so later

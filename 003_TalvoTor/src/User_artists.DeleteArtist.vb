@@ -384,12 +384,12 @@ Partial Class User_artists
                         CheckBox11.IsChecked = False
                         ' These calls come after the checkbox resets, so each runs against the
                         ' cleared boxes. They receive this handler's sender and e, not a checkbox.
-                        OnOptionToggled1(sender, e)
-                        OnOptionToggled2(sender, e)
-                        OnOptionToggled3(sender, e)
-                        OnOptionToggled4(sender, e)
-                        OnOptionToggled5(sender, e)
-                        OnOptionToggled6(sender, e)
+                        OnCheckBox12Toggled(sender, e)
+                        OnCheckBox16Toggled(sender, e)
+                        OnFirstFlagToggled(sender, e)
+                        OnSecondFlagToggled(sender, e)
+                        OnCheckBox02Toggled(sender, e)
+                        OnCheckBox01Toggled(sender, e)
 
                         ' Several controls below are assigned more than once, and the last
                         ' assignment sets the final value. For example, IntegerUpDown08 ends with

@@ -7,9 +7,9 @@ Partial Public NotInheritable Class User_artists
 
 #Region "Events"
     Private Sub CheckSettingsThenLoad() Handles Me.Loaded
-        ' An empty sv skips djk entirely.
+        ' An empty sv skips FillArtistLists entirely.
         If AppState.sv <> String.Empty Then
-            djk()
+            FillArtistLists()
         End If
     End Sub
 

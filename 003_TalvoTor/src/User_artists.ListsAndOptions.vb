@@ -10,7 +10,7 @@ Partial Public NotInheritable Class User_artists
     ''' DeleteSelectedArtist looks up) and NameComboBox with "--Empty--" for a new entry, then every
     ''' "prefix -- suffix" (the form OnSaveArtist writes back into it).
     ''' </summary>
-    Private Sub djk()
+    Private Sub FillArtistLists()
         Dim i As Integer = 0
         Try
             ArtistsListBox.Items.Clear()
@@ -24,7 +24,7 @@ Partial Public NotInheritable Class User_artists
                     NameComboBox.Items.Add(AppState.Prefixes(i) & " -- " & AppState.Suffixes(i))
                 End If
             Next
-            comparison_foot()
+            ShowArtistCount()
         Catch ex As Exception
             RecordBuffers.rv(StringTable.cka(2107601035) & ex.Message & StringTable.cka(2107601122) & ex.ToString)
         End Try
@@ -34,7 +34,7 @@ Partial Public NotInheritable Class User_artists
     ''' The footer under the lists: the number of stored artists, which is the selected artist
     ''' plus the others that LoadArtistDetails lists in ButtonField05.
     ''' </summary>
-    Private Sub comparison_foot()
+    Private Sub ShowArtistCount()
         TotalArtistsLabel.Content = ArtistsListBox.Items.Count
     End Sub
 
@@ -44,25 +44,25 @@ Partial Public NotInheritable Class User_artists
     ''' the first and second flags with their values, fixed rates (CheckBox02) with the fixed-rate
     ''' inputs and linking (CheckBox01) with the linked name.
     ''' </summary>
-    Private Sub OnOptionToggled1(sender As Object, e As RoutedEventArgs) Handles CheckBox12.Checked, CheckBox12.Unchecked
+    Private Sub OnCheckBox12Toggled(sender As Object, e As RoutedEventArgs) Handles CheckBox12.Checked, CheckBox12.Unchecked
         UpDown29.IsEnabled = (CheckBox12.IsChecked = True)
     End Sub
 
-    Private Sub OnOptionToggled2(sender As Object, e As RoutedEventArgs) Handles CheckBox16.Checked, CheckBox16.Unchecked
+    Private Sub OnCheckBox16Toggled(sender As Object, e As RoutedEventArgs) Handles CheckBox16.Checked, CheckBox16.Unchecked
         UpDown30.IsEnabled = (CheckBox16.IsChecked = True)
     End Sub
 
-    Private Sub OnOptionToggled3(sender As Object, e As RoutedEventArgs) Handles FirstFlagCheckBox.Checked, FirstFlagCheckBox.Unchecked
+    Private Sub OnFirstFlagToggled(sender As Object, e As RoutedEventArgs) Handles FirstFlagCheckBox.Checked, FirstFlagCheckBox.Unchecked
         FirstValueUpDown1.IsEnabled = (FirstFlagCheckBox.IsChecked = True)
         FirstValueUpDown2.IsEnabled = (FirstFlagCheckBox.IsChecked = True)
         FirstValueUpDown3.IsEnabled = (FirstFlagCheckBox.IsChecked = True)
     End Sub
 
-    Private Sub OnOptionToggled4(sender As Object, e As RoutedEventArgs) Handles SecondFlagCheckBox.Checked, SecondFlagCheckBox.Unchecked
+    Private Sub OnSecondFlagToggled(sender As Object, e As RoutedEventArgs) Handles SecondFlagCheckBox.Checked, SecondFlagCheckBox.Unchecked
         SecondValueUpDown.IsEnabled = (SecondFlagCheckBox.IsChecked = True)
     End Sub
 
-    Private Sub OnOptionToggled5(sender As Object, e As RoutedEventArgs) Handles CheckBox02.Checked, CheckBox02.Unchecked
+    Private Sub OnCheckBox02Toggled(sender As Object, e As RoutedEventArgs) Handles CheckBox02.Checked, CheckBox02.Unchecked
         IntegerUpDown02.IsEnabled = (CheckBox02.IsChecked = True)
         IntegerUpDown03.IsEnabled = (CheckBox02.IsChecked = True)
         IntegerUpDown04.IsEnabled = (CheckBox02.IsChecked = True)
@@ -72,7 +72,7 @@ Partial Public NotInheritable Class User_artists
         Button02.IsEnabled = (CheckBox02.IsChecked = True)
     End Sub
 
-    Private Sub OnOptionToggled6(sender As Object, e As RoutedEventArgs) Handles CheckBox01.Checked, CheckBox01.Unchecked
+    Private Sub OnCheckBox01Toggled(sender As Object, e As RoutedEventArgs) Handles CheckBox01.Checked, CheckBox01.Unchecked
         ComboBox01.IsEnabled = (CheckBox01.IsChecked = True)
     End Sub
 

@@ -846,7 +846,7 @@ Partial Public NotInheritable Class User_artists
                         End If
 
                         ' The flag is cleared before the other-artists list is rebuilt and before
-                        ' comparison_foot is called, so both run with it False.
+                        ' ShowArtistCount is called, so both run with it False.
                         Me._isInitializing = False
                         Me._lastSearchText = Me.ArtistsListBox.SelectedItem
                         Me.ButtonField05.Items.Clear()
@@ -859,7 +859,7 @@ Partial Public NotInheritable Class User_artists
                             End If
                         Next
 
-                        comparison_foot()
+                        ShowArtistCount()
 
                         ' This sets a provisional value. If DailyRates matches an item below,
                         ' ButtonField07 is set again: 1 when the flag is on, 0 when it is off. So
