@@ -1160,7 +1160,7 @@ Module AppState
     Public uz(8000), VehicleTexts(8000), VehicleTypes(8000), WantedFavorites(8000), WantedNames(8000), ws(8000) As String
     Public ya(8000), yc(8000), yd(8000), yg(8000), yh(8000), yi(8000) As String
     Public yj(8000), yk(8000), yl(8000), ym(8000) As String
-    Public sv As String
+    Public EditorDatabase As String
     Public ach(8000, 38) As Boolean
     Public acj(8000, 38) As Date
     Public acx(8000, 38), xi(8000, 38), xj(8000, 38), xk(8000, 38), xl(8000, 38), xm(8000, 38) As Integer

@@ -221,7 +221,7 @@ Module RecordBuffers
 
     ''' <summary>
     ''' The one error report of the editor: appends the time and the message as one line to
-    ''' ErrorLogFile. rv, ShowError, LogEvent, k_messages and ReportError all end here.
+    ''' ErrorLogFile. LogError, ShowError, LogEvent, k_messages and ReportError all end here.
     ''' </summary>
     Public Sub Error_Log(ByVal message As String)
         Try
@@ -230,7 +230,7 @@ Module RecordBuffers
         End Try
     End Sub
 
-    Public Sub rv(ByVal message As String)
+    Public Sub LogError(ByVal message As String)
         Error_Log(message)
     End Sub
 
@@ -295,7 +295,7 @@ Module RecordBuffers
         FillList(list, key, clearFirst)
     End Sub
 
-    Public Sub k_convert_date_bd(ByVal list As Object, ByVal key As String, ByVal clearFirst As Boolean)
+    Public Sub FillPeriodList(ByVal list As Object, ByVal key As String, ByVal clearFirst As Boolean)
         FillList(list, key, clearFirst)
     End Sub
 

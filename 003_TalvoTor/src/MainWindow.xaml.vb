@@ -6,8 +6,8 @@ Class MainWindow
 
     Private Sub MainWindow_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
         ' The editor works on the records of its database; the artist screen loads its lists only
-        ' once AppState.sv names it.
-        AppState.sv = RecordBuffers.DatabaseFile
+        ' once AppState.EditorDatabase names it.
+        AppState.EditorDatabase = RecordBuffers.DatabaseFile
         Load_Forms()
     End Sub
 

@@ -484,7 +484,7 @@ Partial Public NotInheritable Class User_Bands
 			' If the failure comes after a Clear but before the adds finish, ItemListBox can be
 			' left partly filled. _labelIndex can then disagree with the list. The dependent
 			' selections are also not cleared in that case.
-			RecordBuffers.rv(StringTable.cka(2107601035) & ex.Message & StringTable.cka(2107601122) & ex.ToString)
+			RecordBuffers.LogError(StringTable.cka(2107601035) & ex.Message & StringTable.cka(2107601122) & ex.ToString)
 		Finally
 		End Try
 

@@ -470,7 +470,7 @@ Partial Class User_artists
             ' Slots are cleared one assignment at a time with no rollback, so an exception can
             ' leave a slot partly cleared. The message and the full exception text are logged
             ' together.
-            RecordBuffers.rv(StringTable.cka(2107601035) & ex.Message & StringTable.cka(2107601122) & ex.ToString())
+            RecordBuffers.LogError(StringTable.cka(2107601035) & ex.Message & StringTable.cka(2107601122) & ex.ToString())
         Finally
             ' The Finally block runs on every exit path, including the early Exit Sub and after a
             ' caught exception.

@@ -7,8 +7,8 @@ Partial Public NotInheritable Class User_artists
 
 #Region "Events"
     Private Sub CheckSettingsThenLoad() Handles Me.Loaded
-        ' An empty sv skips FillArtistLists entirely.
-        If AppState.sv <> String.Empty Then
+        ' An empty EditorDatabase skips FillArtistLists entirely.
+        If AppState.EditorDatabase <> String.Empty Then
             FillArtistLists()
         End If
     End Sub

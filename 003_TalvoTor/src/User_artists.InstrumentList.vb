@@ -280,7 +280,7 @@ Partial Public NotInheritable Class User_artists
             ' The list is left as far as it got before the failure. ex.ToString adds the exception
             ' type, stack trace and any inner exceptions after the short message, so the log line
             ' holds both.
-            RecordBuffers.rv(StringTable.cka(2107601035) + ex.Message + StringTable.cka(2107601122) + ex.ToString)
+            RecordBuffers.LogError(StringTable.cka(2107601035) + ex.Message + StringTable.cka(2107601122) + ex.ToString)
         End Try
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public NotInheritable Class User_artists
             Next
             ShowArtistCount()
         Catch ex As Exception
-            RecordBuffers.rv(StringTable.cka(2107601035) & ex.Message & StringTable.cka(2107601122) & ex.ToString)
+            RecordBuffers.LogError(StringTable.cka(2107601035) & ex.Message & StringTable.cka(2107601122) & ex.ToString)
         End Try
     End Sub
 

@@ -454,7 +454,7 @@ Partial Public NotInheritable Class User_artists
                         ' search below. That search only sees the items left after this call, so
                         ' the period fields must already be loaded from the same record.
                         Me.BrandComboBox.Items.Clear()
-                        RecordBuffers.k_convert_date_bd(Me.BrandComboBox, AppState.Periods(i), False)
+                        RecordBuffers.FillPeriodList(Me.BrandComboBox, AppState.Periods(i), False)
 
                         For j = 0 To Me.BrandComboBox.Items.Count - 1
                             ' If BrandNames(i) is not among the items produced for this period,
@@ -811,7 +811,7 @@ Partial Public NotInheritable Class User_artists
                         ' The slot search below sees whatever items this call leaves in
                         ' ComboBox06. The call must therefore come after ContractPeriods is known
                         ' and before that search.
-                        RecordBuffers.k_convert_date_bd(Me.ComboBox06, AppState.ContractPeriods(i), False)
+                        RecordBuffers.FillPeriodList(Me.ComboBox06, AppState.ContractPeriods(i), False)
 
                         If AppState.ContractSlots(i) <> String.Empty Then
                             For j = 0 To Me.ComboBox06.Items.Count - 1

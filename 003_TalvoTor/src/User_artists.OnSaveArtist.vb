@@ -855,7 +855,7 @@ under:
         Catch exc As Exception
             ' Failures are only written to the record buffer, and no message is shown. Whatever
             ' was assigned before the exception stays in AppState.
-            RecordBuffers.rv("error:[保存処理]" & exc.Message & " -- " & exc.ToString())
+            RecordBuffers.LogError("error:[保存処理]" & exc.Message & " -- " & exc.ToString())
         Finally
             i = 0
             r = 0

@@ -625,7 +625,7 @@ Partial Public NotInheritable Class User_artists
         Catch ex As Exception
             ' Any exception ends the save here. It is only logged and not rethrown, so the caller
             ' cannot tell that the record was left partly written.
-            RecordBuffers.rv("Alterar Utilizador." & ex.Message & " - " & ex.ToString)
+            RecordBuffers.LogError("Alterar Utilizador." & ex.Message & " - " & ex.ToString)
         Finally
             total = Nothing
         End Try
