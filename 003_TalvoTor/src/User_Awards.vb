@@ -15,7 +15,7 @@ Partial Public NotInheritable Class User_Awards
     ''' value, then writes one row into the shared AppState award tables: rows 0 to 20, with slot
     ''' codes in columns 0 to 19. Failures are logged, not raised.
     ''' </summary>
-    Private Sub SaveAwards(e As Object, [as] As RoutedEventArgs) Handles bSaveAward.Click
+    Private Sub SaveAwards(sender As Object, e As RoutedEventArgs) Handles bSaveAward.Click
         ' Both cultures are set before any CDate, CInt or ToUpper call below, so text is parsed
         ' and case-folded by en-US rules whatever the machine's regional settings. The settings
         ' stay in force on this thread after the method returns, because nothing restores the
@@ -24,18 +24,18 @@ Partial Public NotInheritable Class User_Awards
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
         Dim count, count2, count4 As Integer
-        Dim duplciate As Boolean = False
+        Dim duplicateFound As Boolean = False
         Dim check As Boolean = True
         ' The typed name is captured at entry. The new row stores this text even though the combo
         ' box's items change at the end.
-        Dim tempstr3 As String = txt_awrdsvrlname1.Text
+        Dim awardName As String = txt_awrdsvrlname1.Text
         Dim query As String = String.Empty
         Dim tempstr2 As String = String.Empty
         Dim unsorted_array(19) As String
         Dim required As Boolean = False
         ' Read once before any check. The save is allowed only while this value is 5 or less.
-        Dim countNode As Integer = CountNewEntrySlots()
-        Dim count3 As Integer = 0
+        Dim newEntryCount As Integer = CountNewEntrySlots()
+        Dim chosenSlots As Integer = 0
         ' Index i in this array is slot i + 1, so txt_awrdsvrl1 is index 0 and txt_awrdsvrl20 is
         ' index 19. The scans below rely on that ordering.
         Dim itemsChoice(19) As ComboBox
@@ -92,87 +92,87 @@ Partial Public NotInheritable Class User_Awards
             If result = False Then
 
 
-                ' count3 counts the slots whose selected item is past index 0. Both "no selection"
+                ' chosenSlots counts the slots whose selected item is past index 0. Both "no selection"
                 ' (-1) and the first list item (0) are left out. Example: slot 1 at index 2, slot
-                ' 4 at index 0 and every other slot unselected gives count3 = 1.
+                ' 4 at index 0 and every other slot unselected gives chosenSlots = 1.
                 If (txt_awrdsvrl1.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
 
                 If (txt_awrdsvrl2.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
 
                 If (txt_awrdsvrl3.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
 
                 If (txt_awrdsvrl4.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
 
                 If (txt_awrdsvrl5.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl6.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl7.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl8.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl9.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl10.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl11.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl12.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl13.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl14.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl15.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl16.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl17.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl18.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl19.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
                 If (txt_awrdsvrl20.SelectedIndex > 0) = True Then
-                    count3 += 1
+                    chosenSlots += 1
                 End If
 
                 ' A count below three sets check to False, so the write step below is skipped. At
                 ' least three counted slots are needed to pass this test.
-                If CBool(count3 < 3) Then
+                If CBool(chosenSlots < 3) Then
 
                     check = False
                     MsgBox("You must add 3 or more results in system.", MsgBoxStyle.OkOnly)
-                ElseIf txt_awrdsvrlname1.Text <> String.Empty And CStr(txt_awrdsvrlname1.SelectedItem.ToString) <> String.Empty And CInt(num_awrdsvrlvalue1.Text) > 0 And countNode <= 5 And txt_awrdsvrlname1.Text <> String.Empty Then
+                ElseIf txt_awrdsvrlname1.Text <> String.Empty And CStr(txt_awrdsvrlname1.SelectedItem.ToString) <> String.Empty And CInt(num_awrdsvrlvalue1.Text) > 0 And newEntryCount <= 5 And txt_awrdsvrlname1.Text <> String.Empty Then
                     ' Only a selection of "New Entry" gets the uniqueness test. It runs over rows
                     ' 0 to 20, skips empty names, and compares upper-cased text. Example: "gold
                     ' medal" is refused when "Gold Medal" is already stored. Leaving through Exit
                     ' Sub still runs the Finally block.
                     If (CStr(txt_awrdsvrlname1.SelectedItem) = "New Entry") Then
-                        duplciate = False
+                        duplicateFound = False
 
                         count2 = 0
                         Do While CBool(count2 <= 20)
@@ -579,7 +579,7 @@ Partial Public NotInheritable Class User_Awards
                         ' box update after the loop still runs.
                         Do While CBool(count <= 20)
                             If CStr(AppState.slctn_name_award(count)) = String.Empty Or CStr(AppState.slctn_name_award(count)) = CStr(txt_awrdsvrlname1.SelectedItem) Then
-                                AppState.slctn_name_award(count) = tempstr3
+                                AppState.slctn_name_award(count) = awardName
                                 shownAward = count
                                 AppState.slctn_month_award(count) = CStr(txt_awrdsvrlrank1.SelectedItem)
                                 ' The section label follows the name box's SelectedIndex 0 to 5.
@@ -1169,14 +1169,14 @@ Partial Public NotInheritable Class User_Awards
             count = 0
             count2 = 0
             count4 = 0
-            duplciate = False
+            duplicateFound = False
             check = False
-            tempstr3 = Nothing
+            awardName = Nothing
             query = Nothing
             tempstr2 = Nothing
             unsorted_array = Nothing
             required = False
-            countNode = 0
+            newEntryCount = 0
         End Try
     End Sub
 #End Region

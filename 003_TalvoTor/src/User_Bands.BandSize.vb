@@ -11,7 +11,7 @@ Partial Public NotInheritable Class User_Bands
 	''' slots and records the slot count in _labelIndex. It may restore saved slot labels from
 	''' AppState, and then clears the selections that depend on the layout.
 	''' </summary>
-	Private Sub OnBandSizeChanged(e As Object, [as] As SelectionChangedEventArgs) Handles ThirdSelector.SelectionChanged
+	Private Sub OnBandSizeChanged(sender As Object, e As SelectionChangedEventArgs) Handles ThirdSelector.SelectionChanged
 
 		' This sets the culture on the thread that raised the event, usually the UI thread. It
 		' stays in effect after the handler returns, so later formatting and parsing on that

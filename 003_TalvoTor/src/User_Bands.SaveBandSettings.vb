@@ -23,24 +23,24 @@ Partial Public NotInheritable Class User_Bands
         Dim z As Integer = 0
         Dim n As Integer
         Dim i As Integer = 0
-        Dim syn As Boolean
+        Dim checksPassed As Boolean
         Dim hu As Boolean
-        syn = True
+        checksPassed = True
         hu = False
         n = 0
         Try
-            ' Each failed check shows its own message, so several boxes can appear in a row. syn
+            ' Each failed check shows its own message, so several boxes can appear in a row. checksPassed
             ' gathers the results, and nothing is stored unless all four checks pass. These three
             ' lines test SelectedItem for Nothing before calling ToString, so an empty selection
             ' shows the message.
-            If DataFileSelector.SelectedItem Is Nothing OrElse DataFileSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an SA data file to add this line onto the end of", , ) : syn = False
-            If ItemListBox.SelectedItem Is Nothing OrElse ItemListBox.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an IP to add this line onto the end of", , ) : syn = False
-            If ThirdSelector.SelectedItem Is Nothing OrElse ThirdSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select a power table for this line", , ) : syn = False
+            If DataFileSelector.SelectedItem Is Nothing OrElse DataFileSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an SA data file to add this line onto the end of", , ) : checksPassed = False
+            If ItemListBox.SelectedItem Is Nothing OrElse ItemListBox.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select an IP to add this line onto the end of", , ) : checksPassed = False
+            If ThirdSelector.SelectedItem Is Nothing OrElse ThirdSelector.SelectedItem.ToString = String.Empty Then Call MsgBox("You need to select a power table for this line", , ) : checksPassed = False
             ' CStr of Nothing gives a null string, and in Visual Basic that compares equal to
             ' String.Empty. So an empty antenna selection shows the message instead of throwing.
-            If CStr(AntennaSelector.SelectedItem) = String.Empty Then Call MsgBox("You need to select a antenna for this line", , ) : syn = False
+            If CStr(AntennaSelector.SelectedItem) = String.Empty Then Call MsgBox("You need to select a antenna for this line", , ) : checksPassed = False
 
-            If syn = True Then
+            If checksPassed = True Then
 
                 ' The band is identified by this text. The member loop writes it into each linked
                 ' record, and the reselect loop below looks the band up by it.
@@ -931,7 +931,7 @@ Partial Public NotInheritable Class User_Bands
             j = 0
             z = 0
             i = 0
-            syn = False
+            checksPassed = False
             hu = False
             n = 0
         End Try

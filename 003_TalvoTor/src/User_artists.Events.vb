@@ -14,12 +14,12 @@ Partial Public NotInheritable Class User_artists
     End Sub
 
     Private Shared Sub ReloadMainWindowForms()
-        Dim tmpYear = TryCast(Application.Current.MainWindow, MainWindow)
+        Dim hostWindow = TryCast(Application.Current.MainWindow, MainWindow)
         RecordBuffers.CurrentText = StringTable.cka(2107485280)
         ' HasCurrent is True only while Load_Forms runs; an exception from Load_Forms leaves it
         ' True.
         RecordBuffers.HasCurrent = True
-        tmpYear.Load_Forms()
+        hostWindow.Load_Forms()
         RecordBuffers.HasCurrent = False
     End Sub
 #End Region

@@ -19,7 +19,7 @@ Partial Public NotInheritable Class User_artists
     ''' main list is searched first, then swap, wanted and share, and a later list is searched only
     ''' if no earlier one matched.
     ''' </summary>
-    Private Sub ClearMatchingSlot(ByVal nr As Int32, ByVal ArtistName As String)
+    Private Sub ClearMatchingSlot(ByVal artistIndex As Int32, ByVal ArtistName As String)
         ' The culture is set on the current thread and stays in effect after this method returns.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringTable.GetString(2107601214), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringTable.GetString(2107601214), True)
@@ -109,9 +109,9 @@ Partial Public NotInheritable Class User_artists
 
     ''' <summary>
     ''' Same search order and bounds as ClearMatchingSlot. The matched slot gets the entry at index
-    ''' nr, the date picked on screen, and an updated flag taken from the selection.
+    ''' artistIndex, the date picked on screen, and an updated flag taken from the selection.
     ''' </summary>
-    Private Sub AssignSelectedDate(ByVal nr As Int32, ByVal ArtistName As String)
+    Private Sub AssignSelectedDate(ByVal artistIndex As Int32, ByVal ArtistName As String)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringTable.GetString(2107601214), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringTable.GetString(2107601214), True)
         Dim i As Integer = 0
@@ -124,9 +124,9 @@ Partial Public NotInheritable Class User_artists
                     If AppState.Prefixes(i) <> String.Empty Then
                         If AppState.Prefixes(i) & StringTable.GetString(2107601122) & AppState.Suffixes(i) = ArtistName Then
                             found = True
-                            ' The value is built the same way as the search key, so nr must be a
+                            ' The value is built the same way as the search key, so artistIndex must be a
                             ' valid index into Prefixes and Suffixes.
-                            AppState.Favorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
+                            AppState.Favorites(i) = AppState.Prefixes(artistIndex) & StringTable.GetString(2107601122) & AppState.Suffixes(artistIndex)
                             ' This date is written before the flag is decided, so it is kept even
                             ' if the selection sets no flag.
                             AppState.FavoriteDates(i) = StatusDatePicker.SelectedDate
@@ -154,7 +154,7 @@ Partial Public NotInheritable Class User_artists
                         If AppState.SwapNames(i) <> String.Empty Then
                             If AppState.SwapNames(i) = ArtistName Then
                                 found = True
-                                AppState.SwapFavorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
+                                AppState.SwapFavorites(i) = AppState.Prefixes(artistIndex) & StringTable.GetString(2107601122) & AppState.Suffixes(artistIndex)
                                 AppState.SwapFavoriteDates(i) = StatusDatePicker.SelectedDate
                                 Select Case ButtonField07().SelectedIndex
                                     Case 0
@@ -176,7 +176,7 @@ Partial Public NotInheritable Class User_artists
                         If AppState.WantedNames(i) <> String.Empty Then
                             If AppState.WantedNames(i) = ArtistName Then
                                 found = True
-                                AppState.WantedFavorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
+                                AppState.WantedFavorites(i) = AppState.Prefixes(artistIndex) & StringTable.GetString(2107601122) & AppState.Suffixes(artistIndex)
                                 AppState.WantedFavoriteDates(i) = StatusDatePicker.SelectedDate
                                 Select Case ButtonField07().SelectedIndex
                                     Case 0
@@ -198,7 +198,7 @@ Partial Public NotInheritable Class User_artists
                         If AppState.ShareNames(i) <> String.Empty Then
                             If AppState.ShareNames(i) = ArtistName Then
                                 found = True
-                                AppState.ShareFavorites(i) = AppState.Prefixes(nr) & StringTable.GetString(2107601122) & AppState.Suffixes(nr)
+                                AppState.ShareFavorites(i) = AppState.Prefixes(artistIndex) & StringTable.GetString(2107601122) & AppState.Suffixes(artistIndex)
                                 AppState.ShareFavoriteDates(i) = StatusDatePicker.SelectedDate
                                 Select Case ButtonField07().SelectedIndex
                                     Case 0

@@ -13,7 +13,7 @@ Partial Public NotInheritable Class User_artists
     ''' selected artist by display text and fills the fields from the AppState arrays at that
     ''' artist's index. Nothing happens when no item is selected.
     ''' </summary>
-    Private Sub LoadArtistDetails(ByVal e As Object, ByVal as1 As System.Windows.Controls.SelectionChangedEventArgs) Handles ArtistsListBox.SelectionChanged
+    Private Sub LoadArtistDetails(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ArtistsListBox.SelectionChanged
 
         ' Both cultures stay fr-FR on the UI thread after this method returns. Stored values
         ' assigned to Text properties are converted to strings under this culture, so numeric
@@ -24,7 +24,7 @@ Partial Public NotInheritable Class User_artists
         Dim i, j As Integer
         ' A BitmapImage can go through BeginInit/EndInit only once. It is safe here because the
         ' logo loop exits after its first match and the artist loop exits after its first match.
-        Dim bim As New BitmapImage()
+        Dim logoBitmap As New BitmapImage()
 
         Try
 
@@ -378,14 +378,14 @@ Partial Public NotInheritable Class User_artists
                                     Me.LogoImage.Source = Nothing
                                     Me.LogoImage.Visibility = System.Windows.Visibility.Collapsed
                                 Else
-                                    bim.BeginInit()
+                                    logoBitmap.BeginInit()
                                     ' LogoFiles(j) must be an absolute URI or path. Otherwise the
                                     ' Uri constructor throws. The Catch below then reports it, and
                                     ' every field after this point keeps its reset value.
-                                    bim.UriSource = New Uri(AppState.LogoFiles(j), UriKind.Absolute)
-                                    bim.EndInit()
+                                    logoBitmap.UriSource = New Uri(AppState.LogoFiles(j), UriKind.Absolute)
+                                    logoBitmap.EndInit()
                                     Me.LogoImage.Stretch = Stretch.Fill
-                                    Me.LogoImage.Source = bim
+                                    Me.LogoImage.Source = logoBitmap
                                     Me.LogoImage.ToolTip = AppState.BrandNames(i)
                                     Me.LogoImage.Visibility = System.Windows.Visibility.Visible
                                 End If
