@@ -20,11 +20,11 @@ Partial Public NotInheritable Class User_artists
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
-        Dim i As Integer = 0, r As Integer = 0, new_out_flag As Boolean = True, p1 As String = Nothing, mbr As MsgBoxResult = Nothing, mbs As MsgBoxStyle, num As Integer, p2 As String = Nothing, new_flag As Boolean, ii As Integer
-        mbs = MsgBoxStyle.OkOnly
-        mbr = Nothing
-        new_flag = False
-        ii = 0
+        Dim i As Integer = 0, r As Integer = 0, checksPassed As Boolean = True, prompt As String = Nothing, reply As MsgBoxResult = Nothing, boxStyle As MsgBoxStyle, num As Integer, title As String = Nothing, matchFound As Boolean, matchIndex As Integer
+        boxStyle = MsgBoxStyle.OkOnly
+        reply = Nothing
+        matchFound = False
+        matchIndex = 0
         num = 0
 
         Try
@@ -38,12 +38,12 @@ Partial Public NotInheritable Class User_artists
                             If CheckBox02.IsChecked = True And ExtraComboBox.SelectedIndex > -1 Then
                                 ' When extension is on, both the start and the end time must be
                                 ' something other than "00:00". If either is still "00:00", the
-                                ' message is shown and new_out_flag is cleared.
+                                ' message is shown and checksPassed is cleared.
                                 If IntegerUpDown02.Text = "00:00" Or IntegerUpDown03.Text = "00:00" Then
                                     MsgBox("拡張を行う場合、開始時間と終了時間を入力して下さい。", MsgBoxStyle.OkOnly)
-                                    new_out_flag = False
+                                    checksPassed = False
                                 ElseIf CStr(NameComboBox.SelectedItem) = "--Empty--" Then
-                                    new_flag = False
+                                    matchFound = False
                                     r = 0
                                     Do
                                         ' The duplicate test skips free entries and compares "name
@@ -53,25 +53,25 @@ Partial Public NotInheritable Class User_artists
                                         ' parallel array must have an upper bound of at least
                                         ' 8000.
                                         If AppState.Prefixes(r) <> String.Empty AndAlso AppState.Prefixes(r).ToUpper & " -- " & AppState.Suffixes(r).ToUpper = NameComboBox.Text.ToUpper & " -- " & KindComboBox.Text.ToUpper Then
-                                            new_out_flag = False
+                                            checksPassed = False
                                             MsgBox("既に同一の予定表が存在します。異なる「種類」または「人物」を選んでください。", MsgBoxStyle.OkOnly)
                                             Exit Do
                                         End If
                                         r += 1
                                     Loop Until r > 8000
                                 Else
-                                    new_out_flag = True
+                                    checksPassed = True
                                 End If
                             ElseIf CheckBox02.IsChecked = False Then
                                 If CStr(NameComboBox.SelectedItem) = "--Empty--" Then
-                                    new_flag = False
+                                    matchFound = False
                                     r = 0
                                     Do
                                         If AppState.Prefixes(r) <> String.Empty AndAlso AppState.Prefixes(r).ToUpper & " -- " & AppState.Suffixes(r).ToUpper = NameComboBox.Text.ToUpper & " -- " & KindComboBox.Text.ToUpper Then
-                                            new_out_flag = False
+                                            checksPassed = False
                                             MsgBox("既に同一の予定表が存在します。異なる「種類」または「人物」を選んでください。", MsgBoxStyle.OkOnly)
                                             ' Jumping to "under" ends validation early, with
-                                            ' new_out_flag already False. The file group and
+                                            ' checksPassed already False. The file group and
                                             ' priority checks below still run, so more than one
                                             ' message can appear.
                                             GoTo under
@@ -79,29 +79,29 @@ Partial Public NotInheritable Class User_artists
                                         r += 1
                                     Loop Until r > 8000
                                 Else
-                                    new_out_flag = True
+                                    checksPassed = True
                                 End If
                             ElseIf CheckBox02.IsChecked = True And ExtraComboBox.SelectedIndex = -1 Then
                                 ' This branch is reached only when the extension box is checked
                                 ' but no extension type is selected.
                                 MsgBox("拡張の種類を選択する場合、「拡張を行う」にチェックを入れて下さい。", MsgBoxStyle.OkOnly)
-                                new_out_flag = False
+                                checksPassed = False
                             End If
                         Else
                             MsgBox("「予定」または「放送」の状態を選択して下さい。", MsgBoxStyle.OkOnly)
-                            new_out_flag = False
+                            checksPassed = False
                         End If
                     Else
                         MsgBox("「種類」「期間」「分類」の中で未選択の項目があります。", MsgBoxStyle.OkOnly)
-                        new_out_flag = False
+                        checksPassed = False
                     End If
                 Else
                     MsgBox("「種類」が\select\の場合、「人物」または「作品」の名前を入力して下さい。", MsgBoxStyle.OkOnly)
-                    new_out_flag = False
+                    checksPassed = False
                 End If
             ElseIf SlotComboBox.SelectedIndex > -1 And StatusDatePicker.SelectedDate Is Nothing Then
                 MsgBox("エラー：「期間」項目に不正な値があります。期間を選び直して下さい。", MsgBoxStyle.OkOnly)
-                new_out_flag = False
+                checksPassed = False
             End If
 under:
             ' These two checks run on every path, including after an earlier warning. Each one
@@ -109,22 +109,22 @@ under:
             ' one stops the save.
             If FileGroupComboBox.SelectedIndex = -1 Then
                 MsgBox("ファイル分類区分が未選択です。分類を選択して下さい。", MsgBoxStyle.OkOnly)
-                new_out_flag = False
+                checksPassed = False
             End If
             If ComboField03.SelectedIndex = -1 Then
                 MsgBox("ファイル優先度が未選択です。優先度を選択して下さい。", MsgBoxStyle.OkOnly)
-                new_out_flag = False
+                checksPassed = False
             End If
-            ' new_out_flag starts as True and is cleared by any failed check above. When it is
+            ' checksPassed starts as True and is cleared by any failed check above. When it is
             ' True, the entry is stored either by overwriting or in
             ' a new slot.
-            If new_out_flag = True Then
-                new_flag = False
-                ii = 0
+            If checksPassed = True Then
+                matchFound = False
+                matchIndex = 0
                 ' With the placeholder selected, the overwrite search is skipped and the entry
                 ' always goes into a free index.
                 If CStr(NameComboBox.SelectedItem) = "--Empty--" Then
-                    new_flag = False
+                    matchFound = False
                 Else
                     i = 0
                     Do
@@ -132,36 +132,36 @@ under:
                         ' Only an exact "name -- kind" match leads to the overwrite question. Any
                         ' other name and kind goes on to the new-slot branch.
                         If AppState.Prefixes(i) <> String.Empty AndAlso AppState.Prefixes(i) & " -- " & AppState.Suffixes(i) = NameComboBox.Text & " -- " & KindComboBox.Text Then
-                            new_flag = True
-                            ii = i
+                            matchFound = True
+                            matchIndex = i
                             Exit Do
                         End If
                         i += 1
                     Loop Until i > 8000
                 End If
-                If new_flag = True Then
-                    p1 = "既に同一の予定表が存在しているため「" & AppState.Prefixes(ii) & " -- " & AppState.Suffixes(ii) & "」を上書きしますか？" & vbCrLf & "否を選ぶと保存されずに終了します。"
+                If matchFound = True Then
+                    prompt = "既に同一の予定表が存在しているため「" & AppState.Prefixes(matchIndex) & " -- " & AppState.Suffixes(matchIndex) & "」を上書きしますか？" & vbCrLf & "否を選ぶと保存されずに終了します。"
                     ' DefaultButton2 makes "No" the default button, so pressing Enter does not
                     ' overwrite the existing entry.
-                    mbs = MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2
-                    p2 = "確認"
-                    mbr = MsgBox(p1, mbs, p2)
+                    boxStyle = MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2
+                    title = "確認"
+                    reply = MsgBox(prompt, boxStyle, title)
                     ' Any answer other than Yes leaves the stored entry unchanged and ends the
                     ' save. The overwrite itself is done by SaveArtist with the matched index.
-                    If mbr = MsgBoxResult.Yes Then
-                        SaveArtist(ii)
+                    If reply = MsgBoxResult.Yes Then
+                        SaveArtist(matchIndex)
                         r = 0
                         Do
                             ' The log line goes into the first empty sz entry among indexes 0
                             ' to 1000. When all of them are full, the line is dropped silently.
                             If AppState.sz(r) = String.Empty Then
-                                AppState.sz(r) = AppState.Prefixes(ii) & " -- " & AppState.Suffixes(ii) & " をコマンド用にチャットに追加する"
+                                AppState.sz(r) = AppState.Prefixes(matchIndex) & " -- " & AppState.Suffixes(matchIndex) & " をコマンド用にチャットに追加する"
                                 Exit Do
                             End If
                             r += 1
                         Loop Until r > 1000
                     End If
-                ElseIf new_flag = False Then
+                ElseIf matchFound = False Then
                     i = 0
                     Do
                         ' The first index with an empty Prefixes entry becomes the new artist's
@@ -859,13 +859,13 @@ under:
         Finally
             i = 0
             r = 0
-            new_out_flag = False
-            p1 = Nothing
-            p2 = Nothing
-            mbs = MsgBoxStyle.OkOnly
-            mbr = Nothing
-            new_flag = False
-            ii = 0
+            checksPassed = False
+            prompt = Nothing
+            title = Nothing
+            boxStyle = MsgBoxStyle.OkOnly
+            reply = Nothing
+            matchFound = False
+            matchIndex = 0
             num = 0
         End Try
     End Sub
