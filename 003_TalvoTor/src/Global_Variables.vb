@@ -221,7 +221,7 @@ Module RecordBuffers
 
     ''' <summary>
     ''' The one error report of the editor: appends the time and the message as one line to
-    ''' ErrorLogFile. LogError, ShowError, LogEvent, k_messages and ReportError all end here.
+    ''' ErrorLogFile. LogError, ShowError, LogEvent, LogMessage and ReportError all end here.
     ''' </summary>
     Public Sub Error_Log(ByVal message As String)
         Try
@@ -242,7 +242,7 @@ Module RecordBuffers
         Error_Log(message)
     End Sub
 
-    Public Sub k_messages(ByVal message As String)
+    Public Sub LogMessage(ByVal message As String)
         Error_Log(message)
     End Sub
 

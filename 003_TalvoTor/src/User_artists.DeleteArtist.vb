@@ -24,7 +24,7 @@ Partial Class User_artists
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.cka(2107601214), True)
         Dim ff As Integer = Nothing
         Dim ww As Integer = Nothing
-        Dim mFilename As String = Nothing
+        Dim mMessage As String = Nothing
         Dim mvbMsgBoxButtons As MsgBoxStyle = Nothing
         Dim mvbMsgBoxResponse As MsgBoxResult = Nothing
         Dim mTitle As String = Nothing
@@ -38,11 +38,11 @@ Partial Class User_artists
                 ArtistsComboBox.Items.Remove(ArtistsComboBox.Items(ArtistsComboBox.SelectedIndex))
                 Exit Sub
             End If
-            mFilename = StringTable.cka(2107474381)
+            mMessage = StringTable.cka(2107474381)
             ' DefaultButton2 makes No the default answer, so pressing Enter does not delete.
             mvbMsgBoxButtons = MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Question Or MsgBoxStyle.YesNo
             mTitle = StringTable.cka(2107485600)
-            mvbMsgBoxResponse = MsgBox(mFilename, mvbMsgBoxButtons, mTitle)
+            mvbMsgBoxResponse = MsgBox(mMessage, mvbMsgBoxButtons, mTitle)
             ' Any answer other than Yes leaves both the stored slots and the form unchanged.
             If mvbMsgBoxResponse = MsgBoxResult.Yes Then
                 ' Slots are scanned from 8000 down to 0. Every per-slot array indexed here must
@@ -476,7 +476,7 @@ Partial Class User_artists
             ' caught exception.
             ff = Nothing
             ww = Nothing
-            mFilename = Nothing
+            mMessage = Nothing
             mTitle = Nothing
             mvbMsgBoxButtons = Nothing
             mvbMsgBoxResponse = Nothing

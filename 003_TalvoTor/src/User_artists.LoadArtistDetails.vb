@@ -901,7 +901,7 @@ Partial Public NotInheritable Class User_artists
             ' Any exception stops filling at the point of failure. Fields already filled keep
             ' their new values, the rest keep their reset values, and the thread culture remains
             ' fr-FR. The message shown includes both ex.Message and the full ex.ToString text.
-            RecordBuffers.k_messages(StringTable.GetString(2107601035) & ex.Message & " " & ex.ToString)
+            RecordBuffers.LogMessage(StringTable.GetString(2107601035) & ex.Message & " " & ex.ToString)
         Finally
 
         End Try
