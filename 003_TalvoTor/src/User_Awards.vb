@@ -69,10 +69,10 @@ Partial Public NotInheritable Class User_Awards
             ' something is selected and it is compared against every other selected slot. Equal
             ' texts that contain "Empty" are not treated as a match. Exit Do leaves only the inner
             ' loop.
-            Do While CBool(count < 10)
+            Do While count < 10
                 If (itemsChoice(count).SelectedIndex > -1) = True Then
                     count2 = 0
-                    Do While CBool(count2 < 10)
+                    Do While count2 < 10
                         If (itemsChoice(count2).SelectedIndex > -1 And count <> count2) = True Then
                             If CStr(itemsChoice(count).SelectedItem) = CStr(itemsChoice(count2).SelectedItem) Then
                                 If (CStr(itemsChoice(count).SelectedItem).Contains("Empty") = False) Then
@@ -162,7 +162,7 @@ Partial Public NotInheritable Class User_Awards
 
                 ' A count below three sets check to False, so the write step below is skipped. At
                 ' least three counted slots are needed to pass this test.
-                If CBool(chosenSlots < 3) Then
+                If chosenSlots < 3 Then
 
                     check = False
                     MsgBox("You must add 3 or more results in system.", MsgBoxStyle.OkOnly)
@@ -175,7 +175,7 @@ Partial Public NotInheritable Class User_Awards
                         duplicateFound = False
 
                         count2 = 0
-                        Do While CBool(count2 <= 20)
+                        Do While count2 <= 20
 
                             If Not AppState.slctn_name_award(count2) = String.Empty Then
                                 If AppState.slctn_name_award(count2).ToUpper = txt_awrdsvrlname1.Text.ToUpper Then
@@ -202,7 +202,7 @@ Partial Public NotInheritable Class User_Awards
 
                 ' check starts as True. Only the empty-slot branch, the value-error branch and the
                 ' duplicate-name exit stop the write step.
-                If CType(check, Boolean) = True Then
+                If check = True Then
 
                     ' Each unsorted_array cell holds a slot's text when its selection is past
                     ' index 0, and String.Empty otherwise. The duplicate scan skips the empty
@@ -318,215 +318,215 @@ Partial Public NotInheritable Class User_Awards
                     ' While checking slot 3, the twin at index 6 is found and slot 7's text is
                     ' looked up. While checking slot 7, the twin at index 2 is found and slot 3's
                     ' text is looked up.
-                    Do While CBool(count < 20)
-                        If CBool(Not unsorted_array(count) = String.Empty) Then
+                    Do While count < 20
+                        If Not unsorted_array(count) = String.Empty Then
                             count2 = 0
-                            Do While CBool(count2 < 20)
-                                If CBool(CStr(unsorted_array(count2)) = CStr(unsorted_array(count)) And CBool(count <> count2)) Then
+                            Do While count2 < 20
+                                If CStr(unsorted_array(count2)) = CStr(unsorted_array(count)) And count <> count2 Then
                                     ' The branch picks which slot control to read by the twin's
                                     ' index: 0 means txt_awrdsvrl1, 19 means txt_awrdsvrl20. The
                                     ' text read is the same as unsorted_array holds for that
                                     ' index.
-                                    If CBool(count2 = 0) Then
+                                    If count2 = 0 Then
 
                                         count4 = 1
                                         ' ID_Reference and ID_Reference_Type are read at indexes 1
                                         ' to 300. Index 0 is never looked at.
-                                        Do While CBool(count4 <= 300)
+                                        Do While count4 <= 300
                                             ' The two type tests together match only entries whose
                                             ' type is exactly 1. Types 2 and higher never set
                                             ' required.
-                                            If ((CStr(txt_awrdsvrl1.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                            If ((CStr(txt_awrdsvrl1.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 1)) Then
+                                    ElseIf (count2 = 1) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl2.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl2.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 2)) Then
+                                    ElseIf (count2 = 2) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl3.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl3.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 3)) Then
+                                    ElseIf (count2 = 3) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl4.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl4.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 4)) Then
+                                    ElseIf (count2 = 4) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl5.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl5.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 5)) Then
+                                    ElseIf (count2 = 5) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl6.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl6.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 6)) Then
+                                    ElseIf (count2 = 6) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl7.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl7.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 7)) Then
+                                    ElseIf (count2 = 7) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl8.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl8.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 8)) Then
+                                    ElseIf (count2 = 8) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl9.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl9.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 9)) Then
+                                    ElseIf (count2 = 9) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl10.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl10.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 10)) Then
+                                    ElseIf (count2 = 10) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl11.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl11.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 11)) Then
+                                    ElseIf (count2 = 11) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl12.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl12.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 12)) Then
+                                    ElseIf (count2 = 12) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl13.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl13.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 13)) Then
+                                    ElseIf (count2 = 13) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl14.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl14.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 14)) Then
+                                    ElseIf (count2 = 14) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl15.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl15.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 15)) Then
+                                    ElseIf (count2 = 15) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl16.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl16.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 16)) Then
+                                    ElseIf (count2 = 16) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl17.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl17.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 17)) Then
+                                    ElseIf (count2 = 17) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl18.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl18.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 18)) Then
+                                    ElseIf (count2 = 18) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl19.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl19.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
                                             count4 = count4 + 1
                                         Loop
                                         Exit Do
-                                    ElseIf (CBool(count2 = 19)) Then
+                                    ElseIf (count2 = 19) Then
                                         count4 = 1
-                                        Do While CBool(count4 <= 300)
-                                            If ((CStr(txt_awrdsvrl20.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso CBool(AppState.ID_Reference_Type(count4) <> 2) AndAlso CBool(AppState.ID_Reference_Type(count4) = 1)) Then
+                                        Do While count4 <= 300
+                                            If ((CStr(txt_awrdsvrl20.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -544,7 +544,7 @@ Partial Public NotInheritable Class User_Awards
 
                     ' This is only a warning. The save continues whether or not the user
                     ' acknowledges any problem.
-                    If CBool(required = True) Then
+                    If required = True Then
                         MsgBox("Game may or may not work properly is needed globals are not spawned/added.", MsgBoxStyle.OkOnly)
                     End If
 
@@ -555,9 +555,9 @@ Partial Public NotInheritable Class User_Awards
                     If (CStr(txt_awrdsvrlname1.SelectedItem) <> String.Empty) Then
                         count = 0
 
-                        Do While CBool(count <= 20)
+                        Do While count <= 20
                             If CStr(AppState.slctn_name_award(count)) = CStr(txt_awrdsvrlname1.SelectedItem) Then
-                                If CBool(count <> shownAward) Then
+                                If count <> shownAward Then
                                     shownAward = count
                                     UI_Populate_award(count)
 
@@ -568,7 +568,7 @@ Partial Public NotInheritable Class User_Awards
                             count = count + 1
                         Loop
 
-                        If CBool(count > 20) Then
+                        If count > 20 Then
                             count = 0
                         End If
 
@@ -577,7 +577,7 @@ Partial Public NotInheritable Class User_Awards
                         ' award; the Exit Do at the end of the block stops after that one row.
                         ' If all 21 rows are named and none matches, nothing is stored. The combo
                         ' box update after the loop still runs.
-                        Do While CBool(count <= 20)
+                        Do While count <= 20
                             If CStr(AppState.slctn_name_award(count)) = String.Empty Or CStr(AppState.slctn_name_award(count)) = CStr(txt_awrdsvrlname1.SelectedItem) Then
                                 AppState.slctn_name_award(count) = awardName
                                 shownAward = count
@@ -609,7 +609,7 @@ Partial Public NotInheritable Class User_Awards
                                 AppState.slctn_is_awarded(count) = CBool(chk_awrdsvrlawarded1.IsChecked)
                                 ' No reward selection (-1) and the first reward item (0) are both
                                 ' stored as String.Empty. Any later item is stored as its text.
-                                If txt_awrdsvrlrequite.SelectedIndex = -1 Or CBool(txt_awrdsvrlrequite.SelectedIndex = 0) Then
+                                If txt_awrdsvrlrequite.SelectedIndex = -1 Or txt_awrdsvrlrequite.SelectedIndex = 0 Then
                                     AppState.slctn_reward_award(count) = String.Empty
                                 Else
                                     AppState.slctn_reward_award(count) = CStr(txt_awrdsvrlrequite.SelectedItem.ToString)
@@ -639,11 +639,11 @@ Partial Public NotInheritable Class User_Awards
                                         ' 300, just before the loop ends. A match found at 300
                                         ' takes the first branch and stores 300.
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl1.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 0) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 0) = 999
                                             End If
@@ -669,11 +669,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 1) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl2.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 1) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 1) = 999
                                             End If
@@ -694,11 +694,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 2) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl3.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 2) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 2) = 999
                                             End If
@@ -719,11 +719,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 3) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl4.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 3) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 3) = 999
                                             End If
@@ -744,11 +744,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 4) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl5.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 4) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 4) = 999
                                             End If
@@ -769,11 +769,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 5) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl6.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 5) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 5) = 999
                                             End If
@@ -794,11 +794,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 6) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl7.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 6) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 6) = 999
                                             End If
@@ -819,11 +819,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 7) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl8.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 7) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 7) = 999
                                             End If
@@ -844,11 +844,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 8) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl9.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 8) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 8) = 999
                                             End If
@@ -869,11 +869,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 9) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl10.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 9) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 9) = 999
                                             End If
@@ -894,11 +894,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 10) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl11.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 10) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 10) = 999
                                             End If
@@ -920,11 +920,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 11) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl12.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 11) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 11) = 999
                                             End If
@@ -945,11 +945,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 12) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl13.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 12) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 12) = 999
                                             End If
@@ -970,11 +970,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 13) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl14.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 13) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 13) = 999
                                             End If
@@ -995,11 +995,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 14) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl15.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 14) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 14) = 999
                                             End If
@@ -1020,11 +1020,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 15) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl16.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 15) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 15) = 999
                                             End If
@@ -1045,11 +1045,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 16) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl17.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 16) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 16) = 999
                                             End If
@@ -1070,11 +1070,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 17) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl18.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 17) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 17) = 999
                                             End If
@@ -1095,11 +1095,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 18) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl19.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 18) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 18) = 999
                                             End If
@@ -1120,11 +1120,11 @@ Partial Public NotInheritable Class User_Awards
                                         AppState.slctn_global_award(count, 19) = 1003
                                     Else
                                         count2 = 1
-                                        Do While CBool(count2 <= 300)
+                                        Do While count2 <= 300
                                             If CStr(txt_awrdsvrl20.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 19) = count2
                                                 Exit Do
-                                            ElseIf CBool(count2 = 300) Then
+                                            ElseIf count2 = 300 Then
 
                                                 AppState.slctn_global_award(count, 19) = 999
                                             End If
@@ -1149,7 +1149,7 @@ Partial Public NotInheritable Class User_Awards
                 End If
 
 
-            ElseIf CType(result, Boolean) = True Then
+            ElseIf result = True Then
                 ' Shown in place of the whole save when the slot scan flagged two equal result
                 ' names. Nothing is written in that case.
                 MsgBox("Two Results in the list had the same name.", MsgBoxStyle.OkOnly)
