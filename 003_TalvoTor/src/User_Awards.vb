@@ -166,7 +166,7 @@ Partial Public NotInheritable Class User_Awards
 
                     check = False
                     MsgBox("You must add 3 or more results in system.", MsgBoxStyle.OkOnly)
-                ElseIf txt_awrdsvrlname1.Text <> String.Empty And CStr(txt_awrdsvrlname1.SelectedItem.ToString) <> String.Empty And CInt(num_awrdsvrlvalue1.Text) > 0 And newEntryCount <= 5 And txt_awrdsvrlname1.Text <> String.Empty Then
+                ElseIf txt_awrdsvrlname1.Text <> String.Empty And txt_awrdsvrlname1.SelectedItem.ToString <> String.Empty And CInt(num_awrdsvrlvalue1.Text) > 0 And newEntryCount <= 5 And txt_awrdsvrlname1.Text <> String.Empty Then
                     ' Only a selection of "New Entry" gets the uniqueness test. It runs over rows
                     ' 0 to 20, skips empty names, and compares upper-cased text. Example: "gold
                     ' medal" is refused when "Gold Medal" is already stored. Leaving through Exit
@@ -322,7 +322,7 @@ Partial Public NotInheritable Class User_Awards
                         If Not unsorted_array(count) = String.Empty Then
                             count2 = 0
                             Do While count2 < 20
-                                If CStr(unsorted_array(count2)) = CStr(unsorted_array(count)) And count <> count2 Then
+                                If unsorted_array(count2) = unsorted_array(count) And count <> count2 Then
                                     ' The branch picks which slot control to read by the twin's
                                     ' index: 0 means txt_awrdsvrl1, 19 means txt_awrdsvrl20. The
                                     ' text read is the same as unsorted_array holds for that
@@ -336,7 +336,7 @@ Partial Public NotInheritable Class User_Awards
                                             ' The two type tests together match only entries whose
                                             ' type is exactly 1. Types 2 and higher never set
                                             ' required.
-                                            If ((CStr(txt_awrdsvrl1.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl1.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -346,7 +346,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 1) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl2.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl2.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -356,7 +356,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 2) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl3.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl3.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -366,7 +366,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 3) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl4.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl4.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -376,7 +376,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 4) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl5.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl5.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -386,7 +386,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 5) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl6.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl6.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -396,7 +396,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 6) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl7.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl7.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -406,7 +406,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 7) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl8.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl8.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -416,7 +416,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 8) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl9.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl9.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -426,7 +426,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 9) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl10.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl10.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -436,7 +436,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 10) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl11.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl11.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -446,7 +446,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 11) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl12.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl12.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -456,7 +456,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 12) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl13.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl13.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -466,7 +466,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 13) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl14.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl14.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -476,7 +476,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 14) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl15.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl15.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -486,7 +486,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 15) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl16.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl16.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -496,7 +496,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 16) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl17.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl17.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -506,7 +506,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 17) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl18.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl18.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -516,7 +516,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 18) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl19.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl19.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -526,7 +526,7 @@ Partial Public NotInheritable Class User_Awards
                                     ElseIf (count2 = 19) Then
                                         count4 = 1
                                         Do While count4 <= 300
-                                            If ((CStr(txt_awrdsvrl20.SelectedItem.ToString) = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl20.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
@@ -556,7 +556,7 @@ Partial Public NotInheritable Class User_Awards
                         count = 0
 
                         Do While count <= 20
-                            If CStr(AppState.slctn_name_award(count)) = CStr(txt_awrdsvrlname1.SelectedItem) Then
+                            If AppState.slctn_name_award(count) = CStr(txt_awrdsvrlname1.SelectedItem) Then
                                 If count <> shownAward Then
                                     shownAward = count
                                     UI_Populate_award(count)
@@ -578,7 +578,7 @@ Partial Public NotInheritable Class User_Awards
                         ' If all 21 rows are named and none matches, nothing is stored. The combo
                         ' box update after the loop still runs.
                         Do While count <= 20
-                            If CStr(AppState.slctn_name_award(count)) = String.Empty Or CStr(AppState.slctn_name_award(count)) = CStr(txt_awrdsvrlname1.SelectedItem) Then
+                            If AppState.slctn_name_award(count) = String.Empty Or AppState.slctn_name_award(count) = CStr(txt_awrdsvrlname1.SelectedItem) Then
                                 AppState.slctn_name_award(count) = awardName
                                 shownAward = count
                                 AppState.slctn_month_award(count) = CStr(txt_awrdsvrlrank1.SelectedItem)
@@ -612,7 +612,7 @@ Partial Public NotInheritable Class User_Awards
                                 If txt_awrdsvrlrequite.SelectedIndex = -1 Or txt_awrdsvrlrequite.SelectedIndex = 0 Then
                                     AppState.slctn_reward_award(count) = String.Empty
                                 Else
-                                    AppState.slctn_reward_award(count) = CStr(txt_awrdsvrlrequite.SelectedItem.ToString)
+                                    AppState.slctn_reward_award(count) = txt_awrdsvrlrequite.SelectedItem.ToString
                                 End If
 
                                 ' Slot codes stored in slctn_global_award(row, column), where
@@ -626,11 +626,11 @@ Partial Public NotInheritable Class User_Awards
                                 ' here too, because only -1 counts as "nothing selected".
                                 If Not (txt_awrdsvrl1.SelectedIndex = -1) Then
 
-                                    If (CStr(txt_awrdsvrl1.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl1.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 0) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl1.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl1.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 0) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl1.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl1.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 0) = 1003
                                     Else
                                         ' The search starts at 1, so ID_Reference(0) is never
@@ -640,7 +640,7 @@ Partial Public NotInheritable Class User_Awards
                                         ' takes the first branch and stores 300.
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl1.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl1.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 0) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -661,16 +661,16 @@ Partial Public NotInheritable Class User_Awards
                                 ' number minus one, ending at slot 20 in column 19.
                                 If (txt_awrdsvrl2.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl2.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl2.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 1) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl2.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl2.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 1) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl2.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl2.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 1) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl2.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl2.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 1) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -686,16 +686,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl3.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl3.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl3.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 2) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl3.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl3.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 2) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl3.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl3.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 2) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl3.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl3.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 2) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -711,16 +711,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl4.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl4.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl4.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 3) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl4.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl4.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 3) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl4.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl4.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 3) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl4.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl4.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 3) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -736,16 +736,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl5.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl5.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl5.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 4) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl5.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl5.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 4) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl5.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl5.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 4) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl5.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl5.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 4) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -761,16 +761,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl6.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl6.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl6.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 5) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl6.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl6.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 5) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl6.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl6.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 5) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl6.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl6.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 5) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -786,16 +786,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl7.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl7.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl7.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 6) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl7.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl7.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 6) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl7.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl7.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 6) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl7.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl7.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 6) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -811,16 +811,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl8.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl8.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl8.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 7) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl8.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl8.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 7) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl8.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl8.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 7) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl8.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl8.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 7) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -836,16 +836,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl9.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl9.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl9.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 8) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl9.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl9.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 8) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl9.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl9.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 8) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl9.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl9.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 8) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -861,16 +861,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl10.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl10.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl10.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 9) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl10.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl10.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 9) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl10.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl10.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 9) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl10.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl10.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 9) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -886,16 +886,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl11.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl11.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl11.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 10) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl11.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl11.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 10) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl11.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl11.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 10) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl11.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl11.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 10) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -912,16 +912,16 @@ Partial Public NotInheritable Class User_Awards
 
                                 If (txt_awrdsvrl12.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl12.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl12.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 11) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl12.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl12.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 11) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl12.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl12.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 11) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl12.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl12.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 11) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -937,16 +937,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl13.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl13.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl13.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 12) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl13.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl13.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 12) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl13.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl13.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 12) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl13.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl13.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 12) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -962,16 +962,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl14.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl14.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl14.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 13) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl14.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl14.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 13) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl14.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl14.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 13) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl14.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl14.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 13) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -987,16 +987,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl15.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl15.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl15.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 14) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl15.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl15.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 14) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl15.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl15.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 14) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl15.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl15.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 14) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -1012,16 +1012,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl16.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl16.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl16.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 15) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl16.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl16.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 15) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl16.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl16.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 15) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl16.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl16.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 15) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -1037,16 +1037,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl17.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl17.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl17.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 16) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl17.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl17.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 16) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl17.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl17.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 16) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl17.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl17.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 16) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -1062,16 +1062,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl18.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl18.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl18.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 17) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl18.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl18.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 17) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl18.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl18.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 17) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl18.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl18.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 17) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -1087,16 +1087,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl19.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl19.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl19.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 18) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl19.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl19.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 18) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl19.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl19.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 18) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl19.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl19.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 18) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -1112,16 +1112,16 @@ Partial Public NotInheritable Class User_Awards
                                 End If
                                 If (txt_awrdsvrl20.SelectedIndex <> -1) Then
 
-                                    If (CStr(txt_awrdsvrl20.SelectedItem.ToString) = "New Entry") Then
+                                    If (txt_awrdsvrl20.SelectedItem.ToString = "New Entry") Then
                                         AppState.slctn_global_award(count, 19) = 1001
-                                    ElseIf (CStr(txt_awrdsvrl20.SelectedItem.ToString) = "Empty") Then
+                                    ElseIf (txt_awrdsvrl20.SelectedItem.ToString = "Empty") Then
                                         AppState.slctn_global_award(count, 19) = 1002
-                                    ElseIf (CStr(txt_awrdsvrl20.SelectedItem.ToString) = "None") Then
+                                    ElseIf (txt_awrdsvrl20.SelectedItem.ToString = "None") Then
                                         AppState.slctn_global_award(count, 19) = 1003
                                     Else
                                         count2 = 1
                                         Do While count2 <= 300
-                                            If CStr(txt_awrdsvrl20.SelectedItem.ToString) = AppState.ID_Reference(count2) Then
+                                            If txt_awrdsvrl20.SelectedItem.ToString = AppState.ID_Reference(count2) Then
                                                 AppState.slctn_global_award(count, 19) = count2
                                                 Exit Do
                                             ElseIf count2 = 300 Then
@@ -1142,7 +1142,7 @@ Partial Public NotInheritable Class User_Awards
                         ' The selected item's text is replaced by the typed name, then the
                         ' selection moves to the last item in the list. That last item is the
                         ' renamed entry only when the renamed entry was last.
-                        txt_awrdsvrlname1.Items(txt_awrdsvrlname1.SelectedIndex) = CStr(txt_awrdsvrlname1.Text)
+                        txt_awrdsvrlname1.Items(txt_awrdsvrlname1.SelectedIndex) = txt_awrdsvrlname1.Text
                         txt_awrdsvrlname1.SelectedIndex = txt_awrdsvrlname1.Items.Count - 1
 
                     End If
