@@ -24,13 +24,10 @@ Partial Public NotInheritable Class User_Awards
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
         Dim count, count2, count4 As Integer
-        Dim duplicateFound As Boolean = False
         Dim check As Boolean = True
         ' The typed name is captured at entry. The new row stores this text even though the combo
         ' box's items change at the end.
         Dim awardName As String = txt_awrdsvrlname1.Text
-        Dim query As String = String.Empty
-        Dim tempstr2 As String = String.Empty
         Dim unsorted_array(19) As String
         Dim required As Boolean = False
         ' Read once before any check. The save is allowed only while this value is 5 or less.
@@ -172,7 +169,6 @@ Partial Public NotInheritable Class User_Awards
                     ' medal" is refused when "Gold Medal" is already stored. Leaving through Exit
                     ' Sub still runs the Finally block.
                     If (CStr(txt_awrdsvrlname1.SelectedItem) = "New Entry") Then
-                        duplicateFound = False
 
                         count2 = 0
                         Do While count2 <= 20
@@ -1169,11 +1165,8 @@ Partial Public NotInheritable Class User_Awards
             count = 0
             count2 = 0
             count4 = 0
-            duplicateFound = False
             check = False
             awardName = Nothing
-            query = Nothing
-            tempstr2 = Nothing
             unsorted_array = Nothing
             required = False
             newEntryCount = 0

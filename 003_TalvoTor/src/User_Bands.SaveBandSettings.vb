@@ -24,9 +24,7 @@ Partial Public NotInheritable Class User_Bands
         Dim n As Integer
         Dim i As Integer = 0
         Dim checksPassed As Boolean
-        Dim hu As Boolean
         checksPassed = True
-        hu = False
         n = 0
         Try
             ' Each failed check shows its own message, so several boxes can appear in a row. checksPassed
@@ -932,7 +930,6 @@ Partial Public NotInheritable Class User_Bands
             z = 0
             i = 0
             checksPassed = False
-            hu = False
             n = 0
         End Try
     End Sub
