@@ -204,10 +204,9 @@ Module RecordBuffers
         Public Function Compare(ByVal first As Object, ByVal second As Object) As Integer Implements System.Collections.IComparer.Compare
 
             ' The default constructor uses the current thread's culture, read again on every call.
-            Dim comparer As CaseInsensitiveComparer = New CaseInsensitiveComparer
             ' The arguments are swapped to reverse the order. Nothing sorts below any value in
             ' CaseInsensitiveComparer, so reversing puts Nothing entries last.
-            Return comparer.Compare(second, first)
+            Return New CaseInsensitiveComparer().Compare(second, first)
 
         End Function
     End Class
