@@ -42,13 +42,13 @@ Partial Module BatchProcessor
                 End If
             Next
             For index = 0 To 170
-                If o.aqg(index) = AccountCodes(player) Then
-                    o.aqg(index) = String.Empty
+                If o.ManufacturerOwners(index) = AccountCodes(player) Then
+                    o.ManufacturerOwners(index) = String.Empty
                 End If
             Next
             For index = 0 To 270
-                If o.anp(index) = AccountCodes(player) Then
-                    o.anp(index) = String.Empty
+                If o.BookedStudioOwners(index) = AccountCodes(player) Then
+                    o.BookedStudioOwners(index) = String.Empty
                 End If
             Next
             '------------------------------------

@@ -1054,20 +1054,20 @@ Partial Module DataFileImporter
             System.Array.Clear(fields, fields.GetLowerBound(0), fields.Length)
             For row As Integer = detailsStart + 1 To detailsEnd - 1
                 For slot As Integer = 0 To 250
-                    If RecordStore.ani(slot) = Nothing Then
+                    If RecordStore.BookedStudioNames(slot) = Nothing Then
                         Dim decoded As String = StringCipher.Decrypt(lines(row))
                         fields = decoded.Split("#")
                         RecordStore.anh(slot) = CInt(fields(0))
-                        RecordStore.ani(slot) = fields(2)
+                        RecordStore.BookedStudioNames(slot) = fields(2)
                         RecordStore.anj(slot) = CInt(fields(4))
                         RecordStore.ank(slot) = CInt(fields(6))
                         RecordStore.anl(slot) = CInt(fields(8))
                         RecordStore.anm(slot) = CInt(fields(10))
                         RecordStore.ann(slot) = fields(12)
                         RecordStore.ano(slot) = fields(14)
-                        RecordStore.anp(slot) = fields(16)
+                        RecordStore.BookedStudioOwners(slot) = fields(16)
                         RecordStore.anq(slot) = CLng(fields(18))
-                        RecordStore.anr(slot) = CLng(fields(20))
+                        RecordStore.BookedStudioPrices(slot) = CLng(fields(20))
                         RecordStore.ans(slot) = False
                         Exit For
                     End If
@@ -1147,16 +1147,16 @@ Partial Module DataFileImporter
             System.Array.Clear(fields, fields.GetLowerBound(0), fields.Length)
             For row As Integer = studentLocationsStart + 1 To studentLocationsEnd - 1
                 For slot As Integer = 0 To 150
-                    If RecordStore.aqa(slot) = Nothing Then
+                    If RecordStore.ManufacturerNames(slot) = Nothing Then
                         Dim decoded As String = StringCipher.Decrypt(lines(row))
                         fields = decoded.Split("#")
-                        RecordStore.aqa(slot) = fields(0)
+                        RecordStore.ManufacturerNames(slot) = fields(0)
                         RecordStore.aqb(slot) = CLng(fields(2))
-                        RecordStore.aqc(slot) = fields(4)
-                        RecordStore.aqd(slot) = fields(6)
+                        RecordStore.ManufacturerPriceFactors(slot) = fields(4)
+                        RecordStore.ManufacturerCategories(slot) = fields(6)
                         RecordStore.aqe(slot) = fields(8)
                         RecordStore.aqf(slot) = fields(10)
-                        RecordStore.aqg(slot) = fields(12)
+                        RecordStore.ManufacturerOwners(slot) = fields(12)
                         RecordStore.aqh(slot) = False
                         Exit For
                     End If

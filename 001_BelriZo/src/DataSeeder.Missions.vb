@@ -811,21 +811,21 @@ Partial Module DataSeeder
                 Next
                 j = 0
                 For i = 0 To 270
-                    If RecordStore.ani(i) <> String.Empty Then
+                    If RecordStore.BookedStudioNames(i) <> String.Empty Then
                         j += 1
                     End If
                 Next
-                ' j holds the number of non-empty ani slots; the draw picks one of them by its
+                ' j holds the number of non-empty BookedStudioNames slots; the draw picks one of them by its
                 ' place among them. lootValue from the chosen slot is posted to the player at the end.
                 pick = CInt(ScoreHelpers.RandomBetween(0, j - 1))
                 For i = 0 To 270
-                    If RecordStore.ani(i) <> String.Empty Then
+                    If RecordStore.BookedStudioNames(i) <> String.Empty Then
                         If pick = 0 Then pick = i : Exit For
                         pick -= 1
                     End If
                 Next
-                lootName = RecordStore.ani(pick)
-                lootValue = RecordStore.anr(pick)
+                lootName = RecordStore.BookedStudioNames(pick)
+                lootValue = RecordStore.BookedStudioPrices(pick)
                 ' One quarter of the four-stat sum, rounded half to even by CInt. A sum of 300
                 ' gives 75 and a 100,000 reward; 302 gives 75.5, which rounds to 76. A result
                 ' below 20, including a negative one, gives no reward.
@@ -960,21 +960,21 @@ Partial Module DataSeeder
                     poolOwners(l) = String.Empty
                 Next
                 For j = 0 To 170
-                    ' Only rows with a filled aqa, an aqd equal to the string used for the first
-                    ' stat name, and aqh false join this pool. Each row's value is aqc times
+                    ' Only rows with a filled ManufacturerNames, an ManufacturerCategories equal to the string used for the first
+                    ' stat name, and aqh false join this pool. Each row's value is ManufacturerPriceFactors times
                     ' loot0.
-                    If Not (RecordStore.aqa(j) = String.Empty) And RecordStore.aqd(j) = StringDecoder.GetString(1203340776) And Not RecordStore.aqh(j) Then
+                    If Not (RecordStore.ManufacturerNames(j) = String.Empty) And RecordStore.ManufacturerCategories(j) = StringDecoder.GetString(1203340776) And Not RecordStore.aqh(j) Then
                         ' CInt on the product throws OverflowException once it passes
-                        ' 2,147,483,647. For example, aqc 3000 times a loot0 of 1,000,000 gives
+                        ' 2,147,483,647. For example, ManufacturerPriceFactors 3000 times a loot0 of 1,000,000 gives
                         ' 3,000,000,000. The outer Catch then ends the method after the amn entry
                         ' records, the partner counters and xu(e) have already changed.
-                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot0)
+                        itemAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(j)) * loot0)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then
-                                poolNames(l) = RecordStore.aqa(j)
+                                poolNames(l) = RecordStore.ManufacturerNames(j)
                                 poolValues(l) = itemValue
-                                poolOwners(l) = RecordStore.aqg(j)
+                                poolOwners(l) = RecordStore.ManufacturerOwners(j)
                                 poolCount += 1
                                 Exit For
                             End If
@@ -998,14 +998,14 @@ Partial Module DataSeeder
                     poolOwners(l) = String.Empty
                 Next
                 For j = 0 To 170
-                    If Not (RecordStore.aqa(j) = String.Empty) And RecordStore.aqd(j) = StringDecoder.GetString(1203340676) And Not RecordStore.aqh(j) Then
-                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot1)
+                    If Not (RecordStore.ManufacturerNames(j) = String.Empty) And RecordStore.ManufacturerCategories(j) = StringDecoder.GetString(1203340676) And Not RecordStore.aqh(j) Then
+                        itemAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(j)) * loot1)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then
-                                poolNames(l) = RecordStore.aqa(j)
+                                poolNames(l) = RecordStore.ManufacturerNames(j)
                                 poolValues(l) = itemValue
-                                poolOwners(l) = RecordStore.aqg(j)
+                                poolOwners(l) = RecordStore.ManufacturerOwners(j)
                                 poolCount += 1
                                 Exit For
                             End If
@@ -1027,14 +1027,14 @@ Partial Module DataSeeder
                     poolOwners(l) = String.Empty
                 Next
                 For j = 0 To 170
-                    If Not (RecordStore.aqa(j) = String.Empty) And RecordStore.aqd(j) = StringDecoder.GetString(1203340685) And Not RecordStore.aqh(j) Then
-                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot2)
+                    If Not (RecordStore.ManufacturerNames(j) = String.Empty) And RecordStore.ManufacturerCategories(j) = StringDecoder.GetString(1203340685) And Not RecordStore.aqh(j) Then
+                        itemAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(j)) * loot2)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then
-                                poolNames(l) = RecordStore.aqa(j)
+                                poolNames(l) = RecordStore.ManufacturerNames(j)
                                 poolValues(l) = itemValue
-                                poolOwners(l) = RecordStore.aqg(j)
+                                poolOwners(l) = RecordStore.ManufacturerOwners(j)
                                 poolCount += 1
                                 Exit For
                             End If
@@ -1056,14 +1056,14 @@ Partial Module DataSeeder
                     poolOwners(l) = String.Empty
                 Next
                 For j = 0 To 170
-                    If Not (RecordStore.aqa(j) = String.Empty) And RecordStore.aqd(j) = StringDecoder.GetString(1203340690) And Not RecordStore.aqh(j) Then
-                        itemAmount = CInt(CDbl(RecordStore.aqc(j)) * loot3)
+                    If Not (RecordStore.ManufacturerNames(j) = String.Empty) And RecordStore.ManufacturerCategories(j) = StringDecoder.GetString(1203340690) And Not RecordStore.aqh(j) Then
+                        itemAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(j)) * loot3)
                         itemValue = itemAmount
                         For l = 0 To 170
                             If poolNames(l) = String.Empty Then
-                                poolNames(l) = RecordStore.aqa(j)
+                                poolNames(l) = RecordStore.ManufacturerNames(j)
                                 poolValues(l) = itemValue
-                                poolOwners(l) = RecordStore.aqg(j)
+                                poolOwners(l) = RecordStore.ManufacturerOwners(j)
                                 poolCount += 1
                                 Exit For
                             End If

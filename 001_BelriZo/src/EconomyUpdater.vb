@@ -122,7 +122,7 @@ Module EconomyUpdater
             i = 0
             ' Scans entries 0 through 170 inclusive and adds 100 at most once, on the first match.
             Do
-                If RecordStore.aqa(i) <> String.Empty And RecordStore.aqg(i) = BatchProcessor.AccountCodes(index) Then
+                If RecordStore.ManufacturerNames(i) <> String.Empty And RecordStore.ManufacturerOwners(i) = BatchProcessor.AccountCodes(index) Then
                     score += 100
                     Exit Do
                 End If
@@ -131,7 +131,7 @@ Module EconomyUpdater
             i = 0
             ' Scans entries 0 through 270 inclusive, also adding 100 at most once.
             Do
-                If RecordStore.ani(i) <> String.Empty And RecordStore.anp(i) = BatchProcessor.AccountCodes(index) Then
+                If RecordStore.BookedStudioNames(i) <> String.Empty And RecordStore.BookedStudioOwners(i) = BatchProcessor.AccountCodes(index) Then
                     score += 100
                     Exit Do
                 End If
@@ -376,7 +376,7 @@ Module EconomyUpdater
                     ' match (10) give 35.
                     i = 0
                     Do
-                        If RecordStore.ani(i) <> String.Empty And RecordStore.anp(i) = BatchProcessor.AccountCodes(index) Then
+                        If RecordStore.BookedStudioNames(i) <> String.Empty And RecordStore.BookedStudioOwners(i) = BatchProcessor.AccountCodes(index) Then
                             threshold += 10
                             Exit Do
                         End If
@@ -384,7 +384,7 @@ Module EconomyUpdater
                     Loop Until i > 270
                     i = 0
                     Do
-                        If RecordStore.aqa(i) <> String.Empty And RecordStore.aqg(i) = BatchProcessor.AccountCodes(index) Then
+                        If RecordStore.ManufacturerNames(i) <> String.Empty And RecordStore.ManufacturerOwners(i) = BatchProcessor.AccountCodes(index) Then
                             threshold += 10
                             Exit Do
                         End If

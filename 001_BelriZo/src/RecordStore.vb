@@ -471,16 +471,16 @@ Module RecordStore
     Public anf(500) As String
     Public ang(500) As String
     Public anh(270) As Integer
-    Public ani(2000) As String
+    Public BookedStudioNames(2000) As String
     Public anj(270) As Integer
     Public ank(270) As Integer
     Public anl(270) As Integer
     Public anm(270) As Integer
     Public ann(270) As String
     Public ano(270) As String
-    Public anp(270) As String
+    Public BookedStudioOwners(270) As String
     Public anq(270) As Long
-    Public anr(2000) As Long
+    Public BookedStudioPrices(2000) As Long
     Public ans(270) As Boolean
     Public AnswerOneFirstWeights(500) As Integer
     Public AnswerOneKeys(500) As String
@@ -551,20 +551,20 @@ Module RecordStore
     Public apx(10) As Integer
     Public apy(10) As Integer
     Public apz(10) As Integer
-    Public aqa(170) As String
+    Public ManufacturerNames(170) As String
     Public aqb(170) As Long
-    Public aqc(170) As String
-    Public aqd(170) As String
+    Public ManufacturerPriceFactors(170) As String
+    Public ManufacturerCategories(170) As String
     Public aqe(170) As String
     Public aqf(170) As String
-    Public aqg(170) As String
+    Public ManufacturerOwners(170) As String
     Public aqh(170) As Boolean
     Public aqi(60000) As String
     Public aqj(35000) As String
     Public aqk(100) As Object
     Public aql(100) As Integer
     Public aqm(100) As Integer
-    Public aqn(100) As String
+    Public ManufacturerOrders(100) As String
     Public aqo(100) As Long
     Public aqp(100) As Integer
     Public aqq(100) As Integer

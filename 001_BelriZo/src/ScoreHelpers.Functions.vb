@@ -1752,16 +1752,16 @@ Partial Module ScoreHelpers
             Next
             For c = 0 To 270
                 RecordStore.anh(c) = 0
-                RecordStore.ani(c) = Nothing
+                RecordStore.BookedStudioNames(c) = Nothing
                 RecordStore.anj(c) = 0
                 RecordStore.ank(c) = 0
                 RecordStore.anl(c) = 0
                 RecordStore.anm(c) = 0
                 RecordStore.ann(c) = Nothing
                 RecordStore.ano(c) = Nothing
-                RecordStore.anp(c) = Nothing
+                RecordStore.BookedStudioOwners(c) = Nothing
                 RecordStore.anq(c) = 0L
-                RecordStore.anr(c) = 0L
+                RecordStore.BookedStudioPrices(c) = 0L
             Next
             ' anw rows 0..6000, the range PurgeOldEntries checks.
             For c = 0 To 6000
@@ -1844,13 +1844,13 @@ Partial Module ScoreHelpers
                 RecordStore.apz(c) = 0
             Next
             For c = 0 To 170
-                RecordStore.aqa(c) = Nothing
+                RecordStore.ManufacturerNames(c) = Nothing
                 RecordStore.aqb(c) = 0L
-                RecordStore.aqc(c) = Nothing
-                RecordStore.aqd(c) = Nothing
+                RecordStore.ManufacturerPriceFactors(c) = Nothing
+                RecordStore.ManufacturerCategories(c) = Nothing
                 RecordStore.aqe(c) = Nothing
                 RecordStore.aqf(c) = Nothing
-                RecordStore.aqg(c) = Nothing
+                RecordStore.ManufacturerOwners(c) = Nothing
             Next
             ' The aqi rows here and the aqj rows below are the delimited text rows that
             ' FindRowIndex, HasMatchingEntry, BuildRecordKey and BuildTitleString split and parse.
@@ -1864,7 +1864,7 @@ Partial Module ScoreHelpers
                 RecordStore.aqk(c) = Nothing
                 RecordStore.aql(c) = 0
                 RecordStore.aqm(c) = 0
-                RecordStore.aqn(c) = Nothing
+                RecordStore.ManufacturerOrders(c) = Nothing
                 RecordStore.aqo(c) = 0L
                 RecordStore.aqp(c) = 0
                 RecordStore.aqq(c) = 0

@@ -172,11 +172,11 @@ Partial Module TurnProcessor
                     ' any exist, the priced-venue branch below is skipped, so the first of them
                     ' is used, venueCost stays 0, and no venue payment is posted later.
                     Do While k <= 270
-                        If RecordStore.ani(k) <> String.Empty And RecordStore.anp(k) = RecordStore.zj(e) And RecordStore.ans(k) = False Then
+                        If RecordStore.BookedStudioNames(k) <> String.Empty And RecordStore.BookedStudioOwners(k) = RecordStore.zj(e) And RecordStore.ans(k) = False Then
                             n = 0
                             Do While n <= 20
                                 If venueNames(n) = String.Empty Then
-                                    venueNames(n) = RecordStore.ani(k) : Exit Do
+                                    venueNames(n) = RecordStore.BookedStudioNames(k) : Exit Do
                                 End If
                                 n += 1
                             Loop
@@ -213,17 +213,17 @@ Partial Module TurnProcessor
                         k = 0
 
                         ' venueNames is known to be empty here, so this fills the list only with
-                        ' venues whose price anr is at or below the cap. Their costs and owners
+                        ' venues whose price BookedStudioPrices is at or below the cap. Their costs and owners
                         ' are copied alongside so the picked index lines up across all three
                         ' arrays.
                         Do While k <= 270
-                            If RecordStore.ani(k) <> String.Empty And RecordStore.anr(k) <= maxVenueCost And RecordStore.ans(k) = False Then
+                            If RecordStore.BookedStudioNames(k) <> String.Empty And RecordStore.BookedStudioPrices(k) <= maxVenueCost And RecordStore.ans(k) = False Then
                                 n = 0
                                 Do While n <= 20
                                     If venueNames(n) = String.Empty Then
-                                        venueNames(n) = RecordStore.ani(k)
-                                        venueCosts(n) = RecordStore.anr(k)
-                                        venueOwners(n) = RecordStore.anp(k)
+                                        venueNames(n) = RecordStore.BookedStudioNames(k)
+                                        venueCosts(n) = RecordStore.BookedStudioPrices(k)
+                                        venueOwners(n) = RecordStore.BookedStudioOwners(k)
                                         Exit Do
                                     End If
                                     n += 1
@@ -583,18 +583,18 @@ Partial Module TurnProcessor
                     Next k
 
                     For n = 0 To 170
-                        ' A supplier qualifies when its category text aqd matches this category
+                        ' A supplier qualifies when its category text ManufacturerCategories matches this category
                         ' and aqh is not set. Its price is scaled by that category's budget.
-                        If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340776) And RecordStore.aqh(n) = False Then
+                        If RecordStore.ManufacturerNames(n) <> String.Empty And RecordStore.ManufacturerCategories(n) = StringDecoder.GetString(1203340776) And RecordStore.aqh(n) = False Then
 
-                            ' The factor aqc is multiplied before rounding, so 1.5 stays 1.5. The
+                            ' The factor ManufacturerPriceFactors is multiplied before rounding, so 1.5 stays 1.5. The
                             ' product must fit in an Integer (at most 2,147,483,647), or CInt
                             ' throws and the Catch ends the step.
-                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget1) : candidateAmount = scaledAmount
+                            scaledAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(n)) * budget1) : candidateAmount = scaledAmount
 
                             For k = 0 To 170
                                 If candidateNames(k) = String.Empty Then
-                                    candidateNames(k) = RecordStore.aqa(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.aqg(n) : candidateCount += 1 : Exit For
+                                    candidateNames(k) = RecordStore.ManufacturerNames(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.ManufacturerOwners(n) : candidateCount += 1 : Exit For
                                 End If
                             Next k
                         End If
@@ -617,13 +617,13 @@ Partial Module TurnProcessor
                     Next k
 
                     For n = 0 To 170
-                        If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340676) And RecordStore.aqh(n) = False Then
+                        If RecordStore.ManufacturerNames(n) <> String.Empty And RecordStore.ManufacturerCategories(n) = StringDecoder.GetString(1203340676) And RecordStore.aqh(n) = False Then
 
-                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget2) : candidateAmount = scaledAmount
+                            scaledAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(n)) * budget2) : candidateAmount = scaledAmount
 
                             For k = 0 To 170
                                 If candidateNames(k) = String.Empty Then
-                                    candidateNames(k) = RecordStore.aqa(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.aqg(n) : candidateCount += 1 : Exit For
+                                    candidateNames(k) = RecordStore.ManufacturerNames(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.ManufacturerOwners(n) : candidateCount += 1 : Exit For
                                 End If
                             Next k
                         End If
@@ -642,15 +642,15 @@ Partial Module TurnProcessor
 
                     For n = 0 To 170
 
-                        If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340685) And RecordStore.aqh(n) = False Then
+                        If RecordStore.ManufacturerNames(n) <> String.Empty And RecordStore.ManufacturerCategories(n) = StringDecoder.GetString(1203340685) And RecordStore.aqh(n) = False Then
 
-                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget3)
+                            scaledAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(n)) * budget3)
 
                             candidateAmount = scaledAmount
 
                             For k = 0 To 170
                                 If candidateNames(k) = String.Empty Then
-                                    candidateNames(k) = RecordStore.aqa(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.aqg(n) : candidateCount += 1 : Exit For
+                                    candidateNames(k) = RecordStore.ManufacturerNames(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.ManufacturerOwners(n) : candidateCount += 1 : Exit For
                                 End If
                             Next k
                         End If
@@ -668,11 +668,11 @@ Partial Module TurnProcessor
                     Next k
 
                     For n = 0 To 170
-                        If RecordStore.aqa(n) <> String.Empty And RecordStore.aqd(n) = StringDecoder.GetString(1203340690) And RecordStore.aqh(n) = False Then
-                            scaledAmount = CInt(CDbl(RecordStore.aqc(n)) * budget4) : candidateAmount = scaledAmount
+                        If RecordStore.ManufacturerNames(n) <> String.Empty And RecordStore.ManufacturerCategories(n) = StringDecoder.GetString(1203340690) And RecordStore.aqh(n) = False Then
+                            scaledAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(n)) * budget4) : candidateAmount = scaledAmount
                             For k = 0 To 170
                                 If candidateNames(k) = String.Empty Then
-                                    candidateNames(k) = RecordStore.aqa(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.aqg(n) : candidateCount += 1 : Exit For
+                                    candidateNames(k) = RecordStore.ManufacturerNames(n) : candidateAmounts(k) = candidateAmount : candidateOwners(k) = RecordStore.ManufacturerOwners(n) : candidateCount += 1 : Exit For
                                 End If
                             Next k
                         End If

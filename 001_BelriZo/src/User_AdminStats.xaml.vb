@@ -419,7 +419,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' booked studios
             '
             For b = 0 To 250
-                If RecordStore.ani(b) <> String.Empty Then
+                If RecordStore.BookedStudioNames(b) <> String.Empty Then
                     TotalStudios += 1
                 End If
             Next
@@ -427,7 +427,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' manufacturers
             '
             For b = 0 To 170
-                If RecordStore.aqa(b) <> String.Empty Then
+                If RecordStore.ManufacturerNames(b) <> String.Empty Then
                     totalManufacturers += 1
                 End If
             Next
@@ -463,7 +463,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' orders at manufacturers
             '
             For b = 0 To 100
-                If RecordStore.aqn(b) <> String.Empty Then
+                If RecordStore.ManufacturerOrders(b) <> String.Empty Then
                     TotalManuOrders += 1
                 End If
             Next
@@ -604,8 +604,8 @@ Partial Public NotInheritable Class User_AdminStats
             Do
                 If RecordStore.amn(B) = String.Empty Then
                     TotalProduceNum = (SetDigitBox.Text & StringDecoder.GetString(1203302426) & X)
-                    ' The studio field is always ani(1), whatever artist or band was matched.
-                    RecordStore.amn(B) = TotalProduceNum & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & manuInt & StringDecoder.GetString(1203302447) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & TotalProduce & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & RecordStore.ani(1) & StringDecoder.GetString(1203355583) & True
+                    ' The studio field is always BookedStudioNames(1), whatever artist or band was matched.
+                    RecordStore.amn(B) = TotalProduceNum & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & manuInt & StringDecoder.GetString(1203302447) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & TotalProduce & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & RecordStore.BookedStudioNames(1) & StringDecoder.GetString(1203355583) & True
 
                     Exit Do
                 End If
