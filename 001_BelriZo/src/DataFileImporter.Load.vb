@@ -1647,11 +1647,11 @@ Partial Module DataFileImporter
                 ' fields. Each row rescans from slot 0 for a free entry, so n lines cost about
                 ' n²/2 checks; 10,000 lines take about 50 million.
                 For slot As Integer = 0 To 60000
-                    If RecordStore.aqi(slot) = Nothing Then
-                        RecordStore.aqi(slot) = lines(row)
+                    If RecordStore.OldSingleRecords(slot) = Nothing Then
+                        RecordStore.OldSingleRecords(slot) = lines(row)
                         ' If a line decrypts to an empty string, the slot looks free again and the
                         ' next line overwrites it.
-                        RecordStore.aqi(slot) = StringCipher.Decrypt(RecordStore.aqi(slot))
+                        RecordStore.OldSingleRecords(slot) = StringCipher.Decrypt(RecordStore.OldSingleRecords(slot))
                         Exit For
                     End If
                 Next
@@ -1660,9 +1660,9 @@ Partial Module DataFileImporter
             System.Array.Clear(fields, fields.GetLowerBound(0), fields.Length)
             For row As Integer = weaknessesStart + 1 To weaknessesEnd - 1
                 For slot As Integer = 0 To 35000
-                    If RecordStore.aqj(slot) = Nothing Then
-                        RecordStore.aqj(slot) = lines(row)
-                        RecordStore.aqj(slot) = StringCipher.Decrypt(RecordStore.aqj(slot))
+                    If RecordStore.OldAlbumRecords(slot) = Nothing Then
+                        RecordStore.OldAlbumRecords(slot) = lines(row)
+                        RecordStore.OldAlbumRecords(slot) = StringCipher.Decrypt(RecordStore.OldAlbumRecords(slot))
                         Exit For
                     End If
                 Next

@@ -8,7 +8,7 @@ Partial Module DataSeeder
     ''' </summary>
     Public Sub ProcessEntry(ByVal e As Integer)
         Dim weekEnd As Date = Nothing, weekStart As Date = Nothing
-        ' Both cultures are set before any formatting, because the CStr calls in the amn record
+        ' Both cultures are set before any formatting, because the CStr calls in the DatabaseSongs record
         ' and the day string compared in the week search depend on the thread culture.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
@@ -797,14 +797,14 @@ Partial Module DataSeeder
                     avgExtended += extendedScores(i)
                 Next
                 avgExtended = CInt(avgExtended / (entryCount + 1))
-                ' One record per entry goes into the first empty amn slot of 30,001; when none is
+                ' One record per entry goes into the first empty DatabaseSongs slot of 30,001; when none is
                 ' free, that entry is not stored. The fields are joined in a fixed order with one
                 ' separator, so adding or moving a field changes the record layout. The scores
                 ' written here include the tier bonuses and are not yet capped.
                 For j = 0 To entryCount
                     For i = 0 To 30000
-                        If RecordStore.amn(i) = String.Empty Then
-                            RecordStore.amn(i) = entryKeys(j) & StringDecoder.GetString(1203355583) & RecordStore.ud(e) & StringDecoder.GetString(1203339491) & RecordStore.ue(e) & StringDecoder.GetString(1203355583) & CStr(e) & StringDecoder.GetString(1203355583) & CStr(1) & StringDecoder.GetString(1203355583) & bonusCodes(0) & StringDecoder.GetString(1203355583) & bonusCodes(1) & StringDecoder.GetString(1203355583) & bonusCodes(2) & StringDecoder.GetString(1203355583) & bonusCodes(3) & StringDecoder.GetString(1203355583) & bonusCodes(4) & StringDecoder.GetString(1203355583) & bonusCodes(5) & StringDecoder.GetString(1203355583) & CStr(weightedScores(j)) & StringDecoder.GetString(1203355583) & CStr(extendedScores(j)) & StringDecoder.GetString(1203355583) & CStr(altScores(j)) & StringDecoder.GetString(1203355583) & CStr(RecordStore.Now2) & StringDecoder.GetString(1203355583) & basePartners(j) & StringDecoder.GetString(1203355583) & premiumPartners(j) & StringDecoder.GetString(1203355583) & RecordStore.uk(e) & StringDecoder.GetString(1203355583) & CStr(True) & StringDecoder.GetString(1203355583) & CStr(True) & StringDecoder.GetString(1203355583) & CStr(9) & StringDecoder.GetString(1203355583) & CStr(9) & StringDecoder.GetString(1203355583) & missionKey & StringDecoder.GetString(1203355583) & lootName & StringDecoder.GetString(1203355583) & CStr(True)
+                        If RecordStore.DatabaseSongs(i) = String.Empty Then
+                            RecordStore.DatabaseSongs(i) = entryKeys(j) & StringDecoder.GetString(1203355583) & RecordStore.ud(e) & StringDecoder.GetString(1203339491) & RecordStore.ue(e) & StringDecoder.GetString(1203355583) & CStr(e) & StringDecoder.GetString(1203355583) & CStr(1) & StringDecoder.GetString(1203355583) & bonusCodes(0) & StringDecoder.GetString(1203355583) & bonusCodes(1) & StringDecoder.GetString(1203355583) & bonusCodes(2) & StringDecoder.GetString(1203355583) & bonusCodes(3) & StringDecoder.GetString(1203355583) & bonusCodes(4) & StringDecoder.GetString(1203355583) & bonusCodes(5) & StringDecoder.GetString(1203355583) & CStr(weightedScores(j)) & StringDecoder.GetString(1203355583) & CStr(extendedScores(j)) & StringDecoder.GetString(1203355583) & CStr(altScores(j)) & StringDecoder.GetString(1203355583) & CStr(RecordStore.Now2) & StringDecoder.GetString(1203355583) & basePartners(j) & StringDecoder.GetString(1203355583) & premiumPartners(j) & StringDecoder.GetString(1203355583) & RecordStore.uk(e) & StringDecoder.GetString(1203355583) & CStr(True) & StringDecoder.GetString(1203355583) & CStr(True) & StringDecoder.GetString(1203355583) & CStr(9) & StringDecoder.GetString(1203355583) & CStr(9) & StringDecoder.GetString(1203355583) & missionKey & StringDecoder.GetString(1203355583) & lootName & StringDecoder.GetString(1203355583) & CStr(True)
                             Exit For
                         End If
                     Next
@@ -966,7 +966,7 @@ Partial Module DataSeeder
                     If Not (RecordStore.ManufacturerNames(j) = String.Empty) And RecordStore.ManufacturerCategories(j) = StringDecoder.GetString(1203340776) And Not RecordStore.aqh(j) Then
                         ' CInt on the product throws OverflowException once it passes
                         ' 2,147,483,647. For example, ManufacturerPriceFactors 3000 times a loot0 of 1,000,000 gives
-                        ' 3,000,000,000. The outer Catch then ends the method after the amn entry
+                        ' 3,000,000,000. The outer Catch then ends the method after the DatabaseSongs entry
                         ' records, the partner counters and xu(e) have already changed.
                         itemAmount = CInt(CDbl(RecordStore.ManufacturerPriceFactors(j)) * loot0)
                         itemValue = itemAmount
@@ -1192,7 +1192,7 @@ Partial Module DataSeeder
                     End If
                 Next
                 ' This is the final cap. The mission slot below stores these capped values, while
-                ' the amn records already hold the uncapped ones.
+                ' the DatabaseSongs records already hold the uncapped ones.
                 For i = 0 To entryCount
                     If weightedScores(i) > 100 Then weightedScores(i) = 100
                     If extendedScores(i) > 100 Then extendedScores(i) = 100

@@ -451,7 +451,7 @@ Module RecordStore
     Public amk(200) As Boolean
     Public aml(200) As Boolean
     Public amm(200) As Integer
-    Public amn(30000) As String
+    Public DatabaseSongs(30000) As String
     Public amo(500) As String
     Public amp(500) As Integer
     Public amq(500) As Integer
@@ -491,7 +491,7 @@ Module RecordStore
     Public AnswerTwoSecondWeights(270) As Integer
     Public AnswerTwoThirdWeights(270) As Integer
     Public ant(6000) As Integer
-    Public anu(6000) As String
+    Public PromotionBookings(6000) As String
     Public anv(6000) As Object
     Public anw(6000) As Date
     Public anx(6000) As Integer
@@ -559,8 +559,8 @@ Module RecordStore
     Public aqf(170) As String
     Public ManufacturerOwners(170) As String
     Public aqh(170) As Boolean
-    Public aqi(60000) As String
-    Public aqj(35000) As String
+    Public OldSingleRecords(60000) As String
+    Public OldAlbumRecords(35000) As String
     Public aqk(100) As Object
     Public aql(100) As Integer
     Public aqm(100) As Integer
@@ -576,24 +576,24 @@ Module RecordStore
     Public aqw(100) As Double
     Public aqx(100, 3) As Boolean
     Public aqy(100) As Boolean
-    Public aqz(6000) As String
+    Public TourPractices(6000) As String
     Public ara(6000) As Object
     Public arb(6000) As Integer
     Public arc(1000) As Integer
     Public ArchivedUsers_UserNames(250) As String
     Public ArchiveLines(60000) As String
-    Public ard(1000) As String
+    Public RetiredArtistFirstNames(1000) As String
     Public are(1000) As String
     Public arf(1000) As String
     Public arg(1000) As Object
     Public arh(1000) As Object
     Public ari(1000) As Object
     Public arj(1000) As Object
-    Public ark(1000) As String
+    Public RetiredArtistGenres(1000) As String
     Public arl(1000) As Boolean
     Public arm(1000) As Object
     Public arn(1000) As Object
-    Public aro(1000) As Integer
+    Public RetiredArtistStatus(1000) As Integer
     Public arp(1000) As Integer
     Public arq(1000) As Integer
     Public arr(1000) As Integer
@@ -681,7 +681,7 @@ Module RecordStore
     Public atl(1000) As Long
     Public atm(1000) As Object
     Public atn(250) As Integer
-    Public ato(250) As String
+    Public RetiredBandNames(250) As String
     Public atp(250) As Object
     Public atq(250) As Integer
     Public atr(250) As Object

@@ -248,7 +248,7 @@ Partial Module ScoreHelpers
         End Try
     End Sub
     ''' <summary>
-    ''' Removes amn rows whose date field is at least 18 months older than RecordStore.td. A row is
+    ''' Removes DatabaseSongs rows whose date field is at least 18 months older than RecordStore.td. A row is
     ''' removed only when its owner in field 2 is still a known name: either a ud/ue key in 0..ta or
     ''' a zf entry in 0..tb. Old rows whose owner matches neither are kept. Removal sets the slot to
     ''' Nothing and leaves a gap; later scans skip it because Nothing compares equal to an empty
@@ -268,13 +268,13 @@ Partial Module ScoreHelpers
             ' The fixed bound 30000 means every slot is visited, empty or not. This matches the
             ' range ResetAllState clears.
             For a = 0 To 30000
-                If Not RecordStore.amn(a) = String.Empty Then
+                If Not RecordStore.DatabaseSongs(a) = String.Empty Then
                     strArr = Nothing
                     Dim Chars() As Char = {"^"c}
                     ' Rows are '^'-separated and need at least 27 fields. A shorter row makes
                     ' strArr(26) throw IndexOutOfRangeException, which the outer Catch logs. The
                     ' scan then stops there, and every later row goes unchecked.
-                    strArr = RecordStore.amn(a).Split(Chars)
+                    strArr = RecordStore.DatabaseSongs(a).Split(Chars)
                     ' Only the final character is tested, but the replacement removes the final
                     ' two characters before it appends the fixed ending. A field that matches must
                     ' therefore be at least two characters long, or Substring throws.
@@ -294,7 +294,7 @@ Partial Module ScoreHelpers
                         For b = 0 To RecordStore.ta
                             If strArr(2) = RecordStore.ud(b) & StringDecoder.GetString(1203339491) & RecordStore.ue(b) Then
                                 vx_Check = True
-                                RecordStore.amn(a) = Nothing
+                                RecordStore.DatabaseSongs(a) = Nothing
                                 Exit For
                             End If
                         Next
@@ -303,7 +303,7 @@ Partial Module ScoreHelpers
                         If vx_Check = False Then
                             For b = 0 To RecordStore.tb
                                 If strArr(2) = RecordStore.zf(b) Then
-                                    RecordStore.amn(a) = Nothing
+                                    RecordStore.DatabaseSongs(a) = Nothing
                                     Exit For
                                 End If
                             Next
@@ -454,7 +454,7 @@ Partial Module ScoreHelpers
     ''' <summary>
     ''' Returns True when t_Code is one of the codes stored for owner t_Name. The fixed ahp tables
     ''' are searched first: rows 0..2000, 16 slots each. Only when nothing matches there are the
-    ''' '#'-separated rows in aqj(0..35000) parsed. Neither part has a Catch, so a malformed row
+    ''' '#'-separated rows in OldAlbumRecords(0..35000) parsed. Neither part has a Catch, so a malformed row
     ''' throws to the caller.
     ''' </summary>
     Function HasMatchingEntry(ByVal t_Name As String, ByVal t_Code As String) As Boolean
@@ -488,9 +488,9 @@ Partial Module ScoreHelpers
             ' returned. The fallback scans up to 35001 rows and splits each non-empty one.
             If Not Check_NameCode = True Then
                 For a = 0 To 35000
-                    If Not RecordStore.aqj(a) = String.Empty Then
+                    If Not RecordStore.OldAlbumRecords(a) = String.Empty Then
                         Dim Chars() As Char = {"#"c}
-                        strArr = RecordStore.aqj(a).Split(Chars)
+                        strArr = RecordStore.OldAlbumRecords(a).Split(Chars)
                         ' Field 2 must be non-empty, and field 138 holds the owner, so rows need
                         ' at least 139 fields; a shorter row throws IndexOutOfRangeException.
                         ' Codes sit at the even fields 6, 8, ..., 36. That is 16 positions,
@@ -520,7 +520,7 @@ Partial Module ScoreHelpers
     End Function
     ''' <summary>
     ''' Returns the first index whose owner and type both match. The fixed tables adl/adg (0..2000)
-    ''' are tried before the '#'-separated rows of aqi (0..60000), where field 12 is the owner and
+    ''' are tried before the '#'-separated rows of OldSingleRecords (0..60000), where field 12 is the owner and
     ''' field 2 the type. The returned number does not say which table matched, and an index up to
     ''' 2000 can come from either. When nothing matches the result is 999999; the b = 0 in Finally
     ''' runs after that value is captured.
@@ -544,9 +544,9 @@ Partial Module ScoreHelpers
                 End If
             Next
             For a = 0 To 60000
-                If Not RecordStore.aqi(a) = String.Empty Then
+                If Not RecordStore.OldSingleRecords(a) = String.Empty Then
                     Dim Chars() As Char = {"#"c}
-                    strArr = RecordStore.aqi(a).Split(Chars)
+                    strArr = RecordStore.OldSingleRecords(a).Split(Chars)
                     ' A row with fewer than 13 fields throws IndexOutOfRangeException. There is no
                     ' Catch, so the exception reaches the caller.
                     If strArr(12) = vx_Owner And strArr(2) = vx_Type Then
@@ -1726,9 +1726,9 @@ Partial Module ScoreHelpers
                 RecordStore.aml(c) = False
                 RecordStore.amm(c) = 0
             Next
-            ' amn rows 0..30000, the range RemoveExpiredEntries scans.
+            ' DatabaseSongs rows 0..30000, the range RemoveExpiredEntries scans.
             For c = 0 To 30000
-                RecordStore.amn(c) = Nothing
+                RecordStore.DatabaseSongs(c) = Nothing
             Next
             For c = 0 To 500
                 RecordStore.amo(c) = Nothing
@@ -1766,7 +1766,7 @@ Partial Module ScoreHelpers
             ' anw rows 0..6000, the range PurgeOldEntries checks.
             For c = 0 To 6000
                 RecordStore.ant(c) = 0
-                RecordStore.anu(c) = Nothing
+                RecordStore.PromotionBookings(c) = Nothing
                 RecordStore.anv(c) = Nothing
                 RecordStore.anw(c) = Nothing
                 RecordStore.anx(c) = 0
@@ -1852,13 +1852,13 @@ Partial Module ScoreHelpers
                 RecordStore.aqf(c) = Nothing
                 RecordStore.ManufacturerOwners(c) = Nothing
             Next
-            ' The aqi rows here and the aqj rows below are the delimited text rows that
+            ' The OldSingleRecords rows here and the OldAlbumRecords rows below are the delimited text rows that
             ' FindRowIndex, HasMatchingEntry, BuildRecordKey and BuildTitleString split and parse.
             For c = 0 To 60000
-                RecordStore.aqi(c) = Nothing
+                RecordStore.OldSingleRecords(c) = Nothing
             Next
             For c = 0 To 35000
-                RecordStore.aqj(c) = Nothing
+                RecordStore.OldAlbumRecords(c) = Nothing
             Next
             For c = 0 To 100
                 RecordStore.aqk(c) = Nothing
@@ -1870,7 +1870,7 @@ Partial Module ScoreHelpers
                 RecordStore.aqq(c) = 0
             Next
             For c = 0 To 6000
-                RecordStore.aqz(c) = Nothing
+                RecordStore.TourPractices(c) = Nothing
                 RecordStore.ara(c) = Nothing
                 RecordStore.arb(c) = 0
             Next
@@ -1888,18 +1888,18 @@ Partial Module ScoreHelpers
             Next
             For c = 0 To 1000
                 RecordStore.arc(c) = 0
-                RecordStore.ard(c) = Nothing
+                RecordStore.RetiredArtistFirstNames(c) = Nothing
                 RecordStore.are(c) = Nothing
                 RecordStore.arf(c) = Nothing
                 RecordStore.arg(c) = Nothing
                 RecordStore.arh(c) = Nothing
                 RecordStore.ari(c) = Nothing
                 RecordStore.arj(c) = Nothing
-                RecordStore.ark(c) = Nothing
+                RecordStore.RetiredArtistGenres(c) = Nothing
                 RecordStore.arl(c) = False
                 RecordStore.arm(c) = Nothing
                 RecordStore.arn(c) = Nothing
-                RecordStore.aro(c) = 0
+                RecordStore.RetiredArtistStatus(c) = 0
                 RecordStore.arp(c) = 0
                 RecordStore.arq(c) = 0
                 RecordStore.arr(c) = 0
@@ -1953,7 +1953,7 @@ Partial Module ScoreHelpers
             Next
             For c = 0 To 250
                 RecordStore.atn(c) = 0
-                RecordStore.ato(c) = Nothing
+                RecordStore.RetiredBandNames(c) = Nothing
                 RecordStore.atp(c) = Nothing
                 RecordStore.atq(c) = 0
                 RecordStore.atr(c) = Nothing
@@ -2448,7 +2448,7 @@ Partial Module ScoreHelpers
     ''' <summary>
     ''' Draws random names from HostNameTables.HostNames(0..9988) until one is free for the owner of
     ''' row vx_Row. A free name is not among that owner's ahp codes and not among the codes in that
-    ''' owner's aqj rows; in mode 1 it must also be absent from vx_Exclusions. Mode 1 takes the
+    ''' owner's OldAlbumRecords rows; in mode 1 it must also be absent from vx_Exclusions. Mode 1 takes the
     ''' owner from ud/ue at vx_Row, and mode 2 from zf(vx_Row) and ignores vx_Exclusions. Any other
     ''' mode returns an empty string.
     ''' </summary>
@@ -2473,7 +2473,7 @@ Partial Module ScoreHelpers
             If vx_Mode = 1 Then
                 ' There is no attempt limit; the loop ends only when a free name is drawn. If
                 ' every one of the 9989 names is taken for this owner, it never returns. Each
-                ' attempt rescans up to 2001 ahp rows and 35001 aqj rows.
+                ' attempt rescans up to 2001 ahp rows and 35001 OldAlbumRecords rows.
                 Do While Not vx_Done
                     vx_Pick = 0
                     ' The upper bound 9988 is inclusive, so HostNames needs at least 9989 entries.
@@ -2494,9 +2494,9 @@ Partial Module ScoreHelpers
                     Next
                     If vx_Free Then
                         For a = 0 To 35000
-                            If Not RecordStore.aqj(a) = String.Empty Then
+                            If Not RecordStore.OldAlbumRecords(a) = String.Empty Then
                                 vx_Chars = {"#"c}
-                                vx_Parts = RecordStore.aqj(a).Split(vx_Chars)
+                                vx_Parts = RecordStore.OldAlbumRecords(a).Split(vx_Chars)
                                 ' Same row layout as in HasMatchingEntry: field 2 non-empty, the
                                 ' owner in field 138, and codes at the even fields 6..36. A row
                                 ' with fewer than 139 fields throws, and since there is no Catch,
@@ -2554,9 +2554,9 @@ Partial Module ScoreHelpers
                     Next
                     If vx_Free Then
                         For a = 0 To 35000
-                            If Not RecordStore.aqj(a) = String.Empty Then
+                            If Not RecordStore.OldAlbumRecords(a) = String.Empty Then
                                 vx_Chars = {"#"c}
-                                vx_Parts = RecordStore.aqj(a).Split(vx_Chars)
+                                vx_Parts = RecordStore.OldAlbumRecords(a).Split(vx_Chars)
                                 If Not (vx_Parts(2) = String.Empty) And vx_Parts(138) = RecordStore.zf(vx_Row) Then
                                     For b = 6 To 36 Step 2
                                         If vx_Parts(b) = vx_Name Then
@@ -2677,17 +2677,17 @@ Partial Module ScoreHelpers
                         Exit For
                     End If
                 Next
-                ' The aqj rows are parsed only when the ahp search left slot 0 empty. This
+                ' The OldAlbumRecords rows are parsed only when the ahp search left slot 0 empty. This
                 ' fallback fills codes only, packed from index 0 through vx_Slot. For codes found
                 ' this way, the numeric values, the info parts and the two extra texts of the
                 ' result stay 0 or empty.
                 If Not vx_Codes(0) = String.Empty Then
                 Else
                     For c = 0 To 35000
-                        If Not RecordStore.aqj(c) = String.Empty Then
+                        If Not RecordStore.OldAlbumRecords(c) = String.Empty Then
                             vx_Slot = 0
                             vx_Chars = {"#"c}
-                            vx_Parts = RecordStore.aqj(c).Split(vx_Chars)
+                            vx_Parts = RecordStore.OldAlbumRecords(c).Split(vx_Chars)
                             ' Rows need at least 139 fields. A shorter row throws, and since there
                             ' is no Catch, the exception leaves the function.
                             If vx_Parts(138) = RecordStore.ud(vx_Row) & StringDecoder.GetString(1203339491) & RecordStore.ue(vx_Row) And vx_Parts(2) = RecordStore.ya(vx_Row) Then
@@ -2774,10 +2774,10 @@ Partial Module ScoreHelpers
                 If Not vx_Codes(0) = String.Empty Then
                 Else
                     For c = 0 To 35000
-                        If Not RecordStore.aqj(c) = String.Empty Then
+                        If Not RecordStore.OldAlbumRecords(c) = String.Empty Then
                             vx_Slot = 0
                             vx_Chars = {"#"c}
-                            vx_Parts = RecordStore.aqj(c).Split(vx_Chars)
+                            vx_Parts = RecordStore.OldAlbumRecords(c).Split(vx_Chars)
                             If vx_Parts(138) = RecordStore.zf(vx_Row) And vx_Parts(2) = RecordStore.acn(vx_Row) Then
                                 For a = 6 To 36 Step 2
                                     If Not vx_Parts(a) = String.Empty Then
@@ -3910,7 +3910,7 @@ Partial Module ScoreHelpers
             For a = 0 To 6000
                 If RecordStore.anw(a) < RecordStore.td.AddDays(-180) Then
                     RecordStore.ant(a) = 0
-                    RecordStore.anu(a) = Nothing
+                    RecordStore.PromotionBookings(a) = Nothing
                     RecordStore.anv(a) = Nothing
                     RecordStore.anw(a) = Nothing
                     RecordStore.anx(a) = 0

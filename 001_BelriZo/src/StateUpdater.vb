@@ -25,7 +25,7 @@ Module StateUpdater
                 ' The scan covers indices 0 to 1000 inclusive, so 1001 auto-booking records are
                 ' checked.
                 Do While l <= 1000
-                    If IsEmptyField(RecordStore.ard(l)) Then 'in this case we have found a free record
+                    If IsEmptyField(RecordStore.RetiredArtistFirstNames(l)) Then 'in this case we have found a free record
                     End If
                     l += 1
                 Loop
@@ -40,7 +40,7 @@ Module StateUpdater
     Public Sub ProcessAllRecords()
         Dim i As Integer = 0
         For i = 0 To 1000
-            If Not IsEmptyField(RecordStore.ard(i)) Then
+            If Not IsEmptyField(RecordStore.RetiredArtistFirstNames(i)) Then
                 ApplyRecordChange(1, i, 0)
             End If
         Next

@@ -700,16 +700,16 @@ Partial Module TurnProcessor
                             Exit For
                         End If
                     Next
-                    ' The upper limit is a fixed 1000, not a stored count. ard and are must hold
+                    ' The upper limit is a fixed 1000, not a stored count. RetiredArtistFirstNames and are must hold
                     ' at least 1001 entries; otherwise the IndexOutOfRangeException ends the whole
                     ' call in the Catch with no payout booked.
                     For i = 0 To 1000
-                        If RecordStore.aib(entryIndex) = RecordStore.ard(i) + " " + RecordStore.are(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredArtistFirstNames(i) + " " + RecordStore.are(i) Then
                             tableName = DB.Emp
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 1, 2, i, APIS.Product_in_stock)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_in_stock)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_in_stock)
                             Exit For
                         End If
                     Next
@@ -726,14 +726,14 @@ Partial Module TurnProcessor
                             Exit For
                         End If
                     Next
-                    ' Likewise ato has a fixed limit of 250 and must hold at least 251 entries.
+                    ' Likewise RetiredBandNames has a fixed limit of 250 and must hold at least 251 entries.
                     For i = 0 To 250
-                        If RecordStore.aib(entryIndex) = RecordStore.ato(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredBandNames(i) Then
                             tableName = DB.OUEm
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_in_stock)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_in_stock)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_in_stock)
                             Exit For
                         End If
                     Next
@@ -1091,12 +1091,12 @@ Partial Module TurnProcessor
                         End If
                     Next
                     For i = 0 To 1000
-                        If RecordStore.aib(entryIndex) = RecordStore.ard(i) + " " + RecordStore.are(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredArtistFirstNames(i) + " " + RecordStore.are(i) Then
                             tableName = DB.Emp
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 1, 2, i, APIS.Product_Cancelled)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_Cancelled)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Cancelled)
                             Exit For
                         End If
                     Next
@@ -1112,12 +1112,12 @@ Partial Module TurnProcessor
                         End If
                     Next
                     For i = 0 To 250
-                        If RecordStore.aib(entryIndex) = RecordStore.ato(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredBandNames(i) Then
                             tableName = DB.OUEm
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_Cancelled)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_Cancelled)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Cancelled)
                             Exit For
                         End If
                     Next
@@ -1455,12 +1455,12 @@ Partial Module TurnProcessor
                         End If
                     Next
                     For i = 0 To 1000
-                        If RecordStore.aib(entryIndex) = RecordStore.ard(i) + " " + RecordStore.are(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredArtistFirstNames(i) + " " + RecordStore.are(i) Then
                             tableName = DB.Emp
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 1, 2, i, APIS.Product_Refund)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_Refund)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Refund)
                             Exit For
                         End If
                     Next
@@ -1476,12 +1476,12 @@ Partial Module TurnProcessor
                         End If
                     Next
                     For i = 0 To 250
-                        If RecordStore.aib(entryIndex) = RecordStore.ato(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredBandNames(i) Then
                             tableName = DB.OUEm
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_Refund)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_Refund)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Refund)
                             Exit For
                         End If
                     Next
@@ -1815,12 +1815,12 @@ Partial Module TurnProcessor
                         End If
                     Next
                     For i = 0 To 1000
-                        If RecordStore.aib(entryIndex) = RecordStore.ard(i) + " " + RecordStore.are(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredArtistFirstNames(i) + " " + RecordStore.are(i) Then
                             tableName = DB.Emp
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 1, 2, i, APIS.Product_Return_Refund)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_Return_Refund)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Return_Refund)
                             Exit For
                         End If
                     Next
@@ -1836,12 +1836,12 @@ Partial Module TurnProcessor
                         End If
                     Next
                     For i = 0 To 250
-                        If RecordStore.aib(entryIndex) = RecordStore.ato(i) Then
+                        If RecordStore.aib(entryIndex) = RecordStore.RetiredBandNames(i) Then
                             tableName = DB.OUEm
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_Return_Refund)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.ark(i), APIS.Product_Return_Refund)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Return_Refund)
                             Exit For
                         End If
                     Next

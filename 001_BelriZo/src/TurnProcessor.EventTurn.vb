@@ -143,15 +143,15 @@ Partial Module TurnProcessor
                     tag5 = fields(16)
                     tag6 = fields(18)
 
-                    ' Clears only the first amn entry whose first field matches this entry name
+                    ' Clears only the first DatabaseSongs entry whose first field matches this entry name
                     ' and whose third field is this participant. Each non-empty entry needs at
                     ' least three '^'-separated parts.
                     i = 0
                     Do While i <= 30000
-                        If RecordStore.amn(i) <> String.Empty Then
-                            parts = RecordStore.amn(i).Split("^"c)
+                        If RecordStore.DatabaseSongs(i) <> String.Empty Then
+                            parts = RecordStore.DatabaseSongs(i).Split("^"c)
                             If parts(0) = entryName And parts(2) = RecordStore.zf(e) Then
-                                RecordStore.amn(i) = String.Empty : Exit Do
+                                RecordStore.DatabaseSongs(i) = String.Empty : Exit Do
                             End If
                         End If
                         i += 1

@@ -92,9 +92,9 @@ Partial Public NotInheritable Class User_AdminStats
             For b = 0 To 6000
                 ' VB string comparison treats Nothing as equal to String.Empty, so slots that were
                 ' never assigned are not counted. The bound is inclusive, so slots 0 to 6000 are
-                ' read, and aqz must reach index 6000 or the Catch ends all the counting that
+                ' read, and TourPractices must reach index 6000 or the Catch ends all the counting that
                 ' follows.
-                If RecordStore.aqz(b) <> String.Empty Then
+                If RecordStore.TourPractices(b) <> String.Empty Then
                     TotalTourPractice += 1
                 End If
             Next
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' songs in database
             '
             For b = 0 To 30000
-                If RecordStore.amn(b) <> String.Empty Then
+                If RecordStore.DatabaseSongs(b) <> String.Empty Then
                     TotalSongsDB += 1
                 End If
             Next
@@ -130,7 +130,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' old singles
             '
             For b = 0 To 60000
-                If RecordStore.aqi(b) <> String.Empty Then
+                If RecordStore.OldSingleRecords(b) <> String.Empty Then
                     Totalold_Singles += 1
                 End If
             Next
@@ -139,7 +139,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' old albums
             '
             For b = 0 To 35000
-                If RecordStore.aqj(b) <> String.Empty Then
+                If RecordStore.OldAlbumRecords(b) <> String.Empty Then
                     Totalold_Albums += 1
                 End If
             Next
@@ -197,13 +197,13 @@ Partial Public NotInheritable Class User_AdminStats
             Next
 
             For b = 0 To 1000
-                If RecordStore.ard(b) <> String.Empty Then
-                    ' Only slots with a non-empty ard entry are checked. An aro value of 1 adds to
+                If RecordStore.RetiredArtistFirstNames(b) <> String.Empty Then
+                    ' Only slots with a non-empty RetiredArtistFirstNames entry are checked. An RetiredArtistStatus value of 1 adds to
                     ' the retired total, 2 adds to the dead total, and any other value adds to
                     ' neither.
-                    If RecordStore.aro(b) = 1 Then
+                    If RecordStore.RetiredArtistStatus(b) = 1 Then
                         TotalRetiredArtists += 1
-                    ElseIf RecordStore.aro(b) = 2 Then
+                    ElseIf RecordStore.RetiredArtistStatus(b) = 2 Then
                         TotalDeadArtists += 1
                     End If
                 End If
@@ -212,7 +212,7 @@ Partial Public NotInheritable Class User_AdminStats
             SetDeadArtistsLabel.Content = TotalDeadArtists
 
             For b = 0 To 250
-                If RecordStore.ato(b) <> String.Empty Then
+                If RecordStore.RetiredBandNames(b) <> String.Empty Then
                     TotalRetiredBands += 1
                 End If
             Next
@@ -437,7 +437,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' promotion books
             '
             For b = 0 To 6000
-                If RecordStore.anu(b) <> String.Empty Then
+                If RecordStore.PromotionBookings(b) <> String.Empty Then
                     TotalPromotionBooks += 1
                 End If
             Next
@@ -445,9 +445,9 @@ Partial Public NotInheritable Class User_AdminStats
             ' booked practices
             '
             For b = 0 To 6000
-                ' This reads the same aqz slots as the tour-practice count on the first panel, so
+                ' This reads the same TourPractices slots as the tour-practice count on the first panel, so
                 ' the two labels show the same number.
-                If RecordStore.aqz(b) <> String.Empty Then
+                If RecordStore.TourPractices(b) <> String.Empty Then
                     TotalPracticesBooked += 1
                 End If
             Next
@@ -598,14 +598,14 @@ Partial Public NotInheritable Class User_AdminStats
         For X = 1 To 10
             TotalProduceNum = (String.Empty)
             B = 0
-            ' Each pass takes the first empty amn slot from 0. Because the previous pass just
+            ' Each pass takes the first empty DatabaseSongs slot from 0. Because the previous pass just
             ' filled its slot, consecutive entries land in the next free slots. With slots 0 to 4
             ' filled, the ten entries go to 5 through 14.
             Do
-                If RecordStore.amn(B) = String.Empty Then
+                If RecordStore.DatabaseSongs(B) = String.Empty Then
                     TotalProduceNum = (SetDigitBox.Text & StringDecoder.GetString(1203302426) & X)
                     ' The studio field is always BookedStudioNames(1), whatever artist or band was matched.
-                    RecordStore.amn(B) = TotalProduceNum & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & manuInt & StringDecoder.GetString(1203302447) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & TotalProduce & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & RecordStore.BookedStudioNames(1) & StringDecoder.GetString(1203355583) & True
+                    RecordStore.DatabaseSongs(B) = TotalProduceNum & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & I & StringDecoder.GetString(1203355583) & manuInt & StringDecoder.GetString(1203302447) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & CInt(ScoreHelpers.RandomBetween(50, 99)) & StringDecoder.GetString(1203355583) & RecordStore.Now2 & StringDecoder.GetString(1203337510) & TotalProduce & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & True & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & 0 & StringDecoder.GetString(1203355583) & partbandname & StringDecoder.GetString(1203355583) & RecordStore.BookedStudioNames(1) & StringDecoder.GetString(1203355583) & True
 
                     Exit Do
                 End If
@@ -820,8 +820,8 @@ Partial Public NotInheritable Class User_AdminStats
     Private Sub Listallnames_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles SetFourthButton.Click
 
         For a = 0 To 250
-            ' Only the first matching ato slot writes a line, and the scan stops there.
-            If RecordStore.ato(a) = StringDecoder.GetString(1203302808) Then
+            ' Only the first matching RetiredBandNames slot writes a line, and the scan stops there.
+            If RecordStore.RetiredBandNames(a) = StringDecoder.GetString(1203302808) Then
                 Console.WriteLine(StringDecoder.GetString(1203302838))
                 Exit For
             End If
@@ -833,12 +833,12 @@ Partial Public NotInheritable Class User_AdminStats
         For a = 0 To 1000
             ' For strings, <> Nothing behaves like <> String.Empty, so unassigned and empty slots
             ' are both skipped.
-            If RecordStore.ard(a) <> Nothing Then
-                Console.WriteLine(RecordStore.ard(a) & StringDecoder.GetString(1203339491) & RecordStore.are(a) & StringDecoder.GetString(1203302841) & RecordStore.arf(a) & StringDecoder.GetString(1203302728) & RecordStore.ark(a))
+            If RecordStore.RetiredArtistFirstNames(a) <> Nothing Then
+                Console.WriteLine(RecordStore.RetiredArtistFirstNames(a) & StringDecoder.GetString(1203339491) & RecordStore.are(a) & StringDecoder.GetString(1203302841) & RecordStore.arf(a) & StringDecoder.GetString(1203302728) & RecordStore.RetiredArtistGenres(a))
 
                 ' Each entry is printed before it is tested, so the matching entry is printed and
                 ' the listing stops right after it.
-                If SetFindArtistBox.Text.ToUpper = (RecordStore.ard(a).ToUpper & StringDecoder.GetString(1203339491) & RecordStore.are(a).ToUpper) Then
+                If SetFindArtistBox.Text.ToUpper = (RecordStore.RetiredArtistFirstNames(a).ToUpper & StringDecoder.GetString(1203339491) & RecordStore.are(a).ToUpper) Then
                     Console.WriteLine(StringDecoder.GetString(1203302750))
                     Exit For
                 End If

@@ -68,15 +68,15 @@ Partial Public Class User_Charts
         Try
             Dim row As Integer
 
-            ' Indices 0 to 35000 are read, so aqj must hold at least 35001 entries.
+            ' Indices 0 to 35000 are read, so OldAlbumRecords must hold at least 35001 entries.
             For itemIndex = 0 To 35000
                 ' In Visual Basic a Nothing string compares equal to String.Empty, so both unset
                 ' and blank entries are skipped here.
-                If RecordStore.aqj(itemIndex) <> String.Empty Then
+                If RecordStore.OldAlbumRecords(itemIndex) <> String.Empty Then
                     ' Each record is one line of '#'-separated fields. The highest index read
                     ' below is 304, so a record with fewer than 305 fields throws
                     ' IndexOutOfRangeException, and the Catch then ends the whole load.
-                    fields = RecordStore.aqj(itemIndex).Split("#"c)
+                    fields = RecordStore.OldAlbumRecords(itemIndex).Split("#"c)
                     ' Slots fill in source order. The free slot is found by scanning from 0 each
                     ' time, so the nth record placed first passes n - 1 filled slots; the 30000th
                     ' record, for example, checks 29999 slots before it lands.
@@ -133,12 +133,12 @@ Partial Public Class User_Charts
             Next
 
 
-            ' Indices 0 to 60000 are read, so aqi must hold at least 60001 entries.
+            ' Indices 0 to 60000 are read, so OldSingleRecords must hold at least 60001 entries.
             For itemIndex = 0 To 60000
-                If RecordStore.aqi(itemIndex) <> String.Empty Then
+                If RecordStore.OldSingleRecords(itemIndex) <> String.Empty Then
                     ' The highest index read here is 188, so a song record needs at least 189
                     ' fields. A shorter one throws and ends the load through the Catch.
-                    fields = RecordStore.aqi(itemIndex).Split("#"c)
+                    fields = RecordStore.OldSingleRecords(itemIndex).Split("#"c)
                     ' This is the same first-free-slot search as for the album arrays, run over
                     ' 83001 slots.
                     For slotIndex = 0 To 83000
