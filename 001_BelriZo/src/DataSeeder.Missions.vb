@@ -1248,7 +1248,7 @@ Partial Module DataSeeder
                         RecordStore.aiz(i) = BatchProcessor.CalculatePayout(2, 1, RecordStore.up(e), StringDecoder.GetString(1203354645), 1, e)
                         RecordStore.aja(i) = BatchProcessor.CalculatePayout(2, 1, RecordStore.up(e), StringDecoder.GetString(1203354668), 1, e)
                         ' ais adds fixed shares of the four payouts and the four loots: 20, 25, 21
-                        ' and 15 percent. It also adds the aei to ael values already in slot i.
+                        ' and 15 percent. It also adds the EventFeeA to EventFeeD values already in slot i.
                         ' For example, a loot0 and a loot1 of 100,000 each contribute 20,000 and
                         ' 25,000. CLng rounds half to even.
                         payoutShares(0) = CLng(RecordStore.ait(i) * 0.2)
@@ -1260,7 +1260,7 @@ Partial Module DataSeeder
                         lootShares(1) = CLng(loot1 * 0.25)
                         lootShares(2) = CLng(loot2 * 0.21)
                         lootShares(3) = CLng(loot3 * 0.15)
-                        RecordStore.ais(i) = payoutShares(0) + payoutShares(1) + payoutShares(2) + payoutShares(3) + lootShares(0) + lootShares(1) + lootShares(2) + lootShares(3) + RecordStore.aei(i) + RecordStore.aej(i) + RecordStore.aek(i) + RecordStore.ael(i)
+                        RecordStore.ais(i) = payoutShares(0) + payoutShares(1) + payoutShares(2) + payoutShares(3) + lootShares(0) + lootShares(1) + lootShares(2) + lootShares(3) + RecordStore.EventFeeA(i) + RecordStore.EventFeeB(i) + RecordStore.EventFeeC(i) + RecordStore.EventFeeD(i)
                         ' apw entries up to index 10 are copied, each with a payout computed for
                         ' its index. Empty apw slots leave aip and aiq as they were.
                         For j = 0 To 10

@@ -136,7 +136,7 @@ Module RecordStore
     Public adg(2000) As String
     Public adh(2000) As String
     Public adi(2000) As String
-    Public adj(2000) As String
+    Public EventGenres(2000) As String
     Public adk(2000) As Date
     Public adl(2000) As String
     Public adm(2000) As Integer
@@ -155,22 +155,22 @@ Module RecordStore
     Public adw(2000) As Integer
     Public adx(2000) As Date
     Public EventVenueNames(2000) As String
-    Public adz(2000, 3) As String
-    Public aea(2000, 10) As String
-    Public aeb(2000, 10) As String
-    Public aec(2000) As Double
-    Public aed(2000) As Long
-    Public aee(2000) As Integer
-    Public aef(2000) As Integer
-    Public aeg(2000) As Integer
-    Public aeh(2000) As Integer
-    Public aei(2000) As Long
-    Public aej(2000) As Long
-    Public aek(2000) As Long
-    Public ael(2000) As Long
-    Public aem(2000) As Integer
-    Public aen(2000) As Integer
-    Public aeo(2000) As Integer
+    Public EventManufacturers(2000, 3) As String
+    Public EventExpenseNames(2000, 10) As String
+    Public EventExpenseValues(2000, 10) As String
+    Public EventRates(2000) As Double
+    Public EventBudgets(2000) As Long
+    Public EventCostA(2000) As Integer
+    Public EventCostB(2000) As Integer
+    Public EventCostC(2000) As Integer
+    Public EventCostD(2000) As Integer
+    Public EventFeeA(2000) As Long
+    Public EventFeeB(2000) As Long
+    Public EventFeeC(2000) As Long
+    Public EventFeeD(2000) As Long
+    Public EventQualityA(2000) As Integer
+    Public EventQualityC(2000) As Integer
+    Public EventQualityB(2000) As Integer
     Public aep(2000) As Integer
     Public aeq(2000) As Long
     Public aer(2000) As Boolean
@@ -179,13 +179,13 @@ Module RecordStore
     Public aeu(2000) As Long
     Public aev(2000) As String
     Public aew(2000) As Boolean
-    Public aex(2000) As Long
-    Public aey(2000) As Long
-    Public aez(2000) As Long
-    Public afa(2000) As Long
+    Public EventTargetA(2000) As Long
+    Public EventTargetB(2000) As Long
+    Public EventTargetC(2000) As Long
+    Public EventTargetD(2000) As Long
     Public afb(2000, 3) As Integer
     Public afc(2000, 3) As String
-    Public afd(30000) As Date
+    Public EventReleaseDates(30000) As Date
     Public afe(2000) As Date
     Public aff(2000) As Date
     Public affAggressive(1500) As Long
@@ -264,7 +264,7 @@ Module RecordStore
     Public ahe(2000) As Object
     Public ahf(2000) As String
     Public EventSponsorNames(2000, 3) As String
-    Public ahh(2000) As Long
+    Public EventExtraCosts(2000) As Long
     Public EventSponsorTotals(2000) As Long
     Public ahj(2000) As Boolean
     Public ahk(2000) As String

@@ -588,12 +588,12 @@ Partial Module ScoreHelpers
                 For a = 0 To 2000
                     ' Dates are compared as text in one fixed format. Two values match when they
                     ' agree in every part that format shows, and any part it leaves out is
-                    ' ignored. For each row, afe is checked before afd.
+                    ' ignored. For each row, afe is checked before EventReleaseDates.
                     If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324389)
                         Return periodCode
                     End If
-                    If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                    If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.EventReleaseDates(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324288)
                         Return periodCode
                     End If
@@ -618,7 +618,7 @@ Partial Module ScoreHelpers
                         periodCode = StringDecoder.GetString(1203324389)
                         Return periodCode
                     End If
-                    If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.afd(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                    If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.EventReleaseDates(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324288)
                         Return periodCode
                     End If
@@ -1437,7 +1437,7 @@ Partial Module ScoreHelpers
                 RecordStore.adg(c) = Nothing
                 RecordStore.adh(c) = Nothing
                 RecordStore.adi(c) = Nothing
-                RecordStore.adj(c) = Nothing
+                RecordStore.EventGenres(c) = Nothing
                 RecordStore.adk(c) = Nothing
                 RecordStore.adl(c) = Nothing
                 RecordStore.adm(c) = 0
@@ -1459,27 +1459,27 @@ Partial Module ScoreHelpers
                 RecordStore.adw(c) = 0
                 RecordStore.adx(c) = Nothing
                 RecordStore.EventVenueNames(c) = Nothing
-                RecordStore.adz(c, 0) = Nothing
-                RecordStore.adz(c, 1) = Nothing
-                RecordStore.adz(c, 2) = Nothing
-                RecordStore.adz(c, 3) = Nothing
+                RecordStore.EventManufacturers(c, 0) = Nothing
+                RecordStore.EventManufacturers(c, 1) = Nothing
+                RecordStore.EventManufacturers(c, 2) = Nothing
+                RecordStore.EventManufacturers(c, 3) = Nothing
                 For b = 0 To 10
-                    RecordStore.aea(c, b) = Nothing
-                    RecordStore.aeb(c, b) = Nothing
+                    RecordStore.EventExpenseNames(c, b) = Nothing
+                    RecordStore.EventExpenseValues(c, b) = Nothing
                 Next
-                RecordStore.aec(c) = 0.0
-                RecordStore.aed(c) = 0L
-                RecordStore.aee(c) = 0
-                RecordStore.aef(c) = 0
-                RecordStore.aeg(c) = 0
-                RecordStore.aeh(c) = 0
-                RecordStore.aei(c) = 0L
-                RecordStore.aej(c) = 0L
-                RecordStore.aek(c) = 0L
-                RecordStore.ael(c) = 0L
-                RecordStore.aem(c) = 0
-                RecordStore.aen(c) = 0
-                RecordStore.aeo(c) = 0
+                RecordStore.EventRates(c) = 0.0
+                RecordStore.EventBudgets(c) = 0L
+                RecordStore.EventCostA(c) = 0
+                RecordStore.EventCostB(c) = 0
+                RecordStore.EventCostC(c) = 0
+                RecordStore.EventCostD(c) = 0
+                RecordStore.EventFeeA(c) = 0L
+                RecordStore.EventFeeB(c) = 0L
+                RecordStore.EventFeeC(c) = 0L
+                RecordStore.EventFeeD(c) = 0L
+                RecordStore.EventQualityA(c) = 0
+                RecordStore.EventQualityC(c) = 0
+                RecordStore.EventQualityB(c) = 0
                 RecordStore.aep(c) = 0
                 RecordStore.aeq(c) = 0L
                 RecordStore.aer(c) = False
@@ -1488,10 +1488,10 @@ Partial Module ScoreHelpers
                 RecordStore.aeu(c) = 0L
                 RecordStore.aev(c) = Nothing
                 RecordStore.aew(c) = False
-                RecordStore.aex(c) = 0L
-                RecordStore.aey(c) = 0L
-                RecordStore.aez(c) = 0L
-                RecordStore.afa(c) = 0L
+                RecordStore.EventTargetA(c) = 0L
+                RecordStore.EventTargetB(c) = 0L
+                RecordStore.EventTargetC(c) = 0L
+                RecordStore.EventTargetD(c) = 0L
                 RecordStore.afb(c, 0) = 0
                 RecordStore.afb(c, 1) = 0
                 RecordStore.afb(c, 2) = 0
@@ -1500,7 +1500,7 @@ Partial Module ScoreHelpers
                 RecordStore.afc(c, 1) = Nothing
                 RecordStore.afc(c, 2) = Nothing
                 RecordStore.afc(c, 3) = Nothing
-                RecordStore.afd(c) = Nothing
+                RecordStore.EventReleaseDates(c) = Nothing
                 RecordStore.afe(c) = Nothing
                 RecordStore.aff(c) = Nothing
                 RecordStore.afg(c) = Nothing
@@ -1561,7 +1561,7 @@ Partial Module ScoreHelpers
                 RecordStore.EventSponsorNames(c, 1) = Nothing
                 RecordStore.EventSponsorNames(c, 2) = Nothing
                 RecordStore.EventSponsorNames(c, 3) = Nothing
-                RecordStore.ahh(c) = 0L
+                RecordStore.EventExtraCosts(c) = 0L
                 RecordStore.EventSponsorTotals(c) = 0L
                 RecordStore.ahj(c) = False
                 RecordStore.ahk(c) = Nothing

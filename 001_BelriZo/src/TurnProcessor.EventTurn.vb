@@ -803,32 +803,32 @@ Partial Module TurnProcessor
                             RecordStore.afc(i, 0) = RecordStore.zf(e)
                             RecordStore.ado(i, 0) = String.Empty
                             RecordStore.adr(i) = optionName
-                            RecordStore.adj(i) = RecordStore.zg(e)
+                            RecordStore.EventGenres(i) = RecordStore.zg(e)
 
                             RecordStore.ads(i) = True : RecordStore.adt(i) = False : RecordStore.adw(i) = 1 : RecordStore.adx(i) = startDate
 
                             RecordStore.EventVenueNames(i) = venueName
-                            RecordStore.adz(i, 0) = pickedName1 : RecordStore.adz(i, 1) = pickedName2 : RecordStore.adz(i, 2) = pickedName3 : RecordStore.adz(i, 3) = pickedName4
+                            RecordStore.EventManufacturers(i, 0) = pickedName1 : RecordStore.EventManufacturers(i, 1) = pickedName2 : RecordStore.EventManufacturers(i, 2) = pickedName3 : RecordStore.EventManufacturers(i, 3) = pickedName4
 
-                            RecordStore.aem(i) = ratingA : RecordStore.aen(i) = ratingC : RecordStore.aeo(i) = ratingB
+                            RecordStore.EventQualityA(i) = ratingA : RecordStore.EventQualityC(i) = ratingC : RecordStore.EventQualityB(i) = ratingB
                             RecordStore.ado(i, 0) = tag1 : RecordStore.ado(i, 1) = tag2 : RecordStore.ado(i, 2) = tag3 : RecordStore.ado(i, 3) = tag4 : RecordStore.ado(i, 4) = tag5 : RecordStore.ado(i, 5) = tag6
 
-                            RecordStore.aee(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354769), 2, e))
-                            RecordStore.aef(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354806), 2, e))
-                            RecordStore.aeg(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354688), 2, e))
-                            RecordStore.aeh(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354718), 2, e))
-                            RecordStore.aei(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354730), 2, e)
-                            RecordStore.aej(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354629), 2, e)
-                            RecordStore.aek(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354645), 2, e)
-                            RecordStore.ael(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354668), 2, e)
+                            RecordStore.EventCostA(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354769), 2, e))
+                            RecordStore.EventCostB(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354806), 2, e))
+                            RecordStore.EventCostC(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354688), 2, e))
+                            RecordStore.EventCostD(i) = CInt(BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354718), 2, e))
+                            RecordStore.EventFeeA(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354730), 2, e)
+                            RecordStore.EventFeeB(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354629), 2, e)
+                            RecordStore.EventFeeC(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354645), 2, e)
+                            RecordStore.EventFeeD(i) = BatchProcessor.CalculatePayout(1, 1, RecordStore.zj(e), StringDecoder.GetString(1203354668), 2, e)
 
                             ' Payouts and budgets use the same four weights, 0.2, 0.25, 0.21 and
                             ' 0.15. For example, budget1 = 200000 contributes 40000. CLng rounds
                             ' .5 cases to even.
-                            weightedShares(0) = CLng(RecordStore.aee(i) * 0.2)
-                            weightedShares(1) = CLng(RecordStore.aef(i) * 0.25)
-                            weightedShares(2) = CLng(RecordStore.aeg(i) * 0.21)
-                            weightedShares(3) = CLng(RecordStore.aeh(i) * 0.15)
+                            weightedShares(0) = CLng(RecordStore.EventCostA(i) * 0.2)
+                            weightedShares(1) = CLng(RecordStore.EventCostB(i) * 0.25)
+                            weightedShares(2) = CLng(RecordStore.EventCostC(i) * 0.21)
+                            weightedShares(3) = CLng(RecordStore.EventCostD(i) * 0.15)
 
                             Dim budgetShares(3) As Long
 
@@ -837,22 +837,22 @@ Partial Module TurnProcessor
                             budgetShares(2) = CLng(budget3 * 0.21)
                             budgetShares(3) = CLng(budget4 * 0.15)
 
-                            ' aed is the eight weighted parts plus the four unweighted payouts aei
-                            ' to ael.
-                            RecordStore.aed(i) = weightedShares(0) + weightedShares(1) + weightedShares(2) + weightedShares(3) + budgetShares(0) + budgetShares(1) + budgetShares(2) + budgetShares(3) + RecordStore.aei(i) + RecordStore.aej(i) + RecordStore.aek(i) + RecordStore.ael(i)
+                            ' EventBudgets is the eight weighted parts plus the four unweighted payouts EventFeeA
+                            ' to EventFeeD.
+                            RecordStore.EventBudgets(i) = weightedShares(0) + weightedShares(1) + weightedShares(2) + weightedShares(3) + budgetShares(0) + budgetShares(1) + budgetShares(2) + budgetShares(3) + RecordStore.EventFeeA(i) + RecordStore.EventFeeB(i) + RecordStore.EventFeeC(i) + RecordStore.EventFeeD(i)
 
                             ' Only filled apw entries get a payout, and the apw index n is passed
                             ' as the payout parameter.
                             For n = 0 To 10
                                 If RecordStore.apw(n) <> String.Empty Then
-                                    RecordStore.aea(i, n) = RecordStore.apw(n)
-                                    RecordStore.aeb(i, n) = CStr(BatchProcessor.CalculatePayout(1, n, RecordStore.zj(e), StringDecoder.GetString(1203354685), 2, e))
+                                    RecordStore.EventExpenseNames(i, n) = RecordStore.apw(n)
+                                    RecordStore.EventExpenseValues(i, n) = CStr(BatchProcessor.CalculatePayout(1, n, RecordStore.zj(e), StringDecoder.GetString(1203354685), 2, e))
                                 End If
                             Next n
-                            RecordStore.aec(i) = BatchProcessor.GetRate(2, e) : RecordStore.aep(i) = 0 : RecordStore.aeq(i) = bonusAmount : RecordStore.aer(i) = bonusAwarded : RecordStore.aes(i) = rewardGranted
-                            RecordStore.aet(i) = rewardBoosted : RecordStore.aeu(i) = rewardAmount : RecordStore.aev(i) = rewardLabel : RecordStore.aex(i) = budget1 : RecordStore.aey(i) = budget2 : RecordStore.aez(i) = budget3
-                            RecordStore.afa(i) = budget4 : RecordStore.afd(i) = endDate : RecordStore.afe(i) = eventDate : RecordStore.aff(i) = eventDate : RecordStore.afg(i) = eventDate : RecordStore.aew(i) = False
-                            RecordStore.ahh(i) = extraCost1 + extraCost2 + extraCost3 + extraCost4 : RecordStore.EventSponsorTotals(i) = sponsorAmounts(0) + sponsorAmounts(1) + sponsorAmounts(2) + sponsorAmounts(3)
+                            RecordStore.EventRates(i) = BatchProcessor.GetRate(2, e) : RecordStore.aep(i) = 0 : RecordStore.aeq(i) = bonusAmount : RecordStore.aer(i) = bonusAwarded : RecordStore.aes(i) = rewardGranted
+                            RecordStore.aet(i) = rewardBoosted : RecordStore.aeu(i) = rewardAmount : RecordStore.aev(i) = rewardLabel : RecordStore.EventTargetA(i) = budget1 : RecordStore.EventTargetB(i) = budget2 : RecordStore.EventTargetC(i) = budget3
+                            RecordStore.EventTargetD(i) = budget4 : RecordStore.EventReleaseDates(i) = endDate : RecordStore.afe(i) = eventDate : RecordStore.aff(i) = eventDate : RecordStore.afg(i) = eventDate : RecordStore.aew(i) = False
+                            RecordStore.EventExtraCosts(i) = extraCost1 + extraCost2 + extraCost3 + extraCost4 : RecordStore.EventSponsorTotals(i) = sponsorAmounts(0) + sponsorAmounts(1) + sponsorAmounts(2) + sponsorAmounts(3)
 
                             RecordStore.EventSponsorNames(i, 0) = sponsorNames(0) : RecordStore.EventSponsorNames(i, 1) = sponsorNames(1) : RecordStore.EventSponsorNames(i, 2) = sponsorNames(2) : RecordStore.EventSponsorNames(i, 3) = sponsorNames(3)
 
@@ -1016,8 +1016,8 @@ Partial Module TurnProcessor
                         BatchProcessor.PostTransaction(RecordStore.up(e), StringDecoder.GetString(1203347585), pickedAmounts(3), String.Empty, StringDecoder.GetString(1203337573))
                     End If
 
-                    ' afd(i) holds the event's end date written above.
-                    ScheduleEntries(e, 2, 2, 4, RecordStore.afd(i))
+                    ' EventReleaseDates(i) holds the event's end date written above.
+                    ScheduleEntries(e, 2, 2, 4, RecordStore.EventReleaseDates(i))
 
 
                 End If

@@ -35,23 +35,23 @@ Partial Module TurnProcessor
             Select Case t
                 Case StringDecoder.GetString(1203340776)
                     ' A zero or negative holding returns 0 without calling settlement or bonus.
-                    If RecordStore.aex(i) > 0 Then
+                    If RecordStore.EventTargetA(i) > 0 Then
                         ' A holding exactly equal to the net amount takes the emptying branch
                         ' below, so it triggers the bonus payout.
-                        If RecordStore.aex(i) > netAmount Then
+                        If RecordStore.EventTargetA(i) > netAmount Then
                             remaining = 0
-                            remaining = RecordStore.aex(i) - netAmount
+                            remaining = RecordStore.EventTargetA(i) - netAmount
                             ' The holding is written before DistributeSettlement. If that call
                             ' throws, the reduction stays, and the Catch returns 0 because amountTaken
                             ' is not yet set.
-                            RecordStore.aex(i) = remaining
+                            RecordStore.EventTargetA(i) = remaining
                             DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340776))
                             amountTaken = netAmount
                             Return amountTaken
                         Else
-                            If RecordStore.aex(i) <= netAmount Then
-                                oldHolding = RecordStore.aex(i)
-                                RecordStore.aex(i) = 0
+                            If RecordStore.EventTargetA(i) <= netAmount Then
+                                oldHolding = RecordStore.EventTargetA(i)
+                                RecordStore.EventTargetA(i) = 0
                                 ' The holding was just set to 0, so settlement receives the old
                                 ' holding, which is also what the caller is told.
                                 DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340776))
@@ -66,18 +66,18 @@ Partial Module TurnProcessor
                         Return 0
                     End If
                 Case StringDecoder.GetString(1203340676)
-                    If RecordStore.aey(i) > 0 Then
-                        If RecordStore.aey(i) > netAmount Then
+                    If RecordStore.EventTargetB(i) > 0 Then
+                        If RecordStore.EventTargetB(i) > netAmount Then
                             remaining = 0
-                            remaining = RecordStore.aey(i) - netAmount
-                            RecordStore.aey(i) = remaining
+                            remaining = RecordStore.EventTargetB(i) - netAmount
+                            RecordStore.EventTargetB(i) = remaining
                             DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340676))
                             amountTaken = netAmount
                             Return amountTaken
                         Else
-                            If RecordStore.aey(i) <= netAmount Then
-                                oldHolding = RecordStore.aey(i)
-                                RecordStore.aey(i) = 0
+                            If RecordStore.EventTargetB(i) <= netAmount Then
+                                oldHolding = RecordStore.EventTargetB(i)
+                                RecordStore.EventTargetB(i) = 0
                                 DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340676))
                                 amountTaken = oldHolding
                                 ApplyBonusPayout(i, RecordStore.Chart2Weeks(i), netAmount, StringDecoder.GetString(1203340676))
@@ -88,18 +88,18 @@ Partial Module TurnProcessor
                         Return 0
                     End If
                 Case StringDecoder.GetString(1203340685)
-                    If RecordStore.aez(i) > 0 Then
-                        If RecordStore.aez(i) > netAmount Then
+                    If RecordStore.EventTargetC(i) > 0 Then
+                        If RecordStore.EventTargetC(i) > netAmount Then
                             remaining = 0
-                            remaining = RecordStore.aez(i) - netAmount
-                            RecordStore.aez(i) = remaining
+                            remaining = RecordStore.EventTargetC(i) - netAmount
+                            RecordStore.EventTargetC(i) = remaining
                             DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340685))
                             amountTaken = netAmount
                             Return amountTaken
                         Else
-                            If RecordStore.aez(i) <= netAmount Then
-                                oldHolding = RecordStore.aez(i)
-                                RecordStore.aez(i) = 0
+                            If RecordStore.EventTargetC(i) <= netAmount Then
+                                oldHolding = RecordStore.EventTargetC(i)
+                                RecordStore.EventTargetC(i) = 0
                                 DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340685))
                                 amountTaken = oldHolding
                                 ApplyBonusPayout(i, RecordStore.Chart3Weeks(i), netAmount, StringDecoder.GetString(1203340685))
@@ -110,18 +110,18 @@ Partial Module TurnProcessor
                         Return 0
                     End If
                 Case StringDecoder.GetString(1203340690)
-                    If RecordStore.afa(i) > 0 Then
-                        If RecordStore.afa(i) > netAmount Then
+                    If RecordStore.EventTargetD(i) > 0 Then
+                        If RecordStore.EventTargetD(i) > netAmount Then
                             remaining = 0
-                            remaining = RecordStore.afa(i) - netAmount
-                            RecordStore.afa(i) = remaining
+                            remaining = RecordStore.EventTargetD(i) - netAmount
+                            RecordStore.EventTargetD(i) = remaining
                             DistributeSettlement(1, i, netAmount, StringDecoder.GetString(1203340690))
                             amountTaken = netAmount
                             Return amountTaken
                         Else
-                            If RecordStore.afa(i) <= netAmount Then
-                                oldHolding = RecordStore.afa(i)
-                                RecordStore.afa(i) = 0
+                            If RecordStore.EventTargetD(i) <= netAmount Then
+                                oldHolding = RecordStore.EventTargetD(i)
+                                RecordStore.EventTargetD(i) = 0
                                 DistributeSettlement(1, i, oldHolding, StringDecoder.GetString(1203340690))
                                 amountTaken = oldHolding
                                 ApplyBonusPayout(i, RecordStore.Chart4Weeks(i), netAmount, StringDecoder.GetString(1203340690))

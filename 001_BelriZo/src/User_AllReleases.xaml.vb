@@ -42,7 +42,7 @@ Public NotInheritable Class User_AllReleases
                 ' shorter than that throws, and the Catch below logs it. Whatever was appended
                 ' before the throw stays on screen.
                 For i = 0 To 2000
-                    ' Only afe entries equal to Date.MinValue are skipped. The afd, ajn and ajm
+                    ' Only afe entries equal to Date.MinValue are skipped. The EventReleaseDates, ajn and ajm
                     ' loops compare every entry directly against ListDate.
                     If RecordStore.afe(i) <> Date.MinValue Then
                         ReleaseDate = RecordStore.afe(i)
@@ -101,9 +101,9 @@ Public NotInheritable Class User_AllReleases
                     End If
                 Next
                 ' The second singles loop also takes its names from adl at the same index. An
-                ' index whose afe and afd dates both equal ListDate is therefore listed twice.
+                ' index whose afe and EventReleaseDates dates both equal ListDate is therefore listed twice.
                 For i = 0 To 2000
-                    ReleaseDate = RecordStore.afd(i)
+                    ReleaseDate = RecordStore.EventReleaseDates(i)
                     If ReleaseDate = ListDate Then
                         Select Case DayNumber
                             Case 1

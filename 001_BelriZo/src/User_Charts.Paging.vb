@@ -174,7 +174,7 @@ Partial Public Class User_Charts
                             ' SongSalesTotal is copied as the song sales figure of the slot.
                             songSales(slotIndex) = RecordStore.SongSalesTotal(itemIndex)
                             songLabels(slotIndex) = RecordStore.adh(itemIndex)
-                            songGenres(slotIndex) = RecordStore.adj(itemIndex)
+                            songGenres(slotIndex) = RecordStore.EventGenres(itemIndex)
                             songStat1(slotIndex) = RecordStore.Chart1Weeks(itemIndex)
                             songStat2(slotIndex) = RecordStore.Chart2Weeks(itemIndex)
                             songStat3(slotIndex) = RecordStore.Chart3Weeks(itemIndex)
@@ -294,7 +294,7 @@ Partial Public Class User_Charts
                             End If
                             ' adh is the label column. It is shown whole, with no length cap.
                             Labels1Label.Content = RecordStore.adh(row)
-                            Genre1Label.Content = RecordStore.adj(row)
+                            Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart1Weeks is the same column that is copied into songStat1 above.
                             Weeks1Label.Content = RecordStore.Chart1Weeks(row)
                             ' The marker border shows only when the row's label equals
@@ -345,7 +345,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel44.Content = RecordStore.adl(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
-                            Genre2Label.Content = RecordStore.adj(row)
+                            Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
@@ -383,7 +383,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel45.Content = RecordStore.adl(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
-                            Genre3Label.Content = RecordStore.adj(row)
+                            Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
@@ -421,7 +421,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel46.Content = RecordStore.adl(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
-                            Genre4Label.Content = RecordStore.adj(row)
+                            Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
@@ -459,7 +459,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel47.Content = RecordStore.adl(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
-                            Genre5Label.Content = RecordStore.adj(row)
+                            Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
@@ -497,7 +497,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel48.Content = RecordStore.adl(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
-                            Genre6Label.Content = RecordStore.adj(row)
+                            Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
@@ -535,7 +535,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel49.Content = RecordStore.adl(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
-                            Genre7Label.Content = RecordStore.adj(row)
+                            Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
@@ -573,7 +573,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel50.Content = RecordStore.adl(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
-                            Genre8Label.Content = RecordStore.adj(row)
+                            Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
@@ -611,7 +611,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel51.Content = RecordStore.adl(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
-                            Genre9Label.Content = RecordStore.adj(row)
+                            Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
@@ -655,7 +655,7 @@ Partial Public Class User_Charts
                                 Artist10Label.Content = RecordStore.adl(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
-                            Genre10Label.Content = RecordStore.adj(row)
+                            Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart1Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
@@ -750,7 +750,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel43.Content = RecordStore.adl(row)
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
-                            Genre1Label.Content = RecordStore.adj(row)
+                            Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart2Weeks is the column copied into songStat2 above.
                             Weeks1Label.Content = RecordStore.Chart2Weeks(row)
                             ' The marker test and its Else branch work as for chart 1, so a
@@ -791,7 +791,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel44.Content = RecordStore.adl(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
-                            Genre2Label.Content = RecordStore.adj(row)
+                            Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
@@ -829,7 +829,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel45.Content = RecordStore.adl(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
-                            Genre3Label.Content = RecordStore.adj(row)
+                            Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
@@ -867,7 +867,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel46.Content = RecordStore.adl(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
-                            Genre4Label.Content = RecordStore.adj(row)
+                            Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
@@ -905,7 +905,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel47.Content = RecordStore.adl(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
-                            Genre5Label.Content = RecordStore.adj(row)
+                            Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
@@ -943,7 +943,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel48.Content = RecordStore.adl(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
-                            Genre6Label.Content = RecordStore.adj(row)
+                            Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
@@ -981,7 +981,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel49.Content = RecordStore.adl(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
-                            Genre7Label.Content = RecordStore.adj(row)
+                            Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
@@ -1019,7 +1019,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel50.Content = RecordStore.adl(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
-                            Genre8Label.Content = RecordStore.adj(row)
+                            Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
@@ -1057,7 +1057,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel51.Content = RecordStore.adl(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
-                            Genre9Label.Content = RecordStore.adj(row)
+                            Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
@@ -1097,7 +1097,7 @@ Partial Public Class User_Charts
                                 Artist10Label.Content = RecordStore.adl(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
-                            Genre10Label.Content = RecordStore.adj(row)
+                            Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart2Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
@@ -1191,7 +1191,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel43.Content = RecordStore.adl(row)
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
-                            Genre1Label.Content = RecordStore.adj(row)
+                            Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart3Weeks is the column copied into songStat3 above.
                             Weeks1Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
@@ -1230,7 +1230,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel44.Content = RecordStore.adl(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
-                            Genre2Label.Content = RecordStore.adj(row)
+                            Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
@@ -1268,7 +1268,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel45.Content = RecordStore.adl(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
-                            Genre3Label.Content = RecordStore.adj(row)
+                            Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
@@ -1306,7 +1306,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel46.Content = RecordStore.adl(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
-                            Genre4Label.Content = RecordStore.adj(row)
+                            Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
@@ -1344,7 +1344,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel47.Content = RecordStore.adl(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
-                            Genre5Label.Content = RecordStore.adj(row)
+                            Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
@@ -1382,7 +1382,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel48.Content = RecordStore.adl(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
-                            Genre6Label.Content = RecordStore.adj(row)
+                            Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
@@ -1420,7 +1420,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel49.Content = RecordStore.adl(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
-                            Genre7Label.Content = RecordStore.adj(row)
+                            Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
@@ -1458,7 +1458,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel50.Content = RecordStore.adl(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
-                            Genre8Label.Content = RecordStore.adj(row)
+                            Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
@@ -1496,7 +1496,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel51.Content = RecordStore.adl(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
-                            Genre9Label.Content = RecordStore.adj(row)
+                            Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
@@ -1536,7 +1536,7 @@ Partial Public Class User_Charts
                                 Artist10Label.Content = RecordStore.adl(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
-                            Genre10Label.Content = RecordStore.adj(row)
+                            Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart3Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
@@ -1630,7 +1630,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel43.Content = RecordStore.adl(row)
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
-                            Genre1Label.Content = RecordStore.adj(row)
+                            Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart4Weeks is the column copied into songStat4 above.
                             Weeks1Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
@@ -1669,7 +1669,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel44.Content = RecordStore.adl(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
-                            Genre2Label.Content = RecordStore.adj(row)
+                            Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
@@ -1707,7 +1707,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel45.Content = RecordStore.adl(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
-                            Genre3Label.Content = RecordStore.adj(row)
+                            Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
@@ -1745,7 +1745,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel46.Content = RecordStore.adl(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
-                            Genre4Label.Content = RecordStore.adj(row)
+                            Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
@@ -1783,7 +1783,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel47.Content = RecordStore.adl(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
-                            Genre5Label.Content = RecordStore.adj(row)
+                            Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
@@ -1821,7 +1821,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel48.Content = RecordStore.adl(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
-                            Genre6Label.Content = RecordStore.adj(row)
+                            Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
@@ -1859,7 +1859,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel49.Content = RecordStore.adl(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
-                            Genre7Label.Content = RecordStore.adj(row)
+                            Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
@@ -1897,7 +1897,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel50.Content = RecordStore.adl(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
-                            Genre8Label.Content = RecordStore.adj(row)
+                            Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
@@ -1935,7 +1935,7 @@ Partial Public Class User_Charts
                                 GetStatusLabel51.Content = RecordStore.adl(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
-                            Genre9Label.Content = RecordStore.adj(row)
+                            Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
@@ -1975,7 +1975,7 @@ Partial Public Class User_Charts
                                 Artist10Label.Content = RecordStore.adl(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
-                            Genre10Label.Content = RecordStore.adj(row)
+                            Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart4Weeks(row)
                             If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible

@@ -113,7 +113,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel43.Content = RecordStore.adl(i)
                         End If
                         Me.Labels1Label.Content = RecordStore.adh(i)
-                        Me.Genre1Label.Content = RecordStore.adj(i)
+                        Me.Genre1Label.Content = RecordStore.EventGenres(i)
                         Me.Weeks1Label.Content = RecordStore.Chart3Weeks(i)
                         ' Only an exact equality with the first account code shows the badge. Both
                         ' branches set Visibility, so a row that showed a badge on an earlier call
@@ -163,7 +163,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel44.Content = RecordStore.adl(i2)
                         End If
                         Me.Labels2Label.Content = RecordStore.adh(i2)
-                        Me.Genre2Label.Content = RecordStore.adj(i2)
+                        Me.Genre2Label.Content = RecordStore.EventGenres(i2)
                         Me.Weeks2Label.Content = RecordStore.Chart3Weeks(i2)
                         If RecordStore.adh(i2) = BatchProcessor.AccountCodes(0) Then
                             Me.Border2.Visibility = Visibility.Visible
@@ -202,7 +202,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel45.Content = RecordStore.adl(i3)
                         End If
                         Me.Labels3Label.Content = RecordStore.adh(i3)
-                        Me.Genre3Label.Content = RecordStore.adj(i3)
+                        Me.Genre3Label.Content = RecordStore.EventGenres(i3)
                         Me.Weeks3Label.Content = RecordStore.Chart3Weeks(i3)
                         If RecordStore.adh(i3) = BatchProcessor.AccountCodes(0) Then
                             Me.Border3.Visibility = Visibility.Visible
@@ -241,7 +241,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel46.Content = RecordStore.adl(i4)
                         End If
                         Me.Labels4Label.Content = RecordStore.adh(i4)
-                        Me.Genre4Label.Content = RecordStore.adj(i4)
+                        Me.Genre4Label.Content = RecordStore.EventGenres(i4)
                         Me.Weeks4Label.Content = RecordStore.Chart3Weeks(i4)
                         If RecordStore.adh(i4) = BatchProcessor.AccountCodes(0) Then
                             Me.Border4.Visibility = Visibility.Visible
@@ -280,7 +280,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel47.Content = RecordStore.adl(i5)
                         End If
                         Me.Labels5Label.Content = RecordStore.adh(i5)
-                        Me.Genre5Label.Content = RecordStore.adj(i5)
+                        Me.Genre5Label.Content = RecordStore.EventGenres(i5)
                         Me.Weeks5Label.Content = RecordStore.Chart3Weeks(i5)
                         If RecordStore.adh(i5) = BatchProcessor.AccountCodes(0) Then
                             Me.Border5.Visibility = Visibility.Visible
@@ -319,7 +319,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel48.Content = RecordStore.adl(i6)
                         End If
                         Me.Labels6Label.Content = RecordStore.adh(i6)
-                        Me.Genre6Label.Content = RecordStore.adj(i6)
+                        Me.Genre6Label.Content = RecordStore.EventGenres(i6)
                         Me.Weeks6Label.Content = RecordStore.Chart3Weeks(i6)
                         If RecordStore.adh(i6) = BatchProcessor.AccountCodes(0) Then
                             Me.Border6.Visibility = Visibility.Visible
@@ -358,7 +358,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel49.Content = RecordStore.adl(i7)
                         End If
                         Me.Labels7Label.Content = RecordStore.adh(i7)
-                        Me.Genre7Label.Content = RecordStore.adj(i7)
+                        Me.Genre7Label.Content = RecordStore.EventGenres(i7)
                         Me.Weeks7Label.Content = RecordStore.Chart3Weeks(i7)
                         If RecordStore.adh(i7) = BatchProcessor.AccountCodes(0) Then
                             Me.Border7.Visibility = Visibility.Visible
@@ -397,7 +397,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel50.Content = RecordStore.adl(i8)
                         End If
                         Me.Labels8Label.Content = RecordStore.adh(i8)
-                        Me.Genre8Label.Content = RecordStore.adj(i8)
+                        Me.Genre8Label.Content = RecordStore.EventGenres(i8)
                         Me.Weeks8Label.Content = RecordStore.Chart3Weeks(i8)
                         If RecordStore.adh(i8) = BatchProcessor.AccountCodes(0) Then
                             Me.Border8.Visibility = Visibility.Visible
@@ -436,7 +436,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.GetStatusLabel51.Content = RecordStore.adl(i9)
                         End If
                         Me.Labels9Label.Content = RecordStore.adh(i9)
-                        Me.Genre9Label.Content = RecordStore.adj(i9)
+                        Me.Genre9Label.Content = RecordStore.EventGenres(i9)
                         Me.Weeks9Label.Content = RecordStore.Chart3Weeks(i9)
                         If RecordStore.adh(i9) = BatchProcessor.AccountCodes(0) Then
                             Me.Border9.Visibility = Visibility.Visible
@@ -482,7 +482,7 @@ Partial Public NotInheritable Class User_Charts
                             Me.Artist10Label.Content = RecordStore.adl(i10)
                         End If
                         Me.Labels10Label.Content = RecordStore.adh(i10)
-                        Me.Genre10Label.Content = RecordStore.adj(i10)
+                        Me.Genre10Label.Content = RecordStore.EventGenres(i10)
                         Me.Weeks10Label.Content = RecordStore.Chart3Weeks(i10)
                         If RecordStore.adh(i10) = BatchProcessor.AccountCodes(0) Then
                             Me.Border10.Visibility = Visibility.Visible
