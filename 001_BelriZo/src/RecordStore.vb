@@ -133,12 +133,12 @@ Module RecordStore
     Public AdditionOwners(2000) As String
     Public ade(500) As Boolean
     Public adf(2000) As Integer
-    Public adg(2000) As String
+    Public EventTitles(2000) As String
     Public adh(2000) As String
     Public adi(2000) As String
     Public EventGenres(2000) As String
     Public adk(2000) As Date
-    Public adl(2000) As String
+    Public EventArtists(2000) As String
     Public adm(2000) As Integer
     Public AdminFirstName As String
     Public AdminLastName As String

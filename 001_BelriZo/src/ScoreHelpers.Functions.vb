@@ -519,7 +519,7 @@ Partial Module ScoreHelpers
 
     End Function
     ''' <summary>
-    ''' Returns the first index whose owner and type both match. The fixed tables adl/adg (0..2000)
+    ''' Returns the first index whose owner and type both match. The fixed tables EventArtists/EventTitles (0..2000)
     ''' are tried before the '#'-separated rows of OldSingleRecords (0..60000), where field 12 is the owner and
     ''' field 2 the type. The returned number does not say which table matched, and an index up to
     ''' 2000 can come from either. When nothing matches the result is 999999; the b = 0 in Finally
@@ -538,7 +538,7 @@ Partial Module ScoreHelpers
             For a = 0 To 2000
                 ' A row cleared to Nothing compares equal to empty text. If vx_Owner and vx_Type
                 ' are both empty, the first cleared row matches and its index is returned.
-                If (RecordStore.adl(a) = vx_Owner) And (RecordStore.adg(a) = vx_Type) Then
+                If (RecordStore.EventArtists(a) = vx_Owner) And (RecordStore.EventTitles(a) = vx_Type) Then
                     b = a
                     Return b
                 End If
@@ -589,16 +589,16 @@ Partial Module ScoreHelpers
                     ' Dates are compared as text in one fixed format. Two values match when they
                     ' agree in every part that format shows, and any part it leaves out is
                     ' ignored. For each row, afe is checked before EventReleaseDates.
-                    If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                    If RecordStore.EventArtists(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324389)
                         Return periodCode
                     End If
-                    If RecordStore.adl(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.EventReleaseDates(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                    If RecordStore.EventArtists(a) = RecordStore.ud(t_OwnerRow) & StringDecoder.GetString(1203339491) & RecordStore.ue(t_OwnerRow) And RecordStore.EventReleaseDates(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324288)
                         Return periodCode
                     End If
                 Next
-                ' The aib table is searched only after the whole adl table, with ajn checked
+                ' The aib table is searched only after the whole EventArtists table, with ajn checked
                 ' before ajm for each row. The first hit in this overall order decides which code
                 ' is returned.
                 For a = 0 To 2000
@@ -614,11 +614,11 @@ Partial Module ScoreHelpers
             ElseIf t_OwnerKind = 2 Then
                 ' Same search as in the branch above, with zf(t_OwnerRow) as the owner.
                 For a = 0 To 2000
-                    If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                    If RecordStore.EventArtists(a) = RecordStore.zf(t_OwnerRow) And RecordStore.afe(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324389)
                         Return periodCode
                     End If
-                    If RecordStore.adl(a) = RecordStore.zf(t_OwnerRow) And RecordStore.EventReleaseDates(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
+                    If RecordStore.EventArtists(a) = RecordStore.zf(t_OwnerRow) And RecordStore.EventReleaseDates(a).ToString(StringDecoder.GetString(1203324372)) = t_Start.ToString(StringDecoder.GetString(1203324372)) Then
                         periodCode = StringDecoder.GetString(1203324288)
                         Return periodCode
                     End If
@@ -1430,16 +1430,16 @@ Partial Module ScoreHelpers
                 RecordStore.acv(c) = Nothing
                 RecordStore.acw(c) = Nothing
             Next
-            ' adl, adg and the related date and rating fields over 0..2000. This is the range
+            ' EventArtists, EventTitles and the related date and rating fields over 0..2000. This is the range
             ' FindRowIndex, BuildPeriodLabel and ApplyScoreTotals read.
             For c = 0 To 2000
                 RecordStore.adf(c) = 0
-                RecordStore.adg(c) = Nothing
+                RecordStore.EventTitles(c) = Nothing
                 RecordStore.adh(c) = Nothing
                 RecordStore.adi(c) = Nothing
                 RecordStore.EventGenres(c) = Nothing
                 RecordStore.adk(c) = Nothing
-                RecordStore.adl(c) = Nothing
+                RecordStore.EventArtists(c) = Nothing
                 RecordStore.adm(c) = 0
                 RecordStore.adn(c) = 0
                 For b = 0 To 5
@@ -3120,7 +3120,7 @@ Partial Module ScoreHelpers
     End Function
     ''' <summary>
     ''' Moves the score that AdjustScore keeps for the owner of row vx_Row, once for each of four
-    ''' ratings of that row. Mode 1 reads the owner from adl(vx_Row) and the ratings Chart1BestPlacing, Chart2BestPlacing, Chart3BestPlacing
+    ''' ratings of that row. Mode 1 reads the owner from EventArtists(vx_Row) and the ratings Chart1BestPlacing, Chart2BestPlacing, Chart3BestPlacing
     ''' and Chart4BestPlacing. Mode 2 reads the owner from aib(vx_Row) and the ratings Chart5BestPlacing, Chart6BestPlacing, Chart7BestPlacing and Chart8BestPlacing.
     ''' vx_Row is a Long, but every use converts it with CInt, so it must fit in Integer.
     ''' </summary>
@@ -3143,7 +3143,7 @@ Partial Module ScoreHelpers
                     ' The owner is looked up first among the ud/ue keys (kind 1) and then in zf
                     ' (kind 2). If neither matches, vx_Kind stays 0 and AdjustScore changes
                     ' nothing.
-                    If RecordStore.ud(a) & StringDecoder.GetString(1203339491) & RecordStore.ue(a) = RecordStore.adl(CInt(vx_Row)) Then
+                    If RecordStore.ud(a) & StringDecoder.GetString(1203339491) & RecordStore.ue(a) = RecordStore.EventArtists(CInt(vx_Row)) Then
                         vx_Index = a
                         vx_Kind = 1
                         Exit For
@@ -3151,7 +3151,7 @@ Partial Module ScoreHelpers
                 Next
                 If vx_Kind = 0 Then
                     For a = 0 To RecordStore.tb
-                        If RecordStore.zf(a) = RecordStore.adl(CInt(vx_Row)) Then
+                        If RecordStore.zf(a) = RecordStore.EventArtists(CInt(vx_Row)) Then
                             vx_Index = a
                             vx_Kind = 2
                             Exit For

@@ -781,15 +781,15 @@ Partial Module TurnProcessor
                     Next k
 
 
-                    ' Slot 0 is never used, and the first empty adg slot from 1 to 2000 receives
+                    ' Slot 0 is never used, and the first empty EventTitles slot from 1 to 2000 receives
                     ' the event. Exit For keeps i on that slot for the ScheduleEntries call at the
                     ' end.
                     For i = 1 To 2000
 
-                        If RecordStore.adg(i) = String.Empty Then
+                        If RecordStore.EventTitles(i) = String.Empty Then
 
                             RecordStore.ace(e) += 1
-                            RecordStore.adg(i) = entryName
+                            RecordStore.EventTitles(i) = entryName
                             RecordStore.adh(i) = RecordStore.zj(e)
                             RecordStore.adi(i) = String.Empty
                             ' acf now holds the event day, which the more-than-70-days test
@@ -798,7 +798,7 @@ Partial Module TurnProcessor
                             RecordStore.adm(i) = e
                             RecordStore.adn(i) = 2
                             RecordStore.adk(i) = eventDate
-                            RecordStore.adl(i) = RecordStore.zf(e)
+                            RecordStore.EventArtists(i) = RecordStore.zf(e)
                             RecordStore.afb(i, 0) = CInt(RecordStore.aaq(e))
                             RecordStore.afc(i, 0) = RecordStore.zf(e)
                             RecordStore.ado(i, 0) = String.Empty

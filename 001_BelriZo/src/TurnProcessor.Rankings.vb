@@ -2,7 +2,7 @@ Partial Module TurnProcessor
     ''' <summary>
     ''' Ranks eight per-record figures from RecordStore and writes each record's current, previous
     ''' and best placing for every figure. It also grants milestone rewards when a turnover sum
-    ''' crosses a fixed step. Chart2Figure, Chart1Figure, Chart3Figure and Chart4Figure are keyed on adg &amp; adl; Chart6Figure, Chart5Figure, Chart7Figure and
+    ''' crosses a fixed step. Chart2Figure, Chart1Figure, Chart3Figure and Chart4Figure are keyed on EventTitles &amp; EventArtists; Chart6Figure, Chart5Figure, Chart7Figure and
     ''' Chart8Figure are keyed on ahn &amp; aib. The Chart2Figure and Chart6Figure rankings run when dayText equals the first
     ''' tested string, and the other six when it equals the second; forceAll runs all eight in one
     ''' call. All writes go straight into the shared RecordStore and BatchProcessor arrays.
@@ -88,18 +88,18 @@ Partial Module TurnProcessor
         Dim subIndex As Integer = 0
         level = 0
         Try
-            ' Each snapshot pairs a value with its owner key built as adg & adl. Keys are copied
+            ' Each snapshot pairs a value with its owner key built as EventTitles & EventArtists. Keys are copied
             ' for every slot, but only values above zero are counted. After the descending sort,
             ' the counted entries occupy indices 0 to afhCount - 1, which is the only range the
             ' ranking loop reads, so zero and negative values are never ranked.
             For rankIndex = 0 To 2000
-                afhKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afhKeys(rankIndex) = RecordStore.EventTitles(rankIndex) & RecordStore.EventArtists(rankIndex)
                 afhValues(rankIndex) = RecordStore.Chart2Figure(rankIndex)
                 If afhValues(rankIndex) > 0 Then
                     afhCount += 1
                 End If
             Next
-            ' Same snapshot for Chart6Figure, keyed on ahn & aib instead of adg & adl.
+            ' Same snapshot for Chart6Figure, keyed on ahn & aib instead of EventTitles & EventArtists.
             For rankIndex = 0 To 2000
                 ajqKeys(rankIndex) = RecordStore.ahn(rankIndex) & RecordStore.aib(rankIndex)
                 ajqValues(rankIndex) = RecordStore.Chart6Figure(rankIndex)
@@ -108,21 +108,21 @@ Partial Module TurnProcessor
                 End If
             Next
             For rankIndex = 0 To 2000
-                afiKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afiKeys(rankIndex) = RecordStore.EventTitles(rankIndex) & RecordStore.EventArtists(rankIndex)
                 afiValues(rankIndex) = RecordStore.Chart1Figure(rankIndex)
                 If afiValues(rankIndex) > 0 Then
                     afiCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
-                afjKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afjKeys(rankIndex) = RecordStore.EventTitles(rankIndex) & RecordStore.EventArtists(rankIndex)
                 afjValues(rankIndex) = RecordStore.Chart3Figure(rankIndex)
                 If afjValues(rankIndex) > 0 Then
                     afjCount += 1
                 End If
             Next
             For rankIndex = 0 To 2000
-                afkKeys(rankIndex) = RecordStore.adg(rankIndex) & RecordStore.adl(rankIndex)
+                afkKeys(rankIndex) = RecordStore.EventTitles(rankIndex) & RecordStore.EventArtists(rankIndex)
                 afkValues(rankIndex) = RecordStore.Chart4Figure(rankIndex)
                 If afkValues(rankIndex) > 0 Then
                     afkCount += 1
@@ -172,12 +172,12 @@ Partial Module TurnProcessor
                         ' A ranked entry holds only a value and a key, so the owning record is
                         ' found again by scanning all 2001 records for the same value and the same
                         ' joined key. That is up to 2001 × 2001 comparisons per figure. The key is
-                        ' a plain concatenation, so different adg/adl splits that join to the same
+                        ' a plain concatenation, so different EventTitles/EventArtists splits that join to the same
                         ' text count as equal. Two records with equal value and equal key both
                         ' resolve to the lower index, which is then applied once per entry while
                         ' the other record is never reached.
                         For recordIndex = 0 To 2000
-                            If RecordStore.Chart2Figure(recordIndex) = afhValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afhKeys(rankIndex) Then
+                            If RecordStore.Chart2Figure(recordIndex) = afhValues(rankIndex) And RecordStore.EventTitles(recordIndex) & RecordStore.EventArtists(recordIndex) = afhKeys(rankIndex) Then
                                 ' First place. The fe, az and ShowItemNotice calls run only for a
                                 ' record owned by AccountCodes(0), and only when Chart2BestPlacing is not
                                 ' already 1, so holding first place again does not repeat them.
@@ -185,8 +185,8 @@ Partial Module TurnProcessor
                                 ' in AccountCodes.
                                 If rankIndex = 0 Then
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart2BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274645), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart2Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203274788), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203274793) & RecordStore.adg(recordIndex))
+                                        SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203274645), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart2Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203274788), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203274793) & RecordStore.EventTitles(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203341001), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332133), RecordStore.adh(recordIndex))
                                     End If
@@ -250,11 +250,11 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     ' A ta slot matches when ud, the separator string and ue
-                                    ' joined equal adl.
+                                    ' joined equal EventArtists.
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275240))
+                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275240))
                                             ' The four figures are averaged with floating-point
                                             ' division. Example: 96, 95, 95, 95 averages 95.25 and
                                             ' passes, while four at 95 give exactly 95 and do not.
@@ -286,9 +286,9 @@ Partial Module TurnProcessor
                                     ' tb slots match on zf alone; the Exit For after scoring stops
                                     ' at the first matching slot.
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275240))
+                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275240))
                                             ' Same average-above-95 rule as for ta slots, applied
                                             ' to aag, aah, aaj and aai.
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -323,7 +323,7 @@ Partial Module TurnProcessor
                                     If level > RecordStore.Chart2MajorMilestone(recordIndex) Then
                                         RecordStore.Chart2MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -353,9 +353,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276125))
+                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276125))
                                             If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203276038), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203276069) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
@@ -376,9 +376,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276125))
+                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276125))
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203276038), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203276069) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
@@ -409,7 +409,7 @@ Partial Module TurnProcessor
                                 ElseIf level > 0 And RecordStore.Chart2MinorMilestone(recordIndex) > 0 And level > RecordStore.Chart2MinorMilestone(recordIndex) Then
                                     RecordStore.Chart2MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 ' Ends the record scan at the first match, so one ranked entry is
@@ -628,7 +628,7 @@ Partial Module TurnProcessor
                 Array.Clear(ajqValues, ajqValues.GetLowerBound(0), ajqValues.Length)
                 Array.Clear(ajqKeys, ajqKeys.GetLowerBound(0), ajqKeys.Length)
             End If
-            ' The other six rankings: Chart1Figure, Chart3Figure and Chart4Figure on adg & adl, and Chart5Figure, Chart7Figure and Chart8Figure on ahn &
+            ' The other six rankings: Chart1Figure, Chart3Figure and Chart4Figure on EventTitles & EventArtists, and Chart5Figure, Chart7Figure and Chart8Figure on ahn &
             ' aib. Each reads only its own snapshot, so their order relative to the first block
             ' does not matter; with forceAll both blocks run in one call.
             If dayText = StringDecoder.GetString(1203354764) Or forceAll Then
@@ -637,13 +637,13 @@ Partial Module TurnProcessor
                     position = rankIndex
                     If afiValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.Chart1Figure(recordIndex) = afiValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afiKeys(rankIndex) Then
+                            If RecordStore.Chart1Figure(recordIndex) = afiValues(rankIndex) And RecordStore.EventTitles(recordIndex) & RecordStore.EventArtists(recordIndex) = afiKeys(rankIndex) Then
                                 ' First-place notices are guarded by Chart1BestPlacing <> 1 so they are not
                                 ' repeated.
                                 If rankIndex = 0 Then
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart1BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276647), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart1Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203276844), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203276849) & RecordStore.adg(recordIndex))
+                                        SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203276647), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart1Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203276844), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203276849) & RecordStore.EventTitles(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340545), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332187), RecordStore.adh(recordIndex))
                                     End If
@@ -689,9 +689,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277307))
+                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277307))
                                             ' Same average-above-95 rule on vi, vj, vl and vk, or
                                             ' ownership by AccountCodes(0).
                                             If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
@@ -714,9 +714,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277307))
+                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277307))
                                             ' Same rule for tb slots on aag, aah, aaj and aai.
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277235), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277150) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
@@ -751,7 +751,7 @@ Partial Module TurnProcessor
                                     If level > RecordStore.Chart1MajorMilestone(recordIndex) Then
                                         RecordStore.Chart1MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277452), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277452), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -780,9 +780,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277323))
+                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277323))
                                             If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277767), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277798) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
@@ -803,9 +803,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203277323))
+                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277323))
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277767), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277798) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
@@ -835,7 +835,7 @@ Partial Module TurnProcessor
                                 ElseIf level > 0 And RecordStore.Chart1MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart1MinorMilestone(recordIndex) Then
                                     RecordStore.Chart1MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For
@@ -849,13 +849,13 @@ Partial Module TurnProcessor
                     position = rankIndex
                     If afjValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.Chart3Figure(recordIndex) = afjValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afjKeys(rankIndex) Then
+                            If RecordStore.Chart3Figure(recordIndex) = afjValues(rankIndex) And RecordStore.EventTitles(recordIndex) & RecordStore.EventArtists(recordIndex) = afjKeys(rankIndex) Then
                                 If rankIndex = 0 Then
                                     ' Guarded by Chart3BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart3BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203277624), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart3Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203278330), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203278219) & RecordStore.adg(recordIndex))
+                                        SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203277624), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart3Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203278330), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203278219) & RecordStore.EventTitles(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340575), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332572), RecordStore.adh(recordIndex))
                                     End If
@@ -899,9 +899,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278162))
+                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278162))
                                             If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278083), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278122) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
@@ -922,9 +922,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278162))
+                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278162))
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278083), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278122) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
@@ -956,7 +956,7 @@ Partial Module TurnProcessor
                                     If level > RecordStore.Chart3MajorMilestone(recordIndex) Then
                                         RecordStore.Chart3MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -985,9 +985,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278805))
+                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278805))
                                             If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278842), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278757) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
@@ -1008,9 +1008,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203278805))
+                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278805))
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278842), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278757) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
@@ -1040,7 +1040,7 @@ Partial Module TurnProcessor
                                 ElseIf level > 0 And RecordStore.Chart3MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart3MinorMilestone(recordIndex) Then
                                     RecordStore.Chart3MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For
@@ -1054,13 +1054,13 @@ Partial Module TurnProcessor
                     position = rankIndex
                     If afkValues(rankIndex) > 0 Then
                         For recordIndex = 0 To 2000
-                            If RecordStore.Chart4Figure(recordIndex) = afkValues(rankIndex) And RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex) = afkKeys(rankIndex) Then
+                            If RecordStore.Chart4Figure(recordIndex) = afkValues(rankIndex) And RecordStore.EventTitles(recordIndex) & RecordStore.EventArtists(recordIndex) = afkKeys(rankIndex) Then
                                 If rankIndex = 0 Then
                                     ' Guarded by Chart4BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart4BestPlacing(recordIndex) <> 1 Then
-                                        SessionTables.fe(1, 1, RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279094), StringDecoder.GetString(1203274681) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart4Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203279285), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), StringDecoder.GetString(1203279172) & RecordStore.adg(recordIndex))
+                                        SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203279094), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart4Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        EventLogger.az(StringDecoder.GetString(1203279285), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203279172) & RecordStore.EventTitles(recordIndex))
                                         EventLogger.az(StringDecoder.GetString(1203340593), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
                                         ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332499), RecordStore.adh(recordIndex))
                                     End If
@@ -1104,9 +1104,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279111))
+                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279111))
                                             If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279158), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279571) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
@@ -1127,9 +1127,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279111))
+                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279111))
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279158), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279571) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
@@ -1161,7 +1161,7 @@ Partial Module TurnProcessor
                                     If level > RecordStore.Chart4MajorMilestone(recordIndex) Then
                                         RecordStore.Chart4MajorMilestone(recordIndex) = level
                                         If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -1190,9 +1190,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.ta
-                                        If RecordStore.adl(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279861))
+                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279861))
                                             If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279768), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279801) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
@@ -1213,9 +1213,9 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For slotIndex = 0 To RecordStore.tb
-                                        If RecordStore.adl(recordIndex) = RecordStore.zf(slotIndex) Then
+                                        If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.adl(recordIndex), RecordStore.adg(recordIndex) & StringDecoder.GetString(1203279861))
+                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279861))
                                             If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279768), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279801) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
@@ -1245,7 +1245,7 @@ Partial Module TurnProcessor
                                 ElseIf level > 0 And RecordStore.Chart4MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart4MinorMilestone(recordIndex) Then
                                     RecordStore.Chart4MinorMilestone(recordIndex) = level
                                     If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.adl(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.adg(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For

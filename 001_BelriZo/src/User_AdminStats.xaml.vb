@@ -112,7 +112,7 @@ Partial Public NotInheritable Class User_AdminStats
             ' live singles
             '
             For b = 0 To 2000
-                If RecordStore.adg(b) <> String.Empty Then
+                If RecordStore.EventTitles(b) <> String.Empty Then
                     Totallive_Singles += 1
                 End If
             Next

@@ -50,57 +50,57 @@ Public NotInheritable Class User_AllReleases
                             Select Case DayNumber
                                 Case 1
                                     If Date1Label.Content Is Nothing Then
-                                        Date1Label.Content = RecordStore.adl(i) & ""
+                                        Date1Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date1Label.Content = Date1Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date1Label.Content = Date1Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                                 Case 2
                                     If Date2Label.Content Is Nothing Then
-                                        Date2Label.Content = RecordStore.adl(i) & ""
+                                        Date2Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date2Label.Content = Date2Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date2Label.Content = Date2Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                                 Case 3
                                     If Date3Label.Content Is Nothing Then
-                                        Date3Label.Content = RecordStore.adl(i) & ""
+                                        Date3Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date3Label.Content = Date3Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date3Label.Content = Date3Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                                 Case 4
                                     If Date4Label.Content Is Nothing Then
-                                        Date4Label.Content = RecordStore.adl(i) & ""
+                                        Date4Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date4Label.Content = Date4Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date4Label.Content = Date4Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                                 Case 5
                                     If Date5Label.Content Is Nothing Then
-                                        Date5Label.Content = RecordStore.adl(i) & ""
+                                        Date5Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date5Label.Content = Date5Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date5Label.Content = Date5Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                                 Case 6
                                     If Date6Label.Content Is Nothing Then
-                                        Date6Label.Content = RecordStore.adl(i) & ""
+                                        Date6Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date6Label.Content = Date6Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date6Label.Content = Date6Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                                 Case 7
                                     If Date7Label.Content Is Nothing Then
-                                        Date7Label.Content = RecordStore.adl(i) & ""
+                                        Date7Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date7Label.Content = Date7Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date7Label.Content = Date7Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                                 Case 8
                                     If Date8Label.Content Is Nothing Then
-                                        Date8Label.Content = RecordStore.adl(i) & ""
+                                        Date8Label.Content = RecordStore.EventArtists(i) & ""
                                     Else
-                                        Date8Label.Content = Date8Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                        Date8Label.Content = Date8Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                     End If
                             End Select
                         End If
                     End If
                 Next
-                ' The second singles loop also takes its names from adl at the same index. An
+                ' The second singles loop also takes its names from EventArtists at the same index. An
                 ' index whose afe and EventReleaseDates dates both equal ListDate is therefore listed twice.
                 For i = 0 To 2000
                     ReleaseDate = RecordStore.EventReleaseDates(i)
@@ -108,51 +108,51 @@ Public NotInheritable Class User_AllReleases
                         Select Case DayNumber
                             Case 1
                                 If Date1Label.Content Is Nothing Then
-                                    Date1Label.Content = RecordStore.adl(i) & ""
+                                    Date1Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date1Label.Content = Date1Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date1Label.Content = Date1Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                             Case 2
                                 If Date2Label.Content Is Nothing Then
-                                    Date2Label.Content = RecordStore.adl(i) & ""
+                                    Date2Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date2Label.Content = Date2Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date2Label.Content = Date2Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                             Case 3
                                 If Date3Label.Content Is Nothing Then
-                                    Date3Label.Content = RecordStore.adl(i) & ""
+                                    Date3Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date3Label.Content = Date3Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date3Label.Content = Date3Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                             Case 4
                                 If Date4Label.Content Is Nothing Then
-                                    Date4Label.Content = RecordStore.adl(i) & ""
+                                    Date4Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date4Label.Content = Date4Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date4Label.Content = Date4Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                             Case 5
                                 If Date5Label.Content Is Nothing Then
-                                    Date5Label.Content = RecordStore.adl(i) & ""
+                                    Date5Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date5Label.Content = Date5Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date5Label.Content = Date5Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                             Case 6
                                 If Date6Label.Content Is Nothing Then
-                                    Date6Label.Content = RecordStore.adl(i) & ""
+                                    Date6Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date6Label.Content = Date6Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date6Label.Content = Date6Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                             Case 7
                                 If Date7Label.Content Is Nothing Then
-                                    Date7Label.Content = RecordStore.adl(i) & ""
+                                    Date7Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date7Label.Content = Date7Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date7Label.Content = Date7Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                             Case 8
                                 If Date8Label.Content Is Nothing Then
-                                    Date8Label.Content = RecordStore.adl(i) & ""
+                                    Date8Label.Content = RecordStore.EventArtists(i) & ""
                                 Else
-                                    Date8Label.Content = Date8Label.Content.ToString & "" & RecordStore.adl(i) & ""
+                                    Date8Label.Content = Date8Label.Content.ToString & "" & RecordStore.EventArtists(i) & ""
                                 End If
                         End Select
                     End If

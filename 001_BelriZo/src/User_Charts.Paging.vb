@@ -164,13 +164,13 @@ Partial Public Class User_Charts
             ' Per-row song columns are read for rows 0 to 2000, the rows charts 1 to 4 search
             ' later. They are placed after the split song records.
             For itemIndex = 0 To 2000
-                ' adg is the column copied as the song artist. An empty or Nothing value skips the
+                ' EventTitles is the column copied as the song artist. An empty or Nothing value skips the
                 ' row.
-                If RecordStore.adg(itemIndex) <> String.Empty Then
+                If RecordStore.EventTitles(itemIndex) <> String.Empty Then
                     For slotIndex = 0 To 83000
                         If songArtists(slotIndex) = Nothing Then
-                            songArtists(slotIndex) = RecordStore.adg(itemIndex)
-                            songTitles(slotIndex) = RecordStore.adl(itemIndex)
+                            songArtists(slotIndex) = RecordStore.EventTitles(itemIndex)
+                            songTitles(slotIndex) = RecordStore.EventArtists(itemIndex)
                             ' SongSalesTotal is copied as the song sales figure of the slot.
                             songSales(slotIndex) = RecordStore.SongSalesTotal(itemIndex)
                             songLabels(slotIndex) = RecordStore.adh(itemIndex)
@@ -256,10 +256,10 @@ Partial Public Class User_Charts
                         ' RankLabels must be built by the same plain concatenation. A Nothing
                         ' artist or title joins as "". And evaluates both sides on every row. The
                         ' first matching row wins.
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex) Then
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex) Then
                             ' The artist tooltip holds the full name, which the cell below may cut
                             ' to 42 characters.
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                            GetStatusLabel33.ToolTip = RecordStore.EventTitles(row)
                             ' The same range text, afp and then aft around two fixed strings, is
                             ' set on the title, sales and label cells, so hovering any of them
                             ' shows it.
@@ -281,16 +281,16 @@ Partial Public Class User_Charts
                             ' first 42. Shorter ones are shown whole, because Substring(0, 42)
                             ' throws on a string shorter than 42 characters. A Nothing value on
                             ' the matched row throws on Length and ends the load.
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel33.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel33.Content = RecordStore.adg(row)
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row)
                             End If
                             ' The title follows the same 42-character rule as the artist.
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel43.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel43.Content = RecordStore.adl(row)
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
                             ' adh is the label column. It is shown whole, with no length cap.
                             Labels1Label.Content = RecordStore.adh(row)
@@ -321,8 +321,8 @@ Partial Public Class User_Charts
                     ' the Sales, Labels, Genre and Weeks labels and the Border numbered k.
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 1) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 1) Then
+                            GetStatusLabel34.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -334,15 +334,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel24.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel34.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel34.Content = RecordStore.adg(row)
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel44.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel44.Content = RecordStore.adl(row)
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
@@ -359,8 +359,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 2) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 2) Then
+                            GetStatusLabel35.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -372,15 +372,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel25.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel35.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel35.Content = RecordStore.adg(row)
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel45.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel45.Content = RecordStore.adl(row)
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
@@ -397,8 +397,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 3) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 3) Then
+                            GetStatusLabel36.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -410,15 +410,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel26.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel36.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel36.Content = RecordStore.adg(row)
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel46.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel46.Content = RecordStore.adl(row)
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
@@ -435,8 +435,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 4) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 4) Then
+                            GetStatusLabel37.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -448,15 +448,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel27.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel37.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel37.Content = RecordStore.adg(row)
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel47.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel47.Content = RecordStore.adl(row)
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
@@ -473,8 +473,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 5) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 5) Then
+                            GetStatusLabel38.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -486,15 +486,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel28.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel38.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel38.Content = RecordStore.adg(row)
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel48.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel48.Content = RecordStore.adl(row)
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
@@ -511,8 +511,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 6) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 6) Then
+                            GetStatusLabel39.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -524,15 +524,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel29.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel39.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel39.Content = RecordStore.adg(row)
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel49.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel49.Content = RecordStore.adl(row)
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
@@ -549,8 +549,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 7) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 7) Then
+                            GetStatusLabel40.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -562,15 +562,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel30.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel40.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel40.Content = RecordStore.adg(row)
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel50.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel50.Content = RecordStore.adl(row)
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
@@ -587,8 +587,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 8) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 8) Then
+                            GetStatusLabel41.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -600,15 +600,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel31.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel41.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel41.Content = RecordStore.adg(row)
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel51.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel51.Content = RecordStore.adl(row)
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
@@ -627,8 +627,8 @@ Partial Public Class User_Charts
                     ' reads.
                     row = 0
                     Do
-                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = RankLabels(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart1Figure(row) = Rankings(firstIndex + 9) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = RankLabels(firstIndex + 9) Then
+                            GetStatusLabel42.ToolTip = RecordStore.EventTitles(row)
                             ' In row 10 the title cell is Artist10Label. It takes the range
                             ' tooltip here and the title text below.
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -642,17 +642,17 @@ Partial Public Class User_Charts
                                 GetStatusLabel32.Content = RecordStore.Chart1PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel42.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel42.Content = RecordStore.adg(row)
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row)
                             End If
                             ' The title text goes into Artist10Label, with the same 42-character
                             ' cut as the other rows.
-                            If RecordStore.adl(row).Length > 42 Then
-                                Artist10Label.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                Artist10Label.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                Artist10Label.Content = RecordStore.adl(row)
+                                Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)
@@ -725,8 +725,8 @@ Partial Public Class User_Charts
                         ' The match rule is the same as for chart 1. Chart2Figure must equal the ranked
                         ' value, and artist joined to title with no separator must equal
                         ' _sortLabels at the same position.
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex) Then
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex) Then
+                            GetStatusLabel33.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -739,15 +739,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel23.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel33.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel33.Content = RecordStore.adg(row)
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel43.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel43.Content = RecordStore.adl(row)
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
                             Genre1Label.Content = RecordStore.EventGenres(row)
@@ -767,8 +767,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 1) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 1) Then
+                            GetStatusLabel34.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -780,15 +780,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel24.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel34.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel34.Content = RecordStore.adg(row)
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel44.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel44.Content = RecordStore.adl(row)
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
@@ -805,8 +805,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 2) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 2) Then
+                            GetStatusLabel35.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -818,15 +818,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel25.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel35.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel35.Content = RecordStore.adg(row)
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel45.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel45.Content = RecordStore.adl(row)
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
@@ -843,8 +843,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 3) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 3) Then
+                            GetStatusLabel36.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -856,15 +856,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel26.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel36.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel36.Content = RecordStore.adg(row)
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel46.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel46.Content = RecordStore.adl(row)
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
@@ -881,8 +881,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 4) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 4) Then
+                            GetStatusLabel37.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -894,15 +894,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel27.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel37.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel37.Content = RecordStore.adg(row)
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel47.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel47.Content = RecordStore.adl(row)
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
@@ -919,8 +919,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 5) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 5) Then
+                            GetStatusLabel38.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -932,15 +932,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel28.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel38.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel38.Content = RecordStore.adg(row)
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel48.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel48.Content = RecordStore.adl(row)
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
@@ -957,8 +957,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 6) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 6) Then
+                            GetStatusLabel39.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -970,15 +970,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel29.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel39.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel39.Content = RecordStore.adg(row)
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel49.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel49.Content = RecordStore.adl(row)
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
@@ -995,8 +995,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 7) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 7) Then
+                            GetStatusLabel40.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -1008,15 +1008,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel30.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel40.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel40.Content = RecordStore.adg(row)
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel50.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel50.Content = RecordStore.adl(row)
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
@@ -1033,8 +1033,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 8) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 8) Then
+                            GetStatusLabel41.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -1046,15 +1046,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel31.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel41.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel41.Content = RecordStore.adg(row)
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel51.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel51.Content = RecordStore.adl(row)
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
@@ -1073,8 +1073,8 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _sortLabels(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart2Figure(row) = _sortKeys(firstIndex + 9) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _sortLabels(firstIndex + 9) Then
+                            GetStatusLabel42.ToolTip = RecordStore.EventTitles(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afp(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.aft(row))
@@ -1086,15 +1086,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel32.Content = RecordStore.Chart2PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel42.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel42.Content = RecordStore.adg(row)
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                Artist10Label.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                Artist10Label.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                Artist10Label.Content = RecordStore.adl(row)
+                                Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)
@@ -1165,8 +1165,8 @@ Partial Public Class User_Charts
                     Do
                         ' Match on Chart3Figure and on artist joined to title against _fifthKeys. The first
                         ' match in rows 0 to 2000 wins.
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex) Then
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex) Then
+                            GetStatusLabel33.ToolTip = RecordStore.EventTitles(row)
                             ' The range for chart 3 comes from afr and afv instead of afp and aft.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1180,15 +1180,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel23.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel33.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel33.Content = RecordStore.adg(row)
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel43.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel43.Content = RecordStore.adl(row)
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
                             Genre1Label.Content = RecordStore.EventGenres(row)
@@ -1206,8 +1206,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 1) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 1) Then
+                            GetStatusLabel34.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1219,15 +1219,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel24.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel34.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel34.Content = RecordStore.adg(row)
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel44.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel44.Content = RecordStore.adl(row)
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
@@ -1244,8 +1244,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 2) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 2) Then
+                            GetStatusLabel35.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1257,15 +1257,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel25.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel35.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel35.Content = RecordStore.adg(row)
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel45.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel45.Content = RecordStore.adl(row)
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
@@ -1282,8 +1282,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 3) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 3) Then
+                            GetStatusLabel36.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1295,15 +1295,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel26.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel36.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel36.Content = RecordStore.adg(row)
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel46.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel46.Content = RecordStore.adl(row)
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
@@ -1320,8 +1320,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 4) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 4) Then
+                            GetStatusLabel37.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1333,15 +1333,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel27.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel37.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel37.Content = RecordStore.adg(row)
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel47.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel47.Content = RecordStore.adl(row)
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
@@ -1358,8 +1358,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 5) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 5) Then
+                            GetStatusLabel38.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1371,15 +1371,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel28.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel38.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel38.Content = RecordStore.adg(row)
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel48.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel48.Content = RecordStore.adl(row)
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
@@ -1396,8 +1396,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 6) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 6) Then
+                            GetStatusLabel39.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1409,15 +1409,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel29.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel39.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel39.Content = RecordStore.adg(row)
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel49.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel49.Content = RecordStore.adl(row)
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
@@ -1434,8 +1434,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 7) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 7) Then
+                            GetStatusLabel40.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1447,15 +1447,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel30.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel40.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel40.Content = RecordStore.adg(row)
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel50.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel50.Content = RecordStore.adl(row)
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
@@ -1472,8 +1472,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 8) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 8) Then
+                            GetStatusLabel41.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1485,15 +1485,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel31.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel41.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel41.Content = RecordStore.adg(row)
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel51.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel51.Content = RecordStore.adl(row)
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
@@ -1512,8 +1512,8 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _fifthKeys(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart3Figure(row) = _fifthValues(firstIndex + 9) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _fifthKeys(firstIndex + 9) Then
+                            GetStatusLabel42.ToolTip = RecordStore.EventTitles(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(row))
@@ -1525,15 +1525,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel32.Content = RecordStore.Chart3PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel42.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel42.Content = RecordStore.adg(row)
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                Artist10Label.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                Artist10Label.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                Artist10Label.Content = RecordStore.adl(row)
+                                Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)
@@ -1604,8 +1604,8 @@ Partial Public Class User_Charts
                     Do
                         ' Match on Chart4Figure and on artist joined to title against _seventhKeys. The
                         ' first match in rows 0 to 2000 wins.
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex) Then
-                            GetStatusLabel33.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex) Then
+                            GetStatusLabel33.ToolTip = RecordStore.EventTitles(row)
                             ' The range for chart 4 comes from afs and afw.
                             GetStatusLabel43.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales1Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1619,15 +1619,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel23.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel33.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel33.Content = RecordStore.adg(row)
+                                GetStatusLabel33.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel43.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel43.Content = RecordStore.adl(row)
+                                GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
                             Labels1Label.Content = RecordStore.adh(row)
                             Genre1Label.Content = RecordStore.EventGenres(row)
@@ -1645,8 +1645,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 1) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 1) Then
-                            GetStatusLabel34.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 1) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 1) Then
+                            GetStatusLabel34.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel44.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels2Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1658,15 +1658,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel24.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel34.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel34.Content = RecordStore.adg(row)
+                                GetStatusLabel34.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel44.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel44.Content = RecordStore.adl(row)
+                                GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
                             Labels2Label.Content = RecordStore.adh(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
@@ -1683,8 +1683,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 2) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 2) Then
-                            GetStatusLabel35.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 2) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 2) Then
+                            GetStatusLabel35.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1696,15 +1696,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel25.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel35.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel35.Content = RecordStore.adg(row)
+                                GetStatusLabel35.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel45.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel45.Content = RecordStore.adl(row)
+                                GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
                             Labels3Label.Content = RecordStore.adh(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
@@ -1721,8 +1721,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 3) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 3) Then
-                            GetStatusLabel36.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 3) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 3) Then
+                            GetStatusLabel36.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1734,15 +1734,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel26.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel36.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel36.Content = RecordStore.adg(row)
+                                GetStatusLabel36.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel46.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel46.Content = RecordStore.adl(row)
+                                GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
                             Labels4Label.Content = RecordStore.adh(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
@@ -1759,8 +1759,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 4) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 4) Then
-                            GetStatusLabel37.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 4) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 4) Then
+                            GetStatusLabel37.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1772,15 +1772,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel27.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel37.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel37.Content = RecordStore.adg(row)
+                                GetStatusLabel37.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel47.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel47.Content = RecordStore.adl(row)
+                                GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
                             Labels5Label.Content = RecordStore.adh(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
@@ -1797,8 +1797,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 5) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 5) Then
-                            GetStatusLabel38.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 5) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 5) Then
+                            GetStatusLabel38.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1810,15 +1810,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel28.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel38.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel38.Content = RecordStore.adg(row)
+                                GetStatusLabel38.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel48.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel48.Content = RecordStore.adl(row)
+                                GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
                             Labels6Label.Content = RecordStore.adh(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
@@ -1835,8 +1835,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 6) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 6) Then
-                            GetStatusLabel39.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 6) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 6) Then
+                            GetStatusLabel39.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1848,15 +1848,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel29.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel39.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel39.Content = RecordStore.adg(row)
+                                GetStatusLabel39.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel49.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel49.Content = RecordStore.adl(row)
+                                GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
                             Labels7Label.Content = RecordStore.adh(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
@@ -1873,8 +1873,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 7) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 7) Then
-                            GetStatusLabel40.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 7) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 7) Then
+                            GetStatusLabel40.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1886,15 +1886,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel30.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel40.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel40.Content = RecordStore.adg(row)
+                                GetStatusLabel40.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel50.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel50.Content = RecordStore.adl(row)
+                                GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
                             Labels8Label.Content = RecordStore.adh(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
@@ -1911,8 +1911,8 @@ Partial Public Class User_Charts
 
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 8) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 8) Then
-                            GetStatusLabel41.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 8) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 8) Then
+                            GetStatusLabel41.ToolTip = RecordStore.EventTitles(row)
                             GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1924,15 +1924,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel31.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel41.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel41.Content = RecordStore.adg(row)
+                                GetStatusLabel41.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                GetStatusLabel51.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                GetStatusLabel51.Content = RecordStore.adl(row)
+                                GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
                             Labels9Label.Content = RecordStore.adh(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
@@ -1951,8 +1951,8 @@ Partial Public Class User_Charts
                     ' Artist10Label.
                     row = 0
                     Do
-                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 9) And (RecordStore.adg(row) & RecordStore.adl(row)) = _seventhKeys(firstIndex + 9) Then
-                            GetStatusLabel42.ToolTip = RecordStore.adg(row)
+                        If RecordStore.Chart4Figure(row) = _seventhValues(firstIndex + 9) And (RecordStore.EventTitles(row) & RecordStore.EventArtists(row)) = _seventhKeys(firstIndex + 9) Then
+                            GetStatusLabel42.ToolTip = RecordStore.EventTitles(row)
                             Artist10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Sales10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
                             Labels10Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afs(row)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afw(row))
@@ -1964,15 +1964,15 @@ Partial Public Class User_Charts
                                 GetStatusLabel32.Content = RecordStore.Chart4PreviousPlacing(row)
                             End If
 
-                            If RecordStore.adg(row).Length > 42 Then
-                                GetStatusLabel42.Content = RecordStore.adg(row).Substring(0, 42)
+                            If RecordStore.EventTitles(row).Length > 42 Then
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row).Substring(0, 42)
                             Else
-                                GetStatusLabel42.Content = RecordStore.adg(row)
+                                GetStatusLabel42.Content = RecordStore.EventTitles(row)
                             End If
-                            If RecordStore.adl(row).Length > 42 Then
-                                Artist10Label.Content = RecordStore.adl(row).Substring(0, 42)
+                            If RecordStore.EventArtists(row).Length > 42 Then
+                                Artist10Label.Content = RecordStore.EventArtists(row).Substring(0, 42)
                             Else
-                                Artist10Label.Content = RecordStore.adl(row)
+                                Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
                             Labels10Label.Content = RecordStore.adh(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)

@@ -43,7 +43,7 @@ Partial Public NotInheritable Class User_Charts
             ' separator, so "Blue" and "Sky" give "BlueSky". Records with an empty title are still
             ' copied and ranked here, but the row loops below only match records with a non-empty
             ' title.
-            Do : _fifthKeys(recordIndex) = RecordStore.adg(recordIndex) & RecordStore.adl(recordIndex)
+            Do : _fifthKeys(recordIndex) = RecordStore.EventTitles(recordIndex) & RecordStore.EventArtists(recordIndex)
                 _fifthValues(recordIndex) = RecordStore.Chart3Figure(recordIndex)
                 recordIndex += 1
             Loop While recordIndex <= 2000
@@ -78,12 +78,12 @@ Partial Public NotInheritable Class User_Charts
 
             ' 1
 
-            Do : If RecordStore.adg(i) <> String.Empty Then
+            Do : If RecordStore.EventTitles(i) <> String.Empty Then
                     ' A record must match both its sales value and its joined title and artist,
                     ' because sales alone can tie. The first record in store order that meets both
                     ' wins, and Exit Do stops the scan. If no record matches, every control in
                     ' this row except the sales figure stays blank.
-                    If RecordStore.Chart3Figure(i) = _fifthValues(0) And (RecordStore.adg(i) & RecordStore.adl(i)) = _fifthKeys(0) Then
+                    If RecordStore.Chart3Figure(i) = _fifthValues(0) And (RecordStore.EventTitles(i) & RecordStore.EventArtists(i)) = _fifthKeys(0) Then
                         ' The title cell's tooltip holds the full joined key without truncation,
                         ' so a title cut at 42 characters below can still be read in full.
                         Me.GetStatusLabel33.ToolTip = _fifthKeys(0)
@@ -102,15 +102,15 @@ Partial Public NotInheritable Class User_Charts
                         ' Title and artist are each cut to their first 42 characters. A
                         ' 50-character title shows characters 0 to 41, and one of exactly 42 is
                         ' shown whole.
-                        If (RecordStore.adg(i)).Length > 42 Then
-                            Me.GetStatusLabel33.Content = (RecordStore.adg(i)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i)).Length > 42 Then
+                            Me.GetStatusLabel33.Content = (RecordStore.EventTitles(i)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel33.Content = RecordStore.adg(i)
+                            Me.GetStatusLabel33.Content = RecordStore.EventTitles(i)
                         End If
-                        If (RecordStore.adl(i)).Length > 42 Then
-                            Me.GetStatusLabel43.Content = (RecordStore.adl(i)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i)).Length > 42 Then
+                            Me.GetStatusLabel43.Content = (RecordStore.EventArtists(i)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel43.Content = RecordStore.adl(i)
+                            Me.GetStatusLabel43.Content = RecordStore.EventArtists(i)
                         End If
                         Me.Labels1Label.Content = RecordStore.adh(i)
                         Me.Genre1Label.Content = RecordStore.EventGenres(i)
@@ -136,10 +136,10 @@ Partial Public NotInheritable Class User_Charts
             Dim i2 As Integer = 0
 
             ' 2
-            Do : If RecordStore.adg(i2) <> String.Empty Then
+            Do : If RecordStore.EventTitles(i2) <> String.Empty Then
                     ' Same match as row 1, against rank index 1, and the same rules apply to rows
                     ' 3 to 10 below.
-                    If RecordStore.Chart3Figure(i2) = _fifthValues(1) And (RecordStore.adg(i2) & RecordStore.adl(i2)) = _fifthKeys(1) Then
+                    If RecordStore.Chart3Figure(i2) = _fifthValues(1) And (RecordStore.EventTitles(i2) & RecordStore.EventArtists(i2)) = _fifthKeys(1) Then
                         ' Row 2 uses GetStatusLabel14, 24, 34 and 44, following the 12+n, 22+n,
                         ' 32+n and 42+n pattern.
                         Me.GetStatusLabel34.ToolTip = _fifthKeys(1)
@@ -152,15 +152,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel24.Content = RecordStore.Chart3PreviousPlacing(i2)
                         End If
-                        If (RecordStore.adg(i2)).Length > 42 Then
-                            Me.GetStatusLabel34.Content = (RecordStore.adg(i2)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i2)).Length > 42 Then
+                            Me.GetStatusLabel34.Content = (RecordStore.EventTitles(i2)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel34.Content = RecordStore.adg(i2)
+                            Me.GetStatusLabel34.Content = RecordStore.EventTitles(i2)
                         End If
-                        If (RecordStore.adl(i2)).Length > 42 Then
-                            Me.GetStatusLabel44.Content = (RecordStore.adl(i2)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i2)).Length > 42 Then
+                            Me.GetStatusLabel44.Content = (RecordStore.EventArtists(i2)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel44.Content = RecordStore.adl(i2)
+                            Me.GetStatusLabel44.Content = RecordStore.EventArtists(i2)
                         End If
                         Me.Labels2Label.Content = RecordStore.adh(i2)
                         Me.Genre2Label.Content = RecordStore.EventGenres(i2)
@@ -179,8 +179,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i3 As Integer = 0
 
             ' 3
-            Do : If RecordStore.adg(i3) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i3) = _fifthValues(2) And (RecordStore.adg(i3) & RecordStore.adl(i3)) = _fifthKeys(2) Then
+            Do : If RecordStore.EventTitles(i3) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i3) = _fifthValues(2) And (RecordStore.EventTitles(i3) & RecordStore.EventArtists(i3)) = _fifthKeys(2) Then
                         Me.GetStatusLabel35.ToolTip = _fifthKeys(2)
                         Me.GetStatusLabel45.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i3)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i3))
                         Me.Sales3Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i3)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i3))
@@ -191,15 +191,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel25.Content = RecordStore.Chart3PreviousPlacing(i3)
                         End If
-                        If (RecordStore.adg(i3)).Length > 42 Then
-                            Me.GetStatusLabel35.Content = (RecordStore.adg(i3)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i3)).Length > 42 Then
+                            Me.GetStatusLabel35.Content = (RecordStore.EventTitles(i3)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel35.Content = RecordStore.adg(i3)
+                            Me.GetStatusLabel35.Content = RecordStore.EventTitles(i3)
                         End If
-                        If (RecordStore.adl(i3)).Length > 42 Then
-                            Me.GetStatusLabel45.Content = (RecordStore.adl(i3)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i3)).Length > 42 Then
+                            Me.GetStatusLabel45.Content = (RecordStore.EventArtists(i3)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel45.Content = RecordStore.adl(i3)
+                            Me.GetStatusLabel45.Content = RecordStore.EventArtists(i3)
                         End If
                         Me.Labels3Label.Content = RecordStore.adh(i3)
                         Me.Genre3Label.Content = RecordStore.EventGenres(i3)
@@ -218,8 +218,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i4 As Integer = 0
 
             ' 4
-            Do : If RecordStore.adg(i4) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i4) = _fifthValues(3) And (RecordStore.adg(i4) & RecordStore.adl(i4)) = _fifthKeys(3) Then
+            Do : If RecordStore.EventTitles(i4) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i4) = _fifthValues(3) And (RecordStore.EventTitles(i4) & RecordStore.EventArtists(i4)) = _fifthKeys(3) Then
                         Me.GetStatusLabel36.ToolTip = _fifthKeys(3)
                         Me.GetStatusLabel46.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i4)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i4))
                         Me.Sales4Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i4)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i4))
@@ -230,15 +230,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel26.Content = RecordStore.Chart3PreviousPlacing(i4)
                         End If
-                        If (RecordStore.adg(i4)).Length > 42 Then
-                            Me.GetStatusLabel36.Content = (RecordStore.adg(i4)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i4)).Length > 42 Then
+                            Me.GetStatusLabel36.Content = (RecordStore.EventTitles(i4)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel36.Content = RecordStore.adg(i4)
+                            Me.GetStatusLabel36.Content = RecordStore.EventTitles(i4)
                         End If
-                        If (RecordStore.adl(i4)).Length > 42 Then
-                            Me.GetStatusLabel46.Content = (RecordStore.adl(i4)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i4)).Length > 42 Then
+                            Me.GetStatusLabel46.Content = (RecordStore.EventArtists(i4)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel46.Content = RecordStore.adl(i4)
+                            Me.GetStatusLabel46.Content = RecordStore.EventArtists(i4)
                         End If
                         Me.Labels4Label.Content = RecordStore.adh(i4)
                         Me.Genre4Label.Content = RecordStore.EventGenres(i4)
@@ -257,8 +257,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i5 As Integer = 0
 
             ' 5
-            Do : If RecordStore.adg(i5) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i5) = _fifthValues(4) And (RecordStore.adg(i5) & RecordStore.adl(i5)) = _fifthKeys(4) Then
+            Do : If RecordStore.EventTitles(i5) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i5) = _fifthValues(4) And (RecordStore.EventTitles(i5) & RecordStore.EventArtists(i5)) = _fifthKeys(4) Then
                         Me.GetStatusLabel37.ToolTip = _fifthKeys(4)
                         Me.GetStatusLabel47.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i5)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i5))
                         Me.Sales5Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i5)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i5))
@@ -269,15 +269,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel27.Content = RecordStore.Chart3PreviousPlacing(i5)
                         End If
-                        If (RecordStore.adg(i5)).Length > 42 Then
-                            Me.GetStatusLabel37.Content = (RecordStore.adg(i5)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i5)).Length > 42 Then
+                            Me.GetStatusLabel37.Content = (RecordStore.EventTitles(i5)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel37.Content = RecordStore.adg(i5)
+                            Me.GetStatusLabel37.Content = RecordStore.EventTitles(i5)
                         End If
-                        If (RecordStore.adl(i5)).Length > 42 Then
-                            Me.GetStatusLabel47.Content = (RecordStore.adl(i5)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i5)).Length > 42 Then
+                            Me.GetStatusLabel47.Content = (RecordStore.EventArtists(i5)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel47.Content = RecordStore.adl(i5)
+                            Me.GetStatusLabel47.Content = RecordStore.EventArtists(i5)
                         End If
                         Me.Labels5Label.Content = RecordStore.adh(i5)
                         Me.Genre5Label.Content = RecordStore.EventGenres(i5)
@@ -296,8 +296,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i6 As Integer = 0
 
             ' 6
-            Do : If RecordStore.adg(i6) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i6) = _fifthValues(5) And (RecordStore.adg(i6) & RecordStore.adl(i6)) = _fifthKeys(5) Then
+            Do : If RecordStore.EventTitles(i6) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i6) = _fifthValues(5) And (RecordStore.EventTitles(i6) & RecordStore.EventArtists(i6)) = _fifthKeys(5) Then
                         Me.GetStatusLabel38.ToolTip = _fifthKeys(5)
                         Me.GetStatusLabel48.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i6)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i6))
                         Me.Sales6Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i6)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i6))
@@ -308,15 +308,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel28.Content = RecordStore.Chart3PreviousPlacing(i6)
                         End If
-                        If (RecordStore.adg(i6)).Length > 42 Then
-                            Me.GetStatusLabel38.Content = (RecordStore.adg(i6)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i6)).Length > 42 Then
+                            Me.GetStatusLabel38.Content = (RecordStore.EventTitles(i6)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel38.Content = RecordStore.adg(i6)
+                            Me.GetStatusLabel38.Content = RecordStore.EventTitles(i6)
                         End If
-                        If (RecordStore.adl(i6)).Length > 42 Then
-                            Me.GetStatusLabel48.Content = (RecordStore.adl(i6)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i6)).Length > 42 Then
+                            Me.GetStatusLabel48.Content = (RecordStore.EventArtists(i6)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel48.Content = RecordStore.adl(i6)
+                            Me.GetStatusLabel48.Content = RecordStore.EventArtists(i6)
                         End If
                         Me.Labels6Label.Content = RecordStore.adh(i6)
                         Me.Genre6Label.Content = RecordStore.EventGenres(i6)
@@ -335,8 +335,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i7 As Integer = 0
 
             ' 7
-            Do : If RecordStore.adg(i7) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i7) = _fifthValues(6) And (RecordStore.adg(i7) & RecordStore.adl(i7)) = _fifthKeys(6) Then
+            Do : If RecordStore.EventTitles(i7) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i7) = _fifthValues(6) And (RecordStore.EventTitles(i7) & RecordStore.EventArtists(i7)) = _fifthKeys(6) Then
                         Me.GetStatusLabel39.ToolTip = _fifthKeys(6)
                         Me.GetStatusLabel49.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i7)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i7))
                         Me.Sales7Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i7)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i7))
@@ -347,15 +347,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel29.Content = RecordStore.Chart3PreviousPlacing(i7)
                         End If
-                        If (RecordStore.adg(i7)).Length > 42 Then
-                            Me.GetStatusLabel39.Content = (RecordStore.adg(i7)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i7)).Length > 42 Then
+                            Me.GetStatusLabel39.Content = (RecordStore.EventTitles(i7)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel39.Content = RecordStore.adg(i7)
+                            Me.GetStatusLabel39.Content = RecordStore.EventTitles(i7)
                         End If
-                        If (RecordStore.adl(i7)).Length > 42 Then
-                            Me.GetStatusLabel49.Content = (RecordStore.adl(i7)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i7)).Length > 42 Then
+                            Me.GetStatusLabel49.Content = (RecordStore.EventArtists(i7)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel49.Content = RecordStore.adl(i7)
+                            Me.GetStatusLabel49.Content = RecordStore.EventArtists(i7)
                         End If
                         Me.Labels7Label.Content = RecordStore.adh(i7)
                         Me.Genre7Label.Content = RecordStore.EventGenres(i7)
@@ -374,8 +374,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i8 As Integer = 0
 
             ' 8
-            Do : If RecordStore.adg(i8) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i8) = _fifthValues(7) And (RecordStore.adg(i8) & RecordStore.adl(i8)) = _fifthKeys(7) Then
+            Do : If RecordStore.EventTitles(i8) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i8) = _fifthValues(7) And (RecordStore.EventTitles(i8) & RecordStore.EventArtists(i8)) = _fifthKeys(7) Then
                         Me.GetStatusLabel40.ToolTip = _fifthKeys(7)
                         Me.GetStatusLabel50.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i8)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i8))
                         Me.Sales8Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i8)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i8))
@@ -386,15 +386,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel30.Content = RecordStore.Chart3PreviousPlacing(i8)
                         End If
-                        If (RecordStore.adg(i8)).Length > 42 Then
-                            Me.GetStatusLabel40.Content = (RecordStore.adg(i8)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i8)).Length > 42 Then
+                            Me.GetStatusLabel40.Content = (RecordStore.EventTitles(i8)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel40.Content = RecordStore.adg(i8)
+                            Me.GetStatusLabel40.Content = RecordStore.EventTitles(i8)
                         End If
-                        If (RecordStore.adl(i8)).Length > 42 Then
-                            Me.GetStatusLabel50.Content = (RecordStore.adl(i8)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i8)).Length > 42 Then
+                            Me.GetStatusLabel50.Content = (RecordStore.EventArtists(i8)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel50.Content = RecordStore.adl(i8)
+                            Me.GetStatusLabel50.Content = RecordStore.EventArtists(i8)
                         End If
                         Me.Labels8Label.Content = RecordStore.adh(i8)
                         Me.Genre8Label.Content = RecordStore.EventGenres(i8)
@@ -413,8 +413,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i9 As Integer = 0
 
             ' 9
-            Do : If RecordStore.adg(i9) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i9) = _fifthValues(8) And (RecordStore.adg(i9) & RecordStore.adl(i9)) = _fifthKeys(8) Then
+            Do : If RecordStore.EventTitles(i9) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i9) = _fifthValues(8) And (RecordStore.EventTitles(i9) & RecordStore.EventArtists(i9)) = _fifthKeys(8) Then
                         Me.GetStatusLabel41.ToolTip = _fifthKeys(8)
                         Me.GetStatusLabel51.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i9)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i9))
                         Me.Sales9Label.ToolTip = StringDecoder.GetString(1203243988) & ScoreHelpers.FormatPlainNumber(RecordStore.afr(i9)) & StringDecoder.GetString(1203244012) & ScoreHelpers.FormatPlainNumber(RecordStore.afv(i9))
@@ -425,15 +425,15 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel31.Content = RecordStore.Chart3PreviousPlacing(i9)
                         End If
-                        If (RecordStore.adg(i9)).Length > 42 Then
-                            Me.GetStatusLabel41.Content = (RecordStore.adg(i9)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i9)).Length > 42 Then
+                            Me.GetStatusLabel41.Content = (RecordStore.EventTitles(i9)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel41.Content = RecordStore.adg(i9)
+                            Me.GetStatusLabel41.Content = RecordStore.EventTitles(i9)
                         End If
-                        If (RecordStore.adl(i9)).Length > 42 Then
-                            Me.GetStatusLabel51.Content = (RecordStore.adl(i9)).Substring(0, 42)
+                        If (RecordStore.EventArtists(i9)).Length > 42 Then
+                            Me.GetStatusLabel51.Content = (RecordStore.EventArtists(i9)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel51.Content = RecordStore.adl(i9)
+                            Me.GetStatusLabel51.Content = RecordStore.EventArtists(i9)
                         End If
                         Me.Labels9Label.Content = RecordStore.adh(i9)
                         Me.Genre9Label.Content = RecordStore.EventGenres(i9)
@@ -453,8 +453,8 @@ Partial Public NotInheritable Class User_Charts
             Dim i10 As Integer = 0
 
             ' 10
-            Do : If RecordStore.adg(i10) <> String.Empty Then
-                    If RecordStore.Chart3Figure(i10) = _fifthValues(9) And (RecordStore.adg(i10) & RecordStore.adl(i10)) = _fifthKeys(9) Then
+            Do : If RecordStore.EventTitles(i10) <> String.Empty Then
+                    If RecordStore.Chart3Figure(i10) = _fifthValues(9) And (RecordStore.EventTitles(i10) & RecordStore.EventArtists(i10)) = _fifthKeys(9) Then
                         ' Row 10 follows the pattern for its first three cells (22, 32, 42), but
                         ' its artist goes to Artist10Label.
                         Me.GetStatusLabel42.ToolTip = _fifthKeys(9)
@@ -469,17 +469,17 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel32.Content = RecordStore.Chart3PreviousPlacing(i10)
                         End If
-                        If (RecordStore.adg(i10)).Length > 42 Then
-                            Me.GetStatusLabel42.Content = (RecordStore.adg(i10)).Substring(0, 42)
+                        If (RecordStore.EventTitles(i10)).Length > 42 Then
+                            Me.GetStatusLabel42.Content = (RecordStore.EventTitles(i10)).Substring(0, 42)
                         Else
-                            Me.GetStatusLabel42.Content = RecordStore.adg(i10)
+                            Me.GetStatusLabel42.Content = RecordStore.EventTitles(i10)
                         End If
-                        If (RecordStore.adl(i10)).Length > 42 Then
+                        If (RecordStore.EventArtists(i10)).Length > 42 Then
                             ' The artist for row 10 is truncated to 42 characters like every other
                             ' row, only into Artist10Label.
-                            Me.Artist10Label.Content = (RecordStore.adl(i10)).Substring(0, 42)
+                            Me.Artist10Label.Content = (RecordStore.EventArtists(i10)).Substring(0, 42)
                         Else
-                            Me.Artist10Label.Content = RecordStore.adl(i10)
+                            Me.Artist10Label.Content = RecordStore.EventArtists(i10)
                         End If
                         Me.Labels10Label.Content = RecordStore.adh(i10)
                         Me.Genre10Label.Content = RecordStore.EventGenres(i10)
