@@ -148,7 +148,7 @@ Public Class BelriZoModulesTests
         RecordStore.Now2 = #8/1/2011#
         BatchProcessor.AccountCodes(0) = "P0"
         Const r As Integer = 1990
-        RecordStore.EventTitles(r) = "Rain Song" : RecordStore.EventArtists(r) = "The Testers" : RecordStore.adh(r) = "P0"
+        RecordStore.EventTitles(r) = "Rain Song" : RecordStore.EventArtists(r) = "The Testers" : RecordStore.EventOwners(r) = "P0"
         RecordStore.Chart2Figure(r) = 5000 : RecordStore.Chart2BestPlacing(r) = 1
         RecordStore.afp(r) = 1350000 : RecordStore.aft(r) = 0
         RecordStore.Chart2MajorMilestone(r) = 2 : RecordStore.Chart2MinorMilestone(r) = 3

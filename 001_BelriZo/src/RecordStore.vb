@@ -134,16 +134,16 @@ Module RecordStore
     Public ade(500) As Boolean
     Public adf(2000) As Integer
     Public EventTitles(2000) As String
-    Public adh(2000) As String
+    Public EventOwners(2000) As String
     Public adi(2000) As String
     Public EventGenres(2000) As String
     Public adk(2000) As Date
     Public EventArtists(2000) As String
-    Public adm(2000) As Integer
+    Public EventPerformerIndexes(2000) As Integer
     Public AdminFirstName As String
     Public AdminLastName As String
     Public adminpricetaked(500) As Long
-    Public adn(2000) As Integer
+    Public EventPerformerKinds(2000) As Integer
     Public ado(2000, 5) As String
     Public adp(2000, 5) As Boolean
     Public adq(2000, 5) As Integer

@@ -1435,13 +1435,13 @@ Partial Module ScoreHelpers
             For c = 0 To 2000
                 RecordStore.adf(c) = 0
                 RecordStore.EventTitles(c) = Nothing
-                RecordStore.adh(c) = Nothing
+                RecordStore.EventOwners(c) = Nothing
                 RecordStore.adi(c) = Nothing
                 RecordStore.EventGenres(c) = Nothing
                 RecordStore.adk(c) = Nothing
                 RecordStore.EventArtists(c) = Nothing
-                RecordStore.adm(c) = 0
-                RecordStore.adn(c) = 0
+                RecordStore.EventPerformerIndexes(c) = 0
+                RecordStore.EventPerformerKinds(c) = 0
                 For b = 0 To 5
                     RecordStore.ado(c, b) = Nothing
                     RecordStore.adp(c, b) = False

@@ -790,13 +790,13 @@ Partial Module TurnProcessor
 
                             RecordStore.ace(e) += 1
                             RecordStore.EventTitles(i) = entryName
-                            RecordStore.adh(i) = RecordStore.zj(e)
+                            RecordStore.EventOwners(i) = RecordStore.zj(e)
                             RecordStore.adi(i) = String.Empty
                             ' acf now holds the event day, which the more-than-70-days test
                             ' compares against on later turns.
                             RecordStore.acf(e) = eventDate
-                            RecordStore.adm(i) = e
-                            RecordStore.adn(i) = 2
+                            RecordStore.EventPerformerIndexes(i) = e
+                            RecordStore.EventPerformerKinds(i) = 2
                             RecordStore.adk(i) = eventDate
                             RecordStore.EventArtists(i) = RecordStore.zf(e)
                             RecordStore.afb(i, 0) = CInt(RecordStore.aaq(e))

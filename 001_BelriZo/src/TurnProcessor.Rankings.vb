@@ -184,17 +184,17 @@ Partial Module TurnProcessor
                                 ' The AddStat below runs on every first place, for any owner found
                                 ' in AccountCodes.
                                 If rankIndex = 0 Then
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart2BestPlacing(recordIndex) <> 1 Then
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart2BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203274645), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203274594) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart2Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203274788), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203274793) & RecordStore.EventTitles(recordIndex))
-                                        EventLogger.az(StringDecoder.GetString(1203341001), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332133), RecordStore.adh(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203274788), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203274793) & RecordStore.EventTitles(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203341001), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332133), RecordStore.EventOwners(recordIndex))
                                     End If
                                     ' The owner is looked up in AccountCodes 0 To MaxIndex; an
                                     ' owner not in the list gets no stat. CInt rounds half to even
                                     ' if RandomBetween returns a fractional value.
                                     For slotIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340676))
                                             Exit For
                                         End If
@@ -224,8 +224,8 @@ Partial Module TurnProcessor
                                 ' run raises it to 3 and sends the level notice.
                                 If level > 0 And RecordStore.Chart2MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart2MajorMilestone(recordIndex) = 1
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.EventOwners(recordIndex))
                                     End If
                                     ' amo is scanned 0 To 500 for the record's adr. Only the first
                                     ' match has its amx count raised, and no match changes
@@ -254,12 +254,12 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275240))
+                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275240))
                                             ' The four figures are averaged with floating-point
                                             ' division. Example: 96, 95, 95, 95 averages 95.25 and
                                             ' passes, while four at 95 give exactly 95 and do not.
                                             ' A record owned by AccountCodes(0) passes regardless.
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275165), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275192) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203275734), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -288,10 +288,10 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275240))
+                                            EventLogger.az(StringDecoder.GetString(1203275216), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275240))
                                             ' Same average-above-95 rule as for ta slots, applied
                                             ' to aag, aah, aaj and aai.
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275165), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275763) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -314,7 +314,7 @@ Partial Module TurnProcessor
                                     ' first-placed record crossing its first step gets both in one
                                     ' run.
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340676))
                                             Exit For
                                         End If
@@ -322,8 +322,8 @@ Partial Module TurnProcessor
                                 ElseIf level > 0 And RecordStore.Chart2MajorMilestone(recordIndex) > 0 Then
                                     If level > RecordStore.Chart2MajorMilestone(recordIndex) Then
                                         RecordStore.Chart2MajorMilestone(recordIndex) = level
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203275820), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MajorMilestone(recordIndex) & StringDecoder.GetString(1203276272), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -333,8 +333,8 @@ Partial Module TurnProcessor
                                 level = CInt(Math.Floor((RecordStore.afp(recordIndex) + RecordStore.aft(recordIndex)) / 400000))
                                 If level > 0 And RecordStore.Chart2MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart2MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To 500
                                         If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
@@ -355,8 +355,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276125))
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276125))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203276038), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203276069) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -378,8 +378,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276125))
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203276097), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276125))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203276038), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203276069) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -399,7 +399,7 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             ' A fixed stat of 2 here, against the random amount
                                             ' given at the 600000 step.
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203340676))
@@ -408,8 +408,8 @@ Partial Module TurnProcessor
                                     Next
                                 ElseIf level > 0 And RecordStore.Chart2MinorMilestone(recordIndex) > 0 And level > RecordStore.Chart2MinorMilestone(recordIndex) Then
                                     RecordStore.Chart2MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276432), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart2MinorMilestone(recordIndex) & StringDecoder.GetString(1203276451), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 ' Ends the record scan at the first match, so one ranked entry is
@@ -641,16 +641,16 @@ Partial Module TurnProcessor
                                 ' First-place notices are guarded by Chart1BestPlacing <> 1 so they are not
                                 ' repeated.
                                 If rankIndex = 0 Then
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart1BestPlacing(recordIndex) <> 1 Then
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart1BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203276647), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203276555) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart1Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203276844), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203276849) & RecordStore.EventTitles(recordIndex))
-                                        EventLogger.az(StringDecoder.GetString(1203340545), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332187), RecordStore.adh(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203276844), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203276849) & RecordStore.EventTitles(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203340545), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332187), RecordStore.EventOwners(recordIndex))
                                     End If
                                     ' Random stat between 1 and 2 for any owner found in
                                     ' AccountCodes.
                                     For slotIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203341748))
                                             Exit For
                                         End If
@@ -669,8 +669,8 @@ Partial Module TurnProcessor
                                 level = CInt(Math.Floor((RecordStore.afq(recordIndex) + RecordStore.afu(recordIndex)) / 1000000))
                                 If level > 0 And RecordStore.Chart1MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart1MajorMilestone(recordIndex) = 1
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To 500
                                         If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
@@ -691,10 +691,10 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277307))
+                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277307))
                                             ' Same average-above-95 rule on vi, vj, vl and vk, or
                                             ' ownership by AccountCodes(0).
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277235), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277150) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -716,9 +716,9 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277307))
+                                            EventLogger.az(StringDecoder.GetString(1203277283), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277307))
                                             ' Same rule for tb slots on aag, aah, aaj and aai.
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277235), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277150) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -740,7 +740,7 @@ Partial Module TurnProcessor
                                     ' A second stat for the first 1000000 crossing, separate from
                                     ' any first-place stat.
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203341748))
                                             Exit For
                                         End If
@@ -750,8 +750,8 @@ Partial Module TurnProcessor
                                     ' AccountCodes(0).
                                     If level > RecordStore.Chart1MajorMilestone(recordIndex) Then
                                         RecordStore.Chart1MajorMilestone(recordIndex) = level
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277452), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277452), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MajorMilestone(recordIndex) & StringDecoder.GetString(1203277486), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -760,8 +760,8 @@ Partial Module TurnProcessor
                                 level = CInt(Math.Floor((RecordStore.afq(recordIndex) + RecordStore.afu(recordIndex)) / 500000))
                                 If level > 0 And RecordStore.Chart1MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart1MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To 500
                                         If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
@@ -782,8 +782,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277323))
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277323))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277767), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203277798) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -805,8 +805,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277323))
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203277439), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203277323))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277767), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203277798) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -826,7 +826,7 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             ' Fixed stat of 2 for the 500000 step.
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203341748))
                                             Exit For
@@ -834,8 +834,8 @@ Partial Module TurnProcessor
                                     Next
                                 ElseIf level > 0 And RecordStore.Chart1MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart1MinorMilestone(recordIndex) Then
                                     RecordStore.Chart1MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277656), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart1MinorMilestone(recordIndex) & StringDecoder.GetString(1203277675), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For
@@ -853,14 +853,14 @@ Partial Module TurnProcessor
                                 If rankIndex = 0 Then
                                     ' Guarded by Chart3BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart3BestPlacing(recordIndex) <> 1 Then
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart3BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203277624), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203278056) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart3Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203278330), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203278219) & RecordStore.EventTitles(recordIndex))
-                                        EventLogger.az(StringDecoder.GetString(1203340575), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332572), RecordStore.adh(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203278330), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203278219) & RecordStore.EventTitles(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203340575), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332572), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340685))
                                             Exit For
                                         End If
@@ -879,8 +879,8 @@ Partial Module TurnProcessor
                                 level = CInt(Math.Floor((RecordStore.afr(recordIndex) + RecordStore.afv(recordIndex)) / 500000))
                                 If level > 0 And RecordStore.Chart3MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart3MajorMilestone(recordIndex) = 1
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To 500
                                         If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
@@ -901,8 +901,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278162))
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278162))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278083), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278122) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -924,8 +924,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278162))
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203278270), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278162))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278083), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278122) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -945,7 +945,7 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340685))
                                             Exit For
                                         End If
@@ -955,8 +955,8 @@ Partial Module TurnProcessor
                                     ' AccountCodes(0).
                                     If level > RecordStore.Chart3MajorMilestone(recordIndex) Then
                                         RecordStore.Chart3MajorMilestone(recordIndex) = level
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278423), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MajorMilestone(recordIndex) & StringDecoder.GetString(1203278442), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -965,8 +965,8 @@ Partial Module TurnProcessor
                                 level = CInt(Math.Floor((RecordStore.afr(recordIndex) + RecordStore.afv(recordIndex)) / 100000))
                                 If level > 0 And RecordStore.Chart3MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart3MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To 500
                                         If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
@@ -987,8 +987,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278805))
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278805))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278842), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203278757) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -1010,8 +1010,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278805))
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203278397), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203278805))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278842), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203278757) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -1031,7 +1031,7 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             ' Fixed stat of 2 for the 100000 step.
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203340685))
                                             Exit For
@@ -1039,8 +1039,8 @@ Partial Module TurnProcessor
                                     Next
                                 ElseIf level > 0 And RecordStore.Chart3MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart3MinorMilestone(recordIndex) Then
                                     RecordStore.Chart3MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278608), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart3MinorMilestone(recordIndex) & StringDecoder.GetString(1203278639), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For
@@ -1058,14 +1058,14 @@ Partial Module TurnProcessor
                                 If rankIndex = 0 Then
                                     ' Guarded by Chart4BestPlacing <> 1 so a repeated first place is not
                                     ' announced again.
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart4BestPlacing(recordIndex) <> 1 Then
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) And RecordStore.Chart4BestPlacing(recordIndex) <> 1 Then
                                         SessionTables.fe(1, 1, RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203279094), StringDecoder.GetString(1203274681) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203279013) & ScoreHelpers.FormatPlainNumber(RecordStore.Chart4Figure(recordIndex)) & StringDecoder.GetString(1203274876), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
-                                        EventLogger.az(StringDecoder.GetString(1203279285), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203279172) & RecordStore.EventTitles(recordIndex))
-                                        EventLogger.az(StringDecoder.GetString(1203340593), RecordStore.adn(recordIndex), RecordStore.adm(recordIndex))
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332499), RecordStore.adh(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203279285), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), StringDecoder.GetString(1203279172) & RecordStore.EventTitles(recordIndex))
+                                        EventLogger.az(StringDecoder.GetString(1203340593), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex))
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332499), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(slotIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(slotIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340690))
                                             Exit For
                                         End If
@@ -1084,8 +1084,8 @@ Partial Module TurnProcessor
                                 level = CInt(Math.Floor((RecordStore.afs(recordIndex) + RecordStore.afw(recordIndex)) / 250000))
                                 If level > 0 And RecordStore.Chart4MajorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart4MajorMilestone(recordIndex) = 1
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332793), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To 500
                                         If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
@@ -1106,8 +1106,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wp(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279111))
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279111))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279158), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279571) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -1129,8 +1129,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abw(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279111))
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203279213), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279111))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279158), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279571) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275544), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -1150,7 +1150,7 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), CInt(ScoreHelpers.RandomBetween(1, 2)), StringDecoder.GetString(1203340690))
                                             Exit For
                                         End If
@@ -1160,8 +1160,8 @@ Partial Module TurnProcessor
                                     ' AccountCodes(0).
                                     If level > RecordStore.Chart4MajorMilestone(recordIndex) Then
                                         RecordStore.Chart4MajorMilestone(recordIndex) = level
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                            SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279486), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MajorMilestone(recordIndex) & StringDecoder.GetString(1203279383), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                         End If
                                     End If
                                 End If
@@ -1170,8 +1170,8 @@ Partial Module TurnProcessor
                                 level = CInt(Math.Floor((RecordStore.afs(recordIndex) + RecordStore.afw(recordIndex)) / 100000))
                                 If level > 0 And RecordStore.Chart4MinorMilestone(recordIndex) = 0 Then
                                     RecordStore.Chart4MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.adh(recordIndex))
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        ItemCatalog2.ShowItemNotice(StringDecoder.GetString(1203332655), RecordStore.EventOwners(recordIndex))
                                     End If
                                     For slotIndex = 0 To 500
                                         If RecordStore.adr(recordIndex) = RecordStore.amo(slotIndex) Then
@@ -1192,8 +1192,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.ta
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) Then
                                             RecordStore.wq(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279861))
-                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279861))
+                                            If (RecordStore.vi(slotIndex) + RecordStore.vj(slotIndex) + RecordStore.vl(slotIndex) + RecordStore.vk(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(1, slotIndex, RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279768), RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203279801) & RecordStore.ud(slotIndex) & StringDecoder.GetString(1203339491) & RecordStore.ue(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.up(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                                 Exit For
                                             End If
@@ -1215,8 +1215,8 @@ Partial Module TurnProcessor
                                     For slotIndex = 0 To RecordStore.tb
                                         If RecordStore.EventArtists(recordIndex) = RecordStore.zf(slotIndex) Then
                                             RecordStore.abx(slotIndex) += 1
-                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.adn(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279861))
-                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                            EventLogger.az(StringDecoder.GetString(1203279839), RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventArtists(recordIndex), RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203279861))
+                                            If (RecordStore.aag(slotIndex) + RecordStore.aah(slotIndex) + RecordStore.aaj(slotIndex) + RecordStore.aai(slotIndex)) / 4 > 95 Or RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
                                                 SessionTables.fe(2, slotIndex, RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279768), RecordStore.zf(slotIndex) & StringDecoder.GetString(1203279801) & RecordStore.zf(slotIndex) & StringDecoder.GetString(1203275492), StringDecoder.GetString(1203274763), RecordStore.zj(slotIndex), StringDecoder.GetString(1203275750), False, String.Empty, String.Empty)
                                             End If
                                             For subIndex = 0 To RecordStore.MaxIndex
@@ -1236,7 +1236,7 @@ Partial Module TurnProcessor
                                         End If
                                     Next
                                     For subIndex = 0 To RecordStore.MaxIndex
-                                        If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
+                                        If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(subIndex) Then
                                             ' Fixed stat of 2 for the 100000 step.
                                             BatchProcessor.AddStat(BatchProcessor.AccountCodes(subIndex), 2, StringDecoder.GetString(1203340690))
                                             Exit For
@@ -1244,8 +1244,8 @@ Partial Module TurnProcessor
                                     Next
                                 ElseIf level > 0 And RecordStore.Chart4MajorMilestone(recordIndex) > 0 And level > RecordStore.Chart4MinorMilestone(recordIndex) Then
                                     RecordStore.Chart4MinorMilestone(recordIndex) = level
-                                    If RecordStore.adh(recordIndex) = BatchProcessor.AccountCodes(0) Then
-                                        SessionTables.fe(RecordStore.adn(recordIndex), RecordStore.adm(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
+                                    If RecordStore.EventOwners(recordIndex) = BatchProcessor.AccountCodes(0) Then
+                                        SessionTables.fe(RecordStore.EventPerformerKinds(recordIndex), RecordStore.EventPerformerIndexes(recordIndex), RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203275807) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203279658), StringDecoder.GetString(1203275835) & RecordStore.EventArtists(recordIndex) & StringDecoder.GetString(1203275784) & RecordStore.EventTitles(recordIndex) & StringDecoder.GetString(1203276251) & RecordStore.Chart4MinorMilestone(recordIndex) & StringDecoder.GetString(1203280071), StringDecoder.GetString(1203274763), BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203345287), False, String.Empty, String.Empty)
                                     End If
                                 End If
                                 Exit For

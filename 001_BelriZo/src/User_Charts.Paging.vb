@@ -173,7 +173,7 @@ Partial Public Class User_Charts
                             songTitles(slotIndex) = RecordStore.EventArtists(itemIndex)
                             ' SongSalesTotal is copied as the song sales figure of the slot.
                             songSales(slotIndex) = RecordStore.SongSalesTotal(itemIndex)
-                            songLabels(slotIndex) = RecordStore.adh(itemIndex)
+                            songLabels(slotIndex) = RecordStore.EventOwners(itemIndex)
                             songGenres(slotIndex) = RecordStore.EventGenres(itemIndex)
                             songStat1(slotIndex) = RecordStore.Chart1Weeks(itemIndex)
                             songStat2(slotIndex) = RecordStore.Chart2Weeks(itemIndex)
@@ -292,15 +292,15 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
-                            ' adh is the label column. It is shown whole, with no length cap.
-                            Labels1Label.Content = RecordStore.adh(row)
+                            ' EventOwners is the label column. It is shown whole, with no length cap.
+                            Labels1Label.Content = RecordStore.EventOwners(row)
                             Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart1Weeks is the same column that is copied into songStat1 above.
                             Weeks1Label.Content = RecordStore.Chart1Weeks(row)
                             ' The marker border shows only when the row's label equals
                             ' AccountCodes(0). The Else branch is needed, because otherwise the
                             ' border would keep the visibility it had on the previous page.
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
                                 Border1.Visibility = Windows.Visibility.Collapsed
@@ -344,10 +344,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels2Label.Content = RecordStore.adh(row)
+                            Labels2Label.Content = RecordStore.EventOwners(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
                                 Border2.Visibility = Windows.Visibility.Collapsed
@@ -382,10 +382,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels3Label.Content = RecordStore.adh(row)
+                            Labels3Label.Content = RecordStore.EventOwners(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
                                 Border3.Visibility = Windows.Visibility.Collapsed
@@ -420,10 +420,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels4Label.Content = RecordStore.adh(row)
+                            Labels4Label.Content = RecordStore.EventOwners(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
                                 Border4.Visibility = Windows.Visibility.Collapsed
@@ -458,10 +458,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels5Label.Content = RecordStore.adh(row)
+                            Labels5Label.Content = RecordStore.EventOwners(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
                                 Border5.Visibility = Windows.Visibility.Collapsed
@@ -496,10 +496,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels6Label.Content = RecordStore.adh(row)
+                            Labels6Label.Content = RecordStore.EventOwners(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
                                 Border6.Visibility = Windows.Visibility.Collapsed
@@ -534,10 +534,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels7Label.Content = RecordStore.adh(row)
+                            Labels7Label.Content = RecordStore.EventOwners(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
                                 Border7.Visibility = Windows.Visibility.Collapsed
@@ -572,10 +572,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels8Label.Content = RecordStore.adh(row)
+                            Labels8Label.Content = RecordStore.EventOwners(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
                                 Border8.Visibility = Windows.Visibility.Collapsed
@@ -610,10 +610,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels9Label.Content = RecordStore.adh(row)
+                            Labels9Label.Content = RecordStore.EventOwners(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
                                 Border9.Visibility = Windows.Visibility.Collapsed
@@ -654,10 +654,10 @@ Partial Public Class User_Charts
                             Else
                                 Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels10Label.Content = RecordStore.adh(row)
+                            Labels10Label.Content = RecordStore.EventOwners(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart1Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
                                 Border10.Visibility = Windows.Visibility.Collapsed
@@ -749,13 +749,13 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels1Label.Content = RecordStore.adh(row)
+                            Labels1Label.Content = RecordStore.EventOwners(row)
                             Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart2Weeks is the column copied into songStat2 above.
                             Weeks1Label.Content = RecordStore.Chart2Weeks(row)
                             ' The marker test and its Else branch work as for chart 1, so a
                             ' previous page's marker does not linger.
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
                                 Border1.Visibility = Windows.Visibility.Collapsed
@@ -790,10 +790,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels2Label.Content = RecordStore.adh(row)
+                            Labels2Label.Content = RecordStore.EventOwners(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
                                 Border2.Visibility = Windows.Visibility.Collapsed
@@ -828,10 +828,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels3Label.Content = RecordStore.adh(row)
+                            Labels3Label.Content = RecordStore.EventOwners(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
                                 Border3.Visibility = Windows.Visibility.Collapsed
@@ -866,10 +866,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels4Label.Content = RecordStore.adh(row)
+                            Labels4Label.Content = RecordStore.EventOwners(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
                                 Border4.Visibility = Windows.Visibility.Collapsed
@@ -904,10 +904,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels5Label.Content = RecordStore.adh(row)
+                            Labels5Label.Content = RecordStore.EventOwners(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
                                 Border5.Visibility = Windows.Visibility.Collapsed
@@ -942,10 +942,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels6Label.Content = RecordStore.adh(row)
+                            Labels6Label.Content = RecordStore.EventOwners(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
                                 Border6.Visibility = Windows.Visibility.Collapsed
@@ -980,10 +980,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels7Label.Content = RecordStore.adh(row)
+                            Labels7Label.Content = RecordStore.EventOwners(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
                                 Border7.Visibility = Windows.Visibility.Collapsed
@@ -1018,10 +1018,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels8Label.Content = RecordStore.adh(row)
+                            Labels8Label.Content = RecordStore.EventOwners(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
                                 Border8.Visibility = Windows.Visibility.Collapsed
@@ -1056,10 +1056,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels9Label.Content = RecordStore.adh(row)
+                            Labels9Label.Content = RecordStore.EventOwners(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
                                 Border9.Visibility = Windows.Visibility.Collapsed
@@ -1096,10 +1096,10 @@ Partial Public Class User_Charts
                             Else
                                 Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels10Label.Content = RecordStore.adh(row)
+                            Labels10Label.Content = RecordStore.EventOwners(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart2Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
                                 Border10.Visibility = Windows.Visibility.Collapsed
@@ -1190,11 +1190,11 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels1Label.Content = RecordStore.adh(row)
+                            Labels1Label.Content = RecordStore.EventOwners(row)
                             Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart3Weeks is the column copied into songStat3 above.
                             Weeks1Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
                                 Border1.Visibility = Windows.Visibility.Collapsed
@@ -1229,10 +1229,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels2Label.Content = RecordStore.adh(row)
+                            Labels2Label.Content = RecordStore.EventOwners(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
                                 Border2.Visibility = Windows.Visibility.Collapsed
@@ -1267,10 +1267,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels3Label.Content = RecordStore.adh(row)
+                            Labels3Label.Content = RecordStore.EventOwners(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
                                 Border3.Visibility = Windows.Visibility.Collapsed
@@ -1305,10 +1305,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels4Label.Content = RecordStore.adh(row)
+                            Labels4Label.Content = RecordStore.EventOwners(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
                                 Border4.Visibility = Windows.Visibility.Collapsed
@@ -1343,10 +1343,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels5Label.Content = RecordStore.adh(row)
+                            Labels5Label.Content = RecordStore.EventOwners(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
                                 Border5.Visibility = Windows.Visibility.Collapsed
@@ -1381,10 +1381,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels6Label.Content = RecordStore.adh(row)
+                            Labels6Label.Content = RecordStore.EventOwners(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
                                 Border6.Visibility = Windows.Visibility.Collapsed
@@ -1419,10 +1419,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels7Label.Content = RecordStore.adh(row)
+                            Labels7Label.Content = RecordStore.EventOwners(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
                                 Border7.Visibility = Windows.Visibility.Collapsed
@@ -1457,10 +1457,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels8Label.Content = RecordStore.adh(row)
+                            Labels8Label.Content = RecordStore.EventOwners(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
                                 Border8.Visibility = Windows.Visibility.Collapsed
@@ -1495,10 +1495,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels9Label.Content = RecordStore.adh(row)
+                            Labels9Label.Content = RecordStore.EventOwners(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
                                 Border9.Visibility = Windows.Visibility.Collapsed
@@ -1535,10 +1535,10 @@ Partial Public Class User_Charts
                             Else
                                 Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels10Label.Content = RecordStore.adh(row)
+                            Labels10Label.Content = RecordStore.EventOwners(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart3Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
                                 Border10.Visibility = Windows.Visibility.Collapsed
@@ -1629,11 +1629,11 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel43.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels1Label.Content = RecordStore.adh(row)
+                            Labels1Label.Content = RecordStore.EventOwners(row)
                             Genre1Label.Content = RecordStore.EventGenres(row)
                             ' Chart4Weeks is the column copied into songStat4 above.
                             Weeks1Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border1.Visibility = Windows.Visibility.Visible
                             Else
                                 Border1.Visibility = Windows.Visibility.Collapsed
@@ -1668,10 +1668,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel44.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels2Label.Content = RecordStore.adh(row)
+                            Labels2Label.Content = RecordStore.EventOwners(row)
                             Genre2Label.Content = RecordStore.EventGenres(row)
                             Weeks2Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border2.Visibility = Windows.Visibility.Visible
                             Else
                                 Border2.Visibility = Windows.Visibility.Collapsed
@@ -1706,10 +1706,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel45.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels3Label.Content = RecordStore.adh(row)
+                            Labels3Label.Content = RecordStore.EventOwners(row)
                             Genre3Label.Content = RecordStore.EventGenres(row)
                             Weeks3Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border3.Visibility = Windows.Visibility.Visible
                             Else
                                 Border3.Visibility = Windows.Visibility.Collapsed
@@ -1744,10 +1744,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel46.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels4Label.Content = RecordStore.adh(row)
+                            Labels4Label.Content = RecordStore.EventOwners(row)
                             Genre4Label.Content = RecordStore.EventGenres(row)
                             Weeks4Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border4.Visibility = Windows.Visibility.Visible
                             Else
                                 Border4.Visibility = Windows.Visibility.Collapsed
@@ -1782,10 +1782,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel47.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels5Label.Content = RecordStore.adh(row)
+                            Labels5Label.Content = RecordStore.EventOwners(row)
                             Genre5Label.Content = RecordStore.EventGenres(row)
                             Weeks5Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border5.Visibility = Windows.Visibility.Visible
                             Else
                                 Border5.Visibility = Windows.Visibility.Collapsed
@@ -1820,10 +1820,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel48.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels6Label.Content = RecordStore.adh(row)
+                            Labels6Label.Content = RecordStore.EventOwners(row)
                             Genre6Label.Content = RecordStore.EventGenres(row)
                             Weeks6Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border6.Visibility = Windows.Visibility.Visible
                             Else
                                 Border6.Visibility = Windows.Visibility.Collapsed
@@ -1858,10 +1858,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel49.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels7Label.Content = RecordStore.adh(row)
+                            Labels7Label.Content = RecordStore.EventOwners(row)
                             Genre7Label.Content = RecordStore.EventGenres(row)
                             Weeks7Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border7.Visibility = Windows.Visibility.Visible
                             Else
                                 Border7.Visibility = Windows.Visibility.Collapsed
@@ -1896,10 +1896,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel50.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels8Label.Content = RecordStore.adh(row)
+                            Labels8Label.Content = RecordStore.EventOwners(row)
                             Genre8Label.Content = RecordStore.EventGenres(row)
                             Weeks8Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border8.Visibility = Windows.Visibility.Visible
                             Else
                                 Border8.Visibility = Windows.Visibility.Collapsed
@@ -1934,10 +1934,10 @@ Partial Public Class User_Charts
                             Else
                                 GetStatusLabel51.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels9Label.Content = RecordStore.adh(row)
+                            Labels9Label.Content = RecordStore.EventOwners(row)
                             Genre9Label.Content = RecordStore.EventGenres(row)
                             Weeks9Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border9.Visibility = Windows.Visibility.Visible
                             Else
                                 Border9.Visibility = Windows.Visibility.Collapsed
@@ -1974,10 +1974,10 @@ Partial Public Class User_Charts
                             Else
                                 Artist10Label.Content = RecordStore.EventArtists(row)
                             End If
-                            Labels10Label.Content = RecordStore.adh(row)
+                            Labels10Label.Content = RecordStore.EventOwners(row)
                             Genre10Label.Content = RecordStore.EventGenres(row)
                             Weeks10Label.Content = RecordStore.Chart4Weeks(row)
-                            If RecordStore.adh(row) = BatchProcessor.AccountCodes(0) Then
+                            If RecordStore.EventOwners(row) = BatchProcessor.AccountCodes(0) Then
                                 Border10.Visibility = Windows.Visibility.Visible
                             Else
                                 Border10.Visibility = Windows.Visibility.Collapsed

@@ -112,14 +112,14 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel43.Content = RecordStore.EventArtists(i)
                         End If
-                        Me.Labels1Label.Content = RecordStore.adh(i)
+                        Me.Labels1Label.Content = RecordStore.EventOwners(i)
                         Me.Genre1Label.Content = RecordStore.EventGenres(i)
                         Me.Weeks1Label.Content = RecordStore.Chart3Weeks(i)
                         ' Only an exact equality with the first account code shows the badge. Both
                         ' branches set Visibility, so a row that showed a badge on an earlier call
                         ' loses it when its new record does not qualify. Collapsed, unlike Hidden,
                         ' also gives up the badge's layout space.
-                        If RecordStore.adh(i) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i) = BatchProcessor.AccountCodes(0) Then
                             Me.Border1.Visibility = Visibility.Visible
                         Else
                             Me.Border1.Visibility = Visibility.Collapsed
@@ -162,10 +162,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel44.Content = RecordStore.EventArtists(i2)
                         End If
-                        Me.Labels2Label.Content = RecordStore.adh(i2)
+                        Me.Labels2Label.Content = RecordStore.EventOwners(i2)
                         Me.Genre2Label.Content = RecordStore.EventGenres(i2)
                         Me.Weeks2Label.Content = RecordStore.Chart3Weeks(i2)
-                        If RecordStore.adh(i2) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i2) = BatchProcessor.AccountCodes(0) Then
                             Me.Border2.Visibility = Visibility.Visible
                         Else
                             Me.Border2.Visibility = Visibility.Collapsed
@@ -201,10 +201,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel45.Content = RecordStore.EventArtists(i3)
                         End If
-                        Me.Labels3Label.Content = RecordStore.adh(i3)
+                        Me.Labels3Label.Content = RecordStore.EventOwners(i3)
                         Me.Genre3Label.Content = RecordStore.EventGenres(i3)
                         Me.Weeks3Label.Content = RecordStore.Chart3Weeks(i3)
-                        If RecordStore.adh(i3) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i3) = BatchProcessor.AccountCodes(0) Then
                             Me.Border3.Visibility = Visibility.Visible
                         Else
                             Me.Border3.Visibility = Visibility.Collapsed
@@ -240,10 +240,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel46.Content = RecordStore.EventArtists(i4)
                         End If
-                        Me.Labels4Label.Content = RecordStore.adh(i4)
+                        Me.Labels4Label.Content = RecordStore.EventOwners(i4)
                         Me.Genre4Label.Content = RecordStore.EventGenres(i4)
                         Me.Weeks4Label.Content = RecordStore.Chart3Weeks(i4)
-                        If RecordStore.adh(i4) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i4) = BatchProcessor.AccountCodes(0) Then
                             Me.Border4.Visibility = Visibility.Visible
                         Else
                             Me.Border4.Visibility = Visibility.Collapsed
@@ -279,10 +279,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel47.Content = RecordStore.EventArtists(i5)
                         End If
-                        Me.Labels5Label.Content = RecordStore.adh(i5)
+                        Me.Labels5Label.Content = RecordStore.EventOwners(i5)
                         Me.Genre5Label.Content = RecordStore.EventGenres(i5)
                         Me.Weeks5Label.Content = RecordStore.Chart3Weeks(i5)
-                        If RecordStore.adh(i5) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i5) = BatchProcessor.AccountCodes(0) Then
                             Me.Border5.Visibility = Visibility.Visible
                         Else
                             Me.Border5.Visibility = Visibility.Collapsed
@@ -318,10 +318,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel48.Content = RecordStore.EventArtists(i6)
                         End If
-                        Me.Labels6Label.Content = RecordStore.adh(i6)
+                        Me.Labels6Label.Content = RecordStore.EventOwners(i6)
                         Me.Genre6Label.Content = RecordStore.EventGenres(i6)
                         Me.Weeks6Label.Content = RecordStore.Chart3Weeks(i6)
-                        If RecordStore.adh(i6) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i6) = BatchProcessor.AccountCodes(0) Then
                             Me.Border6.Visibility = Visibility.Visible
                         Else
                             Me.Border6.Visibility = Visibility.Collapsed
@@ -357,10 +357,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel49.Content = RecordStore.EventArtists(i7)
                         End If
-                        Me.Labels7Label.Content = RecordStore.adh(i7)
+                        Me.Labels7Label.Content = RecordStore.EventOwners(i7)
                         Me.Genre7Label.Content = RecordStore.EventGenres(i7)
                         Me.Weeks7Label.Content = RecordStore.Chart3Weeks(i7)
-                        If RecordStore.adh(i7) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i7) = BatchProcessor.AccountCodes(0) Then
                             Me.Border7.Visibility = Visibility.Visible
                         Else
                             Me.Border7.Visibility = Visibility.Collapsed
@@ -396,10 +396,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel50.Content = RecordStore.EventArtists(i8)
                         End If
-                        Me.Labels8Label.Content = RecordStore.adh(i8)
+                        Me.Labels8Label.Content = RecordStore.EventOwners(i8)
                         Me.Genre8Label.Content = RecordStore.EventGenres(i8)
                         Me.Weeks8Label.Content = RecordStore.Chart3Weeks(i8)
-                        If RecordStore.adh(i8) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i8) = BatchProcessor.AccountCodes(0) Then
                             Me.Border8.Visibility = Visibility.Visible
                         Else
                             Me.Border8.Visibility = Visibility.Collapsed
@@ -435,10 +435,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.GetStatusLabel51.Content = RecordStore.EventArtists(i9)
                         End If
-                        Me.Labels9Label.Content = RecordStore.adh(i9)
+                        Me.Labels9Label.Content = RecordStore.EventOwners(i9)
                         Me.Genre9Label.Content = RecordStore.EventGenres(i9)
                         Me.Weeks9Label.Content = RecordStore.Chart3Weeks(i9)
-                        If RecordStore.adh(i9) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i9) = BatchProcessor.AccountCodes(0) Then
                             Me.Border9.Visibility = Visibility.Visible
                         Else
                             Me.Border9.Visibility = Visibility.Collapsed
@@ -481,10 +481,10 @@ Partial Public NotInheritable Class User_Charts
                         Else
                             Me.Artist10Label.Content = RecordStore.EventArtists(i10)
                         End If
-                        Me.Labels10Label.Content = RecordStore.adh(i10)
+                        Me.Labels10Label.Content = RecordStore.EventOwners(i10)
                         Me.Genre10Label.Content = RecordStore.EventGenres(i10)
                         Me.Weeks10Label.Content = RecordStore.Chart3Weeks(i10)
-                        If RecordStore.adh(i10) = BatchProcessor.AccountCodes(0) Then
+                        If RecordStore.EventOwners(i10) = BatchProcessor.AccountCodes(0) Then
                             Me.Border10.Visibility = Visibility.Visible
                         Else
                             Me.Border10.Visibility = Visibility.Collapsed
