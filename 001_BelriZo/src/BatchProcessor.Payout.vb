@@ -13,13 +13,13 @@ Imports System.Security.Permissions
 
 Partial Module BatchProcessor
     ''' <summary>
-    ''' Estimates a figure for the programme whose code is pl, using score set ike (1 = Kb scores, 2
-    ''' = AltKb scores) at position idx. yt chooses the category branch. fst chooses between two
-    ''' base amounts or two range tables, and fct is used only as an index into
-    ''' RecordStore.BaseCounts. The result is 0 when yt matches no category, or when the chosen
-    ''' branch finds no bracket, fst or ike value it handles.
+    ''' Estimates a figure for the programme whose code is programmeCode, using score set scoreSet (1 = Kb scores, 2
+    ''' = AltKb scores) at position idx. categoryKey chooses the category branch. fst chooses between two
+    ''' base amounts or two range tables, and baseCountIndex is used only as an index into
+    ''' RecordStore.BaseCounts. The result is 0 when categoryKey matches no category, or when the chosen
+    ''' branch finds no bracket, fst or scoreSet value it handles.
     ''' </summary>
-    Public Function CalculatePayout(ByVal fst As Integer, ByVal fct As Integer, ByVal pl As String, ByVal yt As String, ByVal ike As Integer, ByVal idx As Integer) As Long
+    Public Function CalculatePayout(ByVal fst As Integer, ByVal baseCountIndex As Integer, ByVal programmeCode As String, ByVal categoryKey As String, ByVal scoreSet As Integer, ByVal idx As Integer) As Long
         ' The culture is set on the calling thread and is not restored on return, so later
         ' formatting and parsing on that thread keep using it. The second argument True lets the
         ' user's overrides for that culture apply. This runs before the Try, so an unknown culture
@@ -31,7 +31,7 @@ Partial Module BatchProcessor
         Dim radar, averageScore As Integer
         Dim stateconfidence, statesituation As Double
 
-        ' This stays 0 and is returned as 0 when yt matches none of the categories.
+        ' This stays 0 and is returned as 0 when categoryKey matches none of the categories.
         Dim TotalOreng As Long = 0
         Dim n As Long = 0
 
@@ -61,10 +61,10 @@ Partial Module BatchProcessor
 
         '//  Berkenalan dengan Peminat PTN  //
         Try
-            ' The first record whose code equals pl wins. If none matches, matchedIndex keeps 0 and the
+            ' The first record whose code equals programmeCode wins. If none matches, matchedIndex keeps 0 and the
             ' lookups below read record 0.
             For recordIndex = 0 To RecordStore.MaxIndex
-                If AccountCodes(recordIndex) = pl Then
+                If AccountCodes(recordIndex) = programmeCode Then
                     matchedIndex = recordIndex
                     Exit For
                 End If
@@ -75,7 +75,7 @@ Partial Module BatchProcessor
 
             '//  Counting
             '=====================================                            Variabel Utk Pengecekkan KB dan Aspirasi   
-            If ike = 1 Then
+            If scoreSet = 1 Then
                 averageScore = ((RecordStore.Kb1Scores(idx) + RecordStore.Kb2Scores(idx) + RecordStore.Kb3Scores(idx) + RecordStore.Kb4Scores(idx)) / 4)
 
                 ' Bracket weights for each score are 0-20 → 5, 21-40 → 10, 41-60 → 25, 61-70 → 50,
@@ -146,7 +146,7 @@ Partial Module BatchProcessor
                     rambo2(3) = 100
                 End If
 
-            ElseIf ike = 2 Then
+            ElseIf scoreSet = 2 Then
                 ' This applies the same brackets and weights to the Alt score set.
                 averageScore = ((RecordStore.AltKb1Scores(idx) + RecordStore.AltKb2Scores(idx) + RecordStore.AltKb3Scores(idx) + RecordStore.AltKb4Scores(idx)) / 4)
 
@@ -217,7 +217,7 @@ Partial Module BatchProcessor
 
             ''''''''''''''''''Analisa peluang PTN melalui SITUASIONAL khusus S1 dan DIII''''''''''''''
             '//==================================================Main
-            If yt = StringDecoder.GetString(1203354769) Then
+            If categoryKey = StringDecoder.GetString(1203354769) Then
                 ' Each bracket draws the total from ScoreHelpers.RandomBetween over its bounds, so
                 ' the figure comes from the range rather than from the score itself. A negative
                 ' antar matches no bracket and the total stays 0.
@@ -250,7 +250,7 @@ Partial Module BatchProcessor
 
                 End If
 
-            ElseIf yt = StringDecoder.GetString(1203354806) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354806) Then
                 ' This uses the same bracket layout as above with narrower ranges, topping out at
                 ' 1900-2000.
                 If antar >= 0 And antar <= 20 Then
@@ -285,7 +285,7 @@ Partial Module BatchProcessor
                 End If
 
                 '//==================================================MIPA
-            ElseIf yt = StringDecoder.GetString(1203354688) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354688) Then
                 If antar >= 0 And antar <= 20 Then
                     TotalOreng = ScoreHelpers.RandomBetween(500, 1000)
 
@@ -318,7 +318,7 @@ Partial Module BatchProcessor
                 End If
 
                 '//==================================================ILMU_ALAM
-            ElseIf yt = StringDecoder.GetString(1203354718) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354718) Then
                 If antar >= 0 And antar <= 20 Then
                     TotalOreng = ScoreHelpers.RandomBetween(500, 1250)
 
@@ -351,10 +351,10 @@ Partial Module BatchProcessor
                 End If
 
                 '//==================================================DL
-            ElseIf yt = StringDecoder.GetString(1203354730) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354730) Then
                 ' This branch ignores antar and the bracket weights and works from the raw scores
                 ' of the chosen set.
-                If ike = 1 Then
+                If scoreSet = 1 Then
                     helicopter(0) = RecordStore.Kb1Scores(idx)
                     helicopter(1) = RecordStore.Kb2Scores(idx)
                     helicopter(2) = RecordStore.Kb3Scores(idx)
@@ -437,14 +437,14 @@ Partial Module BatchProcessor
                         End If
                     End If
 
-                ElseIf ike = 2 Then
+                ElseIf scoreSet = 2 Then
                     helicopter(0) = RecordStore.AltKb1Scores(idx)                                             'array =>  [SORT]    ditampar sorting
                     helicopter(1) = RecordStore.AltKb2Scores(idx)
                     helicopter(2) = RecordStore.AltKb3Scores(idx)
                     helicopter(3) = RecordStore.AltKb4Scores(idx)
 
                     Dim myComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
-                    ' This is the same six-slot sort as in the ike = 1 path, so the two zero slots
+                    ' This is the same six-slot sort as in the scoreSet = 1 path, so the two zero slots
                     ' are compared with the four AltKb scores here as well.
                     Array.Sort(helicopter, helicopter2, myComparer)
 
@@ -517,7 +517,7 @@ Partial Module BatchProcessor
                 End If
 
                 '//==================================================Ekonomi
-            ElseIf yt = StringDecoder.GetString(1203354629) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354629) Then
                 ' At antar 91 and above the bracket weights are kept unchanged. Lower antar cuts
                 ' each weight by the listed percent. For example, weight 85 at antar 75
                 ' becomes 85 - 21.25 = 63.75, which is stored as 64 because rambo2 holds integers.
@@ -600,7 +600,7 @@ Partial Module BatchProcessor
                 TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
 
                 '//==================================================Pendidkan 
-            ElseIf yt = StringDecoder.GetString(1203354645) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354645) Then
                 If antar >= 0 And antar <= 20 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
                     rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)
@@ -677,7 +677,7 @@ Partial Module BatchProcessor
 
 
                 '//==================================================Teknik
-            ElseIf yt = StringDecoder.GetString(1203354668) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354668) Then
                 If antar >= 0 And antar <= 20 Then
                     rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
                     rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)
@@ -752,7 +752,7 @@ Partial Module BatchProcessor
                 TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
 
                 '//==================================================Teknisi
-            ElseIf yt = StringDecoder.GetString(1203354685) Then
+            ElseIf categoryKey = StringDecoder.GetString(1203354685) Then
                 ' This branch ignores the four score weights. rambo2(0) is overwritten with a
                 ' percent taken from antar alone, and it is 0 for antar up to 30.
                 If antar >= 0 And antar <= 30 Then
@@ -774,13 +774,13 @@ Partial Module BatchProcessor
                 ' With no cut, the base count is returned as is even when it is below 10. The
                 ' floor of 10 applies only to a reduced count.
                 If rambo2(0) = 0 Then
-                    TotalOreng = RecordStore.BaseCounts(fct)
+                    TotalOreng = RecordStore.BaseCounts(baseCountIndex)
 
                 Else
                     ' The Double result is rounded to Long on assignment. For example, base 12 at
                     ' 40 percent gives 12 - 4.8 = 7.2, which is stored as 7 and then raised to 10.
                     ' Base 200 at 17 percent gives 200 - 34 = 166.
-                    TotalOreng = RecordStore.BaseCounts(fct) - (RecordStore.BaseCounts(fct) * rambo2(0) / 100)
+                    TotalOreng = RecordStore.BaseCounts(baseCountIndex) - (RecordStore.BaseCounts(baseCountIndex) * rambo2(0) / 100)
                     TotalOreng = Math.Ceiling(TotalOreng)
                     If TotalOreng < 10 Then
                         TotalOreng = 10

@@ -12,16 +12,16 @@ Partial Module TurnProcessor
     ''' factors scale the booked amount, 1 leaves it as it is.
     ''' </summary>
     Public CurCult As String = StringDecoder.GetString(1203339487)
-    Public CSP As String = String.Empty
-    Public Allazyfr_bid As Double = 1
-    Public Allazyfr_vendor As Double = 1
+    Public KeySeparator As String = String.Empty
+    Public BidFactor As Double = 1
+    Public VendorFactor As Double = 1
     Public tasks As Integer
     Public sectors As Integer
-    Public Emp_jhe_kaa(2000), BUD_Emp_no(2000), ND_empid(2000) As String
-    Public Emp_vesyas(2000) As Integer
+    Public Emp_keys(2000), BUD_Emp_no(2000), ND_empid(2000) As String
+    Public Emp_rowIndexes(2000) As Integer
     Public ND_bud_CRRINDEX(2000, 5) As String
-    Public Vend_jhe_kaa(2000), BUD_Vend_no(2000), Vend_id(2000) As String
-    Public Vend_vesyas(2000) As Integer
+    Public Vend_keys(2000), BUD_Vend_no(2000), Vend_id(2000) As String
+    Public Vend_rowIndexes(2000) As Integer
     Public Vend_bud_CRRINDEX(2000, 5) As String
     Public NV_aloc_ID(500), BUD_alochd_num(500) As String
     Public NV_alocprop(500) As Double
@@ -76,18 +76,18 @@ Partial Module TurnProcessor
             ' budget index cuts and the government income tax come off in that order. The rest
             ' goes to the budget, and last the spend entry or the government bonus is booked.
             If payeeType = 1 Then ' This is for employee
-                grossAmount = amount * Allazyfr_bid
+                grossAmount = amount * BidFactor
 
                 baseAmount = grossAmount
                 ' tasks is the last valid index, so the loop is inclusive. The ElseIf below only
                 ' runs on the final pass, after that last task has also failed the direct match.
                 For pos = 0 To tasks
 
-                    If Emp_jhe_kaa(recordIndex) = Emp_departments(pos) & CSP & Emp_divisions(pos) Then
+                    If Emp_keys(recordIndex) = Emp_departments(pos) & KeySeparator & Emp_divisions(pos) Then
                         ' The percentage is computed as Double and the result is stored in a Long,
                         ' which rounds to the nearest whole number with ties to even. For example
                         ' 45 * 10 / 100 = 4.5 gives 4, and 55 * 10 / 100 = 5.5 gives 6.
-                        share = baseAmount * (tasks_py(Emp_vesyas(recordIndex)) / 100)
+                        share = baseAmount * (tasks_py(Emp_rowIndexes(recordIndex)) / 100)
                         BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "ALLOCATION(-)", share, "", "Salary tasks")
                         ' Only the first NV_aloc_ID entry equal to the payee id takes a cut. With
                         ' no match, share is left whole. NV_aloc_ID, NV_alocprop and NV_pays must
@@ -130,7 +130,7 @@ Partial Module TurnProcessor
                         ' 18, which leaves 342.
                         For slot = 0 To 1500
 
-                            If GOV_INCM_ID(slot) = ST_GOV(Emp_vesyas(recordIndex)) Then
+                            If GOV_INCM_ID(slot) = ST_GOV(Emp_rowIndexes(recordIndex)) Then
                                 taxAmount = share * GOV_INCM_PER(slot) / 100
                                 GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                 share = share - taxAmount
@@ -141,13 +141,13 @@ Partial Module TurnProcessor
 
                         ' The task total grows by whatever ApplyUsage returns for the remaining
                         ' share, not by the share itself.
-                        ND_bud_alocted_tot(Emp_vesyas(recordIndex)) = ND_bud_alocted_tot(Emp_vesyas(recordIndex)) + BatchProcessor.ApplyUsage(1, Emp_vesyas(recordIndex), share)
+                        ND_bud_alocted_tot(Emp_rowIndexes(recordIndex)) = ND_bud_alocted_tot(Emp_rowIndexes(recordIndex)) + BatchProcessor.ApplyUsage(1, Emp_rowIndexes(recordIndex), share)
 
                         ' And evaluates both operands, so ND_org is read even when the bonus flag
                         ' is False. If the flag is set and the task's org differs from the payer,
                         ' the full baseAmount goes to the task total and no spend entry is posted.
-                        If ND_gov_bonus(Emp_vesyas(recordIndex)) And (ND_org(Emp_vesyas(recordIndex)) <> BUD_Emp_no(recordIndex)) Then
-                            ND_bud_alocted_tot(Emp_vesyas(recordIndex)) = ND_bud_alocted_tot(Emp_vesyas(recordIndex)) + baseAmount
+                        If ND_gov_bonus(Emp_rowIndexes(recordIndex)) And (ND_org(Emp_rowIndexes(recordIndex)) <> BUD_Emp_no(recordIndex)) Then
+                            ND_bud_alocted_tot(Emp_rowIndexes(recordIndex)) = ND_bud_alocted_tot(Emp_rowIndexes(recordIndex)) + baseAmount
 
                         Else
                             ' The spend entry carries the full baseAmount, not the share left
@@ -164,9 +164,9 @@ Partial Module TurnProcessor
                         ' 1000, and the results go to the _cont rate, tax and total arrays. If
                         ' nothing matches there either, no task entries are booked.
                         For fallbackPos = 0 To 1000
-                            If Emp_jhe_kaa(recordIndex) = emp_tasks2(fallbackPos) & CSP & emp_divisions2(fallbackPos) Then
+                            If Emp_keys(recordIndex) = emp_tasks2(fallbackPos) & KeySeparator & emp_divisions2(fallbackPos) Then
 
-                                share = baseAmount * tasks_py_cont(Emp_vesyas(recordIndex)) / 100
+                                share = baseAmount * tasks_py_cont(Emp_rowIndexes(recordIndex)) / 100
 
                                 BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281373))
                                 For slot = 0 To 500
@@ -195,7 +195,7 @@ Partial Module TurnProcessor
 
                                 For slot = 0 To 1500
 
-                                    If GOV_INCM_ID(slot) = ST_GOV_cont(Emp_vesyas(recordIndex)) Then
+                                    If GOV_INCM_ID(slot) = ST_GOV_cont(Emp_rowIndexes(recordIndex)) Then
 
                                         taxAmount = share * GOV_INCM_PER(slot) / 100
                                         GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
@@ -210,7 +210,7 @@ Partial Module TurnProcessor
                                 ' ApplyUsage is not called on this path. The remainder is added as
                                 ' it stands, and the spend entry below is always posted because
                                 ' there is no bonus check.
-                                ND_bud_alocted_cont(Emp_vesyas(recordIndex)) = ND_bud_alocted_cont(Emp_vesyas(recordIndex)) + share
+                                ND_bud_alocted_cont(Emp_rowIndexes(recordIndex)) = ND_bud_alocted_cont(Emp_rowIndexes(recordIndex)) + share
 
                                 BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "spend", baseAmount, purpose, "Salary is spend for")
                                 Exit For
@@ -227,9 +227,9 @@ Partial Module TurnProcessor
                 ' pass, after a failed direct match.
                 For pos = 0 To sectors
 
-                    If Emp_jhe_kaa(recordIndex) = sector_name(pos) Then
+                    If Emp_keys(recordIndex) = sector_name(pos) Then
 
-                        share = baseAmount * sector_rev(Emp_vesyas(recordIndex)) / 100
+                        share = baseAmount * sector_rev(Emp_rowIndexes(recordIndex)) / 100
 
                         BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281373))
                         For slot = 0 To 500
@@ -253,7 +253,7 @@ Partial Module TurnProcessor
                         Next
                         share = share - indexCuts
                         For slot = 0 To 1500
-                            If GOV_INCM_ID(slot) = SECT_GOV(Emp_vesyas(recordIndex)) Then
+                            If GOV_INCM_ID(slot) = SECT_GOV(Emp_rowIndexes(recordIndex)) Then
                                 taxAmount = share * GOV_INCM_PER(slot) / 100
                                 GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                 share = share - taxAmount
@@ -263,8 +263,8 @@ Partial Module TurnProcessor
 
                         ' Unlike the task pass, the share is replaced by what ApplyUsage returns.
                         ' The sector total and the per-task split below both use that value.
-                        share = BatchProcessor.ApplyUsage(2, Emp_vesyas(recordIndex), share)
-                        LSEC_bud_TOT(Emp_vesyas(recordIndex)) = LSEC_bud_TOT(Emp_vesyas(recordIndex)) + share
+                        share = BatchProcessor.ApplyUsage(2, Emp_rowIndexes(recordIndex), share)
+                        LSEC_bud_TOT(Emp_rowIndexes(recordIndex)) = LSEC_bud_TOT(Emp_rowIndexes(recordIndex)) + share
 
                         ' A zero or negative remainder is not split. Otherwise each task flagged
                         ' as in this sector gets its tasks_py percentage of the sector remainder,
@@ -273,7 +273,7 @@ Partial Module TurnProcessor
                         ' their total decides how much of the remainder is passed on.
                         If share > 0 Then
                             For slot = 0 To tasks
-                                If task_in_sector(slot) And task_sector_name(slot) = sector_name(Emp_vesyas(recordIndex)) Then
+                                If task_in_sector(slot) And task_sector_name(slot) = sector_name(Emp_rowIndexes(recordIndex)) Then
                                     taskShare = share * tasks_py(slot) / 100
                                     For gov As Integer = 0 To 1500
                                         If GOV_INCM_ID(gov) = ST_GOV(slot) Then
@@ -291,13 +291,13 @@ Partial Module TurnProcessor
                         ' The bonus adds the full baseAmount to the sector total and also splits
                         ' it across the sector's tasks in the same way. No spend entry is posted
                         ' in this case.
-                        If SECT_gov_bonus(Emp_vesyas(recordIndex)) And (SECT_org(Emp_vesyas(recordIndex)) <> BUD_Emp_no(recordIndex)) Then
-                            LSEC_bud_TOT(Emp_vesyas(recordIndex)) = LSEC_bud_TOT(Emp_vesyas(recordIndex)) + baseAmount
+                        If SECT_gov_bonus(Emp_rowIndexes(recordIndex)) And (SECT_org(Emp_rowIndexes(recordIndex)) <> BUD_Emp_no(recordIndex)) Then
+                            LSEC_bud_TOT(Emp_rowIndexes(recordIndex)) = LSEC_bud_TOT(Emp_rowIndexes(recordIndex)) + baseAmount
                             ' The split is skipped when baseAmount is zero or negative, matching
                             ' the check on share above.
                             If baseAmount > 0 Then
                                 For slot = 0 To tasks
-                                    If task_in_sector(slot) And task_sector_name(slot) = sector_name(Emp_vesyas(recordIndex)) Then
+                                    If task_in_sector(slot) And task_sector_name(slot) = sector_name(Emp_rowIndexes(recordIndex)) Then
                                         taskShare = baseAmount * tasks_py(slot) / 100
                                         For gov As Integer = 0 To 1500
                                             If GOV_INCM_ID(gov) = ST_GOV(slot) Then
@@ -322,11 +322,11 @@ Partial Module TurnProcessor
                         ' This fallback is tried only when no sector_name matched. It searches
                         ' tkn_centers from 0 to 250, and ApplyUsage is not called on this path.
                         ' The remainder goes to LSEC_bud_TOT_cont, while the tasks of the sector
-                        ' at Emp_vesyas(recordIndex) are still split using tasks_py and ST_GOV.
+                        ' at Emp_rowIndexes(recordIndex) are still split using tasks_py and ST_GOV.
                         For fallbackPos = 0 To 250
-                            If Emp_jhe_kaa(recordIndex) = tkn_centers(fallbackPos) Then
+                            If Emp_keys(recordIndex) = tkn_centers(fallbackPos) Then
 
-                                share = baseAmount * sector_rev_cont(Emp_vesyas(recordIndex)) / 100
+                                share = baseAmount * sector_rev_cont(Emp_rowIndexes(recordIndex)) / 100
 
                                 BatchProcessor.PostTransaction(BUD_Emp_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281373))
                                 For slot = 0 To 500
@@ -351,7 +351,7 @@ Partial Module TurnProcessor
                                 Next
                                 share = share - indexCuts
                                 For slot = 0 To 1500
-                                    If GOV_INCM_ID(slot) = SECT_GOV_cont(Emp_vesyas(recordIndex)) Then
+                                    If GOV_INCM_ID(slot) = SECT_GOV_cont(Emp_rowIndexes(recordIndex)) Then
                                         taxAmount = share * GOV_INCM_PER(slot) / 100
                                         GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                         share = share - taxAmount
@@ -359,11 +359,11 @@ Partial Module TurnProcessor
                                     End If
                                 Next
 
-                                LSEC_bud_TOT_cont(Emp_vesyas(recordIndex)) = LSEC_bud_TOT_cont(Emp_vesyas(recordIndex)) + share
+                                LSEC_bud_TOT_cont(Emp_rowIndexes(recordIndex)) = LSEC_bud_TOT_cont(Emp_rowIndexes(recordIndex)) + share
 
                                 If share > 0 Then
                                     For slot = 0 To tasks
-                                        If task_in_sector(slot) And task_sector_name(slot) = sector_name(Emp_vesyas(recordIndex)) Then
+                                        If task_in_sector(slot) And task_sector_name(slot) = sector_name(Emp_rowIndexes(recordIndex)) Then
                                             taskShare = share * tasks_py(slot) / 100
                                             For gov As Integer = 0 To 1500
                                                 If GOV_INCM_ID(gov) = ST_GOV(slot) Then
@@ -392,18 +392,18 @@ Partial Module TurnProcessor
                 Next
 
             ElseIf payeeType = 2 Then  'for vendors
-                ' The vendor branch follows the employee steps above. It keys on Vend_jhe_kaa,
-                ' Vend_vesyas and Vend_bud_CRRINDEX, matches partners on Vend_id, and posts
+                ' The vendor branch follows the employee steps above. It keys on Vend_keys,
+                ' Vend_rowIndexes and Vend_bud_CRRINDEX, matches partners on Vend_id, and posts
                 ' against BUD_Vend_no.
-                grossAmount = amount * Allazyfr_vendor
+                grossAmount = amount * VendorFactor
 
                 baseAmount = grossAmount
                 ' This is the same task pass as for employees, including the single fallback
                 ' search of emp_tasks2 on the last iteration.
                 For pos = 0 To tasks
 
-                    If Vend_jhe_kaa(recordIndex) = Emp_departments(pos) & CSP & Emp_divisions(pos) Then
-                        share = baseAmount * (tasks_py(Vend_vesyas(recordIndex)) / 100)
+                    If Vend_keys(recordIndex) = Emp_departments(pos) & KeySeparator & Emp_divisions(pos) Then
+                        share = baseAmount * (tasks_py(Vend_rowIndexes(recordIndex)) / 100)
                         BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                         For slot = 0 To 500
                             If NV_aloc_ID(slot) = Vend_id(recordIndex) Then
@@ -426,7 +426,7 @@ Partial Module TurnProcessor
                         Next
                         share = share - indexCuts
                         For slot = 0 To 1500
-                            If GOV_INCM_ID(slot) = ST_GOV(Vend_vesyas(recordIndex)) Then
+                            If GOV_INCM_ID(slot) = ST_GOV(Vend_rowIndexes(recordIndex)) Then
                                 taxAmount = share * GOV_INCM_PER(slot) / 100
                                 GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                 share = share - taxAmount
@@ -434,10 +434,10 @@ Partial Module TurnProcessor
                             End If
                         Next
 
-                        ND_bud_alocted_tot(Vend_vesyas(recordIndex)) = ND_bud_alocted_tot(Vend_vesyas(recordIndex)) + BatchProcessor.ApplyUsage(1, Vend_vesyas(recordIndex), share)
+                        ND_bud_alocted_tot(Vend_rowIndexes(recordIndex)) = ND_bud_alocted_tot(Vend_rowIndexes(recordIndex)) + BatchProcessor.ApplyUsage(1, Vend_rowIndexes(recordIndex), share)
 
-                        If ND_gov_bonus(Vend_vesyas(recordIndex)) And (ND_org(Vend_vesyas(recordIndex)) <> BUD_Vend_no(recordIndex)) Then
-                            ND_bud_alocted_tot(Vend_vesyas(recordIndex)) = ND_bud_alocted_tot(Vend_vesyas(recordIndex)) + baseAmount
+                        If ND_gov_bonus(Vend_rowIndexes(recordIndex)) And (ND_org(Vend_rowIndexes(recordIndex)) <> BUD_Vend_no(recordIndex)) Then
+                            ND_bud_alocted_tot(Vend_rowIndexes(recordIndex)) = ND_bud_alocted_tot(Vend_rowIndexes(recordIndex)) + baseAmount
 
                         Else
                             BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), StringDecoder.GetString(1203324940), baseAmount, purpose, StringDecoder.GetString(1203281312))
@@ -448,9 +448,9 @@ Partial Module TurnProcessor
                     ElseIf pos = tasks Then
 
                         For fallbackPos = 0 To 1000
-                            If Vend_jhe_kaa(recordIndex) = emp_tasks2(fallbackPos) & CSP & emp_divisions2(fallbackPos) Then
+                            If Vend_keys(recordIndex) = emp_tasks2(fallbackPos) & KeySeparator & emp_divisions2(fallbackPos) Then
 
-                                share = baseAmount * tasks_py_cont(Vend_vesyas(recordIndex)) / 100
+                                share = baseAmount * tasks_py_cont(Vend_rowIndexes(recordIndex)) / 100
 
                                 BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                                 For slot = 0 To 500
@@ -476,7 +476,7 @@ Partial Module TurnProcessor
                                 share = share - indexCuts
 
                                 For slot = 0 To 1500
-                                    If GOV_INCM_ID(slot) = ST_GOV_cont(Vend_vesyas(recordIndex)) Then
+                                    If GOV_INCM_ID(slot) = ST_GOV_cont(Vend_rowIndexes(recordIndex)) Then
                                         taxAmount = share * GOV_INCM_PER(slot) / 100
                                         GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                         share = share - taxAmount
@@ -484,7 +484,7 @@ Partial Module TurnProcessor
                                     End If
                                 Next
 
-                                ND_bud_alocted_cont(Vend_vesyas(recordIndex)) = ND_bud_alocted_cont(Vend_vesyas(recordIndex)) + share
+                                ND_bud_alocted_cont(Vend_rowIndexes(recordIndex)) = ND_bud_alocted_cont(Vend_rowIndexes(recordIndex)) + share
 
                                 BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), StringDecoder.GetString(1203324940), baseAmount, purpose, StringDecoder.GetString(1203281312))
                                 Exit For
@@ -500,9 +500,9 @@ Partial Module TurnProcessor
                 ' task matched.
                 For pos = 0 To sectors
 
-                    If Vend_jhe_kaa(recordIndex) = sector_name(pos) Then
+                    If Vend_keys(recordIndex) = sector_name(pos) Then
 
-                        share = baseAmount * sector_rev(Vend_vesyas(recordIndex)) / 100
+                        share = baseAmount * sector_rev(Vend_rowIndexes(recordIndex)) / 100
 
                         BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                         For slot = 0 To 500
@@ -526,7 +526,7 @@ Partial Module TurnProcessor
                         Next
                         share = share - indexCuts
                         For slot = 0 To 1500
-                            If GOV_INCM_ID(slot) = SECT_GOV(Vend_vesyas(recordIndex)) Then
+                            If GOV_INCM_ID(slot) = SECT_GOV(Vend_rowIndexes(recordIndex)) Then
                                 taxAmount = share * GOV_INCM_PER(slot) / 100
                                 GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                 share = share - taxAmount
@@ -534,12 +534,12 @@ Partial Module TurnProcessor
                             End If
                         Next
 
-                        share = BatchProcessor.ApplyUsage(2, Vend_vesyas(recordIndex), share)
-                        LSEC_bud_TOT(Vend_vesyas(recordIndex)) = LSEC_bud_TOT(Vend_vesyas(recordIndex)) + share
+                        share = BatchProcessor.ApplyUsage(2, Vend_rowIndexes(recordIndex), share)
+                        LSEC_bud_TOT(Vend_rowIndexes(recordIndex)) = LSEC_bud_TOT(Vend_rowIndexes(recordIndex)) + share
 
                         If share > 0 Then
                             For slot = 0 To tasks
-                                If task_in_sector(slot) And task_sector_name(slot) = sector_name(Vend_vesyas(recordIndex)) Then
+                                If task_in_sector(slot) And task_sector_name(slot) = sector_name(Vend_rowIndexes(recordIndex)) Then
                                     taskShare = share * tasks_py(slot) / 100
                                     For gov As Integer = 0 To 1500
                                         If GOV_INCM_ID(gov) = ST_GOV(slot) Then
@@ -554,11 +554,11 @@ Partial Module TurnProcessor
                             Next
                         End If
 
-                        If SECT_gov_bonus(Vend_vesyas(recordIndex)) And (SECT_org(Vend_vesyas(recordIndex)) <> BUD_Vend_no(recordIndex)) Then
-                            LSEC_bud_TOT(Vend_vesyas(recordIndex)) = LSEC_bud_TOT(Vend_vesyas(recordIndex)) + baseAmount
+                        If SECT_gov_bonus(Vend_rowIndexes(recordIndex)) And (SECT_org(Vend_rowIndexes(recordIndex)) <> BUD_Vend_no(recordIndex)) Then
+                            LSEC_bud_TOT(Vend_rowIndexes(recordIndex)) = LSEC_bud_TOT(Vend_rowIndexes(recordIndex)) + baseAmount
                             If baseAmount > 0 Then
                                 For slot = 0 To tasks
-                                    If task_in_sector(slot) And task_sector_name(slot) = sector_name(Vend_vesyas(recordIndex)) Then
+                                    If task_in_sector(slot) And task_sector_name(slot) = sector_name(Vend_rowIndexes(recordIndex)) Then
                                         taskShare = baseAmount * tasks_py(slot) / 100
                                         For gov As Integer = 0 To 1500
                                             If GOV_INCM_ID(gov) = ST_GOV(slot) Then
@@ -581,9 +581,9 @@ Partial Module TurnProcessor
 
                     ElseIf pos = sectors Then
                         For fallbackPos = 0 To 250
-                            If Vend_jhe_kaa(recordIndex) = tkn_centers(fallbackPos) Then
+                            If Vend_keys(recordIndex) = tkn_centers(fallbackPos) Then
 
-                                share = baseAmount * sector_rev_cont(Vend_vesyas(recordIndex)) / 100
+                                share = baseAmount * sector_rev_cont(Vend_rowIndexes(recordIndex)) / 100
 
                                 BatchProcessor.PostTransaction(BUD_Vend_no(recordIndex), "ALLOCATION(-)", share, "", StringDecoder.GetString(1203281403))
                                 For slot = 0 To 500
@@ -609,7 +609,7 @@ Partial Module TurnProcessor
                                 For slot = 0 To 1500
                                     ' In the vendor fallback, the tax rate is looked up through
                                     ' SECT_GOV_cont.
-                                    If GOV_INCM_ID(slot) = SECT_GOV_cont(Vend_vesyas(recordIndex)) Then
+                                    If GOV_INCM_ID(slot) = SECT_GOV_cont(Vend_rowIndexes(recordIndex)) Then
                                         taxAmount = share * GOV_INCM_PER(slot) / 100
                                         GOV_INCM_RT(slot) = GOV_INCM_RT(slot) + taxAmount
                                         share = share - taxAmount
@@ -617,11 +617,11 @@ Partial Module TurnProcessor
                                     End If
                                 Next
 
-                                LSEC_bud_TOT_cont(Vend_vesyas(recordIndex)) = LSEC_bud_TOT_cont(Vend_vesyas(recordIndex)) + share
+                                LSEC_bud_TOT_cont(Vend_rowIndexes(recordIndex)) = LSEC_bud_TOT_cont(Vend_rowIndexes(recordIndex)) + share
 
                                 If share > 0 Then
                                     For slot = 0 To tasks
-                                        If task_in_sector(slot) And task_sector_name(slot) = sector_name(Vend_vesyas(recordIndex)) Then
+                                        If task_in_sector(slot) And task_sector_name(slot) = sector_name(Vend_rowIndexes(recordIndex)) Then
                                             taskShare = share * tasks_py(slot) / 100
                                             For gov As Integer = 0 To 1500
                                                 If GOV_INCM_ID(gov) = ST_GOV(slot) Then
@@ -653,7 +653,7 @@ Partial Module TurnProcessor
 
             ' The message includes both ex.Message and the full ex.ToString, so the stack trace is
             ' kept in the log.
-            ScoreHelpers.WriteErrorLog("Some Error occurered while allocation the budget  " & ex.Message & CSP & ex.ToString)
+            ScoreHelpers.WriteErrorLog("Some Error occurered while allocation the budget  " & ex.Message & KeySeparator & ex.ToString)
 
         End Try
 
