@@ -15,15 +15,15 @@ Partial Friend Module DataSeeder
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)  'Menset culture info sementara terhadap bahasa inggris
         'deklarasi variabel 
-        Dim check_naskahtemp(970) As String  'Variabel naskah mysql sementara
-        Dim check_naskahtemp_length As Integer = 0  'Kapasitas naskah
+        Dim fileLines(970) As String  'Variabel naskah mysql sementara
+        Dim lastLineIndex As Integer = 0  'Kapasitas naskah
 
         'ReservedNames = Array tentang apa aja yang akan dibaca
         'MaxData = berapa banyak materi yang diproses
-        Dim pilih As Integer = 0   'nomor urut data yang dipilih
-        Dim urut_data As Integer = 0  'Nomor urut data berjalan sesuai urutan 1,2,3,dst
-        Dim urut_pilih As Integer = 0 'Nomor urut pilih berjalan sesuai urutan 1,2,3,dst
-        Dim pilihan_temp As String
+        Dim lineIndex As Integer = 0   'nomor urut data yang dipilih
+        Dim slotIndex As Integer = 0  'Nomor urut data berjalan sesuai urutan 1,2,3,dst
+        Dim scanIndex As Integer = 0 'Nomor urut lineIndex berjalan sesuai urutan 1,2,3,dst
+        Dim pickedLine As String
 
         'deklarasi input
         Dim Control As Boolean = False 'akan true bila dimakan
@@ -39,72 +39,72 @@ Partial Friend Module DataSeeder
                 Do
                     content = temp.ReadLine()
                     If content IsNot Nothing Then
-                        urut_data = 0
+                        slotIndex = 0
                         Do
                             ' VB string "=" treats Nothing and "" as equal, so unused array slots
                             ' count as empty. A blank line from the file is stored as "" and still
                             ' counts as empty, so the next line overwrites it. Each line takes the
                             ' first empty slot, which keeps the file order. Once 971 non-blank
                             ' lines are stored, further lines are read and dropped.
-                            If check_naskahtemp(urut_data) = String.Empty Then
-                                check_naskahtemp(urut_data) = content
+                            If fileLines(slotIndex) = String.Empty Then
+                                fileLines(slotIndex) = content
                                 ' This holds the index of the last slot written, not a count. For
                                 ' example, three lines fill slots 0 to 2 and leave it at 2. It
                                 ' stays 0 when the file has no lines.
-                                check_naskahtemp_length = urut_data  're-used variabel fungsi dibawah
+                                lastLineIndex = slotIndex  're-used variabel fungsi dibawah
                                 Exit Do
                             End If
-                            urut_data = urut_data + 1
-                        Loop Until urut_data > 970
+                            slotIndex = slotIndex + 1
+                        Loop Until slotIndex > 970
                     End If
                 Loop Until content Is Nothing
             End Using
 
             'mengakumulasikan data menjadi jadwal
-            For urut_data = 0 To RecordStore.MaxData
+            For slotIndex = 0 To RecordStore.MaxData
                 ' Slots that already hold a name are kept. Only slots that are "" or Nothing get a
                 ' new pick. ReservedNames must have at least RecordStore.MaxData + 1 elements.
-                If ReservedNames(urut_data) = String.Empty Then 'ada data kosong
+                If ReservedNames(slotIndex) = String.Empty Then 'ada data kosong
                     Control = False
                     ' A pick is kept only if no entry in ReservedNames equals it. The lines within
                     ' the drawn range must therefore include at least as many distinct non-blank
                     ' values as there are empty slots, or this loop never ends.
                     Do Until Control = True
-                        pilih = 0  're-used variabel pilih
-                        pilih = ScoreHelpers.RandomBetween(0, check_naskahtemp_length)  're-used dari fungsi didalam
-                        pilihan_temp = check_naskahtemp(pilih)
+                        lineIndex = 0  're-used variabel lineIndex
+                        lineIndex = ScoreHelpers.RandomBetween(0, lastLineIndex)  're-used dari fungsi didalam
+                        pickedLine = fileLines(lineIndex)
                         'cek apakah ada yang sama
-                        For urut_pilih = 0 To RecordStore.MaxData
+                        For scanIndex = 0 To RecordStore.MaxData
                             ' The scan also compares against the current slot, which is still
                             ' empty. A blank pick therefore always matches and is redrawn, so
                             ' blank lines are never stored.
-                            If ReservedNames(urut_pilih) = pilihan_temp Then
+                            If ReservedNames(scanIndex) = pickedLine Then
                                 Control = False 'input harus diganti
                                 Exit For
-                            ElseIf urut_pilih = RecordStore.MaxData Then
-                                ReservedNames(urut_data) = pilihan_temp
+                            ElseIf scanIndex = RecordStore.MaxData Then
+                                ReservedNames(slotIndex) = pickedLine
                                 Control = True
                             End If
-                        Next urut_pilih
+                        Next scanIndex
                     Loop
 
                 End If
-            Next urut_data
+            Next slotIndex
 
             'membersihkan memori bersama
-            Array.Clear(check_naskahtemp, 0, check_naskahtemp.Length - 1)
+            Array.Clear(fileLines, 0, fileLines.Length - 1)
 
-            urut_data = 0  're-used variabel
+            slotIndex = 0  're-used variabel
         Finally
             'destroy pointer & useless memory
-            urut_pilih = 0
+            scanIndex = 0
             Control = Nothing
             ' The Array.Clear call above covers indexes 0 to 969, and this line sets slot 970.
-            check_naskahtemp(970) = Nothing
-            check_naskahtemp_length = 0
-            pilih = 0
-            urut_data = 0
-            pilihan_temp = Nothing
+            fileLines(970) = Nothing
+            lastLineIndex = 0
+            lineIndex = 0
+            slotIndex = 0
+            pickedLine = Nothing
             Control_Cek = Nothing
         End Try
     End Sub
@@ -119,30 +119,30 @@ Partial Friend Module DataSeeder
         ' previous culture back, so later code on this thread also runs under en-US.
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)  'Menset culture info sementara terhadap bahasa inggris
-        'deklarasi variabel tanggal
-        Dim Hari As Integer = 0
-        Dim Bulan As Integer = 0
-        Dim Tahun As Integer = 0
-        Dim Tanggal As String = String.Empty
+        'deklarasi variabel dateText
+        Dim dayNumber As Integer = 0
+        Dim monthNumber As Integer = 0
+        Dim yearNumber As Integer = 0
+        Dim dateText As String = String.Empty
         'deklarasi variabel 
         Dim Control As Boolean = False 'akan true bila dimakan angkanya
         Dim Control2 As Boolean = False
         Dim urut_data As Integer = 0 'nomor urut data berjalan
-        Dim Temp_nomor As Integer = 0 ' nomor urut temp
-        Dim Pilihan As Integer = 0      'nomor pilihan pool
-        Dim pilihan_temp As Integer = 0 'nomor pilihan pool temp
+        Dim startSlot As Integer = 0 ' nomor urut temp
+        Dim roll As Integer = 0      'nomor roll pool
+        Dim poolIndex As Integer = 0 'nomor roll pool temp
         Try
             ' This finds the first empty Tugas slot. Generation then starts there and runs to 500,
             ' overwriting every later slot whether it is filled or not. If no slot from 0 to 500
-            ' is empty, Temp_nomor stays 0 and all 501 records are regenerated. Tugas and every
+            ' is empty, startSlot stays 0 and all 501 records are regenerated. Tugas and every
             ' array written below need at least 501 elements.
             For urut_data = 0 To 500
                 If RecordStore.Tugas(urut_data) = String.Empty Then
-                    Temp_nomor = urut_data
+                    startSlot = urut_data
                     Exit For
                 End If
             Next urut_data
-            For urut_data = Temp_nomor To 500
+            For urut_data = startSlot To 500
                 Control = True : Control2 = False
                 ' A name is redrawn until it differs from every other non-empty Tugas entry. Slots
                 ' after the current one are checked as well, so names left there from an earlier
@@ -150,22 +150,22 @@ Partial Friend Module DataSeeder
                 ' "name factor" pairs as there are slots to fill, or this loop never ends.
                 Do Until Control2 = True
                     Control = False
-                    Pilihan = 0
+                    roll = 0
                     ' A pick of 1 takes a first name and marks the record "Guru", and a pick of 2
                     ' takes a tutor name and marks it "Tutor". Either way a factor word is
                     ' appended after one space.
-                    Pilihan = ScoreHelpers.RandomBetween(1, 2)
-                    If Pilihan = 1 Then
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_awal - 2)
-                        RecordStore.Tugas(urut_data) = RecordStore.Reg_nama_awal(pilihan_temp)
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
-                        RecordStore.Tugas(urut_data) = RecordStore.Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(pilihan_temp)
+                    roll = ScoreHelpers.RandomBetween(1, 2)
+                    If roll = 1 Then
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_awal - 2)
+                        RecordStore.Tugas(urut_data) = RecordStore.Reg_nama_awal(poolIndex)
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
+                        RecordStore.Tugas(urut_data) = RecordStore.Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(poolIndex)
                         RecordStore.Kategori(urut_data) = "Guru"
-                    ElseIf Pilihan = 2 Then
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_Tutor - 2)
-                        RecordStore.Tugas(urut_data) = RecordStore.Reg_nama_tutor(pilihan_temp)
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
-                        RecordStore.Tugas(urut_data) = RecordStore.Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(pilihan_temp)
+                    ElseIf roll = 2 Then
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_Tutor - 2)
+                        RecordStore.Tugas(urut_data) = RecordStore.Reg_nama_tutor(poolIndex)
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
+                        RecordStore.Tugas(urut_data) = RecordStore.Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(poolIndex)
                         RecordStore.Kategori(urut_data) = "Tutor"
                     End If
                     'cek duplikat
@@ -184,17 +184,17 @@ Partial Friend Module DataSeeder
                     End If
                 Loop
 
-                Pilihan = 0
+                roll = 0
                 ' Each type has its own list of Tabel names. The draws are 1 to 8, 1 to 31 and 1
                 ' to 29, and each must stay in step with the Case list that follows it.
-                Pilihan = ScoreHelpers.RandomBetween(1, 3)
-                Select Case Pilihan
+                roll = ScoreHelpers.RandomBetween(1, 3)
+                Select Case roll
                     Case 1
                         RecordStore.Tipe(urut_data) = "Pelajaran"
-                        pilihan_temp = 0
+                        poolIndex = 0
                         ' The draw covers 1 to 8, one value per Case, so every draw sets Tabel.
-                        pilihan_temp = ScoreHelpers.RandomBetween(1, 8)
-                        Select Case pilihan_temp
+                        poolIndex = ScoreHelpers.RandomBetween(1, 8)
+                        Select Case poolIndex
                             Case 1
                                 RecordStore.Tabel(urut_data) = "mat"
                             Case 2
@@ -214,9 +214,9 @@ Partial Friend Module DataSeeder
                         End Select
                     Case 2
                         RecordStore.Tipe(urut_data) = "Test Pack"
-                        pilihan_temp = 0
-                        pilihan_temp = ScoreHelpers.RandomBetween(1, 31)
-                        Select Case pilihan_temp
+                        poolIndex = 0
+                        poolIndex = ScoreHelpers.RandomBetween(1, 31)
+                        Select Case poolIndex
                             Case 1
                                 RecordStore.Tabel(urut_data) = "math"
                             Case 2
@@ -282,16 +282,16 @@ Partial Friend Module DataSeeder
                         End Select
                     Case 3
                         RecordStore.Tipe(urut_data) = "Latsol"
-                        pilihan_temp = 0
+                        poolIndex = 0
                         ' The Latsol list is the Test Pack list without "ipdb" and "antropologi".
                         ' The draw range must match the last Case here, because a value with no
                         ' Case leaves Tabel holding whatever the slot had before.
-                        pilihan_temp = ScoreHelpers.RandomBetween(1, 29)
+                        poolIndex = ScoreHelpers.RandomBetween(1, 29)
                         ' Every GoTo below jumps to Keluar_looping, which sits directly before the
                         ' outer End Select. That is the same place the code reaches by leaving
                         ' this Select normally, so Case 8 without a GoTo ends up at the same
                         ' point.
-                        Select Case pilihan_temp
+                        Select Case poolIndex
                             Case 1
                                 RecordStore.Tabel(urut_data) = "math"
                                 GoTo Keluar_looping
@@ -387,24 +387,24 @@ Keluar_looping:
                 ' The day is capped at 28, so it is valid in every month, February included, and
                 ' the month length never needs checking.
                 Dim day As Long = ScoreHelpers.RandomBetween(1, 28)
-                Hari = day.ToString.PadLeft(2, "0")
+                dayNumber = day.ToString.PadLeft(2, "0")
                 day = ScoreHelpers.RandomBetween(1, 12)
-                Bulan = day.ToString.PadLeft(2, "0")
+                monthNumber = day.ToString.PadLeft(2, "0")
                 ' The year falls between 45 and 28 below ScoreHelpers.LastResultCode. That result
                 ' has to be a year CDate accepts.
-                Tahun = ScoreHelpers.RandomBetween(ScoreHelpers.LastResultCode - 45, ScoreHelpers.LastResultCode - 28)
+                yearNumber = ScoreHelpers.RandomBetween(ScoreHelpers.LastResultCode - 45, ScoreHelpers.LastResultCode - 28)
 
-                ' Hari and Bulan are Integers, so the zero padding above is lost and the text has
+                ' dayNumber and monthNumber are Integers, so the zero padding above is lost and the text has
                 ' no leading zeros, for example "3/7/Y". CDate reads it under the thread culture,
                 ' en-US from the top of this method, so the month comes first: day 7 of March.
                 ' Under a day-first culture the same text would mean 3 July, and a day above 12
                 ' would not parse.
-                Tanggal = Bulan & "/" & Hari & "/" & Tahun
-                RecordStore.Date_add(urut_data) = CDate(Tanggal)
+                dateText = monthNumber & "/" & dayNumber & "/" & yearNumber
+                RecordStore.Date_add(urut_data) = CDate(dateText)
                 ' Both 1 and 16 map to "1 - Reguler", so Reguler takes two of the sixteen possible
                 ' values and each numbered Tutor slot takes one.
-                pilihan_temp = ScoreHelpers.RandomBetween(1, 16)
-                Select Case pilihan_temp
+                poolIndex = ScoreHelpers.RandomBetween(1, 16)
+                Select Case poolIndex
                     Case 1, 16
                         RecordStore.Pengajar(urut_data) = "1 - Reguler"
                     Case 2
@@ -487,9 +487,9 @@ Keluar_looping:
         Finally
             'destroy pointer & useless memory
             urut_data = 0
-            Temp_nomor = 0
-            Pilihan = 0
-            pilihan_temp = 0
+            startSlot = 0
+            roll = 0
+            poolIndex = 0
         End Try
     End Sub
 
@@ -501,47 +501,47 @@ Keluar_looping:
     Public Sub FillSecondaryBatch()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)  'Menset culture info sementara terhadap bahasa inggris
-        'deklarasi variabel tanggal
-        Dim Hari As Integer = 0
-        Dim Bulan As Integer = 0
-        Dim Tahun As Integer = 0
-        Dim Tanggal As String = String.Empty
+        'deklarasi variabel dateText
+        Dim dayNumber As Integer = 0
+        Dim monthNumber As Integer = 0
+        Dim yearNumber As Integer = 0
+        Dim dateText As String = String.Empty
         'deklarasi variabel 
         Dim Control As Boolean = False 'akan true bila dimakan angkanya
         Dim Control2 As Boolean = False
         Dim urut_data As Integer = 0 'nomor urut data berjalan
-        Dim Temp_nomor As Integer = 0 ' nomor urut temp
-        Dim Pilihan As Integer = 0      'nomor pilihan pool
-        Dim pilihan_temp As Integer = 0 'nomor pilihan pool temp
+        Dim startSlot As Integer = 0 ' nomor urut temp
+        Dim roll As Integer = 0      'nomor roll pool
+        Dim poolIndex As Integer = 0 'nomor roll pool temp
         Try
             For urut_data = 0 To 500
                 ' Generation starts at the first empty Exam_Tugas slot and overwrites everything
                 ' after it up to 500. If none is empty, it starts at 0. The Exam_ arrays need at
                 ' least 501 elements.
                 If RecordStore.Exam_Tugas(urut_data) = String.Empty Then
-                    Temp_nomor = urut_data
+                    startSlot = urut_data
                     Exit For
                 End If
             Next urut_data
-            For urut_data = Temp_nomor To 500
+            For urut_data = startSlot To 500
                 Control = True : Control2 = False
                 ' This redraws until the name differs from every other non-empty Exam_Tugas entry.
                 ' It never ends if the pools cannot supply enough distinct pairs.
                 Do Until Control2 = True
                     Control = False
-                    Pilihan = 0
-                    Pilihan = ScoreHelpers.RandomBetween(1, 2)
-                    If Pilihan = 1 Then
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_awal - 2)
-                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Reg_nama_awal(pilihan_temp)
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
-                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Exam_Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(pilihan_temp)
+                    roll = 0
+                    roll = ScoreHelpers.RandomBetween(1, 2)
+                    If roll = 1 Then
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_awal - 2)
+                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Reg_nama_awal(poolIndex)
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
+                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Exam_Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(poolIndex)
                         RecordStore.Exam_Kategori(urut_data) = "Guru"
-                    ElseIf Pilihan = 2 Then
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_Tutor - 2)
-                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Reg_nama_tutor(pilihan_temp)
-                        pilihan_temp = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
-                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Exam_Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(pilihan_temp)
+                    ElseIf roll = 2 Then
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_Tutor - 2)
+                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Reg_nama_tutor(poolIndex)
+                        poolIndex = ScoreHelpers.RandomBetween(0, RecordStore.Reg_faktor - 1)
+                        RecordStore.Exam_Tugas(urut_data) = RecordStore.Exam_Tugas(urut_data) & " " & RecordStore.Reg_nama_faktor(poolIndex)
                         RecordStore.Exam_Kategori(urut_data) = "Tutor"
                     End If
                     'cek duplikat
@@ -559,14 +559,14 @@ Keluar_looping:
                     End If
                 Loop
 
-                Pilihan = 0
-                Pilihan = ScoreHelpers.RandomBetween(1, 3)
-                Select Case Pilihan
+                roll = 0
+                roll = ScoreHelpers.RandomBetween(1, 3)
+                Select Case roll
                     Case 1
                         RecordStore.Exam_Tipe(urut_data) = "Pelajaran"
-                        pilihan_temp = 0
-                        pilihan_temp = ScoreHelpers.RandomBetween(1, 8)
-                        Select Case pilihan_temp
+                        poolIndex = 0
+                        poolIndex = ScoreHelpers.RandomBetween(1, 8)
+                        Select Case poolIndex
                             Case 1
                                 RecordStore.Exam_Tabel(urut_data) = "mat"
                             Case 2
@@ -586,9 +586,9 @@ Keluar_looping:
                         End Select
                     Case 2
                         RecordStore.Exam_Tipe(urut_data) = "Test Pack"
-                        pilihan_temp = 0
-                        pilihan_temp = ScoreHelpers.RandomBetween(1, 31)
-                        Select Case pilihan_temp
+                        poolIndex = 0
+                        poolIndex = ScoreHelpers.RandomBetween(1, 31)
+                        Select Case poolIndex
                             Case 1
                                 RecordStore.Exam_Tabel(urut_data) = "math"
                             Case 2
@@ -654,11 +654,11 @@ Keluar_looping:
                         End Select
                     Case 3
                         RecordStore.Exam_Tipe(urut_data) = "Latsol"
-                        pilihan_temp = 0
-                        pilihan_temp = ScoreHelpers.RandomBetween(1, 29)
+                        poolIndex = 0
+                        poolIndex = ScoreHelpers.RandomBetween(1, 29)
                         ' As in the first batch, each GoTo lands just before the outer End Select,
                         ' the same point Case 8 reaches without one.
-                        Select Case pilihan_temp
+                        Select Case poolIndex
                             Case 1
                                 RecordStore.Exam_Tabel(urut_data) = "math"
                                 GoTo Keluar_looping
@@ -750,18 +750,18 @@ Keluar_looping:
                 End Select
 
                 Dim day As Long = ScoreHelpers.RandomBetween(1, 28)
-                Hari = day.ToString.PadLeft(2, "0")
+                dayNumber = day.ToString.PadLeft(2, "0")
                 day = ScoreHelpers.RandomBetween(1, 12)
-                Bulan = day.ToString.PadLeft(2, "0")
-                Tahun = ScoreHelpers.RandomBetween(ScoreHelpers.LastResultCode - 45, ScoreHelpers.LastResultCode - 28)
+                monthNumber = day.ToString.PadLeft(2, "0")
+                yearNumber = ScoreHelpers.RandomBetween(ScoreHelpers.LastResultCode - 45, ScoreHelpers.LastResultCode - 28)
 
                 ' The text has no leading zeros and is parsed month first under the en-US culture
                 ' set at the top of this method.
-                Tanggal = Bulan & "/" & Hari & "/" & Tahun
-                RecordStore.Exam_Date_add(urut_data) = CDate(Tanggal)
+                dateText = monthNumber & "/" & dayNumber & "/" & yearNumber
+                RecordStore.Exam_Date_add(urut_data) = CDate(dateText)
                 ' Values 1 and 16 both give "1 - Reguler".
-                pilihan_temp = ScoreHelpers.RandomBetween(1, 16)
-                Select Case pilihan_temp
+                poolIndex = ScoreHelpers.RandomBetween(1, 16)
+                Select Case poolIndex
                     Case 1, 16
                         RecordStore.Exam_Pengajar(urut_data) = "1 - Reguler"
                     Case 2
@@ -846,9 +846,9 @@ Keluar_looping:
         Finally
             'destroy pointer & useless memory
             urut_data = 0
-            Temp_nomor = 0
-            Pilihan = 0
-            pilihan_temp = 0
+            startSlot = 0
+            roll = 0
+            poolIndex = 0
         End Try
     End Sub
 End Module
