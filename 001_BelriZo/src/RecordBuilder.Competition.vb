@@ -41,12 +41,12 @@ Partial Module RecordBuilder
 
         Dim TotalPercent As Double = 0.0
 
-        Dim TempWorks As String() = Nothing
+        Dim entryFields As String() = Nothing
 
         Dim SortedManagers(11) As String
         Dim SortedWorks(11) As Double
 
-        Dim WasWork As Boolean = False
+        Dim matchFound As Boolean = False
         Dim Works(32) As Integer
         Dim comparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer()
 
@@ -139,23 +139,23 @@ Partial Module RecordBuilder
         For period As Integer = 0 To 1
             For j = 0 To 3
                 If PageNameList(j) <> String.Empty And Not PageFlagsB(j) Then
-                    WasWork = False
+                    matchFound = False
                     ' There is no Exit For, so when several Options records match one team the
                     ' last one decides its score, rank and messages.
                     For k = 0 To 32
                         If Options(k) <> String.Empty Then
-                            TempWorks = Nothing
+                            entryFields = Nothing
                             ' A record must split into at least 309 fields, and the fields passed
                             ' to CInt and CDate must parse under the culture set above, or the
                             ' conversion throws.
-                            TempWorks = Options(k).Split("^"c)
-                            If PageNameList(j) = TempWorks(0) & StringDecoder.GetString(1203339491) & TempWorks(2) Then
-                                WasWork = True
+                            entryFields = Options(k).Split("^"c)
+                            If PageNameList(j) = entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2) Then
+                                matchFound = True
                                 ' Options records supply fields 26, 30, 38 and 34 with the date in
                                 ' field 4; the LocalEntries path reads the same inputs from 22,
                                 ' 26, 34 and 30 with Date.MinValue and a different last argument.
                                 ' Keep both layouts in step when changing either.
-                                QuarterCounts(j, period) = CalculateRiskScore(PageNames(period), CInt(TempWorks(26)), CInt(TempWorks(30)), CInt(TempWorks(38)), CInt(TempWorks(34)), CDate(TempWorks(4)), StringDecoder.GetString(1203341508))
+                                QuarterCounts(j, period) = CalculateRiskScore(PageNames(period), CInt(entryFields(26)), CInt(entryFields(30)), CInt(entryFields(38)), CInt(entryFields(34)), CDate(entryFields(4)), StringDecoder.GetString(1203341508))
                                 ' Rank bands: scores 0-50, 51-70, 71-85 and 86-1000 draw from
                                 ' RandomBetween(20, 40), (45, 60), (65, 80) and (90, 100). A score
                                 ' outside 0-1000 leaves QuarterRanks at its previous value.
@@ -171,7 +171,7 @@ Partial Module RecordBuilder
 
                                 ' A record with field 28 above 80 adds RandomBetween(1, 8) to the
                                 ' rank, capped at 100, e.g. 97 + 6 becomes 100.
-                                If CInt(TempWorks(28)) > 80 Then
+                                If CInt(entryFields(28)) > 80 Then
                                     QuarterRanks(j, period) = QuarterRanks(j, period) + ScoreHelpers.RandomBetween(1, 8)
                                     If QuarterRanks(j, period) > 100 Then
                                         QuarterRanks(j, period) = 100
@@ -187,25 +187,25 @@ Partial Module RecordBuilder
                                 ' every value that call returns.
                                 If QuarterCounts(j, period) >= 0 And QuarterCounts(j, period) <= 35 Then
 
-                                    If Selections(0) = TempWorks(308) Then
+                                    If Selections(0) = entryFields(308) Then
                                         QuarterDetails(j, period, 0) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 0) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(1) = TempWorks(308) Then
+                                    If Selections(1) = entryFields(308) Then
                                         QuarterDetails(j, period, 1) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 1) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(2) = TempWorks(308) Then
+                                    If Selections(2) = entryFields(308) Then
                                         QuarterDetails(j, period, 2) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 2) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(3) = TempWorks(308) Then
+                                    If Selections(3) = entryFields(308) Then
                                         QuarterDetails(j, period, 3) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 3) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -213,25 +213,25 @@ Partial Module RecordBuilder
 
                                 ElseIf QuarterCounts(j, period) >= 36 And QuarterCounts(j, period) <= 50 Then
 
-                                    If Selections(0) = TempWorks(308) Then
+                                    If Selections(0) = entryFields(308) Then
                                         QuarterDetails(j, period, 0) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 0) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(1) = TempWorks(308) Then
+                                    If Selections(1) = entryFields(308) Then
                                         QuarterDetails(j, period, 1) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 1) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(2) = TempWorks(308) Then
+                                    If Selections(2) = entryFields(308) Then
                                         QuarterDetails(j, period, 2) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 2) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(3) = TempWorks(308) Then
+                                    If Selections(3) = entryFields(308) Then
                                         QuarterDetails(j, period, 3) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 3) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -239,25 +239,25 @@ Partial Module RecordBuilder
 
                                 ElseIf QuarterCounts(j, period) >= 51 And QuarterCounts(j, period) <= 75 Then
 
-                                    If Selections(0) = TempWorks(308) Then
+                                    If Selections(0) = entryFields(308) Then
                                         QuarterDetails(j, period, 0) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 0) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(1) = TempWorks(308) Then
+                                    If Selections(1) = entryFields(308) Then
                                         QuarterDetails(j, period, 1) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 1) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(2) = TempWorks(308) Then
+                                    If Selections(2) = entryFields(308) Then
                                         QuarterDetails(j, period, 2) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 2) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(3) = TempWorks(308) Then
+                                    If Selections(3) = entryFields(308) Then
                                         QuarterDetails(j, period, 3) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 3) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -265,25 +265,25 @@ Partial Module RecordBuilder
 
                                 ElseIf QuarterCounts(j, period) >= 76 And QuarterCounts(j, period) <= 90 Then
 
-                                    If Selections(0) = TempWorks(308) Then
+                                    If Selections(0) = entryFields(308) Then
                                         QuarterDetails(j, period, 0) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 0) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(1) = TempWorks(308) Then
+                                    If Selections(1) = entryFields(308) Then
                                         QuarterDetails(j, period, 1) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 1) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(2) = TempWorks(308) Then
+                                    If Selections(2) = entryFields(308) Then
                                         QuarterDetails(j, period, 2) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 2) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     End If
 
-                                    If Selections(3) = TempWorks(308) Then
+                                    If Selections(3) = entryFields(308) Then
                                         QuarterDetails(j, period, 3) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                     Else
                                         QuarterDetails(j, period, 3) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -307,16 +307,16 @@ Partial Module RecordBuilder
 
                     ' The LocalEntries fallback repeats the block above with its own layout:
                     ' company in field 290, bonus check on field 24.
-                    If Not WasWork Then
-                        WasWork = False
+                    If Not matchFound Then
+                        matchFound = False
 
                         For k = 0 To 3
                             If LocalEntries(k) <> String.Empty Then
-                                TempWorks = Nothing
-                                TempWorks = LocalEntries(k).Split("^"c)
-                                If PageNameList(j) = TempWorks(0) Then
-                                    WasWork = True
-                                    QuarterCounts(j, period) = CalculateRiskScore(PageNames(period), CInt(TempWorks(22)), CInt(TempWorks(26)), CInt(TempWorks(34)), CInt(TempWorks(30)), Date.MinValue, StringDecoder.GetString(1203341519))
+                                entryFields = Nothing
+                                entryFields = LocalEntries(k).Split("^"c)
+                                If PageNameList(j) = entryFields(0) Then
+                                    matchFound = True
+                                    QuarterCounts(j, period) = CalculateRiskScore(PageNames(period), CInt(entryFields(22)), CInt(entryFields(26)), CInt(entryFields(34)), CInt(entryFields(30)), Date.MinValue, StringDecoder.GetString(1203341519))
                                     If QuarterCounts(j, period) >= 0 And QuarterCounts(j, period) <= 50 Then
                                         QuarterRanks(j, period) = ScoreHelpers.RandomBetween(20, 40)
                                     ElseIf QuarterCounts(j, period) >= 51 And QuarterCounts(j, period) <= 70 Then
@@ -328,7 +328,7 @@ Partial Module RecordBuilder
                                     End If
 
 
-                                    If CInt(TempWorks(24)) > 80 Then
+                                    If CInt(entryFields(24)) > 80 Then
                                         QuarterRanks(j, period) = QuarterRanks(j, period) + ScoreHelpers.RandomBetween(1, 8)
                                         If QuarterRanks(j, period) > 100 Then
                                             QuarterRanks(j, period) = 100
@@ -336,25 +336,25 @@ Partial Module RecordBuilder
                                     End If
 
                                     If QuarterCounts(j, period) >= 0 And QuarterCounts(j, period) <= 35 Then
-                                        If Selections(0) = TempWorks(290) Then
+                                        If Selections(0) = entryFields(290) Then
                                             QuarterDetails(j, period, 0) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 0) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(1) = TempWorks(290) Then
+                                        If Selections(1) = entryFields(290) Then
                                             QuarterDetails(j, period, 1) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 1) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(2) = TempWorks(290) Then
+                                        If Selections(2) = entryFields(290) Then
                                             QuarterDetails(j, period, 2) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 2) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(3) = TempWorks(290) Then
+                                        If Selections(3) = entryFields(290) Then
                                             QuarterDetails(j, period, 3) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 3) = QuinaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -363,25 +363,25 @@ Partial Module RecordBuilder
 
                                     ElseIf QuarterCounts(j, period) >= 36 And QuarterCounts(j, period) <= 50 Then
 
-                                        If Selections(0) = TempWorks(290) Then
+                                        If Selections(0) = entryFields(290) Then
                                             QuarterDetails(j, period, 0) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 0) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(1) = TempWorks(290) Then
+                                        If Selections(1) = entryFields(290) Then
                                             QuarterDetails(j, period, 1) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 1) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(2) = TempWorks(290) Then
+                                        If Selections(2) = entryFields(290) Then
                                             QuarterDetails(j, period, 2) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 2) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(3) = TempWorks(290) Then
+                                        If Selections(3) = entryFields(290) Then
                                             QuarterDetails(j, period, 3) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 3) = QuaternaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -389,25 +389,25 @@ Partial Module RecordBuilder
 
 
                                     ElseIf QuarterCounts(j, period) >= 51 And QuarterCounts(j, period) <= 75 Then
-                                        If Selections(0) = TempWorks(290) Then
+                                        If Selections(0) = entryFields(290) Then
                                             QuarterDetails(j, period, 0) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 0) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(1) = TempWorks(290) Then
+                                        If Selections(1) = entryFields(290) Then
                                             QuarterDetails(j, period, 1) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 1) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(2) = TempWorks(290) Then
+                                        If Selections(2) = entryFields(290) Then
                                             QuarterDetails(j, period, 2) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 2) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(3) = TempWorks(290) Then
+                                        If Selections(3) = entryFields(290) Then
                                             QuarterDetails(j, period, 3) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 3) = TertiaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -415,25 +415,25 @@ Partial Module RecordBuilder
 
                                     ElseIf QuarterCounts(j, period) >= 76 And QuarterCounts(j, period) <= 90 Then
 
-                                        If Selections(0) = TempWorks(290) Then
+                                        If Selections(0) = entryFields(290) Then
                                             QuarterDetails(j, period, 0) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 0) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(1) = TempWorks(290) Then
+                                        If Selections(1) = entryFields(290) Then
                                             QuarterDetails(j, period, 1) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 1) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(2) = TempWorks(290) Then
+                                        If Selections(2) = entryFields(290) Then
                                             QuarterDetails(j, period, 2) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 2) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         End If
 
-                                        If Selections(3) = TempWorks(290) Then
+                                        If Selections(3) = entryFields(290) Then
                                             QuarterDetails(j, period, 3) = PrimaryMessages(ScoreHelpers.RandomBetween(0, 19))
                                         Else
                                             QuarterDetails(j, period, 3) = SecondaryMessages(ScoreHelpers.RandomBetween(0, 19))
@@ -450,7 +450,7 @@ Partial Module RecordBuilder
 
                                     ' Clearing the flag does not stop the loop; a later matching
                                     ' LocalEntries record overwrites this one.
-                                    WasWork = False
+                                    matchFound = False
 
                                 End If
                             End If
@@ -463,7 +463,7 @@ Partial Module RecordBuilder
         Next
 #End Region
 
-        TempWorks = Nothing
+        entryFields = Nothing
 
 #Region "Competitive"
         ' This bonus is applied after QuarterRanks and QuarterDetails were drawn, so it raises
@@ -473,11 +473,11 @@ Partial Module RecordBuilder
             If PageNameList(j) <> String.Empty Then
                 For k = 0 To 32
                     If Options(k) <> String.Empty Then
-                        TempWorks = Options(k).Split("^"c)
+                        entryFields = Options(k).Split("^"c)
 
-                        If TempWorks(0) & StringDecoder.GetString(1203339491) & TempWorks(2) = PageNameList(j) Then
+                        If entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2) = PageNameList(j) Then
                             If Not PageFlagsB(j) Then
-                                Works(k) = CInt(TempWorks(28))
+                                Works(k) = CInt(entryFields(28))
 
                                 If Works(k) >= 85 And Works(k) <= 1000 Then
                                     roll = ScoreHelpers.RandomBetween(1, 3)
@@ -505,13 +505,13 @@ Partial Module RecordBuilder
 
                 For k = 0 To 3
                     If LocalEntries(k) <> String.Empty Then
-                        TempWorks = LocalEntries(k).Split("^"c)
+                        entryFields = LocalEntries(k).Split("^"c)
                         ' Unlike FindWorks, this loop runs even when an Options record already
                         ' matched, so a team present in both lists gets two chances at the +5.
-                        If TempWorks(0) <> String.Empty And TempWorks(0) = PageNameList(j) Then
+                        If entryFields(0) <> String.Empty And entryFields(0) = PageNameList(j) Then
                             If Not PageFlagsB(j) Then
-                                TempWorks = LocalEntries(k).Split("^"c)
-                                Works(k) = CInt(TempWorks(24))
+                                entryFields = LocalEntries(k).Split("^"c)
+                                Works(k) = CInt(entryFields(24))
 
                                 If Works(k) >= 85 And Works(k) <= 1000 Then
                                     roll = ScoreHelpers.RandomBetween(1, 3)
@@ -724,29 +724,29 @@ Partial Module RecordBuilder
         ' r is ManagerAsBest's score against the category of its drawn entry, and bestCompany its
         ' company. Unlike FindWorks, the first matching record wins. Without any match r keeps its
         ' last value.
-        WasWork = False
+        matchFound = False
 
         For k = 0 To 32
             If Options(k) <> String.Empty Then
-                TempWorks = Nothing
-                TempWorks = Options(k).Split("^"c)
-                If TempWorks(0) & StringDecoder.GetString(1203339491) & TempWorks(2) = ManagerAsBest Then
-                    r = CalculateRiskScore(MaxCountCounter(ProjectsOnTime), CInt(TempWorks(26)), CInt(TempWorks(30)), CInt(TempWorks(38)), CInt(TempWorks(34)), CDate(TempWorks(4)), StringDecoder.GetString(1203341508))
-                    WasWork = True
-                    bestCompany = TempWorks(308)
+                entryFields = Nothing
+                entryFields = Options(k).Split("^"c)
+                If entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2) = ManagerAsBest Then
+                    r = CalculateRiskScore(MaxCountCounter(ProjectsOnTime), CInt(entryFields(26)), CInt(entryFields(30)), CInt(entryFields(38)), CInt(entryFields(34)), CDate(entryFields(4)), StringDecoder.GetString(1203341508))
+                    matchFound = True
+                    bestCompany = entryFields(308)
                     Exit For
                 End If
             End If
         Next
 
-        If Not WasWork Then
+        If Not matchFound Then
             For k = 0 To 3
                 If LocalEntries(k) <> String.Empty Then
-                    TempWorks = Nothing
-                    TempWorks = LocalEntries(k).Split("^"c)
-                    If TempWorks(0) = ManagerAsBest Then
-                        r = CalculateRiskScore(MaxCountCounter(ProjectsOnTime), CInt(TempWorks(22)), CInt(TempWorks(26)), CInt(TempWorks(34)), CInt(TempWorks(30)), Date.MinValue, StringDecoder.GetString(1203341519))
-                        WasWork = True
+                    entryFields = Nothing
+                    entryFields = LocalEntries(k).Split("^"c)
+                    If entryFields(0) = ManagerAsBest Then
+                        r = CalculateRiskScore(MaxCountCounter(ProjectsOnTime), CInt(entryFields(22)), CInt(entryFields(26)), CInt(entryFields(34)), CInt(entryFields(30)), Date.MinValue, StringDecoder.GetString(1203341519))
+                        matchFound = True
                         ' Teams found only in LocalEntries get a fixed company string instead of
                         ' field 308.
                         bestCompany = StringDecoder.GetString(1203265878)
@@ -757,29 +757,29 @@ Partial Module RecordBuilder
         End If
 
         ' The same lookup for ManagerAsWorst fills q and worstCompany.
-        WasWork = False
+        matchFound = False
 
         For k = 0 To 32
             If Options(k) <> String.Empty Then
-                TempWorks = Nothing
-                TempWorks = Options(k).Split("^"c)
-                If TempWorks(0) & StringDecoder.GetString(1203339491) & TempWorks(2) = ManagerAsWorst Then
-                    q = CalculateRiskScore(MaxCountCounter(Competition), CInt(TempWorks(26)), CInt(TempWorks(30)), CInt(TempWorks(38)), CInt(TempWorks(34)), CDate(TempWorks(4)), StringDecoder.GetString(1203341508))
-                    WasWork = True
-                    worstCompany = TempWorks(308)
+                entryFields = Nothing
+                entryFields = Options(k).Split("^"c)
+                If entryFields(0) & StringDecoder.GetString(1203339491) & entryFields(2) = ManagerAsWorst Then
+                    q = CalculateRiskScore(MaxCountCounter(Competition), CInt(entryFields(26)), CInt(entryFields(30)), CInt(entryFields(38)), CInt(entryFields(34)), CDate(entryFields(4)), StringDecoder.GetString(1203341508))
+                    matchFound = True
+                    worstCompany = entryFields(308)
                     Exit For
                 End If
             End If
         Next
-        If Not WasWork Then
+        If Not matchFound Then
             For k = 0 To 3
                 If LocalEntries(k) <> String.Empty Then
-                    TempWorks = Nothing
-                    TempWorks = LocalEntries(k).Split("^"c)
-                    If TempWorks(0) = ManagerAsWorst Then
-                        q = CalculateRiskScore(MaxCountCounter(Competition), CInt(TempWorks(22)), CInt(TempWorks(26)), CInt(TempWorks(34)), CInt(TempWorks(30)), Date.MinValue, StringDecoder.GetString(1203341519))
+                    entryFields = Nothing
+                    entryFields = LocalEntries(k).Split("^"c)
+                    If entryFields(0) = ManagerAsWorst Then
+                        q = CalculateRiskScore(MaxCountCounter(Competition), CInt(entryFields(22)), CInt(entryFields(26)), CInt(entryFields(34)), CInt(entryFields(30)), Date.MinValue, StringDecoder.GetString(1203341519))
 
-                        WasWork = True
+                        matchFound = True
                         worstCompany = StringDecoder.GetString(1203265878)
                         Exit For
                     End If
@@ -1032,8 +1032,8 @@ Partial Module RecordBuilder
         ' PageFlagsB and DraftNames keep this round's values.
         j = 0
         k = 0
-        TempWorks = Nothing
-        WasWork = False
+        entryFields = Nothing
+        matchFound = False
         Works = Nothing
         roll = 0
         comparer = Nothing

@@ -18,13 +18,13 @@ Partial Module TurnProcessor
         ' All working values start at zero or empty, so any branch that matches nothing leaves
         ' them at 0. For example, an unmatched source leaves cta, pos and stream empty, and an
         ' out-of-range score leaves t1 and bxt at 0.
-        Dim pos, loz As Integer
+        Dim pos, categoryRating As Integer
         Dim stream As String
         Dim st1 As Long
         Dim mk As Integer = 0
         Dim j, yr As Integer
         Dim p As Integer = 0
-        Dim xv, ptr, cta, unit, xh As Integer
+        Dim xv, weightedScore, cta, unit, averageRating As Integer
         Dim l As Long
         Dim nc As Integer
         Dim total As Integer = 0
@@ -39,12 +39,12 @@ Partial Module TurnProcessor
         Dim t1 As Long = 0
         Dim bxt As Long = 0
         l = 0
-        ptr = 0
+        weightedScore = 0
         cta = 0
-        xh = 0
+        averageRating = 0
         Dim ic As Integer = 0
         st1 = 0
-        loz = 0
+        categoryRating = 0
         xv = 0
         Try
             ' A record with an empty EntryName is skipped whole. No score is computed and no
@@ -66,47 +66,47 @@ Partial Module TurnProcessor
                 Next
 
                 ' Commitment 1 reads the staff rating arrays and Commitment 2 the freelancer ones,
-                ' both at the record's department index. Any other Commitment leaves xh and loz at
-                ' 0. That sends the record into the 0-60 metric table, and loz stays 0.
+                ' both at the record's department index. Any other Commitment leaves averageRating and categoryRating at
+                ' 0. That sends the record into the 0-60 metric table, and categoryRating stays 0.
                 If RecordStore.Commitment(i) = 1 Then
-                    ' xh is the mean of the four department ratings. The division is
+                    ' averageRating is the mean of the four department ratings. The division is
                     ' floating-point and CInt rounds half to even. Ratings 70, 81, 90 and 62 give
                     ' 303 / 4 = 75.75, which becomes 76 and falls in the 61-80 table. Four ratings
                     ' summing to 250 give 62.5, which becomes 62, not 63.
-                    xh = CInt((RecordStore.Rating(RecordStore.DepartmentIndex(i)) + RecordStore.ServiceRating(RecordStore.DepartmentIndex(i)) + RecordStore.TimeRating(RecordStore.DepartmentIndex(i)) + RecordStore.BudgetRating(RecordStore.DepartmentIndex(i))) / 4)
-                    ' loz keeps only the rating that matches the category. It is read once, in the
-                    ' level test further down. An unknown category leaves loz at 0.
+                    averageRating = CInt((RecordStore.Rating(RecordStore.DepartmentIndex(i)) + RecordStore.ServiceRating(RecordStore.DepartmentIndex(i)) + RecordStore.TimeRating(RecordStore.DepartmentIndex(i)) + RecordStore.BudgetRating(RecordStore.DepartmentIndex(i))) / 4)
+                    ' categoryRating keeps only the rating that matches the category. It is read once, in the
+                    ' level test further down. An unknown category leaves categoryRating at 0.
                     Select Case category
                         Case StringDecoder.GetString(1203340776)
-                            loz = RecordStore.Rating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.Rating(RecordStore.DepartmentIndex(i))
                         Case StringDecoder.GetString(1203340676)
-                            loz = RecordStore.ServiceRating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.ServiceRating(RecordStore.DepartmentIndex(i))
                         Case StringDecoder.GetString(1203340685)
-                            loz = RecordStore.TimeRating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.TimeRating(RecordStore.DepartmentIndex(i))
                         Case StringDecoder.GetString(1203340690)
-                            loz = RecordStore.BudgetRating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.BudgetRating(RecordStore.DepartmentIndex(i))
                     End Select
                 ElseIf RecordStore.Commitment(i) = 2 Then
                     ' Same averaging and rounding as the staff branch, using the freelancer
                     ' ratings at the same department index.
-                    xh = CInt((RecordStore.FreelancerRating(RecordStore.DepartmentIndex(i)) + RecordStore.FreelancerServiceRating(RecordStore.DepartmentIndex(i)) + RecordStore.FreelancerTimeRating(RecordStore.DepartmentIndex(i)) + RecordStore.FreelancerBudgetRating(RecordStore.DepartmentIndex(i))) / 4)
+                    averageRating = CInt((RecordStore.FreelancerRating(RecordStore.DepartmentIndex(i)) + RecordStore.FreelancerServiceRating(RecordStore.DepartmentIndex(i)) + RecordStore.FreelancerTimeRating(RecordStore.DepartmentIndex(i)) + RecordStore.FreelancerBudgetRating(RecordStore.DepartmentIndex(i))) / 4)
                     Select Case category
                         Case StringDecoder.GetString(1203340776)
-                            loz = RecordStore.FreelancerRating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.FreelancerRating(RecordStore.DepartmentIndex(i))
                         Case StringDecoder.GetString(1203340676)
-                            loz = RecordStore.FreelancerServiceRating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.FreelancerServiceRating(RecordStore.DepartmentIndex(i))
                         Case StringDecoder.GetString(1203340685)
-                            loz = RecordStore.FreelancerTimeRating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.FreelancerTimeRating(RecordStore.DepartmentIndex(i))
                         Case StringDecoder.GetString(1203340690)
-                            loz = RecordStore.FreelancerBudgetRating(RecordStore.DepartmentIndex(i))
+                            categoryRating = RecordStore.FreelancerBudgetRating(RecordStore.DepartmentIndex(i))
                     End Select
                 End If
-                ' The eight usage metrics are scored from one of three tables chosen by xh. The
+                ' The eight usage metrics are scored from one of three tables chosen by averageRating. The
                 ' 0-60 table pays more at low metric values and the 81-100 table least. All three
                 ' pay the same in their top bucket: 50, 50, 20, 75, 15, 15, 12 and 10 points, at
-                ' most 247 together. An xh below 0 or above 100 adds nothing from these eight
+                ' most 247 together. An averageRating below 0 or above 100 adds nothing from these eight
                 ' metrics.
-                If xh >= 0 And xh <= 60 Then
+                If averageRating >= 0 And averageRating <= 60 Then
                     'Mileage
                     If RecordStore.Mileage(i) >= 0 And RecordStore.Mileage(i) <= 50000 Then
                         ' Each metric's buckets run on whole-number ranges starting at 0. A
@@ -242,7 +242,7 @@ Partial Module TurnProcessor
                     ElseIf RecordStore.Maintenance(i) >= 4501 Then
                         total = total + 10
                     End If
-                ElseIf xh >= 61 And xh <= 80 Then
+                ElseIf averageRating >= 61 And averageRating <= 80 Then
                     'Mileage
                     If RecordStore.Mileage(i) >= 0 And RecordStore.Mileage(i) <= 50000 Then
                         ' In the 61-80 table mileage starts much lower (10 points) and climbs to
@@ -376,7 +376,7 @@ Partial Module TurnProcessor
                     ElseIf RecordStore.Maintenance(i) >= 4501 Then
                         total = total + 10
                     End If
-                ElseIf xh >= 81 And xh <= 100 Then
+                ElseIf averageRating >= 81 And averageRating <= 100 Then
                     'Mileage
                     If RecordStore.Mileage(i) >= 0 And RecordStore.Mileage(i) <= 50000 Then
                         ' The 81-100 table has the steepest curves. Each metric pays little at low
@@ -512,7 +512,7 @@ Partial Module TurnProcessor
                         total = total + 10
                     End If
                 End If
-                ' The scores from here on apply to every xh value, whichever metric table was
+                ' The scores from here on apply to every averageRating value, whichever metric table was
                 ' used. Survey is bucketed on 0-100. A value outside that range adds nothing, and
                 ' the top bucket adds 225.
                 If RecordStore.Survey(i) >= 0 And RecordStore.Survey(i) <= 10 Then
@@ -682,55 +682,55 @@ Partial Module TurnProcessor
                 ' branch inside exits the loop.
                 For mk = 0 To RecordStore.MaxIndex
                     If RecordStore.AccountCode(i) = BatchProcessor.AccountCodes(mk) Then
-                        ' ptr adds up 3 + 2 + 1 + 0.5 = 6.5 times the category score. Only the
+                        ' weightedScore adds up 3 + 2 + 1 + 0.5 = 6.5 times the category score. Only the
                         ' final step is rounded by CInt, half to even. A score of 10 gives 30 + 20
                         ' + 10 = 60, then 60 + 5 = 65, which earns 25 points. A score of 15 gives
                         ' 90 + 7.5 = 97.5, which rounds to 98 and earns 40.
-                        ptr = ptr + BatchProcessor.CategoryScoresA(mk, 0) * 3
-                        ptr = ptr + BatchProcessor.CategoryScoresA(mk, 0) * 2
-                        ptr = ptr + BatchProcessor.CategoryScoresA(mk, 0) * 1
-                        ptr = CInt(ptr + BatchProcessor.CategoryScoresA(mk, 0) * 0.5)
-                        ' ptr is bucketed by tens up to 100. Anything above 100 earns the same 40
+                        weightedScore = weightedScore + BatchProcessor.CategoryScoresA(mk, 0) * 3
+                        weightedScore = weightedScore + BatchProcessor.CategoryScoresA(mk, 0) * 2
+                        weightedScore = weightedScore + BatchProcessor.CategoryScoresA(mk, 0) * 1
+                        weightedScore = CInt(weightedScore + BatchProcessor.CategoryScoresA(mk, 0) * 0.5)
+                        ' weightedScore is bucketed by tens up to 100. Anything above 100 earns the same 40
                         ' as 96-100.
-                        If ptr >= 0 And ptr <= 10 Then
+                        If weightedScore >= 0 And weightedScore <= 10 Then
                             total = total + 5
                             Exit For
-                        ElseIf ptr >= 11 And ptr <= 20 Then
+                        ElseIf weightedScore >= 11 And weightedScore <= 20 Then
                             total = total + 10
                             Exit For
-                        ElseIf ptr >= 21 And ptr <= 30 Then
+                        ElseIf weightedScore >= 21 And weightedScore <= 30 Then
                             total = total + 14
                             Exit For
-                        ElseIf ptr >= 31 And ptr <= 40 Then
+                        ElseIf weightedScore >= 31 And weightedScore <= 40 Then
                             total = total + 16
                             Exit For
-                        ElseIf ptr >= 41 And ptr <= 50 Then
+                        ElseIf weightedScore >= 41 And weightedScore <= 50 Then
                             total = total + 20
                             Exit For
-                        ElseIf ptr >= 51 And ptr <= 60 Then
+                        ElseIf weightedScore >= 51 And weightedScore <= 60 Then
                             total = total + 22
                             Exit For
-                        ElseIf ptr >= 61 And ptr <= 70 Then
+                        ElseIf weightedScore >= 61 And weightedScore <= 70 Then
                             total = total + 25
                             Exit For
-                        ElseIf ptr >= 71 And ptr <= 80 Then
+                        ElseIf weightedScore >= 71 And weightedScore <= 80 Then
                             total = total + 28
                             Exit For
-                        ElseIf ptr >= 81 And ptr <= 90 Then
+                        ElseIf weightedScore >= 81 And weightedScore <= 90 Then
                             total = total + 30
                             Exit For
-                        ElseIf ptr >= 91 And ptr <= 95 Then
+                        ElseIf weightedScore >= 91 And weightedScore <= 95 Then
                             total = total + 35
                             Exit For
-                        ElseIf ptr >= 96 And ptr <= 100 Then
+                        ElseIf weightedScore >= 96 And weightedScore <= 100 Then
                             total = total + 40
                             Exit For
-                        ElseIf ptr <= 100 Then
-                            ' This branch is reached only by a negative ptr. It adds nothing but
+                        ElseIf weightedScore <= 100 Then
+                            ' This branch is reached only by a negative weightedScore. It adds nothing but
                             ' still stops the search.
                             Exit For
                         Else
-                            ' A ptr above 100 gets the top award of 40.
+                            ' A weightedScore above 100 gets the top award of 40.
                             total = total + 40
                             Exit For
                         End If
@@ -747,7 +747,7 @@ Partial Module TurnProcessor
                         If RecordStore.AgencyName(p) <> String.Empty Then
                             If RecordStore.AgencyName(p) & StringDecoder.GetString(1203339491) & RecordStore.AgencyInitial(p) = RecordStore.ActionBy(i) Then
                                 ' Here the rating arrays are read at the agency index p, not at
-                                ' the department index used for xh. Ratings below 70 add nothing.
+                                ' the department index used for averageRating. Ratings below 70 add nothing.
                                 ' An unknown category adds nothing either, but still ends the
                                 ' search.
                                 Select Case category
@@ -838,8 +838,8 @@ Partial Module TurnProcessor
                 ElseIf level > 14 And level <= 16 Then
                     st = CInt(ScoreHelpers.RandomBetween(85, 95))
                 ElseIf level > 16 Then
-                    ' The share test compares loz, the category rating chosen above, against 90.
-                    If loz >= 90 Then
+                    ' The share test compares categoryRating, the category rating chosen above, against 90.
+                    If categoryRating >= 90 Then
                         topRated = True
                     Else
                         topRated = False
@@ -3022,9 +3022,9 @@ Partial Module TurnProcessor
             t1 = 0
             bxt = 0
             l = 0
-            ptr = 0
+            weightedScore = 0
             cta = 0
-            xh = 0
+            averageRating = 0
             ic = 0
             st1 = 0
             xv = 0

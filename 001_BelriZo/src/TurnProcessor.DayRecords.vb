@@ -38,7 +38,7 @@ Partial Module TurnProcessor
 
         Dim qStart As Integer = 0   ' The level to start picking questions
         Dim qRandom As Integer = 0  ' Randomised question number
-        Dim qKanji As Integer = 0   ' 1 = Meaning type question, 2 = Reading type question
+        Dim questionType As Integer = 0   ' 1 = Meaning type question, 2 = Reading type question
         Dim qIndex As Integer = 0   ' Index of question
         Dim qLoop As Integer = 0    ' Question Loop
 
@@ -51,16 +51,16 @@ Partial Module TurnProcessor
                 If RecordStore.qDate(idxDay) = RecordStore.Now2 Then
 
                     ' Find position in database
-                    qKanji = 0
+                    questionType = 0
                     qIndex = 0
                     For idxMean = 0 To RecordStore.kanjiCount
                         ' kanjiCount is used as the last index, not as a count. The key is the
                         ' meaning, a separator and the kanji, and only the first match is kept.
                         If RecordStore.qMeaning(idxDay) = RecordStore.kanjiMeaning(idxMean) & StringDecoder.GetString(1203339491) & RecordStore.kanjiKanji(idxMean) Then
-                            ' qKanji and qIndex are reset to 0 for each day record. If neither list
+                            ' questionType and qIndex are reset to 0 for each day record. If neither list
                             ' matches, they stay 0, and with a type of 0 no score
                             ' is rolled, no entries are added and no mastery value changes.
-                            qKanji = 1
+                            questionType = 1
                             qIndex = idxMean
                             Exit For
                         End If
@@ -71,7 +71,7 @@ Partial Module TurnProcessor
                     ' reading arrays.
                     For idxMean = 0 To RecordStore.readingCount
                         If RecordStore.qMeaning(idxDay) = RecordStore.readingKanji(idxMean) Then
-                            qKanji = 2
+                            questionType = 2
                             qIndex = idxMean
                             Exit For
                         End If
@@ -96,7 +96,7 @@ Partial Module TurnProcessor
                     ' False state takes them from the A columns. The banding is the same in all
                     ' four cases.
                     If qState = True Then
-                        If qKanji = 1 Then
+                        If questionType = 1 Then
 
                             ' Find start question
                             If RecordStore.kanjiPosedC(qIndex) >= 0 And RecordStore.kanjiPosedC(qIndex) <= 19 Then
@@ -148,7 +148,7 @@ Partial Module TurnProcessor
                             ' event logging and the mastery step.
                             qRandom = CInt(ScoreHelpers.RandomBetween(qStart, 100))
                             RecordStore.qInt(idxDay) = qRandom
-                        ElseIf qKanji = 2 Then
+                        ElseIf questionType = 2 Then
 
                             ' This is the same banding as the meaning case, using the reading's C
                             ' counts.
@@ -192,7 +192,7 @@ Partial Module TurnProcessor
                             RecordStore.qInt(idxDay) = qRandom
                         End If
                     ElseIf qState = False Then
-                        If qKanji = 1 Then
+                        If questionType = 1 Then
 
                             ' This is the same banding, using the meaning's A counts.
                             If RecordStore.kanjiPosedA(qIndex) >= 0 And RecordStore.kanjiPosedA(qIndex) <= 19 Then
@@ -233,7 +233,7 @@ Partial Module TurnProcessor
 
                             qRandom = CInt(ScoreHelpers.RandomBetween(qStart, 100))
                             RecordStore.qInt(idxDay) = qRandom
-                        ElseIf qKanji = 2 Then
+                        ElseIf questionType = 2 Then
 
                             ' This is the same banding, using the reading's A counts.
                             If RecordStore.readingPosedA(qIndex) >= 0 And RecordStore.readingPosedA(qIndex) <= 19 Then
@@ -283,11 +283,11 @@ Partial Module TurnProcessor
                     Dim qStarScore As Integer = 0
                     Dim qStarTotal As Integer = 0
 
-                    If qKanji = 1 Then
-                        ' When no item has matched yet, qKanji is 0 and the total stays 0, so this
+                    If questionType = 1 Then
+                        ' When no item has matched yet, questionType is 0 and the total stays 0, so this
                         ' record gets no entries or event logs.
                         qStarTotal = RecordStore.kanjiMeaningTotal(qIndex) + RecordStore.kanjiKanjiTotal(qIndex) + RecordStore.kanjiKanaTotal(qIndex) + RecordStore.kanjiStrokeTotal(qIndex)
-                    ElseIf qKanji = 2 Then
+                    ElseIf questionType = 2 Then
                         qStarTotal = RecordStore.readingKanjiTotal(qIndex) + RecordStore.readingKanaTotal(qIndex) + RecordStore.readingMeaningTotal(qIndex) + RecordStore.readingStrokeTotal(qIndex)
                     End If
 
@@ -299,7 +299,7 @@ Partial Module TurnProcessor
                     ' Entries and event logs are produced only when the rounded average of the
                     ' four totals is above 80.
                     If qStarScore > 80 Then
-                        If qKanji = 1 Then
+                        If questionType = 1 Then
                             ' An entry is added only when the item has a picture. The event
                             ' logging below does not depend on the picture.
                             If RecordStore.kanjiPicture(qIndex) <> String.Empty Then
@@ -363,7 +363,7 @@ Partial Module TurnProcessor
 
                             End If
                             ' Pick reading question
-                        ElseIf qKanji = 2 Then
+                        ElseIf questionType = 2 Then
                             ' Reading entries are keyed by the reading text alone, without the
                             ' meaning part used for kanji.
                             If RecordStore.readingPicture(qIndex) <> String.Empty Then
@@ -418,7 +418,7 @@ Partial Module TurnProcessor
                     ' score. allKanjiList2, kanjiRate and meaningQ are read at the same index in
                     ' this pass. In the second pass, allKanjiList3, kanjiRate and meaningR share
                     ' an index.
-                    If qKanji = 1 Then
+                    If questionType = 1 Then
 
                         idxMean = 0
                         Do
@@ -562,7 +562,7 @@ Partial Module TurnProcessor
                             idxMean = idxMean + 1
                         Loop While idxMean <= 2000
 
-                    ElseIf qKanji = 2 Then
+                    ElseIf questionType = 2 Then
 
                         idxMean = 0
                         Do
@@ -718,7 +718,7 @@ Partial Module TurnProcessor
             qX = Nothing
             qStart = Nothing
             qRandom = Nothing
-            qKanji = Nothing
+            questionType = Nothing
             qIndex = Nothing
             qLoop = Nothing
         End Try
