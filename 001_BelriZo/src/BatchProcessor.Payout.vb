@@ -36,21 +36,21 @@ Partial Module BatchProcessor
         Dim n As Long = 0
 
         'Main
-        Dim Nine As Long = 1000000
+        Dim economyBase1 As Long = 1000000
         ' Each pair of base amounts serves one category, with fst choosing between them:
-        ' Nine/JablayMain, Ghazal1jc/Ghazal1ma, and Sterling1/Phanthom1. Each amount is split into
+        ' economyBase1/economyBase2, educationBase1/educationBase2, and engineeringBase1/engineeringBase2. Each amount is split into
         ' four quarters before the weights are applied.
-        Dim JablayMain As Long = 1500000                    'Studi Sekarang    /Main
-        Dim Ghazal1jc As Long = 250000                      'Studi Terapan     /Mendatang 1yr    d  1
-        Dim Ghazal1ma As Long = 500000                      'Studi Spesialisasi    /Mendatang 1yr    d  1
-        Dim Sterling1 As Long = 500000                    'Studi DLl    /Mendatang 1yr    d  1
-        Dim Phanthom1 As Long = 750000                      'Studi S1      /Mendatang 1yr    d  1
-        ' Six slots are allocated, but the score logic fills only slots 0 to 3. In helicopter the
+        Dim economyBase2 As Long = 1500000                    'Studi Sekarang    /Main
+        Dim educationBase1 As Long = 250000                      'Studi Terapan     /Mendatang 1yr    d  1
+        Dim educationBase2 As Long = 500000                      'Studi Spesialisasi    /Mendatang 1yr    d  1
+        Dim engineeringBase1 As Long = 500000                    'Studi DLl    /Mendatang 1yr    d  1
+        Dim engineeringBase2 As Long = 750000                      'Studi S1      /Mendatang 1yr    d  1
+        ' Six slots are allocated, but the score logic fills only slots 0 to 3. In sortedScores the
         ' remaining two still take part in the sort.
-        Dim helicopter = New Integer(0 To 5) {}                 'array =>  []    data max+1
+        Dim sortedScores = New Integer(0 To 5) {}                 'array =>  []    data max+1
         Dim helicopter2 = New String(0 To 5) {}                 'array =>  []    data max+1
-        Dim rambo = New Long(0 To 5) {}                         'array =>  []    data max+1
-        Dim rambo2 = New Integer(0 To 5) {}                     'array =>  []    data max+1
+        Dim baseQuarters = New Long(0 To 5) {}                         'array =>  []    data max+1
+        Dim scoreWeights = New Integer(0 To 5) {}                     'array =>  []    data max+1
         Dim recordIndex, matchedIndex As Integer
         recordIndex = 0
         matchedIndex = 0
@@ -83,67 +83,67 @@ Partial Module BatchProcessor
                 ' and leaves its weight at 0. These weights are read only by the branches that
                 ' split a base amount into quarters.
                 If RecordStore.Kb1Scores(idx) >= 0 And RecordStore.Kb1Scores(idx) <= 20 Then
-                    rambo2(0) = 5
+                    scoreWeights(0) = 5
                 ElseIf RecordStore.Kb1Scores(idx) >= 21 And RecordStore.Kb1Scores(idx) <= 40 Then
-                    rambo2(0) = 10
+                    scoreWeights(0) = 10
                 ElseIf RecordStore.Kb1Scores(idx) >= 41 And RecordStore.Kb1Scores(idx) <= 60 Then
-                    rambo2(0) = 25
+                    scoreWeights(0) = 25
                 ElseIf RecordStore.Kb1Scores(idx) >= 61 And RecordStore.Kb1Scores(idx) <= 70 Then
-                    rambo2(0) = 50
+                    scoreWeights(0) = 50
                 ElseIf RecordStore.Kb1Scores(idx) >= 71 And RecordStore.Kb1Scores(idx) <= 80 Then
-                    rambo2(0) = 65
+                    scoreWeights(0) = 65
                 ElseIf RecordStore.Kb1Scores(idx) >= 81 And RecordStore.Kb1Scores(idx) <= 90 Then
-                    rambo2(0) = 85
+                    scoreWeights(0) = 85
                 ElseIf RecordStore.Kb1Scores(idx) >= 91 Then
-                    rambo2(0) = 100
+                    scoreWeights(0) = 100
                 End If
 
                 If RecordStore.Kb2Scores(idx) >= 0 And RecordStore.Kb2Scores(idx) <= 20 Then
-                    rambo2(1) = 5
+                    scoreWeights(1) = 5
                 ElseIf RecordStore.Kb2Scores(idx) >= 21 And RecordStore.Kb2Scores(idx) <= 40 Then
-                    rambo2(1) = 10
+                    scoreWeights(1) = 10
                 ElseIf RecordStore.Kb2Scores(idx) >= 41 And RecordStore.Kb2Scores(idx) <= 60 Then
-                    rambo2(1) = 25
+                    scoreWeights(1) = 25
                 ElseIf RecordStore.Kb2Scores(idx) >= 61 And RecordStore.Kb2Scores(idx) <= 70 Then
-                    rambo2(1) = 50
+                    scoreWeights(1) = 50
                 ElseIf RecordStore.Kb2Scores(idx) >= 71 And RecordStore.Kb2Scores(idx) <= 80 Then
-                    rambo2(1) = 65
+                    scoreWeights(1) = 65
                 ElseIf RecordStore.Kb2Scores(idx) >= 81 And RecordStore.Kb2Scores(idx) <= 90 Then
-                    rambo2(1) = 85
+                    scoreWeights(1) = 85
                 ElseIf RecordStore.Kb2Scores(idx) >= 91 Then
-                    rambo2(1) = 100
+                    scoreWeights(1) = 100
                 End If
 
                 If RecordStore.Kb3Scores(idx) >= 0 And RecordStore.Kb3Scores(idx) <= 20 Then
-                    rambo2(2) = 5
+                    scoreWeights(2) = 5
                 ElseIf RecordStore.Kb3Scores(idx) >= 21 And RecordStore.Kb3Scores(idx) <= 40 Then
-                    rambo2(2) = 10
+                    scoreWeights(2) = 10
                 ElseIf RecordStore.Kb3Scores(idx) >= 41 And RecordStore.Kb3Scores(idx) <= 60 Then
-                    rambo2(2) = 25
+                    scoreWeights(2) = 25
                 ElseIf RecordStore.Kb3Scores(idx) >= 61 And RecordStore.Kb3Scores(idx) <= 70 Then
-                    rambo2(2) = 50
+                    scoreWeights(2) = 50
                 ElseIf RecordStore.Kb3Scores(idx) >= 71 And RecordStore.Kb3Scores(idx) <= 80 Then
-                    rambo2(2) = 65
+                    scoreWeights(2) = 65
                 ElseIf RecordStore.Kb3Scores(idx) >= 81 And RecordStore.Kb3Scores(idx) <= 90 Then
-                    rambo2(2) = 85
+                    scoreWeights(2) = 85
                 ElseIf RecordStore.Kb3Scores(idx) >= 91 Then
-                    rambo2(2) = 100
+                    scoreWeights(2) = 100
                 End If
 
                 If RecordStore.Kb4Scores(idx) >= 0 And RecordStore.Kb4Scores(idx) <= 20 Then
-                    rambo2(3) = 5
+                    scoreWeights(3) = 5
                 ElseIf RecordStore.Kb4Scores(idx) >= 21 And RecordStore.Kb4Scores(idx) <= 40 Then
-                    rambo2(3) = 10
+                    scoreWeights(3) = 10
                 ElseIf RecordStore.Kb4Scores(idx) >= 41 And RecordStore.Kb4Scores(idx) <= 60 Then
-                    rambo2(3) = 25
+                    scoreWeights(3) = 25
                 ElseIf RecordStore.Kb4Scores(idx) >= 61 And RecordStore.Kb4Scores(idx) <= 70 Then
-                    rambo2(3) = 50
+                    scoreWeights(3) = 50
                 ElseIf RecordStore.Kb4Scores(idx) >= 71 And RecordStore.Kb4Scores(idx) <= 80 Then
-                    rambo2(3) = 65
+                    scoreWeights(3) = 65
                 ElseIf RecordStore.Kb4Scores(idx) >= 81 And RecordStore.Kb4Scores(idx) <= 90 Then
-                    rambo2(3) = 85
+                    scoreWeights(3) = 85
                 ElseIf RecordStore.Kb4Scores(idx) >= 91 Then
-                    rambo2(3) = 100
+                    scoreWeights(3) = 100
                 End If
 
             ElseIf scoreSet = 2 Then
@@ -151,67 +151,67 @@ Partial Module BatchProcessor
                 averageScore = ((RecordStore.AltKb1Scores(idx) + RecordStore.AltKb2Scores(idx) + RecordStore.AltKb3Scores(idx) + RecordStore.AltKb4Scores(idx)) / 4)
 
                 If RecordStore.AltKb1Scores(idx) >= 0 And RecordStore.AltKb1Scores(idx) <= 20 Then
-                    rambo2(0) = 5
+                    scoreWeights(0) = 5
                 ElseIf RecordStore.AltKb1Scores(idx) >= 21 And RecordStore.AltKb1Scores(idx) <= 40 Then
-                    rambo2(0) = 10
+                    scoreWeights(0) = 10
                 ElseIf RecordStore.AltKb1Scores(idx) >= 41 And RecordStore.AltKb1Scores(idx) <= 60 Then
-                    rambo2(0) = 25
+                    scoreWeights(0) = 25
                 ElseIf RecordStore.AltKb1Scores(idx) >= 61 And RecordStore.AltKb1Scores(idx) <= 70 Then
-                    rambo2(0) = 50
+                    scoreWeights(0) = 50
                 ElseIf RecordStore.AltKb1Scores(idx) >= 71 And RecordStore.AltKb1Scores(idx) <= 80 Then
-                    rambo2(0) = 65
+                    scoreWeights(0) = 65
                 ElseIf RecordStore.AltKb1Scores(idx) >= 81 And RecordStore.AltKb1Scores(idx) <= 90 Then
-                    rambo2(0) = 85
+                    scoreWeights(0) = 85
                 ElseIf RecordStore.AltKb1Scores(idx) >= 91 Then
-                    rambo2(0) = 100
+                    scoreWeights(0) = 100
                 End If
 
                 If RecordStore.AltKb2Scores(idx) >= 0 And RecordStore.AltKb2Scores(idx) <= 20 Then
-                    rambo2(1) = 5
+                    scoreWeights(1) = 5
                 ElseIf RecordStore.AltKb2Scores(idx) >= 21 And RecordStore.AltKb2Scores(idx) <= 40 Then
-                    rambo2(1) = 10
+                    scoreWeights(1) = 10
                 ElseIf RecordStore.AltKb2Scores(idx) >= 41 And RecordStore.AltKb2Scores(idx) <= 60 Then
-                    rambo2(1) = 25
+                    scoreWeights(1) = 25
                 ElseIf RecordStore.AltKb2Scores(idx) >= 61 And RecordStore.AltKb2Scores(idx) <= 70 Then
-                    rambo2(1) = 50
+                    scoreWeights(1) = 50
                 ElseIf RecordStore.AltKb2Scores(idx) >= 71 And RecordStore.AltKb2Scores(idx) <= 80 Then
-                    rambo2(1) = 65
+                    scoreWeights(1) = 65
                 ElseIf RecordStore.AltKb2Scores(idx) >= 81 And RecordStore.AltKb2Scores(idx) <= 90 Then
-                    rambo2(1) = 85
+                    scoreWeights(1) = 85
                 ElseIf RecordStore.AltKb2Scores(idx) >= 91 Then
-                    rambo2(1) = 100
+                    scoreWeights(1) = 100
                 End If
 
                 If RecordStore.AltKb3Scores(idx) >= 0 And RecordStore.AltKb3Scores(idx) <= 20 Then
-                    rambo2(2) = 5
+                    scoreWeights(2) = 5
                 ElseIf RecordStore.AltKb3Scores(idx) >= 21 And RecordStore.AltKb3Scores(idx) <= 40 Then
-                    rambo2(2) = 10
+                    scoreWeights(2) = 10
                 ElseIf RecordStore.AltKb3Scores(idx) >= 41 And RecordStore.AltKb3Scores(idx) <= 60 Then
-                    rambo2(2) = 25
+                    scoreWeights(2) = 25
                 ElseIf RecordStore.AltKb3Scores(idx) >= 61 And RecordStore.AltKb3Scores(idx) <= 70 Then
-                    rambo2(2) = 50
+                    scoreWeights(2) = 50
                 ElseIf RecordStore.AltKb3Scores(idx) >= 71 And RecordStore.AltKb3Scores(idx) <= 80 Then
-                    rambo2(2) = 65
+                    scoreWeights(2) = 65
                 ElseIf RecordStore.AltKb3Scores(idx) >= 81 And RecordStore.AltKb3Scores(idx) <= 90 Then
-                    rambo2(2) = 85
+                    scoreWeights(2) = 85
                 ElseIf RecordStore.AltKb3Scores(idx) >= 91 Then
-                    rambo2(2) = 100
+                    scoreWeights(2) = 100
                 End If
 
                 If RecordStore.AltKb4Scores(idx) >= 0 And RecordStore.AltKb4Scores(idx) <= 20 Then
-                    rambo2(3) = 5
+                    scoreWeights(3) = 5
                 ElseIf RecordStore.AltKb4Scores(idx) >= 21 And RecordStore.AltKb4Scores(idx) <= 40 Then
-                    rambo2(3) = 10
+                    scoreWeights(3) = 10
                 ElseIf RecordStore.AltKb4Scores(idx) >= 41 And RecordStore.AltKb4Scores(idx) <= 60 Then
-                    rambo2(3) = 25
+                    scoreWeights(3) = 25
                 ElseIf RecordStore.AltKb4Scores(idx) >= 61 And RecordStore.AltKb4Scores(idx) <= 70 Then
-                    rambo2(3) = 50
+                    scoreWeights(3) = 50
                 ElseIf RecordStore.AltKb4Scores(idx) >= 71 And RecordStore.AltKb4Scores(idx) <= 80 Then
-                    rambo2(3) = 65
+                    scoreWeights(3) = 65
                 ElseIf RecordStore.AltKb4Scores(idx) >= 81 And RecordStore.AltKb4Scores(idx) <= 90 Then
-                    rambo2(3) = 85
+                    scoreWeights(3) = 85
                 ElseIf RecordStore.AltKb4Scores(idx) >= 91 Then
-                    rambo2(3) = 100
+                    scoreWeights(3) = 100
                 End If
             End If
 
@@ -355,161 +355,161 @@ Partial Module BatchProcessor
                 ' This branch ignores antar and the bracket weights and works from the raw scores
                 ' of the chosen set.
                 If scoreSet = 1 Then
-                    helicopter(0) = RecordStore.Kb1Scores(idx)
-                    helicopter(1) = RecordStore.Kb2Scores(idx)
-                    helicopter(2) = RecordStore.Kb3Scores(idx)
-                    helicopter(3) = RecordStore.Kb4Scores(idx)
+                    sortedScores(0) = RecordStore.Kb1Scores(idx)
+                    sortedScores(1) = RecordStore.Kb2Scores(idx)
+                    sortedScores(2) = RecordStore.Kb3Scores(idx)
+                    sortedScores(3) = RecordStore.Kb4Scores(idx)
 
                     Dim myComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
                     ' The sort covers all six slots, not just the four scores. Slots 4 and 5 stay
                     ' 0 and take part in it, and the empty entries of helicopter2 are reordered
-                    ' along with them. Only helicopter(0) is read afterwards, so the total depends
+                    ' along with them. Only sortedScores(0) is read afterwards, so the total depends
                     ' on which of those six values the comparer puts first.
-                    Array.Sort(helicopter, helicopter2, myComparer)
+                    Array.Sort(sortedScores, helicopter2, myComparer)
 
                     ' fst 1 and 2 share the brackets up to 70 and use different ranges above that,
                     ' reaching 600000-750000 for fst = 2 at 96 and up. Any other fst value leaves
                     ' the total at 0.
                     If fst = 1 Then
-                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                        If sortedScores(0) >= 0 And sortedScores(0) <= 20 Then
                             TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
 
-                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                        ElseIf sortedScores(0) >= 21 And sortedScores(0) <= 30 Then
                             TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
 
-                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                        ElseIf sortedScores(0) >= 31 And sortedScores(0) <= 40 Then
                             TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
 
-                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                        ElseIf sortedScores(0) >= 41 And sortedScores(0) <= 50 Then
                             TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
 
-                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                        ElseIf sortedScores(0) >= 51 And sortedScores(0) <= 60 Then
                             TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
 
-                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                        ElseIf sortedScores(0) >= 61 And sortedScores(0) <= 70 Then
                             TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
 
-                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                        ElseIf sortedScores(0) >= 71 And sortedScores(0) <= 80 Then
                             TotalOreng = ScoreHelpers.RandomBetween(60000, 150000)
 
-                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                        ElseIf sortedScores(0) >= 81 And sortedScores(0) <= 90 Then
                             TotalOreng = ScoreHelpers.RandomBetween(150000, 250000)
 
-                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                        ElseIf sortedScores(0) >= 91 And sortedScores(0) <= 95 Then
                             TotalOreng = ScoreHelpers.RandomBetween(250000, 400000)
 
-                        ElseIf helicopter(0) >= 96 Then
+                        ElseIf sortedScores(0) >= 96 Then
                             TotalOreng = ScoreHelpers.RandomBetween(400000, 500000)
 
                         End If
 
                     ElseIf fst = 2 Then
-                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                        If sortedScores(0) >= 0 And sortedScores(0) <= 20 Then
                             TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
 
-                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                        ElseIf sortedScores(0) >= 21 And sortedScores(0) <= 30 Then
                             TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
 
-                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                        ElseIf sortedScores(0) >= 31 And sortedScores(0) <= 40 Then
                             TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
 
-                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                        ElseIf sortedScores(0) >= 41 And sortedScores(0) <= 50 Then
                             TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
 
-                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                        ElseIf sortedScores(0) >= 51 And sortedScores(0) <= 60 Then
                             TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
 
-                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                        ElseIf sortedScores(0) >= 61 And sortedScores(0) <= 70 Then
                             TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
 
-                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                        ElseIf sortedScores(0) >= 71 And sortedScores(0) <= 80 Then
                             TotalOreng = ScoreHelpers.RandomBetween(60000, 140000)
 
-                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                        ElseIf sortedScores(0) >= 81 And sortedScores(0) <= 90 Then
                             TotalOreng = ScoreHelpers.RandomBetween(140000, 220000)
 
-                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                        ElseIf sortedScores(0) >= 91 And sortedScores(0) <= 95 Then
                             TotalOreng = ScoreHelpers.RandomBetween(270000, 400000)
 
-                        ElseIf helicopter(0) >= 96 Then
+                        ElseIf sortedScores(0) >= 96 Then
                             TotalOreng = ScoreHelpers.RandomBetween(600000, 750000)
 
                         End If
                     End If
 
                 ElseIf scoreSet = 2 Then
-                    helicopter(0) = RecordStore.AltKb1Scores(idx)                                             'array =>  [SORT]    ditampar sorting
-                    helicopter(1) = RecordStore.AltKb2Scores(idx)
-                    helicopter(2) = RecordStore.AltKb3Scores(idx)
-                    helicopter(3) = RecordStore.AltKb4Scores(idx)
+                    sortedScores(0) = RecordStore.AltKb1Scores(idx)                                             'array =>  [SORT]    ditampar sorting
+                    sortedScores(1) = RecordStore.AltKb2Scores(idx)
+                    sortedScores(2) = RecordStore.AltKb3Scores(idx)
+                    sortedScores(3) = RecordStore.AltKb4Scores(idx)
 
                     Dim myComparer As New LegacyRecordTables.ReverseCaseInsensitiveComparer
                     ' This is the same six-slot sort as in the scoreSet = 1 path, so the two zero slots
                     ' are compared with the four AltKb scores here as well.
-                    Array.Sort(helicopter, helicopter2, myComparer)
+                    Array.Sort(sortedScores, helicopter2, myComparer)
 
                     If fst = 1 Then
-                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                        If sortedScores(0) >= 0 And sortedScores(0) <= 20 Then
                             TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
 
-                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                        ElseIf sortedScores(0) >= 21 And sortedScores(0) <= 30 Then
                             TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
 
-                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                        ElseIf sortedScores(0) >= 31 And sortedScores(0) <= 40 Then
                             TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
 
-                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                        ElseIf sortedScores(0) >= 41 And sortedScores(0) <= 50 Then
                             TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
 
-                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                        ElseIf sortedScores(0) >= 51 And sortedScores(0) <= 60 Then
                             TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
 
-                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                        ElseIf sortedScores(0) >= 61 And sortedScores(0) <= 70 Then
                             TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
 
-                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                        ElseIf sortedScores(0) >= 71 And sortedScores(0) <= 80 Then
                             TotalOreng = ScoreHelpers.RandomBetween(60000, 150000)
 
-                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                        ElseIf sortedScores(0) >= 81 And sortedScores(0) <= 90 Then
                             TotalOreng = ScoreHelpers.RandomBetween(150000, 250000)
 
-                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                        ElseIf sortedScores(0) >= 91 And sortedScores(0) <= 95 Then
                             TotalOreng = ScoreHelpers.RandomBetween(250000, 400000)
 
-                        ElseIf helicopter(0) >= 96 Then
+                        ElseIf sortedScores(0) >= 96 Then
                             TotalOreng = ScoreHelpers.RandomBetween(400000, 500000)
 
                         End If
 
                     ElseIf fst = 2 Then
-                        If helicopter(0) >= 0 And helicopter(0) <= 20 Then
+                        If sortedScores(0) >= 0 And sortedScores(0) <= 20 Then
                             TotalOreng = ScoreHelpers.RandomBetween(1000, 5000)
 
-                        ElseIf helicopter(0) >= 21 And helicopter(0) <= 30 Then
+                        ElseIf sortedScores(0) >= 21 And sortedScores(0) <= 30 Then
                             TotalOreng = ScoreHelpers.RandomBetween(5000, 8000)
 
-                        ElseIf helicopter(0) >= 31 And helicopter(0) <= 40 Then
+                        ElseIf sortedScores(0) >= 31 And sortedScores(0) <= 40 Then
                             TotalOreng = ScoreHelpers.RandomBetween(8000, 12000)
 
-                        ElseIf helicopter(0) >= 41 And helicopter(0) <= 50 Then
+                        ElseIf sortedScores(0) >= 41 And sortedScores(0) <= 50 Then
                             TotalOreng = ScoreHelpers.RandomBetween(12000, 18000)
 
-                        ElseIf helicopter(0) >= 51 And helicopter(0) <= 60 Then
+                        ElseIf sortedScores(0) >= 51 And sortedScores(0) <= 60 Then
                             TotalOreng = ScoreHelpers.RandomBetween(18000, 30000)
 
-                        ElseIf helicopter(0) >= 61 And helicopter(0) <= 70 Then
+                        ElseIf sortedScores(0) >= 61 And sortedScores(0) <= 70 Then
                             TotalOreng = ScoreHelpers.RandomBetween(30000, 60000)
 
-                        ElseIf helicopter(0) >= 71 And helicopter(0) <= 80 Then
+                        ElseIf sortedScores(0) >= 71 And sortedScores(0) <= 80 Then
                             TotalOreng = ScoreHelpers.RandomBetween(60000, 140000)
 
-                        ElseIf helicopter(0) >= 81 And helicopter(0) <= 90 Then
+                        ElseIf sortedScores(0) >= 81 And sortedScores(0) <= 90 Then
                             TotalOreng = ScoreHelpers.RandomBetween(140000, 220000)
 
-                        ElseIf helicopter(0) >= 91 And helicopter(0) <= 95 Then
+                        ElseIf sortedScores(0) >= 91 And sortedScores(0) <= 95 Then
                             TotalOreng = ScoreHelpers.RandomBetween(270000, 400000)
 
-                        ElseIf helicopter(0) >= 96 Then
+                        ElseIf sortedScores(0) >= 96 Then
                             TotalOreng = ScoreHelpers.RandomBetween(600000, 750000)
 
                         End If
@@ -520,134 +520,134 @@ Partial Module BatchProcessor
             ElseIf categoryKey = StringDecoder.GetString(1203354629) Then
                 ' At antar 91 and above the bracket weights are kept unchanged. Lower antar cuts
                 ' each weight by the listed percent. For example, weight 85 at antar 75
-                ' becomes 85 - 21.25 = 63.75, which is stored as 64 because rambo2 holds integers.
+                ' becomes 85 - 21.25 = 63.75, which is stored as 64 because scoreWeights holds integers.
                 If antar >= 0 And antar <= 20 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)                    ' Modif High Score
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 95 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 95 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 95 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 95 / 100)                    ' Modif High Score
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 95 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 95 / 100)
 
                 ElseIf antar >= 21 And antar <= 30 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 90 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 90 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 90 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 90 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 90 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 90 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 90 / 100)
 
                 ElseIf antar >= 31 And antar <= 40 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 75 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 75 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 75 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 75 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 75 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 75 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 75 / 100)
 
                 ElseIf antar >= 41 And antar <= 50 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 65 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 65 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 65 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 65 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 65 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 65 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 65 / 100)
 
                 ElseIf antar >= 51 And antar <= 60 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 55 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 55 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 55 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 55 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 55 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 55 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 55 / 100)
 
                 ElseIf antar >= 61 And antar <= 70 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 40 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 40 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 40 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 40 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 40 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 40 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 40 / 100)
 
                 ElseIf antar >= 71 And antar <= 80 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 25 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 25 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 25 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 25 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 25 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 25 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 25 / 100)
 
                 ElseIf antar >= 81 And antar <= 90 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 10 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 10 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 10 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 10 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 10 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 10 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 10 / 100)
 
                 ElseIf antar >= 91 Then
 
                 End If
 
                 ' The base is split into four equal quarters, one per score. "/" is floating
-                ' division, so Nine / 4 gives exactly 250000 and JablayMain / 4 gives 375000. Any
+                ' division, so economyBase1 / 4 gives exactly 250000 and economyBase2 / 4 gives 375000. Any
                 ' fst other than 1 or 2 leaves the quarters at 0 and the total at 0.
                 If fst = 1 Then
-                    rambo(0) = Nine / 4
-                    rambo(1) = Nine / 4
-                    rambo(2) = Nine / 4
-                    rambo(3) = Nine / 4
+                    baseQuarters(0) = economyBase1 / 4
+                    baseQuarters(1) = economyBase1 / 4
+                    baseQuarters(2) = economyBase1 / 4
+                    baseQuarters(3) = economyBase1 / 4
                 ElseIf fst = 2 Then
-                    rambo(0) = JablayMain / 4
-                    rambo(1) = JablayMain / 4
-                    rambo(2) = JablayMain / 4
-                    rambo(3) = JablayMain / 4
+                    baseQuarters(0) = economyBase2 / 4
+                    baseQuarters(1) = economyBase2 / 4
+                    baseQuarters(2) = economyBase2 / 4
+                    baseQuarters(3) = economyBase2 / 4
                 End If
 
                 ' Each quarter loses its score's weight as a percent. For example, with fst = 1 a
                 ' weight of 25 leaves 250000 - 62500 = 187500, and four such quarters give 750000.
                 ' A weight of 100 reduces its quarter to 0, so four top-bracket scores at antar 91
                 ' or above return 0.
-                rambo(0) = rambo(0) - (rambo(0) * rambo2(0) / 100)
-                rambo(1) = rambo(1) - (rambo(1) * rambo2(1) / 100)
-                rambo(2) = rambo(2) - (rambo(2) * rambo2(2) / 100)
-                rambo(3) = rambo(3) - (rambo(3) * rambo2(3) / 100)
+                baseQuarters(0) = baseQuarters(0) - (baseQuarters(0) * scoreWeights(0) / 100)
+                baseQuarters(1) = baseQuarters(1) - (baseQuarters(1) * scoreWeights(1) / 100)
+                baseQuarters(2) = baseQuarters(2) - (baseQuarters(2) * scoreWeights(2) / 100)
+                baseQuarters(3) = baseQuarters(3) - (baseQuarters(3) * scoreWeights(3) / 100)
 
-                TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
+                TotalOreng = baseQuarters(0) + baseQuarters(1) + baseQuarters(2) + baseQuarters(3)
 
                 '//==================================================Pendidkan 
             ElseIf categoryKey = StringDecoder.GetString(1203354645) Then
                 If antar >= 0 And antar <= 20 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 95 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 95 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 95 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 95 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 95 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 95 / 100)
 
                 ElseIf antar >= 21 And antar <= 30 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 90 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 90 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 90 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 90 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 90 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 90 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 90 / 100)
 
                 ElseIf antar >= 31 And antar <= 40 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 75 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 75 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 75 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 75 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 75 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 75 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 75 / 100)
 
                 ElseIf antar >= 41 And antar <= 50 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 65 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 65 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 65 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 65 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 65 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 65 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 65 / 100)
 
                 ElseIf antar >= 51 And antar <= 60 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 55 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 55 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 55 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 55 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 55 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 55 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 55 / 100)
 
                 ElseIf antar >= 61 And antar <= 70 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 40 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 40 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 40 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 40 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 40 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 40 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 40 / 100)
 
                 ElseIf antar >= 71 And antar <= 80 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 25 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 25 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 25 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 25 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 25 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 25 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 25 / 100)
 
                 ElseIf antar >= 81 And antar <= 90 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 10 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 10 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 10 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 10 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 10 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 10 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 10 / 100)
 
                 ElseIf antar >= 91 Then
 
@@ -656,75 +656,75 @@ Partial Module BatchProcessor
                 ' The quarters are 62500 for fst = 1 and 125000 for fst = 2, and they are cut by
                 ' the weights the same way as in the branch above.
                 If fst = 1 Then
-                    rambo(0) = Ghazal1jc / 4
-                    rambo(1) = Ghazal1jc / 4
-                    rambo(2) = Ghazal1jc / 4
-                    rambo(3) = Ghazal1jc / 4
+                    baseQuarters(0) = educationBase1 / 4
+                    baseQuarters(1) = educationBase1 / 4
+                    baseQuarters(2) = educationBase1 / 4
+                    baseQuarters(3) = educationBase1 / 4
                 ElseIf fst = 2 Then
-                    rambo(0) = Ghazal1ma / 4
-                    rambo(1) = Ghazal1ma / 4
-                    rambo(2) = Ghazal1ma / 4
-                    rambo(3) = Ghazal1ma / 4
+                    baseQuarters(0) = educationBase2 / 4
+                    baseQuarters(1) = educationBase2 / 4
+                    baseQuarters(2) = educationBase2 / 4
+                    baseQuarters(3) = educationBase2 / 4
                 End If
 
                 ' For example, weight 10 on a 62500 quarter leaves 62500 - 6250 = 56250.
-                rambo(0) = rambo(0) - (rambo(0) * rambo2(0) / 100)
-                rambo(1) = rambo(1) - (rambo(1) * rambo2(1) / 100)
-                rambo(2) = rambo(2) - (rambo(2) * rambo2(2) / 100)
-                rambo(3) = rambo(3) - (rambo(3) * rambo2(3) / 100)
+                baseQuarters(0) = baseQuarters(0) - (baseQuarters(0) * scoreWeights(0) / 100)
+                baseQuarters(1) = baseQuarters(1) - (baseQuarters(1) * scoreWeights(1) / 100)
+                baseQuarters(2) = baseQuarters(2) - (baseQuarters(2) * scoreWeights(2) / 100)
+                baseQuarters(3) = baseQuarters(3) - (baseQuarters(3) * scoreWeights(3) / 100)
 
-                TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
+                TotalOreng = baseQuarters(0) + baseQuarters(1) + baseQuarters(2) + baseQuarters(3)
 
 
                 '//==================================================Teknik
             ElseIf categoryKey = StringDecoder.GetString(1203354668) Then
                 If antar >= 0 And antar <= 20 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 95 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 95 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 95 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 95 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 95 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 95 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 95 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 95 / 100)
 
                 ElseIf antar >= 21 And antar <= 30 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 90 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 90 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 90 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 90 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 90 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 90 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 90 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 90 / 100)
 
                 ElseIf antar >= 31 And antar <= 40 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 75 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 75 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 75 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 75 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 75 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 75 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 75 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 75 / 100)
 
                 ElseIf antar >= 41 And antar <= 50 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 65 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 65 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 65 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 65 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 65 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 65 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 65 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 65 / 100)
 
                 ElseIf antar >= 51 And antar <= 60 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 55 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 55 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 55 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 55 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 55 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 55 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 55 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 55 / 100)
 
                 ElseIf antar >= 61 And antar <= 70 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 40 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 40 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 40 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 40 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 40 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 40 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 40 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 40 / 100)
 
                 ElseIf antar >= 71 And antar <= 80 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 25 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 25 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 25 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 25 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 25 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 25 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 25 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 25 / 100)
 
                 ElseIf antar >= 81 And antar <= 90 Then
-                    rambo2(0) = rambo2(0) - (rambo2(0) * 10 / 100)
-                    rambo2(1) = rambo2(1) - (rambo2(1) * 10 / 100)
-                    rambo2(2) = rambo2(2) - (rambo2(2) * 10 / 100)
-                    rambo2(3) = rambo2(3) - (rambo2(3) * 10 / 100)
+                    scoreWeights(0) = scoreWeights(0) - (scoreWeights(0) * 10 / 100)
+                    scoreWeights(1) = scoreWeights(1) - (scoreWeights(1) * 10 / 100)
+                    scoreWeights(2) = scoreWeights(2) - (scoreWeights(2) * 10 / 100)
+                    scoreWeights(3) = scoreWeights(3) - (scoreWeights(3) * 10 / 100)
 
                 ElseIf antar >= 91 Then
 
@@ -732,55 +732,55 @@ Partial Module BatchProcessor
 
                 ' The quarters are 125000 for fst = 1 and 187500 for fst = 2.
                 If fst = 1 Then
-                    rambo(0) = Sterling1 / 4
-                    rambo(1) = Sterling1 / 4
-                    rambo(2) = Sterling1 / 4
-                    rambo(3) = Sterling1 / 4
+                    baseQuarters(0) = engineeringBase1 / 4
+                    baseQuarters(1) = engineeringBase1 / 4
+                    baseQuarters(2) = engineeringBase1 / 4
+                    baseQuarters(3) = engineeringBase1 / 4
                 ElseIf fst = 2 Then
-                    rambo(0) = Phanthom1 / 4
-                    rambo(1) = Phanthom1 / 4
-                    rambo(2) = Phanthom1 / 4
-                    rambo(3) = Phanthom1 / 4
+                    baseQuarters(0) = engineeringBase2 / 4
+                    baseQuarters(1) = engineeringBase2 / 4
+                    baseQuarters(2) = engineeringBase2 / 4
+                    baseQuarters(3) = engineeringBase2 / 4
                 End If
 
                 ' For example, weight 50 on a 187500 quarter leaves 93750.
-                rambo(0) = rambo(0) - (rambo(0) * rambo2(0) / 100)
-                rambo(1) = rambo(1) - (rambo(1) * rambo2(1) / 100)
-                rambo(2) = rambo(2) - (rambo(2) * rambo2(2) / 100)
-                rambo(3) = rambo(3) - (rambo(3) * rambo2(3) / 100)
+                baseQuarters(0) = baseQuarters(0) - (baseQuarters(0) * scoreWeights(0) / 100)
+                baseQuarters(1) = baseQuarters(1) - (baseQuarters(1) * scoreWeights(1) / 100)
+                baseQuarters(2) = baseQuarters(2) - (baseQuarters(2) * scoreWeights(2) / 100)
+                baseQuarters(3) = baseQuarters(3) - (baseQuarters(3) * scoreWeights(3) / 100)
 
-                TotalOreng = rambo(0) + rambo(1) + rambo(2) + rambo(3)
+                TotalOreng = baseQuarters(0) + baseQuarters(1) + baseQuarters(2) + baseQuarters(3)
 
                 '//==================================================Teknisi
             ElseIf categoryKey = StringDecoder.GetString(1203354685) Then
-                ' This branch ignores the four score weights. rambo2(0) is overwritten with a
+                ' This branch ignores the four score weights. scoreWeights(0) is overwritten with a
                 ' percent taken from antar alone, and it is 0 for antar up to 30.
                 If antar >= 0 And antar <= 30 Then
-                    rambo2(0) = 0
+                    scoreWeights(0) = 0
                 ElseIf antar >= 31 And antar <= 40 Then
-                    rambo2(0) = 2
+                    scoreWeights(0) = 2
                 ElseIf antar >= 41 And antar <= 60 Then
-                    rambo2(0) = 4
+                    scoreWeights(0) = 4
                 ElseIf antar >= 61 And antar <= 70 Then
-                    rambo2(0) = 10
+                    scoreWeights(0) = 10
                 ElseIf antar >= 71 And antar <= 80 Then
-                    rambo2(0) = 17
+                    scoreWeights(0) = 17
                 ElseIf antar >= 81 And antar <= 90 Then
-                    rambo2(0) = 30
+                    scoreWeights(0) = 30
                 ElseIf antar >= 91 Then
-                    rambo2(0) = 40
+                    scoreWeights(0) = 40
                 End If
 
                 ' With no cut, the base count is returned as is even when it is below 10. The
                 ' floor of 10 applies only to a reduced count.
-                If rambo2(0) = 0 Then
+                If scoreWeights(0) = 0 Then
                     TotalOreng = RecordStore.BaseCounts(baseCountIndex)
 
                 Else
                     ' The Double result is rounded to Long on assignment. For example, base 12 at
                     ' 40 percent gives 12 - 4.8 = 7.2, which is stored as 7 and then raised to 10.
                     ' Base 200 at 17 percent gives 200 - 34 = 166.
-                    TotalOreng = RecordStore.BaseCounts(baseCountIndex) - (RecordStore.BaseCounts(baseCountIndex) * rambo2(0) / 100)
+                    TotalOreng = RecordStore.BaseCounts(baseCountIndex) - (RecordStore.BaseCounts(baseCountIndex) * scoreWeights(0) / 100)
                     TotalOreng = Math.Ceiling(TotalOreng)
                     If TotalOreng < 10 Then
                         TotalOreng = 10
@@ -796,13 +796,13 @@ Partial Module BatchProcessor
             TotalOreng = 0
             n = 0
             recordIndex = 0
-            helicopter = Nothing
+            sortedScores = Nothing
             helicopter2 = Nothing
-            rambo = Nothing
-            rambo2 = Nothing
-            Nine = 0
-            Ghazal1jc = 0
-            Sterling1 = 0
+            baseQuarters = Nothing
+            scoreWeights = Nothing
+            economyBase1 = 0
+            educationBase1 = 0
+            engineeringBase1 = 0
             matchedIndex = 0
             averageScore = 0
             radar = 0
