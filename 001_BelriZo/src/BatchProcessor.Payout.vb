@@ -28,7 +28,7 @@ Partial Module BatchProcessor
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
         '//  Variabel Utk Pengecekkan Kecakapan Hidup
-        Dim radar, averageScore As Integer
+        Dim unusedValue, averageScore As Integer
         Dim stateconfidence, statesituation As Double
 
         ' This stays 0 and is returned as 0 when categoryKey matches none of the categories.
@@ -55,7 +55,7 @@ Partial Module BatchProcessor
         recordIndex = 0
         matchedIndex = 0
         averageScore = 0
-        radar = 0
+        unusedValue = 0
         stateconfidence = 0.0#
         statesituation = 0.0#
 
@@ -805,7 +805,7 @@ Partial Module BatchProcessor
             engineeringBase1 = 0
             matchedIndex = 0
             averageScore = 0
-            radar = 0
+            unusedValue = 0
             stateconfidence = 0
         End Try
     End Function

@@ -22,14 +22,14 @@ Partial Module TurnProcessor
         Dim stream As String
         Dim st1 As Long
         Dim mk As Integer = 0
-        Dim j, yr As Integer
+        Dim j, randomPoints As Integer
         Dim p As Integer = 0
         Dim xv, weightedScore, cta, unit, averageRating As Integer
         Dim l As Long
         Dim nc As Integer
         Dim total As Integer = 0
         j = 0
-        yr = 0
+        randomPoints = 0
         Dim turnPayout As Long = 0
         stream = String.Empty
         pos = 0
@@ -807,10 +807,10 @@ Partial Module TurnProcessor
                 ' values than one draw over 25 to 150 would, because a low result needs both draws
                 ' to be low.
                 j = CInt(ScoreHelpers.RandomBetween(25, 150))
-                yr = CInt(ScoreHelpers.RandomBetween(j, 150))
+                randomPoints = CInt(ScoreHelpers.RandomBetween(j, 150))
                 ' This random amount is added to every scored record before the category-specific
                 ' scores, so two records with identical data can land in different payout bands.
-                total = total + yr
+                total = total + randomPoints
 
                 ' st is a percentage taken out of the share below and passed on to
                 ' WithdrawFromPool and AddEntry. Levels up to 2 leave it at 0, so nothing is
@@ -3012,7 +3012,7 @@ Partial Module TurnProcessor
             p = 0
             total = 0
             j = 0
-            yr = 0
+            randomPoints = 0
             turnPayout = 0
             stream = Nothing
             pos = 0
