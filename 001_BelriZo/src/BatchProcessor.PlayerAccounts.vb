@@ -99,7 +99,7 @@ Partial Module BatchProcessor
             '------------------------------------
             BalanceTotals(player) = 10000000
             '''ADD CIRCULAR KOPERASI
-            SessionTables.fe(1, 1, String.Concat(AccountCodes(player), CStr(" telah didepositokan ")), String.Concat(CStr("Circular Koperasi: "), AccountCodes(player), " telah keluar dari Koperasi melalui Last Will with Will; sebanyak ", oldName, StringDecoder.GetString(1203326333), newName, StringDecoder.GetString(1203326236), AccountCodes(player), StringDecoder.GetString(1203326709)), "01-01-1900 00:00:00", AccountCodes(player), "Koperasi", False, String.Empty, String.Empty)
+            SessionTables.fe(1, 1, String.Concat(AccountCodes(player), " telah didepositokan "), String.Concat("Circular Koperasi: ", AccountCodes(player), " telah keluar dari Koperasi melalui Last Will with Will; sebanyak ", oldName, StringDecoder.GetString(1203326333), newName, StringDecoder.GetString(1203326236), AccountCodes(player), StringDecoder.GetString(1203326709)), "01-01-1900 00:00:00", AccountCodes(player), "Koperasi", False, String.Empty, String.Empty)
         Catch ex
             ' Errors are logged and swallowed with no rollback, so any steps finished before the
             ' failure stay applied. For example, the entries may already be released while the
