@@ -21,14 +21,14 @@ Partial Public NotInheritable Class User_AlbumProduce
 		' on which handler ran before.
 		Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 		Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
-		Dim lj, li, m As Integer
+		Dim albumIndex, li, m As Integer
 		Dim bErrorEncountered As Boolean
 
 		Dim sCheck As String : Dim nPos As Integer
 		Dim bApos As Boolean
 
 		m = 0
-		lj = 0
+		albumIndex = 0
 		li = 0
 		bErrorEncountered = False
 		bApos = True
@@ -45,36 +45,36 @@ Partial Public NotInheritable Class User_AlbumProduce
 				' Both a title and a genre are required. The ElseIf branches below report
 				' whichever is missing, title first.
 				If AlbumTitleBox.Text <> String.Empty And GenreComboBox.SelectedIndex <> -1 Then
-					For lj = 0 To 200
-						If RecordStore.AlbumTitle(lj) = String.Empty Then
-							RecordStore.AlbumTitle(lj) = AlbumTitleBox.Text
-							RecordStore.AlbumLabel(lj) = CStr(GenreComboBox.SelectedItem)
-							RecordStore.AlbumGenre(lj) = CurrentItem
-							RecordStore.AlbumSubGenre(lj) = SelectedCode
-							RecordStore.AlbumProducer(lj) = DataFileImporter.TextValueThree
-							RecordStore.AlbumCrafter(lj) = DataFileImporter.IntValueThree
-							RecordStore.AlbumCraftsman(lj) = DataFileImporter.IntValueTwo
-							RecordStore.AlbumTrackCount(lj) = Cursor
-							RecordStore.AlbumSales(lj) = 0
-							RecordStore.AlbumManual(lj) = False
-							RecordStore.AlbumPromoted(lj) = False
-							RecordStore.AlbumExported(lj) = False
-							RecordStore.AlbumReviewAVG(lj) = 0
+					For albumIndex = 0 To 200
+						If RecordStore.AlbumTitle(albumIndex) = String.Empty Then
+							RecordStore.AlbumTitle(albumIndex) = AlbumTitleBox.Text
+							RecordStore.AlbumLabel(albumIndex) = CStr(GenreComboBox.SelectedItem)
+							RecordStore.AlbumGenre(albumIndex) = CurrentItem
+							RecordStore.AlbumSubGenre(albumIndex) = SelectedCode
+							RecordStore.AlbumProducer(albumIndex) = DataFileImporter.TextValueThree
+							RecordStore.AlbumCrafter(albumIndex) = DataFileImporter.IntValueThree
+							RecordStore.AlbumCraftsman(albumIndex) = DataFileImporter.IntValueTwo
+							RecordStore.AlbumTrackCount(albumIndex) = Cursor
+							RecordStore.AlbumSales(albumIndex) = 0
+							RecordStore.AlbumManual(albumIndex) = False
+							RecordStore.AlbumPromoted(albumIndex) = False
+							RecordStore.AlbumExported(albumIndex) = False
+							RecordStore.AlbumReviewAVG(albumIndex) = 0
 
 							'SONG COMPONENT
 							For li = 0 To 15
 								' Track slots with an empty name are skipped, so their song
 								' entries in this album stay unset.
 								If _itemNames(li) <> String.Empty Then
-									RecordStore.aaSongTitle(lj, li) = _itemNames(li)
-									RecordStore.aaArtist(lj, li) = Flags(li)
-									RecordStore.aaComposition(lj, li) = Tags(li)
-									RecordStore.aaArrangement(lj, li) = Notes(li)
-									RecordStore.aaRelease(lj, li) = Keys(li)
-									RecordStore.aaProduction(lj, li) = Sources(li)
-									RecordStore.aaTone(lj, li) = Ranks(li)
-									RecordStore.aaVocalist(lj, li) = Levels(li)
-									RecordStore.aaTechnical(lj, li) = Points(li)
+									RecordStore.aaSongTitle(albumIndex, li) = _itemNames(li)
+									RecordStore.aaArtist(albumIndex, li) = Flags(li)
+									RecordStore.aaComposition(albumIndex, li) = Tags(li)
+									RecordStore.aaArrangement(albumIndex, li) = Notes(li)
+									RecordStore.aaRelease(albumIndex, li) = Keys(li)
+									RecordStore.aaProduction(albumIndex, li) = Sources(li)
+									RecordStore.aaTone(albumIndex, li) = Ranks(li)
+									RecordStore.aaVocalist(albumIndex, li) = Levels(li)
+									RecordStore.aaTechnical(albumIndex, li) = Points(li)
 
 									' A slot whose Totals is zero or less credits nobody.
 									If Notes(li) <> String.Empty AndAlso Totals(li) > 0 Then
@@ -223,7 +223,7 @@ Partial Public NotInheritable Class User_AlbumProduce
 			' stay in place, with no rollback.
 			ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
 		Finally
-			lj = 0
+			albumIndex = 0
 			li = 0
 			m = 0
 			bApos = False

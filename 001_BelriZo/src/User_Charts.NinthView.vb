@@ -14,7 +14,7 @@ Partial Public Class User_Charts
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Dim act_e As Integer = 0
-        Dim act_i As Integer = 0
+        Dim slotIndex As Integer = 0
         Dim act_z As Integer = 0
 
         ' These are parallel arrays over indexes 0 to 83000. Slot i of every array belongs to the
@@ -40,27 +40,27 @@ Partial Public Class User_Charts
 
                     ' Slots fill from the front without gaps, so the first free slot is the next
                     ' one after the records already copied.
-                    For act_i = 0 To 83000 Step 1
+                    For slotIndex = 0 To 83000 Step 1
                         ' Comparing a string with Nothing through = treats Nothing and an empty
                         ' string as equal. A slot whose title is empty therefore counts as free,
                         ' and the next record overwrites it.
-                        If CNews_A(act_i) = Nothing Then
-                            CNews_A(act_i) = s(2)
-                            CNews_Author(act_i) = s(12)
+                        If CNews_A(slotIndex) = Nothing Then
+                            CNews_A(slotIndex) = s(2)
+                            CNews_Author(slotIndex) = s(12)
                             ' The ranking key is the sum of two numeric fields. For example, 5000
                             ' + 37 gives 5037. A field that CLng cannot parse throws, which ends
                             ' the whole fill in the Catch block.
-                            CNews_Sequence_Long(act_i) = CLng(s(188)) + CLng(s(142))
-                            CNews_Transcriber(act_i) = s(4)
-                            CNews_ID_Number(act_i) = s(8)
+                            CNews_Sequence_Long(slotIndex) = CLng(s(188)) + CLng(s(142))
+                            CNews_Transcriber(slotIndex) = s(4)
+                            CNews_ID_Number(slotIndex) = s(8)
                             'TickerTape Data
-                            CNews_Associate_TT(act_i) = CInt(s(166))
-                            CNews_TL_AID(act_i) = CInt(s(158))
-                            CNews_TL_TID(act_i) = CInt(s(174))
-                            CNews_ING_ID(act_i) = CInt(s(182))
+                            CNews_Associate_TT(slotIndex) = CInt(s(166))
+                            CNews_TL_AID(slotIndex) = CInt(s(158))
+                            CNews_TL_TID(slotIndex) = CInt(s(174))
+                            CNews_ING_ID(slotIndex) = CInt(s(182))
                             Exit For
                         End If
-                    Next act_i
+                    Next slotIndex
                     s = Nothing
                 End If
             Next act_e
@@ -70,24 +70,24 @@ Partial Public Class User_Charts
             ' entry for entry.
             For act_e = 0 To 2000 Step 1
                 If RecordStore.CSame_Day_News(act_e) <> String.Empty Then
-                    For act_i = 0 To 83000 Step 1
-                        If CNews_A(act_i) = Nothing Then
-                            CNews_A(act_i) = RecordStore.CSame_Day_News(act_e)
-                            CNews_Author(act_i) = RecordStore.CSameDayN_Poster(act_e)
+                    For slotIndex = 0 To 83000 Step 1
+                        If CNews_A(slotIndex) = Nothing Then
+                            CNews_A(slotIndex) = RecordStore.CSame_Day_News(act_e)
+                            CNews_Author(slotIndex) = RecordStore.CSameDayN_Poster(act_e)
                             ' Same-day records supply their key directly instead of adding two
                             ' fields together, so this value must be on the same scale as the sum
                             ' built from stored records.
-                            CNews_Sequence_Long(act_i) = RecordStore.CSameDayN_DayTime(act_e)
-                            CNews_Transcriber(act_i) = RecordStore.CSameDayN_SysTime(act_e)
-                            CNews_ID_Number(act_i) = RecordStore.CSameDayN_Feed_ID(act_e)
+                            CNews_Sequence_Long(slotIndex) = RecordStore.CSameDayN_DayTime(act_e)
+                            CNews_Transcriber(slotIndex) = RecordStore.CSameDayN_SysTime(act_e)
+                            CNews_ID_Number(slotIndex) = RecordStore.CSameDayN_Feed_ID(act_e)
                             'TickerTape Data
-                            CNews_Associate_TT(act_i) = RecordStore.CSameDayN_TT_Feed_ID(act_e)
-                            CNews_TL_AID(act_i) = RecordStore.CSameDayN_TL_AID(act_e)
-                            CNews_TL_TID(act_i) = RecordStore.CSameDayN_TL_TID(act_e)
-                            CNews_ING_ID(act_i) = RecordStore.CSameDayN_ING_ID(act_e)
+                            CNews_Associate_TT(slotIndex) = RecordStore.CSameDayN_TT_Feed_ID(act_e)
+                            CNews_TL_AID(slotIndex) = RecordStore.CSameDayN_TL_AID(act_e)
+                            CNews_TL_TID(slotIndex) = RecordStore.CSameDayN_TL_TID(act_e)
+                            CNews_ING_ID(slotIndex) = RecordStore.CSameDayN_ING_ID(act_e)
                             Exit For
                         End If
-                    Next act_i
+                    Next slotIndex
                 End If
             Next act_e
 
@@ -420,7 +420,7 @@ Partial Public Class User_Charts
         Finally
             'Clean Up Paramters
             act_e = 0
-            act_i = 0
+            slotIndex = 0
             act_z = 0
 
             ' Finally runs whether or not the fill failed, and it releases the nine working

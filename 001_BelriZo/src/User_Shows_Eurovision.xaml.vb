@@ -93,7 +93,7 @@ ErrorExit:
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB")
         Dim finder As Integer = 0
-        Dim scoreint As Integer = 0
+        Dim hubIndex As Integer = 0
         Dim parsint As Integer = 0
         Dim comparer As IComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim item As Integer = 0
@@ -131,34 +131,34 @@ ErrorExit:
                     ' Descriptions, with the name in field 12. A record with too few fields
                     ' throws, and the Catch logs it, leaving the panel partly filled.
                     If ItemCatalog.SlotNames(finder) <> String.Empty Then
-                        For scoreint = 0 To 46
+                        For hubIndex = 0 To 46
                             ' Unused slots are Nothing, and VB's = treats Nothing as equal to
                             ' String.Empty. This finds the first free slot in HubCountryArray.
-                            If HubCountryArray(scoreint) = String.Empty Then
+                            If HubCountryArray(hubIndex) = String.Empty Then
                                 entryText = ItemCatalog.SlotNames(finder)
                                 splitter = entryText.Split("^")
-                                HubCountryArray(scoreint) = splitter(8)
+                                HubCountryArray(hubIndex) = splitter(8)
                                 ' The score is the floored average of three catalog values. For
                                 ' example, 70 + 80 + 62 = 212, and 212 / 3 = 70.67, floored to 70.
-                                HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(finder) + ItemCatalog.Lengths(finder) + ItemCatalog.Priorities(finder)) / 3)
+                                HubArray(hubIndex) = Math.Floor((ItemCatalog.Offsets(finder) + ItemCatalog.Lengths(finder) + ItemCatalog.Priorities(finder)) / 3)
                                 splitter = Nothing
                                 Exit For
                             End If
-                        Next scoreint
+                        Next hubIndex
                     End If
                 Next finder
                 For finder = 0 To 46
                     If ItemCatalog.Descriptions(finder) <> String.Empty Then
-                        For scoreint = 0 To 46
-                            If HubCountryArray(scoreint) = String.Empty Then
+                        For hubIndex = 0 To 46
+                            If HubCountryArray(hubIndex) = String.Empty Then
                                 entryText = ItemCatalog.Descriptions(finder)
                                 splitter = entryText.Split("^")
-                                HubCountryArray(scoreint) = splitter(12)
-                                HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(finder) + ItemCatalog.Lengths(finder) + ItemCatalog.Priorities(finder)) / 3)
+                                HubCountryArray(hubIndex) = splitter(12)
+                                HubArray(hubIndex) = Math.Floor((ItemCatalog.Offsets(finder) + ItemCatalog.Lengths(finder) + ItemCatalog.Priorities(finder)) / 3)
                                 splitter = Nothing
                                 Exit For
                             End If
-                        Next scoreint
+                        Next hubIndex
                     End If
                 Next finder
                 ' Sorts the scores as keys and moves the names with them. Indexes 0 to 4 become
@@ -277,7 +277,7 @@ ErrorExit:
             ScoreHelpers.WriteErrorLog("User_Shows_Eurovision.vb # Hub_Historical_Info" & ex.Message & " - Info: " & ex.ToString)
         Finally
             finder = 0
-            scoreint = 0
+            hubIndex = 0
             parsint = 0
             comparer = Nothing
             HubCountryArray = Nothing
@@ -352,7 +352,7 @@ ErrorExit:
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB")
         Dim i As Integer = 0
-        Dim scoreint As Integer
+        Dim hubIndex As Integer
         Dim comparer As IComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim splitter() As String = Nothing
         Dim HubArray(46) As Integer
@@ -369,30 +369,30 @@ ErrorExit:
                 ' ranking must be made in all three copies.
                 For i = 0 To 46
                     If ItemCatalog.SlotNames(i) <> String.Empty Then
-                        For scoreint = 0 To 46
-                            If HubCountryArray(scoreint) = String.Empty Then
+                        For hubIndex = 0 To 46
+                            If HubCountryArray(hubIndex) = String.Empty Then
                                 entryText = ItemCatalog.SlotNames(i)
                                 splitter = entryText.Split("^")
-                                HubCountryArray(scoreint) = splitter(8)
-                                HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
+                                HubCountryArray(hubIndex) = splitter(8)
+                                HubArray(hubIndex) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
                                 Exit For
                             End If
-                        Next scoreint
+                        Next hubIndex
                     End If
                 Next i
                 For i = 0 To 46
                     If ItemCatalog.Descriptions(i) <> String.Empty Then
-                        For scoreint = 0 To 46
-                            If HubCountryArray(scoreint) = String.Empty Then
+                        For hubIndex = 0 To 46
+                            If HubCountryArray(hubIndex) = String.Empty Then
                                 entryText = ItemCatalog.Descriptions(i)
                                 splitter = entryText.Split("^")
-                                HubCountryArray(scoreint) = splitter(12)
-                                HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
+                                HubCountryArray(hubIndex) = splitter(12)
+                                HubArray(hubIndex) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
                                 Exit For
                             End If
-                        Next scoreint
+                        Next hubIndex
                     End If
                 Next i
                 Array.Sort(HubArray, HubCountryArray, comparer)
@@ -470,7 +470,7 @@ ErrorExit:
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-GB")
         Dim i As Integer = 0
-        Dim scoreint As Integer
+        Dim hubIndex As Integer
         Dim comparer As IComparer = New LegacyRecordTables.ReverseCaseInsensitiveComparer
         Dim splitter() As String = Nothing
         Dim HubArray(46) As Integer
@@ -483,30 +483,30 @@ ErrorExit:
             If Me.IsLoaded Then
                 For i = 0 To 46
                     If ItemCatalog.SlotNames(i) <> String.Empty Then
-                        For scoreint = 0 To 46
-                            If HubCountryArray(scoreint) = String.Empty Then
+                        For hubIndex = 0 To 46
+                            If HubCountryArray(hubIndex) = String.Empty Then
                                 entryText = ItemCatalog.SlotNames(i)
                                 splitter = entryText.Split("^")
-                                HubCountryArray(scoreint) = splitter(8)
-                                HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
+                                HubCountryArray(hubIndex) = splitter(8)
+                                HubArray(hubIndex) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
                                 Exit For
                             End If
-                        Next scoreint
+                        Next hubIndex
                     End If
                 Next i
                 For i = 0 To 46
                     If ItemCatalog.Descriptions(i) <> String.Empty Then
-                        For scoreint = 0 To 46
-                            If HubCountryArray(scoreint) = String.Empty Then
+                        For hubIndex = 0 To 46
+                            If HubCountryArray(hubIndex) = String.Empty Then
                                 entryText = ItemCatalog.Descriptions(i)
                                 splitter = entryText.Split("^")
-                                HubCountryArray(scoreint) = splitter(12)
-                                HubArray(scoreint) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
+                                HubCountryArray(hubIndex) = splitter(12)
+                                HubArray(hubIndex) = Math.Floor((ItemCatalog.Offsets(i) + ItemCatalog.Lengths(i) + ItemCatalog.Priorities(i)) / 3)
                                 splitter = Nothing
                                 Exit For
                             End If
-                        Next scoreint
+                        Next hubIndex
                     End If
                 Next i
                 Array.Sort(HubArray, HubCountryArray, comparer)

@@ -147,30 +147,30 @@ Partial Public NotInheritable Class User_SingleReleases
     Private Sub RollSliderOne(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderOneButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-        Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
+        Dim intellectLevel As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
         Try
             ' The intellect value picks the range for the random amount. A value of exactly 90
             ' falls in the 81–90 band, so the last branch only takes 91 and above. A negative
             ' value matches no branch, and ExtraA keeps its previous amount.
-            If SearchingR >= 0 And SearchingR <= 20 Then
+            If intellectLevel >= 0 And intellectLevel <= 20 Then
                 ExtraA = ScoreHelpers.RandomBetween(50, 1000)
-            ElseIf SearchingR >= 21 And SearchingR <= 30 Then
+            ElseIf intellectLevel >= 21 And intellectLevel <= 30 Then
                 ExtraA = ScoreHelpers.RandomBetween(1000, 2200)
-            ElseIf SearchingR >= 31 And SearchingR <= 40 Then
+            ElseIf intellectLevel >= 31 And intellectLevel <= 40 Then
                 ExtraA = ScoreHelpers.RandomBetween(2200, 3000)
-            ElseIf SearchingR >= 41 And SearchingR <= 50 Then
+            ElseIf intellectLevel >= 41 And intellectLevel <= 50 Then
                 ExtraA = ScoreHelpers.RandomBetween(3000, 4000)
-            ElseIf SearchingR >= 51 And SearchingR <= 60 Then
+            ElseIf intellectLevel >= 51 And intellectLevel <= 60 Then
                 ExtraA = ScoreHelpers.RandomBetween(4000, 5000)
-            ElseIf SearchingR >= 61 And SearchingR <= 70 Then
+            ElseIf intellectLevel >= 61 And intellectLevel <= 70 Then
                 ExtraA = ScoreHelpers.RandomBetween(5000, 6500)
-            ElseIf SearchingR >= 71 And SearchingR <= 80 Then
+            ElseIf intellectLevel >= 71 And intellectLevel <= 80 Then
                 ExtraA = ScoreHelpers.RandomBetween(6500, 8000)
-            ElseIf SearchingR >= 81 And SearchingR <= 90 Then
+            ElseIf intellectLevel >= 81 And intellectLevel <= 90 Then
                 ExtraA = ScoreHelpers.RandomBetween(8000, 9900)
-            ElseIf SearchingR >= 90 Then
+            ElseIf intellectLevel >= 90 Then
                 ExtraA = ScoreHelpers.RandomBetween(9900, 10000)
             End If
             NumberOfNewLeadsLabel.Content = Translations.Amount & ": " & ExtraA
@@ -199,7 +199,7 @@ Partial Public NotInheritable Class User_SingleReleases
         Catch ExceptionFail As Exception
             ScoreHelpers.WriteErrorLog(Translations.ShortErrDlg1 & ExceptionFail.Message & Translations.ShortErrDlg3 & ExceptionFail.ToString)
         Finally
-            SearchingR = 0
+            intellectLevel = 0
             TotalSavingAmount = 0
             i = 0
         End Try
@@ -213,29 +213,29 @@ Partial Public NotInheritable Class User_SingleReleases
     Private Sub RollSliderTwo(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderTwoButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-        Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
+        Dim intellectLevel As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
         Try
             ' Same banding as RollSliderOne, but with smaller ranges for this category. A value of
             ' exactly 90 lands in the 81–90 band.
-            If SearchingR >= 0 And SearchingR <= 20 Then
+            If intellectLevel >= 0 And intellectLevel <= 20 Then
                 ExtraB = ScoreHelpers.RandomBetween(250, 650)
-            ElseIf SearchingR >= 21 And SearchingR <= 30 Then
+            ElseIf intellectLevel >= 21 And intellectLevel <= 30 Then
                 ExtraB = ScoreHelpers.RandomBetween(650, 850)
-            ElseIf SearchingR >= 31 And SearchingR <= 40 Then
+            ElseIf intellectLevel >= 31 And intellectLevel <= 40 Then
                 ExtraB = ScoreHelpers.RandomBetween(850, 1000)
-            ElseIf SearchingR >= 41 And SearchingR <= 50 Then
+            ElseIf intellectLevel >= 41 And intellectLevel <= 50 Then
                 ExtraB = ScoreHelpers.RandomBetween(1000, 1100)
-            ElseIf SearchingR >= 51 And SearchingR <= 60 Then
+            ElseIf intellectLevel >= 51 And intellectLevel <= 60 Then
                 ExtraB = ScoreHelpers.RandomBetween(1100, 1250)
-            ElseIf SearchingR >= 61 And SearchingR <= 70 Then
+            ElseIf intellectLevel >= 61 And intellectLevel <= 70 Then
                 ExtraB = ScoreHelpers.RandomBetween(1250, 1500)
-            ElseIf SearchingR >= 71 And SearchingR <= 80 Then
+            ElseIf intellectLevel >= 71 And intellectLevel <= 80 Then
                 ExtraB = ScoreHelpers.RandomBetween(1500, 1700)
-            ElseIf SearchingR >= 81 And SearchingR <= 90 Then
+            ElseIf intellectLevel >= 81 And intellectLevel <= 90 Then
                 ExtraB = ScoreHelpers.RandomBetween(1700, 1900)
-            ElseIf SearchingR >= 90 Then
+            ElseIf intellectLevel >= 90 Then
                 ExtraB = ScoreHelpers.RandomBetween(1900, 2000)
             End If
             NumberofReleasesLabel.Content = Translations.Amount & ": " & ExtraB
@@ -256,7 +256,7 @@ Partial Public NotInheritable Class User_SingleReleases
         Catch ExceptionFail As Exception
             ScoreHelpers.WriteErrorLog(Translations.ShortErrDlg1 & ExceptionFail.Message & Translations.ShortErrDlg3 & ExceptionFail.ToString)
         Finally
-            SearchingR = 0
+            intellectLevel = 0
             TotalSavingAmount = 0
             i = 0
         End Try
@@ -270,29 +270,29 @@ Partial Public NotInheritable Class User_SingleReleases
     Private Sub RollSliderThree(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderThreeButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-        Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
+        Dim intellectLevel As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
         Try
             ' Same banding as RollSliderOne with this category's ranges. A negative intellect
             ' value leaves ExtraC unchanged.
-            If SearchingR >= 0 And SearchingR <= 20 Then
+            If intellectLevel >= 0 And intellectLevel <= 20 Then
                 ExtraC = ScoreHelpers.RandomBetween(500, 1000)
-            ElseIf SearchingR >= 21 And SearchingR <= 30 Then
+            ElseIf intellectLevel >= 21 And intellectLevel <= 30 Then
                 ExtraC = ScoreHelpers.RandomBetween(1000, 1500)
-            ElseIf SearchingR >= 31 And SearchingR <= 40 Then
+            ElseIf intellectLevel >= 31 And intellectLevel <= 40 Then
                 ExtraC = ScoreHelpers.RandomBetween(1500, 2200)
-            ElseIf SearchingR >= 41 And SearchingR <= 50 Then
+            ElseIf intellectLevel >= 41 And intellectLevel <= 50 Then
                 ExtraC = ScoreHelpers.RandomBetween(2200, 3000)
-            ElseIf SearchingR >= 51 And SearchingR <= 60 Then
+            ElseIf intellectLevel >= 51 And intellectLevel <= 60 Then
                 ExtraC = ScoreHelpers.RandomBetween(3000, 4000)
-            ElseIf SearchingR >= 61 And SearchingR <= 70 Then
+            ElseIf intellectLevel >= 61 And intellectLevel <= 70 Then
                 ExtraC = ScoreHelpers.RandomBetween(4000, 4500)
-            ElseIf SearchingR >= 71 And SearchingR <= 80 Then
+            ElseIf intellectLevel >= 71 And intellectLevel <= 80 Then
                 ExtraC = ScoreHelpers.RandomBetween(4500, 5200)
-            ElseIf SearchingR >= 81 And SearchingR <= 90 Then
+            ElseIf intellectLevel >= 81 And intellectLevel <= 90 Then
                 ExtraC = ScoreHelpers.RandomBetween(5200, 5900)
-            ElseIf SearchingR >= 90 Then
+            ElseIf intellectLevel >= 90 Then
                 ExtraC = ScoreHelpers.RandomBetween(5900, 6000)
             End If
             NumbeOfLeadsLabel.Content = Translations.Amount & ": " & ExtraC
@@ -314,7 +314,7 @@ Partial Public NotInheritable Class User_SingleReleases
         Catch ExceptionFail As Exception
             ScoreHelpers.WriteErrorLog(Translations.ShortErrDlg1 & ExceptionFail.Message & Translations.ShortErrDlg3 & ExceptionFail.ToString)
         Finally
-            SearchingR = 0
+            intellectLevel = 0
             TotalSavingAmount = 0
             i = 0
         End Try
@@ -328,29 +328,29 @@ Partial Public NotInheritable Class User_SingleReleases
     Private Sub RollSliderFour(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles RollSliderFourButton.Click
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US", True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US", True)
-        Dim SearchingR As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
+        Dim intellectLevel As Integer = BatchProcessor.SelectFromDatabase(0, "Account_Intellectual")
         Dim TotalSavingAmount As Long = 0
         Dim i As Integer = 0
         Try
             ' Same banding as RollSliderOne with this category's ranges. A value of exactly 90
             ' lands in the 81–90 band.
-            If SearchingR >= 0 And SearchingR <= 20 Then
+            If intellectLevel >= 0 And intellectLevel <= 20 Then
                 ExtraD = ScoreHelpers.RandomBetween(500, 1250)
-            ElseIf SearchingR >= 21 And SearchingR <= 30 Then
+            ElseIf intellectLevel >= 21 And intellectLevel <= 30 Then
                 ExtraD = ScoreHelpers.RandomBetween(1250, 2000)
-            ElseIf SearchingR >= 31 And SearchingR <= 40 Then
+            ElseIf intellectLevel >= 31 And intellectLevel <= 40 Then
                 ExtraD = ScoreHelpers.RandomBetween(2000, 2500)
-            ElseIf SearchingR >= 41 And SearchingR <= 50 Then
+            ElseIf intellectLevel >= 41 And intellectLevel <= 50 Then
                 ExtraD = ScoreHelpers.RandomBetween(2500, 3200)
-            ElseIf SearchingR >= 51 And SearchingR <= 60 Then
+            ElseIf intellectLevel >= 51 And intellectLevel <= 60 Then
                 ExtraD = ScoreHelpers.RandomBetween(3200, 3750)
-            ElseIf SearchingR >= 61 And SearchingR <= 70 Then
+            ElseIf intellectLevel >= 61 And intellectLevel <= 70 Then
                 ExtraD = ScoreHelpers.RandomBetween(3750, 4000)
-            ElseIf SearchingR >= 71 And SearchingR <= 80 Then
+            ElseIf intellectLevel >= 71 And intellectLevel <= 80 Then
                 ExtraD = ScoreHelpers.RandomBetween(4000, 4500)
-            ElseIf SearchingR >= 81 And SearchingR <= 90 Then
+            ElseIf intellectLevel >= 81 And intellectLevel <= 90 Then
                 ExtraD = ScoreHelpers.RandomBetween(4500, 4900)
-            ElseIf SearchingR >= 90 Then
+            ElseIf intellectLevel >= 90 Then
                 ExtraD = ScoreHelpers.RandomBetween(4900, 5000)
             End If
             NumberOfExportsFromLeadsLabel.Content = Translations.Amount & ": " & ExtraD
@@ -371,7 +371,7 @@ Partial Public NotInheritable Class User_SingleReleases
         Catch ExceptionFail As Exception
             ScoreHelpers.WriteErrorLog(Translations.ShortErrDlg1 & ExceptionFail.Message & Translations.ShortErrDlg3 & ExceptionFail.ToString)
         Finally
-            SearchingR = 0
+            intellectLevel = 0
             TotalSavingAmount = 0
             i = 0
         End Try

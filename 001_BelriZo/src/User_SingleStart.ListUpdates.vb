@@ -14,7 +14,7 @@ Partial Public NotInheritable Class User_SingleStart
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim sc1 As Integer = 0
+        Dim producerIndex As Integer = 0
 
         Try
             ' Does nothing until the control is loaded, so calls made during construction leave
@@ -23,21 +23,21 @@ Partial Public NotInheritable Class User_SingleStart
                 ProducerList.Items.Clear()
                 ' StoreProducerNames and ProducerRegions must hold at least 501 entries. A shorter
                 ' array throws, the error is logged, and the list stays partly filled.
-                For sc1 = 0 To 500
-                    If RecordStore.ProducerNames(sc1) <> String.Empty Then
+                For producerIndex = 0 To 500
+                    If RecordStore.ProducerNames(producerIndex) <> String.Empty Then
                         ' Each tick adds the producers of its own region. A producer whose region
                         ' matches none of the four strings is never listed.
-                        If ProducerNaCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(sc1) = StringDecoder.GetString(1203340776) Then
-                            ProducerList.Items.Add(RecordStore.ProducerNames(sc1))
+                        If ProducerNaCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(producerIndex) = StringDecoder.GetString(1203340776) Then
+                            ProducerList.Items.Add(RecordStore.ProducerNames(producerIndex))
                         End If
-                        If ProducerUkCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(sc1) = StringDecoder.GetString(1203340676) Then
-                            ProducerList.Items.Add(RecordStore.ProducerNames(sc1))
+                        If ProducerUkCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(producerIndex) = StringDecoder.GetString(1203340676) Then
+                            ProducerList.Items.Add(RecordStore.ProducerNames(producerIndex))
                         End If
-                        If ProducerEuropeCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(sc1) = StringDecoder.GetString(1203340685) Then
-                            ProducerList.Items.Add(RecordStore.ProducerNames(sc1))
+                        If ProducerEuropeCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(producerIndex) = StringDecoder.GetString(1203340685) Then
+                            ProducerList.Items.Add(RecordStore.ProducerNames(producerIndex))
                         End If
-                        If ProducerAsiaCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(sc1) = StringDecoder.GetString(1203340690) Then
-                            ProducerList.Items.Add(RecordStore.ProducerNames(sc1))
+                        If ProducerAsiaCheckBox.IsChecked = True AndAlso RecordStore.ProducerRegions(producerIndex) = StringDecoder.GetString(1203340690) Then
+                            ProducerList.Items.Add(RecordStore.ProducerNames(producerIndex))
                         End If
 
                     End If
@@ -46,7 +46,7 @@ Partial Public NotInheritable Class User_SingleStart
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            sc1 = 0
+            producerIndex = 0
         End Try
     End Sub
 
@@ -154,7 +154,7 @@ Partial Public NotInheritable Class User_SingleStart
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim sc1 As Integer = 0
+        Dim studioIndex As Integer = 0
 
         Try
             If Me.IsLoaded Then
@@ -166,40 +166,40 @@ Partial Public NotInheritable Class User_SingleStart
                 If NaCheckBox.IsChecked = True And UkCheckBox.IsChecked = True And EuropeCheckBox.IsChecked = True And AsiaCheckBox.IsChecked = True Then
                     ' The studio arrays must hold at least 271 entries. Out-of-range access is
                     ' caught and logged, leaving the list partly filled.
-                    For sc1 = 0 To 270
-                        If RecordStore.StudioNames(sc1) <> String.Empty And RecordStore.StudioClosed(sc1) = False Then
-                            StudioList.Items.Add(RecordStore.StudioNames(sc1))
+                    For studioIndex = 0 To 270
+                        If RecordStore.StudioNames(studioIndex) <> String.Empty And RecordStore.StudioClosed(studioIndex) = False Then
+                            StudioList.Items.Add(RecordStore.StudioNames(studioIndex))
                         End If
                     Next
                 Else
                     If NaCheckBox.IsChecked = True Then
-                        For sc1 = 0 To 270
-                            If RecordStore.StudioNames(sc1) <> String.Empty And RecordStore.StudioRegions(sc1) = StringDecoder.GetString(1203340776) And RecordStore.StudioClosed(sc1) = False Then
-                                StudioList.Items.Add(RecordStore.StudioNames(sc1))
+                        For studioIndex = 0 To 270
+                            If RecordStore.StudioNames(studioIndex) <> String.Empty And RecordStore.StudioRegions(studioIndex) = StringDecoder.GetString(1203340776) And RecordStore.StudioClosed(studioIndex) = False Then
+                                StudioList.Items.Add(RecordStore.StudioNames(studioIndex))
                             End If
                         Next
                     End If
 
                     If UkCheckBox.IsChecked = True Then
-                        For sc1 = 0 To 270
-                            If RecordStore.StudioNames(sc1) <> String.Empty And RecordStore.StudioRegions(sc1) = StringDecoder.GetString(1203340676) And RecordStore.StudioClosed(sc1) = False Then
-                                StudioList.Items.Add(RecordStore.StudioNames(sc1))
+                        For studioIndex = 0 To 270
+                            If RecordStore.StudioNames(studioIndex) <> String.Empty And RecordStore.StudioRegions(studioIndex) = StringDecoder.GetString(1203340676) And RecordStore.StudioClosed(studioIndex) = False Then
+                                StudioList.Items.Add(RecordStore.StudioNames(studioIndex))
                             End If
                         Next
                     End If
 
                     If EuropeCheckBox.IsChecked = True Then
-                        For sc1 = 0 To 270
-                            If RecordStore.StudioNames(sc1) <> String.Empty And RecordStore.StudioRegions(sc1) = StringDecoder.GetString(1203340685) And RecordStore.StudioClosed(sc1) = False Then
-                                StudioList.Items.Add(RecordStore.StudioNames(sc1))
+                        For studioIndex = 0 To 270
+                            If RecordStore.StudioNames(studioIndex) <> String.Empty And RecordStore.StudioRegions(studioIndex) = StringDecoder.GetString(1203340685) And RecordStore.StudioClosed(studioIndex) = False Then
+                                StudioList.Items.Add(RecordStore.StudioNames(studioIndex))
                             End If
                         Next
                     End If
 
                     If AsiaCheckBox.IsChecked = True Then
-                        For sc1 = 0 To 270
-                            If RecordStore.StudioNames(sc1) <> String.Empty And RecordStore.StudioRegions(sc1) = StringDecoder.GetString(1203340690) And RecordStore.StudioClosed(sc1) = False Then
-                                StudioList.Items.Add(RecordStore.StudioNames(sc1))
+                        For studioIndex = 0 To 270
+                            If RecordStore.StudioNames(studioIndex) <> String.Empty And RecordStore.StudioRegions(studioIndex) = StringDecoder.GetString(1203340690) And RecordStore.StudioClosed(studioIndex) = False Then
+                                StudioList.Items.Add(RecordStore.StudioNames(studioIndex))
                             End If
                         Next
                     End If
@@ -209,7 +209,7 @@ Partial Public NotInheritable Class User_SingleStart
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203341522) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            sc1 = 0
+            studioIndex = 0
         End Try
     End Sub
     Private Sub LoadSelectedDetails()

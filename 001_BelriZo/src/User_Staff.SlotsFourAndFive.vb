@@ -17,35 +17,35 @@ Partial Public NotInheritable Class User_Staff
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim iI1 As Integer = 0
+        Dim recordIndex As Integer = 0
         Try
 
-            For iI1 = 0 To 300
+            For recordIndex = 0 To 300
 
-                If RecordStore.avx(iI1) <> String.Empty And CStr(CourseComboBox.SelectedItem) = RecordStore.avx(iI1) Then
-                    SetLabelSlot27.Content = RecordStore.avx(iI1)
+                If RecordStore.avx(recordIndex) <> String.Empty And CStr(CourseComboBox.SelectedItem) = RecordStore.avx(recordIndex) Then
+                    SetLabelSlot27.Content = RecordStore.avx(recordIndex)
 
-                    GetLabelSlot29.Content = RecordStore.avy(iI1) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(RecordStore.avy(iI1), #1/1/1700#) & StringDecoder.GetString(1203249208)
+                    GetLabelSlot29.Content = RecordStore.avy(recordIndex) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(RecordStore.avy(recordIndex), #1/1/1700#) & StringDecoder.GetString(1203249208)
 
-                    GetLabelSlot31.Content = RecordStore.avz(iI1)
-                    GetLabelSlot33.Content = RecordStore.awa(iI1)
+                    GetLabelSlot31.Content = RecordStore.avz(recordIndex)
+                    GetLabelSlot33.Content = RecordStore.awa(recordIndex)
 
-                    SelectedRecordLabel5.Content = RecordStore.awb(iI1) & StringDecoder.GetString(1203282612)
-                    SelectedRecordLabel6.Content = RecordStore.awc(iI1) & StringDecoder.GetString(1203282612)
+                    SelectedRecordLabel5.Content = RecordStore.awb(recordIndex) & StringDecoder.GetString(1203282612)
+                    SelectedRecordLabel6.Content = RecordStore.awc(recordIndex) & StringDecoder.GetString(1203282612)
 
 
-                    GetLabelSlot40.Content = RecordStore.awd(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot44.Content = RecordStore.awe(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot42.Content = RecordStore.awf(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot46.Content = RecordStore.awg(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot62.Content = RecordStore.awh(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot49.Content = RecordStore.awi(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot51.Content = RecordStore.awj(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot53.Content = RecordStore.awk(iI1) & StringDecoder.GetString(1203282612)
-                    GetLabelSlot55.Content = RecordStore.awl(iI1) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot40.Content = RecordStore.awd(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot44.Content = RecordStore.awe(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot42.Content = RecordStore.awf(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot46.Content = RecordStore.awg(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot62.Content = RecordStore.awh(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot49.Content = RecordStore.awi(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot51.Content = RecordStore.awj(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot53.Content = RecordStore.awk(recordIndex) & StringDecoder.GetString(1203282612)
+                    GetLabelSlot55.Content = RecordStore.awl(recordIndex) & StringDecoder.GetString(1203282612)
 
-                    GetLabelSlot58.Content = ScoreHelpers.FormatNumber(RecordStore.awn(iI1))
-                    GetLabelSlot64.Content = RecordStore.awm(iI1)
+                    GetLabelSlot58.Content = ScoreHelpers.FormatNumber(RecordStore.awn(recordIndex))
+                    GetLabelSlot64.Content = RecordStore.awm(recordIndex)
 
                     ' Exit Sub stops at the first match, so if a name appears twice only the lower
                     ' slot is shown.
@@ -58,7 +58,7 @@ Partial Public NotInheritable Class User_Staff
             ' trace is kept.
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203260832) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            iI1 = Nothing
+            recordIndex = Nothing
         End Try
     End Sub
 
@@ -70,33 +70,33 @@ Partial Public NotInheritable Class User_Staff
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim iI1 As Integer = 0
+        Dim recordIndex As Integer = 0
         Try
 
-            For iI1 = 0 To 300
+            For recordIndex = 0 To 300
                 ' Both sides must be non-empty, so an unused slot with an empty name never matches
                 ' an empty search key.
-                If RecordStore.avx(iI1) <> String.Empty And BatchProcessor.UnitNotes5(0) <> String.Empty And RecordStore.avx(iI1) = BatchProcessor.UnitNotes5(0) Then
-                    MatchedRecordNameLabel.Content = RecordStore.avx(iI1)
+                If RecordStore.avx(recordIndex) <> String.Empty And BatchProcessor.UnitNotes5(0) <> String.Empty And RecordStore.avx(recordIndex) = BatchProcessor.UnitNotes5(0) Then
+                    MatchedRecordNameLabel.Content = RecordStore.avx(recordIndex)
                     ' The date is formatted and parsed back with CDate under the culture set at
                     ' the top, so the parse reads the same pattern the format wrote.
-                    SetLabelSlot79.Content = RecordStore.avy(iI1) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(CDate(RecordStore.avy(iI1).ToString(StringDecoder.GetString(1203324372))), #1/1/1700#) & StringDecoder.GetString(1203249208)
-                    MatchedRecordLabel3.Content = RecordStore.avz(iI1)
-                    StaffLabel03.Content = RecordStore.awa(iI1)
+                    SetLabelSlot79.Content = RecordStore.avy(recordIndex) & StringDecoder.GetString(1203305911) & ScoreHelpers.MonthsBetween(CDate(RecordStore.avy(recordIndex).ToString(StringDecoder.GetString(1203324372))), #1/1/1700#) & StringDecoder.GetString(1203249208)
+                    MatchedRecordLabel3.Content = RecordStore.avz(recordIndex)
+                    StaffLabel03.Content = RecordStore.awa(recordIndex)
 
-                    StaffLabel07.Content = RecordStore.awb(iI1) & StringDecoder.GetString(1203282612)
-                    MatchedRecordLabel6.Content = RecordStore.awc(iI1) & StringDecoder.GetString(1203282612)
+                    StaffLabel07.Content = RecordStore.awb(recordIndex) & StringDecoder.GetString(1203282612)
+                    MatchedRecordLabel6.Content = RecordStore.awc(recordIndex) & StringDecoder.GetString(1203282612)
 
 
-                    StaffLabel10.Content = RecordStore.awd(iI1) & StringDecoder.GetString(1203282612)
-                    MatchedRecordLabel8.Content = RecordStore.awe(iI1) & StringDecoder.GetString(1203282612)
-                    StaffLabel12.Content = RecordStore.awf(iI1) & StringDecoder.GetString(1203282612)
-                    StaffLabel16.Content = RecordStore.awg(iI1) & StringDecoder.GetString(1203282612)
-                    StaffLabel27.Content = RecordStore.awh(iI1) & StringDecoder.GetString(1203282612)
-                    StaffLabel19.Content = RecordStore.awi(iI1)
-                    StaffLabel21.Content = RecordStore.awj(iI1)
-                    StaffLabel23.Content = RecordStore.awk(iI1)
-                    StaffLabel25.Content = RecordStore.awl(iI1)
+                    StaffLabel10.Content = RecordStore.awd(recordIndex) & StringDecoder.GetString(1203282612)
+                    MatchedRecordLabel8.Content = RecordStore.awe(recordIndex) & StringDecoder.GetString(1203282612)
+                    StaffLabel12.Content = RecordStore.awf(recordIndex) & StringDecoder.GetString(1203282612)
+                    StaffLabel16.Content = RecordStore.awg(recordIndex) & StringDecoder.GetString(1203282612)
+                    StaffLabel27.Content = RecordStore.awh(recordIndex) & StringDecoder.GetString(1203282612)
+                    StaffLabel19.Content = RecordStore.awi(recordIndex)
+                    StaffLabel21.Content = RecordStore.awj(recordIndex)
+                    StaffLabel23.Content = RecordStore.awk(recordIndex)
+                    StaffLabel25.Content = RecordStore.awl(recordIndex)
 
                     ' Exit For, not Exit Sub, so the panel switch below still runs when no slot
                     ' matches. In that case the labels keep whatever they showed before.
@@ -120,7 +120,7 @@ Partial Public NotInheritable Class User_Staff
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog(StringDecoder.GetString(1203260832) & ex.Message & StringDecoder.GetString(1203339491) & ex.ToString)
         Finally
-            iI1 = Nothing
+            recordIndex = Nothing
         End Try
 
     End Sub

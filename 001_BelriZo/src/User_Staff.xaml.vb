@@ -267,20 +267,20 @@ Partial Public NotInheritable Class User_Staff
             ' InitializeChoiceItems, and its position there must match the level, because
             ' ShowRecord picks the item by index: item 0 is level 6 down to item 5 as level 1.
             ' Reordering the list means changing both places.
-            Dim Tam As String = CourseComboBox.SelectedItem.ToString
-            If Tam = StringDecoder.GetString(1203260671) Then
+            Dim selectedText As String = CourseComboBox.SelectedItem.ToString
+            If selectedText = StringDecoder.GetString(1203260671) Then
                 ' Every handler writes to entry 0 and recomputes entry 0, whichever Input_Code
                 ' ShowRecord last displayed.
                 BatchProcessor.StaffLevels(0) = 6
-            ElseIf Tam = StringDecoder.GetString(1203260564) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260564) Then
                 BatchProcessor.StaffLevels(0) = 5
-            ElseIf Tam = StringDecoder.GetString(1203347177) Then
+            ElseIf selectedText = StringDecoder.GetString(1203347177) Then
                 BatchProcessor.StaffLevels(0) = 4
-            ElseIf Tam = StringDecoder.GetString(1203347154) Then
+            ElseIf selectedText = StringDecoder.GetString(1203347154) Then
                 BatchProcessor.StaffLevels(0) = 3
-            ElseIf Tam = StringDecoder.GetString(1203260580) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260580) Then
                 BatchProcessor.StaffLevels(0) = 2
-            ElseIf Tam = StringDecoder.GetString(1203260596) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260596) Then
                 BatchProcessor.StaffLevels(0) = 1
             End If
             ' If the text matches none of the items, the stored level is left as it was, but the
@@ -301,10 +301,10 @@ Partial Public NotInheritable Class User_Staff
 
         Try
             ' Storage has only two states: the first item sets 1 and the second sets 0.
-            Dim Tam As String = SecondComboBox.SelectedItem.ToString
-            If Tam = StringDecoder.GetString(1203303098) Then
+            Dim selectedText As String = SecondComboBox.SelectedItem.ToString
+            If selectedText = StringDecoder.GetString(1203303098) Then
                 BatchProcessor.StorageLevels(0) = 1
-            ElseIf Tam = StringDecoder.GetString(1203302988) Then
+            ElseIf selectedText = StringDecoder.GetString(1203302988) Then
                 BatchProcessor.StorageLevels(0) = 0
             End If
             BatchProcessor.ComputeEntryTotals(0)
@@ -321,12 +321,12 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Try
-            Dim Tam As String = ThirdComboBox.SelectedItem.ToString
-            If Tam = StringDecoder.GetString(1203260481) Then
+            Dim selectedText As String = ThirdComboBox.SelectedItem.ToString
+            If selectedText = StringDecoder.GetString(1203260481) Then
                 BatchProcessor.MachineLevels(0) = 3
-            ElseIf Tam = StringDecoder.GetString(1203260508) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260508) Then
                 BatchProcessor.MachineLevels(0) = 2
-            ElseIf Tam = StringDecoder.GetString(1203260521) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260521) Then
                 BatchProcessor.MachineLevels(0) = 1
             End If
             BatchProcessor.ComputeEntryTotals(0)
@@ -343,12 +343,12 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Try
-            Dim Tam As String = FourthComboBox.SelectedItem.ToString
-            If Tam = StringDecoder.GetString(1203302526) Then
+            Dim selectedText As String = FourthComboBox.SelectedItem.ToString
+            If selectedText = StringDecoder.GetString(1203302526) Then
                 BatchProcessor.MarketingLevels(0) = 3
-            ElseIf Tam = StringDecoder.GetString(1203284552) Then
+            ElseIf selectedText = StringDecoder.GetString(1203284552) Then
                 BatchProcessor.MarketingLevels(0) = 2
-            ElseIf Tam = StringDecoder.GetString(1203302401) Then
+            ElseIf selectedText = StringDecoder.GetString(1203302401) Then
                 BatchProcessor.MarketingLevels(0) = 1
             End If
             BatchProcessor.ComputeEntryTotals(0)
@@ -365,12 +365,12 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Try
-            Dim Tam As String = FifthComboBox.SelectedItem.ToString
-            If Tam = StringDecoder.GetString(1203260481) Then
+            Dim selectedText As String = FifthComboBox.SelectedItem.ToString
+            If selectedText = StringDecoder.GetString(1203260481) Then
                 BatchProcessor.ResearchLevels(0) = 3
-            ElseIf Tam = StringDecoder.GetString(1203260508) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260508) Then
                 BatchProcessor.ResearchLevels(0) = 2
-            ElseIf Tam = StringDecoder.GetString(1203260521) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260521) Then
                 BatchProcessor.ResearchLevels(0) = 1
             End If
             BatchProcessor.ComputeEntryTotals(0)
@@ -387,12 +387,12 @@ Partial Public NotInheritable Class User_Staff
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringDecoder.GetString(1203339487), True)
 
         Try
-            Dim Tam As String = SixthComboBox.SelectedItem.ToString
-            If Tam = StringDecoder.GetString(1203260481) Then
+            Dim selectedText As String = SixthComboBox.SelectedItem.ToString
+            If selectedText = StringDecoder.GetString(1203260481) Then
                 BatchProcessor.ExpansionLevels(0) = 3
-            ElseIf Tam = StringDecoder.GetString(1203260508) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260508) Then
                 BatchProcessor.ExpansionLevels(0) = 2
-            ElseIf Tam = StringDecoder.GetString(1203260521) Then
+            ElseIf selectedText = StringDecoder.GetString(1203260521) Then
                 BatchProcessor.ExpansionLevels(0) = 1
             End If
             BatchProcessor.ComputeEntryTotals(0)

@@ -90,7 +90,7 @@ Partial Public NotInheritable Class User_Stocks
         Dim e_new(2) As String
         Dim e_new2(2) As Long
         Dim textSplit() As String
-        Dim e_new5(2) As Long
+        Dim slotValues(2) As Long
         Dim num1(2) As Integer
         Dim num2(2) As Double
         Dim num3(2) As Long
@@ -105,7 +105,7 @@ Partial Public NotInheritable Class User_Stocks
 
                 If e_new(0) <> String.Empty Then
                     e_new2(0) = textSplit(2)
-                    e_new5(0) = textSplit(4)
+                    slotValues(0) = textSplit(4)
                     num1(0) = textSplit(6)
                     num2(0) = textSplit(8)
                     num3(0) = textSplit(10)
@@ -115,7 +115,7 @@ Partial Public NotInheritable Class User_Stocks
                     If num1(0) = 0 Then
                         e_new(0) = Nothing
                         e_new2(0) = 0
-                        e_new5(0) = 0
+                        slotValues(0) = 0
                         num1(0) = 0
                         num2(0) = 0
                         num3(0) = 0
@@ -126,7 +126,7 @@ Partial Public NotInheritable Class User_Stocks
 
                 If e_new(1) <> String.Empty Then
                     e_new2(1) = textSplit(14)
-                    e_new5(1) = textSplit(16)
+                    slotValues(1) = textSplit(16)
                     num1(1) = textSplit(18)
                     num2(1) = textSplit(20)
                     num3(1) = textSplit(22)
@@ -134,7 +134,7 @@ Partial Public NotInheritable Class User_Stocks
                     If num1(1) = 0 Then
                         e_new(1) = Nothing
                         e_new2(1) = 0
-                        e_new5(1) = 0
+                        slotValues(1) = 0
                         num1(1) = 0
                         num2(1) = 0
                         num3(1) = 0
@@ -145,7 +145,7 @@ Partial Public NotInheritable Class User_Stocks
 
                 If e_new(2) <> String.Empty Then
                     e_new2(2) = textSplit(26)
-                    e_new5(2) = textSplit(28)
+                    slotValues(2) = textSplit(28)
                     num1(2) = textSplit(30)
                     num2(2) = textSplit(32)
                     num3(2) = textSplit(34)
@@ -153,7 +153,7 @@ Partial Public NotInheritable Class User_Stocks
                     If num1(2) = 0 Then
                         e_new(2) = Nothing
                         e_new2(2) = 0
-                        e_new5(2) = 0
+                        slotValues(2) = 0
                         num1(2) = 0
                         num2(2) = 0
                         num3(2) = 0
@@ -166,7 +166,7 @@ Partial Public NotInheritable Class User_Stocks
                     e_new2(0) = CLng(QuantityUpDown.Text)
                     ' Units times _lastPercent is stored as a Long using banker's rounding, e.g. 7
                     ' * 1.5 = 10.5 gives 10 and 11.5 gives 12.
-                    e_new5(0) = CLng(QuantityUpDown.Text) * Me._lastPercent
+                    slotValues(0) = CLng(QuantityUpDown.Text) * Me._lastPercent
                     ' The selected payment item is stored in an Integer field, so it must convert
                     ' to a whole number or the assignment throws.
                     num1(0) = Me.ComboBox3.SelectedItem
@@ -183,7 +183,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(1) = "¬¬"
                     num5(2) = e_new2(0).ToString
                     num5(3) = "¬¬"
-                    num5(4) = e_new5(0).ToString
+                    num5(4) = slotValues(0).ToString
                     num5(5) = "¬¬"
                     num5(6) = num1(0).ToString
                     num5(7) = "¬¬"
@@ -195,7 +195,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(13) = "¬¬"
                     num5(14) = e_new2(1).ToString
                     num5(15) = "¬¬"
-                    num5(16) = e_new5(1).ToString
+                    num5(16) = slotValues(1).ToString
                     num5(17) = "¬¬"
                     num5(18) = num1(1).ToString
                     num5(19) = "¬¬"
@@ -207,7 +207,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(25) = "¬¬"
                     num5(26) = e_new2(2).ToString
                     num5(27) = "¬¬"
-                    num5(28) = e_new5(2).ToString
+                    num5(28) = slotValues(2).ToString
                     num5(29) = "¬¬"
                     num5(30) = num1(2).ToString
                     num5(31) = "¬¬"
@@ -238,7 +238,7 @@ Partial Public NotInheritable Class User_Stocks
                 If e_new(1) = String.Empty Then
                     e_new(1) = "Mid Cap"
                     e_new2(1) = CLng(QuantityUpDown.Text)
-                    e_new5(1) = CLng(QuantityUpDown.Text) * Me._lastPercent
+                    slotValues(1) = CLng(QuantityUpDown.Text) * Me._lastPercent
                     num1(1) = Me.ComboBox3.SelectedItem
                     num2(1) = Me._lastPercent
                     num3(1) = Me._fee
@@ -250,7 +250,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(1) = "¬¬"
                     num5(2) = e_new2(0).ToString
                     num5(3) = "¬¬"
-                    num5(4) = e_new5(0).ToString
+                    num5(4) = slotValues(0).ToString
                     num5(5) = "¬¬"
                     num5(6) = num1(0).ToString
                     num5(7) = "¬¬"
@@ -262,7 +262,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(13) = "¬¬"
                     num5(14) = e_new2(1).ToString
                     num5(15) = "¬¬"
-                    num5(16) = e_new5(1).ToString
+                    num5(16) = slotValues(1).ToString
                     num5(17) = "¬¬"
                     num5(18) = num1(1).ToString
                     num5(19) = "¬¬"
@@ -274,7 +274,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(25) = "¬¬"
                     num5(26) = e_new2(2).ToString
                     num5(27) = "¬¬"
-                    num5(28) = e_new5(2).ToString
+                    num5(28) = slotValues(2).ToString
                     num5(29) = "¬¬"
                     num5(30) = num1(2).ToString
                     num5(31) = "¬¬"
@@ -298,7 +298,7 @@ Partial Public NotInheritable Class User_Stocks
 
                     e_new(2) = "Acleda"
                     e_new2(2) = CLng(QuantityUpDown.Text)
-                    e_new5(2) = CLng(QuantityUpDown.Text) * Me._lastPercent
+                    slotValues(2) = CLng(QuantityUpDown.Text) * Me._lastPercent
                     num1(2) = Me.ComboBox3.SelectedItem
                     num2(2) = Me._lastPercent
                     num3(2) = Me._fee
@@ -310,7 +310,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(1) = "¬¬"
                     num5(2) = e_new2(0).ToString
                     num5(3) = "¬¬"
-                    num5(4) = e_new5(0).ToString
+                    num5(4) = slotValues(0).ToString
                     num5(5) = "¬¬"
                     num5(6) = num1(0).ToString
                     num5(7) = "¬¬"
@@ -322,7 +322,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(13) = "¬¬"
                     num5(14) = e_new2(1).ToString
                     num5(15) = "¬¬"
-                    num5(16) = e_new5(1).ToString
+                    num5(16) = slotValues(1).ToString
                     num5(17) = "¬¬"
                     num5(18) = num1(1).ToString
                     num5(19) = "¬¬"
@@ -334,7 +334,7 @@ Partial Public NotInheritable Class User_Stocks
                     num5(25) = "¬¬"
                     num5(26) = e_new2(2).ToString
                     num5(27) = "¬¬"
-                    num5(28) = e_new5(2).ToString
+                    num5(28) = slotValues(2).ToString
                     num5(29) = "¬¬"
                     num5(30) = num1(2).ToString
                     num5(31) = "¬¬"
@@ -363,7 +363,7 @@ Partial Public NotInheritable Class User_Stocks
             Erase textSplit
             Erase e_new
             Erase e_new2
-            Erase e_new5
+            Erase slotValues
             Erase num1
             Erase num2
             Erase num3
