@@ -48,15 +48,15 @@ Public NotInheritable Class User_News
     Dim NewsArticleLabel(1000) As String
     Dim TotalArticlesNO As Integer
     ''' <summary>
-    ''' FixezNews(k) is the sorted-array index shown in tile k + 1. LoadNews0 sets it to k, and each
+    ''' TileArticleIndex(k) is the sorted-array index shown in tile k + 1. LoadNews0 sets it to k, and each
     ''' forward page adds 5, so on the third page tile 1 shows slot 10 and tile 5 shows slot 14.
     ''' </summary>
-    Dim FixezNews(4) As Integer
+    Dim TileArticleIndex(4) As Integer
     ''' <summary>
-    ''' FixezNewsMoved(k) is the step last added to FixezNews(k); LoadNewsBack subtracts it to go
+    ''' TileArticleStep(k) is the step last added to TileArticleIndex(k); LoadNewsBack subtracts it to go
     ''' back one page.
     ''' </summary>
-    Dim FixezNewsMoved(4) As Integer
+    Dim TileArticleStep(4) As Integer
     Dim NewsFirstLoad As Boolean = False
     Dim ScrollXNews As Integer
     Dim strNews As String
@@ -236,20 +236,20 @@ Public NotInheritable Class User_News
 
 
             ' These are reset so that a page-back straight after a reload subtracts nothing.
-            FixezNewsMoved(0) = 0
-            FixezNewsMoved(1) = 0
-            FixezNewsMoved(2) = 0
-            FixezNewsMoved(3) = 0
-            FixezNewsMoved(4) = 0
+            TileArticleStep(0) = 0
+            TileArticleStep(1) = 0
+            TileArticleStep(2) = 0
+            TileArticleStep(3) = 0
+            TileArticleStep(4) = 0
             ''''''''''''''''''''''''NewsTile0
             For y = 0 To 1000
                 If Not NewsArticleStr(0) = String.Empty Then
                     If NewsArticleStr(0) = NewsDescription(y) And NewsArticleDateTime(0) = NewsDateTime(y) Then
                         lblNews1.Content = NewsTitle(y)
                         ' This is set only when slot 0 holds an article. With fewer than five
-                        ' articles, the FixezNews entries for empty tiles keep whatever value they
+                        ' articles, the TileArticleIndex entries for empty tiles keep whatever value they
                         ' had.
-                        FixezNews(0) = 0
+                        TileArticleIndex(0) = 0
 
                         Dim bitmapNews As New BitmapImage()
 
@@ -289,7 +289,7 @@ Public NotInheritable Class User_News
                     If NewsArticleStr(1) = NewsDescription(y) And NewsArticleDateTime(1) = NewsDateTime(y) Then
 
                         lblNews2.Content = NewsTitle(y)
-                        FixezNews(1) = 1
+                        TileArticleIndex(1) = 1
                         Dim bitmapNews As New BitmapImage()
 
                         bitmapNews.BeginInit()
@@ -315,7 +315,7 @@ Public NotInheritable Class User_News
                 If Not NewsArticleStr(2) = String.Empty Then
                     If NewsArticleStr(2) = NewsDescription(y) And NewsArticleDateTime(2) = NewsDateTime(y) Then
                         lblNews3.Content = NewsTitle(y)
-                        FixezNews(2) = 2
+                        TileArticleIndex(2) = 2
                         Dim bitmapNews As New BitmapImage()
 
                         bitmapNews.BeginInit()
@@ -341,7 +341,7 @@ Public NotInheritable Class User_News
                 If Not NewsArticleStr(3) = String.Empty Then
                     If NewsArticleStr(3) = NewsDescription(y) And NewsArticleDateTime(3) = NewsDateTime(y) Then
                         lblNews4.Content = NewsTitle(y)
-                        FixezNews(3) = 3
+                        TileArticleIndex(3) = 3
                         Dim bitmapNews As New BitmapImage()
 
                         bitmapNews.BeginInit()
@@ -367,7 +367,7 @@ Public NotInheritable Class User_News
                 If Not NewsArticleStr(4) = String.Empty Then
                     If NewsArticleStr(4) = NewsDescription(y) And NewsArticleDateTime(4) = NewsDateTime(y) Then
                         lblNews5.Content = NewsTitle(y)
-                        FixezNews(4) = 4
+                        TileArticleIndex(4) = 4
                         Dim bitmapNews As New BitmapImage()
 
                         bitmapNews.BeginInit()
@@ -456,13 +456,13 @@ Public NotInheritable Class User_News
 
 
             ''''''''''''''''''''''''NewsTile0
-            If TotalArticlesNO >= FixezNews(0) + 5 Then
+            If TotalArticlesNO >= TileArticleIndex(0) + 5 Then
                 ' The step is recorded so LoadNewsBack can undo exactly this move.
-                FixezNews(0) = FixezNews(0) + 5
-                FixezNewsMoved(0) = 5
+                TileArticleIndex(0) = TileArticleIndex(0) + 5
+                TileArticleStep(0) = 5
                 For y = 0 To 1000
-                    If Not NewsArticleStr(FixezNews(0)) = String.Empty Then
-                        If NewsArticleStr(FixezNews(0)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(0)) = NewsDateTime(y) Then
+                    If Not NewsArticleStr(TileArticleIndex(0)) = String.Empty Then
+                        If NewsArticleStr(TileArticleIndex(0)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(0)) = NewsDateTime(y) Then
                             lblNews1.Content = NewsTitle(y)
 
                             Dim bitmapNews As New BitmapImage()
@@ -484,15 +484,15 @@ Public NotInheritable Class User_News
                 Next
 
             Else
-                FixezNewsMoved(0) = 0
+                TileArticleStep(0) = 0
             End If
             '''''''''''''''''''''''''NewsTile1
-            If TotalArticlesNO >= FixezNews(1) + 5 Then
-                FixezNews(1) = FixezNews(1) + 5
-                FixezNewsMoved(1) = 5
+            If TotalArticlesNO >= TileArticleIndex(1) + 5 Then
+                TileArticleIndex(1) = TileArticleIndex(1) + 5
+                TileArticleStep(1) = 5
                 For y = 0 To 1000
-                    If Not NewsArticleStr(FixezNews(1)) = String.Empty Then
-                        If NewsArticleStr(FixezNews(1)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(1)) = NewsDateTime(y) Then
+                    If Not NewsArticleStr(TileArticleIndex(1)) = String.Empty Then
+                        If NewsArticleStr(TileArticleIndex(1)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(1)) = NewsDateTime(y) Then
                             lblNews2.Content = NewsTitle(y)
 
                             Dim bitmapNews As New BitmapImage()
@@ -514,15 +514,15 @@ Public NotInheritable Class User_News
                 Next
 
             Else
-                FixezNewsMoved(1) = 0
+                TileArticleStep(1) = 0
             End If
             '''''''''''''''''''''''''''''''''''''''''''''NewsTile2
-            If TotalArticlesNO >= FixezNews(2) + 5 Then
-                FixezNews(2) = FixezNews(2) + 5
-                FixezNewsMoved(2) = 5
+            If TotalArticlesNO >= TileArticleIndex(2) + 5 Then
+                TileArticleIndex(2) = TileArticleIndex(2) + 5
+                TileArticleStep(2) = 5
                 For y = 0 To 1000
-                    If Not NewsArticleStr(FixezNews(2)) = String.Empty Then
-                        If NewsArticleStr(FixezNews(2)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(2)) = NewsDateTime(y) Then
+                    If Not NewsArticleStr(TileArticleIndex(2)) = String.Empty Then
+                        If NewsArticleStr(TileArticleIndex(2)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(2)) = NewsDateTime(y) Then
                             lblNews3.Content = NewsTitle(y)
 
                             Dim bitmapNews As New BitmapImage()
@@ -544,16 +544,16 @@ Public NotInheritable Class User_News
                 Next
 
             Else
-                FixezNewsMoved(2) = 0
+                TileArticleStep(2) = 0
             End If
 
             ''''''''''''''''''''''''''''''''''NewsTile3
-            If TotalArticlesNO >= FixezNews(3) + 5 Then
-                FixezNews(3) = FixezNews(3) + 5
-                FixezNewsMoved(3) = 5
+            If TotalArticlesNO >= TileArticleIndex(3) + 5 Then
+                TileArticleIndex(3) = TileArticleIndex(3) + 5
+                TileArticleStep(3) = 5
                 For y = 0 To 1000
-                    If Not NewsArticleStr(FixezNews(3)) = String.Empty Then
-                        If NewsArticleStr(FixezNews(3)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(3)) = NewsDateTime(y) Then
+                    If Not NewsArticleStr(TileArticleIndex(3)) = String.Empty Then
+                        If NewsArticleStr(TileArticleIndex(3)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(3)) = NewsDateTime(y) Then
                             lblNews4.Content = NewsTitle(y)
 
                             Dim bitmapNews As New BitmapImage()
@@ -575,15 +575,15 @@ Public NotInheritable Class User_News
                 Next
 
             Else
-                FixezNewsMoved(3) = 0
+                TileArticleStep(3) = 0
             End If
             '''''''''''''''''''''''''''''''''''''''''''''''''NewsTile4
-            If TotalArticlesNO >= FixezNews(4) + 5 Then
-                FixezNews(4) = FixezNews(4) + 5
-                FixezNewsMoved(4) = 5
+            If TotalArticlesNO >= TileArticleIndex(4) + 5 Then
+                TileArticleIndex(4) = TileArticleIndex(4) + 5
+                TileArticleStep(4) = 5
                 For y = 0 To 1000
-                    If Not NewsArticleStr(FixezNews(4)) = String.Empty Then
-                        If NewsArticleStr(FixezNews(4)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(4)) = NewsDateTime(y) Then
+                    If Not NewsArticleStr(TileArticleIndex(4)) = String.Empty Then
+                        If NewsArticleStr(TileArticleIndex(4)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(4)) = NewsDateTime(y) Then
                             lblNews5.Content = NewsTitle(y)
 
                             Dim bitmapNews As New BitmapImage()
@@ -605,7 +605,7 @@ Public NotInheritable Class User_News
                 Next
 
             Else
-                FixezNewsMoved(4) = 0
+                TileArticleStep(4) = 0
             End If
 
         Catch ex As Exception
@@ -671,20 +671,20 @@ Public NotInheritable Class User_News
                 End If
             Next
 
-            ' FixezNewsMoved is not reset here, so each back step subtracts the same amount as the
+            ' TileArticleStep is not reset here, so each back step subtracts the same amount as the
             ' last forward step. For example, index 10 with step 5 shows slot 5, then slot 0.
-            FixezNews(0) = FixezNews(0) - FixezNewsMoved(0)
-            FixezNews(1) = FixezNews(1) - FixezNewsMoved(1)
-            FixezNews(2) = FixezNews(2) - FixezNewsMoved(2)
-            FixezNews(3) = FixezNews(3) - FixezNewsMoved(3)
-            FixezNews(4) = FixezNews(4) - FixezNewsMoved(4)
+            TileArticleIndex(0) = TileArticleIndex(0) - TileArticleStep(0)
+            TileArticleIndex(1) = TileArticleIndex(1) - TileArticleStep(1)
+            TileArticleIndex(2) = TileArticleIndex(2) - TileArticleStep(2)
+            TileArticleIndex(3) = TileArticleIndex(3) - TileArticleStep(3)
+            TileArticleIndex(4) = TileArticleIndex(4) - TileArticleStep(4)
 
             ''''''''''''''''''''''''NewsTile0
             For y = 0 To 1000
-                ' If FixezNews(0) leaves the range 0..1000, indexing throws
+                ' If TileArticleIndex(0) leaves the range 0..1000, indexing throws
                 ' IndexOutOfRangeException. The Catch logs it and the remaining tiles stay blank.
-                If Not NewsArticleStr(FixezNews(0)) = String.Empty Then
-                    If NewsArticleStr(FixezNews(0)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(0)) = NewsDateTime(y) Then
+                If Not NewsArticleStr(TileArticleIndex(0)) = String.Empty Then
+                    If NewsArticleStr(TileArticleIndex(0)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(0)) = NewsDateTime(y) Then
                         lblNews1.Content = NewsTitle(y)
 
                         Dim bitmapNews As New BitmapImage()
@@ -706,8 +706,8 @@ Public NotInheritable Class User_News
             Next
             '''''''''''''''''''''''''NewsTile1
             For y = 0 To 1000
-                If Not NewsArticleStr(FixezNews(1)) = String.Empty Then
-                    If NewsArticleStr(FixezNews(1)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(1)) = NewsDateTime(y) Then
+                If Not NewsArticleStr(TileArticleIndex(1)) = String.Empty Then
+                    If NewsArticleStr(TileArticleIndex(1)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(1)) = NewsDateTime(y) Then
                         lblNews2.Content = NewsTitle(y)
 
                         Dim bitmapNews As New BitmapImage()
@@ -729,8 +729,8 @@ Public NotInheritable Class User_News
             Next
             '''''''''''''''''''''''''NewsTile2
             For y = 0 To 1000
-                If Not NewsArticleStr(FixezNews(2)) = String.Empty Then
-                    If NewsArticleStr(FixezNews(2)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(2)) = NewsDateTime(y) Then
+                If Not NewsArticleStr(TileArticleIndex(2)) = String.Empty Then
+                    If NewsArticleStr(TileArticleIndex(2)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(2)) = NewsDateTime(y) Then
                         lblNews3.Content = NewsTitle(y)
 
                         Dim bitmapNews As New BitmapImage()
@@ -752,8 +752,8 @@ Public NotInheritable Class User_News
             Next
             '''''''''''''''''''''''''NewsTile3
             For y = 0 To 1000
-                If Not NewsArticleStr(FixezNews(3)) = String.Empty Then
-                    If NewsArticleStr(FixezNews(3)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(3)) = NewsDateTime(y) Then
+                If Not NewsArticleStr(TileArticleIndex(3)) = String.Empty Then
+                    If NewsArticleStr(TileArticleIndex(3)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(3)) = NewsDateTime(y) Then
                         lblNews4.Content = NewsTitle(y)
 
                         Dim bitmapNews As New BitmapImage()
@@ -775,8 +775,8 @@ Public NotInheritable Class User_News
             Next
             '''''''''''''''''''''''''NewsTile4
             For y = 0 To 1000
-                If Not NewsArticleStr(FixezNews(4)) = String.Empty Then
-                    If NewsArticleStr(FixezNews(4)) = NewsDescription(y) And NewsArticleDateTime(FixezNews(4)) = NewsDateTime(y) Then
+                If Not NewsArticleStr(TileArticleIndex(4)) = String.Empty Then
+                    If NewsArticleStr(TileArticleIndex(4)) = NewsDescription(y) And NewsArticleDateTime(TileArticleIndex(4)) = NewsDateTime(y) Then
                         lblNews5.Content = NewsTitle(y)
 
                         Dim bitmapNews As New BitmapImage()
@@ -808,7 +808,7 @@ Public NotInheritable Class User_News
 
     ''' <summary>
     ''' A click or touch on tile 1's title or picture shows that article's text in the reader. The
-    ''' text is opened only while the tile's title still equals the title at FixezNews(0); otherwise
+    ''' text is opened only while the tile's title still equals the title at TileArticleIndex(0); otherwise
     ''' the reader is emptied. WPF promotes an unhandled touch to mouse events, so one tap may run
     ''' this twice with the same result.
     ''' </summary>
@@ -818,17 +818,17 @@ Public NotInheritable Class User_News
         Try
             If Not CStr(lblNews1.Content) = String.Empty Then
 
-                If CStr(lblNews1.Content) = NewsArticleImageStr(FixezNews(0)) Then
+                If CStr(lblNews1.Content) = NewsArticleImageStr(TileArticleIndex(0)) Then
 
                     Dim doc As New FlowDocument()
                     Dim par As New Paragraph()
-                    par.Inlines.Add(New Run(NewsArticleStr(FixezNews(0))))
+                    par.Inlines.Add(New Run(NewsArticleStr(TileArticleIndex(0))))
                     doc.Blocks.Add(par)
 
                     txtDisplayEmail.Document = doc
                     ' The "Image: " prefix plus the title is exactly what cmdDeleteIndividual
                     ' compares against to find the article to delete. Both must change together.
-                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(FixezNews(0))
+                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(TileArticleIndex(0))
                 Else
                     txtDisplayEmail.Document.Blocks.Clear()
                 End If
@@ -843,7 +843,7 @@ Public NotInheritable Class User_News
 
 
     ''' <summary>
-    ''' Same as the tile 1 handler, for tile 2 and FixezNews(1).
+    ''' Same as the tile 1 handler, for tile 2 and TileArticleIndex(1).
     ''' </summary>
     Private Sub Loadmoreitems2() Handles lblNews2.MouseLeftButtonDown, lblNews2.TouchDown, INewsimage2.TouchDown, INewsimage2.MouseLeftButtonDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
@@ -851,15 +851,15 @@ Public NotInheritable Class User_News
         Try
             If Not CStr(lblNews2.Content) = String.Empty Then
 
-                If CStr(lblNews2.Content) = NewsArticleImageStr(FixezNews(1)) Then
+                If CStr(lblNews2.Content) = NewsArticleImageStr(TileArticleIndex(1)) Then
 
                     Dim doc As New FlowDocument()
                     Dim par As New Paragraph()
-                    par.Inlines.Add(New Run(NewsArticleStr(FixezNews(1))))
+                    par.Inlines.Add(New Run(NewsArticleStr(TileArticleIndex(1))))
                     doc.Blocks.Add(par)
 
                     txtDisplayEmail.Document = doc
-                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(FixezNews(1))
+                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(TileArticleIndex(1))
                 Else
                     txtDisplayEmail.Document.Blocks.Clear()
                 End If
@@ -875,7 +875,7 @@ Public NotInheritable Class User_News
 
 
     ''' <summary>
-    ''' Same as the tile 1 handler, for tile 3 and FixezNews(2).
+    ''' Same as the tile 1 handler, for tile 3 and TileArticleIndex(2).
     ''' </summary>
     Private Sub Loadmoreitems3() Handles lblNews3.TouchDown, lblNews3.MouseLeftButtonDown, INewsimage3.MouseLeftButtonDown, INewsimage3.TouchDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
@@ -883,15 +883,15 @@ Public NotInheritable Class User_News
         Try
             If Not CStr(lblNews3.Content) = String.Empty Then
 
-                If CStr(lblNews3.Content) = NewsArticleImageStr(FixezNews(2)) Then
+                If CStr(lblNews3.Content) = NewsArticleImageStr(TileArticleIndex(2)) Then
 
                     Dim doc As New FlowDocument()
                     Dim par As New Paragraph()
-                    par.Inlines.Add(New Run(NewsArticleStr(FixezNews(2))))
+                    par.Inlines.Add(New Run(NewsArticleStr(TileArticleIndex(2))))
                     doc.Blocks.Add(par)
 
                     txtDisplayEmail.Document = doc
-                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(FixezNews(2))
+                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(TileArticleIndex(2))
                 Else
                     txtDisplayEmail.Document.Blocks.Clear()
                 End If
@@ -907,7 +907,7 @@ Public NotInheritable Class User_News
 
 
     ''' <summary>
-    ''' Same as the tile 1 handler, for tile 4 and FixezNews(3).
+    ''' Same as the tile 1 handler, for tile 4 and TileArticleIndex(3).
     ''' </summary>
     Private Sub Loadmoreitems4() Handles lblNews4.MouseLeftButtonDown, lblNews4.TouchDown, INewsimage4.TouchDown, INewsimage4.MouseLeftButtonDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
@@ -915,15 +915,15 @@ Public NotInheritable Class User_News
         Try
             If Not CStr(lblNews4.Content) = String.Empty Then
 
-                If CStr(lblNews4.Content) = NewsArticleImageStr(FixezNews(3)) Then
+                If CStr(lblNews4.Content) = NewsArticleImageStr(TileArticleIndex(3)) Then
 
                     Dim doc As New FlowDocument()
                     Dim par As New Paragraph()
-                    par.Inlines.Add(New Run(NewsArticleStr(FixezNews(3))))
+                    par.Inlines.Add(New Run(NewsArticleStr(TileArticleIndex(3))))
                     doc.Blocks.Add(par)
 
                     txtDisplayEmail.Document = doc
-                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(FixezNews(3))
+                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(TileArticleIndex(3))
                 Else
                     txtDisplayEmail.Document.Blocks.Clear()
                 End If
@@ -937,7 +937,7 @@ Public NotInheritable Class User_News
 
 
     ''' <summary>
-    ''' Same as the tile 1 handler, for tile 5 and FixezNews(4).
+    ''' Same as the tile 1 handler, for tile 5 and TileArticleIndex(4).
     ''' </summary>
     Private Sub Loadmoreitems5() Handles lblNews5.TouchDown, lblNews5.MouseLeftButtonDown, INewsimage5.MouseLeftButtonDown, INewsimage5.TouchDown
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB", True)
@@ -945,15 +945,15 @@ Public NotInheritable Class User_News
         Try
             If Not CStr(lblNews5.Content) = String.Empty Then
 
-                If CStr(lblNews5.Content) = NewsArticleImageStr(FixezNews(4)) Then
+                If CStr(lblNews5.Content) = NewsArticleImageStr(TileArticleIndex(4)) Then
 
                     Dim doc As New FlowDocument()
                     Dim par As New Paragraph()
-                    par.Inlines.Add(New Run(NewsArticleStr(FixezNews(4))))
+                    par.Inlines.Add(New Run(NewsArticleStr(TileArticleIndex(4))))
                     doc.Blocks.Add(par)
 
                     txtDisplayEmail.Document = doc
-                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(FixezNews(4))
+                    lblEmailSubject.Content = "Image: " + NewsArticleImageStr(TileArticleIndex(4))
                 Else
                     txtDisplayEmail.Document.Blocks.Clear()
                 End If
@@ -1045,11 +1045,11 @@ Public NotInheritable Class User_News
                 ScrollNews.Maximum = 0
                 ScrollNews.Minimum = 0
 
-                FixezNews(0) = 0
-                FixezNews(1) = 0
-                FixezNews(2) = 0
-                FixezNews(3) = 0
-                FixezNews(4) = 0
+                TileArticleIndex(0) = 0
+                TileArticleIndex(1) = 0
+                TileArticleIndex(2) = 0
+                TileArticleIndex(3) = 0
+                TileArticleIndex(4) = 0
 
                 NewsTitle(i) = Nothing
                 NewsDateTime(i) = Nothing
