@@ -167,7 +167,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
             ' The details are cleared first, so a selection with no match in ItemNames leaves the
@@ -178,28 +178,28 @@ Partial Public NotInheritable Class User_AlbumRelease
             Me.ReleaseLabel01.Content = String.Empty
             Me.ReleaseLabel09.Content = String.Empty
 
-            Num1 = 0
+            itemIndex = 0
             Do
 
                 ' Stops at the first reference match. Descriptions, details, origins, prices and
                 ' types are read at the same index, so these arrays must stay aligned with
                 ' ItemNames.
-                If Me.SetAlbumComboBox1.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                If Me.SetAlbumComboBox1.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                     'Shows the details of the selected item.
-                    Me.ReleaseLabel08.Content = RecordStore.ItemDescriptions(Num1)
-                    Me.ReleaseLabel07.Content = RecordStore.ItemDetails(Num1)
-                    Me.ReleaseLabel06.Content = RecordStore.ItemOrigins(Num1)
-                    Me.ReleaseLabel01.Content = String.Concat(RecordStore.CurrencySymbol, RecordStore.ItemPrices(Num1))
-                    Me.ReleaseLabel09.Content = RecordStore.ItemTypes(Num1)
+                    Me.ReleaseLabel08.Content = RecordStore.ItemDescriptions(itemIndex)
+                    Me.ReleaseLabel07.Content = RecordStore.ItemDetails(itemIndex)
+                    Me.ReleaseLabel06.Content = RecordStore.ItemOrigins(itemIndex)
+                    Me.ReleaseLabel01.Content = String.Concat(RecordStore.CurrencySymbol, RecordStore.ItemPrices(itemIndex))
+                    Me.ReleaseLabel09.Content = RecordStore.ItemTypes(itemIndex)
 
                     'Forces the loop to stop when found the value.
                     Exit Do
                 End If
 
-                Num1 += 1
+                itemIndex += 1
 
-            Loop Until Num1 > 150
+            Loop Until itemIndex > 150
 
         Catch ex As Exception
 
@@ -208,7 +208,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
@@ -251,14 +251,14 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
 
             ' Every line, not only the first, is gated on SetAlbumComboBox2 being visible.
             If Me.SetAlbumComboBox2.Visibility = Windows.Visibility.Visible Then
 
-                Num1 = 0
+                itemIndex = 0
                 ' Scans indexes 0 through 150 inclusive. If ItemNames has fewer entries and
                 ' nothing matched earlier, the index goes out of range and the Catch logs it.
                 Do
@@ -266,14 +266,14 @@ Partial Public NotInheritable Class User_AlbumRelease
                     ' Is compares references, so a match needs the selected item to be the same
                     ' string instance held in RecordStore.ItemNames. An equal but separate string
                     ' never matches.
-                    If Me.SetAlbumComboBox2.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                    If Me.SetAlbumComboBox2.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                         ' In Visual Basic, comparing a String to Nothing with = is also true for
                         ' an empty string, so a blank entry leaves this line's subtotal and the
                         ' total as they were.
                         If Me.SetAlbumComboBox2.Text = Nothing Then
                             Exit Do
-                        ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                        ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                             ' Text is converted to Long implicitly using the thread culture.
                             ' Non-numeric text throws before the subtotal changes, and the Catch
@@ -295,7 +295,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                             FirstQuantity = Me.SetAlbumComboBox2.Text
                             ' For example, a quantity of 5 at a unit price of 1,200 gives a
                             ' subtotal of 6,000.
-                            _firstSubtotal = FirstQuantity * RecordStore.ItemPrices(Num1)
+                            _firstSubtotal = FirstQuantity * RecordStore.ItemPrices(itemIndex)
 
                             Me.SetAlbumLabel21.Content = ScoreHelpers.FormatNumber(_firstSubtotal)
 
@@ -305,9 +305,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Exit Do
                     End If
 
-                    Num1 += 1
+                    itemIndex += 1
 
-                Loop Until Num1 > 150
+                Loop Until itemIndex > 150
 
             End If
 
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
@@ -333,20 +333,20 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
 
             If Me.SetAlbumComboBox2.Visibility = Windows.Visibility.Visible Then
 
-                Num1 = 0
+                itemIndex = 0
                 Do
 
-                    If Me.SetAlbumComboBox3.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                    If Me.SetAlbumComboBox3.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                         If Me.SetAlbumComboBox3.Text = Nothing Then
                             Exit Do
-                        ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                        ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                             SecondQuantity = Me.SetAlbumComboBox3.Text
                             _downloadCount = 0
@@ -357,7 +357,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                             Me.TotalCostLabel.Content = ScoreHelpers.FormatNumber(_costEurope)
                         Else
                             SecondQuantity = Me.SetAlbumComboBox3.Text
-                            _downloadCount = SecondQuantity * RecordStore.ItemPrices(Num1)
+                            _downloadCount = SecondQuantity * RecordStore.ItemPrices(itemIndex)
 
                             Me.SetAlbumLabel20.Content = ScoreHelpers.FormatNumber(_downloadCount)
 
@@ -367,9 +367,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Exit Do
                     End If
 
-                    Num1 += 1
+                    itemIndex += 1
 
-                Loop Until Num1 > 150
+                Loop Until itemIndex > 150
 
             End If
 
@@ -380,7 +380,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
@@ -395,20 +395,20 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
 
             If Me.SetAlbumComboBox2.Visibility = Windows.Visibility.Visible Then
 
-                Num1 = 0
+                itemIndex = 0
                 Do
 
-                    If Me.SetAlbumComboBox4.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                    If Me.SetAlbumComboBox4.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                         If Me.SetAlbumComboBox4.Text = Nothing Then
                             Exit Do
-                        ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                        ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                             ThirdQuantity = Me.SetAlbumComboBox4.Text
                             _radioCostEurope = 0
@@ -421,7 +421,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Else
 
                             ThirdQuantity = Me.SetAlbumComboBox4.Text
-                            _radioCostEurope = ThirdQuantity * RecordStore.ItemPrices(Num1)
+                            _radioCostEurope = ThirdQuantity * RecordStore.ItemPrices(itemIndex)
 
                             Me.SetAlbumLabel19.Content = ScoreHelpers.FormatNumber(_radioCostEurope)
 
@@ -432,9 +432,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Exit Do
                     End If
 
-                    Num1 += 1
+                    itemIndex += 1
 
-                Loop Until Num1 > 150
+                Loop Until itemIndex > 150
 
             End If
 
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
@@ -460,20 +460,20 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
 
             If Me.SetAlbumComboBox2.Visibility = Windows.Visibility.Visible Then
 
-                Num1 = 0
+                itemIndex = 0
                 Do
 
-                    If Me.FourthQuantityComboBox.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                    If Me.FourthQuantityComboBox.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                         If Me.FourthQuantityComboBox.Text = Nothing Then
                             Exit Do
-                        ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                        ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                             FourthQuantity = Me.FourthQuantityComboBox.Text
                             _fourthSubtotal = 0
@@ -486,7 +486,7 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Else
 
                             FourthQuantity = Me.FourthQuantityComboBox.Text
-                            _fourthSubtotal = FourthQuantity * RecordStore.ItemPrices(Num1)
+                            _fourthSubtotal = FourthQuantity * RecordStore.ItemPrices(itemIndex)
 
                             Me.SetAlbumLabel14.Content = ScoreHelpers.FormatNumber(_fourthSubtotal)
 
@@ -497,9 +497,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Exit Do
                     End If
 
-                    Num1 += 1
+                    itemIndex += 1
 
-                Loop Until Num1 > 150
+                Loop Until itemIndex > 150
 
             End If
 
@@ -510,7 +510,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
@@ -526,7 +526,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
 
@@ -539,14 +539,14 @@ Partial Public NotInheritable Class User_AlbumRelease
                 ' the quantity, so the slider and the box show the same number.
                 Me.SetAlbumComboBox2.Text = CStr(CLng(Math.Round(Me.SetAlbumSlider1.Value)))
 
-                Num1 = 0
+                itemIndex = 0
                 Do
 
-                    If Me.SetAlbumComboBox2.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                    If Me.SetAlbumComboBox2.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                         If Me.SetAlbumComboBox2.Text = String.Empty Then
                             Exit Do
-                        ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                        ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                             FirstQuantity = Me.SetAlbumComboBox2.Text
                             _firstSubtotal = 0
@@ -558,7 +558,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
                         Else
                             FirstQuantity = Me.SetAlbumComboBox2.Text
-                            _firstSubtotal = FirstQuantity * RecordStore.ItemPrices(Num1)
+                            _firstSubtotal = FirstQuantity * RecordStore.ItemPrices(itemIndex)
 
                             Me.SetAlbumLabel21.Content = ScoreHelpers.FormatNumber(_firstSubtotal)
 
@@ -569,9 +569,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Exit Do
                     End If
 
-                    Num1 += 1
+                    itemIndex += 1
 
-                Loop Until Num1 > 150
+                Loop Until itemIndex > 150
 
             End If
 
@@ -582,7 +582,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
@@ -594,7 +594,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
 
@@ -604,14 +604,14 @@ Partial Public NotInheritable Class User_AlbumRelease
                 ' comes from this text.
                 Me.SetAlbumComboBox3.Text = CStr(CLng(Math.Round(Me.SetAlbumSlider2.Value)))
 
-                Num1 = 0
+                itemIndex = 0
                 Do
 
-                    If Me.SetAlbumComboBox3.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                    If Me.SetAlbumComboBox3.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                         If Me.SetAlbumComboBox3.Text = String.Empty Then
                             Exit Do
-                        ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                        ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                             SecondQuantity = Me.SetAlbumComboBox3.Text
                             _downloadCount = 0
@@ -623,7 +623,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
                         Else
                             SecondQuantity = Me.SetAlbumComboBox3.Text
-                            _downloadCount = SecondQuantity * RecordStore.ItemPrices(Num1)
+                            _downloadCount = SecondQuantity * RecordStore.ItemPrices(itemIndex)
 
                             Me.SetAlbumLabel20.Content = ScoreHelpers.FormatNumber(_downloadCount)
 
@@ -634,9 +634,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Exit Do
                     End If
 
-                    Num1 += 1
+                    itemIndex += 1
 
-                Loop Until Num1 > 150
+                Loop Until itemIndex > 150
 
             End If
 
@@ -647,7 +647,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
@@ -659,7 +659,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         ' No Try wraps this handler. A non-numeric quantity or a lookup past the end of ItemNames
         ' raises out of the event instead of being logged.
@@ -668,14 +668,14 @@ Partial Public NotInheritable Class User_AlbumRelease
             ' Same rounding and write-back as the first slider, for the third line.
             Me.SetAlbumComboBox4.Text = CStr(CLng(Math.Round(Me.SetAlbumSlider3.Value)))
 
-            Num1 = 0
+            itemIndex = 0
             Do
 
-                If Me.SetAlbumComboBox4.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                If Me.SetAlbumComboBox4.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                     If Me.SetAlbumComboBox4.Text = String.Empty Then
                         Exit Do
-                    ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                    ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                         ThirdQuantity = Me.SetAlbumComboBox4.Text
                         _radioCostEurope = 0
@@ -687,7 +687,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
                     Else
                         ThirdQuantity = Me.SetAlbumComboBox4.Text
-                        _radioCostEurope = ThirdQuantity * RecordStore.ItemPrices(Num1)
+                        _radioCostEurope = ThirdQuantity * RecordStore.ItemPrices(itemIndex)
 
                         Me.SetAlbumLabel19.Content = ScoreHelpers.FormatNumber(_radioCostEurope)
 
@@ -698,9 +698,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                     Exit Do
                 End If
 
-                Num1 += 1
+                itemIndex += 1
 
-            Loop Until Num1 > 150
+            Loop Until itemIndex > 150
 
         End If
 
@@ -713,7 +713,7 @@ Partial Public NotInheritable Class User_AlbumRelease
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
 
-        Dim Num1 As Integer = 0
+        Dim itemIndex As Integer = 0
 
         Try
 
@@ -722,14 +722,14 @@ Partial Public NotInheritable Class User_AlbumRelease
                 ' Same rounding and write-back as the first slider, for the fourth line.
                 Me.FourthQuantityComboBox.Text = CStr(CLng(Math.Round(Me.SetAlbumSlider4.Value)))
 
-                Num1 = 0
+                itemIndex = 0
                 Do
 
-                    If Me.FourthQuantityComboBox.SelectedItem Is RecordStore.ItemNames(Num1) Then
+                    If Me.FourthQuantityComboBox.SelectedItem Is RecordStore.ItemNames(itemIndex) Then
 
                         If Me.FourthQuantityComboBox.Text = String.Empty Then
                             Exit Do
-                        ElseIf RecordStore.ItemTypes(Num1) = BatchProcessor.AccountCodes(0) Then
+                        ElseIf RecordStore.ItemTypes(itemIndex) = BatchProcessor.AccountCodes(0) Then
 
                             FourthQuantity = Me.FourthQuantityComboBox.Text
                             _fourthSubtotal = 0
@@ -741,7 +741,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
                         Else
                             FourthQuantity = Me.FourthQuantityComboBox.Text
-                            _fourthSubtotal = FourthQuantity * RecordStore.ItemPrices(Num1)
+                            _fourthSubtotal = FourthQuantity * RecordStore.ItemPrices(itemIndex)
 
                             Me.SetAlbumLabel14.Content = ScoreHelpers.FormatNumber(_fourthSubtotal)
 
@@ -752,9 +752,9 @@ Partial Public NotInheritable Class User_AlbumRelease
                         Exit Do
                     End If
 
-                    Num1 += 1
+                    itemIndex += 1
 
-                Loop Until Num1 > 150
+                Loop Until itemIndex > 150
 
             End If
 
@@ -765,7 +765,7 @@ Partial Public NotInheritable Class User_AlbumRelease
 
         Finally
 
-            Num1 = 0
+            itemIndex = 0
         End Try
 
     End Sub
