@@ -13,7 +13,7 @@ Public NotInheritable Class User_Financies
     ''' Index of the selected account in BatchProcessor's tables and in AccountCodes. It is 0 after
     ''' loading until the player picks another entry in cboOtherlabels.
     ''' </summary>
-    Dim BandMmbr As Integer = 0
+    Dim SelectedAccountIndex As Integer = 0
 #End Region
 
 #Region " Procedures "
@@ -55,7 +55,7 @@ Public NotInheritable Class User_Financies
     End Sub
 
     ''' <summary>
-    ''' Refreshes the credit, debit and tax columns for account BandMmbr from column 2 of each
+    ''' Refreshes the credit, debit and tax columns for account SelectedAccountIndex from column 2 of each
     ''' BatchProcessor table. This method, bIncome_Yearly_Click and bIncome_Month_Click fill the
     ''' same labels from the same sources. A change to one label mapping has to be made in all
     ''' three.
@@ -87,20 +87,20 @@ Public NotInheritable Class User_Financies
             lblProfitLoss.Content = String.Empty
             lblTotalTax.Content = String.Empty
 
-            lblInc_Singlesales.Content = ScoreHelpers.FormatNumber(BatchProcessor.DebitTotals(BandMmbr, 2))
-            lblInc_Albumsales.Content = ScoreHelpers.FormatNumber(BatchProcessor.CreditTotals(BandMmbr, 2))
+            lblInc_Singlesales.Content = ScoreHelpers.FormatNumber(BatchProcessor.DebitTotals(SelectedAccountIndex, 2))
+            lblInc_Albumsales.Content = ScoreHelpers.FormatNumber(BatchProcessor.CreditTotals(SelectedAccountIndex, 2))
             ' In the XAML this label sits in the header row beside CREDITS, not in the list of
             ' income lines.
-            lblInc_Advancereturns.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedDebits(BandMmbr, 2))
-            lblInc_Tourincome.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedCredits(BandMmbr, 2))
-            lblInc_Merchandise.Content = ScoreHelpers.FormatNumber(BatchProcessor.History09(BandMmbr, 2))
-            lblInc_Studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.History10(BandMmbr, 2))
-            lblInc_manufacturing.Content = ScoreHelpers.FormatNumber(BatchProcessor.History11(BandMmbr, 2))
-            lblInc_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingDebits(BandMmbr, 2))
-            lblInc_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History12(BandMmbr, 2))
-            lblInc_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History13(BandMmbr, 2))
-            lblInc_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History14(BandMmbr, 2))
-            lblInc_Totals.Content = ScoreHelpers.FormatNumber(BatchProcessor.GrandTotals(BandMmbr, 2))
+            lblInc_Advancereturns.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedDebits(SelectedAccountIndex, 2))
+            lblInc_Tourincome.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedCredits(SelectedAccountIndex, 2))
+            lblInc_Merchandise.Content = ScoreHelpers.FormatNumber(BatchProcessor.History09(SelectedAccountIndex, 2))
+            lblInc_Studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.History10(SelectedAccountIndex, 2))
+            lblInc_manufacturing.Content = ScoreHelpers.FormatNumber(BatchProcessor.History11(SelectedAccountIndex, 2))
+            lblInc_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingDebits(SelectedAccountIndex, 2))
+            lblInc_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History12(SelectedAccountIndex, 2))
+            lblInc_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History13(SelectedAccountIndex, 2))
+            lblInc_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History14(SelectedAccountIndex, 2))
+            lblInc_Totals.Content = ScoreHelpers.FormatNumber(BatchProcessor.GrandTotals(SelectedAccountIndex, 2))
 
             lblExp_Advances.Content = String.Empty
             lblExp_signon.Content = String.Empty
@@ -115,20 +115,20 @@ Public NotInheritable Class User_Financies
             lblExp_Dist.Content = String.Empty
             lblExp_total.Content = String.Empty
 
-            lblExp_Advances.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingCredits(BandMmbr, 2))
-            lblExp_signon.Content = ScoreHelpers.FormatNumber(BatchProcessor.History17(BandMmbr, 2))
-            lblExp_royalty.Content = ScoreHelpers.FormatNumber(BatchProcessor.History18(BandMmbr, 2))
-            lblExp_video.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsFirst(BandMmbr, 2))
-            lblExp_artwork.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsSecond(BandMmbr, 2))
-            lblExp_staff.Content = ScoreHelpers.FormatNumber(BatchProcessor.History22(BandMmbr, 2))
-            lblExp_manufacuring.Content = ScoreHelpers.FormatNumber(BatchProcessor.History23(BandMmbr, 2))
-            lblExp_studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.ChargebackDebits(BandMmbr, 2))
-            lblExp_Tour.Content = ScoreHelpers.FormatNumber(BatchProcessor.DepreciationLedger(BandMmbr, 2))
-            lblExp_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ExpenseDebits(BandMmbr, 2))
-            lblExp_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History27(BandMmbr, 2))
-            lblExp_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History28(BandMmbr, 2))
-            lblExp_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History29(BandMmbr, 2))
-            lblExp_total.Content = ScoreHelpers.FormatNumber(BatchProcessor.CostLedger(BandMmbr, 2))
+            lblExp_Advances.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingCredits(SelectedAccountIndex, 2))
+            lblExp_signon.Content = ScoreHelpers.FormatNumber(BatchProcessor.History17(SelectedAccountIndex, 2))
+            lblExp_royalty.Content = ScoreHelpers.FormatNumber(BatchProcessor.History18(SelectedAccountIndex, 2))
+            lblExp_video.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsFirst(SelectedAccountIndex, 2))
+            lblExp_artwork.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsSecond(SelectedAccountIndex, 2))
+            lblExp_staff.Content = ScoreHelpers.FormatNumber(BatchProcessor.History22(SelectedAccountIndex, 2))
+            lblExp_manufacuring.Content = ScoreHelpers.FormatNumber(BatchProcessor.History23(SelectedAccountIndex, 2))
+            lblExp_studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.ChargebackDebits(SelectedAccountIndex, 2))
+            lblExp_Tour.Content = ScoreHelpers.FormatNumber(BatchProcessor.DepreciationLedger(SelectedAccountIndex, 2))
+            lblExp_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ExpenseDebits(SelectedAccountIndex, 2))
+            lblExp_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History27(SelectedAccountIndex, 2))
+            lblExp_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History28(SelectedAccountIndex, 2))
+            lblExp_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History29(SelectedAccountIndex, 2))
+            lblExp_total.Content = ScoreHelpers.FormatNumber(BatchProcessor.CostLedger(SelectedAccountIndex, 2))
 
             lblTax_CDSingles.Content = String.Empty
             lblTax_CDAlbums.Content = String.Empty
@@ -137,22 +137,22 @@ Public NotInheritable Class User_Financies
             lblTotalSalesTax.Content = String.Empty
             lblOtherTax.Content = String.Empty
 
-            lblTax_CDSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(BandMmbr, 2))
-            lblTax_CDAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.History32(BandMmbr, 2))
-            lblTax_DigitalSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.DiscountCredits(BandMmbr, 2))
-            lblTax_DigitalAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.BonusLedger(BandMmbr, 2))
+            lblTax_CDSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 2))
+            lblTax_CDAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.History32(SelectedAccountIndex, 2))
+            lblTax_DigitalSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.DiscountCredits(SelectedAccountIndex, 2))
+            lblTax_DigitalAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.BonusLedger(SelectedAccountIndex, 2))
             ' Sum of the four values shown just above, read again from BatchProcessor. For
             ' example, 100 + 200 + 50 + 25 = 375.
-            lblTotalSalesTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(BandMmbr, 2) +
-                                                                BatchProcessor.History32(BandMmbr, 2) +
-                                                                BatchProcessor.DiscountCredits(BandMmbr, 2) +
-                                                                BatchProcessor.BonusLedger(BandMmbr, 2))
-            lblOtherTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(BandMmbr, 2))
+            lblTotalSalesTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 2) +
+                                                                BatchProcessor.History32(SelectedAccountIndex, 2) +
+                                                                BatchProcessor.DiscountCredits(SelectedAccountIndex, 2) +
+                                                                BatchProcessor.BonusLedger(SelectedAccountIndex, 2))
+            lblOtherTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(SelectedAccountIndex, 2))
 
             ' Net result is total credits minus total debits. For example, 5000 - 7000 = -2000,
             ' which is shown in red.
-            profitLoss = BatchProcessor.GrandTotals(BandMmbr, 2) -
-                  BatchProcessor.CostLedger(BandMmbr, 2)
+            profitLoss = BatchProcessor.GrandTotals(SelectedAccountIndex, 2) -
+                  BatchProcessor.CostLedger(SelectedAccountIndex, 2)
 
             ' Zero counts as profit and turns yellow. Both branches set the brush, so a red colour
             ' left over from a previous account never stays.
@@ -166,11 +166,11 @@ Public NotInheritable Class User_Financies
 
             ' Total tax is the "other" tax plus the four sales-tax parts. For example, other 40
             ' with parts 100, 200, 50 and 25 gives 415, against a sales tax of 375.
-            lblTotalTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(BandMmbr, 2) +
-                                                           BatchProcessor.AdjustmentLedger(BandMmbr, 2) +
-                                                           BatchProcessor.History32(BandMmbr, 2) +
-                                                           BatchProcessor.DiscountCredits(BandMmbr, 2) +
-                                                           BatchProcessor.BonusLedger(BandMmbr, 2))
+            lblTotalTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.History32(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.DiscountCredits(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.BonusLedger(SelectedAccountIndex, 2))
 
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("FORM= UF.FNNCS" & vbCrLf & vbCrLf & "PROCEDURE= CloseDgts" & vbCrLf & vbCrLf & "ERROR= " & ex.Message & vbCrLf & vbCrLf & "STACK TRACE ERROR= " & ex.ToString)
@@ -190,7 +190,7 @@ Public NotInheritable Class User_Financies
         Try
             ' Reset to account 0 before CloseDgts runs, so the first figures shown belong to index
             ' 0.
-            BandMmbr = 0
+            SelectedAccountIndex = 0
             CloseDgts()
             Load_BandMembers()
 
@@ -252,18 +252,18 @@ Public NotInheritable Class User_Financies
             lblProfitLoss.Content = String.Empty
             lblTotalTax.Content = String.Empty
 
-            lblInc_Singlesales.Content = ScoreHelpers.FormatNumber(BatchProcessor.DebitTotals(BandMmbr, 2))
-            lblInc_Albumsales.Content = ScoreHelpers.FormatNumber(BatchProcessor.CreditTotals(BandMmbr, 2))
-            lblInc_Advancereturns.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedDebits(BandMmbr, 2))
-            lblInc_Tourincome.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedCredits(BandMmbr, 2))
-            lblInc_Merchandise.Content = ScoreHelpers.FormatNumber(BatchProcessor.History09(BandMmbr, 2))
-            lblInc_Studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.History10(BandMmbr, 2))
-            lblInc_manufacturing.Content = ScoreHelpers.FormatNumber(BatchProcessor.History11(BandMmbr, 2))
-            lblInc_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingDebits(BandMmbr, 2))
-            lblInc_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History12(BandMmbr, 2))
-            lblInc_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History13(BandMmbr, 2))
-            lblInc_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History14(BandMmbr, 2))
-            lblInc_Totals.Content = ScoreHelpers.FormatNumber(BatchProcessor.GrandTotals(BandMmbr, 2))
+            lblInc_Singlesales.Content = ScoreHelpers.FormatNumber(BatchProcessor.DebitTotals(SelectedAccountIndex, 2))
+            lblInc_Albumsales.Content = ScoreHelpers.FormatNumber(BatchProcessor.CreditTotals(SelectedAccountIndex, 2))
+            lblInc_Advancereturns.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedDebits(SelectedAccountIndex, 2))
+            lblInc_Tourincome.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedCredits(SelectedAccountIndex, 2))
+            lblInc_Merchandise.Content = ScoreHelpers.FormatNumber(BatchProcessor.History09(SelectedAccountIndex, 2))
+            lblInc_Studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.History10(SelectedAccountIndex, 2))
+            lblInc_manufacturing.Content = ScoreHelpers.FormatNumber(BatchProcessor.History11(SelectedAccountIndex, 2))
+            lblInc_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingDebits(SelectedAccountIndex, 2))
+            lblInc_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History12(SelectedAccountIndex, 2))
+            lblInc_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History13(SelectedAccountIndex, 2))
+            lblInc_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History14(SelectedAccountIndex, 2))
+            lblInc_Totals.Content = ScoreHelpers.FormatNumber(BatchProcessor.GrandTotals(SelectedAccountIndex, 2))
 
             lblExp_Advances.Content = String.Empty
             lblExp_signon.Content = String.Empty
@@ -280,20 +280,20 @@ Public NotInheritable Class User_Financies
             lblExp_Dist.Content = String.Empty
             lblExp_total.Content = String.Empty
 
-            lblExp_Advances.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingCredits(BandMmbr, 2))
-            lblExp_signon.Content = ScoreHelpers.FormatNumber(BatchProcessor.History17(BandMmbr, 2))
-            lblExp_royalty.Content = ScoreHelpers.FormatNumber(BatchProcessor.History18(BandMmbr, 2))
-            lblExp_video.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsFirst(BandMmbr, 2))
-            lblExp_artwork.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsSecond(BandMmbr, 2))
-            lblExp_staff.Content = ScoreHelpers.FormatNumber(BatchProcessor.History22(BandMmbr, 2))
-            lblExp_manufacuring.Content = ScoreHelpers.FormatNumber(BatchProcessor.History23(BandMmbr, 2))
-            lblExp_studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.ChargebackDebits(BandMmbr, 2))
-            lblExp_Tour.Content = ScoreHelpers.FormatNumber(BatchProcessor.DepreciationLedger(BandMmbr, 2))
-            lblExp_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ExpenseDebits(BandMmbr, 2))
-            lblExp_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History27(BandMmbr, 2))
-            lblExp_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History28(BandMmbr, 2))
-            lblExp_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History29(BandMmbr, 2))
-            lblExp_total.Content = ScoreHelpers.FormatNumber(BatchProcessor.CostLedger(BandMmbr, 2))
+            lblExp_Advances.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingCredits(SelectedAccountIndex, 2))
+            lblExp_signon.Content = ScoreHelpers.FormatNumber(BatchProcessor.History17(SelectedAccountIndex, 2))
+            lblExp_royalty.Content = ScoreHelpers.FormatNumber(BatchProcessor.History18(SelectedAccountIndex, 2))
+            lblExp_video.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsFirst(SelectedAccountIndex, 2))
+            lblExp_artwork.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsSecond(SelectedAccountIndex, 2))
+            lblExp_staff.Content = ScoreHelpers.FormatNumber(BatchProcessor.History22(SelectedAccountIndex, 2))
+            lblExp_manufacuring.Content = ScoreHelpers.FormatNumber(BatchProcessor.History23(SelectedAccountIndex, 2))
+            lblExp_studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.ChargebackDebits(SelectedAccountIndex, 2))
+            lblExp_Tour.Content = ScoreHelpers.FormatNumber(BatchProcessor.DepreciationLedger(SelectedAccountIndex, 2))
+            lblExp_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ExpenseDebits(SelectedAccountIndex, 2))
+            lblExp_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History27(SelectedAccountIndex, 2))
+            lblExp_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History28(SelectedAccountIndex, 2))
+            lblExp_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History29(SelectedAccountIndex, 2))
+            lblExp_total.Content = ScoreHelpers.FormatNumber(BatchProcessor.CostLedger(SelectedAccountIndex, 2))
 
             lblTax_CDSingles.Content = String.Empty
             lblTax_CDAlbums.Content = String.Empty
@@ -302,18 +302,18 @@ Public NotInheritable Class User_Financies
             lblTotalSalesTax.Content = String.Empty
             lblOtherTax.Content = String.Empty
 
-            lblTax_CDSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(BandMmbr, 2))
-            lblTax_CDAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.History32(BandMmbr, 2))
-            lblTax_DigitalSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.DiscountCredits(BandMmbr, 2))
-            lblTax_DigitalAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.BonusLedger(BandMmbr, 2))
-            lblTotalSalesTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(BandMmbr, 2) +
-                                                                BatchProcessor.History32(BandMmbr, 2) +
-                                                                BatchProcessor.DiscountCredits(BandMmbr, 2) +
-                                                                BatchProcessor.BonusLedger(BandMmbr, 2))
-            lblOtherTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(BandMmbr, 2))
+            lblTax_CDSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 2))
+            lblTax_CDAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.History32(SelectedAccountIndex, 2))
+            lblTax_DigitalSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.DiscountCredits(SelectedAccountIndex, 2))
+            lblTax_DigitalAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.BonusLedger(SelectedAccountIndex, 2))
+            lblTotalSalesTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 2) +
+                                                                BatchProcessor.History32(SelectedAccountIndex, 2) +
+                                                                BatchProcessor.DiscountCredits(SelectedAccountIndex, 2) +
+                                                                BatchProcessor.BonusLedger(SelectedAccountIndex, 2))
+            lblOtherTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(SelectedAccountIndex, 2))
 
-            TmpAmt = BatchProcessor.GrandTotals(BandMmbr, 2) -
-                     BatchProcessor.CostLedger(BandMmbr, 2)
+            TmpAmt = BatchProcessor.GrandTotals(SelectedAccountIndex, 2) -
+                     BatchProcessor.CostLedger(SelectedAccountIndex, 2)
 
             If TmpAmt >= 0 Then
                 lblProfitLoss.Foreground = Brushes.Yellow
@@ -323,11 +323,11 @@ Public NotInheritable Class User_Financies
 
             lblProfitLoss.Content = ScoreHelpers.FormatNumber(TmpAmt)
 
-            lblTotalTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(BandMmbr, 2) +
-                                                           BatchProcessor.AdjustmentLedger(BandMmbr, 2) +
-                                                           BatchProcessor.History32(BandMmbr, 2) +
-                                                           BatchProcessor.DiscountCredits(BandMmbr, 2) +
-                                                           BatchProcessor.BonusLedger(BandMmbr, 2))
+            lblTotalTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.History32(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.DiscountCredits(SelectedAccountIndex, 2) +
+                                                           BatchProcessor.BonusLedger(SelectedAccountIndex, 2))
 
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("FORM= UF.FNNCS" & vbCrLf & vbCrLf & "PROCEDURE= bIncome_Yearly_Click" & vbCrLf & vbCrLf & "ERROR= " & ex.Message & vbCrLf & vbCrLf & "STACK TRACE ERROR= " & ex.ToString)
@@ -371,18 +371,18 @@ Public NotInheritable Class User_Financies
             lblProfitLoss.Content = String.Empty
             lblTotalTax.Content = String.Empty
 
-            lblInc_Singlesales.Content = ScoreHelpers.FormatNumber(BatchProcessor.DebitTotals(BandMmbr, 0))
-            lblInc_Albumsales.Content = ScoreHelpers.FormatNumber(BatchProcessor.CreditTotals(BandMmbr, 0))
-            lblInc_Advancereturns.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedDebits(BandMmbr, 0))
-            lblInc_Tourincome.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedCredits(BandMmbr, 0))
-            lblInc_Merchandise.Content = ScoreHelpers.FormatNumber(BatchProcessor.History09(BandMmbr, 0))
-            lblInc_Studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.History10(BandMmbr, 0))
-            lblInc_manufacturing.Content = ScoreHelpers.FormatNumber(BatchProcessor.History11(BandMmbr, 0))
-            lblInc_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingDebits(BandMmbr, 0))
-            lblInc_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History12(BandMmbr, 0))
-            lblInc_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History13(BandMmbr, 0))
-            lblInc_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History14(BandMmbr, 0))
-            lblInc_Totals.Content = ScoreHelpers.FormatNumber(BatchProcessor.GrandTotals(BandMmbr, 0))
+            lblInc_Singlesales.Content = ScoreHelpers.FormatNumber(BatchProcessor.DebitTotals(SelectedAccountIndex, 0))
+            lblInc_Albumsales.Content = ScoreHelpers.FormatNumber(BatchProcessor.CreditTotals(SelectedAccountIndex, 0))
+            lblInc_Advancereturns.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedDebits(SelectedAccountIndex, 0))
+            lblInc_Tourincome.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustedCredits(SelectedAccountIndex, 0))
+            lblInc_Merchandise.Content = ScoreHelpers.FormatNumber(BatchProcessor.History09(SelectedAccountIndex, 0))
+            lblInc_Studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.History10(SelectedAccountIndex, 0))
+            lblInc_manufacturing.Content = ScoreHelpers.FormatNumber(BatchProcessor.History11(SelectedAccountIndex, 0))
+            lblInc_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingDebits(SelectedAccountIndex, 0))
+            lblInc_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History12(SelectedAccountIndex, 0))
+            lblInc_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History13(SelectedAccountIndex, 0))
+            lblInc_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History14(SelectedAccountIndex, 0))
+            lblInc_Totals.Content = ScoreHelpers.FormatNumber(BatchProcessor.GrandTotals(SelectedAccountIndex, 0))
 
             lblExp_Advances.Content = String.Empty
             lblExp_signon.Content = String.Empty
@@ -399,20 +399,20 @@ Public NotInheritable Class User_Financies
             lblExp_total.Content = String.Empty
             lblExp_Dist.Content = String.Empty
 
-            lblExp_Advances.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingCredits(BandMmbr, 0))
-            lblExp_signon.Content = ScoreHelpers.FormatNumber(BatchProcessor.History17(BandMmbr, 0))
-            lblExp_royalty.Content = ScoreHelpers.FormatNumber(BatchProcessor.History18(BandMmbr, 0))
-            lblExp_video.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsFirst(BandMmbr, 0))
-            lblExp_artwork.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsSecond(BandMmbr, 0))
-            lblExp_staff.Content = ScoreHelpers.FormatNumber(BatchProcessor.History22(BandMmbr, 0))
-            lblExp_manufacuring.Content = ScoreHelpers.FormatNumber(BatchProcessor.History23(BandMmbr, 0))
-            lblExp_studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.ChargebackDebits(BandMmbr, 0))
-            lblExp_Tour.Content = ScoreHelpers.FormatNumber(BatchProcessor.DepreciationLedger(BandMmbr, 0))
-            lblExp_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ExpenseDebits(BandMmbr, 0))
-            lblExp_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History27(BandMmbr, 0))
-            lblExp_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History28(BandMmbr, 0))
-            lblExp_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History29(BandMmbr, 0))
-            lblExp_total.Content = ScoreHelpers.FormatNumber(BatchProcessor.CostLedger(BandMmbr, 0))
+            lblExp_Advances.Content = ScoreHelpers.FormatNumber(BatchProcessor.ClearingCredits(SelectedAccountIndex, 0))
+            lblExp_signon.Content = ScoreHelpers.FormatNumber(BatchProcessor.History17(SelectedAccountIndex, 0))
+            lblExp_royalty.Content = ScoreHelpers.FormatNumber(BatchProcessor.History18(SelectedAccountIndex, 0))
+            lblExp_video.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsFirst(SelectedAccountIndex, 0))
+            lblExp_artwork.Content = ScoreHelpers.FormatNumber(BatchProcessor.AccruedCreditsSecond(SelectedAccountIndex, 0))
+            lblExp_staff.Content = ScoreHelpers.FormatNumber(BatchProcessor.History22(SelectedAccountIndex, 0))
+            lblExp_manufacuring.Content = ScoreHelpers.FormatNumber(BatchProcessor.History23(SelectedAccountIndex, 0))
+            lblExp_studio.Content = ScoreHelpers.FormatNumber(BatchProcessor.ChargebackDebits(SelectedAccountIndex, 0))
+            lblExp_Tour.Content = ScoreHelpers.FormatNumber(BatchProcessor.DepreciationLedger(SelectedAccountIndex, 0))
+            lblExp_other.Content = ScoreHelpers.FormatNumber(BatchProcessor.ExpenseDebits(SelectedAccountIndex, 0))
+            lblExp_BankLoan.Content = ScoreHelpers.FormatNumber(BatchProcessor.History27(SelectedAccountIndex, 0))
+            lblExp_Shares.Content = ScoreHelpers.FormatNumber(BatchProcessor.History28(SelectedAccountIndex, 0))
+            lblExp_Dist.Content = ScoreHelpers.FormatNumber(BatchProcessor.History29(SelectedAccountIndex, 0))
+            lblExp_total.Content = ScoreHelpers.FormatNumber(BatchProcessor.CostLedger(SelectedAccountIndex, 0))
 
             lblTax_CDSingles.Content = String.Empty
             lblTax_CDAlbums.Content = String.Empty
@@ -421,18 +421,18 @@ Public NotInheritable Class User_Financies
             lblTotalSalesTax.Content = String.Empty
             lblOtherTax.Content = String.Empty
 
-            lblTax_CDSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(BandMmbr, 0))
-            lblTax_CDAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.History32(BandMmbr, 0))
-            lblTax_DigitalSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.DiscountCredits(BandMmbr, 0))
-            lblTax_DigitalAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.BonusLedger(BandMmbr, 0))
-            lblTotalSalesTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(BandMmbr, 0) +
-                                                                BatchProcessor.History32(BandMmbr, 0) +
-                                                                BatchProcessor.DiscountCredits(BandMmbr, 0) +
-                                                                BatchProcessor.BonusLedger(BandMmbr, 0))
-            lblOtherTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(BandMmbr, 0))
+            lblTax_CDSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 0))
+            lblTax_CDAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.History32(SelectedAccountIndex, 0))
+            lblTax_DigitalSingles.Content = ScoreHelpers.FormatNumber(BatchProcessor.DiscountCredits(SelectedAccountIndex, 0))
+            lblTax_DigitalAlbums.Content = ScoreHelpers.FormatNumber(BatchProcessor.BonusLedger(SelectedAccountIndex, 0))
+            lblTotalSalesTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 0) +
+                                                                BatchProcessor.History32(SelectedAccountIndex, 0) +
+                                                                BatchProcessor.DiscountCredits(SelectedAccountIndex, 0) +
+                                                                BatchProcessor.BonusLedger(SelectedAccountIndex, 0))
+            lblOtherTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(SelectedAccountIndex, 0))
 
-            TmpAmt = BatchProcessor.GrandTotals(BandMmbr, 0) -
-                     BatchProcessor.CostLedger(BandMmbr, 0)
+            TmpAmt = BatchProcessor.GrandTotals(SelectedAccountIndex, 0) -
+                     BatchProcessor.CostLedger(SelectedAccountIndex, 0)
 
             If TmpAmt >= 0 Then
                 lblProfitLoss.Foreground = Brushes.Yellow
@@ -442,11 +442,11 @@ Public NotInheritable Class User_Financies
 
             lblProfitLoss.Content = ScoreHelpers.FormatNumber(TmpAmt)
 
-            lblTotalTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(BandMmbr, 0) +
-                                                           BatchProcessor.AdjustmentLedger(BandMmbr, 0) +
-                                                           BatchProcessor.History32(BandMmbr, 0) +
-                                                           BatchProcessor.DiscountCredits(BandMmbr, 0) +
-                                                           BatchProcessor.BonusLedger(BandMmbr, 0))
+            lblTotalTax.Content = ScoreHelpers.FormatNumber(BatchProcessor.CommissionDebits(SelectedAccountIndex, 0) +
+                                                           BatchProcessor.AdjustmentLedger(SelectedAccountIndex, 0) +
+                                                           BatchProcessor.History32(SelectedAccountIndex, 0) +
+                                                           BatchProcessor.DiscountCredits(SelectedAccountIndex, 0) +
+                                                           BatchProcessor.BonusLedger(SelectedAccountIndex, 0))
 
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("FORM= UF.FNNCS" & vbCrLf & vbCrLf & "PROCEDURE= bIncome_Month_Click" & vbCrLf & vbCrLf & "ERROR= " & ex.Message & vbCrLf & vbCrLf & "STACK TRACE ERROR= " & ex.ToString)
@@ -473,7 +473,7 @@ Public NotInheritable Class User_Financies
                     ' SelectedItem is Nothing and ToString throws; the error is logged and the
                     ' figures shown stay unchanged.
                     If BatchProcessor.AccountCodes(accountIndex) = cboOtherlabels.SelectedItem.ToString Then
-                        BandMmbr = accountIndex
+                        SelectedAccountIndex = accountIndex
                         ' CloseDgts always reads period column 2, the same column as the yearly
                         ' button, so choosing another account shows yearly figures even after the
                         ' monthly button was pressed.
