@@ -18,7 +18,7 @@ Partial Public NotInheritable Class User_Charts
             Return RecordStore.aib
         End Get
     End Property
-    Private ReadOnly Property dvs As Long()
+    Private ReadOnly Property salesFigures As Long()
         Get
             Return RecordStore.Chart5Figure
         End Get
@@ -48,12 +48,12 @@ Partial Public NotInheritable Class User_Charts
             Return RecordStore.aho
         End Get
     End Property
-    Private ReadOnly Property trms As String()
+    Private ReadOnly Property genreNames As String()
         Get
             Return RecordStore.ahz
         End Get
     End Property
-    Private ReadOnly Property pps As Integer()
+    Private ReadOnly Property weekCounts As Integer()
         Get
             Return RecordStore.Chart5Weeks
         End Get
@@ -77,7 +77,7 @@ Partial Public NotInheritable Class User_Charts
             SetScrollBar.Minimum = 1
             SetScrollBar.Maximum = 4
 
-            ' The range 0 To 2000 is inclusive, so course, auth, dvs and both field arrays need at
+            ' The range 0 To 2000 is inclusive, so course, auth, salesFigures and both field arrays need at
             ' least 2001 slots. A shorter array throws, the exception is logged below, and any
             ' rows already filled stay as they are. Array.Sort orders the whole field arrays, so
             ' any slot past 2000 would also be ranked.
@@ -86,7 +86,7 @@ Partial Public NotInheritable Class User_Charts
                 ' sorted entry again in the loops below. For example, "Ab" & "c" and "A" & "bc"
                 ' give the same key.
                 _secondKeys(i) = course(i) & auth(i)
-                _secondValues(i) = dvs(i)
+                _secondValues(i) = salesFigures(i)
             Next
             ' Array.Sort reorders _secondKeys in step with _secondValues, so after the call
             ' position n of both arrays describes the same release. Slot 0 is used as the chart's
@@ -117,7 +117,7 @@ Partial Public NotInheritable Class User_Charts
                 ' A row is found again by matching both its sales and its joined key, and the
                 ' lowest matching index wins. Two entries with the same sales and the same joined
                 ' text therefore fill their rows with the same release.
-                If dvs(z) = _secondValues(0) And course(z) & auth(z) = _secondKeys(0) Then
+                If salesFigures(z) = _secondValues(0) And course(z) & auth(z) = _secondKeys(0) Then
                     ' The full joined title and artist stays reachable in this tooltip, since the
                     ' title label below is cut to 42 characters.
                     GetStatusLabel33.ToolTip = _secondKeys(0)
@@ -144,8 +144,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel43.Content = auth(z)
                     End If
                     Labels1Label.Content = fse(z)
-                    Genre1Label.Content = trms(z)
-                    Weeks1Label.Content = pps(z)
+                    Genre1Label.Content = genreNames(z)
+                    Weeks1Label.Content = weekCounts(z)
                     ' Rows whose label equals the first entry of BatchProcessor.AccountCodes get
                     ' their border shown. The Else branch is needed because the same controls are
                     ' reused on every call, so a border shown for an earlier chart must be hidden
@@ -166,7 +166,7 @@ Partial Public NotInheritable Class User_Charts
             ' and its own set of controls, so a change to one row has to be made in all ten.
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(1) And course(z) & auth(z) = _secondKeys(1) Then
+                If salesFigures(z) = _secondValues(1) And course(z) & auth(z) = _secondKeys(1) Then
                     GetStatusLabel34.ToolTip = _secondKeys(1)
                     GetStatusLabel44.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales2Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -188,8 +188,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel44.Content = auth(z)
                     End If
                     Labels2Label.Content = fse(z)
-                    Genre2Label.Content = trms(z)
-                    Weeks2Label.Content = pps(z)
+                    Genre2Label.Content = genreNames(z)
+                    Weeks2Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border2.Visibility = Windows.Visibility.Visible
                     Else
@@ -202,7 +202,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(2) And course(z) & auth(z) = _secondKeys(2) Then
+                If salesFigures(z) = _secondValues(2) And course(z) & auth(z) = _secondKeys(2) Then
                     GetStatusLabel35.ToolTip = _secondKeys(2)
                     GetStatusLabel45.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales3Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -224,8 +224,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel45.Content = auth(z)
                     End If
                     Labels3Label.Content = fse(z)
-                    Genre3Label.Content = trms(z)
-                    Weeks3Label.Content = pps(z)
+                    Genre3Label.Content = genreNames(z)
+                    Weeks3Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border3.Visibility = Windows.Visibility.Visible
                     Else
@@ -238,7 +238,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(3) And course(z) & auth(z) = _secondKeys(3) Then
+                If salesFigures(z) = _secondValues(3) And course(z) & auth(z) = _secondKeys(3) Then
                     GetStatusLabel36.ToolTip = _secondKeys(3)
                     GetStatusLabel46.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales4Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -260,8 +260,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel46.Content = auth(z)
                     End If
                     Labels4Label.Content = fse(z)
-                    Genre4Label.Content = trms(z)
-                    Weeks4Label.Content = pps(z)
+                    Genre4Label.Content = genreNames(z)
+                    Weeks4Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border4.Visibility = Windows.Visibility.Visible
                     Else
@@ -274,7 +274,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(4) And course(z) & auth(z) = _secondKeys(4) Then
+                If salesFigures(z) = _secondValues(4) And course(z) & auth(z) = _secondKeys(4) Then
                     GetStatusLabel37.ToolTip = _secondKeys(4)
                     GetStatusLabel47.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales5Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -296,8 +296,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel47.Content = auth(z)
                     End If
                     Labels5Label.Content = fse(z)
-                    Genre5Label.Content = trms(z)
-                    Weeks5Label.Content = pps(z)
+                    Genre5Label.Content = genreNames(z)
+                    Weeks5Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border5.Visibility = Windows.Visibility.Visible
                     Else
@@ -310,7 +310,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(5) And course(z) & auth(z) = _secondKeys(5) Then
+                If salesFigures(z) = _secondValues(5) And course(z) & auth(z) = _secondKeys(5) Then
                     GetStatusLabel38.ToolTip = _secondKeys(5)
                     GetStatusLabel48.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales6Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -332,8 +332,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel48.Content = auth(z)
                     End If
                     Labels6Label.Content = fse(z)
-                    Genre6Label.Content = trms(z)
-                    Weeks6Label.Content = pps(z)
+                    Genre6Label.Content = genreNames(z)
+                    Weeks6Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border6.Visibility = Windows.Visibility.Visible
                     Else
@@ -346,7 +346,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(6) And course(z) & auth(z) = _secondKeys(6) Then
+                If salesFigures(z) = _secondValues(6) And course(z) & auth(z) = _secondKeys(6) Then
                     GetStatusLabel39.ToolTip = _secondKeys(6)
                     GetStatusLabel49.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales7Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -368,8 +368,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel49.Content = auth(z)
                     End If
                     Labels7Label.Content = fse(z)
-                    Genre7Label.Content = trms(z)
-                    Weeks7Label.Content = pps(z)
+                    Genre7Label.Content = genreNames(z)
+                    Weeks7Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border7.Visibility = Windows.Visibility.Visible
                     Else
@@ -382,7 +382,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(7) And course(z) & auth(z) = _secondKeys(7) Then
+                If salesFigures(z) = _secondValues(7) And course(z) & auth(z) = _secondKeys(7) Then
                     GetStatusLabel40.ToolTip = _secondKeys(7)
                     GetStatusLabel50.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales8Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -404,8 +404,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel50.Content = auth(z)
                     End If
                     Labels8Label.Content = fse(z)
-                    Genre8Label.Content = trms(z)
-                    Weeks8Label.Content = pps(z)
+                    Genre8Label.Content = genreNames(z)
+                    Weeks8Label.Content = weekCounts(z)
 
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border8.Visibility = Windows.Visibility.Visible
@@ -419,7 +419,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(8) And course(z) & auth(z) = _secondKeys(8) Then
+                If salesFigures(z) = _secondValues(8) And course(z) & auth(z) = _secondKeys(8) Then
                     GetStatusLabel41.ToolTip = _secondKeys(8)
                     GetStatusLabel51.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
                     Sales9Label.ToolTip = "Enrolled: " & ScoreHelpers.FormatPlainNumber(det(z)) & " | Dropped: " & ScoreHelpers.FormatPlainNumber(dct(z))
@@ -441,8 +441,8 @@ Partial Public NotInheritable Class User_Charts
                         GetStatusLabel51.Content = auth(z)
                     End If
                     Labels9Label.Content = fse(z)
-                    Genre9Label.Content = trms(z)
-                    Weeks9Label.Content = pps(z)
+                    Genre9Label.Content = genreNames(z)
+                    Weeks9Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border9.Visibility = Windows.Visibility.Visible
                     Else
@@ -455,7 +455,7 @@ Partial Public NotInheritable Class User_Charts
 
             For z As Integer = 0 To 2000
                 If course(z) = String.Empty Then Continue For
-                If dvs(z) = _secondValues(9) And course(z) & auth(z) = _secondKeys(9) Then
+                If salesFigures(z) = _secondValues(9) And course(z) & auth(z) = _secondKeys(9) Then
                     GetStatusLabel42.ToolTip = _secondKeys(9)
                     ' The tenth row's artist control is named Artist10Label rather than following
                     ' the GetStatusLabel numbering used by rows one to nine. Edits made to all
@@ -480,8 +480,8 @@ Partial Public NotInheritable Class User_Charts
                         Artist10Label.Content = auth(z)
                     End If
                     Labels10Label.Content = fse(z)
-                    Genre10Label.Content = trms(z)
-                    Weeks10Label.Content = pps(z)
+                    Genre10Label.Content = genreNames(z)
+                    Weeks10Label.Content = weekCounts(z)
                     If fse(z) = BatchProcessor.AccountCodes(0) Then
                         Border10.Visibility = Windows.Visibility.Visible
                     Else
