@@ -258,7 +258,7 @@ Partial Public NotInheritable Class UAward_Elements
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en")
         Dim vLoopCnt As Integer = 0
-        Dim vNew As Boolean = False
+        Dim allFilled As Boolean = False
         Dim vCheckElementName As String
         vCheckElementName = txtElementName.Text
 
@@ -267,9 +267,9 @@ Partial Public NotInheritable Class UAward_Elements
             If (Not txtElementName.Text = String.Empty And Not System.Convert.ToString(lElements.SelectedItem) = String.Empty And
                 Not System.Convert.ToString(cboGender.SelectedItem) = String.Empty And Not System.Convert.ToString(cboGenre.SelectedItem) = String.Empty And
                 Not System.Convert.ToString(cboElementAorS.SelectedItem) = String.Empty And Not System.Convert.ToString(cboContinent.SelectedItem) = String.Empty) Then
-                vNew = True
+                allFilled = True
             End If
-            If vNew = True Then
+            If allFilled = True Then
                 If Not txtElementName.Text = String.Empty Then
                     ' An existing name is updated in place and the method returns, so the list is
                     ' not rebuilt and the selection stays.

@@ -107,17 +107,17 @@ Partial Public NotInheritable Class Control_Edit_Artists
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE", True)
         Dim i As Integer = 0
         Dim LossPlayList As Boolean = False
-        Dim TimeinTime As Boolean = False
-        Dim Counter_PlayOut As Integer = 0
-        Dim Counter_STOP As Integer = 0
+        Dim inputValid As Boolean = False
+        Dim monthlyCount As Integer = 0
+        Dim yearlyCount As Integer = 0
         Try
-            TimeinTime = True
+            inputValid = True
             ' AndAlso skips this check when SetComboBox04 has no selection. Otherwise Or evaluates
             ' both CInt calls. Text that is not a number, such as the "EE" or "" left by a delete,
             ' throws and is reported by the catch, and nothing is stored.
-            If SetComboBox04.SelectedIndex <> -1 AndAlso (CInt(SetIntegerUpDown12.Text) = 0 Or CInt(SetIntegerUpDown13.Text) = 0) Then : MsgBox("Im Zeitraum fehlen einige Angaben - Daher kann dieser nicht mit aufgenommen werden") : TimeinTime = False : End If
-            If SetCheckBox03.IsChecked = True AndAlso SetComboBox05.SelectedIndex = -1 Then : MsgBox("Es fehlen einige Angaben im Realtimeinfo - Daher kann dieser nicht mit aufgenommmen werden") : TimeinTime = False : End If
-            If TimeinTime = True Then
+            If SetComboBox04.SelectedIndex <> -1 AndAlso (CInt(SetIntegerUpDown12.Text) = 0 Or CInt(SetIntegerUpDown13.Text) = 0) Then : MsgBox("Im Zeitraum fehlen einige Angaben - Daher kann dieser nicht mit aufgenommen werden") : inputValid = False : End If
+            If SetCheckBox03.IsChecked = True AndAlso SetComboBox05.SelectedIndex = -1 Then : MsgBox("Es fehlen einige Angaben im Realtimeinfo - Daher kann dieser nicht mit aufgenommmen werden") : inputValid = False : End If
+            If inputValid = True Then
                 ' When either selector is past its first entry, both must be, and
                 ' SetIntegerUpDown16 and SetLongUpDown03 must be above zero. And evaluates all
                 ' four parts, so both values are converted and may throw even when one selector is
@@ -125,19 +125,19 @@ Partial Public NotInheritable Class Control_Edit_Artists
                 If SetComboBox07.SelectedIndex > 0 Or SetComboBox08.SelectedIndex > 0 Then
                     If SetComboBox07.SelectedIndex > 0 And SetComboBox08.SelectedIndex > 0 And CInt(SetIntegerUpDown16.Text) > 0 And CLng(SetLongUpDown03.Text) > 0 Then
                         If SetComboBox09.SelectedIndex > -1 Then
-                            TimeinTime = True
+                            inputValid = True
                         Else
-                            TimeinTime = False
+                            inputValid = False
                             MsgBox("Im Zeitraum - Es fehlen einige Angaben - Daher kann dieser nicht mit aufgenommen werden")
                         End If
                     Else
-                        TimeinTime = False : MsgBox("Im Zeitraum - Es fehlen einige Angaben - Daher kann dieser nicht mit aufgenommen werden")
+                        inputValid = False : MsgBox("Im Zeitraum - Es fehlen einige Angaben - Daher kann dieser nicht mit aufgenommen werden")
                     End If
                 Else
-                    TimeinTime = True
+                    inputValid = True
                 End If
             End If
-            If TimeinTime = True Then
+            If inputValid = True Then
                 If NameTextBox.Text <> String.Empty Then
                     For i = 0 To 3000
                         ' An existing record with the selected key is updated in place by
@@ -155,9 +155,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
                         If AppState.TextList177(i) <> String.Empty Then
                             If AppState.TextList183(i) = "ErstenTerminAbstand" Then
                                 If AppState.TextList184(i) = "Monatlich" Then
-                                    Counter_PlayOut = Counter_PlayOut + 1
+                                    monthlyCount = monthlyCount + 1
                                 ElseIf AppState.TextList184(i) = "JedesJahr" Then
-                                    Counter_STOP = Counter_STOP + 1
+                                    yearlyCount = yearlyCount + 1
                                 End If
                             End If
                         End If
@@ -169,16 +169,16 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     If CStr(SetComboBox07.SelectedItem) = "ErstenTerminAbstand" Then
                         Select Case SetComboBox08.SelectedIndex
                             Case 1
-                                If Counter_PlayOut > 0 Then
-                                    TimeinTime = False
+                                If monthlyCount > 0 Then
+                                    inputValid = False
                                 End If
                             Case 2
-                                If Counter_STOP > 3 Then
-                                    TimeinTime = False
+                                If yearlyCount > 3 Then
+                                    inputValid = False
                                 End If
                         End Select
                     End If
-                    If TimeinTime = True Then
+                    If inputValid = True Then
                         For i = 0 To 3000
                             ' A slot counts as free when its name is empty. A Nothing string
                             ' equals String.Empty in this comparison, so slots cleared by
@@ -342,7 +342,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     Else : MsgBox("Monatlich:Es können nur 4 Monatliche Abspiellisten eingebunden werden") : End If
                 Else : MsgBox(":Bitte tragen Sie Ihren Abspiellisten Namen in die hierzugehörige Spalte ein") : End If
             End If
-        Catch ex As Exception : CryptoHelper.MsgBox_Error("Fehler:" & ex.Message & "/" & ex.ToString) : Finally : i = 0 : LossPlayList = False : TimeinTime = False : End Try
+        Catch ex As Exception : CryptoHelper.MsgBox_Error("Fehler:" & ex.Message & "/" & ex.ToString) : Finally : i = 0 : LossPlayList = False : inputValid = False : End Try
     End Sub
 
     Private Sub ClearStatusMessage(e As Object, args As RoutedEventArgs) Handles bGoBack.Click

@@ -362,7 +362,7 @@ Public NotInheritable Class Control_Edit_Award_Elements
         Dim i As Int32 = 0
         ValidationElement1 = False
         ValidationElement = False
-        Dim varElmt As String = ElementNameTextBox.Text
+        Dim elementName As String = ElementNameTextBox.Text
 
 
         Try
@@ -385,7 +385,7 @@ Public NotInheritable Class Control_Edit_Award_Elements
                         End If
                     Next
                     For i = 0 To 100
-                        If AppState.TextList163(i) = varElmt Then
+                        If AppState.TextList163(i) = elementName Then
                             MsgBox("Já existe um elemento com este nome!")
                             Exit Sub
                         End If
@@ -394,7 +394,7 @@ Public NotInheritable Class Control_Edit_Award_Elements
                         ' The first empty or deleted slot takes a new entry. If all 101 slots are
                         ' filled, nothing is stored and a message is shown below.
                         If AppState.TextList163(i) = String.Empty Then
-                            AppState.TextList163(i) = varElmt
+                            AppState.TextList163(i) = elementName
                             AppState.IntList333(i) = TypeComboBox.SelectedIndex + 1
                             Select Case GenderComboBox.SelectedIndex
                                 Case 0
@@ -443,7 +443,7 @@ Public NotInheritable Class Control_Edit_Award_Elements
                     ' then selected by its name.
                     ElementsList.Items(ElementsList.SelectedIndex) = ElementNameTextBox.Text
                     LoadElements()
-                    ElementsList.SelectedIndex = ElementsList.Items.IndexOf(varElmt)
+                    ElementsList.SelectedIndex = ElementsList.Items.IndexOf(elementName)
 
                 End If
 
@@ -461,7 +461,7 @@ Public NotInheritable Class Control_Edit_Award_Elements
             i = 0
             ValidationElement1 = Nothing
             ValidationElement = Nothing
-            varElmt = Nothing
+            elementName = Nothing
 
         End Try
 
