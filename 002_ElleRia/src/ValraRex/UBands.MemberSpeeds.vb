@@ -8,7 +8,7 @@ Namespace ValraRex
 Partial Public NotInheritable Class UBands
     Inherits UserControl
 
-    Private aae As Int32
+    Private entryCount As Int32
 
     ''' <summary>
     ''' Assigns the band picked in cbobandselect to slot 1. A row matches when its "bk - bl" text
@@ -121,9 +121,9 @@ Partial Public NotInheritable Class UBands
             ' This call runs before the limit check, so its effects happen even when the add is
             ' refused.
             adn()
-            ' Adding is allowed only while aae is below 500. At 500 or more, an error message
+            ' Adding is allowed only while entryCount is below 500. At 500 or more, an error message
             ' appears and nothing changes.
-            If aae < 500 Then
+            If entryCount < 500 Then
                 ' Delete recognises this placeholder item by its text and removes it from the list
                 ' without touching the d arrays.
                 cbobandproducer.Items.Add(Lang.stringtextboxinput)

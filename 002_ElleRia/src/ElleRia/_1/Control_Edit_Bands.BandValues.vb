@@ -15,37 +15,37 @@ Partial Public NotInheritable Class Control_Edit_Bands
         ' Index of the matching band slot. Every Globals.Band* array is read at this index and
         ' slots 0 to 500 are searched, so BandNames needs at least 501 entries or the search
         ' throws IndexOutOfRangeException.
-        Dim get_i_of_coms_sel As Integer = 0
-        Dim seq_i As Integer = 0
-        Dim crnt_name_str As String = String.Empty
+        Dim bandSlot As Integer = 0
+        Dim itemIndex As Integer = 0
+        Dim thirdFieldRole As String = String.Empty
 
         ' Runs before any field is filled, and again once all values are loaded.
         RefreshControls()
 
         'Set selected indexes of combobox from arrays
-        For get_i_of_coms_sel = 0 To 500
-            If Globals.BandNames(get_i_of_coms_sel) <> CStr(ComboBox_Bands.SelectedItem) Then Continue For
+        For bandSlot = 0 To 500
+            If Globals.BandNames(bandSlot) <> CStr(ComboBox_Bands.SelectedItem) Then Continue For
 
 
-            TextBox_BandName.Text = Globals.BandNames(get_i_of_coms_sel)
-            CType(UpDown_Value1, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue1(get_i_of_coms_sel))
-            CType(UpDown_Value2, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue2(get_i_of_coms_sel))
-            CType(UpDown_Value3, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue3(get_i_of_coms_sel))
-            CType(UpDown_Value4, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue4(get_i_of_coms_sel))
-            CType(UpDown_Value5, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue5(get_i_of_coms_sel))
-            CType(UpDown_Value6, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue6(get_i_of_coms_sel))
-            CType(UpDown_Value7, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue7(get_i_of_coms_sel))
-            CType(UpDown_Field1, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField1Value(get_i_of_coms_sel))
-            CType(UpDown_Field2, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField2Value(get_i_of_coms_sel))
+            TextBox_BandName.Text = Globals.BandNames(bandSlot)
+            CType(UpDown_Value1, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue1(bandSlot))
+            CType(UpDown_Value2, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue2(bandSlot))
+            CType(UpDown_Value3, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue3(bandSlot))
+            CType(UpDown_Value4, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue4(bandSlot))
+            CType(UpDown_Value5, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue5(bandSlot))
+            CType(UpDown_Value6, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue6(bandSlot))
+            CType(UpDown_Value7, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue7(bandSlot))
+            CType(UpDown_Field1, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField1Value(bandSlot))
+            CType(UpDown_Field2, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField2Value(bandSlot))
 
             ' The branches below choose by band type: 4, 3, 2, 5 or any other. Each sets the
             ' layout item, the labels and visibility of the frequency fields, and fills them from
             ' the frequency table. Fields a branch does not touch are not changed by it.
-            Dim should_not_diff_loop As Integer
-            Dim q_q As Integer, q_q1 As Integer
+            Dim freqRow As Integer
+            Dim kindIndex As Integer, kindIndex2 As Integer
 
             'Condition for separation
-            If Globals.BandTypes(get_i_of_coms_sel) = 4 Then
+            If Globals.BandTypes(bandSlot) = 4 Then
 
 
                 ComboBox_BandLayout.SelectedIndex = 0
@@ -81,42 +81,42 @@ Partial Public NotInheritable Class Control_Edit_Bands
                 ' entries. The first row with this band's name and role wins. Its text is
                 ' FreqPart1, the i.amo(690599759) separator and FreqPart2 joined. With no match
                 ' the field stays empty.
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599221) Then TextBox_Field4.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599221) Then TextBox_Field4.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
 
 
                 'Select item
-                For q_q = 0 To ComboBox_BandKind.Items.Count - 1
+                For kindIndex = 0 To ComboBox_BandKind.Items.Count - 1
                     ' Type 4 matches the kind list by ToString, while the other branches read a
                     ' property through CallByName.
-                    If ComboBox_BandKind.Items.Item(q_q).ToString() = Globals.BandKinds(get_i_of_coms_sel) Then
+                    If ComboBox_BandKind.Items.Item(kindIndex).ToString() = Globals.BandKinds(bandSlot) Then
 
-                        ComboBox_BandKind.SelectedIndex = q_q
+                        ComboBox_BandKind.SelectedIndex = kindIndex
                         Exit For
                     End If
-                Next q_q
+                Next kindIndex
 
 
-            ElseIf Globals.BandTypes(get_i_of_coms_sel) = 3 Then
+            ElseIf Globals.BandTypes(bandSlot) = 3 Then
 
 
                 ' Type 3 decides which role goes in the third field. A row with role 690599177 is
                 ' preferred, then one with role 690599221.
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599177) Then
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599177) Then
 
 
-                        crnt_name_str = i.amo(690599177)
+                        thirdFieldRole = i.amo(690599177)
                         Exit For
 
 
@@ -126,13 +126,13 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
                 ' Comparing a String to Nothing with = is also true for String.Empty, so this
                 ' holds while neither lookup has matched.
-                If crnt_name_str = Nothing Then
+                If thirdFieldRole = Nothing Then
 
-                    For should_not_diff_loop = 0 To 3000
-                        If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599221) Then
+                    For freqRow = 0 To 3000
+                        If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599221) Then
 
 
-                            crnt_name_str = i.amo(690599221)
+                            thirdFieldRole = i.amo(690599221)
                             Exit For
 
 
@@ -143,9 +143,9 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
                 ' With neither role present, the third field falls back to role 690599177, so the
                 ' layout list gets Items(2) in that case.
-                If crnt_name_str = Nothing Then
+                If thirdFieldRole = Nothing Then
 
-                    crnt_name_str = i.amo(690599177)
+                    thirdFieldRole = i.amo(690599177)
 
 
                 End If
@@ -153,12 +153,12 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
                 ' Role 690599221 selects layout item 1 and role 690599177 item 2. Items(2)
                 ' requires the layout list to hold at least three items.
-                If crnt_name_str = i.amo(690599221) Then
+                If thirdFieldRole = i.amo(690599221) Then
 
                     ComboBox_BandLayout.SelectedItem = ComboBox_BandLayout.Items(1)
 
 
-                ElseIf crnt_name_str = i.amo(690599177) Then
+                ElseIf thirdFieldRole = i.amo(690599177) Then
 
                     ComboBox_BandLayout.SelectedItem = ComboBox_BandLayout.Items(2)
 
@@ -181,7 +181,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
                 ' The third field's label names the role chosen above, and its lookup below uses
                 ' the same role, so label and value refer to one role.
-                If crnt_name_str = i.amo(690599221) Then
+                If thirdFieldRole = i.amo(690599221) Then
 
                     Label_Field3.Content = i.amo(690599221)
                     Label_Field3.Visibility = Visibility.Visible
@@ -190,7 +190,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                     UpDown_Field3.Visibility = Visibility.Visible
 
 
-                ElseIf crnt_name_str = i.amo(690599177) Then
+                ElseIf thirdFieldRole = i.amo(690599177) Then
 
                     Label_Field3.Content = i.amo(690599177)
                     Label_Field3.Visibility = Visibility.Visible
@@ -202,27 +202,27 @@ Partial Public NotInheritable Class Control_Edit_Bands
                 End If
 
 
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
 
 
-                ' crnt_name_str holds one of the two roles here, so exactly one of these lookups
+                ' thirdFieldRole holds one of the two roles here, so exactly one of these lookups
                 ' runs.
-                If crnt_name_str = i.amo(690599221) Then
+                If thirdFieldRole = i.amo(690599221) Then
 
-                    For should_not_diff_loop = 0 To 3000
-                        If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599221) Then TextBox_Field3.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                    For freqRow = 0 To 3000
+                        If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599221) Then TextBox_Field3.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                     Next
 
 
-                ElseIf crnt_name_str = i.amo(690599177) Then
+                ElseIf thirdFieldRole = i.amo(690599177) Then
 
-                    For should_not_diff_loop = 0 To 3000
-                        If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                    For freqRow = 0 To 3000
+                        If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                     Next
 
                 End If
@@ -242,22 +242,22 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
 
                 'Select item
-                For q_q = 0 To ComboBox_BandKind.Items.Count - 1
-                    If CallByName(ComboBox_BandKind.Items(q_q), i.amo(690597641), CallType.Get) = Globals.BandKinds(get_i_of_coms_sel) Then
+                For kindIndex = 0 To ComboBox_BandKind.Items.Count - 1
+                    If CallByName(ComboBox_BandKind.Items(kindIndex), i.amo(690597641), CallType.Get) = Globals.BandKinds(bandSlot) Then
 
-                        ComboBox_BandKind.SelectedItem = CallByName(ComboBox_BandKind.Items(q_q), i.amo(690597641), CallType.Get)
+                        ComboBox_BandKind.SelectedItem = CallByName(ComboBox_BandKind.Items(kindIndex), i.amo(690597641), CallType.Get)
 
                         Exit For
                     End If
-                Next q_q
+                Next kindIndex
 
 
-            ElseIf Globals.BandTypes(get_i_of_coms_sel) = 2 Then
+            ElseIf Globals.BandTypes(bandSlot) = 2 Then
 
 
                 ' Type 2 acts only for this one kind. For other kinds the fields and layout are
                 ' not changed here, and the kind is still selected at the end.
-                If Globals.BandKinds(get_i_of_coms_sel) = i.amo(690599455) Then
+                If Globals.BandKinds(bandSlot) = i.amo(690599455) Then
 
 
                     'Band index
@@ -280,16 +280,16 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
 
                     'Band frequency, VFO
-                    For should_not_diff_loop = 0 To 3000
+                    For freqRow = 0 To 3000
                         ' Both fields share one role. The first matching row goes to Field1 and
                         ' the next one to Field2, then the scan stops. This relies on Field1 being
                         ' cleared above, and a band with only one such row leaves Field2 empty.
-                        If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599203) Then
+                        If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599203) Then
 
                             If TextBox_Field1.Text = String.Empty Then
-                                TextBox_Field1.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop)
+                                TextBox_Field1.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow)
                             ElseIf TextBox_Field1.Text <> String.Empty Then
-                                TextBox_Field2.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop)
+                                TextBox_Field2.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow)
                                 Exit For
                             End If
 
@@ -317,25 +317,25 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
 
                     'Select item
-                    For q_q1 = 0 To ComboBox_BandKind.Items.Count - 1
-                        If CallByName(ComboBox_BandKind.Items(q_q1), i.amo(690597641), CallType.Get) = Globals.BandKinds(get_i_of_coms_sel) Then
+                    For kindIndex2 = 0 To ComboBox_BandKind.Items.Count - 1
+                        If CallByName(ComboBox_BandKind.Items(kindIndex2), i.amo(690597641), CallType.Get) = Globals.BandKinds(bandSlot) Then
 
-                            ComboBox_BandKind.SelectedItem = CallByName(ComboBox_BandKind.Items(q_q1), i.amo(690597641), CallType.Get)
+                            ComboBox_BandKind.SelectedItem = CallByName(ComboBox_BandKind.Items(kindIndex2), i.amo(690597641), CallType.Get)
 
                             Exit For
                         End If
-                    Next q_q1
+                    Next kindIndex2
 
 
                 End If
 
 
-            ElseIf Globals.BandTypes(get_i_of_coms_sel) = 5 Then
+            ElseIf Globals.BandTypes(bandSlot) = 5 Then
 
 
                 ' Type 5 has two kind groups. Kinds in neither group leave the fields and layout
                 ' unchanged here.
-                If Globals.BandKinds(get_i_of_coms_sel) = i.amo(690599461) Or Globals.BandKinds(get_i_of_coms_sel) = i.amo(690599553) Then
+                If Globals.BandKinds(bandSlot) = i.amo(690599461) Or Globals.BandKinds(bandSlot) = i.amo(690599553) Then
 
                     ComboBox_BandLayout.SelectedIndex = 5
 
@@ -380,15 +380,15 @@ Partial Public NotInheritable Class Control_Edit_Bands
                     ' field. An empty box marks the next free field, which is why all five are
                     ' cleared above. The scan stops once Field5 is filled, and with fewer rows the
                     ' later fields stay empty.
-                    For should_not_diff_loop = 0 To 3000
-                        If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599238) Then
+                    For freqRow = 0 To 3000
+                        If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599238) Then
 
-                            If TextBox_Field1.Text = String.Empty Then TextBox_Field1.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Continue For
-                            If TextBox_Field2.Text = String.Empty Then TextBox_Field2.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Continue For
-                            If TextBox_Field3.Text = String.Empty Then TextBox_Field3.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Continue For
-                            If TextBox_Field4.Text = String.Empty Then TextBox_Field4.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Continue For
+                            If TextBox_Field1.Text = String.Empty Then TextBox_Field1.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Continue For
+                            If TextBox_Field2.Text = String.Empty Then TextBox_Field2.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Continue For
+                            If TextBox_Field3.Text = String.Empty Then TextBox_Field3.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Continue For
+                            If TextBox_Field4.Text = String.Empty Then TextBox_Field4.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Continue For
                             If TextBox_Field5.Text = String.Empty Then
-                                TextBox_Field5.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop)
+                                TextBox_Field5.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow)
                                 Exit For
                             End If
 
@@ -396,15 +396,15 @@ Partial Public NotInheritable Class Control_Edit_Bands
                     Next
 
 
-                ElseIf Globals.BandKinds(get_i_of_coms_sel) = i.amo(690599636) Or Globals.BandKinds(get_i_of_coms_sel) = i.amo(690599617) Or Globals.BandKinds(get_i_of_coms_sel) = i.amo(690599613) Or Globals.BandKinds(get_i_of_coms_sel) = i.amo(690599593) Then
+                ElseIf Globals.BandKinds(bandSlot) = i.amo(690599636) Or Globals.BandKinds(bandSlot) = i.amo(690599617) Or Globals.BandKinds(bandSlot) = i.amo(690599613) Or Globals.BandKinds(bandSlot) = i.amo(690599593) Then
 
 
                     ' This group does not set labels or visibility. Field5 is looked up first with
                     ' role 690599415, and whether it got a value picks the layout: item 7 when it
                     ' did, item 6 when not.
                     TextBox_Field5.Text = String.Empty
-                    For should_not_diff_loop = 0 To 3000
-                        If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599415) Then TextBox_Field5.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                    For freqRow = 0 To 3000
+                        If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599415) Then TextBox_Field5.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                     Next
 
 
@@ -416,32 +416,32 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
 
                         'Rx band frequency
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Rx band vfo
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Rx band tx
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Tx band frequency
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599221) Then TextBox_Field4.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599221) Then TextBox_Field4.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Tx band vfo
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599415) Then TextBox_Field5.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599415) Then TextBox_Field5.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
@@ -452,35 +452,35 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
 
                         'Rx band frequency
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599238) Then TextBox_Field1.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Rx band vfo
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599175) Then TextBox_Field2.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Rx band tx
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599177) Then TextBox_Field3.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Tx band frequency
-                        For should_not_diff_loop = 0 To 3000
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599221) Then TextBox_Field4.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                        For freqRow = 0 To 3000
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599221) Then TextBox_Field4.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
                         'Tx band vfo
-                        For should_not_diff_loop = 0 To 3000
+                        For freqRow = 0 To 3000
                             ' Without a 690599415 row, Field5 takes the first 690599175 row whose
                             ' text differs from Field2, which is the second distinct VFO value. If
                             ' every such row equals Field2, this loop does not set Field5.
-                            If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599175) And TextBox_Field2.Text <> Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) Then TextBox_Field5.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                            If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599175) And TextBox_Field2.Text <> Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) Then TextBox_Field5.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                         Next
 
 
@@ -515,11 +515,11 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
 
                 'Edit fields
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599198) Then TextBox_Field1.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599198) Then TextBox_Field1.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
-                For should_not_diff_loop = 0 To 3000
-                    If Globals.FreqBandNames(should_not_diff_loop) = Globals.BandNames(get_i_of_coms_sel) And Globals.FreqRoles(should_not_diff_loop) = i.amo(690599238) Then TextBox_Field2.Text = Globals.FreqPart1(should_not_diff_loop) + i.amo(690599759) + Globals.FreqPart2(should_not_diff_loop) : Exit For
+                For freqRow = 0 To 3000
+                    If Globals.FreqBandNames(freqRow) = Globals.BandNames(bandSlot) And Globals.FreqRoles(freqRow) = i.amo(690599238) Then TextBox_Field2.Text = Globals.FreqPart1(freqRow) + i.amo(690599759) + Globals.FreqPart2(freqRow) : Exit For
                 Next
 
                 Label_Field3.Content = String.Empty
@@ -540,15 +540,15 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
 
                 'Select item
-                Dim q_q10 As Integer
-                For q_q10 = 0 To ComboBox_BandKind.Items.Count - 1
-                    If CallByName(ComboBox_BandKind.Items(q_q10), i.amo(690597641), CallType.Get) = Globals.BandKinds(get_i_of_coms_sel) Then
+                Dim kindIndex3 As Integer
+                For kindIndex3 = 0 To ComboBox_BandKind.Items.Count - 1
+                    If CallByName(ComboBox_BandKind.Items(kindIndex3), i.amo(690597641), CallType.Get) = Globals.BandKinds(bandSlot) Then
 
-                        ComboBox_BandKind.SelectedItem = CallByName(ComboBox_BandKind.Items(q_q10), i.amo(690597641), CallType.Get)
+                        ComboBox_BandKind.SelectedItem = CallByName(ComboBox_BandKind.Items(kindIndex3), i.amo(690597641), CallType.Get)
 
                         Exit For
                     End If
-                Next q_q10
+                Next kindIndex3
 
 
             End If
@@ -556,26 +556,26 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
             ' These values are written after the branch for every type. The Field3 and Field4
             ' up-downs are set here whether or not the branch shows those fields.
-            CType(UpDown_Field5, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField5Value(get_i_of_coms_sel))
-            CType(UpDown_Value8, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue8(get_i_of_coms_sel))
-            CType(UpDown_Value9, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue9(get_i_of_coms_sel))
-            CType(UpDown_Value10, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue10(get_i_of_coms_sel))
-            CType(UpDown_Value11, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue11(get_i_of_coms_sel))
-            CType(UpDown_Value12, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue12(get_i_of_coms_sel))
-            CType(UpDown_Value13, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue13(get_i_of_coms_sel))
-            CType(UpDown_Value14, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue14(get_i_of_coms_sel))
-            CType(UpDown_Value15, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue15(get_i_of_coms_sel))
-            CType(UpDown_Value16, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue16(get_i_of_coms_sel))
-            CType(UpDown_Field3, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField3Value(get_i_of_coms_sel))
-            CType(UpDown_Field4, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField4Value(get_i_of_coms_sel))
+            CType(UpDown_Field5, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField5Value(bandSlot))
+            CType(UpDown_Value8, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue8(bandSlot))
+            CType(UpDown_Value9, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue9(bandSlot))
+            CType(UpDown_Value10, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue10(bandSlot))
+            CType(UpDown_Value11, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue11(bandSlot))
+            CType(UpDown_Value12, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue12(bandSlot))
+            CType(UpDown_Value13, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue13(bandSlot))
+            CType(UpDown_Value14, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue14(bandSlot))
+            CType(UpDown_Value15, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue15(bandSlot))
+            CType(UpDown_Value16, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandValue16(bandSlot))
+            CType(UpDown_Field3, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField3Value(bandSlot))
+            CType(UpDown_Field4, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = CStr(Globals.BandField4Value(bandSlot))
 
             ' Must follow the writes above. An empty stored value is replaced by the
             ' i.amo(690599391) text.
             If CType(UpDown_Field3, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = String.Empty Then CType(UpDown_Field3, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = i.amo(690599391)
             If CType(UpDown_Field4, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = String.Empty Then CType(UpDown_Field4, Xceed.Wpf.Toolkit.Primitives.InputBase).Text = i.amo(690599391)
 
-            CheckBox_Option1.IsChecked = Globals.BandOption1(get_i_of_coms_sel)
-            CheckBox_Option2.IsChecked = Globals.BandOption2(get_i_of_coms_sel)
+            CheckBox_Option1.IsChecked = Globals.BandOption1(bandSlot)
+            CheckBox_Option2.IsChecked = Globals.BandOption2(bandSlot)
 
 
             ' Called once all fields hold the band's values, and the list selections below are
@@ -583,19 +583,19 @@ Partial Public NotInheritable Class Control_Edit_Bands
             RefreshControls()
 
             'Select items in combobox
-            For seq_i = 0 To ComboBox_Setting1.Items.Count - 1
+            For itemIndex = 0 To ComboBox_Setting1.Items.Count - 1
                 ' Setting1 and Setting3 are matched by item text. A stored value with no matching
                 ' item leaves the current selection unchanged.
-                If ComboBox_Setting1.Items.Item(seq_i).ToString() = Globals.BandSetting1(get_i_of_coms_sel) Then
+                If ComboBox_Setting1.Items.Item(itemIndex).ToString() = Globals.BandSetting1(bandSlot) Then
 
-                    ComboBox_Setting1.SelectedItem = ComboBox_Setting1.Items.Item(seq_i).ToString() : Exit For
+                    ComboBox_Setting1.SelectedItem = ComboBox_Setting1.Items.Item(itemIndex).ToString() : Exit For
 
                 End If
             Next
             ' Setting2 maps four fixed values to indexes 0 to 3 by position, so reordering the
             ' list items changes which value each index means. Any other value leaves the
             ' selection unchanged.
-            Select Case Globals.BandSetting2(get_i_of_coms_sel)
+            Select Case Globals.BandSetting2(bandSlot)
                 Case (i.amo(690599751))
                     ComboBox_Setting2.SelectedIndex = 0
                 Case (i.amo(690599717))
@@ -605,14 +605,14 @@ Partial Public NotInheritable Class Control_Edit_Bands
                 Case (i.amo(690599839))
                     ComboBox_Setting2.SelectedIndex = 3
             End Select
-            For seq_i = 0 To ComboBox_Setting3.Items.Count - 1
-                If ComboBox_Setting3.Items.Item(seq_i).ToString() = Globals.BandSetting3(get_i_of_coms_sel) Then ComboBox_Setting3.SelectedIndex = seq_i : Exit For
+            For itemIndex = 0 To ComboBox_Setting3.Items.Count - 1
+                If ComboBox_Setting3.Items.Item(itemIndex).ToString() = Globals.BandSetting3(bandSlot) Then ComboBox_Setting3.SelectedIndex = itemIndex : Exit For
             Next
             ' Final kind selection by item text for every type, including type 5 and the type 2
             ' kinds that select nothing above. When both this and an earlier match find an item,
             ' this one is applied last.
-            For seq_i = 0 To ComboBox_BandKind.Items.Count - 1
-                If ComboBox_BandKind.Items.Item(seq_i).ToString() = Globals.BandKinds(get_i_of_coms_sel) Then ComboBox_BandKind.SelectedIndex = seq_i : Exit For
+            For itemIndex = 0 To ComboBox_BandKind.Items.Count - 1
+                If ComboBox_BandKind.Items.Item(itemIndex).ToString() = Globals.BandKinds(bandSlot) Then ComboBox_BandKind.SelectedIndex = itemIndex : Exit For
             Next
 
             ' Stops at the first band slot with the selected name, so later slots with the same

@@ -8,10 +8,10 @@ Partial Public Class Control_Edit_Bands
     Inherits System.Windows.Controls.UserControl
 
     ''' <summary>
-    ''' avv is the count the band limit is checked against. Ajouter_Bande adds a band only while it
+    ''' bandCount is the count the band limit is checked against. Ajouter_Bande adds a band only while it
     ''' is below 500.
     ''' </summary>
-    Private avv As Integer
+    Private bandCount As Integer
 
 #Region "CHARGER LES DONNEES"
 
@@ -282,9 +282,9 @@ Partial Public Class Control_Edit_Bands
             ' The count is refreshed before the limit check, so the check uses the value left by
             ' this call.
             CompteurEnregistrement()
-            ' A band is added only while avv is below 500. At 500 or above, the else branch shows
+            ' A band is added only while bandCount is below 500. At 500 or above, the else branch shows
             ' a message and nothing is added or cleared.
-            If avv < 500 Then
+            If bandCount < 500 Then
                 ' Items.Add appends, so the new band becomes the last item. The selection further
                 ' down depends on that.
                 cbb_NbreBloc.Items.Add(i.amo(690599374))
