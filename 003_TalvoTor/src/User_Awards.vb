@@ -23,7 +23,7 @@ Partial Public NotInheritable Class User_Awards
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
 
-        Dim count, count2, count4 As Integer
+        Dim count, count2, referenceIndex As Integer
         Dim check As Boolean = True
         ' The typed name is captured at entry. The new row stores this text even though the combo
         ' box's items change at the end.
@@ -325,208 +325,208 @@ Partial Public NotInheritable Class User_Awards
                                     ' index.
                                     If count2 = 0 Then
 
-                                        count4 = 1
+                                        referenceIndex = 1
                                         ' ID_Reference and ID_Reference_Type are read at indexes 1
                                         ' to 300. Index 0 is never looked at.
-                                        Do While count4 <= 300
+                                        Do While referenceIndex <= 300
                                             ' The two type tests together match only entries whose
                                             ' type is exactly 1. Types 2 and higher never set
                                             ' required.
-                                            If ((txt_awrdsvrl1.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                            If ((txt_awrdsvrl1.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 1) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl2.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl2.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 2) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl3.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl3.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 3) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl4.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl4.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 4) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl5.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl5.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 5) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl6.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl6.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 6) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl7.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl7.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 7) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl8.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl8.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 8) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl9.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl9.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 9) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl10.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl10.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 10) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl11.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl11.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 11) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl12.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl12.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 12) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl13.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl13.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 13) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl14.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl14.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 14) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl15.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl15.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 15) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl16.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl16.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 16) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl17.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl17.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 17) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl18.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl18.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 18) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl19.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl19.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     ElseIf (count2 = 19) Then
-                                        count4 = 1
-                                        Do While count4 <= 300
-                                            If ((txt_awrdsvrl20.SelectedItem.ToString = AppState.ID_Reference(count4)) AndAlso AppState.ID_Reference_Type(count4) <> 2 AndAlso AppState.ID_Reference_Type(count4) = 1) Then
+                                        referenceIndex = 1
+                                        Do While referenceIndex <= 300
+                                            If ((txt_awrdsvrl20.SelectedItem.ToString = AppState.ID_Reference(referenceIndex)) AndAlso AppState.ID_Reference_Type(referenceIndex) <> 2 AndAlso AppState.ID_Reference_Type(referenceIndex) = 1) Then
                                                 required = True
                                                 Exit Do
                                             End If
-                                            count4 = count4 + 1
+                                            referenceIndex = referenceIndex + 1
                                         Loop
                                         Exit Do
                                     End If
@@ -1164,7 +1164,7 @@ Partial Public NotInheritable Class User_Awards
         Finally
             count = 0
             count2 = 0
-            count4 = 0
+            referenceIndex = 0
             check = False
             awardName = Nothing
             unsorted_array = Nothing

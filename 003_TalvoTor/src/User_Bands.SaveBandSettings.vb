@@ -21,11 +21,11 @@ Partial Public NotInheritable Class User_Bands
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
         Dim j As Integer = 0
         Dim z As Integer = 0
-        Dim n As Integer
+        Dim total As Integer
         Dim i As Integer = 0
         Dim checksPassed As Boolean
         checksPassed = True
-        n = 0
+        total = 0
         Try
             ' Each failed check shows its own message, so several boxes can appear in a row. checksPassed
             ' gathers the results, and nothing is stored unless all four checks pass. These three
@@ -184,16 +184,16 @@ Partial Public NotInheritable Class User_Bands
                 AppState.BandGroup1Values(e, 27) = CInt(BandValue21.Text)
                 AppState.BandGroup1Values(e, 28) = CInt(BandValue22.Text)
 
-                n = 0
+                total = 0
                 z = 0
                 ' The bound must equal the highest index filled above. If a slot is added or
                 ' removed, change this bound and the divisor below together, or the average will
                 ' include an unset slot or drop a real one.
                 Do Until z > 28
-                    ' n is an Integer, so a sum beyond Int32 range raises OverflowException. The
+                    ' total is an Integer, so a sum beyond Int32 range raises OverflowException. The
                     ' Catch then reports it, and the averages and everything after this point are
                     ' left unsaved.
-                    n = n + AppState.BandGroup1Values(e, z)
+                    total = total + AppState.BandGroup1Values(e, z)
                     z = z + 1
                 Loop
                 ' The divisor is the count of slots summed, which is the last index plus one: 28 +
@@ -201,7 +201,7 @@ Partial Public NotInheritable Class User_Bands
                 ' example, a sum of 100 gives 100 / 29 = 3.45, stored as 3. Every divisor here
                 ' (29, 35, 9, 39, 17, 9) is odd, so a quotient never ends in exactly .5 and no tie
                 ' rounding occurs.
-                AppState.BandGroup1Average(e) = CInt(n / (28 + 1))
+                AppState.BandGroup1Average(e) = CInt(total / (28 + 1))
 
                 ' The group 2 values fill slots 0 to 34, which is 35 values for the average below.
                 AppState.BandGroup2Values(e, 0) = CInt(BandValue25.Text)
@@ -240,13 +240,13 @@ Partial Public NotInheritable Class User_Bands
                 AppState.BandGroup2Values(e, 33) = CInt(BandValueBox25.Text)
                 AppState.BandGroup2Values(e, 34) = CInt(BandValueBox26.Text)
 
-                n = 0
+                total = 0
                 z = 0
                 Do Until z > 34
-                    n = n + AppState.BandGroup2Values(e, z)
+                    total = total + AppState.BandGroup2Values(e, z)
                     z = z + 1
                 Loop
-                AppState.BandGroup2Average(e) = CInt(n / (34 + 1))
+                AppState.BandGroup2Average(e) = CInt(total / (34 + 1))
 
                 AppState.BandGroup3Values(e, 0) = CInt(BandValueBox29.Text)
                 AppState.BandGroup3Values(e, 1) = CInt(BandValueBox30.Text)
@@ -258,13 +258,13 @@ Partial Public NotInheritable Class User_Bands
                 AppState.BandGroup3Values(e, 7) = CInt(SetFirstUpDown.Text)
                 AppState.BandGroup3Values(e, 8) = CInt(SetSecondUpDown.Text)
 
-                n = 0
+                total = 0
                 z = 0
                 Do Until z > 8
-                    n = n + AppState.BandGroup3Values(e, z)
+                    total = total + AppState.BandGroup3Values(e, z)
                     z = z + 1
                 Loop
-                AppState.BandGroup3Average(e) = CInt(n / (8 + 1))
+                AppState.BandGroup3Average(e) = CInt(total / (8 + 1))
                 ' The group 4 values fill slots 0 to 38, which is 39 values.
                 AppState.BandGroup4Values(e, 0) = (CInt(SetFifthUpDown.Text))
                 AppState.BandGroup4Values(e, 1) = (CInt(BandParamInput1.Text))
@@ -306,13 +306,13 @@ Partial Public NotInheritable Class User_Bands
                 AppState.BandGroup4Values(e, 37) = (CInt(SetIntegerUpDown08.Text))
                 AppState.BandGroup4Values(e, 38) = (CInt(SetIntegerUpDown14.Text))
 
-                n = 0
+                total = 0
                 z = 0
                 Do Until z > 38
-                    n = n + AppState.BandGroup4Values(e, z)
+                    total = total + AppState.BandGroup4Values(e, z)
                     z = z + 1
                 Loop
-                AppState.BandGroup4Average(e) = CInt(n / (38 + 1))
+                AppState.BandGroup4Average(e) = CInt(total / (38 + 1))
                 ' The group 5 values fill slots 0 to 16, which is 17 values.
                 AppState.BandGroup5Values(e, 0) = CInt(SetIntegerUpDown26.Text)
                 AppState.BandGroup5Values(e, 1) = CInt(SetIntegerUpDown28.Text)
@@ -332,13 +332,13 @@ Partial Public NotInheritable Class User_Bands
                 AppState.BandGroup5Values(e, 15) = CInt(SetIntegerUpDown56.Text)
                 AppState.BandGroup5Values(e, 16) = CInt(SetIntegerUpDown58.Text)
 
-                n = 0
+                total = 0
                 z = 0
                 Do Until z > 16
-                    n = n + AppState.BandGroup5Values(e, z)
+                    total = total + AppState.BandGroup5Values(e, z)
                     z = z + 1
                 Loop
-                AppState.BandGroup5Average(e) = CInt(n / (16 + 1))
+                AppState.BandGroup5Average(e) = CInt(total / (16 + 1))
 
                 ' This is overwritten below once the nine inputs convert. It stays 0 only if one
                 ' of them throws.
@@ -352,13 +352,13 @@ Partial Public NotInheritable Class User_Bands
                 AppState.BandGroup6Values(e, 6) = CInt(FifthIntegerInput.Text)
                 AppState.BandGroup6Values(e, 7) = CInt(SixthIntegerInput.Text)
                 AppState.BandGroup6Values(e, 8) = CInt(SeventhIntegerInput.Text)
-                n = 0
+                total = 0
                 z = 0
                 Do Until z > 8
-                    n = n + AppState.BandGroup6Values(e, z)
+                    total = total + AppState.BandGroup6Values(e, z)
                     z = z + 1
                 Loop
-                AppState.BandGroup6Average(e) = CInt(n / (8 + 1))
+                AppState.BandGroup6Average(e) = CInt(total / (8 + 1))
 
                 ' Every history slot from 0 to 11 is seeded with the new average, so a newly saved
                 ' band starts with a flat history for each group.
@@ -930,7 +930,7 @@ Partial Public NotInheritable Class User_Bands
             z = 0
             i = 0
             checksPassed = False
-            n = 0
+            total = 0
         End Try
     End Sub
 End Class

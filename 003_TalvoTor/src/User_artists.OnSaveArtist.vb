@@ -815,12 +815,12 @@ under:
                                 ClearMatchingSlot(i, AppState.adt(i))
                             End If
                             AppState.adt(i) = CStr(SlotComboBox.SelectedItem)
-                            Dim Nullcheck As Date = Date.MinValue
+                            Dim noDate As Date = Date.MinValue
                             ' SelectedDate is a nullable Date. When it is Nothing, the comparison
                             ' with Date.MinValue is not True, so the ElseIf decides. If neither
                             ' branch matches, adu(i) is left unchanged. The check at the top
                             ' already requires a date before any save can reach this point.
-                            If StatusDatePicker.SelectedDate = Nullcheck Then
+                            If StatusDatePicker.SelectedDate = noDate Then
                                 AppState.adu(i) = Date.MinValue
                             ElseIf StatusDatePicker.SelectedDate IsNot Nothing Then
                                 AppState.adu(i) = CDate(StatusDatePicker.SelectedDate)

@@ -26,11 +26,11 @@ Partial Public NotInheritable Class User_artists
                 ' block reports it. If no record matches, the loop runs to the end and shows no
                 ' message.
                 For i = 0 To 8000
-                    Dim tmp_current_spec_zone As String = AppState.Prefixes(i) & StringTable.GetString(2107601122) & AppState.Suffixes(i)
+                    Dim listText As String = AppState.Prefixes(i) & StringTable.GetString(2107601122) & AppState.Suffixes(i)
                     ' SelectedItem is cast to String on every pass, so it must be a string. Any
                     ' other item type raises InvalidCastException, which is then reported through
                     ' the Catch block.
-                    If tmp_current_spec_zone = CType(Me.ButtonField05.SelectedItem, String) Then
+                    If listText = CType(Me.ButtonField05.SelectedItem, String) Then
                         Me.display_filter_color_zone_name_box.Text = AppState.spec_zone_name(i)
                         Me.LongUpDown04.Text = AppState.spec_shirt_r_min_max(i)
                         Me.GetDrawingCanvas1.Text = AppState.spec_shirt_g_min_max(i)
