@@ -22,7 +22,7 @@ Partial Class User_artists
         ' this culture.
         System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.cka(2107601214), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.cka(2107601214), True)
-        Dim ff As Integer = Nothing
+        Dim artistSlot As Integer = Nothing
         Dim ww As Integer = Nothing
         Dim mMessage As String = Nothing
         Dim mvbMsgBoxButtons As MsgBoxStyle = Nothing
@@ -48,288 +48,288 @@ Partial Class User_artists
                 ' Slots are scanned from 8000 down to 0. Every per-slot array indexed here must
                 ' therefore reach index 8000; otherwise the first read throws and the Catch block
                 ' logs it.
-                ff = 8000
-                Do While ff >= 0
+                artistSlot = 8000
+                Do While artistSlot >= 0
                     ' The list text is rebuilt from prefix, separator and suffix, so it must match
                     ' the format used to fill ArtistsComboBox. Only the highest-numbered matching
                     ' slot is cleared, because of the Exit Do below.
-                    If (AppState.Prefixes(ff) & StringTable.cka(2107601122) & AppState.Suffixes(ff)) = CStr(ArtistsComboBox.SelectedItem) Then
+                    If (AppState.Prefixes(artistSlot) & StringTable.cka(2107601122) & AppState.Suffixes(artistSlot)) = CStr(ArtistsComboBox.SelectedItem) Then
                         ' In Visual Basic a Nothing string compares equal to String.Empty, so a
                         ' slot whose adt was never set also skips this call.
-                        If AppState.adt(ff) <> String.Empty Then
+                        If AppState.adt(artistSlot) <> String.Empty Then
                             ' This must run before adt is reset further down, because it receives
                             ' the current value.
-                            ClearMatchingSlot(ff, AppState.adt(ff))
+                            ClearMatchingSlot(artistSlot, AppState.adt(artistSlot))
                         End If
                         ' Assigning Nothing gives each element its type's default: 0 for numbers,
                         ' False for Booleans, Nothing for strings and objects.
-                        AppState.aef(ff) = Nothing
-                        AppState.aeg(ff) = Nothing
-                        AppState.aeh(ff) = Nothing
-                        AppState.aei(ff) = Nothing
-                        AppState.aej(ff) = Nothing
-                        AppState.aek(ff) = Nothing
-                        AppState.Prefixes(ff) = Nothing
-                        AppState.Suffixes(ff) = Nothing
-                        AppState.ul(ff) = Nothing
-                        AppState.um(ff) = Nothing
-                        AppState.un(ff) = Nothing
-                        AppState.up(ff) = Nothing
-                        AppState.uq(ff) = Nothing
-                        AppState.ur(ff) = Nothing
-                        AppState.uz(ff) = Nothing
+                        AppState.aef(artistSlot) = Nothing
+                        AppState.aeg(artistSlot) = Nothing
+                        AppState.aeh(artistSlot) = Nothing
+                        AppState.aei(artistSlot) = Nothing
+                        AppState.aej(artistSlot) = Nothing
+                        AppState.aek(artistSlot) = Nothing
+                        AppState.Prefixes(artistSlot) = Nothing
+                        AppState.Suffixes(artistSlot) = Nothing
+                        AppState.ul(artistSlot) = Nothing
+                        AppState.um(artistSlot) = Nothing
+                        AppState.un(artistSlot) = Nothing
+                        AppState.up(artistSlot) = Nothing
+                        AppState.uq(artistSlot) = Nothing
+                        AppState.ur(artistSlot) = Nothing
+                        AppState.uz(artistSlot) = Nothing
                         ' The upper bound of each inner loop must equal the second dimension of
                         ' its array. For example, 0 To 28 clears 29 columns. A smaller bound
                         ' leaves old values in the remaining columns, and a larger one throws.
                         For ww = 0 To 3
-                            AppState.us(ff, ww) = Nothing
+                            AppState.us(artistSlot, ww) = Nothing
                         Next
-                        AppState.ut(ff) = Nothing
-                        AppState.uu(ff) = Nothing
-                        AppState.uv(ff) = Nothing
-                        AppState.uw(ff) = Nothing
-                        AppState.ux(ff) = Nothing
-                        AppState.uy(ff) = Nothing
-                        AppState.vb(ff) = Nothing
-                        AppState.vc(ff) = Nothing
-                        AppState.vd(ff) = Nothing
-                        AppState.ve(ff) = Nothing
-                        AppState.vf(ff) = Nothing
-                        AppState.vg(ff) = Nothing
-                        AppState.vh(ff) = Nothing
-                        AppState.vi(ff) = Nothing
-                        AppState.vj(ff) = Nothing
-                        AppState.vk(ff) = Nothing
-                        AppState.vl(ff) = Nothing
-                        AppState.vm(ff) = Nothing
-                        AppState.vn(ff) = Nothing
-                        AppState.vo(ff) = Nothing
-                        AppState.vp(ff) = Nothing
-                        AppState.vq(ff) = Nothing
-                        AppState.vr(ff) = Nothing
-                        AppState.vs(ff) = Nothing
-                        AppState.vt(ff) = Nothing
-                        AppState.vu(ff) = Nothing
-                        AppState.vv(ff) = Nothing
-                        AppState.vw(ff) = Nothing
-                        AppState.vx(ff) = Nothing
-                        AppState.vy(ff) = Nothing
-                        AppState.vz(ff) = Nothing
-                        AppState.wa(ff) = Nothing
-                        AppState.wb(ff) = Nothing
-                        AppState.wc(ff) = Nothing
-                        AppState.wd(ff) = Nothing
-                        AppState.we(ff) = Nothing
-                        AppState.wf(ff) = Nothing
-                        AppState.wg(ff) = Nothing
-                        AppState.wh(ff) = Nothing
-                        AppState.wi(ff) = Nothing
-                        AppState.wj(ff) = Nothing
-                        AppState.wk(ff) = Nothing
-                        AppState.wl(ff) = Nothing
-                        AppState.wm(ff) = Nothing
-                        AppState.wn(ff) = Nothing
-                        AppState.wp(ff) = Nothing
-                        AppState.HasFirstFlag(ff) = Nothing
-                        AppState.HasSecondFlag(ff) = Nothing
-                        AppState.ws(ff) = Nothing
+                        AppState.ut(artistSlot) = Nothing
+                        AppState.uu(artistSlot) = Nothing
+                        AppState.uv(artistSlot) = Nothing
+                        AppState.uw(artistSlot) = Nothing
+                        AppState.ux(artistSlot) = Nothing
+                        AppState.uy(artistSlot) = Nothing
+                        AppState.vb(artistSlot) = Nothing
+                        AppState.vc(artistSlot) = Nothing
+                        AppState.vd(artistSlot) = Nothing
+                        AppState.ve(artistSlot) = Nothing
+                        AppState.vf(artistSlot) = Nothing
+                        AppState.vg(artistSlot) = Nothing
+                        AppState.vh(artistSlot) = Nothing
+                        AppState.vi(artistSlot) = Nothing
+                        AppState.vj(artistSlot) = Nothing
+                        AppState.vk(artistSlot) = Nothing
+                        AppState.vl(artistSlot) = Nothing
+                        AppState.vm(artistSlot) = Nothing
+                        AppState.vn(artistSlot) = Nothing
+                        AppState.vo(artistSlot) = Nothing
+                        AppState.vp(artistSlot) = Nothing
+                        AppState.vq(artistSlot) = Nothing
+                        AppState.vr(artistSlot) = Nothing
+                        AppState.vs(artistSlot) = Nothing
+                        AppState.vt(artistSlot) = Nothing
+                        AppState.vu(artistSlot) = Nothing
+                        AppState.vv(artistSlot) = Nothing
+                        AppState.vw(artistSlot) = Nothing
+                        AppState.vx(artistSlot) = Nothing
+                        AppState.vy(artistSlot) = Nothing
+                        AppState.vz(artistSlot) = Nothing
+                        AppState.wa(artistSlot) = Nothing
+                        AppState.wb(artistSlot) = Nothing
+                        AppState.wc(artistSlot) = Nothing
+                        AppState.wd(artistSlot) = Nothing
+                        AppState.we(artistSlot) = Nothing
+                        AppState.wf(artistSlot) = Nothing
+                        AppState.wg(artistSlot) = Nothing
+                        AppState.wh(artistSlot) = Nothing
+                        AppState.wi(artistSlot) = Nothing
+                        AppState.wj(artistSlot) = Nothing
+                        AppState.wk(artistSlot) = Nothing
+                        AppState.wl(artistSlot) = Nothing
+                        AppState.wm(artistSlot) = Nothing
+                        AppState.wn(artistSlot) = Nothing
+                        AppState.wp(artistSlot) = Nothing
+                        AppState.HasFirstFlag(artistSlot) = Nothing
+                        AppState.HasSecondFlag(artistSlot) = Nothing
+                        AppState.ws(artistSlot) = Nothing
                         For ww = 0 To 5
-                            AppState.wt(ff, ww) = Nothing
+                            AppState.wt(artistSlot, ww) = Nothing
                         Next
-                        AppState.wu(ff) = Nothing
-                        AppState.wv(ff) = Nothing
-                        AppState.ww(ff) = Nothing
-                        AppState.wx(ff) = Nothing
-                        AppState.wy(ff) = Nothing
-                        AppState.wz(ff) = Nothing
-                        AppState.xa(ff) = Nothing
-                        AppState.xb(ff) = Nothing
+                        AppState.wu(artistSlot) = Nothing
+                        AppState.wv(artistSlot) = Nothing
+                        AppState.ww(artistSlot) = Nothing
+                        AppState.wx(artistSlot) = Nothing
+                        AppState.wy(artistSlot) = Nothing
+                        AppState.wz(artistSlot) = Nothing
+                        AppState.xa(artistSlot) = Nothing
+                        AppState.xb(artistSlot) = Nothing
                         For ww = 0 To 28
-                            AppState.FirstGrid(ff, ww) = Nothing
+                            AppState.FirstGrid(artistSlot, ww) = Nothing
                         Next
                         For ww = 0 To 35
-                            AppState.SecondGrid(ff, ww) = Nothing
+                            AppState.SecondGrid(artistSlot, ww) = Nothing
                         Next
                         For ww = 0 To 8
-                            AppState.ThirdGrid(ff, ww) = Nothing
+                            AppState.ThirdGrid(artistSlot, ww) = Nothing
                         Next
                         For ww = 0 To 38
-                            AppState.FourthGrid(ff, ww) = Nothing
+                            AppState.FourthGrid(artistSlot, ww) = Nothing
                         Next
                         For ww = 0 To 16
-                            AppState.FifthGrid(ff, ww) = Nothing
+                            AppState.FifthGrid(artistSlot, ww) = Nothing
                         Next
                         For ww = 0 To 9
-                            AppState.SixthGrid(ff, ww) = Nothing
+                            AppState.SixthGrid(artistSlot, ww) = Nothing
                         Next
                         For ww = 0 To 5
-                            AppState.xi(ff, ww) = Nothing
-                            AppState.xj(ff, ww) = Nothing
-                            AppState.xk(ff, ww) = Nothing
-                            AppState.xl(ff, ww) = Nothing
-                            AppState.xm(ff, ww) = Nothing
-                            AppState.xn(ff, ww) = Nothing
+                            AppState.xi(artistSlot, ww) = Nothing
+                            AppState.xj(artistSlot, ww) = Nothing
+                            AppState.xk(artistSlot, ww) = Nothing
+                            AppState.xl(artistSlot, ww) = Nothing
+                            AppState.xm(artistSlot, ww) = Nothing
+                            AppState.xn(artistSlot, ww) = Nothing
                         Next
-                        AppState.xo(ff) = Nothing
-                        AppState.xp(ff) = Nothing
-                        AppState.xq(ff) = Nothing
-                        AppState.xr(ff) = Nothing
-                        AppState.xs(ff) = Nothing
-                        AppState.xt(ff) = Nothing
-                        AppState.xu(ff) = Nothing
-                        AppState.xv(ff) = Nothing
-                        AppState.xw(ff) = Nothing
-                        AppState.xx(ff) = Nothing
-                        AppState.xy(ff) = Nothing
-                        AppState.xz(ff) = Nothing
-                        AppState.ya(ff) = Nothing
-                        AppState.yb(ff) = Nothing
-                        AppState.yc(ff) = Nothing
-                        AppState.yd(ff) = Nothing
-                        AppState.ye(ff) = Nothing
-                        AppState.yf(ff) = Nothing
-                        AppState.yg(ff) = Nothing
-                        AppState.yh(ff) = Nothing
-                        AppState.yi(ff) = Nothing
-                        AppState.yj(ff) = Nothing
-                        AppState.yk(ff) = Nothing
-                        AppState.yl(ff) = Nothing
-                        AppState.ym(ff) = Nothing
-                        AppState.yn(ff) = Nothing
-                        AppState.yo(ff) = Nothing
-                        AppState.yp(ff) = Nothing
-                        AppState.yq(ff) = Nothing
-                        AppState.yr(ff) = Nothing
-                        AppState.ys(ff) = Nothing
-                        AppState.yt(ff) = Nothing
-                        AppState.yu(ff) = Nothing
-                        AppState.yv(ff) = Nothing
-                        AppState.yw(ff) = Nothing
-                        AppState.yx(ff) = Nothing
+                        AppState.xo(artistSlot) = Nothing
+                        AppState.xp(artistSlot) = Nothing
+                        AppState.xq(artistSlot) = Nothing
+                        AppState.xr(artistSlot) = Nothing
+                        AppState.xs(artistSlot) = Nothing
+                        AppState.xt(artistSlot) = Nothing
+                        AppState.xu(artistSlot) = Nothing
+                        AppState.xv(artistSlot) = Nothing
+                        AppState.xw(artistSlot) = Nothing
+                        AppState.xx(artistSlot) = Nothing
+                        AppState.xy(artistSlot) = Nothing
+                        AppState.xz(artistSlot) = Nothing
+                        AppState.ya(artistSlot) = Nothing
+                        AppState.yb(artistSlot) = Nothing
+                        AppState.yc(artistSlot) = Nothing
+                        AppState.yd(artistSlot) = Nothing
+                        AppState.ye(artistSlot) = Nothing
+                        AppState.yf(artistSlot) = Nothing
+                        AppState.yg(artistSlot) = Nothing
+                        AppState.yh(artistSlot) = Nothing
+                        AppState.yi(artistSlot) = Nothing
+                        AppState.yj(artistSlot) = Nothing
+                        AppState.yk(artistSlot) = Nothing
+                        AppState.yl(artistSlot) = Nothing
+                        AppState.ym(artistSlot) = Nothing
+                        AppState.yn(artistSlot) = Nothing
+                        AppState.yo(artistSlot) = Nothing
+                        AppState.yp(artistSlot) = Nothing
+                        AppState.yq(artistSlot) = Nothing
+                        AppState.yr(artistSlot) = Nothing
+                        AppState.ys(artistSlot) = Nothing
+                        AppState.yt(artistSlot) = Nothing
+                        AppState.yu(artistSlot) = Nothing
+                        AppState.yv(artistSlot) = Nothing
+                        AppState.yw(artistSlot) = Nothing
+                        AppState.yx(artistSlot) = Nothing
                         For ww = 0 To 5
-                            AppState.yy(ff, ww) = Nothing
+                            AppState.yy(artistSlot, ww) = Nothing
                         Next
-                        AppState.yz(ff) = Nothing
+                        AppState.yz(artistSlot) = Nothing
                         For ww = 0 To 5
-                            AppState.za(ff, ww) = Nothing
+                            AppState.za(artistSlot, ww) = Nothing
                         Next
-                        AppState.zb(ff) = Nothing
+                        AppState.zb(artistSlot) = Nothing
                         For ww = 0 To 3
-                            AppState.zc(ff, ww) = Nothing
-                            AppState.zd(ff, ww) = Nothing
-                            AppState.ze(ff, ww) = Nothing
+                            AppState.zc(artistSlot, ww) = Nothing
+                            AppState.zd(artistSlot, ww) = Nothing
+                            AppState.ze(artistSlot, ww) = Nothing
                         Next
-                        AppState.zf(ff) = Nothing
-                        AppState.zg(ff) = Nothing
-                        AppState.zh(ff) = Nothing
-                        AppState.zi(ff) = Nothing
+                        AppState.zf(artistSlot) = Nothing
+                        AppState.zg(artistSlot) = Nothing
+                        AppState.zh(artistSlot) = Nothing
+                        AppState.zi(artistSlot) = Nothing
                         For ww = 0 To 3
-                            AppState.zj(ff, ww) = Nothing
-                            AppState.zk(ff, ww) = Nothing
-                            AppState.zl(ff, ww) = Nothing
-                            AppState.zm(ff, ww) = Nothing
-                            AppState.zn(ff, ww) = Nothing
-                            AppState.zo(ff, ww) = Nothing
+                            AppState.zj(artistSlot, ww) = Nothing
+                            AppState.zk(artistSlot, ww) = Nothing
+                            AppState.zl(artistSlot, ww) = Nothing
+                            AppState.zm(artistSlot, ww) = Nothing
+                            AppState.zn(artistSlot, ww) = Nothing
+                            AppState.zo(artistSlot, ww) = Nothing
                         Next
-                        AppState.zr(ff) = Nothing
-                        AppState.zs(ff) = Nothing
-                        AppState.zt(ff) = Nothing
-                        AppState.zu(ff) = Nothing
-                        AppState.zw(ff) = Nothing
-                        AppState.zx(ff) = Nothing
-                        AppState.zy(ff) = Nothing
-                        AppState.zz(ff) = Nothing
-                        AppState.aaa(ff) = Nothing
-                        AppState.aab(ff) = Nothing
-                        AppState.aae(ff) = Nothing
-                        AppState.aaf(ff) = Nothing
-                        AppState.aag(ff) = Nothing
-                        AppState.aah(ff) = Nothing
-                        AppState.aai(ff) = Nothing
-                        AppState.aaj(ff) = Nothing
-                        AppState.aak(ff) = Nothing
-                        AppState.aal(ff) = Nothing
-                        AppState.aam(ff) = Nothing
-                        AppState.aan(ff) = Nothing
-                        AppState.aap(ff) = Nothing
-                        AppState.aaq(ff) = Nothing
-                        AppState.aar(ff) = Nothing
-                        AppState.aas(ff) = Nothing
-                        AppState.aat(ff) = Nothing
-                        AppState.aau(ff) = Nothing
-                        AppState.aav(ff) = Nothing
-                        AppState.aaw(ff) = Nothing
-                        AppState.aay(ff) = Nothing
-                        AppState.aaz(ff) = Nothing
-                        AppState.aba(ff) = Nothing
-                        AppState.abb(ff) = Nothing
-                        AppState.abc(ff) = Nothing
-                        AppState.abd(ff) = Nothing
-                        AppState.abe(ff) = Nothing
-                        AppState.abf(ff) = Nothing
-                        AppState.abg(ff) = Nothing
-                        AppState.FirstActive(ff) = Nothing
-                        AppState.SecondActive(ff) = Nothing
-                        AppState.abj(ff) = Nothing
-                        AppState.abk(ff) = Nothing
-                        AppState.abl(ff) = Nothing
-                        AppState.abm(ff) = Nothing
-                        AppState.abn(ff) = Nothing
-                        AppState.abo(ff) = Nothing
-                        AppState.abp(ff) = Nothing
-                        AppState.abq(ff) = Nothing
-                        AppState.abr(ff) = Nothing
-                        AppState.abs(ff) = Nothing
-                        AppState.abt(ff) = Nothing
-                        AppState.abu(ff) = Nothing
-                        AppState.abv(ff) = Nothing
-                        AppState.abw(ff) = Nothing
-                        AppState.abx(ff) = Nothing
-                        AppState.aby(ff) = Nothing
-                        AppState.abz(ff) = Nothing
-                        AppState.aca(ff) = Nothing
-                        AppState.acb(ff) = Nothing
-                        AppState.acc(ff) = Nothing
-                        AppState.acd(ff) = Nothing
-                        AppState.ace(ff) = Nothing
-                        AppState.acf(ff) = Nothing
-                        AppState.acg(ff) = Nothing
+                        AppState.zr(artistSlot) = Nothing
+                        AppState.zs(artistSlot) = Nothing
+                        AppState.zt(artistSlot) = Nothing
+                        AppState.zu(artistSlot) = Nothing
+                        AppState.zw(artistSlot) = Nothing
+                        AppState.zx(artistSlot) = Nothing
+                        AppState.zy(artistSlot) = Nothing
+                        AppState.zz(artistSlot) = Nothing
+                        AppState.aaa(artistSlot) = Nothing
+                        AppState.aab(artistSlot) = Nothing
+                        AppState.aae(artistSlot) = Nothing
+                        AppState.aaf(artistSlot) = Nothing
+                        AppState.aag(artistSlot) = Nothing
+                        AppState.aah(artistSlot) = Nothing
+                        AppState.aai(artistSlot) = Nothing
+                        AppState.aaj(artistSlot) = Nothing
+                        AppState.aak(artistSlot) = Nothing
+                        AppState.aal(artistSlot) = Nothing
+                        AppState.aam(artistSlot) = Nothing
+                        AppState.aan(artistSlot) = Nothing
+                        AppState.aap(artistSlot) = Nothing
+                        AppState.aaq(artistSlot) = Nothing
+                        AppState.aar(artistSlot) = Nothing
+                        AppState.aas(artistSlot) = Nothing
+                        AppState.aat(artistSlot) = Nothing
+                        AppState.aau(artistSlot) = Nothing
+                        AppState.aav(artistSlot) = Nothing
+                        AppState.aaw(artistSlot) = Nothing
+                        AppState.aay(artistSlot) = Nothing
+                        AppState.aaz(artistSlot) = Nothing
+                        AppState.aba(artistSlot) = Nothing
+                        AppState.abb(artistSlot) = Nothing
+                        AppState.abc(artistSlot) = Nothing
+                        AppState.abd(artistSlot) = Nothing
+                        AppState.abe(artistSlot) = Nothing
+                        AppState.abf(artistSlot) = Nothing
+                        AppState.abg(artistSlot) = Nothing
+                        AppState.FirstActive(artistSlot) = Nothing
+                        AppState.SecondActive(artistSlot) = Nothing
+                        AppState.abj(artistSlot) = Nothing
+                        AppState.abk(artistSlot) = Nothing
+                        AppState.abl(artistSlot) = Nothing
+                        AppState.abm(artistSlot) = Nothing
+                        AppState.abn(artistSlot) = Nothing
+                        AppState.abo(artistSlot) = Nothing
+                        AppState.abp(artistSlot) = Nothing
+                        AppState.abq(artistSlot) = Nothing
+                        AppState.abr(artistSlot) = Nothing
+                        AppState.abs(artistSlot) = Nothing
+                        AppState.abt(artistSlot) = Nothing
+                        AppState.abu(artistSlot) = Nothing
+                        AppState.abv(artistSlot) = Nothing
+                        AppState.abw(artistSlot) = Nothing
+                        AppState.abx(artistSlot) = Nothing
+                        AppState.aby(artistSlot) = Nothing
+                        AppState.abz(artistSlot) = Nothing
+                        AppState.aca(artistSlot) = Nothing
+                        AppState.acb(artistSlot) = Nothing
+                        AppState.acc(artistSlot) = Nothing
+                        AppState.acd(artistSlot) = Nothing
+                        AppState.ace(artistSlot) = Nothing
+                        AppState.acf(artistSlot) = Nothing
+                        AppState.acg(artistSlot) = Nothing
                         For ww = 0 To 5
-                            AppState.ach(ff, ww) = Nothing
-                            AppState.aci(ff, ww) = Nothing
-                            AppState.acj(ff, ww) = Nothing
-                            AppState.ack(ff, ww) = Nothing
+                            AppState.ach(artistSlot, ww) = Nothing
+                            AppState.aci(artistSlot, ww) = Nothing
+                            AppState.acj(artistSlot, ww) = Nothing
+                            AppState.ack(artistSlot, ww) = Nothing
                         Next
-                        AppState.acl(ff) = Nothing
-                        AppState.acm(ff) = Nothing
-                        AppState.acn(ff) = Nothing
-                        AppState.aco(ff) = Nothing
-                        AppState.acp(ff) = Nothing
-                        AppState.acq(ff) = Nothing
-                        AppState.acr(ff) = Nothing
-                        AppState.acs(ff) = Nothing
-                        AppState.act(ff) = Nothing
-                        AppState.acu(ff) = Nothing
-                        AppState.acv(ff) = Nothing
+                        AppState.acl(artistSlot) = Nothing
+                        AppState.acm(artistSlot) = Nothing
+                        AppState.acn(artistSlot) = Nothing
+                        AppState.aco(artistSlot) = Nothing
+                        AppState.acp(artistSlot) = Nothing
+                        AppState.acq(artistSlot) = Nothing
+                        AppState.acr(artistSlot) = Nothing
+                        AppState.acs(artistSlot) = Nothing
+                        AppState.act(artistSlot) = Nothing
+                        AppState.acu(artistSlot) = Nothing
+                        AppState.acv(artistSlot) = Nothing
                         For ww = 0 To 3
-                            AppState.acw(ff, ww) = Nothing
-                            AppState.acx(ff, ww) = Nothing
+                            AppState.acw(artistSlot, ww) = Nothing
+                            AppState.acx(artistSlot, ww) = Nothing
                         Next
-                        AppState.acy(ff) = Nothing
-                        AppState.acz(ff) = Nothing
+                        AppState.acy(artistSlot) = Nothing
+                        AppState.acz(artistSlot) = Nothing
                         For ww = 0 To 3
-                            AppState.ada(ff, ww) = Nothing
-                            AppState.adb(ff, ww) = Nothing
-                            AppState.adc(ff, ww) = Nothing
+                            AppState.ada(artistSlot, ww) = Nothing
+                            AppState.adb(artistSlot, ww) = Nothing
+                            AppState.adc(artistSlot, ww) = Nothing
                         Next
                         For ww = 0 To 9
-                            AppState.ade(ff, ww) = Nothing
-                            AppState.adf(ff, ww) = Nothing
+                            AppState.ade(artistSlot, ww) = Nothing
+                            AppState.adf(artistSlot, ww) = Nothing
                         Next
-                        AppState.adt(ff) = Nothing
-                        AppState.adv(ff) = Nothing
-                        AppState.adu(ff) = Date.MinValue
-                        AppState.adw(ff) = Nothing
+                        AppState.adt(artistSlot) = Nothing
+                        AppState.adv(artistSlot) = Nothing
+                        AppState.adu(artistSlot) = Date.MinValue
+                        AppState.adw(artistSlot) = Nothing
 
                         ' From here on the form is reset to the state of an empty entry.
                         TextBox10.Text = String.Empty
@@ -461,9 +461,9 @@ Partial Class User_artists
                         ' builds the same text.
                         Exit Do
                     End If
-                    ' If no slot matches, the loop ends with ff at -1. Nothing is cleared and the
+                    ' If no slot matches, the loop ends with artistSlot at -1. Nothing is cleared and the
                     ' list keeps its items.
-                    ff = ff - 1
+                    artistSlot = artistSlot - 1
                 Loop
             End If
         Catch ex As Exception
@@ -474,7 +474,7 @@ Partial Class User_artists
         Finally
             ' The Finally block runs on every exit path, including the early Exit Sub and after a
             ' caught exception.
-            ff = Nothing
+            artistSlot = Nothing
             ww = Nothing
             mMessage = Nothing
             mTitle = Nothing
