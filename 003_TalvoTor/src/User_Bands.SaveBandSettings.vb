@@ -19,7 +19,6 @@ Partial Public NotInheritable Class User_Bands
         ' example, "1,250" becomes 1250, and "2.5" rounds to the even value 2.
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
-        Dim j As Integer = 0
         Dim z As Integer = 0
         Dim total As Integer
         Dim i As Integer = 0
@@ -926,7 +925,6 @@ Partial Public NotInheritable Class User_Bands
             RecordBuffers.ShowError(StringTable.GetText(2107601035) & ex.Message & ":" & ex.ToString)
         Finally
             ' Only locals are reset here. AppState keeps whatever the Try wrote.
-            j = 0
             z = 0
             i = 0
             checksPassed = False
