@@ -8,7 +8,7 @@ Partial Public NotInheritable Class UBands
     ''' <summary>
     ''' Fills CboBandName with a fixed set of entries for the given key and presets its text.
     ''' </summary>
-    Private Sub ShowBandCategory(ByVal iarg As String)
+    Private Sub ShowBandCategory(ByVal categoryKey As String)
         ' Every entry point resets both cultures to the same looked-up name, so formatting and
         ' casing do not depend on the machine's settings. True keeps the user's overrides for that
         ' culture.
@@ -18,7 +18,7 @@ Partial Public NotInheritable Class UBands
             CboBandName.Items.Clear()
             ' There is no Case Else. A key that matches none of the cases leaves the list empty,
             ' because it was cleared just above.
-            Select Case iarg
+            Select Case categoryKey
                 Case StringTable.Lookup(956530886)
                     CboBandName.Items.Clear()
                     CboBandName.Items.Add(StringTable.Lookup(956530886))
@@ -110,14 +110,14 @@ Partial Public NotInheritable Class UBands
     ''' <summary>
     ''' Fills CboBandStyle with the fixed set of style entries for the given key.
     ''' </summary>
-    Private Sub ShowBandStyle(ByVal iarg As String)
+    Private Sub ShowBandStyle(ByVal styleKey As String)
         Thread.CurrentThread.CurrentCulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(StringTable.Lookup(956531681), True)
         Try
             ' Cleared before the Select, so an unknown key leaves the style list empty rather than
             ' keeping the old entries.
             CboBandStyle.Items.Clear()
-            Select Case iarg
+            Select Case styleKey
                 Case StringTable.Lookup(956532884)
                     CboBandStyle.Items.Add(StringTable.Lookup(956531844))
                     CboBandStyle.Items.Add(StringTable.Lookup(956531824))

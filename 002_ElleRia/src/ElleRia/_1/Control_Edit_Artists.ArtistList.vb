@@ -150,7 +150,7 @@ Partial Public NotInheritable Class Control_Edit_Artists
         System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(StringTable.GetString(1090254260), True)
 
 
-        Dim s2 As Integer = 0
+        Dim listIndex As Integer = 0
 
         Try
 
@@ -290,9 +290,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
                     AppState.LongList34(x2project) = 0
                     AppState.TextList26(x2project) = String.Empty
                 End If
-                s2 = GenreComboBox.SelectedIndex
-                GenreComboBox.Items(s2) = AppState.TextList8(x2project) & StringTable.GetString(1090255256) & AppState.TextList9(x2project)
-                GenreComboBox.SelectedIndex = s2
+                listIndex = GenreComboBox.SelectedIndex
+                GenreComboBox.Items(listIndex) = AppState.TextList8(x2project) & StringTable.GetString(1090255256) & AppState.TextList9(x2project)
+                GenreComboBox.SelectedIndex = listIndex
 
             Else
                 If (SetCheckBox03.IsChecked = False) Then
@@ -390,9 +390,9 @@ Partial Public NotInheritable Class Control_Edit_Artists
 
             ' The label is rebuilt from the saved name and detail. The index is kept and set again
             ' so the same row stays selected after its item is replaced.
-            s2 = GenreComboBox.SelectedIndex
+            listIndex = GenreComboBox.SelectedIndex
             GenreComboBox.Items(GenreComboBox.SelectedIndex) = AppState.TextList8(x2project) & StringTable.GetString(1090255256) & AppState.TextList9(x2project)
-            GenreComboBox.SelectedIndex = s2
+            GenreComboBox.SelectedIndex = listIndex
 
         Catch ex As Exception
             CryptoHelper.MessageBox1(StringTable.GetString(1090255281) & ex.Message & StringTable.GetString(1090255256) & ex.ToString())

@@ -240,7 +240,7 @@ Public NotInheritable Class Control_Edit_Producers
     End Sub
 
     ' Search Article
-    Private Sub OpenArticlesByName(ByVal ASortedAsc As String)
+    Private Sub OpenArticlesByName(ByVal sortOrder As String)
 
         Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("de-DE", True)
         Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("de-DE", True)
@@ -256,7 +256,7 @@ Public NotInheritable Class Control_Edit_Producers
             LProducers.Items.Clear()
 
             ' An empty argument lists names in array order. "Sorted" lists them alphabetically.
-            If ASortedAsc = String.Empty Then
+            If sortOrder = String.Empty Then
 
                 For i = 0 To 500
 
@@ -280,7 +280,7 @@ Public NotInheritable Class Control_Edit_Producers
                 Next
 
                 ' Sort: Load ArticleNames
-            ElseIf ASortedAsc = ("Sorted") Then
+            ElseIf sortOrder = ("Sorted") Then
 
                 For i = 0 To 500
 

@@ -145,7 +145,7 @@ Partial Public Class Control_Edit_Promotions
 
     End Sub
 
-    Private Sub Order_Artists(ByVal str_alpha As String)
+    Private Sub Order_Artists(ByVal sortOrder As String)
 
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US", True)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("en-US", True)
@@ -159,7 +159,7 @@ Partial Public Class Control_Edit_Promotions
 
             ' The empty string lists names in slot order, and " A-Z" lists them sorted. The
             ' leading space must match AlphaTextBlock's text.
-            If str_alpha = String.Empty Then
+            If sortOrder = String.Empty Then
 
                 i = 0
                 Do While i <= 500
@@ -179,7 +179,7 @@ Partial Public Class Control_Edit_Promotions
                     i = i + 1
                 Loop
 
-            ElseIf str_alpha = " A-Z" Then
+            ElseIf sortOrder = " A-Z" Then
 
                 i = 0
                 Do While i <= 500

@@ -190,15 +190,15 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
                ' skipped like never-used ones.
                If AppState.TextList92(i) <> String.Empty Then
                   Me.lWriters.Items.Add(AppState.TextList92(i))
-                  Dim nA As Integer = 0
+                  Dim freeSlot As Integer = 0
                   Do
                      ' A is filled front to back, so this finds the next unused index in A.
-                     If A(nA) = String.Empty Then
-                        A(nA) = AppState.TextList92(i)
+                     If A(freeSlot) = String.Empty Then
+                        A(freeSlot) = AppState.TextList92(i)
                         Exit Do
                      End If
-                     nA = nA + 1
-                  Loop While nA <= 500
+                     freeSlot = freeSlot + 1
+                  Loop While freeSlot <= 500
                End If
                i = i + 1
             Loop While i <= 500
@@ -208,14 +208,14 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
             i = 0
             Do
                If Not AppState.TextList92(i) = String.Empty Then
-                  Dim nA As Integer = 0
+                  Dim freeSlot As Integer = 0
                   Do
-                     If A(nA) = String.Empty Then
-                        A(nA) = AppState.TextList92(i)
+                     If A(freeSlot) = String.Empty Then
+                        A(freeSlot) = AppState.TextList92(i)
                         Exit Do
                      End If
-                     nA = nA + 1
-                  Loop While nA <= 500
+                     freeSlot = freeSlot + 1
+                  Loop While freeSlot <= 500
                End If
                i = i + 1
             Loop While i <= 500
@@ -224,13 +224,13 @@ Public NotInheritable Class Control_Edit_Writers : Inherits System.Windows.Contr
             ' names, in sorted order.
             Array.Sort(A)
             Me.lWriters.Items.Clear()
-            Dim i4 = 0
+            Dim sortedIndex = 0
             Do
-               If Not A(i4) = String.Empty Then
-                  Me.lWriters.Items.Add(A(i4))
+               If Not A(sortedIndex) = String.Empty Then
+                  Me.lWriters.Items.Add(A(sortedIndex))
                End If
-               i4 = i4 + 1
-            Loop While i4 <= 500
+               sortedIndex = sortedIndex + 1
+            Loop While sortedIndex <= 500
          End If
 
          Me.cboGenre.Items.Clear()
