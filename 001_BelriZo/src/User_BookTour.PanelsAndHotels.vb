@@ -433,7 +433,7 @@ Partial Public NotInheritable Class User_BookTour
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("vi-VN", True)
         ' There is no Try block here, unlike the other handlers, so an exception raised in this
         ' method reaches the caller instead of the error log.
-        Dim hotelIndex As Boolean = True
+        Dim filtersValid As Boolean = True
 
         ' Each positive total needs its matching combo box to hold a choice: PenaltyTotal needs a
         ' meal plan, DiscountTotal a destination and DiscountAmount a room class. A total of zero
@@ -442,28 +442,28 @@ Partial Public NotInheritable Class User_BookTour
             If cbx_MealHotel1.SelectedIndex <> -1 Then
                 ' An item whose text is empty counts the same as no selection.
                 If cbx_MealHotel1.SelectedItem.ToString = "" Then
-                    hotelIndex = False
+                    filtersValid = False
                 End If
             Else
-                hotelIndex = False
+                filtersValid = False
             End If
         End If
         If DiscountTotal > 0 Then
             If cbx_Hotel1.SelectedIndex <> -1 Then
                 If cbx_Hotel1.SelectedItem.ToString = "" Then
-                    hotelIndex = False
+                    filtersValid = False
                 End If
             Else
-                hotelIndex = False
+                filtersValid = False
             End If
         End If
         If DiscountAmount > 0 Then
             If cbx_RoomHotel1.SelectedIndex <> -1 Then
                 If cbx_RoomHotel1.SelectedItem.ToString = "" Then
-                    hotelIndex = False
+                    filtersValid = False
                 End If
             Else
-                hotelIndex = False
+                filtersValid = False
             End If
         End If
 
@@ -473,14 +473,14 @@ Partial Public NotInheritable Class User_BookTour
         If AdjustmentTotal > 0 AndAlso cbx_Hotel2.IsChecked = False Then
             If cbx_RoomHotel2.IsChecked = False Then
                 If cbx_MealHotel2.IsChecked = False Then
-                    hotelIndex = False
+                    filtersValid = False
                 End If
             End If
         End If
 
         ' Any single failed check blocks the whole step: panel 8 stays hidden and the cost fields
         ' keep their old values.
-        If hotelIndex Then
+        If filtersValid Then
             stp_Row1.Visibility = Windows.Visibility.Hidden
             stp_Row2.Visibility = Windows.Visibility.Hidden
             stp_Row3.Visibility = Windows.Visibility.Hidden
