@@ -318,8 +318,11 @@ Partial Public Class User_BookTour
             nButtonPressed = MsgBox(StringDecoder.GetString(1203242369), nStyle, StringDecoder.GetString(1203309703))
             ' Choosing No leaves everything unchanged.
             If nButtonPressed = MsgBoxResult.Yes Then
-                i = 0
-                _selectedDates(i) = Nothing
+                For i = 0 To 19
+                    _selectedDates(i) = Nothing
+                Next
+                BookingCount = 0
+                FillBookingWeek(BaseDate)
                 ' Of this group, only GetCanvas67 is left visible.
                 GetCanvas53.Visibility = Windows.Visibility.Hidden
                 GetCanvas67.Visibility = Windows.Visibility.Visible
