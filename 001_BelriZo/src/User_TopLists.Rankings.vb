@@ -82,8 +82,8 @@ Partial Public NotInheritable Class User_TopLists
             lbl_Points10.Content = String.Empty
 
             ' The page number maps to a start index of (page - 1) * 10, so page 3 starts at index
-            ' 20 and shows ranks 21 to 30. A value outside 1 to 10 keeps the start at 0, which is
-            ' the first page.
+            ' 20 and shows ranks 21 to 30. A value below 1, or one up to 10 that is not whole, keeps
+            ' the start at 0, which is the first page.
             If TopUsersScrollBar.Value = 1 Then
                 intRecordIndex = 0
             ElseIf TopUsersScrollBar.Value = 2 Then
@@ -104,13 +104,15 @@ Partial Public NotInheritable Class User_TopLists
                 intRecordIndex = 80
             ElseIf TopUsersScrollBar.Value = 10 Then
                 intRecordIndex = 90
+            ElseIf TopUsersScrollBar.Value > 10 Then
+                intRecordIndex = (TopUsersScrollBar.Value - 1) * 10
             End If
 
             intCount = 0
-            ' The range covers eleven slots, from start to start + 10, but intCount stops filling
-            ' rows after ten. Empty slots are skipped and do not use up a row, so a later
-            ' non-empty slot in the range moves up into that row.
-            For i = intRecordIndex To intRecordIndex + 10
+            ' The range covers the page's ten slots, from start to start + 9, so the last page of
+            ' a full list ends at index 250. Empty slots are skipped and do not use up a row; the
+            ' sort puts them after every entry.
+            For i = intRecordIndex To intRecordIndex + 9
                 ' In Visual Basic, a Nothing string compares equal to String.Empty, so slots that
                 ' were never assigned are skipped here.
                 If _entryLines(i) <> String.Empty Then
