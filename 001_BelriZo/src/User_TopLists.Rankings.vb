@@ -223,6 +223,8 @@ Partial Public NotInheritable Class User_TopLists
 
             blnTopIsAdmin = False
             intRecorded = 0
+            System.Array.Clear(_entryLines, 0, _entryLines.Length)
+            System.Array.Clear(_entryScores, 0, _entryScores.Length)
 
             For x = 0 To 250
                 ' Only entries with a non-empty name and a score above zero are ranked. Zero or
