@@ -426,4 +426,27 @@ Public Class BelriZoModulesTests
         Assert.Equal(String.Empty, RecordBuilder.PendingKey)
     End Sub
 
+    <Fact>
+    Public Sub PendingTradesSettleEveryParticipantInOneRun()
+        ' Two participants hold pending units and every market slot has room, so each one's first
+        ' attempt settles its units.
+        SeedRandom(3)
+        RecordStore.MaxIndex = 40
+        Array.Clear(EconomyUpdater.HeldQuantities, 0, EconomyUpdater.HeldQuantities.Length)
+        For slot As Integer = 0 To 9
+            RecordStore.awq(slot) = 100 : RecordStore.awp(slot) = "Stock " & slot
+        Next
+        For index As Integer = 1 To 2
+            BatchProcessor.AccountCodes(index) = "H" & index : BatchProcessor.BalanceTotals(index) = -1
+            BatchProcessor.IncomeRatings(index) = 0 : BatchProcessor.CreditRatings(index) = 0
+            BatchProcessor.Agility(index) = 0 : BatchProcessor.ExpenseRatings(index) = 0
+            EconomyUpdater.HeldQuantities(index) = 3
+        Next
+
+        EconomyUpdater.ProcessPendingTrades()
+
+        Assert.Equal(0, EconomyUpdater.HeldQuantities(1))
+        Assert.Equal(0, EconomyUpdater.HeldQuantities(2))
+    End Sub
+
 End Class

@@ -277,6 +277,7 @@ Module EconomyUpdater
             For index = 0 To RecordStore.MaxIndex
                 If HeldQuantities(index) > 0 Then
                     threshold = 0
+                    attempts = 0
                     ' A negative balance leaves the threshold at 0, the easiest to meet. Richer
                     ' participants need more availability, up to 40 before the rating and list
                     ' additions.
