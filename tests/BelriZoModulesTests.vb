@@ -449,4 +449,30 @@ Public Class BelriZoModulesTests
         Assert.Equal(0, EconomyUpdater.HeldQuantities(2))
     End Sub
 
+    <Fact>
+    Public Sub InterestNoticeShowsThePenaltyOnlyForTheParticipantWhoDrewIt()
+        ' No profit, so each active participant draws a rate and a penalty roll. Seed 6 draws 8
+        ' percent and a roll of 5 (the penalty) for the first, 8 percent and a roll of 7 for the
+        ' second. The notice texts are hidden and empty, so a notice is its numbers run together;
+        ' one without the penalty quotes the item's new value.
+        SeedRandom(6)
+        RecordStore.MaxIndex = 40
+        RecordStore.Now2 = #8/1/2011#
+        Array.Clear(BatchProcessor.UnitIsActive, 0, BatchProcessor.UnitIsActive.Length)
+        Array.Clear(BatchProcessor.Claims, 0, BatchProcessor.Claims.Length)
+        Array.Clear(SessionTables.NewsDescription, 0, SessionTables.NewsDescription.Length)
+        Array.Clear(SessionTables.NewsDateTime, 0, SessionTables.NewsDateTime.Length)
+        BatchProcessor.AccountCodes(0) = "P0"
+        BatchProcessor.GrandTotals(0, 2) = 0 : BatchProcessor.CostLedger(0, 2) = 0
+        BatchProcessor.AccountCodes(1) = "A1" : BatchProcessor.UnitIsActive(1) = True
+        BatchProcessor.Claims(10) = "A1" : BatchProcessor.ItemValues(10) = 1000000
+        BatchProcessor.AccountCodes(2) = "A2" : BatchProcessor.UnitIsActive(2) = True
+        BatchProcessor.Claims(11) = "A2" : BatchProcessor.ItemValues(11) = 2000000
+
+        EconomyUpdater.AccrueInterest()
+
+        Assert.Equal(2160000L, BatchProcessor.ItemValues(11))
+        Assert.EndsWith("20000002160000" & ScoreHelpers.FormatNumber(0), SessionTables.NewsDescription(1))
+    End Sub
+
 End Class

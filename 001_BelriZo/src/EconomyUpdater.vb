@@ -586,6 +586,7 @@ Module EconomyUpdater
             For index = 1 To RecordStore.MaxIndex
                 If BatchProcessor.UnitIsActive(index) = True Then
                     i = 0
+                    penalized = False
                     ' Only the first Claims entry in 0 through 250 that matches the account is
                     ' used. The crediting loop below searches the same way and so reaches the same
                     ' entry.
