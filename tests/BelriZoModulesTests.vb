@@ -475,4 +475,31 @@ Public Class BelriZoModulesTests
         Assert.EndsWith("20000002160000" & ScoreHelpers.FormatNumber(0), SessionTables.NewsDescription(1))
     End Sub
 
+    <Fact>
+    Public Sub SlotStatsGiveASlotWithoutAMatchingSkillCardNoSkillBonus()
+        ' Row 7, slots 0 and 1 are item-power slots at 10. Slot 0's skill card "Fire" (95) adds
+        ' 40; slot 1's card matches nothing. Row 7 has no class, square form or temp card, so
+        ' slot 1's total is its 5-20 roll plus the square form's 2: a boost of 1 to 3.
+        SeedRandom(2)
+        Const row As Integer = 7
+        For pass As Integer = 0 To 15
+            TurnProcessor.propertiesMain(row, pass) = Nothing
+        Next
+        TurnProcessor.playerClass(row) = 0 : TurnProcessor.playerVitality(row) = Nothing : TurnProcessor.playerTempCardClass(row) = Nothing
+        TurnProcessor.cardName(0) = "Fire" : TurnProcessor.cardVitality(0) = 95 : TurnProcessor.cardInte(0) = 95 : TurnProcessor.cardClass(0) = 95
+        TurnProcessor.bonusCount(0) = 0 : TurnProcessor.bonusCount(1) = 0
+        For pass As Integer = 0 To 1
+            TurnProcessor.propertiesMain(row, pass) = "Power" : TurnProcessor.PlayerMainIsEmpty(row, pass) = True
+            TurnProcessor.cardClassProperty(row, pass) = TurnProcessor.ITEMPOWER
+            TurnProcessor.playerMainPropertyDetailsValue(row, pass) = 10
+        Next
+        TurnProcessor.playerCardClass(row, 0) = "Fire" : TurnProcessor.playerCardClass(row, 1) = "Ice"
+
+        GetType(TurnProcessor).GetMethod("RollSlotStats", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, New Object() {row})
+
+        ' Slot 0: roll plus 2 plus 40 is 47 to 62, a boost of 5 to 7.
+        Assert.InRange(TurnProcessor.playerMainPropertyDetailsValue(row, 0), 15, 17)
+        Assert.InRange(TurnProcessor.playerMainPropertyDetailsValue(row, 1), 11, 13)
+    End Sub
+
 End Class

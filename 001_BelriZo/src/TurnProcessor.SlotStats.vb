@@ -67,6 +67,8 @@ Partial Module TurnProcessor
                 ' empty slot. And does not short-circuit, so PlayerMainIsEmpty is called even when
                 ' propertiesMain is empty.
                 If (propertiesMain(rowIndex, pass) <> String.Empty And PlayerMainIsEmpty(rowIndex, pass) = True) Then
+                    ' The card bonuses are per slot: a card that matches nothing adds none.
+                    Array.Clear(itPower, 0, 3) : Array.Clear(accessoryPower, 0, 3) : Array.Clear(monsterPower, 0, 3)
 
                     ' The class key must match the card fields exactly. Class 1 uses "name | desc"
                     ' from the item tables, and class 2 uses the bare phantom name.
