@@ -502,4 +502,28 @@ Public Class BelriZoModulesTests
         Assert.InRange(TurnProcessor.playerMainPropertyDetailsValue(row, 1), 11, 13)
     End Sub
 
+    <Fact>
+    Public Sub HarvestOfAPPlantationTakesItsLocalCostFromThePTables()
+        ' p plantation 5 yields 200 at a factor of 2: 400. Its crop Corn costs 50 percent locally
+        ' (100), of which its share of 30 percent is 30, times the factor: 60. c plantation 5 has
+        ' other shares and another factor. The province takes no tax and keeps the sale, so its
+        ' funds get what is left.
+        Const crop As Integer = 5, province As Integer = 9
+        Array.Clear(RecordStore.IngredientName, 0, RecordStore.IngredientName.Length)
+        RecordStore.IngredientName(0) = "Corn" : RecordStore.Ingredient_Local(0) = 50
+        For x As Integer = 0 To 10
+            RecordStore.pPlantationCrop(crop, x) = Nothing
+        Next
+        RecordStore.pPlantationCrop(crop, 0) = "Corn" : RecordStore.pPlantationTwo(crop, 0) = 30 : RecordStore.pPlantationYield(crop) = 2
+        RecordStore.cPlantationTwo(crop, 0) = 10 : RecordStore.cPlantationYield(crop) = 4
+        RecordStore.pPlantationOwner(crop) = "PO" : RecordStore.pPlantationProvince(crop) = province : RecordStore.pPlant(crop) = 1
+        RecordStore.Province_Tax_Income(province) = 0 : RecordStore.wg(province) = False
+        RecordStore.Province_Sale_AnyTax(province) = True : RecordStore.Province_Sale_AnyType(province) = "Crown"
+        RecordStore.Province_Funds(province) = 0
+
+        GetType(TurnProcessor).GetMethod("SettleRewards", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, New Object() {2, crop, 200L, String.Empty})
+
+        Assert.Equal(340L, RecordStore.Province_Funds(province))
+    End Sub
+
 End Class

@@ -1888,6 +1888,7 @@ Module RecordStore
     Public pPlantationProvince(2000) As Integer
     Public pPlantationResourceQuestProduct(2000, 5) As String
     Public pPlantationTownCountry(2000) As Object
+    Public pPlantationTwo(2000, 10) As Double
     Public pPlantationYield(2000) As Double
     Public PreferredCodes(170) As String
     Public PrepConfirmed(2000) As Boolean

@@ -350,7 +350,7 @@ Partial Module TurnProcessor
                                 ingredientCost = 0
                                 ingredientCost = Yield * RecordStore.Ingredient_Local(x2) / 100
 
-                                localCost += (ingredientCost * RecordStore.cPlantationTwo(iCrop, x1) / 100)
+                                localCost += (ingredientCost * RecordStore.pPlantationTwo(iCrop, x1) / 100)
                                 Exit For
 
                             End If
@@ -361,7 +361,7 @@ Partial Module TurnProcessor
 
                 Next
 
-                localCost = localCost * RecordStore.cPlantationYield(iCrop)
+                localCost = localCost * RecordStore.pPlantationYield(iCrop)
 
                 BatchProcessor.PostTransaction(RecordStore.pPlantationOwner(iCrop), StringDecoder.GetString(1203325372), localCost, String.Empty, StringDecoder.GetString(1203281104))
                 ownerEarnings -= localCost
