@@ -526,4 +526,35 @@ Public Class BelriZoModulesTests
         Assert.Equal(340L, RecordStore.Province_Funds(province))
     End Sub
 
+    ''' <summary>
+    ''' Entries E0 to E5 in the one category, source and description (all hidden text, empty
+    ''' here), the four active slots taken by other keys and no current page.
+    ''' </summary>
+    Private Shared Sub SetEntries()
+        ClearPageTables()
+        Array.Clear(RecordStore.EntryIds, 0, RecordStore.EntryIds.Length)
+        Array.Clear(RecordStore.EntryRemovals, 0, RecordStore.EntryRemovals.Length)
+        Array.Clear(RecordStore.EntryCategories, 0, RecordStore.EntryCategories.Length)
+        Array.Clear(RecordStore.EntrySources, 0, RecordStore.EntrySources.Length)
+        Array.Clear(RecordStore.EntryDescriptions, 0, RecordStore.EntryDescriptions.Length)
+        RecordStore.CurrentSource = String.Empty
+        For e As Integer = 0 To 5
+            RecordStore.EntryIds(e) = "E" & e
+        Next
+        RecordBuilder.ActiveKeys(0) = "K0" : RecordBuilder.ActiveKeys(1) = "K1" : RecordBuilder.ActiveKeys(2) = "K2" : RecordBuilder.ActiveKeys(3) = "K3"
+    End Sub
+
+    <Fact>
+    Public Sub EntriesDrawTheCurrentPageFromAllCandidates()
+        Dim pages As New HashSet(Of String)
+        For seed As Integer = 1 To 10
+            SeedRandom(seed)
+            SetEntries()
+            RecordBuilder.InitializeEntries()
+            pages.Add(RecordBuilder.CurrentPageId)
+        Next
+        Assert.True(pages.Count > 1)
+        Assert.Empty(pages.Except({"E0", "E1", "E2", "E3", "E4", "E5"}))
+    End Sub
+
 End Class

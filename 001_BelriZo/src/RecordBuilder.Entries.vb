@@ -118,6 +118,7 @@ Partial Module RecordBuilder
 
             ' This is the same two-stage scan for the second category and feeds
             ' secondaryCandidates.
+            candidateCount = 0
             For entryIndex = 0 To 3000
                 If RecordStore.EntryIds(entryIndex) <> String.Empty And RecordStore.EntryRemovals(entryIndex) = String.Empty Then
                     If RecordStore.EntryCategories(entryIndex, 0) = StringDecoder.GetString(1203299253) Or RecordStore.EntryCategories(entryIndex, 1) = StringDecoder.GetString(1203299253) Or RecordStore.EntryCategories(entryIndex, 2) = StringDecoder.GetString(1203299253) Or RecordStore.EntryCategories(entryIndex, 3) = StringDecoder.GetString(1203299253) Or RecordStore.EntryCategories(entryIndex, 4) = StringDecoder.GetString(1203299253) Then
@@ -163,7 +164,6 @@ Partial Module RecordBuilder
             ' is rejected while its id sits in any of the four active slots, so the page never
             ' repeats an active key.
             If CurrentPageId = String.Empty Then
-                candidateCount = 0
                 slotFilled = False
                 Do Until slotFilled
                     pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
