@@ -557,4 +557,22 @@ Public Class BelriZoModulesTests
         Assert.Empty(pages.Except({"E0", "E1", "E2", "E3", "E4", "E5"}))
     End Sub
 
+    <Fact>
+    Public Sub EntriesNeverDrawAnEmptyPageAfterATopUp()
+        ' Only E0 matches the description, so each list is topped up from the source alone: E0
+        ' gives up its cell and comes back with E1 and E2, three candidates in all.
+        Dim pages As New HashSet(Of String)
+        For seed As Integer = 1 To 10
+            SeedRandom(seed)
+            SetEntries()
+            For e As Integer = 3 To 5
+                RecordStore.EntryIds(e) = Nothing
+            Next
+            RecordStore.EntryDescriptions(1) = "Live" : RecordStore.EntryDescriptions(2) = "Live"
+            RecordBuilder.InitializeEntries()
+            pages.Add(RecordBuilder.CurrentPageId)
+        Next
+        Assert.Empty(pages.Except({"E0", "E1", "E2"}))
+    End Sub
+
 End Class

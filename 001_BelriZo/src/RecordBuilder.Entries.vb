@@ -63,6 +63,7 @@ Partial Module RecordBuilder
                 For listIndex = 0 To 100
                     If primaryCandidates(listIndex) <> String.Empty Then
                         primaryCandidates(listIndex) = String.Empty
+                        candidateCount = candidateCount - 1
                         Exit For
                     End If
                 Next
@@ -139,6 +140,7 @@ Partial Module RecordBuilder
                 For listIndex = 0 To 100
                     If secondaryCandidates(listIndex) <> String.Empty Then
                         secondaryCandidates(listIndex) = String.Empty
+                        candidateCount = candidateCount - 1
                         Exit For
                     End If
                 Next
