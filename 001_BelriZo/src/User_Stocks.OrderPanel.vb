@@ -38,9 +38,9 @@ Partial Public NotInheritable Class User_Stocks
             ' 100. Example: 3 held and 4 requested gives 75. When 0 are requested, the Double result
             ' is Infinity or NaN, the conversion to Integer throws, and the function returns False.
             holdingRatio = (heldAmount / requestedAmount) * 100
-            ' The bands are strict. A gap of exactly 0, 20 or 21 matches no branch, so isAllowed
+            ' The bands are strict. A gap of exactly 0 matches no branch, so isAllowed
             ' stays False. A negative gap needs only a small holding ratio, and a gap from 1 to 19
-            ' needs a larger one.
+            ' needs a larger one; a gap of 20 or 21 needs the largest.
             If averageGap < 0 Then
                 threshold = ScoreHelpers.RandomBetween(1, 3)
                 ' If the holding ratio is below the random threshold, the trade is refused,
@@ -168,7 +168,7 @@ Partial Public NotInheritable Class User_Stocks
                         isAllowed = False
                     End If
                 End If
-            ElseIf averageGap > 0 And averageGap < 20 Then
+            ElseIf averageGap >= 20 And averageGap <= 21 Then
                 threshold = ScoreHelpers.RandomBetween(30, 35)
                 If holdingRatio >= threshold Then
                     If BatchProcessor.UnitTitles(stockIndex) = "Bullish Channel" Then
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class User_Stocks
                 ' do not allow...
                 isAllowed = False
             End If
-            ' Only a gap from 1 to 19, or below 0, can lead to True.
+            ' Only a gap from 1 to 21, or below 0, can lead to True.
             Return isAllowed
         Catch ex As Exception
             ScoreHelpers.WriteErrorLog("Error: " + ex.Message + vbNewLine + ex.ToString())
