@@ -115,6 +115,9 @@ Partial Public NotInheritable Class User_SingleStart
                                     End If
                                 Next
                         End Select
+                        ' The loops leave i past 1000 when no record matched, and other IntValueThree values
+                        ' scan no table. Nothing was rewritten then, so nothing is charged or shown.
+                        If i > 1000 Or (DataFileImporter.IntValueThree <> 1 And DataFileImporter.IntValueThree <> 2) Then Exit Sub
 
                         ' The fee is posted only after the record loop, so an exception while
                         ' scanning leaves balances untouched. A record already rewritten stays
@@ -180,6 +183,7 @@ Partial Public NotInheritable Class User_SingleStart
                                     End If
                                 Next
                         End Select
+                        If i > 1000 Or (DataFileImporter.IntValueThree <> 1 And DataFileImporter.IntValueThree <> 2) Then Exit Sub
 
                         If BaseAmount > 0 Then
                             BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203349504), BaseAmount, String.Empty, StringDecoder.GetString(1203260036) & DataFileImporter.TextValueThree & StringDecoder.GetString(1203259334))
@@ -260,6 +264,7 @@ Partial Public NotInheritable Class User_SingleStart
                                     End If
                                 Next
                         End Select
+                        If i > 1000 Or (DataFileImporter.IntValueThree <> 1 And DataFileImporter.IntValueThree <> 2) Then Exit Sub
 
                         If BaseAmount > 0 Then
                             BatchProcessor.PostTransaction(BatchProcessor.AccountCodes(0), StringDecoder.GetString(1203349504), BaseAmount, String.Empty, StringDecoder.GetString(1203260036) & DataFileImporter.TextValueThree & StringDecoder.GetString(1203259334))
