@@ -1250,7 +1250,7 @@ Partial Module DataFileImporter
                         BatchProcessor.AccountTypes(slot) = fields(4)
                         BatchProcessor.TertiaryNames(slot) = fields(6)
                         BatchProcessor.UnitDates(slot) = CDate(fields(8))
-                        BatchProcessor.PrimaryNames(slot) = fields(10)
+                        BatchProcessor.CurrentNames(slot) = fields(10)
                         BatchProcessor.AlternateNames(slot) = fields(12)
                         BatchProcessor.CreditRatings(slot) = CInt(fields(14))
                         BatchProcessor.IncomeRatings(slot) = CInt(fields(16))

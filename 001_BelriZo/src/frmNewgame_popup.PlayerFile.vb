@@ -86,7 +86,7 @@ Partial Public Class frmNewgame_popup
                         StockData.AccountTypes(PlayerNumber) = SpliedPath(4)
                         StockData.TertiaryNames(PlayerNumber) = SpliedPath(6)
                         StockData.UnitDates(PlayerNumber) = SpliedPath(8)
-                        StockData.PrimaryNames(PlayerNumber) = SpliedPath(10)
+                        StockData.CurrentNames(PlayerNumber) = SpliedPath(10)
                         StockData.AlternateNames(PlayerNumber) = SpliedPath(12)
 
                         StockData.CreditRatings(PlayerNumber) = SpliedPath(14)
