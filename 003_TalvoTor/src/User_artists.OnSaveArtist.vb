@@ -182,7 +182,7 @@ under:
                             AppState.ael(i) = False
                             AppState.aem(i) = Date.MinValue
                             AppState.aen(i) = 0
-                            AppState.ul(i) = CDate(StartDatePicker.SelectedDate)
+                            AppState.ul(i) = StartDatePicker.SelectedDate.GetValueOrDefault()
                             AppState.um(i) = CStr(KindComboBox.SelectedItem)
                             AppState.un(i) = CStr(StatusComboBox.SelectedItem)
                             AppState.uo(i) = CStr(ComboField03.SelectedItem)

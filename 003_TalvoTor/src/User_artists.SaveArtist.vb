@@ -28,7 +28,7 @@ Partial Public NotInheritable Class User_artists
             AppState.Prefixes(E) = NameComboBox.Text
             AppState.Suffixes(E) = KindComboBox.Text
             ' The start date the load shows in StartDatePicker; no date stores Nothing.
-            AppState.ul(E) = CDate(StartDatePicker.SelectedDate)
+            AppState.ul(E) = StartDatePicker.SelectedDate.GetValueOrDefault()
             AppState.um(E) = KindComboBox.SelectedItem
             AppState.un(E) = StatusComboBox.SelectedItem
             AppState.uo(E) = ComboField03.SelectedItem
