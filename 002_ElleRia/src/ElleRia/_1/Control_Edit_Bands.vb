@@ -522,13 +522,13 @@ Partial Public NotInheritable Class Control_Edit_Bands
 
             IntMainAmplitudeValue(selectedCarmaBand) = NumAmplRegister1.Value
 
-            IntMainCarrierFreqOffsetValue(selectedCarmaBand) = NumCarrierPhaseValue.Value
+            IntMainCarrierFreqOffsetValue(selectedCarmaBand) = NumCarrierFreqOffsetValue.Value
 
             IntMainCarrierPhaseOffsetValue(selectedCarmaBand) = NumCarrierPhaseValue.Value
 
-            longMainCarrierFreqValue(selectedCarmaBand) = NumCarrierPhaseValue.Value
+            longMainCarrierFreqValue(selectedCarmaBand) = NumCarrierFreqValue.Value
 
-            longMainChipRateValue(selectedCarmaBand) = NumCarrierPhaseValue.Value
+            longMainChipRateValue(selectedCarmaBand) = NumChipRateValue.Value
 
             IntMainPiViValue(selectedCarmaBand) = Num_PIVi_Register1.Value
 
