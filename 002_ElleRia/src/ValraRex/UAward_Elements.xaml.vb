@@ -271,11 +271,13 @@ Partial Public NotInheritable Class UAward_Elements
             End If
             If allFilled = True Then
                 If Not txtElementName.Text = String.Empty Then
-                    ' An existing name is updated in place and the method returns, so the list is
-                    ' not rebuilt and the selection stays.
+                    ' The selected element is updated in place, under the name in the box, and
+                    ' the list is rebuilt with that entry selected.
                     For vLoopCnt = 0 To 100
-                        If vElementName(vLoopCnt) = txtElementName.Text Then
+                        If vElementName(vLoopCnt) = CStr(lElements.SelectedItem) Then
                             UAward_Elements_Clear(vLoopCnt)
+                            UAward_Elements_New()
+                            lElements.SelectedItem = vCheckElementName
                             Exit Sub
                         End If
                     Next
