@@ -212,10 +212,10 @@ Partial Public NotInheritable Class UBands
                         ' range, throws and is caught below.
                         d.gc(i) = CInt(ComboBox1stocklist.Text)
                         d.gd(i) = CInt(ComboBox6medium.Text)
-                        d.fr(i) = CInt(ComboBox3band.Text)
-                        d.fs(i) = CInt(ComboBox4calib.Text)
-                        d.ft(i) = CInt(ComboBox2zoneortg.Text)
-                        d.fu(i) = CInt(ComboBox5shop.Text)
+                        d.fr(i) = ComboBox3band.SelectedIndex
+                        d.fs(i) = ComboBox4calib.SelectedIndex
+                        d.ft(i) = ComboBox2zoneortg.SelectedIndex
+                        d.fu(i) = ComboBox5shop.SelectedIndex
                         d.fv(i) = CInt(txtvl1.Text)
                         d.fw(i) = CInt(txtvl2.Text)
                         d.fx(i) = CInt(txtvl3.Text)
