@@ -696,10 +696,10 @@ EndGenreConflict:
                 MsgBox("You can only have One Old School Option per opposition." & vbCrLf & "(A Parent Category)")
             End If
 
-            ' The save branch runs when the field checks pass or when no repeated parent genre was
-            ' found. So the warning above does not stop a save whose fields are valid. The message
-            ' at the end only appears when both tests fail.
-            If NewArtist = True Or FoundOpGenres = False Then
+            ' The save branch runs only when the field checks pass and no repeated parent genre was
+            ' found. So the warning above stops the save, and the message at the end appears when
+            ' either test fails.
+            If NewArtist = True And FoundOpGenres = False Then
                 ' With nothing selected in the list, the save stops here and nothing is stored.
                 If CStr(lawards.SelectedItem) = String.Empty Then Exit Sub
 
