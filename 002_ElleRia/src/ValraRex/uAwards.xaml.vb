@@ -89,7 +89,7 @@ Partial Public Class uAwards
             ' This parses the picker text under en-US. Empty or unparsable text throws, and the
             ' fields after this line are not stored.
             arrayAwardDate(ID) = CType(dArtistdate.Text, DateTime)
-            arrayAwardContinent(ID) = CType(cboContinent.SelectedItem, String)
+            arrayAwardContinent(ID) = cboContinent.Text
             arrayAwardOpponentID(ID) = CInt(iRating.Text)
             arrayAwardLive(ID) = CType(chkLive.IsChecked, Boolean)
             arrayAwardImage(ID) = txtImage.Text
@@ -99,11 +99,9 @@ Partial Public Class uAwards
                 ' The value stored is the genre's slot in arraySongGenres, not its position in the
                 ' combo box. A match at slot 100 wins because the If is tested before the ElseIf.
                 ' 999 means no slot from 0 to 100 matched.
-                If cboElements1.SelectedItem.ToString = arraySongGenres(x) Then
-                    ' Every element box needs a selection here; the blank first entry counts as
-                    ' one. With no selection, SelectedItem is Nothing and ToString throws. The
-                    ' handler then ends the update at that box, and later boxes keep their old
-                    ' values.
+                If CStr(cboElements1.SelectedItem) = arraySongGenres(x) Then
+                    ' A box with no selection reads as an empty string, like the blank first
+                    ' entry, so it does not stop the update of the later boxes.
                     arrayAwardARGenres(ID, 0) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -112,7 +110,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements2.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements2.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 1) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -121,7 +119,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements3.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements3.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 2) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -130,7 +128,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements4.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements4.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 3) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -139,7 +137,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements5.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements5.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 4) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -148,7 +146,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements6.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements6.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 5) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -157,7 +155,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements7.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements7.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 6) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -166,7 +164,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements8.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements8.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 7) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -175,7 +173,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements9.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements9.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 8) = x
                     Exit For
                 ElseIf x = 100 Then
@@ -184,7 +182,7 @@ Partial Public Class uAwards
             Next
 
             For x = 0 To 100
-                If cboElements10.SelectedItem.ToString = arraySongGenres(x) Then
+                If CStr(cboElements10.SelectedItem) = arraySongGenres(x) Then
                     arrayAwardARGenres(ID, 9) = x
                     Exit For
                 ElseIf x = 100 Then
