@@ -46,7 +46,7 @@ Partial Public NotInheritable Class User_artists
                         Me.GetComboBox73.Text = AppState.spec_skin_b_min_max(i)
                         Me.ComboBox01.Text = AppState.spec_species_name(i)
                         Me.ButtonField04.Text = AppState.spec_color_dist_min_max(i)
-                        Me.ButtonField05.Text = AppState.spec_color_dom_min_max(i)
+                        Me.display_filter_color_dom_min_max_box.Text = AppState.spec_color_dom_min_max(i)
                         Me.ButtonField06.Text = AppState.spec_color_match(i)
                         Me.ComboBox11.Text = AppState.spec_milk_white(i)
                         Me.ComboBox06.Text = AppState.spec_signature(i)
