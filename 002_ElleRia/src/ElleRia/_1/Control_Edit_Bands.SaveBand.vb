@@ -640,7 +640,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                                 Global.W.cwt(K9) = classi.Text
                                 Global.W.clw(K9) = term13.Text
                                 Global.W.chw(K9) = term14.Text
-                                Global.W.szlw(K9) = term14.Text
+                                Global.W.szlw(K9) = term15.Text
                                 Global.W.szhw(K9) = term16.Text
                                 Global.W.clrw(K9) = wl6.Text
                                 ' rstw and btcw are reset to 0 for every entry newly linked to a
@@ -670,7 +670,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                                 Global.W.cwt(K4) = classi.Text
                                 Global.W.clw(K4) = term13.Text
                                 Global.W.chw(K4) = term14.Text
-                                Global.W.szlw(K4) = term14.Text
+                                Global.W.szlw(K4) = term15.Text
                                 Global.W.szhw(K4) = term16.Text
                                 Global.W.clrw(K4) = wl6.Text
                                 Global.W.rstw(K4) = 0
@@ -697,7 +697,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                                     Global.W.cwt(K3) = classi.Text
                                     Global.W.clw(K3) = term13.Text
                                     Global.W.chw(K3) = term14.Text
-                                    Global.W.szlw(K3) = term14.Text
+                                    Global.W.szlw(K3) = term15.Text
                                     Global.W.szhw(K3) = term16.Text
                                     Global.W.clrw(K3) = wl6.Text
                                     Global.W.rstw(K3) = 0
@@ -726,7 +726,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                                     Global.W.cwt(K2) = classi.Text
                                     Global.W.clw(K2) = term13.Text
                                     Global.W.chw(K2) = term14.Text
-                                    Global.W.szlw(K2) = term14.Text
+                                    Global.W.szlw(K2) = term15.Text
                                     Global.W.szhw(K2) = term16.Text
                                     Global.W.clrw(K2) = wl6.Text
                                     Global.W.rstw(K2) = 0
@@ -754,7 +754,7 @@ Partial Public NotInheritable Class Control_Edit_Bands
                                     Global.W.cwt(K1) = classi.Text
                                     Global.W.clw(K1) = term13.Text
                                     Global.W.chw(K1) = term14.Text
-                                    Global.W.szlw(K1) = term14.Text
+                                    Global.W.szlw(K1) = term15.Text
                                     Global.W.szhw(K1) = term16.Text
                                     Global.W.clrw(K1) = wl6.Text
                                     Global.W.rstw(K1) = 0
