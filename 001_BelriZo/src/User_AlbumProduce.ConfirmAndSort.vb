@@ -35,9 +35,10 @@ Partial Public NotInheritable Class User_AlbumProduce
             ' A zero SelectedValue stops here with a message. Nothing is added to _totalAmount and
             ' no canvas changes.
             If SelectedValue <> 0 Then
-                ' The amount is added before the pending check. Every click that reaches this line
-                ' adds SelectedValue again, even when a pending item then blocks confirmation.
-                _totalAmount += SelectedValue
+                ' The amount is added before the pending check. Only the change since the last
+                ' click is added, so clicking again keeps SelectedValue in the total just once.
+                _totalAmount += SelectedValue - ConfirmedValue
+                ConfirmedValue = SelectedValue
                 For i = 0 To _itemCount - 1
                     If Not _itemNames(i) = "" And Flags(i) Then
                         ' Only the first flagged item is shown, because of the Exit For below. Its

@@ -29,6 +29,7 @@ Partial Public NotInheritable Class User_AlbumProduce : Inherits UserControl
     Private _runningTotal As Long = 0
     Private SelectedCode As String = String.Empty
     Private SelectedValue As Long = 0
+    Private ConfirmedValue As Long = 0
     Private HasMatch As Boolean = False
     Private IsPending As Boolean = False
     Private ShowAll As Boolean = False
