@@ -309,10 +309,10 @@ Partial Public NotInheritable Class User_AlbumProduce
         Try
 
             ' _itemCount bounds both loops and must not exceed the length of _itemNames and Flags.
+            [Step] = 0
             For r = 0 To Me._itemCount - 1
                 If Not _itemNames(r) = String.Empty And Flags(r) = True Then
-                    ' [Step] is not reset in this method, so each call adds the count of flagged
-                    ' slots onto its previous value.
+                    ' [Step] restarts at 0 above, so each call counts the flagged slots afresh.
                     [Step] = [Step] + 1
                 End If
             Next

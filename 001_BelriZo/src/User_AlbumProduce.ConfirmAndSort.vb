@@ -22,13 +22,14 @@ Partial Public NotInheritable Class User_AlbumProduce
         Dim i As Integer
         allDone = True
         Try
+            [Step] = 0
             For i = 0 To _itemCount - 1
                 ' Comparison binds tighter than Not, so this reads as "name is not empty, and the
                 ' item is flagged". A Nothing name compares equal to "" in VB, so it is skipped
                 ' the same way.
                 If Not _itemNames(i) = "" And Flags(i) Then
-                    ' The count is not reset before this loop. Clicking twice with two flagged
-                    ' items shows 4, not 2.
+                    ' The count restarts at 0 above, so clicking twice with two flagged items
+                    ' still shows 2.
                     [Step] += 1
                 End If
             Next
