@@ -248,15 +248,20 @@ Partial Public Class User_BookTour
     End Sub
 
     ''' <summary>
-    ''' Builds the schedule from the first JDate slots. This handler has no Try, so a non-numeric
-    ''' GetCardBorder1.Content, or a JDate above 20 that reaches index 20, raises out of the handler.
+    ''' Builds the schedule from the first JDate slots. A non-numeric GetCardBorder1.Content counts
+    ''' as 0 and shows nothing.
     ''' </summary>
     Private Sub ShowBookingSummary(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bNextArrangedates.Click
         'culture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         Dim i As Integer
-        Dim JDate As Integer = CType(GetCardBorder1.Content, Integer)
+        Dim JDate As Integer
+        Try
+            JDate = CType(GetCardBorder1.Content, Integer)
+        Catch ex As InvalidCastException
+        Catch ex As OverflowException
+        End Try
         i = 0
         ' Shows one message for each free slot among the first JDate. The schedule is written only
         ' when slot JDate - 1 holds a date, even if earlier slots were free. For example, JDate 3
