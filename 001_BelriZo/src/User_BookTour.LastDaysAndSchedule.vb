@@ -249,7 +249,7 @@ Partial Public Class User_BookTour
 
     ''' <summary>
     ''' Builds the schedule from the first JDate slots. A non-numeric GetCardBorder1.Content counts
-    ''' as 0 and shows nothing.
+    ''' as 0 and shows nothing. A JDate above 20 checks only the 20 slots and writes no schedule.
     ''' </summary>
     Private Sub ShowBookingSummary(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles bNextArrangedates.Click
         'culture
@@ -267,7 +267,7 @@ Partial Public Class User_BookTour
         ' when slot JDate - 1 holds a date, even if earlier slots were free. For example, JDate 3
         ' with slots 0 and 2 filled gives one message, then the schedule. A JDate of 0 or less
         ' skips the loop and shows nothing.
-        For i = 0 To JDate - 1
+        For i = 0 To Math.Min(JDate, _selectedDates.Length) - 1
             If _selectedDates(i) = DateTime.MinValue Then
                 MsgBox(StringDecoder.GetString(1203242047))
             ElseIf i = JDate - 1 Then
