@@ -141,10 +141,9 @@ Partial Public Class User_BookTour
         Dim RemainingShare As Long = 0
         Dim CommissionRate As Long = RecordStore.TourCommissionPercents(TourIndex)
         ' Deposit as a percent of total income, rounded up: a deposit of 300 against 200
-        ' commission plus 800 sales gives 30. CommissionTotal + PriceTotal must be above zero;
-        ' with both at 0 the result is not a number and the conversion to Long throws. This method
+        ' commission plus 800 sales gives 30. With no income yet (both at 0) it is 0. This method
         ' has no Try, so any error reaches the caller.
-        Dim DepositPercent As Long = Math.Ceiling(DepositTotal / (CommissionTotal + PriceTotal) * 100)
+        Dim DepositPercent As Long = If(CommissionTotal + PriceTotal = 0, 0, Math.Ceiling(DepositTotal / (CommissionTotal + PriceTotal) * 100))
         Dim Index As Integer = 0
         Dim FixedShare As Long = 15
         ' IntValueThree selects one of two record sets. Any value other than 1 or 2, or finding no
