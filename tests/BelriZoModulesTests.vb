@@ -575,4 +575,26 @@ Public Class BelriZoModulesTests
         Assert.Empty(pages.Except({"E0", "E1", "E2"}))
     End Sub
 
+    <Fact>
+    Public Sub SimulationRoundGivesBothTeamsTheOnlySong()
+        ' The two teams of SimulationRoundDropsOneOfTwoTeamsWhoseRecordsFollowTheSoloRecords, but
+        ' with a single song: both take it instead of redrawing for ever.
+        SeedRandom(8)
+        Array.Clear(RecordBuilder.Labels, 0, RecordBuilder.Labels.Length)
+        Array.Clear(RecordBuilder.Options, 0, RecordBuilder.Options.Length)
+        Array.Clear(RecordBuilder.LocalEntries, 0, RecordBuilder.LocalEntries.Length)
+        Array.Clear(RecordBuilder.ActiveKeys, 0, RecordBuilder.ActiveKeys.Length)
+        Array.Clear(RecordBuilder.PageNameList, 0, RecordBuilder.PageNameList.Length)
+        Array.Clear(RecordBuilder.PageFlagsB, 0, RecordBuilder.PageFlagsB.Length)
+        Array.Clear(RecordBuilder.QuarterNames, 0, RecordBuilder.QuarterNames.Length)
+        RecordBuilder.Categories(0) = "Pop" : RecordBuilder.Labels(0, 0) = "Cover"
+        RecordBuilder.Options(12) = OptionRecord("Ann", "Lee")
+        RecordBuilder.Options(13) = OptionRecord("Bo", "Kim")
+        RecordBuilder.PageNameList(0) = "AnnLee" : RecordBuilder.PageNameList(1) = "BoKim"
+
+        RecordBuilder.RunSimulation()
+
+        Assert.Equal({"Cover", "Cover"}, RecordBuilder.QuarterNames.Take(2))
+    End Sub
+
 End Class

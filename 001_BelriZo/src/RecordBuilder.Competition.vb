@@ -683,12 +683,12 @@ Partial Module RecordBuilder
 
 #End Region
         ' Two different entry indexes are drawn, one per team. The loop only ends once
-        ' RandomBetween(0, MaxCount - 1) yields a second value, so PutManagers must have stored at
-        ' least two entries.
+        ' RandomBetween(0, MaxCount - 1) yields a second value, so it runs only when PutManagers
+        ' stored at least two entries; otherwise both teams take the same entry.
         ProjectsOnTime = ScoreHelpers.RandomBetween(0, MaxCount - 1)
         Competition = ScoreHelpers.RandomBetween(0, MaxCount - 1)
 
-        If ProjectsOnTime = Competition Then
+        If ProjectsOnTime = Competition And MaxCount > 1 Then
             Do While (ProjectsOnTime = Competition)
                 Competition = ScoreHelpers.RandomBetween(0, MaxCount - 1)
             Loop
