@@ -576,6 +576,19 @@ Public Class BelriZoModulesTests
     End Sub
 
     <Fact>
+    Public Sub EntriesLeaveASlotAndThePageEmptyWhenTooFewIdsMatch()
+        ' Only E0 to E2 match for four empty slots: they fill three and no id is left over.
+        SetEntries()
+        For e As Integer = 3 To 5
+            RecordStore.EntryIds(e) = Nothing
+        Next
+        Array.Clear(RecordBuilder.ActiveKeys, 0, RecordBuilder.ActiveKeys.Length)
+        RecordBuilder.InitializeEntries()
+        Assert.Equal({Nothing, "E0", "E1", "E2"}, RecordBuilder.ActiveKeys.OrderBy(Function(k) k))
+        Assert.Equal(String.Empty, RecordBuilder.CurrentPageId)
+    End Sub
+
+    <Fact>
     Public Sub SimulationRoundGivesBothTeamsTheOnlySong()
         ' The two teams of SimulationRoundDropsOneOfTwoTeamsWhoseRecordsFollowTheSoloRecords, but
         ' with a single song: both take it instead of redrawing for ever.

@@ -1,6 +1,7 @@
 Partial Module RecordBuilder
     ''' <summary>
-    ''' Fills every empty active slot and, if none is set, the current page from RecordStore.
+    ''' Fills every empty active slot and, if none is set, the current page from RecordStore,
+    ''' while candidate ids not yet in a slot are left.
     ''' ActiveKeys, ActiveValues, ActiveLevels and ActiveMaxLevels must each hold at least four
     ''' elements, because slots 0 to 3 are read and written.
     ''' </summary>
@@ -89,10 +90,9 @@ Partial Module RecordBuilder
             For slotIndex = 0 To 3
                 If ActiveKeys(slotIndex) = String.Empty Then
                     slotFilled = False
-                    ' This loop ends only when a draw yields an id that no slot holds yet. It
-                    ' therefore needs at least as many distinct candidates as there are slots to
-                    ' fill.
-                    Do Until slotFilled
+                    ' This loop ends when a draw yields an id that no slot holds yet, or, leaving
+                    ' the slot empty, when every candidate id already sits in a slot.
+                    Do Until slotFilled Or Not Array.Exists(primaryCandidates, Function(c) c <> String.Empty AndAlso Array.IndexOf(ActiveKeys, c) < 0)
                         pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                         pickLevel = CInt(ScoreHelpers.RandomBetween(2, 4))
                         alreadyUsed = False
@@ -164,10 +164,10 @@ Partial Module RecordBuilder
 
             ' An existing page is kept, and a new one is drawn only when the id is empty. A pick
             ' is rejected while its id sits in any of the four active slots, so the page never
-            ' repeats an active key.
+            ' repeats an active key; with every candidate id in a slot the page stays empty.
             If CurrentPageId = String.Empty Then
                 slotFilled = False
-                Do Until slotFilled
+                Do Until slotFilled Or Not Array.Exists(secondaryCandidates, Function(c) c <> String.Empty AndAlso Array.IndexOf(ActiveKeys, c) < 0)
                     pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                     pickLevel = CInt(ScoreHelpers.RandomBetween(2, 4))
                     alreadyUsed = False
