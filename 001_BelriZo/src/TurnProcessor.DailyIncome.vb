@@ -733,7 +733,7 @@ Partial Module TurnProcessor
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_in_stock)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_in_stock)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.atp(i), APIS.Product_in_stock)
                             Exit For
                         End If
                     Next
@@ -1117,7 +1117,7 @@ Partial Module TurnProcessor
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_Cancelled)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Cancelled)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.atp(i), APIS.Product_Cancelled)
                             Exit For
                         End If
                     Next
@@ -1481,7 +1481,7 @@ Partial Module TurnProcessor
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_Refund)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Refund)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.atp(i), APIS.Product_Refund)
                             Exit For
                         End If
                     Next
@@ -1841,7 +1841,7 @@ Partial Module TurnProcessor
                             employeeIndex = i
                             tierKind = 2
                             score = score + LookupScore(1, 2, 2, i, APIS.Product_Return_Refund)
-                            score = score + ScoreHelpers.LookupTableValue(RecordStore.RetiredArtistGenres(i), APIS.Product_Return_Refund)
+                            score = score + ScoreHelpers.LookupTableValue(RecordStore.atp(i), APIS.Product_Return_Refund)
                             Exit For
                         End If
                     Next
