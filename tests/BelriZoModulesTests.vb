@@ -526,6 +526,33 @@ Public Class BelriZoModulesTests
         Assert.Equal(340L, RecordStore.Province_Funds(province))
     End Sub
 
+    <Fact>
+    Public Sub SlotStatsRaiseEveryStatByItsPercentageOfTheTotal()
+        ' Row 8: an item-power, an accessory and a monster-card slot, every stat at 50. Each total
+        ' is at least the 5-20 roll plus 2, so each boost is Ceiling(50 × total / 100), at least 4.
+        SeedRandom(2)
+        Const row As Integer = 8
+        For pass As Integer = 0 To 15
+            TurnProcessor.propertiesMain(row, pass) = Nothing
+        Next
+        TurnProcessor.playerClass(row) = 0 : TurnProcessor.playerVitality(row) = Nothing : TurnProcessor.playerTempCardClass(row) = Nothing
+        Dim kinds() As String = {TurnProcessor.ITEMPOWER, TurnProcessor.Accessory, TurnProcessor.MonsterCard}
+        For pass As Integer = 0 To 2
+            TurnProcessor.propertiesMain(row, pass) = "Power" : TurnProcessor.PlayerMainIsEmpty(row, pass) = True
+            TurnProcessor.cardClassProperty(row, pass) = kinds(pass) : TurnProcessor.bonusCount(pass) = 0
+            TurnProcessor.playerMainPropertyDetailsValue(row, pass) = 50
+            TurnProcessor.playerInteDetailsValue(row, pass) = 50 : TurnProcessor.playerClassDetailsValue(row, pass) = 50
+        Next
+
+        GetType(TurnProcessor).GetMethod("RollSlotStats", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, New Object() {row})
+
+        For pass As Integer = 0 To 2
+            Assert.InRange(TurnProcessor.playerMainPropertyDetailsValue(row, pass), 54, 100)
+            Assert.InRange(TurnProcessor.playerInteDetailsValue(row, pass), 54, 100)
+            Assert.InRange(TurnProcessor.playerClassDetailsValue(row, pass), 54, 100)
+        Next
+    End Sub
+
     ''' <summary>
     ''' Entries E0 to E5 in the one category, source and description (all hidden text, empty
     ''' here), the four active slots taken by other keys and no current page.

@@ -327,14 +327,11 @@ Partial Module TurnProcessor
                         'INTE
                         tempVitality = 0
                         VitalityAd = 0
-                        ' value × total / 100 is rounded to Integer, and then Ceiling of that over
-                        ' 100 is taken. While both stay at or below 100 this boost is only 0 or 1.
-                        ' Example: 50 × 28 / 100 = 14 gives 0.14, so the boost is 1. A product of
-                        ' 50 gives 0.5, which rounds to 0, so the boost is 0.
-                        tempVitality = playerInteDetailsValue(rowIndex, pass) * totalVitality(1) / 100
+                        ' As for the main stat, the boost is Ceiling(value × total / 100). Example:
+                        ' value 50 and total 28 give 1400, so the boost is 14.
+                        tempVitality = playerInteDetailsValue(rowIndex, pass) * totalVitality(1)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
-                        ' Any positive bonusCount makes a boost of 1 into 1 − 0.75 = 0.25, which
-                        ' is stored as 0. So here every bonus removes the boost.
+                        ' bonusCount cuts the boost in the same way as for the main stat.
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
                                 VitalityAd = VitalityAd - VitalityAd * 75 / 100
@@ -355,8 +352,8 @@ Partial Module TurnProcessor
                         'CLASS
                         tempVitality = 0
                         VitalityAd = 0
-                        ' Same 0-or-1 result as Inte.
-                        tempVitality = playerClassDetailsValue(rowIndex, pass) * totalVitality(2) / 100
+                        ' Same boost as Inte.
+                        tempVitality = playerClassDetailsValue(rowIndex, pass) * totalVitality(2)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
@@ -604,10 +601,8 @@ Partial Module TurnProcessor
                         totalVitality(0) = vtTotalVitality(0) + squareFormArray(0) + itPower(0) + accessoryPower(0)
                         totalVitality(1) = vtTotalVitality(1) + squareFormArray(1) + itPower(1) + accessoryPower(1)
                         totalVitality(2) = vtTotalVitality(2) + squareFormArray(2) + itPower(2) + accessoryPower(2)
-                        ' Unlike the ITEMPOWER main stat, this divides by 100 twice. While value
-                        ' and total stay at or below 100 the boost is only 0 or 1. Any positive
-                        ' bonusCount then makes it 0.
-                        tempVitality = playerMainPropertyDetailsValue(rowIndex, pass) * totalVitality(0) / 100
+                        ' As for the ITEMPOWER main stat, the boost is Ceiling(value × total / 100).
+                        tempVitality = playerMainPropertyDetailsValue(rowIndex, pass) * totalVitality(0)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
@@ -628,8 +623,8 @@ Partial Module TurnProcessor
                         'INTE
                         tempVitality = 0
                         VitalityAd = 0
-                        ' Same 0-or-1 boost as the main stat in this branch.
-                        tempVitality = playerInteDetailsValue(rowIndex, pass) * totalVitality(1) / 100
+                        ' Same boost as the main stat in this branch.
+                        tempVitality = playerInteDetailsValue(rowIndex, pass) * totalVitality(1)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
@@ -650,8 +645,8 @@ Partial Module TurnProcessor
                         'class
                         tempVitality = 0
                         VitalityAd = 0
-                        ' Same 0-or-1 boost as the main stat in this branch.
-                        tempVitality = playerClassDetailsValue(rowIndex, pass) * totalVitality(2) / 100
+                        ' Same boost as the main stat in this branch.
+                        tempVitality = playerClassDetailsValue(rowIndex, pass) * totalVitality(2)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
@@ -860,9 +855,8 @@ Partial Module TurnProcessor
                         totalVitality(0) = vtTotalVitality(0) + squareFormArray(0) + itPower(0) + monsterPower(0)
                         totalVitality(1) = vtTotalVitality(1) + squareFormArray(1) + itPower(1) + monsterPower(1)
                         totalVitality(2) = vtTotalVitality(2) + squareFormArray(2) + itPower(2) + monsterPower(2)
-                        ' Same double division as the accessory branch, so the boost is 0 or 1
-                        ' while inputs stay at or below 100.
-                        tempVitality = playerMainPropertyDetailsValue(rowIndex, pass) * totalVitality(0) / 100
+                        ' Same boost as the accessory branch.
+                        tempVitality = playerMainPropertyDetailsValue(rowIndex, pass) * totalVitality(0)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
@@ -886,7 +880,7 @@ Partial Module TurnProcessor
                         'INTE
                         tempVitality = 0
                         VitalityAd = 0
-                        tempVitality = playerInteDetailsValue(rowIndex, pass) * totalVitality(1) / 100
+                        tempVitality = playerInteDetailsValue(rowIndex, pass) * totalVitality(1)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
@@ -908,7 +902,7 @@ Partial Module TurnProcessor
                         'CLASS
                         tempVitality = 0
                         VitalityAd = 0
-                        tempVitality = playerClassDetailsValue(rowIndex, pass) * totalVitality(2) / 100
+                        tempVitality = playerClassDetailsValue(rowIndex, pass) * totalVitality(2)
                         VitalityAd = Math.Ceiling((tempVitality / 100))
                         If bonusCount(pass) > 0 Then
                             If bonusCount(pass) = 1 Then
