@@ -553,6 +553,28 @@ Public Class BelriZoModulesTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub SettlementTakesABudgetIndexCutAtTheMatchedEntrysRate()
+        ' Employee 4's task takes the whole 1000. Its budget index slot 0 names B7, entry 3 of the
+        ' budget list, whose rate is 10 percent; rate 0 (50) belongs to another allocation.
+        Const r As Integer = 4
+        Array.Clear(TurnProcessor.NV_aloc_ID, 0, TurnProcessor.NV_aloc_ID.Length)
+        Array.Clear(TurnProcessor.NV_alocprop, 0, TurnProcessor.NV_alocprop.Length)
+        Array.Clear(TurnProcessor.BUD_alochd_num, 0, TurnProcessor.BUD_alochd_num.Length)
+        Array.Clear(TurnProcessor.LND_bud_TOT, 0, TurnProcessor.LND_bud_TOT.Length)
+        Array.Clear(TurnProcessor.ND_bud_CRRINDEX, 0, TurnProcessor.ND_bud_CRRINDEX.Length)
+        TurnProcessor.BidFactor = 1 : TurnProcessor.KeySeparator = String.Empty : TurnProcessor.tasks = 0
+        TurnProcessor.Emp_departments(0) = "D1" : TurnProcessor.Emp_divisions(0) = String.Empty
+        TurnProcessor.Emp_keys(r) = "D1" : TurnProcessor.Emp_rowIndexes(r) = 2 : TurnProcessor.tasks_py(2) = 100
+        TurnProcessor.BUD_Emp_no(r) = "NoAccount" : TurnProcessor.ND_empid(r) = "E4"
+        TurnProcessor.ND_bud_CRRINDEX(r, 0) = "B7" : TurnProcessor.BUD_alochd_num(3) = "B7"
+        TurnProcessor.NV_alocprop(0) = 50 : TurnProcessor.NV_alocprop(3) = 10
+
+        GetType(TurnProcessor).GetMethod("DistributeSettlement", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, New Object() {1, r, 1000L, String.Empty})
+
+        Assert.Equal(100L, TurnProcessor.LND_bud_TOT(0))
+    End Sub
+
     ''' <summary>
     ''' Entries E0 to E5 in the one category, source and description (all hidden text, empty
     ''' here), the four active slots taken by other keys and no current page.

@@ -115,8 +115,8 @@ Partial Module TurnProcessor
                                         ' share and not from a shrinking remainder. For example,
                                         ' two 10 percent cuts from 450 give 45 + 45 = 90, which
                                         ' leaves 360 and not 364.
-                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                         Exit For
                                     End If
                                 Next
@@ -182,8 +182,8 @@ Partial Module TurnProcessor
                                         For entry As Integer = 0 To 500
 
                                             If BUD_alochd_num(entry) = ND_bud_CRRINDEX(recordIndex, slot) Then
-                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                                 Exit For
                                             End If
 
@@ -244,8 +244,8 @@ Partial Module TurnProcessor
                             If ND_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                 For entry As Integer = 0 To 500
                                     If BUD_alochd_num(entry) = ND_bud_CRRINDEX(recordIndex, slot) Then
-                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                         Exit For
                                     End If
                                 Next
@@ -342,8 +342,8 @@ Partial Module TurnProcessor
                                     If ND_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                         For entry As Integer = 0 To 500
                                             If BUD_alochd_num(entry) = ND_bud_CRRINDEX(recordIndex, slot) Then
-                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                                 Exit For
                                             End If
                                         Next
@@ -417,8 +417,8 @@ Partial Module TurnProcessor
                             If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                 For entry As Integer = 0 To 500
                                     If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                         Exit For
                                     End If
                                 Next
@@ -465,8 +465,8 @@ Partial Module TurnProcessor
                                     If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                         For entry As Integer = 0 To 500
                                             If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                                 Exit For
                                             End If
                                         Next
@@ -517,8 +517,8 @@ Partial Module TurnProcessor
                             If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                 For entry As Integer = 0 To 500
                                     If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                        indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                        indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                        LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                         Exit For
                                     End If
                                 Next
@@ -598,8 +598,8 @@ Partial Module TurnProcessor
                                     If Vend_bud_CRRINDEX(recordIndex, slot) <> "" Then
                                         For entry As Integer = 0 To 500
                                             If BUD_alochd_num(entry) = Vend_bud_CRRINDEX(recordIndex, slot) Then
-                                                indexCuts = indexCuts + share * NV_alocprop(slot) / 100
-                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(slot) / 100
+                                                indexCuts = indexCuts + share * NV_alocprop(entry) / 100
+                                                LND_bud_TOT(slot) = LND_bud_TOT(slot) + share * NV_alocprop(entry) / 100
                                                 Exit For
                                             End If
                                         Next
