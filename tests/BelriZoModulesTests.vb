@@ -575,6 +575,31 @@ Public Class BelriZoModulesTests
         Assert.Equal(100L, TurnProcessor.LND_bud_TOT(0))
     End Sub
 
+    <Fact>
+    Public Sub PayoutScoresAMagazineSourceByItsOwnTableKey()
+        ' Record 6's source is magazine 3. The hidden texts are empty, so an empty key reads the
+        ' first table row (1000 points) and any other key reads nothing. Magazine 3 has no key;
+        ' partner 3 has one. A total above 1000 draws at least 51000, of which the record keeps
+        ' at least 55 percent; its other points alone stay far below that band.
+        SeedRandom(5)
+        Const i As Integer = 6
+        Array.Clear(RecordStore.AgencyName, 0, RecordStore.AgencyName.Length)
+        Array.Clear(RecordStore.AgencyInitial, 0, RecordStore.AgencyInitial.Length)
+        Array.Clear(RecordStore.PartnerName, 0, RecordStore.PartnerName.Length)
+        Array.Clear(RecordStore.PartnerInitial, 0, RecordStore.PartnerInitial.Length)
+        Array.Clear(RecordStore.PaperName, 0, RecordStore.PaperName.Length)
+        Array.Clear(RecordStore.MagazineName, 0, RecordStore.MagazineName.Length)
+        RecordStore.MagazineName(3) = "Weekly" : RecordStore.MagazineKey(3) = Nothing : RecordStore.PartnerKey(3) = "Elsewhere"
+        RecordStore.tq(0) = 1000
+        RecordStore.EntryName(i) = "Rec" : RecordStore.Source(i) = "Weekly" : RecordStore.AccountCode(i) = "NoAccount"
+        RecordStore.Commitment(i) = 0 : RecordStore.EventTargetA(i) = 1000000000L
+        RecordStore.ActionBy(i) = String.Empty : RecordStore.ActionTo(i) = String.Empty
+
+        TurnProcessor.CalculatePayout(i, String.Empty, 1)
+
+        Assert.True(RecordStore.RatingTotal(i) >= 28050)
+    End Sub
+
     ''' <summary>
     ''' Entries E0 to E5 in the one category, source and description (all hidden text, empty
     ''' here), the four active slots taken by other keys and no current page.

@@ -1587,6 +1587,7 @@ Module RecordStore
     Public ma As Integer
     Public MagazineBudgetBase(2000) As Long
     Public MagazineBudgetExtra(2000) As Long
+    Public MagazineKey(250) As String
     Public MagazineName(250) As String
     Public MagazineRatingBase(2000) As Long
     Public MagazineRatingExtra(2000) As Long

@@ -938,7 +938,7 @@ Partial Module TurnProcessor
                                 pos = p
                                 cta = 2
                                 total = total + LookupScore(2, 2, 2, p, StringDecoder.GetString(1203340776))
-                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.PartnerKey(p), StringDecoder.GetString(1203340776)))
+                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.MagazineKey(p), StringDecoder.GetString(1203340776)))
                                 Exit For
                             End If
                         Next
@@ -1629,7 +1629,7 @@ Partial Module TurnProcessor
                                 pos = p
                                 cta = 2
                                 total = total + LookupScore(2, 2, 2, p, StringDecoder.GetString(1203340676))
-                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.PartnerKey(p), StringDecoder.GetString(1203340676)))
+                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.MagazineKey(p), StringDecoder.GetString(1203340676)))
                                 Exit For
                             End If
                         Next
@@ -2104,7 +2104,7 @@ Partial Module TurnProcessor
                                 pos = p
                                 cta = 2
                                 total = total + LookupScore(2, 2, 2, p, StringDecoder.GetString(1203340685))
-                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.PartnerKey(p), StringDecoder.GetString(1203340685)))
+                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.MagazineKey(p), StringDecoder.GetString(1203340685)))
                                 Exit For
                             End If
                         Next
@@ -2561,7 +2561,7 @@ Partial Module TurnProcessor
                                 pos = p
                                 cta = 2
                                 total = total + LookupScore(2, 2, 2, p, StringDecoder.GetString(1203340690))
-                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.PartnerKey(p), StringDecoder.GetString(1203340690)))
+                                total = CInt(total + ScoreHelpers.LookupTableValue(RecordStore.MagazineKey(p), StringDecoder.GetString(1203340690)))
                                 Exit For
                             End If
                         Next
