@@ -92,7 +92,7 @@ Partial Module RecordBuilder
                     slotFilled = False
                     ' This loop ends when a draw yields an id that no slot holds yet, or, leaving
                     ' the slot empty, when every candidate id already sits in a slot.
-                    Do Until slotFilled Or Not Array.Exists(primaryCandidates, Function(c) c <> String.Empty AndAlso Array.IndexOf(ActiveKeys, c) < 0)
+                    Do Until slotFilled Or Not HasFreeCandidate(primaryCandidates)
                         pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                         pickLevel = CInt(ScoreHelpers.RandomBetween(2, 4))
                         alreadyUsed = False
@@ -167,7 +167,7 @@ Partial Module RecordBuilder
             ' repeats an active key; with every candidate id in a slot the page stays empty.
             If CurrentPageId = String.Empty Then
                 slotFilled = False
-                Do Until slotFilled Or Not Array.Exists(secondaryCandidates, Function(c) c <> String.Empty AndAlso Array.IndexOf(ActiveKeys, c) < 0)
+                Do Until slotFilled Or Not HasFreeCandidate(secondaryCandidates)
                     pickIndex = CInt(ScoreHelpers.RandomBetween(0, candidateCount - 1))
                     pickLevel = CInt(ScoreHelpers.RandomBetween(2, 4))
                     alreadyUsed = False
@@ -212,6 +212,11 @@ Partial Module RecordBuilder
     ''' <summary>
     ''' This sets the same culture as InitializeEntries, and only on the calling thread.
     ''' </summary>
+    ''' <summary>True while some candidate id is not yet in an active slot.</summary>
+    Private Function HasFreeCandidate(ByVal candidates As String()) As Boolean
+        Return Array.Exists(candidates, Function(c) c <> String.Empty AndAlso Array.IndexOf(ActiveKeys, c) < 0)
+    End Function
+
     Public Sub ApplyCulture(ByVal cultureName As String)
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
         System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(StringDecoder.GetString(1203339487), True)
