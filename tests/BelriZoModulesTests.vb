@@ -285,13 +285,10 @@ Public Class BelriZoModulesTests
         Return String.Join("^", fields)
     End Function
 
-    <Fact>
-    Public Sub SimulationRoundDropsOneOfTwoTeamsWhoseRecordsFollowTheSoloRecords()
-        ' Week 8's round between two teams. BuildRecords2 stores group members after the nine
-        ' solo and three company records, so their option records sit at Options(12) and (13).
-        ' A team is named by fields 0 and 2 joined by a hidden separator (empty here). Their
-        ' grades are hidden text too, so each period scores only the baseline of 5 to 10: both
-        ' teams end with a negative PM and weight.
+    ''' <summary>
+    ''' Two teams, Ann Lee and Bo Kim, for week 8's round, with the given songs in category Pop.
+    ''' </summary>
+    Private Shared Sub SetTwoTeams(ByVal ParamArray songs As String())
         SeedRandom(8)
         Array.Clear(RecordBuilder.Categories, 0, RecordBuilder.Categories.Length)
         Array.Clear(RecordBuilder.Labels, 0, RecordBuilder.Labels.Length)
@@ -301,12 +298,26 @@ Public Class BelriZoModulesTests
         Array.Clear(RecordBuilder.PageNameList, 0, RecordBuilder.PageNameList.Length)
         Array.Clear(RecordBuilder.PageFlagsB, 0, RecordBuilder.PageFlagsB.Length)
         Array.Clear(RecordBuilder.QuarterWeights, 0, RecordBuilder.QuarterWeights.Length)
+        Array.Clear(RecordBuilder.QuarterNames, 0, RecordBuilder.QuarterNames.Length)
         Array.Clear(RecordBuilder.DraftNames, 0, RecordBuilder.DraftNames.Length)
-        ' Two songs of one category for the teams to draw.
-        RecordBuilder.Categories(0) = "Pop" : RecordBuilder.Labels(0, 0) = "Cover" : RecordBuilder.Labels(0, 1) = "Ballad"
+        RecordBuilder.Categories(0) = "Pop"
+        For s As Integer = 0 To songs.Length - 1
+            RecordBuilder.Labels(0, s) = songs(s)
+        Next
         RecordBuilder.Options(12) = OptionRecord("Ann", "Lee")
         RecordBuilder.Options(13) = OptionRecord("Bo", "Kim")
         RecordBuilder.PageNameList(0) = "AnnLee" : RecordBuilder.PageNameList(1) = "BoKim"
+    End Sub
+
+    <Fact>
+    Public Sub SimulationRoundDropsOneOfTwoTeamsWhoseRecordsFollowTheSoloRecords()
+        ' Week 8's round between two teams. BuildRecords2 stores group members after the nine
+        ' solo and three company records, so their option records sit at Options(12) and (13).
+        ' A team is named by fields 0 and 2 joined by a hidden separator (empty here). Their
+        ' grades are hidden text too, so each period scores only the baseline of 5 to 10: both
+        ' teams end with a negative PM and weight.
+        ' Two songs of one category for the teams to draw.
+        SetTwoTeams("Cover", "Ballad")
 
         RecordBuilder.RunSimulation()
 
@@ -666,18 +677,7 @@ Public Class BelriZoModulesTests
     Public Sub SimulationRoundGivesBothTeamsTheOnlySong()
         ' The two teams of SimulationRoundDropsOneOfTwoTeamsWhoseRecordsFollowTheSoloRecords, but
         ' with a single song: both take it instead of redrawing for ever.
-        SeedRandom(8)
-        Array.Clear(RecordBuilder.Labels, 0, RecordBuilder.Labels.Length)
-        Array.Clear(RecordBuilder.Options, 0, RecordBuilder.Options.Length)
-        Array.Clear(RecordBuilder.LocalEntries, 0, RecordBuilder.LocalEntries.Length)
-        Array.Clear(RecordBuilder.ActiveKeys, 0, RecordBuilder.ActiveKeys.Length)
-        Array.Clear(RecordBuilder.PageNameList, 0, RecordBuilder.PageNameList.Length)
-        Array.Clear(RecordBuilder.PageFlagsB, 0, RecordBuilder.PageFlagsB.Length)
-        Array.Clear(RecordBuilder.QuarterNames, 0, RecordBuilder.QuarterNames.Length)
-        RecordBuilder.Categories(0) = "Pop" : RecordBuilder.Labels(0, 0) = "Cover"
-        RecordBuilder.Options(12) = OptionRecord("Ann", "Lee")
-        RecordBuilder.Options(13) = OptionRecord("Bo", "Kim")
-        RecordBuilder.PageNameList(0) = "AnnLee" : RecordBuilder.PageNameList(1) = "BoKim"
+        SetTwoTeams("Cover")
 
         RecordBuilder.RunSimulation()
 
