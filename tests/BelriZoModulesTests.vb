@@ -684,4 +684,25 @@ Public Class BelriZoModulesTests
         Assert.Equal({"Cover", "Cover"}, RecordBuilder.QuarterNames.Take(2))
     End Sub
 
+    <Fact>
+    Public Sub EntriesTopUpListsEachCandidateOnce()
+        ' E0 and E1 match the description, E2 only the source: the top-up lists E0, E1 and E2
+        ' once each, so over 300 seeds each is the page about 100 times (E1 listed twice would
+        ' be the page about 150 times).
+        Dim pages As New List(Of String)
+        For seed As Integer = 1 To 300
+            SeedRandom(seed)
+            SetEntries()
+            For e As Integer = 3 To 5
+                RecordStore.EntryIds(e) = Nothing
+            Next
+            RecordStore.EntryDescriptions(2) = "Live"
+            RecordBuilder.InitializeEntries()
+            pages.Add(RecordBuilder.CurrentPageId)
+        Next
+        For Each id As String In {"E0", "E1", "E2"}
+            Assert.InRange(pages.Where(Function(p) p = id).Count(), 75, 125)
+        Next
+    End Sub
+
 End Class

@@ -58,14 +58,13 @@ Partial Module RecordBuilder
                 End If
             Next
 
-            ' With four or fewer matches, the list is topped up from the same category and source
-            ' with the description filter dropped.
+            ' With four or fewer matches, the list is emptied and refilled from the same category and
+            ' source with the description filter dropped, so each id is listed once.
             If candidateCount <= 4 Then
                 For listIndex = 0 To 100
                     If primaryCandidates(listIndex) <> String.Empty Then
                         primaryCandidates(listIndex) = String.Empty
                         candidateCount = candidateCount - 1
-                        Exit For
                     End If
                 Next
 
@@ -141,7 +140,6 @@ Partial Module RecordBuilder
                     If secondaryCandidates(listIndex) <> String.Empty Then
                         secondaryCandidates(listIndex) = String.Empty
                         candidateCount = candidateCount - 1
-                        Exit For
                     End If
                 Next
 
