@@ -242,7 +242,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.vx(proctor) = 0
                                             RecordStore.vy(proctor) = 0
@@ -288,7 +288,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.vx(proctor) = 0
                                         RecordStore.vy(proctor) = 0
@@ -322,7 +322,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.vx(proctor) = 0
                                         RecordStore.vy(proctor) = 0
@@ -355,7 +355,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -408,7 +408,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -443,7 +443,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -476,7 +476,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -631,7 +631,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.vx(proctor) = 0
                                             RecordStore.vy(proctor) = 0
@@ -665,7 +665,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.vx(proctor) = 0
                                         RecordStore.vy(proctor) = 0
@@ -696,7 +696,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.vx(proctor) = 0
                                         RecordStore.vy(proctor) = 0
@@ -727,7 +727,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -776,7 +776,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -810,7 +810,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -841,7 +841,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -991,7 +991,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.vx(proctor) = 0
                                             RecordStore.vy(proctor) = 0
@@ -1023,7 +1023,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.vx(proctor) = 0
                                         RecordStore.vy(proctor) = 0
@@ -1054,7 +1054,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.vx(proctor) = 0
                                         RecordStore.vy(proctor) = 0
@@ -1085,7 +1085,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1134,7 +1134,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1168,7 +1168,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1199,7 +1199,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1346,7 +1346,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
 
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1380,7 +1380,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1412,7 +1412,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1443,7 +1443,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1490,7 +1490,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1524,7 +1524,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1555,7 +1555,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1703,7 +1703,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
 
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1736,7 +1736,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1768,7 +1768,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1799,7 +1799,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 33 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1849,7 +1849,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = leadShare
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1883,7 +1883,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -1914,7 +1914,7 @@ Partial Module DataSeeder
                                         RecordStore.wa(proctor) = (100 - leadShare) * 50 / 100
                                         RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                         RecordStore.wc(proctor) = 0
-                                        RecordStore.wa(proctor) = 0
+                                        RecordStore.wd(proctor) = 0
 
                                         RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2071,7 +2071,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
 
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2105,7 +2105,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 25
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2138,7 +2138,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 25
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2172,7 +2172,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 25
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2219,7 +2219,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2254,7 +2254,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2287,7 +2287,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2451,7 +2451,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
 
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2485,7 +2485,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 25
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2518,7 +2518,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 25
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2552,7 +2552,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 25
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2598,7 +2598,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2633,7 +2633,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2666,7 +2666,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2823,7 +2823,7 @@ Partial Module DataSeeder
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
 
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2859,7 +2859,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2895,7 +2895,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 33
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2942,7 +2942,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 50
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -2976,7 +2976,7 @@ Partial Module DataSeeder
                                             RecordStore.wa(proctor) = 50
                                             RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                             RecordStore.wc(proctor) = 0
-                                            RecordStore.wa(proctor) = 0
+                                            RecordStore.wd(proctor) = 0
 
                                             RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -3125,7 +3125,7 @@ Partial Module DataSeeder
                                     RecordStore.wa(proctor) = 50
                                     RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                     RecordStore.wc(proctor) = 0
-                                    RecordStore.wa(proctor) = 0
+                                    RecordStore.wd(proctor) = 0
 
                                     RecordStore.we(proctor) = RecordStore.aau(slot)
 
@@ -3159,7 +3159,7 @@ Partial Module DataSeeder
                                     RecordStore.wa(proctor) = 50
                                     RecordStore.vz(proctor) = RecordStore.aaq(slot)
                                     RecordStore.wc(proctor) = 0
-                                    RecordStore.wa(proctor) = 0
+                                    RecordStore.wd(proctor) = 0
 
                                     RecordStore.we(proctor) = RecordStore.aau(slot)
 
