@@ -262,7 +262,7 @@ gp:
                 d.fo(bandRow) = CStr(txtName.SelectedItem)
                 d.fp(bandRow) = CStr(cbType.SelectedItem)
                 ' From here on, each CInt or CLng throws on non-numeric text. The Catch logs the
-                ' error, and every field already assigned to row bandRow stays written.
+                ' error and shows it; every field already assigned to row bandRow stays written.
                 d.gc(bandRow) = CInt(txtName.Text)
                 d.gd(bandRow) = CInt(cbType.Text)
                 d.fr(bandRow) = CInt(cbBand1.Text)
@@ -412,13 +412,14 @@ gp:
                     Loop While index <= 3000
                 End If
             End If
-            ' This returns on the normal path, so only exceptions reach the logging below.
+            ' This returns on the normal path, so only exceptions reach the log and message below.
             Exit Sub
         Catch ex As Exception
 
             ' The log entry joins the message and the full exception text with the same separator
             ' used in member keys.
             d.bqn(g.rp(956530941) & ex.Message & g.rp(956530918) & ex.ToString)
+            MsgBox(g.rp(956530941) & ex.Message)
         Finally
 
         End Try

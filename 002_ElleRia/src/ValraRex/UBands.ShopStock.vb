@@ -167,7 +167,7 @@ Partial Public NotInheritable Class UBands
             End If
             addbstn = (hrn > 0 AndAlso foundlines = hrn)
             ' With no selection, SelectedItem is Nothing and ToString throws. The Catch at the end
-            ' then logs it and nothing is recorded.
+            ' then logs and shows it, and nothing is recorded.
             If ComboBox1stocklist.SelectedItem.ToString = String.Empty Then
                 MsgBox("Выберите значение Доп Цена! Сделка невалидна!")
                 addbstn = False
@@ -350,9 +350,10 @@ Partial Public NotInheritable Class UBands
             End If
         Catch ex As Exception
             ' Any exception from the checks or conversions ends the operation here. The log gets
-            ' the message followed by the full exception text. Slots and lines written before the
-            ' failure are not rolled back.
+            ' the message followed by the full exception text, and the user sees the message.
+            ' Slots and lines written before the failure are not rolled back.
             d.hhlprErModeNf("Ошибка записи в поля Споконные: " & ex.Message & "*" & ex.ToString)
+            MsgBox("Ошибка записи в поля Споконные: " & ex.Message)
         End Try
     End Sub
 End Class
