@@ -192,9 +192,8 @@ Partial Public NotInheritable Class UBands
                 ' scan. If all 501 slots are in use, the deal is silently not recorded.
                 For i = 0 To 500
                     If d.fj(i) = String.Empty Then
-                        ' fj is written before the numeric conversions. If a conversion below
-                        ' throws, this slot keeps the entry text and is no longer seen as empty.
-                        d.fj(i) = ComboBox1stocklist.Text
+                        ' fj is written after the numeric conversions. If a conversion below
+                        ' throws, this slot keeps no entry text and is still seen as empty.
                         ' Only indices 0 to 3 set fo. Any other index leaves fo as it was.
                         Select Case ComboBox1stocklist.SelectedIndex
                             Case 0
@@ -231,6 +230,7 @@ Partial Public NotInheritable Class UBands
                         d.gt(i) = CLng(txtvlkgtp.Text)
                         d.gx(i) = CInt(txtvl4.Text)
                         d.gw(i) = CLng(ComboBox6medium.Text)
+                        d.fj(i) = ComboBox1stocklist.Text
                         ' fm records whether fn holds a value, so that readers can test the flag
                         ' instead of the string.
                         If CStr(ComboBox5shop.SelectedItem) <> String.Empty Then
