@@ -863,12 +863,13 @@ EndGenreConflict:
                     End If
                 Next
 
-                ' The list is not rebuilt here. A newly stored award keeps its "New Award" text in
-                ' the list until the list is reloaded from the arrays.
+                ' The list and its count are rebuilt from the arrays, so a newly stored award shows
+                ' its saved name in place of "New Award" and Delete finds its slot by that name.
+                ClearTextBoxes()
                 FillComboBoxes()
 
-                ' This selects the last list entry, which is where Add New placed the placeholder.
-                lawards.SelectedIndex = lawards.Items.Count - 1
+                ' This selects the award just stored, wherever its slot puts it in the list.
+                lawards.SelectedItem = ExistingArtist
 
             Else
                 MsgBox("You Can Not Add a Award Without a Name, Continent or a User Award!")
