@@ -39,8 +39,19 @@ Partial Public Class uAwards
         '-------------------------------------------------------------------------------------------------'
         Dim x As Integer = 0
         Try
-            ' The blank first entry lets a box show no element. It also means combo index 0 never
-            ' matches a genre slot.
+            ' Each box is cleared first, so a refill on save or a second Loaded does not repeat the
+            ' entries. The blank first entry lets a box show no element. It also means combo index 0
+            ' never matches a genre slot.
+            cboElements1.Items.Clear()
+            cboElements2.Items.Clear()
+            cboElements3.Items.Clear()
+            cboElements4.Items.Clear()
+            cboElements5.Items.Clear()
+            cboElements6.Items.Clear()
+            cboElements7.Items.Clear()
+            cboElements8.Items.Clear()
+            cboElements9.Items.Clear()
+            cboElements10.Items.Clear()
             cboElements1.Items.Add(String.Empty)
             cboElements2.Items.Add(String.Empty)
             cboElements3.Items.Add(String.Empty)
@@ -868,7 +879,8 @@ EndGenreConflict:
                 ClearTextBoxes()
                 FillComboBoxes()
 
-                ' This selects the award just stored, wherever its slot puts it in the list.
+                ' This selects the award just stored, wherever its slot puts it in the list, and so
+                ' loads its stored elements back into the boxes that the refill above emptied.
                 lawards.SelectedItem = ExistingArtist
 
             Else
