@@ -853,9 +853,10 @@ under:
                 End If
             End If
         Catch exc As Exception
-            ' Failures are only written to the record buffer, and no message is shown. Whatever
+            ' Failures are written to the record buffer and shown to the user. Whatever
             ' was assigned before the exception stays in AppState.
             RecordBuffers.LogError("error:[保存処理]" & exc.Message & " -- " & exc.ToString())
+            MsgBox(exc.Message, MsgBoxStyle.OkOnly)
         Finally
             i = 0
             r = 0
