@@ -623,9 +623,10 @@ Partial Public NotInheritable Class User_artists
             ' With nothing selected, SelectedIndex is -1 and this line throws into the Catch.
             NameComboBox.Items(NameComboBox.SelectedIndex) = NameComboBox.Text & " - " & KindComboBox.Text
         Catch ex As Exception
-            ' Any exception ends the save here. It is only logged and not rethrown, so the caller
-            ' cannot tell that the record was left partly written.
+            ' Any exception ends the save here. It is logged and rethrown, so the caller learns
+            ' that the record was left partly written.
             RecordBuffers.LogError("Alterar Utilizador." & ex.Message & " - " & ex.ToString)
+            Throw
         Finally
             total = Nothing
         End Try
