@@ -642,21 +642,32 @@ Public Class BelriZoModulesTests
         Assert.Empty(pages.Except({"E0", "E1", "E2", "E3", "E4", "E5"}))
     End Sub
 
-    <Fact>
-    Public Sub EntriesNeverDrawAnEmptyPageAfterATopUp()
-        ' Only E0 matches the description, so each list is topped up from the source alone: E0
-        ' gives up its cell and comes back with E1 and E2, three candidates in all.
-        Dim pages As New HashSet(Of String)
-        For seed As Integer = 1 To 10
+    ''' <summary>
+    ''' The current page that InitializeEntries draws for each seed from 1 to seeds, with only E0 to
+    ''' E2 present and the given entries off the description, so that the list is topped up.
+    ''' </summary>
+    Private Shared Function DrawTopUpPages(ByVal seeds As Integer, ByVal ParamArray otherDescriptions As Integer()) As List(Of String)
+        Dim pages As New List(Of String)
+        For seed As Integer = 1 To seeds
             SeedRandom(seed)
             SetEntries()
             For e As Integer = 3 To 5
                 RecordStore.EntryIds(e) = Nothing
             Next
-            RecordStore.EntryDescriptions(1) = "Live" : RecordStore.EntryDescriptions(2) = "Live"
+            For Each e As Integer In otherDescriptions
+                RecordStore.EntryDescriptions(e) = "Live"
+            Next
             RecordBuilder.InitializeEntries()
             pages.Add(RecordBuilder.CurrentPageId)
         Next
+        Return pages
+    End Function
+
+    <Fact>
+    Public Sub EntriesNeverDrawAnEmptyPageAfterATopUp()
+        ' Only E0 matches the description, so each list is topped up from the source alone: E0
+        ' gives up its cell and comes back with E1 and E2, three candidates in all.
+        Dim pages As List(Of String) = DrawTopUpPages(10, 1, 2)
         Assert.Empty(pages.Except({"E0", "E1", "E2"}))
     End Sub
 
@@ -689,17 +700,7 @@ Public Class BelriZoModulesTests
         ' E0 and E1 match the description, E2 only the source: the top-up lists E0, E1 and E2
         ' once each, so over 300 seeds each is the page about 100 times (E1 listed twice would
         ' be the page about 150 times).
-        Dim pages As New List(Of String)
-        For seed As Integer = 1 To 300
-            SeedRandom(seed)
-            SetEntries()
-            For e As Integer = 3 To 5
-                RecordStore.EntryIds(e) = Nothing
-            Next
-            RecordStore.EntryDescriptions(2) = "Live"
-            RecordBuilder.InitializeEntries()
-            pages.Add(RecordBuilder.CurrentPageId)
-        Next
+        Dim pages As List(Of String) = DrawTopUpPages(300, 2)
         For Each id As String In {"E0", "E1", "E2"}
             Assert.InRange(pages.Where(Function(p) p = id).Count(), 75, 125)
         Next
